@@ -1,0 +1,206 @@
+Imports System.Data.SqlClient
+
+''' <summary>
+''' Data access for table dsSamHRstav, keyed by SHRStavKod. Arguments are Object and their members
+''' are resolved at run time, so they must expose SHRStavKod and SHRStavText1. Every error is
+''' rethrown as CDSException tagged with the method name.
+''' </summary>
+Public Class XSamsStavOp
+    Inherits CBaseClass
+
+    Private Const CN As String = "XSamsStavOp"
+
+    Dim mNacitatDoplneneStlpce As Boolean
+
+
+    Public Overrides Function CreateCisObj(ByVal r As Object) As Object
+        Dim [cObj] As XSamsStav
+        Dim sc As String
+        Try
+            [cObj] = New XSamsStav
+
+            ' r is read by column name. Appending "" turns a DBNull text into an empty string,
+            ' while the key is assigned as is.
+            [cObj].SHRStavKod =  r.Item("SHRStavKod")
+            [cObj].SHRStavText1 =  r.Item("SHRStavText1") & ""
+
+        Catch ex As SqlClient.SqlException
+
+            Dim errt As String = ex.Message
+            sc = "XSamsStavOp-CreateCisObj"
+            Throw New CDSException(errt, ex, sc)
+
+        Catch ex As Exception
+
+            Dim errt As String = ex.Message
+            sc = "XSamsStavOp-CreateCisObj"
+            Throw New CDSException(errt, ex, sc)
+
+        End Try
+
+        Return [cObj]
+    End Function
+
+    ''' <summary>
+    ''' Returns 0 when the stored row matches obj, -1 when either column differs, and -2 when no row
+    ''' has that key.
+    ''' </summary>
+    Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
+        Dim sc As String
+        Dim cmd As SqlCommand
+        Dim sel As String
+        Dim ch As Integer = 0
+
+        sel = "SELECT * FROM dsSamHRstav WHERE SHRStavKod=@SHRStavKod"
+
+        cmd = New SqlClient.SqlCommand(sel, mDbConn.DBConnMSS)
+        ' & "" sends a Nothing key as an empty string.
+        cmd.Parameters.Add("@SHRStavKod", obj.SHRStavKod & "")
+
+        ' When a transaction is open, the command must join it to run on this connection and to
+        ' see its uncommitted rows.
+        If mDbConn.DBTransMSS IsNot Nothing Then cmd.Transaction = mDbConn.DBTransMSS
+
+        Try
+            Dim dr As SqlDataReader = cmd.ExecuteReader()
+
+            If dr.Read = False Then
+                ch = -2
+            Else
+                If dr.Item("SHRStavKod") <> obj.SHRStavKod Then ch = -1
+                If dr.Item("SHRStavText1") <> obj.SHRStavText1 Then ch = -1
+            End If
+
+            dr.Close()
+
+            cmd = Nothing
+
+        Catch ex As SqlClient.SqlException
+            Dim errt As String = ex.Message
+            sc = "XSamsStavOp-ChangedValues"
+            Throw New CDSException(errt, ex, sc)
+
+        Catch ex As Exception
+            Dim errt As String = ex.Message
+            sc = "XSamsStavOp-ChangedValues"
+            Throw New CDSException(errt, ex, sc)
+
+        End Try
+
+        Return ch
+    End Function
+
+    ''' <summary>
+    ''' Returns True even when no row has the key, because the affected row count is not checked.
+    ''' </summary>
+    Public Overrides Function DeleteRecord(ByVal o As Object) As Boolean
+        Dim sc As String
+        Dim cmd As SqlCommand
+        Dim r As Boolean = False
+
+        cmd = New SqlCommand("DELETE FROM dsSamHRstav WHERE SHRStavKod = @SHRStavKod", mDbConn.DBConnMSS)
+        cmd.Parameters.Add("@SHRStavKod", o.SHRStavKod & "")
+
+        Try
+            If mDbConn.DBTransMSS IsNot Nothing Then cmd.Transaction = mDbConn.DBTransMSS
+
+            ' Unlike the other commands here, delete takes its timeout from the settings.
+            cmd.CommandTimeout = mDbConn.Nastavenia.CmdTimeout
+            cmd.ExecuteNonQuery()
+            r = True
+        Catch ex As SqlClient.SqlException
+            Dim errt As String = ex.Message
+            sc = "XSamsStavOp-DeleteRecord"
+            Throw New CDSException(errt, ex, sc)
+
+        Catch ex As Exception
+            Dim errt As String = ex.Message
+            sc = "XSamsStavOp-DeleteRecord"
+            Throw New CDSException(errt, ex, sc)
+
+        End Try
+
+        cmd = Nothing
+
+        Return r
+    End Function
+
+    ''' <summary>
+    ''' Returns True once the insert has run. Errors are rethrown, never returned as False.
+    ''' </summary>
+    Public Function InsertRecord(ByVal o As Object) As Boolean
+        Dim sc As String
+        Dim cmd As SqlCommand
+        sc = "INSERT INTO dsSamHRstav (SHRStavKod, SHRStavText1)   VALUES (@SHRStavKod, @SHRStavText1) "
+
+        InsertRecord = False
+
+        cmd = New SqlCommand()
+        cmd.Connection = mDbConn.DBConnMSS
+        cmd.CommandText = sc
+
+        cmd.Parameters.Add("@SHRStavKod", o.SHRStavKod)
+        cmd.Parameters.Add("@SHRStavText1", o.SHRStavText1)
+
+        Try
+            If mDbConn.DBTransMSS IsNot Nothing Then cmd.Transaction = mDbConn.DBTransMSS
+            cmd.ExecuteNonQuery()
+            InsertRecord = True
+        Catch ex As SqlClient.SqlException
+            Dim errt As String = ex.Message
+            sc = "XSamsStavOp-InsertRecord"
+            Throw New CDSException(errt, ex, sc)
+
+        Catch ex As Exception
+            Dim errt As String = ex.Message
+            sc = "XSamsStavOp-InsertRecord"
+            Throw New CDSException(errt, ex, sc)
+
+        End Try
+
+        cmd = Nothing
+
+    End Function
+
+    ''' <summary>
+    ''' Changes only the text and uses the key to find the row. If no row matches, the result is
+    ''' still True.
+    ''' </summary>
+    Public Function UpdateRecord(ByVal o As Object) As Boolean
+        Dim sc As String
+        Dim cmd As SqlCommand
+        sc = "UPDATE dsSamHRstav SET  SHRStavText1=@SHRStavText1  "
+        sc += "  WHERE SHRStavKod = @SHRStavKod"
+        UpdateRecord = False
+
+        cmd = New SqlClient.SqlCommand(sc, mDbConn.DBConnMSS)
+        cmd.Parameters.Add("@SHRStavText1", o.SHRStavText1)
+        cmd.Parameters.Add("@SHRStavKod", o.SHRStavKod & "")
+
+
+        Try
+            If mDbConn.DBTransMSS IsNot Nothing Then cmd.Transaction = mDbConn.DBTransMSS
+            cmd.ExecuteNonQuery()
+            UpdateRecord = True
+        Catch ex As SqlClient.SqlException
+            Dim errt As String = ex.Message
+            sc = "XSamsStavOp-UpdateRecord"
+            Throw New CDSException(errt, ex, sc)
+
+        Catch ex As Exception
+            Dim errt As String = ex.Message
+            sc = "XSamsStavOp-UpdateRecord"
+            Throw New CDSException(errt, ex, sc)
+
+        End Try
+
+        cmd = Nothing
+
+    End Function
+
+    Public Sub New()
+        mTableName = "dsSamHRstav"
+        mOrderString = "SHRStavKod"
+        mWhereString = ""
+    End Sub
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmDoby
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents netBrowseDetail1 As ControlLib.netBrowseDet
+    Friend WithEvents ePoznamkaDoba As ControlLib.netEditBox
+    Friend WithEvents mnuNovyKopiou As CAMenuItem
+    Friend WithEvents mnuExpExcel As CAMenuItem
+    Friend WithEvents MenuItem4 As CAMenuItem
+    Friend WithEvents eNazovDoba As ControlLib.netEditBox
+    Friend WithEvents eCasMoznyOd As ControlLib.netTimeBox
+    Friend WithEvents eCasMoznyDo As ControlLib.netTimeBox
+    Friend WithEvents eCasPritDo As ControlLib.netTimeBox
+    Friend WithEvents eCasPritOd As ControlLib.netTimeBox
+    Friend WithEvents eCasFiktDo As ControlLib.netTimeBox
+    Friend WithEvents eCasFiktOd As ControlLib.netTimeBox
+    Friend WithEvents lblCasMozny As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents lblCasPrit As System.Windows.Forms.Label
+    Friend WithEvents lblCasFikt As System.Windows.Forms.Label
+    Friend WithEvents opVolna As ControlLib.CARadioButton
+    Friend WithEvents opKlzava As ControlLib.CARadioButton
+    Friend WithEvents opPruzna As ControlLib.CARadioButton
+    Friend WithEvents opPevna As ControlLib.CARadioButton
+    Friend WithEvents eDennyFond As ControlLib.netTimeBox
+    Friend WithEvents lblDennyFond As System.Windows.Forms.Label
+    Friend WithEvents eMaxDlzka As ControlLib.netTimeBox
+    Friend WithEvents lblMaxDlzka As System.Windows.Forms.Label
+    Friend WithEvents eNadcasMin As ControlLib.netTimeBox
+    Friend WithEvents eNadcasMax As ControlLib.netTimeBox
+    Friend WithEvents lblNadcasMax As System.Windows.Forms.Label
+    Friend WithEvents lblNadcasMin As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents lblNazovDoba As System.Windows.Forms.Label
+    Friend WithEvents lblKodDoba As System.Windows.Forms.Label
+    Friend WithEvents lblPoznamkaDoba As System.Windows.Forms.Label
+    Friend WithEvents lblCasMoznyDo As System.Windows.Forms.Label
+    Friend WithEvents lblCasPritDo As System.Windows.Forms.Label
+    Friend WithEvents lblCasFiktDo As System.Windows.Forms.Label
+    Friend WithEvents lblTypDoba As System.Windows.Forms.Label
+    Friend WithEvents ePripPpMin As ControlLib.netTimeBox
+    Friend WithEvents ePripPpDo As ControlLib.netTimeBox
+    Friend WithEvents ePripPpOd As ControlLib.netTimeBox
+    Friend WithEvents ePripNoMin As ControlLib.netTimeBox
+    Friend WithEvents ePripNoDo As ControlLib.netTimeBox
+    Friend WithEvents ePripNoOd As ControlLib.netTimeBox
+    Friend WithEvents eNadcasZac As ControlLib.netTimeBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents gridObmedz As ControlLib.netBrowseDet
+    Friend WithEvents lblCasMoznyOd As System.Windows.Forms.Label
+    Friend WithEvents lblCasPritOd As System.Windows.Forms.Label
+    Friend WithEvents lblNocna As System.Windows.Forms.Label
+    Friend WithEvents chkNocna As ControlLib.netCheckBox
+    Friend WithEvents imgDennaNocna As System.Windows.Forms.ImageList
+End Class

@@ -1,0 +1,65 @@
+Partial Public Class frmDochZam
+  Inherits System.Windows.Forms.Form
+
+  Friend WithEvents cmdZam As System.Windows.Forms.Button
+  Friend WithEvents lblNahrada As System.Windows.Forms.Label
+  Friend WithEvents lblNahradaL As System.Windows.Forms.Label
+  Friend WithEvents mnuKPD As System.Windows.Forms.ContextMenu
+  Friend WithEvents mnuKPDpridaj As CAMenuItem
+  Friend WithEvents mnuKPDodstranPD As CAMenuItem
+  Friend WithEvents mnuKPDodstranK As CAMenuItem
+  Friend WithEvents mnuEsc As CAMenuItem
+  Friend WithEvents MenuItem6 As CAMenuItem
+  Friend WithEvents mnuKPDparam As CAMenuItem
+  Friend WithEvents MenuItem7 As CAMenuItem
+  Friend WithEvents mnuExpXLS As System.Windows.Forms.ContextMenu
+  Friend WithEvents mnuExpAkt As CAMenuItem
+  Friend WithEvents MenuItem4 As CAMenuItem
+  Friend WithEvents mnuExpVsetci As CAMenuItem
+  Friend WithEvents lblZoznamP As System.Windows.Forms.Label
+  Friend WithEvents lblZoznamPoldenne As System.Windows.Forms.Label
+  Friend WithEvents Panel1 As System.Windows.Forms.Panel
+  Friend WithEvents lblROdpracovaneL As System.Windows.Forms.Label
+  Friend WithEvents lblNadcasSvPp As System.Windows.Forms.Label
+  Friend WithEvents lblNadcasPracDni As System.Windows.Forms.Label
+  Friend WithEvents lblNadcasPp As System.Windows.Forms.Label
+  Friend WithEvents lblNadcasSv As System.Windows.Forms.Label
+  Friend WithEvents lblPracDni As System.Windows.Forms.Label
+  Friend WithEvents lblPracDniL As System.Windows.Forms.Label
+  Friend WithEvents lblRNadcasL As System.Windows.Forms.Label
+  Friend WithEvents mnuKPKparam As CAMenuItem
+  Friend WithEvents tabProtokol As System.Windows.Forms.TabPage
+  Friend WithEvents gridProtokol As ControlLib.netBrowseDet
+  Friend WithEvents cmdPoznamky As System.Windows.Forms.Button
+  Friend WithEvents mnuTlacVyber As CAMenuItem
+  Friend WithEvents MenuItem5 As CAMenuItem
+  Friend WithEvents gridNadcas As ControlLib.netBrowseDet
+  Friend WithEvents tabNadcasPripl As System.Windows.Forms.TabPage
+  Friend WithEvents NetShadowLine3 As ControlLib.netShadowLine
+  Friend WithEvents cmdCdPd As System.Windows.Forms.Button
+  Friend WithEvents lblNadcasNoPripl As System.Windows.Forms.Label
+  Friend WithEvents cmdIne As System.Windows.Forms.Button
+  Friend WithEvents mnuIne As System.Windows.Forms.ContextMenu
+  Friend WithEvents mnuIneAutKorUloz As System.Windows.Forms.MenuItem
+  Friend WithEvents mnuIneExportPAM As System.Windows.Forms.MenuItem
+  Friend WithEvents MenuItem8 As System.Windows.Forms.MenuItem
+  Friend WithEvents mnuIneExportPAMAktZam As System.Windows.Forms.MenuItem
+  Friend WithEvents mnuIneExportPAMVsetkychZam As System.Windows.Forms.MenuItem
+  Friend WithEvents mnuIneRefresh As System.Windows.Forms.MenuItem
+  Friend WithEvents mnuKontrolaOdpracPAM As System.Windows.Forms.MenuItem
+  Friend WithEvents lblChkNadcas As System.Windows.Forms.Label
+  Friend WithEvents lblNadcasNe As System.Windows.Forms.Label
+  Friend WithEvents lblNedelaL As System.Windows.Forms.Label
+  Friend WithEvents lblNadcasPpPripl As System.Windows.Forms.Label
+  Friend WithEvents TabPauza As System.Windows.Forms.TabPage
+  Friend WithEvents gridPauzy As ControlLib.netBrowseDet
+  Friend WithEvents pnlUpozNevygKal As System.Windows.Forms.Panel
+  Friend WithEvents cmdSkrytUpozNevygKal As System.Windows.Forms.Button
+  Friend WithEvents lblUpozNevygKal2 As System.Windows.Forms.Label
+  Friend WithEvents lblUpozNevygKal1 As System.Windows.Forms.Label
+  Friend WithEvents gridSumarPrerUzav As ControlLib.netBrowseDet
+  Friend WithEvents Label1 As System.Windows.Forms.Label
+  Friend WithEvents lblNadcasSumUzav As System.Windows.Forms.Label
+  Friend WithEvents lblNadcasSumUzavL As System.Windows.Forms.Label
+
+End Class

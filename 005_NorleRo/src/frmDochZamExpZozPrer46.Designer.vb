@@ -1,0 +1,150 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmDochZamExpZozPrer46
+    Inherits AfrmOkZrusit
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents opZoznam As System.Windows.Forms.RadioButton
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents opSaveDB As System.Windows.Forms.RadioButton
+    Friend WithEvents opSaveXML As System.Windows.Forms.RadioButton
+    Friend WithEvents lblPopis As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents gridO As ControlLib.netBrowseDet
+    Friend WithEvents gridKD As ControlLib.netBrowseDet
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmDochZamExpZozPrer46))
+        Me.opZoznam = New System.Windows.Forms.RadioButton
+        Me.gridKD = New ControlLib.netBrowseDet
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox
+        Me.opSaveXML = New System.Windows.Forms.RadioButton
+        Me.opSaveDB = New System.Windows.Forms.RadioButton
+        Me.lblPopis = New System.Windows.Forms.Label
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.gridO = New ControlLib.netBrowseDet
+        Me.GroupBox1.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'opZoznam
+        '
+        Me.opZoznam.Checked = True
+        Me.opZoznam.Location = New System.Drawing.Point(672, 16)
+        Me.opZoznam.Name = "opZoznam"
+        Me.opZoznam.Size = New System.Drawing.Size(184, 20)
+        Me.opZoznam.TabIndex = 61
+        Me.opZoznam.TabStop = True
+        Me.opZoznam.Text = "Vybrané prerušenia"
+        Me.opZoznam.Visible = False
+        '
+        'gridKD
+        '
+        Me.gridKD.AllowGridSorting = True
+        Me.gridKD.EnableMultiSelection = False
+        Me.gridKD.GridHeight = 193
+        Me.gridKD.GridOnly = True
+        Me.gridKD.Location = New System.Drawing.Point(8, 24)
+        Me.gridKD.MasterOnly = True
+        Me.gridKD.Name = "gridKD"
+        Me.gridKD.Size = New System.Drawing.Size(520, 168)
+        Me.gridKD.TabIndex = 0
+        Me.gridKD.ZapnutyFilter = False
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.opSaveXML)
+        Me.GroupBox1.Controls.Add(Me.opSaveDB)
+        Me.GroupBox1.Location = New System.Drawing.Point(8, 352)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(512, 80)
+        Me.GroupBox1.TabIndex = 3
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Uloženie zoznamu prerušení"
+        '
+        'opSaveXML
+        '
+        Me.opSaveXML.Location = New System.Drawing.Point(24, 48)
+        Me.opSaveXML.Name = "opSaveXML"
+        Me.opSaveXML.Size = New System.Drawing.Size(472, 20)
+        Me.opSaveXML.TabIndex = 1
+        Me.opSaveXML.Text = "Do lokálneho konfiguračného súboru (individuálny zoznam pre prihláseného používate" & _
+            "ľa) "
+        '
+        'opSaveDB
+        '
+        Me.opSaveDB.Checked = True
+        Me.opSaveDB.Location = New System.Drawing.Point(24, 24)
+        Me.opSaveDB.Name = "opSaveDB"
+        Me.opSaveDB.Size = New System.Drawing.Size(472, 20)
+        Me.opSaveDB.TabIndex = 0
+        Me.opSaveDB.TabStop = True
+        Me.opSaveDB.Text = "Do databázy (spoločný zoznam pre všetkých používateľov)"
+        '
+        'lblPopis
+        '
+        Me.lblPopis.Location = New System.Drawing.Point(8, 8)
+        Me.lblPopis.Name = "lblPopis"
+        Me.lblPopis.Size = New System.Drawing.Size(504, 16)
+        Me.lblPopis.TabIndex = 65
+        Me.lblPopis.Text = "Krátkodobé a dlhodobé neprítomnosti"
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(8, 208)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(504, 16)
+        Me.Label2.TabIndex = 69
+        Me.Label2.Text = "Iné odpracované neprítomnosti"
+        '
+        'gridO
+        '
+        Me.gridO.AllowGridSorting = True
+        Me.gridO.EnableMultiSelection = False
+        Me.gridO.GridHeight = 193
+        Me.gridO.GridOnly = True
+        Me.gridO.Location = New System.Drawing.Point(8, 224)
+        Me.gridO.MasterOnly = True
+        Me.gridO.Name = "gridO"
+        Me.gridO.Size = New System.Drawing.Size(520, 112)
+        Me.gridO.TabIndex = 2
+        Me.gridO.ZapnutyFilter = False
+        '
+        'frmDochZamExpZozPrer46
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(626, 448)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.gridO)
+        Me.Controls.Add(Me.lblPopis)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.gridKD)
+        Me.Controls.Add(Me.opZoznam)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Name = "frmDochZamExpZozPrer46"
+        Me.Text = "Zoznam prerušení"
+        Me.Controls.SetChildIndex(Me.opZoznam, 0)
+        Me.Controls.SetChildIndex(Me.gridKD, 0)
+        Me.Controls.SetChildIndex(Me.GroupBox1, 0)
+        Me.Controls.SetChildIndex(Me.lblPopis, 0)
+        Me.Controls.SetChildIndex(Me.gridO, 0)
+        Me.Controls.SetChildIndex(Me.Label2, 0)
+        Me.GroupBox1.ResumeLayout(False)
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,54 @@
+Partial Public Class frmKalendare
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents eDefDoba As ControlLib.netEditBox
+    Friend WithEvents MenuItem1 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuZmenaKodu As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuExpExcelPrehlad As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuExpExcelRozpis As System.Windows.Forms.MenuItem
+    Friend WithEvents TabDoby As System.Windows.Forms.TabPage
+    Friend WithEvents gridDobyKal As ControlLib.netBrowseDet
+    Friend WithEvents imgDennaNocna As System.Windows.Forms.ImageList
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuImportPlan As System.Windows.Forms.MenuItem
+    Friend WithEvents TabPlan As System.Windows.Forms.TabPage
+    Friend WithEvents TabFond As System.Windows.Forms.TabPage
+    Friend WithEvents gridKalPlan As ControlLib.netBrowseDet
+    Friend WithEvents gridKalFond As ControlLib.netBrowseDet
+    Friend WithEvents mnuImportFond As System.Windows.Forms.MenuItem
+    Friend WithEvents chkXDoplnOdpr As ControlLib.netCheckBox
+    Friend WithEvents lblIntPred As System.Windows.Forms.Label
+    Friend WithEvents eIntPred As ControlLib.netEditBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents TabTol As System.Windows.Forms.TabPage
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents eTolZac As ControlLib.netEditBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents eTolKon As ControlLib.netEditBox
+    Friend WithEvents cboZaokPrerus As ControlLib.CAComboBox
+    Friend WithEvents lblZaokPrerus As System.Windows.Forms.Label
+    Friend WithEvents eIntPredPosun As ControlLib.netEditBox
+    Friend WithEvents eIntZaPosun As ControlLib.netEditBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents eIntZa As ControlLib.netEditBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents chkIntPredPosunOdZacDoby As ControlLib.netCheckBox
+    Friend WithEvents chkIntZaPosunOdKonDoby As ControlLib.netCheckBox
+    Friend WithEvents chkXPauzaOdprac As ControlLib.netCheckBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents eXAkceptNeodprac As ControlLib.netEditBox
+    Friend WithEvents chkXAkceptNeodpracTlac As ControlLib.netCheckBox
+    Friend WithEvents TabRozs As System.Windows.Forms.TabPage
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents mnuOpravaPlanu As System.Windows.Forms.MenuItem
+    Friend WithEvents eOdpracAjMimoInt As ControlLib.netTimeBox
+End Class

@@ -1,0 +1,66 @@
+Partial Class frmKalendare
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents netBrowseDetail1 As ControlLib.netBrowseDet
+    Friend WithEvents ePoznamkaKal As ControlLib.netEditBox
+    Friend WithEvents mnuNovyKopiou As CAMenuItem
+    Friend WithEvents mnuExpExcel As CAMenuItem
+    Friend WithEvents MenuItem4 As CAMenuItem
+    Friend WithEvents eNazovKal As ControlLib.netEditBox
+    Friend WithEvents eDatPlatKalOd As ControlLib.netDateBox
+    Friend WithEvents eDatPlatKalDo As ControlLib.netDateBox
+    Friend WithEvents lblKodKal As System.Windows.Forms.Label
+    Friend WithEvents lblPoznamkaKal As System.Windows.Forms.Label
+    Friend WithEvents eKodKal As ControlLib.netEditBox
+    Friend WithEvents lblNazovKal As System.Windows.Forms.Label
+    Friend WithEvents lblDlzkaCelodenne As System.Windows.Forms.Label
+    Friend WithEvents eDlzkaCelodenne As ControlLib.netTimeBox
+    Friend WithEvents lblPlatny As System.Windows.Forms.Label
+    Friend WithEvents lblDo As System.Windows.Forms.Label
+    Friend WithEvents lblOd As System.Windows.Forms.Label
+    Friend WithEvents mnuObnovit As CAMenuItem
+    Friend WithEvents mnuUdaje As CAMenuItem
+    Friend WithEvents mnuMoznosti As CAMenuItem
+    Friend WithEvents opZaokNie As ControlLib.CARadioButton
+    Friend WithEvents opZaok05 As ControlLib.CARadioButton
+    Friend WithEvents opZaok10 As ControlLib.CARadioButton
+    Friend WithEvents opZaok15 As ControlLib.CARadioButton
+    Friend WithEvents opZaok30 As ControlLib.CARadioButton
+    Friend WithEvents opZaok60 As ControlLib.CARadioButton
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents NetShadowLine1 As ControlLib.netShadowLine
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents opZaoRel As ControlLib.CARadioButton
+    Friend WithEvents opZaoAbs As ControlLib.CARadioButton
+    Friend WithEvents lblInfoCD As System.Windows.Forms.Label
+    Friend WithEvents chkPrioritaKal As ControlLib.netCheckBox
+    Friend WithEvents grZaoDoch As System.Windows.Forms.GroupBox
+    Friend WithEvents opZaokI60 As ControlLib.CARadioButton
+    Friend WithEvents opZaokI30 As ControlLib.CARadioButton
+    Friend WithEvents opZaokI15 As ControlLib.CARadioButton
+    Friend WithEvents opZaokI10 As ControlLib.CARadioButton
+    Friend WithEvents opZaokI05 As ControlLib.CARadioButton
+    Friend WithEvents opZaokInie As ControlLib.CARadioButton
+    Friend WithEvents opZaokO60 As ControlLib.CARadioButton
+    Friend WithEvents opZaokO30 As ControlLib.CARadioButton
+    Friend WithEvents opZaokO15 As ControlLib.CARadioButton
+    Friend WithEvents opZaokO10 As ControlLib.CARadioButton
+    Friend WithEvents opZaokO05 As ControlLib.CARadioButton
+    Friend WithEvents opZaokOnie As ControlLib.CARadioButton
+    Friend WithEvents Panel2 As System.Windows.Forms.Panel
+    Friend WithEvents Panel3 As System.Windows.Forms.Panel
+    Friend WithEvents lblZaokIN As System.Windows.Forms.Label
+    Friend WithEvents lblZaokOT As System.Windows.Forms.Label
+    Friend WithEvents chkXNepretrzitaPrev As ControlLib.netCheckBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabZU As System.Windows.Forms.TabPage
+    Friend WithEvents TabZaok As System.Windows.Forms.TabPage
+    Friend WithEvents lblTypDoba As System.Windows.Forms.Label
+    Friend WithEvents grDenBezDoby As System.Windows.Forms.GroupBox
+    Friend WithEvents opXDenBezDobyNadcas As ControlLib.CARadioButton
+    Friend WithEvents opXDenBezDobyOdprac As ControlLib.CARadioButton
+    Friend WithEvents opXDenBezDobyNeodprac As ControlLib.CARadioButton
+    Friend WithEvents chkXNahrSv As ControlLib.netCheckBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+
+End Class

@@ -1,0 +1,386 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmZamPrCinn
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+    Friend WithEvents NetBrowseDet1 As ControlLib.netBrowseDet
+    Friend WithEvents eDatum As ControlLib.netDateBox
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents opZaDen As System.Windows.Forms.RadioButton
+    Friend WithEvents opObdobie As System.Windows.Forms.RadioButton
+    Friend WithEvents eObdobieOd As ControlLib.netDateBox
+    Friend WithEvents eObdobieDo As ControlLib.netDateBox
+    Friend WithEvents cmdPotvrd As ControlLib.CABlikButton
+    Friend WithEvents eZam As ControlLib.netEditBox
+    Friend WithEvents lblDo As System.Windows.Forms.Label
+    Friend WithEvents lblZam As System.Windows.Forms.Label
+    Friend WithEvents lblOd As System.Windows.Forms.Label
+    Friend WithEvents Line1 As ControlLib.netShadowLine
+    Friend WithEvents imlButtons As System.Windows.Forms.ImageList
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents eZaevidoval As ControlLib.netEditBox
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+    Friend WithEvents cmdObdDalsi As System.Windows.Forms.Button
+    Friend WithEvents cmdObdAkt As System.Windows.Forms.Button
+    Friend WithEvents cmdObdPred As System.Windows.Forms.Button
+    Friend WithEvents cmdObdDel As System.Windows.Forms.Button
+    Friend WithEvents cboPracCinn As ControlLib.CAComboBox
+    Friend WithEvents lblPracCinn As System.Windows.Forms.Label
+    Friend WithEvents cboPracovisko As ControlLib.CAComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container
+        Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmZamPrCinn))
+        Me.NetBrowseDet1 = New ControlLib.netBrowseDet
+        Me.eDatum = New ControlLib.netDateBox
+        Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
+        Me.lblOd = New System.Windows.Forms.Label
+        Me.eObdobieDo = New ControlLib.netDateBox
+        Me.lblDo = New System.Windows.Forms.Label
+        Me.eObdobieOd = New ControlLib.netDateBox
+        Me.opObdobie = New System.Windows.Forms.RadioButton
+        Me.opZaDen = New System.Windows.Forms.RadioButton
+        Me.cmdPotvrd = New ControlLib.CABlikButton
+        Me.eZam = New ControlLib.netEditBox
+        Me.lblZam = New System.Windows.Forms.Label
+        Me.Line1 = New ControlLib.netShadowLine
+        Me.imlButtons = New System.Windows.Forms.ImageList(Me.components)
+        Me.Label1 = New System.Windows.Forms.Label
+        Me.eZaevidoval = New ControlLib.netEditBox
+        Me.cmdObdDalsi = New System.Windows.Forms.Button
+        Me.cmdObdAkt = New System.Windows.Forms.Button
+        Me.cmdObdPred = New System.Windows.Forms.Button
+        Me.cmdObdDel = New System.Windows.Forms.Button
+        Me.cboPracCinn = New ControlLib.CAComboBox
+        Me.lblPracCinn = New System.Windows.Forms.Label
+        Me.cboPracovisko = New ControlLib.CAComboBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.SuspendLayout()
+        '
+        'NetBrowseDet1
+        '
+        Me.NetBrowseDet1.AllowGridSorting = True
+        Me.NetBrowseDet1.EnableMultiSelection = False
+        Me.NetBrowseDet1.GridHeight = 193
+        Me.NetBrowseDet1.GridOnly = False
+        Me.NetBrowseDet1.Location = New System.Drawing.Point(5, 96)
+        Me.NetBrowseDet1.MasterOnly = True
+        Me.NetBrowseDet1.Name = "NetBrowseDet1"
+        Me.NetBrowseDet1.Size = New System.Drawing.Size(995, 376)
+        Me.NetBrowseDet1.TabIndex = 3
+        Me.NetBrowseDet1.ZapnutyFilter = False
+        '
+        'eDatum
+        '
+        Me.eDatum.DateValue = New Date(CType(0, Long))
+        Me.eDatum.EnableEdit = True
+        Me.eDatum.Location = New System.Drawing.Point(132, 36)
+        Me.eDatum.Name = "eDatum"
+        Me.eDatum.ShowNavig = True
+        Me.eDatum.Size = New System.Drawing.Size(134, 24)
+        Me.eDatum.TabIndex = 1
+        '
+        'ImageList1
+        '
+        Me.ImageList1.ImageSize = New System.Drawing.Size(16, 16)
+        Me.ImageList1.ImageStream = CType(resources.GetObject("ImageList1.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.ImageList1.TransparentColor = System.Drawing.Color.Transparent
+        '
+        'lblOd
+        '
+        Me.lblOd.Enabled = False
+        Me.lblOd.Location = New System.Drawing.Point(368, 36)
+        Me.lblOd.Name = "lblOd"
+        Me.lblOd.Size = New System.Drawing.Size(32, 20)
+        Me.lblOd.TabIndex = 16
+        Me.lblOd.Text = "od"
+        Me.lblOd.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'eObdobieDo
+        '
+        Me.eObdobieDo.DateValue = New Date(CType(0, Long))
+        Me.eObdobieDo.Enabled = False
+        Me.eObdobieDo.EnableEdit = True
+        Me.eObdobieDo.Location = New System.Drawing.Point(563, 36)
+        Me.eObdobieDo.Name = "eObdobieDo"
+        Me.eObdobieDo.ShowNavig = True
+        Me.eObdobieDo.Size = New System.Drawing.Size(124, 24)
+        Me.eObdobieDo.TabIndex = 4
+        '
+        'lblDo
+        '
+        Me.lblDo.Enabled = False
+        Me.lblDo.Location = New System.Drawing.Point(523, 36)
+        Me.lblDo.Name = "lblDo"
+        Me.lblDo.Size = New System.Drawing.Size(32, 20)
+        Me.lblDo.TabIndex = 15
+        Me.lblDo.Text = "do"
+        Me.lblDo.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        '
+        'eObdobieOd
+        '
+        Me.eObdobieOd.DateValue = New Date(CType(0, Long))
+        Me.eObdobieOd.Enabled = False
+        Me.eObdobieOd.EnableEdit = True
+        Me.eObdobieOd.Location = New System.Drawing.Point(411, 36)
+        Me.eObdobieOd.Name = "eObdobieOd"
+        Me.eObdobieOd.ShowNavig = True
+        Me.eObdobieOd.Size = New System.Drawing.Size(126, 24)
+        Me.eObdobieOd.TabIndex = 3
+        '
+        'opObdobie
+        '
+        Me.opObdobie.Location = New System.Drawing.Point(280, 36)
+        Me.opObdobie.Name = "opObdobie"
+        Me.opObdobie.Size = New System.Drawing.Size(104, 20)
+        Me.opObdobie.TabIndex = 2
+        Me.opObdobie.Text = "Za obdobie"
+        '
+        'opZaDen
+        '
+        Me.opZaDen.Checked = True
+        Me.opZaDen.Location = New System.Drawing.Point(16, 36)
+        Me.opZaDen.Name = "opZaDen"
+        Me.opZaDen.Size = New System.Drawing.Size(88, 20)
+        Me.opZaDen.TabIndex = 0
+        Me.opZaDen.TabStop = True
+        Me.opZaDen.Text = "Za deň"
+        '
+        'cmdPotvrd
+        '
+        Me.cmdPotvrd.Image = CType(resources.GetObject("cmdPotvrd.Image"), System.Drawing.Image)
+        Me.cmdPotvrd.ImageAlign = System.Drawing.ContentAlignment.BottomLeft
+        Me.cmdPotvrd.Location = New System.Drawing.Point(904, 32)
+        Me.cmdPotvrd.Name = "cmdPotvrd"
+        Me.cmdPotvrd.Size = New System.Drawing.Size(75, 28)
+        Me.cmdPotvrd.TabIndex = 2
+        Me.cmdPotvrd.Text = "O&K"
+        '
+        'eZam
+        '
+        Me.eZam.AcceptableChars = Nothing
+        Me.eZam.Caption = ""
+        Me.eZam.DecimalPlaces = 0
+        Me.eZam.EnableEdit = True
+        Me.eZam.EnableNegativeValue = False
+        Me.eZam.IntPlaces = 0
+        Me.eZam.KeepEnabledSelectBox = True
+        Me.eZam.KodDouble = 0
+        Me.eZam.KodInt1 = 0
+        Me.eZam.KodInt2 = 0
+        Me.eZam.KodString1 = Nothing
+        Me.eZam.KodString2 = Nothing
+        Me.eZam.Location = New System.Drawing.Point(132, 12)
+        Me.eZam.MultiLine = False
+        Me.eZam.Name = "eZam"
+        Me.eZam.NumericValue = False
+        Me.eZam.Size = New System.Drawing.Size(396, 24)
+        Me.eZam.TabIndex = 0
+        Me.eZam.tbPasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
+        Me.eZam.tbText = ""
+        Me.eZam.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
+        Me.eZam.TextBoxMaxLength = CType(15, Short)
+        Me.eZam.TextBoxWidth = CType(100, Short)
+        Me.eZam.TypeCombo = False
+        Me.eZam.Upper1Char = False
+        Me.eZam.UpperChars = False
+        Me.eZam.VisibleCaption = True
+        Me.eZam.VisibleSelectBox = True
+        '
+        'lblZam
+        '
+        Me.lblZam.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(238, Byte))
+        Me.lblZam.Location = New System.Drawing.Point(17, 12)
+        Me.lblZam.Name = "lblZam"
+        Me.lblZam.Size = New System.Drawing.Size(95, 20)
+        Me.lblZam.TabIndex = 23
+        Me.lblZam.Text = "Zamestnanec"
+        Me.lblZam.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'Line1
+        '
+        Me.Line1.Location = New System.Drawing.Point(-8, 85)
+        Me.Line1.Name = "Line1"
+        Me.Line1.Size = New System.Drawing.Size(1040, 8)
+        Me.Line1.TabIndex = 24
+        '
+        'imlButtons
+        '
+        Me.imlButtons.ImageSize = New System.Drawing.Size(16, 16)
+        Me.imlButtons.ImageStream = CType(resources.GetObject("imlButtons.ImageStream"), System.Windows.Forms.ImageListStreamer)
+        Me.imlButtons.TransparentColor = System.Drawing.Color.Transparent
+        '
+        'Label1
+        '
+        Me.Label1.Location = New System.Drawing.Point(17, 480)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(88, 20)
+        Me.Label1.TabIndex = 25
+        Me.Label1.Text = "Zaevidoval"
+        Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'eZaevidoval
+        '
+        Me.eZaevidoval.Caption = ""
+        Me.eZaevidoval.DecimalPlaces = 0
+        Me.eZaevidoval.EnableEdit = False
+        Me.eZaevidoval.EnableNegativeValue = False
+        Me.eZaevidoval.IntPlaces = 0
+        Me.eZaevidoval.KeepEnabledSelectBox = False
+        Me.eZaevidoval.KodDouble = 0
+        Me.eZaevidoval.KodInt1 = 0
+        Me.eZaevidoval.KodInt2 = 0
+        Me.eZaevidoval.KodString1 = Nothing
+        Me.eZaevidoval.KodString2 = Nothing
+        Me.eZaevidoval.Location = New System.Drawing.Point(144, 480)
+        Me.eZaevidoval.MultiLine = False
+        Me.eZaevidoval.Name = "eZaevidoval"
+        Me.eZaevidoval.NumericValue = False
+        Me.eZaevidoval.Size = New System.Drawing.Size(456, 24)
+        Me.eZaevidoval.TabIndex = 26
+        Me.eZaevidoval.TabStop = False
+        Me.eZaevidoval.tbPasswordChar = Global.Microsoft.VisualBasic.ChrW(0)
+        Me.eZaevidoval.tbText = ""
+        Me.eZaevidoval.TextAlign = System.Windows.Forms.HorizontalAlignment.Left
+        Me.eZaevidoval.TextBoxMaxLength = CType(15, Short)
+        Me.eZaevidoval.TextBoxWidth = CType(100, Short)
+        Me.eZaevidoval.TypeCombo = False
+        Me.eZaevidoval.Upper1Char = False
+        Me.eZaevidoval.UpperChars = False
+        Me.eZaevidoval.VisibleCaption = True
+        Me.eZaevidoval.VisibleSelectBox = True
+        '
+        'cmdObdDalsi
+        '
+        Me.cmdObdDalsi.Enabled = False
+        Me.cmdObdDalsi.Image = CType(resources.GetObject("cmdObdDalsi.Image"), System.Drawing.Image)
+        Me.cmdObdDalsi.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.cmdObdDalsi.Location = New System.Drawing.Point(731, 36)
+        Me.cmdObdDalsi.Name = "cmdObdDalsi"
+        Me.cmdObdDalsi.Size = New System.Drawing.Size(24, 20)
+        Me.cmdObdDalsi.TabIndex = 69
+        Me.cmdObdDalsi.TabStop = False
+        '
+        'cmdObdAkt
+        '
+        Me.cmdObdAkt.Enabled = False
+        Me.cmdObdAkt.Image = CType(resources.GetObject("cmdObdAkt.Image"), System.Drawing.Image)
+        Me.cmdObdAkt.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.cmdObdAkt.Location = New System.Drawing.Point(707, 36)
+        Me.cmdObdAkt.Name = "cmdObdAkt"
+        Me.cmdObdAkt.Size = New System.Drawing.Size(24, 20)
+        Me.cmdObdAkt.TabIndex = 68
+        Me.cmdObdAkt.TabStop = False
+        '
+        'cmdObdPred
+        '
+        Me.cmdObdPred.Enabled = False
+        Me.cmdObdPred.Image = CType(resources.GetObject("cmdObdPred.Image"), System.Drawing.Image)
+        Me.cmdObdPred.ImageAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.cmdObdPred.Location = New System.Drawing.Point(683, 36)
+        Me.cmdObdPred.Name = "cmdObdPred"
+        Me.cmdObdPred.Size = New System.Drawing.Size(24, 20)
+        Me.cmdObdPred.TabIndex = 65
+        Me.cmdObdPred.TabStop = False
+        '
+        'cmdObdDel
+        '
+        Me.cmdObdDel.Enabled = False
+        Me.cmdObdDel.Image = CType(resources.GetObject("cmdObdDel.Image"), System.Drawing.Image)
+        Me.cmdObdDel.ImageAlign = System.Drawing.ContentAlignment.BottomRight
+        Me.cmdObdDel.Location = New System.Drawing.Point(755, 36)
+        Me.cmdObdDel.Name = "cmdObdDel"
+        Me.cmdObdDel.Size = New System.Drawing.Size(24, 20)
+        Me.cmdObdDel.TabIndex = 70
+        Me.cmdObdDel.TabStop = False
+        '
+        'cboPracCinn
+        '
+        Me.cboPracCinn.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
+        Me.cboPracCinn.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboPracCinn.Location = New System.Drawing.Point(512, 60)
+        Me.cboPracCinn.Name = "cboPracCinn"
+        Me.cboPracCinn.Size = New System.Drawing.Size(224, 21)
+        Me.cboPracCinn.TabIndex = 218
+        '
+        'lblPracCinn
+        '
+        Me.lblPracCinn.Location = New System.Drawing.Point(391, 60)
+        Me.lblPracCinn.Name = "lblPracCinn"
+        Me.lblPracCinn.Size = New System.Drawing.Size(121, 20)
+        Me.lblPracCinn.TabIndex = 219
+        Me.lblPracCinn.Text = "Pracovná činnosť"
+        Me.lblPracCinn.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'cboPracovisko
+        '
+        Me.cboPracovisko.DrawMode = System.Windows.Forms.DrawMode.OwnerDrawFixed
+        Me.cboPracovisko.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cboPracovisko.Location = New System.Drawing.Point(132, 60)
+        Me.cboPracovisko.Name = "cboPracovisko"
+        Me.cboPracovisko.Size = New System.Drawing.Size(232, 21)
+        Me.cboPracovisko.TabIndex = 220
+        '
+        'Label2
+        '
+        Me.Label2.Location = New System.Drawing.Point(16, 60)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(104, 20)
+        Me.Label2.TabIndex = 221
+        Me.Label2.Text = "Pracovisko"
+        Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
+        '
+        'frmZamPrCinn
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(994, 508)
+        Me.Controls.Add(Me.cboPracovisko)
+        Me.Controls.Add(Me.Label2)
+        Me.Controls.Add(Me.cboPracCinn)
+        Me.Controls.Add(Me.lblPracCinn)
+        Me.Controls.Add(Me.cmdObdDel)
+        Me.Controls.Add(Me.cmdObdDalsi)
+        Me.Controls.Add(Me.cmdObdAkt)
+        Me.Controls.Add(Me.cmdObdPred)
+        Me.Controls.Add(Me.lblDo)
+        Me.Controls.Add(Me.opZaDen)
+        Me.Controls.Add(Me.eZaevidoval)
+        Me.Controls.Add(Me.Label1)
+        Me.Controls.Add(Me.Line1)
+        Me.Controls.Add(Me.eZam)
+        Me.Controls.Add(Me.lblZam)
+        Me.Controls.Add(Me.NetBrowseDet1)
+        Me.Controls.Add(Me.cmdPotvrd)
+        Me.Controls.Add(Me.opObdobie)
+        Me.Controls.Add(Me.eObdobieOd)
+        Me.Controls.Add(Me.eDatum)
+        Me.Controls.Add(Me.eObdobieDo)
+        Me.Controls.Add(Me.lblOd)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmZamPrCinn"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Vyhodnotenie podľa pracovísk a pracovných činností"
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmZamestnanci
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents lblExportPAM As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents chkAutVyhOdprDoby As ControlLib.netCheckBox
+    Friend WithEvents lblDoprFonf As System.Windows.Forms.Label
+    Friend WithEvents chkDoprFonf As ControlLib.netCheckBox
+    Friend WithEvents mnuKontrolaOsCislo As System.Windows.Forms.MenuItem
+    Friend WithEvents Panel1 As System.Windows.Forms.Panel
+    Friend WithEvents opVedSVlast As ControlLib.CARadioButton
+    Friend WithEvents opVedSPodr As ControlLib.CARadioButton
+    Friend WithEvents opVedSBezOpr As ControlLib.CARadioButton
+    Friend WithEvents lblDovolenkaNarokMinRok As System.Windows.Forms.Label
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents eDovolenkaNarokMinRok As ControlLib.netEditBox
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents eDovolenkaNarok As ControlLib.netEditBox
+    Friend WithEvents lblDovolenkaNarok As System.Windows.Forms.Label
+    Friend WithEvents mnuImportDov As System.Windows.Forms.MenuItem
+    Friend WithEvents chkVedPristupCis As ControlLib.netCheckBox
+    Friend WithEvents tabPristup As System.Windows.Forms.TabPage
+    Friend WithEvents tab1Pristup As System.Windows.Forms.TabControl
+    Friend WithEvents tabPrOrg As System.Windows.Forms.TabPage
+    Friend WithEvents tabPrSkup As System.Windows.Forms.TabPage
+    Friend WithEvents gridPrOrg As ControlLib.netBrowseDet
+    Friend WithEvents gridPrSkup As ControlLib.netBrowseDet
+    Friend WithEvents lblPristupVedUpoz As System.Windows.Forms.Label
+    Friend WithEvents tabPrZam As System.Windows.Forms.TabPage
+    Friend WithEvents gridPrZam As ControlLib.netBrowseDet
+    Friend WithEvents mnuExportPodriad As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuKontrolaDuplPristKariet As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuOdstranenieCisielKariet As System.Windows.Forms.MenuItem
+    Friend WithEvents imgDennaNocna As System.Windows.Forms.ImageList
+    Friend WithEvents tabNarok As System.Windows.Forms.TabPage
+    Friend WithEvents gridZamPrerNarok As ControlLib.netBrowseDet
+    Friend WithEvents mnuImportPrerNarok As System.Windows.Forms.MenuItem
+    Friend WithEvents cboEmulator As ControlLib.CAComboBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents ToolTipEmulator As System.Windows.Forms.ToolTip
+    Friend WithEvents opZamEvid As ControlLib.CARadioButton
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents eDruhNadcasu As ControlLib.netEditBox
+    Friend WithEvents tabIne As System.Windows.Forms.TabPage
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents subTabInePripl As System.Windows.Forms.TabPage
+    Friend WithEvents gridZamPripl As ControlLib.netBrowseDet
+    Friend WithEvents mnuHInePripl As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem4 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuExportPrerNarok As System.Windows.Forms.MenuItem
+    Friend WithEvents MenuItem2 As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuHInePriplOprava As System.Windows.Forms.MenuItem
+    Friend WithEvents mnuHromZmenaOsCisiel As System.Windows.Forms.MenuItem
+    Friend WithEvents cboPracCinn As ControlLib.CAComboBox
+End Class

@@ -1,0 +1,398 @@
+Option Compare Text
+
+Imports Microsoft.VisualBasic.DateAndTime
+Imports Microsoft.VisualBasic.Financial
+Imports SelvelioCalc
+Imports ControlLib
+Imports ControlLib.CDataGridAColumn
+Imports System.Web.HttpUtility
+Imports CalriTro
+Imports CalriTro.CZamestnanec
+Imports GlobalLib = Main.GlobalLib
+
+Partial Public Class frmZamestnanci
+	Inherits System.Windows.Forms.Form
+
+	'Hodnoty naposledy pouzitych filtrov, ktore sa ukladaju do pamete
+	'Pre nastavenie result na hladany zaznam
+
+	'Kalendare
+
+	'Cinnosti aktualneho kalendara
+
+	Private Sub NastavDetail()
+		' The card number length follows the configured number of card characters.
+		eCisloKartyZam.TextBoxMaxLength = GlobalLib.Nastavenia.PocetZnKarty
+
+		'ak je zapunute jemne 
+		If GlobalLib.Nastavenia.DB_ZamEvidKarta Then
+			netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.DalsieFunkcie, True)
+			netBrowseDetail1.ButtonText(netBrowseDet.eButtons.DalsieFunkcie, "Evidenčná karta")
+			netBrowseDetail1.Button1.Top = 200
+			netBrowseDetail1.Button1.Height = 50
+
+			netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.Specialne, True)
+			netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Specialne, "Možnosti")
+			' Button2 is stacked directly under Button1, at 200 + 50 = 250.
+			netBrowseDetail1.Button2.Top = netBrowseDetail1.Button1.Top + netBrowseDetail1.Button1.Height
+		End If
+
+		' Only letters and digits are allowed. The hyphen is added only when PAMRozOsCislo is "1".
+		eOsCislo.AcceptableChars = "0123456789abcdefghijklmnopqrstuvwzxyABCDEFGHIJKLMNOPQRSTUVWZXY"
+		If GlobalLib.Nastavenia.NastaveniaPAM.PAMRozOsCislo = "1" Then
+			eOsCislo.AcceptableChars = eOsCislo.AcceptableChars & "-"
+		End If
+
+		eTolerancia.AcceptableChars = "0123456789"
+
+		' Both "." and "," are accepted, so either can be typed as the decimal separator.
+		eDovolenkaNarok.AcceptableChars = "0123456789.,"
+		eDovolenkaNarokMinRok.AcceptableChars = "0123456789.,"
+
+		eCisloKartyZam.AcceptableChars = "0123456789abcdefghijklmnopqrstuvwzxyABCDEFGHIJKLMNOPQRSTUVWZXY"
+
+		Dim col1 As Collection
+		' Each NastavGrid routine fills its ByRef collection with column styles, and Init then
+		' receives that collection.
+		NastavGridDobyKal(col1)
+		gridDobyKal.Init(eBrowseDetailMod.dgNormal, mTableDobyKal, col1)
+
+		'Grid zamestnanecke_kalendare
+		Dim col2 As Collection
+		NastavGridZamKal(col2)
+		'tu ho otvorim akoze s parametrami dis = false
+		gridZamKal.EnableMultiSelection = False
+		gridZamKal.MasterOnly = True
+
+		'zablokujem navigacne tl. na upravy
+		gridZamKal.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+
+		gridZamKal.ButtonPosition(netBrowseDet.eButtons.DalsieFunkcie, 0)
+		gridZamKal.ButtonVisible(netBrowseDet.eButtons.DalsieFunkcie, True)
+		gridZamKal.ButtonText(netBrowseDet.eButtons.DalsieFunkcie, "Detail")
+		gridZamKal.ButtonEnable(netBrowseDet.eButtons.DalsieFunkcie, True)
+
+		gridZamKal.ButtonPosition(netBrowseDet.eButtons.Pridat, 1)
+		gridZamKal.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+		gridZamKal.ButtonPosition(netBrowseDet.eButtons.Zrusit, 2)
+		gridZamKal.ButtonPosition(netBrowseDet.eButtons.Zmazat, 3)
+		gridZamKal.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
+		gridZamKal.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
+		gridZamKal.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
+		gridZamKal.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+
+		gridZamKal.Init(eBrowseDetailMod.dgNormal, mTableZamKal, col2)
+
+		Dim col3 As Collection
+		Dim col5 As Collection
+		Dim col6 As Collection
+		Dim col7 As Collection
+
+		' The access grids gridPrSkup, gridPrOrg and gridPrZam are set up only when PrPZoznam is
+		' "1".
+		If GlobalLib.Nastavenia.PrPZoznam = "1" Then
+			'mame info ci ma nahodou detail zamestnanci_zamoprg alebo detail zamestnanci_zamskup
+			If GlobalLib.Nastavenia.PPVedOS = "0" Then
+				'OS
+				tab1Pristup.TabPages.Remove(tabPrOrg)
+			Else
+				'organizacna skupina
+				tab1Pristup.TabPages.Remove(tabPrSkup)
+			End If
+
+
+			' This must pick the same branch as the tab removal above. The grid that is set up
+			' belongs to the tab that was kept: "0" keeps tabPrSkup, any other value keeps
+			' tabPrOrg.
+			If GlobalLib.Nastavenia.PPVedOS = "0" Then
+				NastavGridZamSkup(col6)
+				gridPrSkup.EnableMultiSelection = False
+				gridPrSkup.MasterOnly = True
+
+				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+
+				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.DalsieFunkcie, 0)
+				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.DalsieFunkcie, True)
+				gridPrSkup.ButtonText(netBrowseDet.eButtons.DalsieFunkcie, "Detail")
+				gridPrSkup.ButtonEnable(netBrowseDet.eButtons.DalsieFunkcie, True)
+
+				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.Pridat, 1)
+				gridPrSkup.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+
+				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.Specialne, 2)
+				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.Specialne, True)
+				gridPrSkup.ButtonText(netBrowseDet.eButtons.Specialne, "Pridať viac")
+				' "Pridať viac" starts disabled and is not enabled anywhere in NastavDetail.
+				gridPrSkup.ButtonEnable(netBrowseDet.eButtons.Specialne, False)
+
+				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.Zrusit, 3)
+				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.Zmazat, 4)
+				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
+				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
+				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
+				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+
+				gridPrSkup.Init(eBrowseDetailMod.dgNormal, mTableZamSkup, col6)
+			Else
+				NastavGridZamOrg(col7)
+				gridPrOrg.EnableMultiSelection = False
+				gridPrOrg.MasterOnly = True
+
+				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+
+				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.DalsieFunkcie, 0)
+				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.DalsieFunkcie, True)
+				gridPrOrg.ButtonText(netBrowseDet.eButtons.DalsieFunkcie, "Detail")
+				gridPrOrg.ButtonEnable(netBrowseDet.eButtons.DalsieFunkcie, True)
+
+				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.Pridat, 1)
+				gridPrOrg.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+
+				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.Zrusit, 2)
+				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.Zmazat, 3)
+				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
+				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
+				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
+				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+
+				gridPrOrg.Init(eBrowseDetailMod.dgNormal, mTableZamOrg, col7)
+			End If
+			'Grid so vsetkymi zamestnancami ( prislusnimi k org. skupine / org. jednotke)
+			NastavGridZamList(col5)
+			gridPrZam.EnableMultiSelection = False
+			gridPrZam.MasterOnly = True
+
+			gridPrZam.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+
+			gridPrZam.ButtonPosition(netBrowseDet.eButtons.DalsieFunkcie, 0)
+			gridPrZam.ButtonVisible(netBrowseDet.eButtons.DalsieFunkcie, True)
+			gridPrZam.ButtonText(netBrowseDet.eButtons.DalsieFunkcie, "Detail")
+			gridPrZam.ButtonEnable(netBrowseDet.eButtons.DalsieFunkcie, True)
+
+			gridPrZam.ButtonPosition(netBrowseDet.eButtons.Pridat, 1)
+			gridPrZam.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+
+			gridPrZam.ButtonPosition(netBrowseDet.eButtons.Zrusit, 2)
+			gridPrZam.ButtonPosition(netBrowseDet.eButtons.Zmazat, 3)
+			gridPrZam.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
+			gridPrZam.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
+			gridPrZam.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
+			gridPrZam.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+
+			gridPrZam.Init(eBrowseDetailMod.dgNormal, mTableZamList, col5)
+
+		End If
+
+		'Grid prerusenia narokov na odstupne
+		If GlobalLib.Nastavenia.DB_RozsUzav Then
+			Dim col As Collection
+			NastavGridZamPrerNarok(col)
+			gridZamPrerNarok.Init(eBrowseDetailMod.dgNormal, mTableZamPrerNarok, col)
+		End If
+
+		' The check boxes are only made visible here. With DB_PristSystem off, they keep the
+		' visibility set in the designer.
+		If GlobalLib.Nastavenia.DB_PristSystem Then
+			chkPSudaje.Visible = True
+			chkPSnastav.Visible = True
+			chkPSLenPreddef.Visible = True
+		End If
+
+		If GlobalLib.Nastavenia.DB_Rozs2 Then
+			tabIne.Visible = True
+
+			Dim col As Collection
+			NastavGridZamPripl(col)
+			gridZamPripl.EnableMultiSelection = False
+			gridZamPripl.MasterOnly = True
+
+			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+
+			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.DalsieFunkcie, 0)
+			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.DalsieFunkcie, True)
+			gridZamPripl.ButtonText(netBrowseDet.eButtons.DalsieFunkcie, "Detail")
+			gridZamPripl.ButtonEnable(netBrowseDet.eButtons.DalsieFunkcie, True)
+
+			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.Pridat, 1)
+			gridZamPripl.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+
+			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.Zrusit, 2)
+			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.Zmazat, 3)
+			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
+			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
+			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
+			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+
+			gridZamPripl.Init(eBrowseDetailMod.dgNormal, mTableZamPripl, col)
+		Else
+			gridZamPripl.GridOnly = True
+			gridZamPripl.Init(eBrowseDetailMod.dgNormal, mTableZamPripl, Nothing)
+		End If
+
+		If GlobalLib.Nastavenia.DB_SumPriplatky2 Then
+			' tabIne is shown if either DB_Rozs2 or DB_SumPriplatky2 is on. Neither branch hides
+			' it.
+			tabIne.Visible = True
+			Dim col As Collection
+			NastavGridInePriplZamPreddef(col)
+			gridInePriplPreddef.EnableMultiSelection = False
+			gridInePriplPreddef.MasterOnly = True
+
+			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+
+			gridInePriplPreddef.ButtonPosition(netBrowseDet.eButtons.Pridat, 1)
+			gridInePriplPreddef.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+
+			gridInePriplPreddef.ButtonPosition(netBrowseDet.eButtons.Zrusit, 2)
+			gridInePriplPreddef.ButtonPosition(netBrowseDet.eButtons.Zmazat, 3)
+			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
+			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
+			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
+			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+
+			gridInePriplPreddef.Init(eBrowseDetailMod.dgNormal, mTableInePriplPreddef, col)
+		Else
+			gridInePriplPreddef.GridOnly = True
+			gridInePriplPreddef.Init(eBrowseDetailMod.dgNormal, mTableInePriplPreddef, Nothing)
+		End If
+
+		Dim col8 As Collection
+		NastavGridZamPrerusKon(col8)
+		gridZamPrerusKon.EnableMultiSelection = False
+		gridZamPrerusKon.MasterOnly = True
+
+
+		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+		' For interruptions, Zrusit is hidden, so Pridat and Zmazat take positions 0 and 1.
+		gridZamPrerusKon.ButtonPosition(netBrowseDet.eButtons.Pridat, 0)
+		gridZamPrerusKon.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+
+		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.Zrusit, False)
+		gridZamPrerusKon.ButtonPosition(netBrowseDet.eButtons.Zmazat, 1)
+		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
+		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
+		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
+		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+
+		gridZamPrerusKon.Init(eBrowseDetailMod.dgNormal, mTableZamPrerusKon, col8)
+
+		NastavGridZamPlan(col3)
+		' Unlike the other grids, this one hides its buttons after Init.
+		gridZamPlan.Init(eBrowseDetailMod.dgNormal, mTableZamPlan, col3)
+		gridZamPlan.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
+		gridZamPlan.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
+		gridZamPlan.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+	End Sub
+
+	''' <summary>
+	''' Defines the monthly plan columns: year, month and planned monthly fund. Empty cells show as
+	''' "".
+	''' </summary>
+	Private Sub NastavGridZamPlan(ByRef colstyles As Collection)
+		colstyles = New Collection
+
+		Dim tcs As CDataGridAColumn
+		tcs = New CDataGridAColumn
+		tcs.MappingName = "PlanZamRok"
+		tcs.HeaderText = GlobalLib.PrelozTextSlovnik("Rok", "")
+		tcs.Width = 60
+		tcs.NullText = ""
+		colstyles.Add(tcs)
+
+		tcs = New CDataGridAColumn
+		tcs.MappingName = "PlanZamMesiac"
+		tcs.HeaderText = GlobalLib.PrelozTextSlovnik("Mesiac", "")
+		tcs.Width = 60
+		tcs.NullText = ""
+		colstyles.Add(tcs)
+
+		tcs = New CDataGridAColumn
+		tcs.MappingName = "PlanZamFond"
+		tcs.HeaderText = GlobalLib.PrelozTextSlovnik("Plánovaný mesačný fond", "")
+		tcs.Width = 2
+		tcs.NullText = ""
+		colstyles.Add(tcs)
+	End Sub
+
+	''' <summary>
+	''' Builds mSQL plus an optional WHERE and ORDER BY. Conditions join with AND in a fixed order:
+	''' WhereString, mWhereStringPoFiltri, mWhereDatVystup, then the NezobOrg exclusion. For
+	''' example, WhereString "A", filter "B", no exit-date part and NezobOrg "X" give mSQL &amp; "
+	''' WHERE A AND B AND KodOrg NOT IN (...)". Empty parts are skipped, so no dangling AND appears.
+	''' </summary>
+	Private Function FormSQL() As String
+		Dim retSql As String
+		Dim whereStr As String
+
+		retSql = mSQL
+
+		If Me.WhereString <> "" Then
+			whereStr = Me.WhereString
+		End If
+
+		If mWhereStringPoFiltri <> "" Then
+			' whereStr starts as Nothing. VB compares Nothing as equal to "", so the first
+			' condition gets no leading AND.
+			If whereStr <> "" Then
+				whereStr += " AND "
+			End If
+			whereStr += mWhereStringPoFiltri
+		End If
+
+		If mWhereDatVystup <> "" Then
+			If whereStr <> "" Then
+				whereStr += " AND "
+			End If
+			whereStr += mWhereDatVystup
+		End If
+
+		' Organisations listed in NezobOrg are hidden from the list unless the remembered filter
+		' asks for one of them by its KodOrg. The match ignores case, but entries are not trimmed,
+		' so "A, B" yields " B", which never matches a filter code "B".
+		If GlobalLib.Nastavenia.NezobOrg <> "" Then
+			Dim zobraz As Boolean = True
+
+			' With no remembered filter, or one with an empty KodOrg, zobraz stays True and the
+			' NOT IN exclusion is always added.
+			If mPamatFilter IsNot Nothing AndAlso mPamatFilter.KodOrg <> "" Then
+				Dim pole As String()
+				pole = Split(GlobalLib.Nastavenia.NezobOrg, ",", , CompareMethod.Text)
+				For i As Integer = 0 To pole.Length - 1
+					If pole(i).ToUpper = mPamatFilter.KodOrg.ToUpper Then
+						zobraz = False
+					End If
+				Next
+			End If
+
+
+			If zobraz Then
+				Dim wh As String
+				wh = "KodOrg NOT IN (" & CGlobalLibrary.VratZoznamPreIn(GlobalLib.Nastavenia.NezobOrg) & ")"
+				If whereStr <> "" Then
+					whereStr += " AND "
+				End If
+				whereStr += wh
+			End If
+		End If
+
+		' WHERE is added only when at least one condition exists; with none, mSQL is returned
+		' unfiltered apart from ORDER BY.
+		If whereStr <> "" Then
+			retSql = retSql & " WHERE " & whereStr
+		End If
+
+		If mOrderString <> "" Then
+			retSql = retSql & " ORDER BY " & mOrderString
+		End If
+		Return retSql
+	End Function
+
+	Private Sub netBrowseDetail1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles netBrowseDetail1.Load
+		' Moves the employee grid back to the row where column mColSearchName holds mSearchValue.
+		CGlobalFrm.NastavGridNaRiadok(netBrowseDetail1, mColSearchName, mSearchValue)
+	End Sub
+
+	Private Sub frmZamestnanci_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+		Cursor.Current = Cursors.Default
+	End Sub
+End Class
