@@ -1,6 +1,6 @@
 Imports System.Data.SqlClient
 Imports System.IO
-Imports CGlobalLibrary
+Imports CalriTro.CGlobalLibrary
 
 ''' <summary>
 ''' Base for table-backed data classes. Init fixes the storage mode: table mode fills

@@ -75,7 +75,7 @@ Public Class UzavPrerOp
 
     Public Overrides Function CreateCisObj(ByVal r) As Object
         Dim q As UzavPrer
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim sMetoda As String
 
         Try
@@ -104,7 +104,7 @@ Public Class UzavPrerOp
         Return q
     End Function
     Public Overrides Function CreateTableRow(ByVal o As Object, ByRef r As DataRow) As DataRow
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim sMetoda As String
 
         Try

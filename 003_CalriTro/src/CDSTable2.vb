@@ -265,7 +265,7 @@ Public Class VstupChybaOp
 
     Public Overrides Function CreateCisObj(ByVal r) As Object
         Dim s1 As VstupChyba
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim sMetoda As String
 
         Try

@@ -19,7 +19,7 @@ Partial Public Class CGlobalLibrary
         Dim Zoznam As New List(Of Zamestnanec)
         Try
             ' zamVeduci holds the record of OsCisloPodriad, not of a supervisor.
-            zmzpSQL.NacitajZam(DBConnection, OsCisloPodriad, zamVeduci)
+            NacitajZam(DBConnection, OsCisloPodriad, zamVeduci)
             If Not zamVeduci Is Nothing Then
                 ' "1" searches the organisational unit, limited to employees active today.
                 ' Otherwise the search is by group, with no activity check.
@@ -28,12 +28,12 @@ Partial Public Class CGlobalLibrary
                         Dim vSQL As String = "select * from dsZamOrg " &
                                              " left join dsZamestnanec on (dsZamOrg.OsCislo=dsZamestnanec.OsCislo) " &
                                              "where dsZamOrg.KodOrg='" & Replace(zamVeduci.KodOrg, "'", "''") & "' " + WhereAktivnyZam(Date.Today, Date.Today, "dsZamestnanec")
-                        Dim ZamOrgOp As New zmzpSQL.ZamOrgOp
-                        Dim ZamVeduci2 As zmzpSQL.Zamestnanec
+                        Dim ZamOrgOp As New ZamOrgOp
+                        Dim ZamVeduci2 As Zamestnanec
                         ZamOrgOp.Init(DBConnection, False, "", "", False)
                         ZamOrgOp.LoadData(vSQL)
                         For Each riadSCP As DataRow In ZamOrgOp.cisDataTable.Rows
-                            ZamVeduci2 = New zmzpSQL.Zamestnanec
+                            ZamVeduci2 = New Zamestnanec
                             NacitajZam(DBConnection, riadSCP("OsCislo"), ZamVeduci2)
                             ' Rights "1" and "5" are listed only when LenPreOpravu is False. "2",
                             ' "3", "4" and "6" are always listed, and any other value never is.
@@ -51,13 +51,13 @@ Partial Public Class CGlobalLibrary
                 Else
 
                     If Nastavenia.PrPZoznam = "1" Then
-                        Dim ZamSkupOp As New zmzpSQL.ZamSkupOp
-                        Dim ZamVeduci2 As zmzpSQL.Zamestnanec
+                        Dim ZamSkupOp As New ZamSkupOp
+                        Dim ZamVeduci2 As Zamestnanec
                         ZamSkupOp.Init(DBConnection, False, "", "", False)
                         ZamSkupOp.WhereString = "KodSkup='" & Replace(zamVeduci.KodSkup, "'", "''") & "'"
                         ZamSkupOp.LoadData()
                         For Each riadSCP As DataRow In ZamSkupOp.cisDataTable.Rows
-                            ZamVeduci2 = New zmzpSQL.Zamestnanec
+                            ZamVeduci2 = New Zamestnanec
                             NacitajZam(DBConnection, riadSCP("OsCislo"), ZamVeduci2)
                             Select Case ZamVeduci2.PristupPrava       '' oprava
                                 Case "1", "5"
@@ -87,26 +87,26 @@ Partial Public Class CGlobalLibrary
     ''' </summary>
     Public Function VratVeduci(ByVal OsCisloPodriad As String) As String
         VratVeduci = ""
-        Dim ZamOrgOp As zmzpSQL.ZamOrgOp
-        Dim ZamVeduci As New zmzpSQL.Zamestnanec
-        Dim ZamVeduci2 As zmzpSQL.Zamestnanec
+        Dim ZamOrgOp As ZamOrgOp
+        Dim ZamVeduci As New Zamestnanec
+        Dim ZamVeduci2 As Zamestnanec
         Try
             NacitajZam(DBConnection, OsCisloPodriad, ZamVeduci)
             If Not ZamVeduci Is Nothing Then
-                ZamOrgOp = New zmzpSQL.ZamOrgOp
+                ZamOrgOp = New ZamOrgOp
                 ZamOrgOp.Init(DBConnection, False, "", "", False)
                 ZamOrgOp.WhereString = "KodOrg='" & Replace(ZamVeduci.KodOrg, "'", "''") & "'"
                 ZamOrgOp.LoadData()
                 ' A single person in the unit is returned whatever rights they hold.
                 If ZamOrgOp.cisDataTable.Rows.Count = 1 Then
-                    ZamVeduci2 = New zmzpSQL.Zamestnanec
+                    ZamVeduci2 = New Zamestnanec
                     NacitajZam(DBConnection, ZamOrgOp.cisDataTable.Rows(0)("OsCislo"), ZamVeduci2)
                     VratVeduci = CeleMenoZam(ZamVeduci2)
                 ElseIf ZamOrgOp.cisDataTable.Rows.Count > 1 Then
                     ' With several people in the unit, the first with rights "1" wins. Only if
                     ' there is none, the first with "2" or "3" is taken.
                     For Each riadSCP As DataRow In ZamOrgOp.cisDataTable.Rows
-                        ZamVeduci2 = New zmzpSQL.Zamestnanec
+                        ZamVeduci2 = New Zamestnanec
                         NacitajZam(DBConnection, riadSCP("OsCislo"), ZamVeduci2)
                         If ZamVeduci2.PristupPrava = "1" Then
                             VratVeduci = CeleMenoZam(ZamVeduci2) : Exit For
@@ -114,7 +114,7 @@ Partial Public Class CGlobalLibrary
                     Next
                     If VratVeduci = "" Then
                         For Each riadSCP As DataRow In ZamOrgOp.cisDataTable.Rows
-                            ZamVeduci2 = New zmzpSQL.Zamestnanec
+                            ZamVeduci2 = New Zamestnanec
                             NacitajZam(DBConnection, riadSCP("OsCislo"), ZamVeduci2)
                             If ZamVeduci2.PristupPrava = "2" Or ZamVeduci2.PristupPrava = "3" Then
                                 VratVeduci = CeleMenoZam(ZamVeduci2) : Exit For
@@ -206,16 +206,16 @@ Partial Public Class CGlobalLibrary
     Public Function VytvorArchivPrerus(ByVal mesiac As Integer, ByVal rok As Integer, ByRef protokolFile As String)
         If Not Nastavenia.DB_RozsUzav Then Exit Function
         Try
-            Dim CPrerusenieAOp As New zmzpSQL.PrerusenieAOp
+            Dim CPrerusenieAOp As New PrerusenieAOp
             CPrerusenieAOp.Init(DBConnection, False, "", "", False)
             CPrerusenieAOp.WhereString = "PrerusMesiac=" & mesiac & " AND PrerusRok=" & rok
             CPrerusenieAOp.LoadData()
             ' The month is archived only once. If any archived row exists for it, nothing is
             ' copied, so later changes to the codes never reach that month.
             If CPrerusenieAOp.cisDataTable.Rows.Count = 0 Then
-                Dim CPrerusenieOp As New zmzpSQL.PrerusenieOp
-                Dim MojaPrerusenie As zmzpSQL.Prerusenie
-                Dim MojaPrerusenieA As zmzpSQL.PrerusenieA
+                Dim CPrerusenieOp As New PrerusenieOp
+                Dim MojaPrerusenie As Prerusenie
+                Dim MojaPrerusenieA As PrerusenieA
 
                 CPrerusenieOp.Init(DBConnection, False, "", "", False)
                 CPrerusenieOp.LoadData()
@@ -233,16 +233,16 @@ Partial Public Class CGlobalLibrary
         End Try
     End Function
 
-    Public Function VytvorUzav(ByVal zam As zmzpSQL.Zamestnanec, ByVal mesiac As Integer, ByVal rok As Integer, ByRef tableDennyPrehlad As DataTable, ByRef tableSumarDoch As DataTable, ByRef tableSumarPrer As DataTable _
+    Public Function VytvorUzav(ByVal zam As Zamestnanec, ByVal mesiac As Integer, ByVal rok As Integer, ByRef tableDennyPrehlad As DataTable, ByRef tableSumarDoch As DataTable, ByRef tableSumarPrer As DataTable _
                                , ByVal KodStlpcaOdprac As String, ByVal IndexColPrerusDennyPrehlad As Integer, ByVal Prepisat As Boolean, ByRef volbyUzav As UzavVolby, ByRef protokolFile As String, ByRef textchyba As String) As Boolean
         ' When this setting is on, no closing is built here and False is returned before anything
         ' is read or deleted.
         If Nastavenia.RozsNadcasNV Then Return False
 
 
-        Dim UzavOp As New zmzpSQL.UzavOp(False)
-        Dim UzavPrerOp As New zmzpSQL.UzavPrerOp
-        Dim DochZamOA As New zmzpSQL.DochZamOAOp("dsDochZamA")
+        Dim UzavOp As New UzavOp(False)
+        Dim UzavPrerOp As New UzavPrerOp
+        Dim DochZamOA As New DochZamOAOp("dsDochZamA")
         Dim vSQL As String
         Dim vypoctenaUzavierka As Uzav
 
@@ -309,7 +309,7 @@ Partial Public Class CGlobalLibrary
         ' written closing.
         If vytvorBezKontroly = False Then Return True
 
-        Dim pomUzav As New zmzpSQL.Uzav
+        Dim pomUzav As New Uzav
         VytvorObjektUzavierka(zam, mesiac, rok, tableSumarDoch, volbyUzav, pomUzav)
 
         'ak su nastavene v uzav volbach nuly, zapisu sa dane hodnoty ulozene v uzavierke do uzavierky
@@ -352,12 +352,12 @@ Partial Public Class CGlobalLibrary
                     DochZamOA.DeleteRecordWhere()
                 End If
                 If Nastavenia.RozsNadcasNV = "1" Then
-                    Dim UzavCerpanieOp As New zmzpSQL.UzavCerpanieOp
+                    Dim UzavCerpanieOp As New UzavCerpanieOp
                     UzavCerpanieOp.Init(DBConnection, False, "", "", False)
                     UzavCerpanieOp.DeleteRecordUzavCerpanie(zam.OsCislo, rok, mesiac)
                 End If
                 If Nastavenia.DB_SumPriplatky = "1" Then
-                    Dim IPZOp As New zmzpSQL.InePriplZamUzavOp
+                    Dim IPZOp As New InePriplZamUzavOp
                     IPZOp.Init(DBConnection, False, "", "", False)
                     IPZOp.DeleteRecord2(zam.OsCislo, rok, mesiac)
                 End If
@@ -376,7 +376,7 @@ Partial Public Class CGlobalLibrary
             drSumarPrer = tableSumarPrer.Select("OsCislo = '" & zam.OsCislo & "' And SumarPrerus <> ''")
             If drSumarPrer.Length > 0 Then
                 For Each drPom In drSumarPrer
-                    Dim uzaver As zmzpSQL.UzavPrer
+                    Dim uzaver As UzavPrer
                     ' For this one absence code the total is cut to the number of qualifying
                     ' weekdays, and the rest is booked under StrLPr1KodPrer2.
                     If Not Nastavenia.StrLPr1KodPrer = "" AndAlso Nastavenia.StrLPr1KodPrer = drPom("KodPrerus") & "" Then
@@ -446,7 +446,7 @@ Partial Public Class CGlobalLibrary
                         ' Days before the start date or after the leaving date are not archived.
                         If Not KontrolaZamDatumNastupVystup(zam.DatNastup, zam.DatVystup, drPom("Datum")) Then Continue For
 
-                        Dim DochZamOA1 As New zmzpSQL.DochZamOA()
+                        Dim DochZamOA1 As New DochZamOA()
                         DochZamOA1 = DochZamOA.CreateObjPartRow(drPom, KodStlpcaOdprac, IndexColPrerusDennyPrehlad)
                         DochZamOA.InsertRecord(DochZamOA1)
                         DochZamOA1 = Nothing
@@ -462,7 +462,7 @@ Partial Public Class CGlobalLibrary
                 End If
             End If
             ZapisLogUzav(protokolFile, CeleMenoZam(zam) & " (" & zam.OsCislo & ") - vytvorenie uzávierky" & cast)
-        Catch ex As zmzpSQL.CDSException
+        Catch ex As CDSException
             ex.InfoText = pomUzav.OsCislo
             textchyba = ex.Message
         Catch ex As Exception

@@ -258,9 +258,9 @@ Partial Public Class CGlobalLibrary
     ''' Single quotes are doubled so the value stays inside one SQL string literal. DBNull converts
     ''' to an empty string.
     ''' </summary>
-    Private Shared Function SqlText(ByVal value As Object) As String
-        Return Replace(Convert.ToString(value), "'", "''")
-    End Function
+    'Private Shared Function SqlText(ByVal value As Object) As String   'deklarovane v CGlobalLibrary.7.vb
+        'Return Replace(Convert.ToString(value), "'", "''")
+    'End Function
 
     Public Function WherePrePristupVedZam(ByVal TableName As String, ByVal OsCislo As String) As String
         'vytvori Where condition z POV prislusneho dsVedOs. Pouziva pri nacitavani skupiny, organizacie, strediska

@@ -1,10 +1,10 @@
 Partial Public Class CGlobalLibrary
 
-    Private Shared Function SqlText(Hodnota As Object) As String
-        ' Doubles every single quote so the value stays inside its SQL literal: O'Neil becomes
-        ' O''Neil. A null value becomes an empty literal.
-        Return Convert.ToString(Hodnota).Replace("'", "''")
-    End Function
+    'Private Shared Function SqlText(Hodnota As Object) As String   'deklarovane v CGlobalLibrary.7.vb
+        '' Doubles every single quote so the value stays inside its SQL literal: O'Neil becomes
+        '' O''Neil. A null value becomes an empty literal.
+        'Return Convert.ToString(Hodnota).Replace("'", "''")
+    'End Function
 
 #Region "Filtrovacie podmienky pre prístup k zamestnancom Buď priamo alebo na základe potvrdeného oprávnenia"
     ''' <summary>

@@ -28,7 +28,7 @@ Partial Public Class CGlobalLibrary
     Const cKY1c As String = "<KEY_PART_C>"
     Const cKYP As String = "<EMPLOYEE_PASSWORD_KEY>"
     Const cKYEM As String = "<MAIL_PASSWORD_KEY>"
-    Const cKYEL As String = "<EL_PASSWORD_KEY>"
+    'Const cKYEL As String = "<EL_PASSWORD_KEY>"   'deklarovane v CGlobalLibrary.10.vb
     Public gBrushPritomny As Brush
     Public gBrushNepritomny
     Public gBrushSN

@@ -1,3 +1,6 @@
+Imports CalriTro.HMTime
+Imports CalriTro.CGlobalLibrary
+
 Partial Public Class DochZam
 
     ''' <summary>
@@ -645,7 +648,7 @@ Partial Public Class DochZam
                 'skontroluj ci cas prerusenia vyhovuje definovanemu casu funkcie poldenne pri vyhodnoteni prerusenia ako celodenne
                 'ak nie tak prerusenie spracuj ako bezne - vyhod. podla trvania prerusenia
                 Dim TrvaniePrerusenia = VypocetIntervalu(Zaciatok, Koniec, "")
-                Dim PripCasPolPrerusenie As String = VratDlzkuCelodenne(Kalendar, sDoba, sPrerusenie.KodPrerus, drDP, memTSviatky)
+                Dim PripCasPolPrerusenie As String = GlobalLibX.VratDlzkuCelodenne(Kalendar, sDoba, sPrerusenie.KodPrerus, drDP, memTSviatky)
                 PripCasPolPrerusenie = VratPolCas(PripCasPolPrerusenie)
 
                 If StringToSek(TrvaniePrerusenia) < StringToSek(PripCasPolPrerusenie) Then
@@ -736,7 +739,7 @@ Partial Public Class DochZam
                     ' For half-day processing, the half of the whole-day length is added
                     ' regardless of the actual times. The method then returns at once, so
                     ' restrictions and overtime intervals are not applied.
-                    Dim tDob As String = VratDlzkuCelodenne(Kalendar, sDoba, sPrerusenie.KodPrerus, drDP, memTSviatky)
+                    Dim tDob As String = GlobalLibX.VratDlzkuCelodenne(Kalendar, sDoba, sPrerusenie.KodPrerus, drDP, memTSviatky)
                     tDob = VratPolCas(tDob)
 
                     drDP(sPrerusenie.KodPrerus) = TimeAdd(drDP(sPrerusenie.KodPrerus) & "", tDob)

@@ -203,7 +203,7 @@ Partial Public Class DochZam
     Private Function NacitanieTabuliek(ByVal datOd As Date, ByVal DatDo As Date) As Boolean
 
         Dim iCast As Integer
-        If Me.DBConn.GetStateConn() = eStateConnection.DBCONN_OPEN Then
+        If Me.DBConn.GetStateConn() = ConnectionState.Open Then
             Try
                 ' iCast marks the step reached, so an error other than CDSException is reported
                 ' with the step appended. For example, a failure while loading limits is reported

@@ -4,6 +4,8 @@ Option Explicit On
 Imports System.Data.OleDb
 Imports System.Linq
 Imports System.Windows.Forms
+Imports CalriTro.HMTime
+Imports CalriTro.CGlobalLibrary
 
 
 Partial Public Class DochZam

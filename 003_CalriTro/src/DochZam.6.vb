@@ -1773,9 +1773,9 @@ Partial Public Class DochZam
                                                 End If
                                             Else
                                                 Select Case VratSposobUkonceniaDoby(DobaAktDen, PrerIN)
-                                                    Case eKoniecPruznaKlzava.eNeurcene
+                                                    Case eKoniecPruznaKlzava.ePodlaFikt
                                                         If DobaAktDen.CasFiktDo <> Nothing Then
-                                                            ' eNeurcene: leaving on the interruption before
+                                                            ' ePodlaFikt: leaving on the interruption before
                                                             ' CasFiktDo extends it to CasFiktDo. With
                                                             ' PruzNevyhPoPovPrit for type "R", a leave after
                                                             ' CasPritDo is not extended; when
@@ -1877,7 +1877,7 @@ Partial Public Class DochZam
                                                 End If
                                             Else
                                                 Select Case VratSposobUkonceniaDoby(DobaAktDen, PrerIN)
-                                                    Case eKoniecPruznaKlzava.eNeurcene
+                                                    Case eKoniecPruznaKlzava.ePodlaFikt
                                                         ' Unlike case "1", a missing CasFiktDo here sets
                                                         ' error 12 whatever UpozNevyhPoslPrer says.
                                                         If DobaAktDen.CasFiktDo <> Nothing Then
@@ -1933,7 +1933,7 @@ Partial Public Class DochZam
                             Else
                                 ' A non-full-day interruption that ends the day runs to the
                                 ' current time today. On earlier days it is closed through
-                                ' VratSposobUkonceniaDoby, where eNeurcene extends it to CasFiktDo
+                                ' VratSposobUkonceniaDoby, where ePodlaFikt extends it to CasFiktDo
                                 ' when the leave was earlier. A "V" shift cannot end on an
                                 ' interruption (error 8).
                                 VstIN = Nothing
@@ -1956,7 +1956,7 @@ Partial Public Class DochZam
                                     End If
                                 ElseIf DobaAktDen.TypDoba <> "V" Then
                                     Select Case VratSposobUkonceniaDoby(DobaAktDen, PrerIN)
-                                        Case eKoniecPruznaKlzava.eNeurcene
+                                        Case eKoniecPruznaKlzava.ePodlaFikt
                                             If HMTime.TimeToSek(VstOT.VstupCas, False) < HMTime.TimeToSek(DobaAktDen.CasFiktDo, True) Then
                                                 VstIN.Prerusenie = mPrerPrichod.KodPrerus
                                                 VstIN.VstupDat = Datum

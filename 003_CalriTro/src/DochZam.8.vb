@@ -1003,7 +1003,7 @@ Partial Public Class DochZam
                 drDP1("KorekciaDenPrehl") = "K"
                 sKor = New KorekciaPripl
                 sKor = New KorekciaPriplOp().CreateCisObj(drKorNA(0))
-                VyplnTabKorekcii(Datum, zam, eTypKor.pripl, "", sKor.TypKorekciaPripl, sKor.KorekciaPriplCas, sKor.ZmenaKorekciaPripl, CStr(drKorNA(0)("PriezviskoMenoEvid")), sKor.Kladna)
+                VyplnTabKorekcii(Datum, zam, eTypKor.pripl, "", sKor.TypKorekciaPripl, sKor.KorekciaPripl, sKor.ZmenaKorekciaPripl, CStr(drKorNA(0)("PriezviskoMenoEvid")), sKor.Kladna)
                 korNadcas = sKor.Kladna & CStr(drKorNA(0)("KorekciaPripl"))
                 NadcasTxt = "*" & korNadcas
                 RaiseEvent OnPridajProtokol(OsCislo, " Korekcia nadčasu: " & HMTime.FormatHHMM(NadcasTxt))

@@ -8,7 +8,7 @@ Partial Public Class DochZam
             ' Without a break interruption code for the shift there is no column to write the
             ' break into, so only a log entry is made.
             If sDoba.PauzaPrerus = "" Then
-                RaiseEvent PridajProtokol(OsCislo, " Nevygenerovanie povinnej prestávky - pracovná doba nemá zadané parametre pre povinnú prestávku.")
+                RaiseEvent OnPridajProtokol(OsCislo, " Nevygenerovanie povinnej prestávky - pracovná doba nemá zadané parametre pre povinnú prestávku.")
             Else
                 Dim xstrOdprAktualCasK As String = ""
                 Dim i1 As Integer
@@ -101,7 +101,7 @@ Nasledujuca:            ur1 = Nothing
                                     ' PauzaDlzka is changed on sDoba itself, and the caller sees
                                     ' the new length. For example, 00:30 becomes 01:00.
                                     sDoba.PauzaDlzka = HMTime.SekToDate(CInt(HMTime.TimeToSek(sDoba.PauzaDlzka) * 2))
-                                    RaiseEvent PridajProtokol(OsCislo, " Povinná prestávka v dvojnásobnom trvaní: " & HMTime.FormatHHMM(sDoba.PauzaDlzka) & ".")
+                                    RaiseEvent OnPridajProtokol(OsCislo, " Povinná prestávka v dvojnásobnom trvaní: " & HMTime.FormatHHMM(sDoba.PauzaDlzka) & ".")
                                     xPauzaCtyriHodiny = True
                                 End If
                             End If
@@ -115,7 +115,7 @@ Nasledujuca:            ur1 = Nothing
 
                                     sDoba.PauzaDlzka = Nastavenia.PauzaInd1T
                                     xPauzaCtyriHodiny = True
-                                    RaiseEvent PridajProtokol(OsCislo, " Splnená 1. podmienka pre vygenerovanie povinnej prestávky v trvaní " & HMTime.FormatHHMM(Nastavenia.PauzaInd1T) & ".")
+                                    RaiseEvent OnPridajProtokol(OsCislo, " Splnená 1. podmienka pre vygenerovanie povinnej prestávky v trvaní " & HMTime.FormatHHMM(Nastavenia.PauzaInd1T) & ".")
                                 End If
                             End If
                         End If
@@ -125,7 +125,7 @@ Nasledujuca:            ur1 = Nothing
 
                                     sDoba.PauzaDlzka = Nastavenia.PauzaInd2T
                                     xPauzaCtyriHodiny = True
-                                    RaiseEvent PridajProtokol(OsCislo, " Splnená 2. podmienka pre vygenerovanie povinnej prestávky v trvaní " & HMTime.FormatHHMM(Nastavenia.PauzaInd2T) & ".")
+                                    RaiseEvent OnPridajProtokol(OsCislo, " Splnená 2. podmienka pre vygenerovanie povinnej prestávky v trvaní " & HMTime.FormatHHMM(Nastavenia.PauzaInd2T) & ".")
                                 End If
                             End If
                         End If
@@ -174,7 +174,7 @@ Nasledujuca:            ur1 = Nothing
                                     ' nothing is added for this row.
                                     If HMTime.TimeToSek(Nastavenia.PauzaPoOdpracovani) >= HMTime.StringToSek(xOdpratTolerancia) Then
                                         xstrDoplnitDPZ = ""
-                                        RaiseEvent PridajProtokol(OsCislo, " Nevygenerovanie povinnej prestávky - odpracovaná doba (" & _
+                                        RaiseEvent OnPridajProtokol(OsCislo, " Nevygenerovanie povinnej prestávky - odpracovaná doba (" & _
                                                                   HMTime.FormatHHMM(drDP1(mPrerOdchod.KodPrerus) & "") & _
                                                                   ") je kratšia ako minimálna odpr. doba pre dopĺňanie povinnej prestávky z nastavení aplikácie (" & _
                                                                   HMTime.FormatHHMM(Nastavenia.PauzaPoOdpracovani) & ").")
@@ -192,7 +192,7 @@ Nasledujuca:            ur1 = Nothing
                                         If HMTime.StringToSek(xstrDoplnitDPZInt) > 0 Then
                                             If HMTime.StringToSek(xstrDoplnitDPZInt) < HMTime.StringToSek(xstrDoplnitDPZ) Then
                                                 xstrDoplnitDPZ = xstrDoplnitDPZInt
-                                                RaiseEvent PridajProtokol(OsCislo, " Doplnenie povinnej prestávky v trvaní max. " & xstrDoplnitDPZ & _
+                                                RaiseEvent OnPridajProtokol(OsCislo, " Doplnenie povinnej prestávky v trvaní max. " & xstrDoplnitDPZ & _
                                                       " (rozdiel medzi odpr. dobou a minimálnou odpr. dobou pre dopĺňanie povinnej prestávky z nastavení aplikácie).")
                                             End If
                                         Else
@@ -262,7 +262,7 @@ Nasledujuca:            ur1 = Nothing
                                                             xOdcitList &= " a v dennom prehľade"
                                                             xPrerTyp = " ('Neodpracované') "
 
-                                                            RaiseEvent PridajProtokol(OsCislo, " Zníženie trvania prerušenia '" & xPrerKS & "'" &
+                                                            RaiseEvent OnPridajProtokol(OsCislo, " Zníženie trvania prerušenia '" & xPrerKS & "'" &
                                                                                     xPrerTyp & xOdcitList & " o " & xstrDoplnitDPZInt & " (" & CStr(xPauzaIndex + 1) & ". povinná prestávka).")
                                                             ' Trvanie is cleared even when only part of it was
                                                             ' used, so a later break row cannot take from this
@@ -314,7 +314,7 @@ DalsiaKodPrerus1:
                                                             xOdcitList &= " a v dennom prehľade"
                                                             xPrerTyp = " ('Náhrada') "
 
-                                                            RaiseEvent PridajProtokol(OsCislo, " Zníženie trvania prerušenia '" & xPrerKS & "'" &
+                                                            RaiseEvent OnPridajProtokol(OsCislo, " Zníženie trvania prerušenia '" & xPrerKS & "'" &
                                                                                     xPrerTyp & xOdcitList & " o " & xstrDoplnitDPZInt & " (" & CStr(xPauzaIndex + 1) & ". povinná prestávka).")
                                                             rTriat("Trvanie") = ""
                                                         End If
@@ -344,7 +344,7 @@ DalsiaKodPrerus2:
                                                 If HMTime.StringToSek(xstrCastDobaBezPrip) < HMTime.StringToSek(xstrDoplnitDPZInt) Then xstrDoplnitDPZInt = xstrCastDobaBezPrip
                                                 xstrAktualCasK2 = HMTime.TimeAdd(xstrAktualCasK2, xstrDoplnitDPZInt)
                                                 xPrerK = HMTime.TimeDiff(xPrerK, xstrDoplnitDPZInt)
-                                                RaiseEvent PridajProtokol(OsCislo, " Doplnenie " & CStr(xPauzaIndex + 1) & ". povinnej prestávky v trvaní: " & _
+                                                RaiseEvent OnPridajProtokol(OsCislo, " Doplnenie " & CStr(xPauzaIndex + 1) & ". povinnej prestávky v trvaní: " & _
                                                                           xstrDoplnitDPZInt & " - odpočítanie z odpracovanej doby na pracovisku bez príplatku.")
 
                                                 If Nastavenia.SkutPauza = "0" Then
@@ -363,7 +363,7 @@ DalsiaKodPrerus2:
                                                     xstrAktualCasK2 = HMTime.TimeAdd(xstrAktualCasK2, xstrDoplnitDPZInt)
 
                                                     xPrerK = HMTime.TimeDiff(xPrerK, xstrDoplnitDPZInt)
-                                                    RaiseEvent PridajProtokol(OsCislo, " Doplnenie " & CStr(xPauzaIndex + 1) & ". povinnej prestávky v trvaní: " & _
+                                                    RaiseEvent OnPridajProtokol(OsCislo, " Doplnenie " & CStr(xPauzaIndex + 1) & ". povinnej prestávky v trvaní: " & _
                                                                               xstrDoplnitDPZInt & " - odpočítanie z odpracovanej doby na pracovisku s popoludňajším príplatkom.")
 
                                                     If Nastavenia.SkutPauza = "0" Then
@@ -386,7 +386,7 @@ DalsiaKodPrerus2:
                                                     xstrAktualCasK2 = HMTime.TimeAdd(xstrAktualCasK2, xstrDoplnitDPZInt)
 
                                                     xPrerK = HMTime.TimeDiff(xPrerK, xstrDoplnitDPZInt)
-                                                    RaiseEvent PridajProtokol(OsCislo, " Doplnenie " & CStr(xPauzaIndex + 1) & ". povinnej prestávky v trvaní: " & _
+                                                    RaiseEvent OnPridajProtokol(OsCislo, " Doplnenie " & CStr(xPauzaIndex + 1) & ". povinnej prestávky v trvaní: " & _
                                                                               xstrDoplnitDPZInt & " - odpočítanie z odpracovanej doby na pracovisku s nočným príplatkom.")
 
                                                     If Nastavenia.SkutPauza = "0" Then
@@ -436,7 +436,7 @@ DalsiaKodPrerus2:
                                                             ElseIf rTriat("PracDoba") = "2" Then
                                                                 xPrerTyp = " ('Odpracované s príplatkom') "
                                                             End If
-                                                            RaiseEvent PridajProtokol(OsCislo, " Zníženie trvania prerušenia '" & xPrerKS & "'" & xPrerTyp & xOdcitList & " o " & xstrDoplnitDPZInt & " (" & CStr(xPauzaIndex + 1) & ". povinná prestávka).")
+                                                            RaiseEvent OnPridajProtokol(OsCislo, " Zníženie trvania prerušenia '" & xPrerKS & "'" & xPrerTyp & xOdcitList & " o " & xstrDoplnitDPZInt & " (" & CStr(xPauzaIndex + 1) & ". povinná prestávka).")
                                                             rTriat("Trvanie") = ""
 
                                                             ' For type "2", each surcharge is reduced by no more
@@ -493,7 +493,7 @@ DalsiaKodPrerus:
                                 End If
                                 drDP1(sDoba.PauzaPrerus) = HMTime.SekToString(HMTime.StringToSek(drDP1(sDoba.PauzaPrerus) & "") - xTolAppr1)
 
-                                RaiseEvent PridajProtokol(OsCislo, " Zníženie trvania povinnej prestávky o " & _
+                                RaiseEvent OnPridajProtokol(OsCislo, " Zníženie trvania povinnej prestávky o " & _
                                           HMTime.SekToString(xTolAppr1) & " a navýšenie odpracovanej doby (tolerancia dlhšej povinnej prestávky)")
                                 ' Worked time grows by exactly the amount removed from the break,
                                 ' so their total stays the same.
@@ -514,7 +514,7 @@ DalsiaKodPrerus:
                     End If
                 Else
                     ' The Exit Sub skips the long-break check as well.
-                    RaiseEvent PridajProtokol(OsCislo, " Nevygenerovanie povinnej prestávky - odpracovaná doba je daná korekciou.")
+                    RaiseEvent OnPridajProtokol(OsCislo, " Nevygenerovanie povinnej prestávky - odpracovaná doba je daná korekciou.")
                     Exit Sub
                 End If
             End If

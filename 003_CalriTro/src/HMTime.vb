@@ -146,7 +146,7 @@ Public Class HMTime
     ''' Otherwise the result is CasDo minus CasOd plus OldTime: 08:00–16:30 with "01:00" gives
     ''' "09:30". Seconds are ignored.
     ''' </summary>
-    Public Shared Function VypocetIntervalu(ByVal CasOd As Date, ByVal CasDo As Date, ByVal OldTime As String) As String
+    Public Shared Function VypocetIntervalu(ByVal CasOd As Date, ByVal CasDo As Date, Optional ByVal OldTime As String = "") As String
         Dim interval, cas1, cas2, cas3 As New HMTime
         If JeCasKorekcia(OldTime) Then
             VypocetIntervalu = OldTime
@@ -968,6 +968,20 @@ Public Class HMTime
             End If
         End If
         Return Prienik1 + Prienik2
+    End Function
+
+    ''' <summary>
+    ''' Single-interval form: only one overlap is handed back. When the full form finds only the
+    ''' second overlap (after midnight), that one is returned instead.
+    ''' </summary>
+    Public Shared Function VratPrienikCasov(ByVal Interval1Od As Date, ByVal Interval1Do As Date, ByVal Interval2Od As Date, ByVal Interval2Do As Date, ByRef PrienikOd As Date, ByRef PrienikDo As Date) As Integer
+        Dim Prienik2Od, Prienik2Do As Date
+        Dim Result As Integer = VratPrienikCasov(Interval1Od, Interval1Do, Interval2Od, Interval2Do, PrienikOd, PrienikDo, Prienik2Od, Prienik2Do)
+        If Result = 2 Then
+            PrienikOd = Prienik2Od
+            PrienikDo = Prienik2Do
+        End If
+        Return Result
     End Function
 
     ''' <summary>

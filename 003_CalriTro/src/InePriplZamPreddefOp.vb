@@ -1,4 +1,4 @@
-Imports CGlobalLibrary
+Imports CalriTro.CGlobalLibrary
 Imports System.Data.SqlClient
 ''' <summary>
 ''' Predefined extra allowances per employee in dsInePriplZamPreddef, keyed by OsCislo together

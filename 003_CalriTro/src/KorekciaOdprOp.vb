@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports CalriTro.CGlobalLibrary
 
 ''' <summary>
 ''' Data access for table dsKorekciaOdpr. Every command enlists in mDbConn.DBTransMSS when a

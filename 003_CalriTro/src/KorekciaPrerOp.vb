@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports CalriTro.CGlobalLibrary
 
 Public Class KorekciaPrerOp
     Inherits CBaseClass

@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports CalriTro.CGlobalLibrary
 
 ''' <summary>
 ''' Data access for dsKorekciaPripl. It maps rows to KorekciaPripl objects and writes them back, and
@@ -35,7 +36,7 @@ Public Class KorekciaPriplOp
       ' & "" turns a NULL column into an empty string.
       O.OsCislo = r("OsCislo") & ""
       O.DatKorekciaPripl = r("DatKorekciaPripl")
-      O.Datum = r("KorekciaPripl")
+      O.KorekciaPripl = r("KorekciaPripl")
       O.TypKorekciaPripl = r("TypKorekciaPripl")
       O.ZmenaKorekciaPripl = r("ZmenaKorekciaPripl") & ""
       O.PoznKorekciaPripl = r("PoznKorekciaPripl") & ""
@@ -303,8 +304,8 @@ Public Class KorekciaPriplOp
   Private Sub DoplnenieParametrov(ByRef cmd As SqlCommand, o As KorekciaPripl, Insert As Boolean)
     cmd.Parameters.Add("@OsCislo", o.OsCislo)
     cmd.Parameters.Add("@DatKorekciaPripl", o.DatKorekciaPripl)
-    ' The column read back raw into Datum is written only through OnlyTimeDB.
-    cmd.Parameters.Add("@KorekciaPripl", OnlyTimeDB(o.Datum))
+    ' The column read back raw into KorekciaPripl is written only through OnlyTimeDB.
+    cmd.Parameters.Add("@KorekciaPripl", OnlyTimeDB(o.KorekciaPripl))
     cmd.Parameters.Add("@TypKorekciaPripl", o.TypKorekciaPripl)
     cmd.Parameters.Add("@ZmenaKorekciaPripl", o.ZmenaKorekciaPripl)
     If o.PoznKorekciaPripl = "" Then

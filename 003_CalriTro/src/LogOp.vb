@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports CalriTro.CGlobalLibrary
 
 ''' <summary>
 ''' Data access for dsLog; it only reads and inserts. Failures are rethrown as CDSException tagged

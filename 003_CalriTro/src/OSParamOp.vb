@@ -9,7 +9,7 @@ Public Class OSParamOp
 
     Public Overrides Function CreateCisObj(ByVal r As Object) As Object
         Dim JL As Param
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim CB As String
 
         Try
@@ -36,7 +36,7 @@ Public Class OSParamOp
         Dim InsertCmd As SqlClient.SqlCommand, DeleteCmd As SqlClient.SqlCommand
         Dim uspech As Boolean = False
         Dim InsertSQL As String
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim CB As String
         Dim DeleteSQL As String
         Dim CasNaz As Date = Date.Now
@@ -103,7 +103,7 @@ Public Class OSParamOp
         Dim SQLString As String
         Dim _Command As SqlClient.SqlCommand
         Dim uspech As Boolean
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim CB As String
 
         SQLString = "UPDATE " & Me.mTableName & " SET DatVRoku=@DatVRoku,KodKal=@KodKal,KodDoba=@KodDoba" & _

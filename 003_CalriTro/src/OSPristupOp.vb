@@ -9,7 +9,7 @@ Public Class OSPristupOp
 
     Public Overrides Function CreateCisObj(ByVal r As Object) As Object
         Dim Pristup As OSPristup
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim CB As String
 
         Try
@@ -39,7 +39,7 @@ Public Class OSPristupOp
         Dim SQLString As String
         Dim _Command As SqlClient.SqlCommand
         Dim uspech As Boolean = False
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim CB As String
 
         _Command = New SqlClient.SqlCommand
@@ -80,7 +80,7 @@ Public Class OSPristupOp
         Dim SQLString As String
         Dim _Command As SqlClient.SqlCommand
         Dim uspech As Boolean = False
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim CB As String
 
         _Command = New SqlClient.SqlCommand
@@ -120,7 +120,7 @@ Public Class OSPristupOp
         Dim SQLString As String
         Dim _Command As SqlClient.SqlCommand
         Dim uspech As Boolean
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim CB As String
 
         SQLString = "INSERT INTO osPristup (OsCislo, PPJedCis, PPJedListok, PPJedObjed)" & _
@@ -156,7 +156,7 @@ Public Class OSPristupOp
         Dim SQLString As String
         Dim _Command As SqlClient.SqlCommand
         Dim uspech As Boolean
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim CB As String
 
         SQLString = "UPDATE osPristup SET PPJedCis=@PPJedCis," & _

@@ -14,7 +14,7 @@ Public Class OSVydajOp
 
     Public Overrides Function CreateCisObj(ByVal r As Object) As Object
         Dim JL As OSVydaj
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim CB As String
 
         Try
@@ -100,7 +100,7 @@ Public Class OSVydajOp
         Dim SQLString As String
         Dim _Command As SqlClient.SqlCommand
         Dim uspech As Boolean
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim CB As String
 
         ' IDVyd is left out of the column list, so the database supplies it for the new row.
@@ -133,7 +133,7 @@ Public Class OSVydajOp
         Dim SQLString As String
         Dim _Command As SqlClient.SqlCommand
         Dim uspech As Boolean
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim CB As String
 
         SQLString = "UPDATE " & Me.mTableName & " SET " & _
@@ -172,7 +172,7 @@ Public Class OSVydajOp
         Dim SQLString As String = "select sum(MnozstvoVyd) as MNOZSTVOVYDANE from osVydaj left join osObjed on (osObjed.IDObj = osVydaj.IDObj) " & _
                                         "where osObjed.OsCislo = @OsCislo and DatumObj='" & CGlobalLibrary.MakeSQLDateFormat(datum) & "'"
         Dim value As Object
-        Dim ex As SqlClient.SqlException
+        'Dim ex As SqlClient.SqlException
         Dim CB As String
 
         _Command = New SqlClient.SqlCommand(SQLString, mDbConn.DBConnMSS)

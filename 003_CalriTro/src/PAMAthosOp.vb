@@ -1,5 +1,5 @@
 Imports System.Data.SqlClient
-Imports CGlobalLibrary
+Imports CalriTro.CGlobalLibrary
 
 ''' <summary>
 ''' Keeps per-shift interruption codes and coefficients as dsParam rows. KodParam is

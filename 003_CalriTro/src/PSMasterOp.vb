@@ -35,12 +35,12 @@ Public Class PSMasterOp
         ' by someone else, and -2 means the row no longer exists.
         ChangedObject = 0
         selST = "SELECT * FROM psMaster" & " WHERE IDMaster=@IDMaster"
-        Comm = New SqlCommand(selST, DBConnMSS)
+        Comm = New SqlCommand(selST, mDbConn.DBConnMSS)
         Comm.Parameters.AddWithValue("@IDMaster", obj.IDMaster)
         ' SqlClient refuses to run a command on a connection with a pending local transaction
         ' unless the command is enlisted in it. Enlisting also lets this read see the
         ' transaction's own uncommitted writes.
-        If (Not DBTransMSS Is Nothing) Then Comm.Transaction = DBTransMSS
+        If (Not mDbConn.DBTransMSS Is Nothing) Then Comm.Transaction = mDbConn.DBTransMSS
         Try
             DREader = Comm.ExecuteReader()
             If Not DREader.Read() Then
@@ -66,9 +66,9 @@ Public Class PSMasterOp
         Dim stSql As String
         DeleteRecord = False
         cmd = New SqlCommand()
-        cmd.Connection = DBConnMSS
+        cmd.Connection = mDbConn.DBConnMSS
         Try
-            If (Not DBTransMSS Is Nothing) Then cmd.Transaction = DBTransMSS
+            If (Not mDbConn.DBTransMSS Is Nothing) Then cmd.Transaction = mDbConn.DBTransMSS
             stSql = "DELETE FROM psMaster WHERE IDMaster = @IDMaster"
             cmd.CommandText = stSql
             cmd.Parameters.AddWithValue("@IDMaster", o.IDMaster)
@@ -97,7 +97,7 @@ Public Class PSMasterOp
 
         InsertRecord = False
         cmd = New SqlCommand
-        cmd.Connection = DBConnMSS
+        cmd.Connection = mDbConn.DBConnMSS
         cmd.CommandText = stInsert
 
         cmd.Parameters.Add("@IDMaster", o.IDMaster)
@@ -112,7 +112,7 @@ Public Class PSMasterOp
         End If
 
         Try
-            If (Not DBTransMSS Is Nothing) Then cmd.Transaction = DBTransMSS
+            If (Not mDbConn.DBTransMSS Is Nothing) Then cmd.Transaction = mDbConn.DBTransMSS
             cmd.ExecuteNonQuery()
             InsertRecord = True
         Catch SQLexc As SqlException
@@ -136,7 +136,7 @@ Public Class PSMasterOp
                    " WHERE IDMaster = @IDMaster"
 
         UpdateRecord = False
-        cmd = New SqlCommand(stUpdate, DBConnMSS)
+        cmd = New SqlCommand(stUpdate, mDbConn.DBConnMSS)
         cmd.Parameters.Add("@NazovMaster", o.NazovMaster)
         If o.PoznamkaMaster = "" Then
             cmd.Parameters.Add("@PoznamkaMaster", DBNull.Value)
@@ -146,7 +146,7 @@ Public Class PSMasterOp
         cmd.Parameters.AddWithValue("@IDMaster", o.IDMaster)
 
         Try
-            If (Not DBTransMSS Is Nothing) Then cmd.Transaction = DBTransMSS
+            If (Not mDbConn.DBTransMSS Is Nothing) Then cmd.Transaction = mDbConn.DBTransMSS
             cmd.ExecuteNonQuery()
             UpdateRecord = True
         Catch SQLexc As SqlException
@@ -170,12 +170,12 @@ Public Class PSMasterOp
                   " WHERE IDMaster = @PovID"
 
         UpdateIDMaster = False
-        cmd = New SqlCommand(stUpdate, DBConnMSS)
+        cmd = New SqlCommand(stUpdate, mDbConn.DBConnMSS)
         cmd.Parameters.Add("@IDMaster", newID)
         cmd.Parameters.AddWithValue("@PovID", povID)
 
         Try
-            If (Not DBTransMSS Is Nothing) Then cmd.Transaction = DBTransMSS
+            If (Not mDbConn.DBTransMSS Is Nothing) Then cmd.Transaction = mDbConn.DBTransMSS
             cmd.ExecuteNonQuery()
             UpdateIDMaster = True
         Catch SQLexc As SqlException
@@ -221,10 +221,10 @@ Public Class PSMasterOp
     Private Sub UpdKod(ByVal sTable As String, ByVal sWhere As String, ByVal ColName As String, ByVal NovyKod As String, ByVal PovID As String)
         Dim stUpdate = "UPDATE " & sTable & " SET " & ColName & "=@IDMaster " & _
                   " WHERE " & sWhere
-        Dim cmd = New SqlCommand(stUpdate, DBConnMSS)
+        Dim cmd = New SqlCommand(stUpdate, mDbConn.DBConnMSS)
         ' Assigned without a Nothing check. With no open transaction, each update commits on its
         ' own.
-        cmd.Transaction = DBTransMSS
+        cmd.Transaction = mDbConn.DBTransMSS
         cmd.Parameters.Add("@IDMaster", NovyKod)
         cmd.Parameters.AddWithValue("@PovID", PovID)
         cmd.ExecuteNonQuery()

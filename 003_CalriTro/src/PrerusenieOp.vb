@@ -39,7 +39,7 @@ Public Class PrerusenieOp : Inherits CBaseClass
       End Try
    End Function
 
-   Public Function LoadData(ByVal platne As Boolean) As Boolean
+   Public Overloads Function LoadData(ByVal platne As Boolean) As Boolean
       Dim CBC As New CBaseClass
       CBC.Init(Me.mDbConn, False, "", "", False)
       If platne Then

@@ -81,7 +81,7 @@ Public Class SpracovanieBilancie
             Return False
         End If
 
-        If DBConn.GetStateConn() = eStateConn.DatabaseDisConnect Then
+        If DBConn.GetStateConn() = ConnectionState.Closed Then
             RaiseEvent Log("No connect to DB")
             Return False
         End If
@@ -204,7 +204,7 @@ Public Class SpracovanieBilancie
         PlatnaKOp.Init(DBConn, False, "", "", False)
 
         '3 naplnenie tabulky platnych kariet
-        If DBConn.GetStateConn() = eStateConn.DatabaseConnect Then
+        If DBConn.GetStateConn() = ConnectionState.Open Then
             Try
                 Dim PlatnaKarta As PlatnaKarta
                 Dim s1, s As String

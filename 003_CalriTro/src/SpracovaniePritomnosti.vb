@@ -31,7 +31,7 @@ Public Class SpracovaniePritomnosti
             Return False
         End If
 
-        If DBConn.GetStateConn() = eStateConn.DatabaseDisConnect Then
+        If DBConn.GetStateConn() = ConnectionState.Closed Then
             RaiseEvent Log("No connect to DB")
             Return False
         End If

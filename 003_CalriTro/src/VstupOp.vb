@@ -1,4 +1,5 @@
 Imports System.Data.SqlClient
+Imports CalriTro.CGlobalLibrary
 
 ''' <summary>
 ''' Data access for dsVstup clock-in entries. Every public method runs on mDbConn's connection and

@@ -98,7 +98,7 @@ Public Class ZamPrerusKonOp
     '
     Public Overrides Function CreateCisObj(ByVal r) As Object
         Dim MyZamPriplKon As ZamPrerusKon
-        Dim ex As SqlException
+        'Dim ex As SqlException
         Const PROC_NAME As String = "ZamPrerusKonOp-CreateCisObj"
         ' Any failure is rethrown as CDSException tagged with PROC_NAME.
         Try
@@ -137,7 +137,7 @@ Public Class ZamPrerusKonOp
         Dim paramItem As ZamPrerusKon
         Dim paramValue As String
         Dim paramKey As String
-        Dim ex As SqlException
+        'Dim ex As SqlException
         Dim rRes As DataRow
         Const PROC_NAME As String = "ZamPrerusKonOp-UpdatePrerusKon"
 
@@ -229,7 +229,7 @@ Public Class ZamPrerusKonOp
     '/////////////////////////////////////
     '
     Public Overrides Function CreateTableRow(ByVal o As Object, ByRef r As DataRow) As DataRow
-        Dim ex As SqlException
+        'Dim ex As SqlException
         Const PROC_NAME As String = "ZamPrerusKonOp-CreateTableRow"
         Try
             ' o is late-bound and needs OsCislo, KodPrerus, NazovPrerus and TrvanieMinuty members.

@@ -83,11 +83,11 @@ Public Class PSPreddefOp
 
         ChangedObject = 0
         selST = "SELECT * FROM PSPredDef" & " WHERE IDDEF=@IDDEF"
-        Comm = New SqlCommand(selST, DBConnMSS)
+        Comm = New SqlCommand(selST, mDbConn.DBConnMSS)
         Comm.Parameters.AddWithValue("@IDDEF", obj.IDDEF)
         ' The command is enlisted in any pending transaction, because SqlClient rejects unenlisted
         ' commands on that connection.
-        If (Not DBTransMSS Is Nothing) Then Comm.Transaction = DBTransMSS
+        If (Not mDbConn.DBTransMSS Is Nothing) Then Comm.Transaction = mDbConn.DBTransMSS
         Try
             DREader = Comm.ExecuteReader()
             If Not DREader.Read() Then
@@ -110,9 +110,9 @@ Public Class PSPreddefOp
         Dim stSql As String
         DeleteRecord = False
         cmd = New SqlCommand()
-        cmd.Connection = DBConnMSS
+        cmd.Connection = mDbConn.DBConnMSS
         Try
-            If (Not DBTransMSS Is Nothing) Then cmd.Transaction = DBTransMSS
+            If (Not mDbConn.DBTransMSS Is Nothing) Then cmd.Transaction = mDbConn.DBTransMSS
             stSql = "DELETE FROM PSPredDef WHERE IDDEF = @IDDEF"
             cmd.CommandText = stSql
             cmd.Parameters.AddWithValue("@IDDEF", o.IDDEF)
@@ -142,7 +142,7 @@ Public Class PSPreddefOp
 
         InsertRecord = False
         cmd = New SqlCommand
-        cmd.Connection = DBConnMSS
+        cmd.Connection = mDbConn.DBConnMSS
         cmd.CommandText = stInsert
         cmd.Parameters.Add("@NazovDef", o.NazovDef)
 
@@ -155,7 +155,7 @@ Public Class PSPreddefOp
         End If
 
         Try
-            If (Not DBTransMSS Is Nothing) Then cmd.Transaction = DBTransMSS
+            If (Not mDbConn.DBTransMSS Is Nothing) Then cmd.Transaction = mDbConn.DBTransMSS
             ' ExecuteScalar returns the identity as a Decimal. It is narrowed to Integer here.
             insId = cmd.ExecuteScalar()
             ' Late binding ignores case, so this sets IDDEF. The caller's object carries the new
@@ -180,7 +180,7 @@ Public Class PSPreddefOp
                    " WHERE IDDEF = @IDDEF"
 
         UpdateRecord = False
-        cmd = New SqlCommand(stUpdate, DBConnMSS)
+        cmd = New SqlCommand(stUpdate, mDbConn.DBConnMSS)
         cmd.Parameters.Add("@NazovDef", o.NazovDef)
         If o.PoznamkaDef = "" Then
             cmd.Parameters.Add("@PoznamkaDef", DBNull.Value)
@@ -190,7 +190,7 @@ Public Class PSPreddefOp
         cmd.Parameters.AddWithValue("@IDDEF", o.IDDEF)
 
         Try
-            If (Not DBTransMSS Is Nothing) Then cmd.Transaction = DBTransMSS
+            If (Not mDbConn.DBTransMSS Is Nothing) Then cmd.Transaction = mDbConn.DBTransMSS
             cmd.ExecuteNonQuery()
             UpdateRecord = True
         Catch SQLexc As SqlException

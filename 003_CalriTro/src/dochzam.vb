@@ -18,19 +18,19 @@ Partial Public Class DochZam
     'Vystupne Tabulky
     Public TableSumarDoch As DataTable
     Public TableSumarPrerUzav As DataTable
-    Public TableDennyPrehlad As DataTable
-    Public TableSumarCD As DataTable
-    Public TableZoznamCD As DataTable                      'NEUKLADA sa, len sa obnovuje na zobrazenie 
+    'Public TableDennyPrehlad As DataTable   'deklarovane v DochZam.20.vb
+    'Public TableSumarCD As DataTable
+    'Public TableZoznamCD As DataTable                      'NEUKLADA sa, len sa obnovuje na zobrazenie 
     Public TableProtokol As DataTable
-    Public TableTyzdDoch As DataTable
+    'Public TableTyzdDoch As DataTable
     Public TableNadcasNV As DataTable                      'Sumarizacia TimeDelta,Odpracovane,Nocne,Nadcas,Neodpracovane
     Public TableSumarPripl As DataTable
     Public TableSpracPrerus As DataTable                   'PrerusenieChanged ,CDprerusenie, TypPrerusenia
     Public TableTelepraca As DataTable
     Private mTablePrerusKon As DataTable                   'Povodna Povodna Tabulka
     Public TableZoznamKorekcii As DataTable
-    Public TableSumHZM As DataTable
-    Public TableSumZak2 As DataTable
+    'Public TableSumHZM As DataTable
+    'Public TableSumZak2 As DataTable
     Public PriemerNadcas4M As String
     Public MaxMoznyNadcas4M As String
     Public DatumOdDo4M As String
@@ -41,14 +41,14 @@ Partial Public Class DochZam
 
     '-----PARAMETRE------PARAMETRE------PARAMETRE------PARAMETRE------PARAMETRE------PARAMETRE------PARAMETRE------PARAMETRE------PARAMETRE------PARAMETRE------PARAMETRE------PARAMETRE------PARAMETRE------PARAMETRE------PARAMETRE------
 
-    Public Event OnPridajProtokol(ByVal Message As String, ByVal CisloZamestnanca As String, ByVal Datum As Date)
-    Public Event OnWriteLogFile(ByVal Message As String)
-    Public Event OnWriteSysLogFile(ByVal Message As String)
-    Public Event OnMessageException(ByVal e As CDSException)
-    Public Event OnShowMessage(ByVal Message As String)
-    Public Event OnNeskPrichodNezadanyMailVed(ByVal pCisloZam As String, ByVal pMeno As String, ByVal pDatum As DateTime, ByVal pMail As String)
-    Public Event OnNeskPrichodNenasloZam(ByVal pCisloZam As String, ByVal pDatum As DateTime)
-    Public Event OnNeskPrichodNenasloVed(ByVal pCisloZam As String, ByVal pDatum As DateTime)
+    Public Event OnPridajProtokol As OnPridajProtokolEventHandler
+    Public Event OnWriteLogFile As OnWriteLogFileEventHandler
+    Public Event OnWriteSysLogFile As OnWriteSysLogFileEventHandler
+    Public Event OnMessageException As OnMessageExceptionEventHandler
+    Public Event OnShowMessage As OnShowMessageEventHandler
+    Public Event OnNeskPrichodNezadanyMailVed As OnNeskPrichodNezadanyMailVedEventHandler
+    Public Event OnNeskPrichodNenasloZam As OnNeskPrichodNenasloZamEventHandler
+    Public Event OnNeskPrichodNenasloVed As OnNeskPrichodNenasloVedEventHandler
 
     ''' <summary>
     ''' Only creates the protocol table. InitB builds the data and output tables separately.
