@@ -9,7 +9,7 @@ Public Class SerioveCislo
       mVlastnik = Value
     End Set
   End Property
-  Public Property k() As String
+  Public Property SerioveCislo() As String
     Get
       Return mSerioveCislo
     End Get
@@ -29,7 +29,7 @@ Public Class SerioveCisloOp
     Try
       vysl = New SerioveCislo
       vysl.Vlastnik = r.Item("Vlastnik")
-      vysl.k = r.Item("SerioveCislo") & ""
+      vysl.SerioveCislo = r.Item("SerioveCislo") & ""
 
     Catch SQLExcept As SqlClient.SqlException
       Throw New CDSException(SQLExcept.Message, SQLExcept, "SerioveCisloOp-CreateCisObj")
