@@ -160,7 +160,7 @@ Public Class AbsenciaOp
     Return ret
   End Function
 
-  Public Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+  Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
     Dim strIns As String
     Dim cmd As SqlCommand
     Dim ret As Boolean = False
@@ -195,7 +195,7 @@ Public Class AbsenciaOp
     Return ret
   End Function
 
-  Public Function UpdateRecord(ByVal o As Object) As Boolean
+  Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
     Dim strUpdate As String
     Dim cmd As SqlCommand
     Dim ret As Boolean = False

@@ -364,7 +364,7 @@ Public Class ZamIneSkupCisOp
         Return ret
     End Function
 
-    Public Overloads Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         'Insert
         Dim strCmd As String = "INSERT INTO " & mTableName & _
                                " (ZamIneSkupKod, ZamIneSkupText, ZamIneSkupPozn) " & _
@@ -392,7 +392,7 @@ Public Class ZamIneSkupCisOp
         Return ret
     End Function
 
-    Public Overloads Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim strCmd As String = "UPDATE " & mTableName & _
                                " SET ZamIneSkupText=@ZamIneSkupText, " & _
                                     " ZamIneSkupPozn=@ZamIneSkupPozn " & _

@@ -230,7 +230,7 @@ Public Class UzavPrerOp
         End If
     End Function
 
-    Public Function InsertRecord(ByVal o) As Boolean
+    Public Overrides Function InsertRecord(ByVal o) As Boolean
         Dim SQLstring As String
         Dim cmd As SqlClient.SqlCommand
         SQLstring = "INSERT INTO " & mTableName & " (OsCislo, MesiacUzav, RokUzav, KodPrerus, DlzkaUzavPrer) " & _
@@ -266,7 +266,7 @@ Public Class UzavPrerOp
         cmd = Nothing
     End Function
 
-    Public Function UpdateRecord(ByVal o) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o) As Boolean
         Dim SQLstring As String
         Dim cmd As SqlClient.SqlCommand
 

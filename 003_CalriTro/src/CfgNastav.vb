@@ -122,7 +122,7 @@ Public Class ZakazkaFormatyOp
 
     End Function
 
-    Public Overloads Function InsertRecord(o As Object) As Boolean
+    Public Overrides Function InsertRecord(o As Object) As Boolean
         Dim objCommand As SqlCommand
         Dim strSQLstring As String
         strSQLstring = "INSERT INTO dsZakazkaFormaty (FormatCisloZakazky, FormatCisloTPRX, PocetZnakov) " _
@@ -157,7 +157,7 @@ Public Class ZakazkaFormatyOp
     ''' Updates the row keyed by PocetZnakov and returns True whenever no exception occurs, even
     ''' if no row matched. PocetZnakov itself cannot be changed here.
     ''' </summary>
-    Public Overloads Function UpdateRecord(o As Object) As Boolean
+    Public Overrides Function UpdateRecord(o As Object) As Boolean
         Dim objCommand As SqlCommand
         Dim strSQLstring As String
 
@@ -341,7 +341,7 @@ Public Class ZakazkaOp
 
     End Function
 
-    Public Overloads Function InsertRecord(o As Object) As Boolean
+    Public Overrides Function InsertRecord(o As Object) As Boolean
         Dim objCommand As SqlCommand
         Dim strSQLstring As String
         strSQLstring = "INSERT INTO dsZakazka (KodZakazka, NazovZakazka, PoznamkaZakazka, Pol1Zakazka) " _
@@ -388,7 +388,7 @@ Public Class ZakazkaOp
     ''' Updates the row keyed by KodZakazka and returns True whenever no exception occurs, even
     ''' if no row matched. KodZakazka is changed only through UpdateKodZakazka.
     ''' </summary>
-    Public Overloads Function UpdateRecord(o As Object) As Boolean
+    Public Overrides Function UpdateRecord(o As Object) As Boolean
         Dim objCommand As SqlCommand
         Dim strSQLstring As String
 

@@ -254,7 +254,7 @@ Public Class DobaOp
     ''' The two statements differ only by KodSAP. DoplnenieParametrov adds the matching parameter
     ''' under the same flag.
     ''' </summary>
-    Public Overloads Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim sComm As String
         Dim Cmd As SqlClient.SqlCommand
         Dim bRet As Boolean
@@ -310,7 +310,7 @@ Public Class DobaOp
     ''' KodDoba is both set and matched, so this cannot change the code. Renaming goes through
     ''' OpravaKodu.
     ''' </summary>
-    Public Overloads Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sComm As String
         Dim Cmd As SqlClient.SqlCommand
         Dim bRet As Boolean

@@ -166,7 +166,7 @@ Public Class DobyKalOp
     ''' <summary>
     ''' IDDobyKal is not written, and the object's value is not refreshed after the insert.
     ''' </summary>
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim str_sql As String = "INSERT INTO " & _
                                 mTableName & " (DatVRoku, KodKal, KodDoba) " & _
                                 "VALUES(@DatVRoku, @KodKal, @KodDoba)"
@@ -198,7 +198,7 @@ Public Class DobyKalOp
     ''' Rewrites all three columns of the row with o.IDDobyKal. Returns True even when no row has
     ''' that ID, because the affected count is not checked.
     ''' </summary>
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
 
         Dim str_sql As String = "UPDATE " & mTableName & _
                                 " SET DatVRoku=@DatVRoku," & _

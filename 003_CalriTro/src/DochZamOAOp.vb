@@ -370,7 +370,7 @@ Public Class DochZamOAOp
 	''' The DSDOCHZAMO branch differs from the other only by the DatumEvid column and its
 	''' placeholder.
 	''' </summary>
-	Public Function InsertRecord(ByVal o As Object) As Boolean
+	Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
 		Dim MzZvSo As String = ""
 		Dim MzZvSoHod As String = ""
 		If mDbConn.Nastavenia.DB_Rok2018 Then
@@ -417,7 +417,7 @@ Public Class DochZamOAOp
 
 #Region "Update Operacia"
 
-	Public Function UpdateRecord(ByVal o As Object) As Boolean
+	Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
 		Dim DalIMmodif As String = ""
 		If mTableName.ToUpper = "DSDOCHZAMO" Then
 			DalIMmodif = ", DatumEvid=@DatumEvid "

@@ -162,7 +162,7 @@ Public Class KalendarOp
         End Try
     End Function
 
-    Public Overloads Function LoadData() As Boolean
+    Public Overrides Function LoadData() As Boolean
         Dim ndbConn As New CBaseClass
         ndbConn.Init(mDbConn, False, "", "", False)
 

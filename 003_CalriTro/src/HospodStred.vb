@@ -231,7 +231,7 @@ Public Class HospodStredOp
     ''' Writes Pol1HospodStred as given, so callers must pack the unit pair as "cas|merna" before
     ''' inserting. Returns True unless an exception is thrown.
     ''' </summary>
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim strSQL As String = "INSERT INTO dsHospodStred " & _
                             "(KodHospodStred, NazovHospodStred, Pol1HospodStred, Pol4HospodStred, Pol5HospodStred, PoznamkaHospodStred)" & _
                             "   VALUES (@KodHospodStred, @NazovHospodStred, @Pol1HospodStred, @Pol4HospodStred, @Pol5HospodStred, @PoznamkaHospodStred) "
@@ -289,7 +289,7 @@ Public Class HospodStredOp
     ''' The key is only used to find the row. To change the code, use UpdateKodHospodStred. Zero
     ''' matched rows still return True.
     ''' </summary>
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
 
         Dim strSQL As String = "UPDATE dsHospodStred SET " & _
                             " NazovHospodStred=@NazovHospodStred," & _

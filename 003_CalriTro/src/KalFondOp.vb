@@ -58,7 +58,7 @@ Public Class KalFondOp
     ''' o must convert to KalFond. Parameters are built before the Try, so a conversion failure
     ''' there surfaces unwrapped rather than as CDSException.
     ''' </summary>
-    Function InsertRecord(ByVal o) As Boolean
+    Public Overrides Function InsertRecord(ByVal o) As Boolean
         Dim sqlCmd As SqlClient.SqlCommand
         Dim strInsCmd As String = "INSERT INTO " & mTableName & " (KodKal, " & _
                                   "FondKalMesiac, FondKalRok, FondKalPozn, FondKalFond " & _

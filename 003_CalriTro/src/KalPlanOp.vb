@@ -82,7 +82,7 @@ Public Class KalPlanOp
     ''' o must convert to KalPlan. Parameter building sits outside the Try, so its errors are not
     ''' wrapped in CDSException.
     ''' </summary>
-    Function InsertRecord(ByVal o) As Boolean
+    Public Overrides Function InsertRecord(ByVal o) As Boolean
         Dim sqlCmd As SqlClient.SqlCommand
         Dim strInsCmd As String = "INSERT INTO " & mTableName & " (KodKal, " & _
                                   "PlanKalMesiac, PlanKalRok, PlanKalPozn, PlanKalFond " & _

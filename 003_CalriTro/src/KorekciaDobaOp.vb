@@ -133,7 +133,7 @@ Public Class KorekciaDobaOp
     ''' <summary>
     ''' ID receives the new identity value.
     ''' </summary>
-    Public Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
         Dim SQLInsertCommand As String
         SQLInsertCommand = "INSERT INTO " & mTableName & " (OsCislo, KodDoba, DatKorekciaDoba, ZmenaKorekciaDoba" & _
                ")  VALUES(@OsCislo, @KodDoba, @DatKorekciaDoba, @ZmenaKorekciaDoba" & _
@@ -162,7 +162,7 @@ Public Class KorekciaDobaOp
     ''' Only KodDoba and ZmenaKorekciaDoba change; OsCislo and the date are fixed once inserted. The
     ''' row is chosen by IDKorekciaDoba.
     ''' </summary>
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim SQLUpdateCommand As String
         SQLUpdateCommand = "UPDATE " & mTableName & " SET KodDoba=@KodDoba,ZmenaKorekciaDoba=@ZmenaKorekciaDoba " & _
                " WHERE " & WhereKorekcia(o)

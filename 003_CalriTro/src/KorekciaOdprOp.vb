@@ -163,7 +163,7 @@ Public Class KorekciaOdprOp
   ''' The insert and SCOPE_IDENTITY run in one batch, so the returned key belongs to this insert.
   ''' ExecuteScalar takes the first value and CInt converts it into ID.
   ''' </summary>
-  Public Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+  Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
     Dim cmd As SqlCommand
     Dim Result As Boolean = False
     Dim strSQL As String = "INSERT INTO " & mTableName & _
@@ -193,7 +193,7 @@ Public Class KorekciaOdprOp
     InsertRecord = Result
   End Function
 
-  Public Function UpdateRecord(ByVal o As Object) As Boolean
+  Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
     Dim cmd As SqlCommand
     Dim Result As Boolean = False
     Dim strSQL As String = "UPDATE " & mTableName & " " & _

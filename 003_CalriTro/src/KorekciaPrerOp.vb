@@ -157,7 +157,7 @@ Public Class KorekciaPrerOp
         Return rv
     End Function
 
-    Public Overloads Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
         Dim Str As String
         ' SELECT ... FROM the table repeats the identity once per table row. ExecuteScalar reads
         ' only the first, and the insert just made ensures at least one row exists.
@@ -187,7 +187,7 @@ Public Class KorekciaPrerOp
         Return rv
     End Function
 
-    Public Overloads Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim Str As String
         Str = "UPDATE " _
             & mTableName _

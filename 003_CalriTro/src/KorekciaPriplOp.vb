@@ -225,7 +225,7 @@ Public Class KorekciaPriplOp
   ''' ID receives the new identity. SCOPE_IDENTITY is numeric, so a value above the Integer range
   ''' throws on assignment.
   ''' </summary>
-  Public Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+  Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
     Dim SQLInsert As SqlCommand
     Dim RetVal As Boolean
     Dim SQLString As String
@@ -266,7 +266,7 @@ Public Class KorekciaPriplOp
   ''' Rewrites all six columns of the row with this ID. It returns True even if that row no longer
   ''' exists.
   ''' </summary>
-  Public Function UpdateRecord(ByVal o As Object) As Boolean
+  Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
     Dim SQLUpdate As SqlCommand
     Dim RetVal As Boolean
     Dim SQLString As String

@@ -35,7 +35,7 @@ Public Class LogOp
   ''' <summary>
   ''' Does not return the new IDLog. Returns True when the statement runs; failures throw.
   ''' </summary>
-  Public Function InsertRecord(ByVal o As Object) As Boolean
+  Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
     Dim SQLInsert As SqlCommand
     Dim RetVal As Boolean
     Dim SQLString As String

@@ -134,7 +134,7 @@ Public Class NadcasOp
     ''' Shadows hides rather than overrides, so a call through a CBaseClass-typed variable reaches
     ''' the base method, not this one.
     ''' </summary>
-    Public Shadows Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
 
         Dim stmt As String = "INSERT INTO " & mTableName & " (OsCislo, Rok, Mesiac, Nadcas, Preplat, Prenos," &
                              " ZmenaNadcas) VALUES(@OsCislo, @Rok, @Mesiac, @Nadcas, @Preplat, @Prenos," &
@@ -158,7 +158,7 @@ Public Class NadcasOp
         cmd = Nothing
         Return retcode
     End Function
-    Public Shadows Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
 
         Dim stmt As String = "UPDATE " & mTableName &
                              " SET OsCislo=@OsCislo,Rok=@Rok,Mesiac=@Mesiac,Nadcas=@Nadcas,Preplat=@Preplat," &

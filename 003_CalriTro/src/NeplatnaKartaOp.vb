@@ -74,7 +74,7 @@ Public Class NeplatnaKartaOp
         End Try
         DC = Nothing
     End Function
-    Function InsertRecord(o As Object) As Boolean
+    Public Overrides Function InsertRecord(o As Object) As Boolean
         Dim sSQL As String = "INSERT INTO " _
             & mTableName & " (CisloNeplatKart, PoznamkaNeplatKart) " _
             & "VALUES(@CisloNeplatKart, @PoznamkaNeplatKart)"
@@ -105,7 +105,7 @@ Public Class NeplatnaKartaOp
     ''' The number itself may change, so the row is found by the number in Povodne, which must hold
     ''' the value as loaded.
     ''' </summary>
-    Public Function UpdateRecord(o As Object, Povodne As Object) As Boolean
+    Public Overrides Function UpdateRecord(o As Object, Povodne As Object) As Boolean
         Dim sSQL As String = "UPDATE " & mTableName & " SET CisloNeplatKart = @CisloNeplatKart, PoznamkaNeplatKart=@PoznamkaNeplatKart  " _
             & " WHERE CisloNeplatKart = @PovodneCisloNeplatKart"
         UpdateRecord = False

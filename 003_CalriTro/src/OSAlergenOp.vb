@@ -32,7 +32,7 @@ Public Class OSAlergenOp
     ''' Builds the query from mSQL plus the optional WHERE and ORDER BY clauses. It loads the result
     ''' into mCisDataTable through a separate CBaseClass that shares this connection.
     ''' </summary>
-    Public Overloads Function LoadData() As Boolean
+    Public Overrides Function LoadData() As Boolean
         Dim unit As New CBaseClass
         unit.Init(Me.mDbConn, False, "", "", False)
 

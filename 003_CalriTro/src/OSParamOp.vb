@@ -99,7 +99,7 @@ Public Class OSParamOp
         Return uspech
     End Function
 
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim SQLString As String
         Dim _Command As SqlClient.SqlCommand
         Dim uspech As Boolean

@@ -116,7 +116,7 @@ Public Class OSPristupOp
     ''' Inserts one access row with all four columns taken from o. Returns True or throws
     ''' CDSException.
     ''' </summary>
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim SQLString As String
         Dim _Command As SqlClient.SqlCommand
         Dim uspech As Boolean
@@ -152,7 +152,7 @@ Public Class OSPristupOp
     ''' OsCislo is the key in the WHERE clause. The affected-row count is ignored, so matching no
     ''' row still returns True.
     ''' </summary>
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim SQLString As String
         Dim _Command As SqlClient.SqlCommand
         Dim uspech As Boolean

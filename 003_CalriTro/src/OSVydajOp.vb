@@ -40,7 +40,7 @@ Public Class OSVydajOp
 
     '28.1.2015 upravene pre pridanie stlpca FarbaRGB
     '21.11.2016 pridane sumy mnozstieva objednane a vydane ()
-    Public Overloads Function LoadData() As Boolean
+    Public Overrides Function LoadData() As Boolean
         Dim CBaseClass As New CBaseClass
         Dim Where As String
         Dim O As String

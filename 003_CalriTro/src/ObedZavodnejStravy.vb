@@ -61,7 +61,7 @@ Public Class OSDruhStravaOp
     ''' Runs mSQL with the optional filter and order appended. With the constructor defaults the
     ''' query is "select * from osDruhStrava  ORDER BY KodDruhStrava".
     ''' </summary>
-    Public Function LoadData() As Boolean
+    Public Overrides Function LoadData() As Boolean
         Dim base As New CBaseClass
         base.Init(Me.mDbConn)
         Dim WhereDef As String

@@ -256,7 +256,7 @@ Inherits CBaseClass
     ''' IDObm is left out of the column list; the new identity is read back into ID. SCOPE_IDENTITY
     ''' comes back as a decimal, and the assignment converts it, so a value of 42 becomes ID = 42.
     ''' </summary>
-    Public Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
         ' The SELECT returns one row per table row, all holding the same value, and ExecuteScalar
         ' takes the first.
         Dim insertSQL As String = "INSERT INTO " & Me.mTableName & " (KodPrerus, KodDoba, TextObm, MaxRozsah, CasObmOd, CasObmDo, PlatnostObmOd, PlatnostObmDo)" & _
@@ -295,7 +295,7 @@ Inherits CBaseClass
     ''' Writes every column except IDObm to the row chosen by o.IDObm; zero affected rows still
     ''' returns True.
     ''' </summary>
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim updateSQL As String = "UPDATE " & Me.mTableName & " SET KodPrerus=@KodPrerus,KodDoba=@KodDoba,TextObm=@TextObm,MaxRozsah=@MaxRozsah,CasObmOd=@CasObmOd,CasObmDo=@CasObmDo,PlatnostObmOd=@PlatnostObmOd,PlatnostObmDo=@PlatnostObmDo " & _
                                    " WHERE IDObm = " & o.IDObm
         Dim bResult As Boolean = False

@@ -95,7 +95,7 @@ Public Class OrgStruktOp
         cmd = Nothing
         Return v
     End Function
-    Public Overloads Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         'vloz novy zaznam do PDS
         'kedze do PDS mozu prist akekolvek zaznamy sn IP stlpcami mi treba vlozit zaznam tak cako ho nasiel
         Dim inssql As String = "INSERT INTO dsOrgStrukt " & _
@@ -131,7 +131,7 @@ Public Class OrgStruktOp
     ''' Only the name is updated here. KodOrg is the key, so changing a code goes through
     ''' OpravaKodu.
     ''' </summary>
-    Public Overloads Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         'vola update na zmenenie zaznamejk v DS
         Dim updatesql As String = "UPDATE dsOrgStrukt SET " & _
                                   " NazovOrg=@NazovOrg  "

@@ -140,7 +140,7 @@ Public Class PSAccessOp
 
     End Function
 
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
 
         Dim cmd As SqlCommand
         Dim SQLstr As String
@@ -244,7 +244,7 @@ Public Class PSAccessOp
     ''' Updates every column except the key, using IDAccess to find the row. Returns True even when
     ''' no row matched.
     ''' </summary>
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim cmd As SqlCommand
         Dim SQLstr As String
         Dim Ex As SqlException

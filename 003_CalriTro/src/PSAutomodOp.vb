@@ -171,7 +171,7 @@ Public Class PSAutomodOp
         Return result
     End Function
 
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
 
         Dim cmm As SqlCommand
         Dim Query As String
@@ -230,7 +230,7 @@ Public Class PSAutomodOp
         Return result
     End Function
 
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
 
         Dim cmm As SqlCommand
         Dim Query As String

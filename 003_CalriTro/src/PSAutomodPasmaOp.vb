@@ -180,7 +180,7 @@ Public Class PSAutomodPasmaOp
     ''' Riadok is not taken from o. It is the highest existing Riadok for that IDAM plus one, so the
     ''' first band gets 1.
     ''' </summary>
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim sSQL As String
         Dim iSQL As SqlCommand
         Dim v_err As SqlException
@@ -229,7 +229,7 @@ Public Class PSAutomodPasmaOp
     ''' <summary>
     ''' Only times, days and access change. IDAM and Riadok are the key and are never updated.
     ''' </summary>
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sSQL As String
         Dim iSQLU As SqlCommand
         Dim v_err As SqlException

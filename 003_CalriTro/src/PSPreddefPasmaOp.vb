@@ -179,7 +179,7 @@ Public Class PSPreddefPasmaOp
     ''' Shadows hides the base method, so this runs only through a PSPreddefPasmaOp reference.
     ''' Through a CBaseClass reference the base InsertRecord runs instead.
     ''' </summary>
-    Public Shadows Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim strsql As String
         Dim command As SqlCommand
         Dim inserted As Boolean

@@ -124,7 +124,7 @@ Public Class PSTimezoneOp
     ''' identity made by this INSERT, not one made by a trigger. The new key is written back to
     ''' o.IDTZ, since VB names ignore case.
     ''' </summary>
-    Public Shadows Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim strsql As String
         Dim command As SqlCommand
         Dim inserted As Boolean
@@ -172,7 +172,7 @@ Public Class PSTimezoneOp
     ''' <summary>
     ''' Overwrites all columns of the row with key IDTZ. Returns True even when no row matched.
     ''' </summary>
-    Public Shadows Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sqlstr As String
         Dim command As SqlCommand
         Dim updated As Boolean = False

@@ -175,7 +175,7 @@ Public Class PSTimezonePasmaOp
   ''' Appends a row to zone o.IDTZ and writes the new Riadok back into o, so the caller holds the
   ''' key of the inserted row.
   ''' </summary>
-  Public Function InsertRecord(ByVal o As Object) As Boolean 'PSTimezonePasma
+  Public Overrides Function InsertRecord(ByVal o As Object) As Boolean 'PSTimezonePasma
     Dim sqlString As String
     Dim sqlInsertCmd As SqlCommand
     Dim myErrTxt As String
@@ -222,7 +222,7 @@ Public Class PSTimezonePasmaOp
   ''' Overwrites every data field of the row at IDTZ and Riadok. The key itself is not changed here,
   ''' and no matching row still returns True.
   ''' </summary>
-  Public Function UpdateRecord(ByVal o As Object) As Boolean
+  Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
     Dim sqlString As String
     Dim sqlUpdateCmd As SqlCommand
     Dim myErrTxt As String

@@ -29,7 +29,7 @@ Public Class PSZamIndOp
     End Try
     Return vysl
   End Function
-  Public Shadows Function InsertRecord(ByVal o As Object) As Boolean
+  Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
     Dim strSQL As String
     Dim cmd As SqlClient.SqlCommand
     strSQL = "INSERT INTO " & mTableName & " (IDMaster, OsCislo, TZ, PlatnostOd, PlatnostDo ) " &

@@ -256,7 +256,7 @@ Public Class ParamOp
     ''' Shadows hides the base UpdateRecord, so a call through a CBaseClass reference reaches the
     ''' base version. o is late-bound and must expose IDParam.
     ''' </summary>
-    Public Shadows Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sSql As String
         sSql = "UPDATE " & mTableName & " SET DatVRoku=@DatVRoku,KodKal=@KodKal,KodDoba=@KodDoba" & _
             " WHERE IDParam=@IDParam"

@@ -178,7 +178,7 @@ Public Class PlatnaKartaOp
     ''' Shadows hides the base InsertRecord, so only calls through a PlatnaKartaOp reference reach
     ''' this version. o is late-bound and must expose TCisloKart, TZam and TSaldo.
     ''' </summary>
-    Public Shadows Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim sSql As String
         sSql = "INSERT INTO " & mTableName & " (TCisloKart, TZam, TSaldo) " & _
             "VALUES(@TCisloKart, @TZam, @TSaldo)"

@@ -148,7 +148,7 @@ Public Class PoznamkaOp
         Return bRetCode
     End Function
 
-    Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
         Dim sSql As String
         Dim dbComm As SqlCommand
         Dim bRetCode As Boolean
@@ -183,7 +183,7 @@ Public Class PoznamkaOp
         Return bRetCode
     End Function
 
-    Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sSql As String
         Dim dbComm As SqlCommand
         Dim bRetCode As Boolean

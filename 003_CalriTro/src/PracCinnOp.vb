@@ -92,7 +92,7 @@ Public Class PracCinnOp
     ''' The key comes from the caller. Any rejection by the database arrives as CDSException, not as
     ''' False.
     ''' </summary>
-    Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim sSql As String
         Dim dbComm As SqlCommand
         Dim bRetCode As Boolean
@@ -124,7 +124,7 @@ Public Class PracCinnOp
     ''' Only the name changes, because KodPracCinn is the match key. A code can only be changed by
     ''' deleting and inserting.
     ''' </summary>
-    Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sSql As String
         Dim dbComm As SqlCommand
         Dim bRetCode As Boolean

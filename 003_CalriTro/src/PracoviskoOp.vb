@@ -98,7 +98,7 @@ Public Class PracoviskoOp
         Return vReturn
     End Function
 
-    Public Shadows Function InsertRecord(ByVal o As Object, ByRef id As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef id As Integer) As Boolean
         Dim vCommand As String = "INSERT INTO dsPracovisko " _
                         & "(KodPrac, NazovPrac) " _
                         & "  VALUES (@KodPrac, @NazovPrac); SELECT SCOPE_IDENTITY();"
@@ -127,7 +127,7 @@ Public Class PracoviskoOp
         Return vReturn
     End Function
 
-    Public Shadows Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim vCommand As String
 
         vCommand = "UPDATE dsPracovisko " _

@@ -103,7 +103,7 @@ Public Class PrerusenieAOp
 
 #Region " InsertRecord "
 
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim SQLSelect As System.String
 
         ' Parameters are bound by name, so the column list and the VALUES list only have to match
@@ -152,7 +152,7 @@ Public Class PrerusenieAOp
 
 #Region " UpdateRecord "
 
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim SQLUpdate As System.String
 
         ' The row is found by KodPrerus, year and month. The SET writes the same year and month

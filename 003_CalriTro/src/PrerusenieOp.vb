@@ -149,7 +149,7 @@ Public Class PrerusenieOp : Inherits CBaseClass
       Return deletedOK
    End Function
 
-   Public Function InsertRecord(ByVal o As Object) As Boolean
+   Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
       Dim insertstring As String
       insertstring = "INSERT INTO " & mTableName & " (KodPrerus, NazovPrerus, SkratkaPrerus, KodPrerusOdchod, KodPAM, " & _
          " PracDoba, PrichodAN, TypPrerus, DalsiDen, PrioritaAN, CelodenneAN, PoradCislo, " & _
@@ -179,7 +179,7 @@ Public Class PrerusenieOp : Inherits CBaseClass
       Return insertedOK
    End Function
 
-   Public Function UpdateRecord(ByVal o As Object) As Boolean
+   Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
       Dim updatestring As String
       updatestring = "UPDATE " & mTableName & _
          " SET NazovPrerus=@NazovPrerus," & _

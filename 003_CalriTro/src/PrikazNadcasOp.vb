@@ -224,7 +224,7 @@ Public Class PrikazNadcasOp
     ''' OsCislo, month and year are not in the SET list. Once inserted, they cannot be changed
     ''' through this method.
     ''' </summary>
-    Public Overloads Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
 
         Dim cmd_text As String = "UPDATE " + mTableName + " SET  PrikazEvidOC=@PrikazEvidOC, PrikazEvidDat=@PrikazEvidDat, PrikazUprava1=@PrikazUprava1, PrikazDovod=@PrikazDovod, PrikazPredMinuty=@PrikazPredMinuty, PrikazPoMinuty=@PrikazPoMinuty, PrikazNariadilOC=@PrikazNariadilOC, PrikazSchvalilOC=@PrikazSchvalilOC "
         cmd_text += " WHERE  IDPrikazNadcas = @IDPrikazNadcas"
@@ -254,7 +254,7 @@ Public Class PrikazNadcasOp
     ''' ID receives the new identity value. The return is True only if the command completed
     ''' without error.
     ''' </summary>
-    Public Overloads Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
 
         Dim cmd_text As String = "INSERT INTO " + mTableName + " (OsCislo, PrikazNadcasMesiac, PrikazNadcasRok, PrikazUprava1, PrikazEvidDat, PrikazEvidOC, PrikazDovod, PrikazPredMinuty, PrikazPoMinuty, PrikazNariadilOC, PrikazSchvalilOC ) " &
             " VALUES(@OsCislo, @PrikazNadcasMesiac, @PrikazNadcasRok, @PrikazUprava1, @PrikazEvidDat, @PrikazEvidOC, @PrikazDovod, @PrikazPredMinuty, @PrikazPoMinuty, @PrikazNariadilOC, @PrikazSchvalilOC); SELECT SCOPE_IDENTITY() FROM " + mTableName

@@ -150,7 +150,7 @@ Public Class SkupinaOp
     ''' </summary>
     ''' <param name="o">Objekt na vlozenie</param>
     ''' <returns>Vrati true, ak operacia bola uspesna</returns>
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim insSQL As String
         Dim cmd As SqlCommand
         Dim Result As Boolean = False
@@ -281,7 +281,7 @@ Public Class SkupinaOp
     ''' </summary>
     ''' <param name="o">Objekt na aktualizaciu</param>
     ''' <returns>Vrati true, ak operacia bola uspesna</returns>
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim updSQL As String
         Dim cmd As SqlCommand
         Dim Result As Boolean = False

@@ -98,7 +98,7 @@ Public Class SnimacOp
 #End Region
 
 #Region "Insert function"
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim SqlString As String = "INSERT INTO " & mTableName & " (IDSnimac, NazovSnimac, PoznamkaSnimac)" & _
                                   " VALUES(@IDSnimac, @NazovSnimac, @PoznamkaSnimac)", ins As Boolean = False
         Dim Comm As New SqlClient.SqlCommand
@@ -129,7 +129,7 @@ Public Class SnimacOp
 #End Region
 
 #Region "Update function"
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim SqlString As String = "UPDATE " & mTableName & " SET NazovSnimac=@NazovSnimac," & _
                                   "PoznamkaSnimac=@PoznamkaSnimac " & _
                                   " WHERE IDSnimac = @IDSnimac"

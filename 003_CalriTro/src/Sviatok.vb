@@ -179,7 +179,7 @@ Public Class SviatokOp
     ''' Only the name and the date are written. A duration survives only as the "|n" suffix inside
     ''' NazovSv, which CreateCisObj reads back.
     ''' </summary>
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim cmd As SqlCommand
         Dim comString As String
         Dim bRet As Boolean = False
@@ -223,7 +223,7 @@ Public Class SviatokOp
     ''' The WHERE clause takes the date from Povodne, so the holiday's date itself can be changed.
     ''' Every row with the old date is rewritten.
     ''' </summary>
-    Public Function UpdateRecord(ByVal o As Object, ByVal Povodne As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object, ByVal Povodne As Object) As Boolean
         Dim comString As String
         Dim cmd As SqlCommand
         Dim bRet As Boolean = False

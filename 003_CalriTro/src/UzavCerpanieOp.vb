@@ -108,7 +108,7 @@ Public Class UzavCerpanieOp : Inherits CBaseClass
     ''' Shadows hides the base member. A call made through a CBaseClass reference runs the base
     ''' version, not this one.
     ''' </summary>
-    Public Shadows Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim sSQL As String
 
         sSQL = "INSERT INTO " & mTableName & " (" & _
@@ -271,7 +271,7 @@ Public Class UzavCerpanieOp : Inherits CBaseClass
     ''' <summary>
     ''' Updates one row keyed like DeleteRecord. It returns True on success, and failures throw.
     ''' </summary>
-    Public Shadows Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sSQL As String
         sSQL = "UPDATE " & mTableName & " SET " & _
            "Dlzkauzavcerpanie=@Dlzkauzavcerpanie" & _

@@ -317,7 +317,7 @@ Public Class UzavOp
     ''' 09022011    doplnena možnosť založiť priemerný čás z mesiacov
     ''' </history>
     ''' <remarks></remarks>
-    Public Shadows Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         ' There are two statement shapes. One has the base columns only. The other adds the
         ' DB_RozsUzav set plus the optional groups for DB_RozsUzav2, DB_RozsUzav3 and DB_Rok2018,
         ' and those groups appear only in this second shape. The column list and the VALUES list
@@ -575,7 +575,7 @@ Public Class UzavOp
     ''' <history>
     ''' 23072010 doplnenie čiastkového intervalu pre výpočet prerušenia NV
     ''' </history>
-    Public Shadows Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         ' Rewrites all value columns of one closing. OsCislo, RokUzav and MesiacUzav only select
         ' the row and are never changed. The optional groups follow the same flags as CreateCisObj
         ' and DoplnenieParametrov.

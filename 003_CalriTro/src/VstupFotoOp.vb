@@ -43,7 +43,7 @@ Public Class VstupFotoOp
     ''' <summary>
     ''' Returns True or throws; the new identity reaches the caller through ID.
     ''' </summary>
-    Public Overloads Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
         Dim cmd As SqlCommand
         Dim CurEx As SqlException
         Dim tmpstr As String

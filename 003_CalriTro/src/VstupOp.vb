@@ -163,7 +163,7 @@ Public Class VstupOp
         Return ChangedValues
     End Function
 
-    Public Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
         ' SELECT SCOPE_IDENTITY() FROM the table yields the new ID once per table row.
         ' ExecuteScalar takes the first one, and the table holds at least the row just inserted.
         Dim strSQL As String = "INSERT INTO " & mTableName & " (OsCislo, VstupDat, VstupCas, Snimac, KartaZam, Prerusenie, KodSposobSnim, ZmenaVstup) VALUES(@OsCislo, @VstupDat, @VstupCas, @Snimac, @KartaZam, @Prerusenie, @KodSposobSnim, @ZmenaVstup);SELECT SCOPE_IDENTITY() FROM " & mTableName
@@ -201,7 +201,7 @@ Public Class VstupOp
         Return blnInsert
     End Function
 
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim strSQL As String = "UPDATE " & mTableName & " SET OsCislo=@OsCislo,VstupDat=@VstupDat,VstupCas=@VstupCas,Snimac=@Snimac,KartaZam=@KartaZam,Prerusenie=@Prerusenie,KodSposobSnim=@KodSposobSnim,ZmenaVstup=@ZmenaVstup " & _
                 " WHERE IDVstup = " & o.IDVstup
         Dim blnUpdate As Boolean = False

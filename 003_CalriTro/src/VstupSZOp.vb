@@ -75,7 +75,7 @@ Public Class VstupSZOp
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
 
     End Function
-    Public Overloads Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
         Dim Vysledok As Boolean
         Dim tmpCommand As SqlCommand
 
@@ -120,7 +120,7 @@ Public Class VstupSZOp
     ''' <summary>
     ''' The row is chosen by o.IDVstup. IDVstupDS is never changed by an update.
     ''' </summary>
-    Public Overloads Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
 
         Dim Vysledok As Boolean
         Dim tmpCommand As SqlClient.SqlCommand

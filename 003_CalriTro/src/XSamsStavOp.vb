@@ -128,7 +128,7 @@ Public Class XSamsStavOp
     ''' <summary>
     ''' Returns True once the insert has run. Errors are rethrown, never returned as False.
     ''' </summary>
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim sc As String
         Dim cmd As SqlCommand
         sc = "INSERT INTO dsSamHRstav (SHRStavKod, SHRStavText1)   VALUES (@SHRStavKod, @SHRStavText1) "
@@ -166,7 +166,7 @@ Public Class XSamsStavOp
     ''' Changes only the text and uses the key to find the row. If no row matches, the result is
     ''' still True.
     ''' </summary>
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sc As String
         Dim cmd As SqlCommand
         sc = "UPDATE dsSamHRstav SET  SHRStavText1=@SHRStavText1  "

@@ -128,7 +128,7 @@ Public Class XSamsprerOp
     ''' <summary>
     ''' Returns True once the insert has run. Errors are rethrown, never returned as False.
     ''' </summary>
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim sc As String
         Dim cmd As SqlCommand
         sc = "INSERT INTO dsSamHRprer (SHRprerKod, SHRprerText1)   VALUES (@SHRprerKod, @SHRprerText1) "
@@ -166,7 +166,7 @@ Public Class XSamsprerOp
     ''' Changes only the text and uses the key to find the row. If no row matches, the result is
     ''' still True.
     ''' </summary>
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sc As String
         Dim cmd As SqlCommand
         sc = "UPDATE dsSamHRprer SET  SHRprerText1=@SHRprerText1  "

@@ -139,7 +139,7 @@ Public Class Zakazka2CisOp
     End Function
 
     '***********************
-    Public Overloads Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
 
         ' IDZak is not in the column list, so o.IDZak is not written here.
         Dim insCmd As String = "INSERT INTO dsZakazka2Cis (KodPrerus, KodZak, NazovZak, PoznZak, ZakOd, ZakDo )   " & _
@@ -186,7 +186,7 @@ Public Class Zakazka2CisOp
     End Function
 
     '***********************
-    Public Overloads Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
 
         ' Overwrites every column of the row with this IDZak. Returns True even when no row
         ' matches.

@@ -52,7 +52,7 @@ Public Class ZamHZMOp
     ''' Returns True or throws CDSException; it never returns False. ID receives the first column of
     ''' the first row the batch returns.
     ''' </summary>
-    Public Overloads Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
         Dim strSQLInsert As String
 
         Dim blnFlag As Boolean
@@ -114,7 +114,7 @@ Public Class ZamHZMOp
     ''' Returns True once the statement runs, even if no row matches IDZamHZM. Failures throw
     ''' CDSException.
     ''' </summary>
-    Public Overloads Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim strSQLUpdate As String
         Dim blnFlag As Boolean
 

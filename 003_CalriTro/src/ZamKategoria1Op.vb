@@ -102,7 +102,7 @@ Public Class ZamKategoria1Op : Inherits CBaseClass
     End Function
 
 
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
 
         Dim SQLstring As String = "INSERT INTO dsZamKategoria1 " & _
             "(KodKategoria1, NazovKategoria1, PoznamkaKategoria1, Param1) " & _
@@ -146,7 +146,7 @@ Public Class ZamKategoria1Op : Inherits CBaseClass
     End Function
 
 
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
 
         Dim SQLstring As String = "UPDATE dsZamKategoria1 " & _
         "SET " & _

@@ -139,7 +139,7 @@ Public Class ZamListOp : Inherits CBaseClass
 
     End Function
 
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim SQLstring As String = "INSERT INTO " & mTableName & " (OsCislo, OsCisloL) VALUES(@OsCislo, @OsCisloL)"
 
         Dim vysl As Boolean = False
@@ -165,7 +165,7 @@ Public Class ZamListOp : Inherits CBaseClass
 
     End Function
 
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
 
         Dim SQLstring As String = "UPDATE " & mTableName & " SET " & _
         "Podriad=@Podriad" & _

@@ -110,7 +110,7 @@ Public Class ZamOrgOp
         sqlCmd = Nothing
         Return DeleteRecordPodlaOSCisla
     End Function
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim sqlCmd As SqlClient.SqlCommand
         Dim xStrSQL As String
 
@@ -142,7 +142,7 @@ Public Class ZamOrgOp
         sqlCmd = Nothing
         Return InsertRecord
     End Function
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim xStrSQL As String
         Dim SqlCmd As SqlCommand
 

@@ -94,7 +94,7 @@ Public Class ZamPlanOp
         sqlCmd = Nothing
         Return DeleteRecordPodlaOSCisla
     End Function
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim sqlCmd As SqlClient.SqlCommand
         Dim xStrSQL As String
 
@@ -126,7 +126,7 @@ Public Class ZamPlanOp
         sqlCmd = Nothing
         Return InsertRecord
     End Function
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim xStrSQL As String
         Dim SqlCmd As SqlCommand
 

@@ -62,7 +62,7 @@ End Function
 #Region "Vsetky metody pre pracu s DB"
 
     'INSERT
-    Public Overloads Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
         Dim SQLInsert As String
 
         ' The insert and the identity read run as one batch. The FROM clause yields one row per
@@ -92,7 +92,7 @@ End Function
     End Function
 
     'UPDATE
-    Public Overloads Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim SQLUpdate As String
         ' The key is concatenated from o.IDZamPrCinn rather than passed as a parameter. o is used
         ' late-bound, so it must expose that member at run time.

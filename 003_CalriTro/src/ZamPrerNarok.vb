@@ -198,7 +198,7 @@ Public Class ZamPrerNarokOp
     ''' <summary>
     ''' The whole key comes from o, and nothing is read back after the insert.
     ''' </summary>
-    Public Overloads Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
 
         Dim SQLInsert = "INSERT INTO " & mTableName & _
                          " (OsCislo, KodPrerus, PrerNarokRok, PrerNarokPrer ) " & _

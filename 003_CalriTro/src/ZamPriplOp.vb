@@ -211,7 +211,7 @@ Public Class ZamPriplOp
     ''<returns>
     ''   true if success
     ''</returns>
-    Public Overloads Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
         '---------------------------------------------------------------------------------------
         Dim strSQL As String
         Dim bolOK As Boolean
@@ -259,7 +259,7 @@ Public Class ZamPriplOp
     ''<returns>
     ''   true if success
     ''</returns>
-    Public Overloads Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         '---------------------------------------------------------------------------------------
         Dim strSQL As String
         Dim bolOK As Boolean

@@ -126,7 +126,7 @@ Public Class ZamSkupOp
     ''' The cast and the parameters are handled before Try. An object that is not a ZamSkup raises
     ''' InvalidCastException directly, not CDSException.
     ''' </summary>
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim strCmd As String = "INSERT INTO " & mTableName & " (KodSkup, OsCislo, Podriad " & _
                                ") VALUES(@KodSkup, @OsCislo, @Podriad)"
         Dim OK As Boolean = False
@@ -159,7 +159,7 @@ Public Class ZamSkupOp
     ''' Only Podriad is written. KodSkup and OsCislo locate the row and cannot be changed through
     ''' this call.
     ''' </summary>
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim strCmd As String = "UPDATE " & mTableName & " SET Podriad=@Podriad " & _
                                "WHERE KodSkup =@WhereKodSkup AND " & _
                                 "OsCislo=@WhereOsCislo"

@@ -171,7 +171,7 @@ Public Class ZamZaradenie3Op
   ''' An empty note or Param1 goes in as NULL. Reading it back gives an empty string again, so an
   ''' empty value survives a round trip.
   ''' </summary>
-  Public Function InsertRecord(ByVal o As Object) As Boolean
+  Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
     Dim QueryString As String
     Dim InsCMD As SqlCommand
     Dim RetVal As Boolean
@@ -220,7 +220,7 @@ Public Class ZamZaradenie3Op
   ''' Only the name, note and Param1 are written. The code selects the row and stays as it is.
   ''' Returns True even when nothing matched.
   ''' </summary>
-  Public Function UpdateRecord(ByVal o As Object) As Boolean
+  Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
     Dim QueryString As String
     Dim UpdCmd As SqlCommand
     Dim RetVal As Boolean

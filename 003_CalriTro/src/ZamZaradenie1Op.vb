@@ -113,7 +113,7 @@ Public Class ZamZaradenie1Op
     ''' <summary>
     ''' NazovZaradenie1 is sent as given. The two optional columns are stored as NULL when empty.
     ''' </summary>
-    Public Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim strCmd As String = "INSERT INTO dsZamZaradenie1 " & _
                                 "(KodZaradenie1, NazovZaradenie1, PoznamkaZaradenie1, Param1)  " & _
                                 " VALUES (@KodZaradenie1, @NazovZaradenie1, @PoznamkaZaradenie1, @Param1) "
@@ -160,7 +160,7 @@ Public Class ZamZaradenie1Op
     ''' Rewrites all non-key columns with the same empty-to-NULL rule as the insert. KodZaradenie1
     ''' only locates the row.
     ''' </summary>
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim strCmd As String = "UPDATE dsZamZaradenie1 SET  NazovZaradenie1=@NazovZaradenie1, " & _
                             "PoznamkaZaradenie1=@PoznamkaZaradenie1, Param1=@Param1  "
         strCmd += "  WHERE KodZaradenie1 = @KodZaradenie1"

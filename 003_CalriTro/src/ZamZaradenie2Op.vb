@@ -123,7 +123,7 @@ Public Class ZamZaradenie2Op
   ''' The key and name are passed as given. An empty note or Param1 is stored as NULL, and
   ''' CreateCisObj turns NULL back into an empty string.
   ''' </summary>
-  Public Function InsertRecord(ByVal o As Object) As Boolean
+  Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
     Dim QueryString As String
     Dim InsCMD As SqlCommand
     Dim RetVal As Boolean
@@ -172,7 +172,7 @@ Public Class ZamZaradenie2Op
   ''' The key is only used to find the row and is never changed. Returns True even when no row has
   ''' this code.
   ''' </summary>
-  Public Function UpdateRecord(ByVal o As Object) As Boolean
+  Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
     Dim QueryString As String
     Dim UpdCmd As SqlCommand
     Dim RetVal As Boolean

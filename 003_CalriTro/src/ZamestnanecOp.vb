@@ -427,7 +427,7 @@ Public Class ZamestnanecOp
         myCmd = Nothing
         Return Result
     End Function
-    Public Overloads Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim sSql As String
         Dim Result As Boolean
         Dim myCmd As SqlCommand
@@ -531,7 +531,7 @@ Public Class ZamestnanecOp
 
         Return Result
     End Function
-    Public Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sSql As String
         Dim Result As Boolean
         Dim myCmd As SqlCommand

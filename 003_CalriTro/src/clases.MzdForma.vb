@@ -72,7 +72,7 @@ Public Class MzdFormaOp
     ''' Nazov is written as given; unlike dsMzda, an empty string is stored as an empty string, not
     ''' NULL.
     ''' </summary>
-    Public Overloads Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim InsSQLString As String = "INSERT INTO " & mTableName & " (KodParam, HodnotaParam ) VALUES(@KodParam, @HodnotaParam)"
         InsertRecord = False
 
@@ -97,7 +97,7 @@ Public Class MzdFormaOp
     ''' <summary>
     ''' Only HodnotaParam changes; renaming a code needs a delete and an insert.
     ''' </summary>
-    Public Overloads Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim UpdSQLString As String
         UpdSQLString = "UPDATE " & mTableName & " SET HodnotaParam=@HodnotaParam " & _
         " WHERE KodParam = @KodParam"

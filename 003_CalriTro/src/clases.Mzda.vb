@@ -138,7 +138,7 @@ Public Class MzdaOp
     ''' Returns the new identity through ID. Empty name or note are stored as NULL, which
     ''' CreateCisObj reads back as empty strings.
     ''' </summary>
-    Public Overloads Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object, ByRef ID As Integer) As Boolean
         Dim InsSQLString As String = "INSERT INTO dsMzda (HodnMzda, NazovMzda, PoznamkaMzda) " & _
             "  VALUES ( @HodnMzda, @NazovMzda, @PoznamkaMzda);SELECT SCOPE_IDENTITY() FROM " & mTableName
 
@@ -176,7 +176,7 @@ Public Class MzdaOp
     ''' Overwrites rate, name and note of the row with o.IDMzda. Empty strings are written as NULL,
     ''' as in InsertRecord.
     ''' </summary>
-    Public Overloads Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim UpdSQLString As String = "UPDATE dsMzda SET  HodnMzda=@HodnMzda, NazovMzda = @NazovMzda, PoznamkaMzda=@PoznamkaMzda  "
         UpdSQLString += "  WHERE IDMzda = @IDMzda"
         UpdateRecord = False

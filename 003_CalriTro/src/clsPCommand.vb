@@ -133,7 +133,7 @@ Public Class PSPreddefOp
     ''' Shadows, so it is reached only through a PSPreddefOp reference. IDDEF is omitted from the
     ''' insert so the identity column fills it.
     ''' </summary>
-    Public Shadows Function InsertRecord(ByVal o As Object) As Boolean
+    Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
         Dim stInsert As String
         Dim cmd As SqlCommand
         Dim insId As Integer
@@ -171,7 +171,7 @@ Public Class PSPreddefOp
         cmd = Nothing
     End Function
 
-    Public Shadows Function UpdateRecord(ByVal o As Object) As Boolean
+    Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim stUpdate As String
         Dim cmd As SqlCommand
 

@@ -44,7 +44,7 @@ Inherits CBaseClass
     ''' WHERE and ORDER BY are added only when mWhereString or mOrderString is non-empty. The rows
     ''' are loaded through a separate CBaseClass on the same connection and end up in mCisDataTable.
     ''' </summary>
-    Public Overloads Function LoadData() As Boolean
+    Public Overrides Function LoadData() As Boolean
 		Dim bd As New CBaseClass
 		bd.Init(mDbConn, False)
 		Dim WhereString As String

@@ -30,7 +30,7 @@ Inherits CBaseClass
         Return objed
     End Function
 
-    Public Overloads Function LoadData() As Boolean
+    Public Overrides Function LoadData() As Boolean
         Dim bd As New CBaseClass
         bd.Init(mDbConn, False)
         Dim WhereString As String
