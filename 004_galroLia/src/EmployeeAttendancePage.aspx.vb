@@ -213,19 +213,19 @@ Public Class EmployeeAttendancePage
             mDochZam.AktualnyCas = DateTime.Now
             mDochZam.ObdobieOd = CDate(Session("datum_od"))
             mDochZam.ObdobieDo = CDate(Session("datum_do"))
-            mDochZam.SpracovaniePodla = eSpracovaniePodla.Zamestnancom
+            mDochZam.SpracovaniePodla = eSpracovaniePodla.eJedenZam
             mDochZam.Zam = zam
             mDochZam.OrgUtvar = ""
             mDochZam.InitA()
-            mTableProtokol = mDochZam.TableProtokol()
+            mTableProtokol = mDochZam.TableProtokol
             mDochZam.InitB()
             mTDoby = mDochZam.memTDoba
-            mTPrerusenia = mDochZam.mTablePrerusenia()
-            mTableSumarDoch = mDochZam.TableSumarDoch()
-            mTableSumarPrer = mDochZam.TableSumarPrer()
-            mTableDennyPrehlad = mDochZam.TableDennyPrehlad()
-            mTableSumarCD = mDochZam.TableSumarCD()
-            mTableSumarPrerUzav = mDochZam.TableSumarPrerUzav()
+            mTPrerusenia = mDochZam.mTablePrerusenia
+            mTableSumarDoch = mDochZam.TableSumarDoch
+            mTableSumarPrer = mDochZam.TableSumarPrer
+            mTableDennyPrehlad = mDochZam.TableDennyPrehlad
+            mTableSumarCD = mDochZam.TableSumarCD
+            mTableSumarPrerUzav = mDochZam.TableSumarPrerUzav
             mTableTyzdDoch = mDochZam.TableTyzdDoch
             mTableNadcasNV = mDochZam.TableNadcasNV
             mTableTelepraca = mDochZam.TableTelepraca
@@ -784,13 +784,13 @@ Public Class EmployeeAttendancePage
                 ' Evaluates from the period start up to today. For example, for a period from the
                 ' 1st to the 30th viewed on the 12th, only the 1st to the 12th are counted.
                 mDoch1D.ObdobieDo = Date.Today
-                mDoch1D.SpracovaniePodla = eSpracovaniePodla.Zamestnancom
+                mDoch1D.SpracovaniePodla = eSpracovaniePodla.eJedenZam
                 mDoch1D.Zam = zam
                 mDoch1D.OrgUtvar = ""
                 mDoch1D.InitA()
-                mTableProtokol = mDoch1D.TableProtokol()
+                mTableProtokol = mDoch1D.TableProtokol
                 mDoch1D.InitB()
-                mTableSumarDochAD = mDoch1D.TableSumarDoch()
+                mTableSumarDochAD = mDoch1D.TableSumarDoch
 
                 For Each zz As Zamestnanec In aZam
                     mDoch1D.SpracujDochadzkuZam(CDate(Session("datum_od")), Date.Today, zz, False)

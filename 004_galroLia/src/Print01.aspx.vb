@@ -536,9 +536,9 @@ Public Class Print01
         ' spacer. With 0 entries the loop never runs and the table stays empty.
         For c = 0 To ((TablePrerus.Rows.Count + 1) \ 2) - 1
             Radek = New TableRow
-            AddtableCell(Radek, TablePrerus(r).Item("SkratkaPrerus") & "", "1.2", Bold:=True)
-            AddtableCell(Radek, TablePrerus(r).Item("NazovPrerus") & "", "5", False)
-            AddtableCell(Radek, TablePrerus(r).Item("SumarPrerus") & "", "1.5", True, Print01.eHorizAlign.right)
+            AddtableCell(Radek, TablePrerus.Rows(r).Item("SkratkaPrerus") & "", "1.2", Bold:=True)
+            AddtableCell(Radek, TablePrerus.Rows(r).Item("NazovPrerus") & "", "5", False)
+            AddtableCell(Radek, TablePrerus.Rows(r).Item("SumarPrerus") & "", "1.5", True, Print01.eHorizAlign.right)
             AddtableCell(Radek, "", "3", False)
             r = r + 1
             ' With an odd count the last row has only one entry, so it must be added here before
@@ -547,9 +547,9 @@ Public Class Print01
                 tblControl.Rows.Add(Radek)
                 Exit For
             End If
-            AddtableCell(Radek, TablePrerus(r).Item("SkratkaPrerus") & "", "1.2", Bold:=True)
-            AddtableCell(Radek, TablePrerus(r).Item("NazovPrerus") & "", "5", False)
-            AddtableCell(Radek, TablePrerus(r).Item("SumarPrerus") & "", "1.5", True, Print01.eHorizAlign.right)
+            AddtableCell(Radek, TablePrerus.Rows(r).Item("SkratkaPrerus") & "", "1.2", Bold:=True)
+            AddtableCell(Radek, TablePrerus.Rows(r).Item("NazovPrerus") & "", "5", False)
+            AddtableCell(Radek, TablePrerus.Rows(r).Item("SumarPrerus") & "", "1.5", True, Print01.eHorizAlign.right)
             tblControl.Rows.Add(Radek)
             r = r + 1
 

@@ -106,7 +106,7 @@ Public Class wpgExport
                         dochZam.AktualnyCas = DateTime.Now
                         dochZam.ObdobieOd = CType(Session("datum_od"), Date)
                         dochZam.ObdobieDo = CType(Session("datum_do"), Date)
-                        dochZam.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.tObdobieCislo
+                        dochZam.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eJedenZam
                         dochZam.Zam = zam.OsCislo
                         dochZam.OrgUtvar = ""
 

@@ -227,7 +227,7 @@ Public Class wpgNadcas
                     .AktualnyCas = DateTime.Now,
                     .ObdobieOd = CDate(txtDatumOd.Text),
                     .ObdobieDo = CDate(txtDatumDo.Text),
-                    .SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.Zamestnanec,
+                    .SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eJedenZam,
                     .Zam = polozka.OsCislo,
                     .OrgUtvar = ""}
                     mzdoper01.InitA()

@@ -32,7 +32,7 @@ Public Class wpgPrerusDetail
         End If
 
         errmsg = ""
-        If Not Globallib.OpenDBConnection(errmsg) Then
+        If Not Globallib.OpenDBConnection(errmsg, "20060511", False) Then
             'redirect
             Session("chyba") = errmsg
             Response.Redirect("wpgDochError.aspx")
@@ -168,7 +168,7 @@ Public Class wpgPrerusDetail
             Exit Sub
         End If
         Dim errmsg As String = ""
-        If Not Globallib.OpenDBConnection(errmsg) Then
+        If Not Globallib.OpenDBConnection(errmsg, "20060511", False) Then
             'redirect
             Session("chyba") = errmsg
             Response.Redirect("wpgDochError.aspx")

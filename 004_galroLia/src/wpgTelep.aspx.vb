@@ -233,7 +233,7 @@ Public Class wpgTelep
         Dim mText As String
         Dim mZam As Zamestnanec
         Dim mTable, mTableDochSumar, mTableDochPrer As DataTable
-        Dim mUzavOp As ClosureOp
+        Dim mUzavOp As UzavOp
         Dim mUzavPrerOp As UzavPrerOp
         Dim mTableUzav, mTableUzavTel As DataTable
         Dim mRow, mRow2 As DataRow
@@ -316,7 +316,7 @@ Public Class wpgTelep
                     mStrCas = ""
                     mCasTelep = ""
 
-                    mUzavOp = New ClosureOp(False)
+                    mUzavOp = New UzavOp(False)
                     mUzavOp.Init(GlobalObj.Globallib.DBConnection, False,
                                  "OsCislo='" & Replace(mZam.OsCislo, "'", "''") & "' AND RokUzav=" & CStr(mRok), "", False)
                     mUzavOp.LoadData()
@@ -444,7 +444,7 @@ Public Class wpgTelep
                         mDochZam.ObdobieOd = DateSerial(Date.Today.Year, Date.Today.Month, 1)
                         mDochZam.ObdobieDo = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
 
-                        mDochZam.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.Zamestnanec
+                        mDochZam.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eJedenZam
                         mDochZam.Zam = mZam.OsCislo
                         mDochZam.OrgUtvar = ""
 
