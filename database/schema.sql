@@ -24,7 +24,7 @@ GO
 CREATE TABLE dbo.dsDoba (
     TypDoba nvarchar(50) NULL,
     KodDoba nvarchar(50) NOT NULL,
-    NazovDoba nvarchar(255) NULL,
+    NazovDoba nvarchar(400) NULL,
     PoznamkaDoba nvarchar(max) NULL,
     CasMoznyOd datetime NULL,
     CasMoznyDo datetime NULL,
@@ -173,7 +173,7 @@ GO
 
 CREATE TABLE dbo.dsHospodStred (
     KodHospodStred nvarchar(100) NOT NULL,
-    NazovHospodStred nvarchar(255) NULL,
+    NazovHospodStred nvarchar(400) NULL,
     Pol1HospodStred nvarchar(max) NULL,
     Pol4HospodStred decimal(18,4) NULL,
     Pol5HospodStred decimal(18,4) NULL,
@@ -236,7 +236,7 @@ GO
 
 CREATE TABLE dbo.dsKalendar (
     KodKal nvarchar(50) NOT NULL,
-    NazovKal nvarchar(255) NULL,
+    NazovKal nvarchar(400) NULL,
     PoznamkaKal nvarchar(max) NULL,
     DatPlatKalOd datetime NULL,
     DatPlatKalDo datetime NULL,
@@ -353,7 +353,7 @@ GO
 CREATE TABLE dbo.dsMzda (
     IDMzda int IDENTITY(1,1) NOT NULL,
     HodnMzda decimal(18,4) NULL,
-    NazovMzda nvarchar(255) NULL,
+    NazovMzda nvarchar(400) NULL,
     PoznamkaMzda nvarchar(max) NULL,
     CONSTRAINT PK_dsMzda PRIMARY KEY (IDMzda)
 )
@@ -405,7 +405,7 @@ GO
 
 CREATE TABLE dbo.dsOrgStrukt (
     KodOrg nvarchar(50) NOT NULL,
-    NazovOrg nvarchar(255) NULL,
+    NazovOrg nvarchar(400) NULL,
     CONSTRAINT PK_dsOrgStrukt PRIMARY KEY (KodOrg)
 )
 GO
@@ -443,7 +443,7 @@ GO
 
 CREATE TABLE dbo.dsPracCinn (
     KodPracCinn nvarchar(50) NOT NULL,
-    NazovPracCinn nvarchar(255) NULL,
+    NazovPracCinn nvarchar(400) NULL,
     CONSTRAINT PK_dsPracCinn PRIMARY KEY (KodPracCinn)
 )
 GO
@@ -451,14 +451,14 @@ GO
 CREATE TABLE dbo.dsPracovisko (
     IDPrac int IDENTITY(1,1) NOT NULL,
     KodPrac nvarchar(50) NULL,
-    NazovPrac nvarchar(255) NULL,
+    NazovPrac nvarchar(400) NULL,
     CONSTRAINT PK_dsPracovisko PRIMARY KEY (IDPrac)
 )
 GO
 
 CREATE TABLE dbo.dsPrerusenie (
     KodPrerus nvarchar(50) NOT NULL,
-    NazovPrerus nvarchar(255) NULL,
+    NazovPrerus nvarchar(400) NULL,
     SkratkaPrerus nvarchar(50) NULL,
     KodPrerusOdchod nvarchar(50) NULL,
     KodPAM nvarchar(50) NULL,
@@ -469,7 +469,7 @@ CREATE TABLE dbo.dsPrerusenie (
     PrioritaAN bit NULL,
     CelodenneAN bit NULL,
     PoradCislo int NULL,
-    NazovPrerusTerm nvarchar(255) NULL,
+    NazovPrerusTerm nvarchar(400) NULL,
     PrerusTerm bit NULL,
     CONSTRAINT PK_dsPrerusenie PRIMARY KEY (KodPrerus)
 )
@@ -479,7 +479,7 @@ CREATE TABLE dbo.dsPrerusenieA (
     PrerusMesiac int NOT NULL,
     PrerusRok int NOT NULL,
     KodPrerus nvarchar(50) NOT NULL,
-    NazovPrerus nvarchar(255) NULL,
+    NazovPrerus nvarchar(400) NULL,
     SkratkaPrerus nvarchar(50) NULL,
     KodPrerusOdchod nvarchar(50) NULL,
     KodPAM nvarchar(50) NULL,
@@ -490,7 +490,7 @@ CREATE TABLE dbo.dsPrerusenieA (
     PrioritaAN bit NULL,
     CelodenneAN bit NULL,
     PoradCislo int NULL,
-    NazovPrerusTerm nvarchar(255) NULL,
+    NazovPrerusTerm nvarchar(400) NULL,
     PrerusTerm bit NULL,
     CONSTRAINT PK_dsPrerusenieA PRIMARY KEY (PrerusRok, PrerusMesiac, KodPrerus)
 )
@@ -552,7 +552,7 @@ GO
 
 CREATE TABLE dbo.dsSkupina (
     KodSkup nvarchar(50) NOT NULL,
-    NazovSkup nvarchar(255) NULL,
+    NazovSkup nvarchar(400) NULL,
     PoznamkaSkup nvarchar(max) NULL,
     CONSTRAINT PK_dsSkupina PRIMARY KEY (KodSkup)
 )
@@ -560,14 +560,14 @@ GO
 
 CREATE TABLE dbo.dsSnimac (
     IDSnimac nvarchar(50) NOT NULL,
-    NazovSnimac nvarchar(255) NULL,
+    NazovSnimac nvarchar(400) NULL,
     PoznamkaSnimac nvarchar(max) NULL,
     CONSTRAINT PK_dsSnimac PRIMARY KEY (IDSnimac)
 )
 GO
 
 CREATE TABLE dbo.dsSviatok (
-    NazovSv nvarchar(255) NULL,
+    NazovSv nvarchar(400) NULL,
     DatumSV datetime NOT NULL,
     CONSTRAINT PK_dsSviatok PRIMARY KEY (DatumSV)
 )
@@ -754,7 +754,7 @@ GO
 
 CREATE TABLE dbo.dsZakazka (
     KodZakazka nvarchar(100) NOT NULL,
-    NazovZakazka nvarchar(255) NULL,
+    NazovZakazka nvarchar(400) NULL,
     PoznamkaZakazka nvarchar(max) NULL,
     Pol1Zakazka nvarchar(max) NULL,
     CONSTRAINT PK_dsZakazka PRIMARY KEY (KodZakazka)
@@ -765,7 +765,7 @@ CREATE TABLE dbo.dsZakazka2Cis (
     IDZak int IDENTITY(1,1) NOT NULL,
     KodPrerus nvarchar(50) NULL,
     KodZak nvarchar(100) NULL,
-    NazovZak nvarchar(255) NULL,
+    NazovZak nvarchar(400) NULL,
     PoznZak nvarchar(max) NULL,
     ZakOd datetime NULL,
     ZakDo datetime NULL,
@@ -790,7 +790,7 @@ CREATE TABLE dbo.dsZamestnanec (
     Titul_z nvarchar(255) NULL,
     DatNastup datetime NULL,
     DatVystup datetime NULL,
-    Login nvarchar(50) NULL,
+    Login nvarchar(100) NULL,
     Heslo nvarchar(255) NULL,
     PristupPrava nvarchar(255) NULL,
     AutDoplnanie nvarchar(255) NULL,
@@ -856,7 +856,7 @@ CREATE TABLE dbo.dsZamIneGri (
     ZamIneGriEvidDC datetime NULL,
     ZamIneGriDatumPoradie datetime NULL,
     ZamIneGriFile varbinary(max) NULL,
-    ZamIneGriFileName nvarchar(255) NULL,
+    ZamIneGriFileName nvarchar(max) NULL,
     ZamIneZalKod nvarchar(50) NULL,
     ZamIneGriText nvarchar(max) NULL,
     CONSTRAINT PK_dsZamIneGri PRIMARY KEY (ZamIneGriID)
@@ -948,7 +948,7 @@ GO
 
 CREATE TABLE dbo.dsZamKategoria1 (
     KodKategoria1 nvarchar(50) NOT NULL,
-    NazovKategoria1 nvarchar(255) NULL,
+    NazovKategoria1 nvarchar(400) NULL,
     PoznamkaKategoria1 nvarchar(max) NULL,
     Param1 nvarchar(max) NULL,
     CONSTRAINT PK_dsZamKategoria1 PRIMARY KEY (KodKategoria1)
@@ -1032,7 +1032,7 @@ GO
 
 CREATE TABLE dbo.dsZamZaradenie1 (
     KodZaradenie1 nvarchar(50) NOT NULL,
-    NazovZaradenie1 nvarchar(255) NULL,
+    NazovZaradenie1 nvarchar(400) NULL,
     PoznamkaZaradenie1 nvarchar(max) NULL,
     Param1 nvarchar(max) NULL,
     CONSTRAINT PK_dsZamZaradenie1 PRIMARY KEY (KodZaradenie1)
@@ -1041,7 +1041,7 @@ GO
 
 CREATE TABLE dbo.dsZamZaradenie2 (
     KodZaradenie2 nvarchar(50) NOT NULL,
-    NazovZaradenie2 nvarchar(255) NULL,
+    NazovZaradenie2 nvarchar(400) NULL,
     PoznamkaZaradenie2 nvarchar(max) NULL,
     Param1 nvarchar(max) NULL,
     CONSTRAINT PK_dsZamZaradenie2 PRIMARY KEY (KodZaradenie2)
@@ -1050,7 +1050,7 @@ GO
 
 CREATE TABLE dbo.dsZamZaradenie3 (
     KodZaradenie3 nvarchar(50) NOT NULL,
-    NazovZaradenie3 nvarchar(255) NULL,
+    NazovZaradenie3 nvarchar(400) NULL,
     PoznamkaZaradenie3 nvarchar(max) NULL,
     Param1 nvarchar(max) NULL,
     CONSTRAINT PK_dsZamZaradenie3 PRIMARY KEY (KodZaradenie3)
@@ -1059,7 +1059,7 @@ GO
 
 CREATE TABLE dbo.osAlergen (
     KodAlergen nvarchar(50) NOT NULL,
-    NazovAlergen nvarchar(255) NULL,
+    NazovAlergen nvarchar(400) NULL,
     PoznamkaAlergen nvarchar(max) NULL,
     CONSTRAINT PK_osAlergen PRIMARY KEY (KodAlergen)
 )
@@ -1067,7 +1067,7 @@ GO
 
 CREATE TABLE dbo.osDruhStrava (
     KodDruhStrava nvarchar(50) NOT NULL,
-    NazovDruhStrava nvarchar(255) NULL,
+    NazovDruhStrava nvarchar(400) NULL,
     PoznamkaDruhStrava nvarchar(max) NULL,
     VydajOd datetime NULL,
     VydajDo datetime NULL,
@@ -1184,7 +1184,7 @@ GO
 
 CREATE TABLE dbo.psAccess (
     IDAccess nvarchar(50) NOT NULL,
-    NazovAccess nvarchar(255) NULL,
+    NazovAccess nvarchar(400) NULL,
     IDMaster nvarchar(50) NULL,
     Access nvarchar(50) NULL,
     AccessPar1 nvarchar(255) NULL,
@@ -1206,7 +1206,7 @@ CREATE TABLE dbo.psAutomod (
     IDAM int IDENTITY(1,1) NOT NULL,
     IDMaster nvarchar(50) NULL,
     PCAutomod int NULL,
-    NazovAM nvarchar(255) NULL,
+    NazovAM nvarchar(400) NULL,
     PoznamkaAM nvarchar(max) NULL,
     CONSTRAINT PK_psAutomod PRIMARY KEY (IDAM)
 )
@@ -1226,7 +1226,7 @@ GO
 
 CREATE TABLE dbo.psMaster (
     IDMaster nvarchar(50) NOT NULL,
-    NazovMaster nvarchar(255) NULL,
+    NazovMaster nvarchar(400) NULL,
     PoznamkaMaster nvarchar(max) NULL,
     CONSTRAINT PK_psMaster PRIMARY KEY (IDMaster)
 )
@@ -1234,7 +1234,7 @@ GO
 
 CREATE TABLE dbo.PSPredDef (
     IDDEF int IDENTITY(1,1) NOT NULL,
-    NazovDef nvarchar(255) NULL,
+    NazovDef nvarchar(400) NULL,
     PoznamkaDef nvarchar(max) NULL,
     CONSTRAINT PK_PSPredDef PRIMARY KEY (IDDEF)
 )
@@ -1253,7 +1253,7 @@ CREATE TABLE dbo.psTimezone (
     IDTZ int IDENTITY(1,1) NOT NULL,
     IDMaster nvarchar(50) NULL,
     PCZona int NULL,
-    NazovTZ nvarchar(255) NULL,
+    NazovTZ nvarchar(400) NULL,
     PoznamkaTZ nvarchar(max) NULL,
     CONSTRAINT PK_psTimezone PRIMARY KEY (IDTZ)
 )
@@ -1274,7 +1274,7 @@ CREATE TABLE dbo.psTimezonePasma (
 GO
 
 CREATE TABLE dbo.psTypyZaz (
-    NazovTyp nvarchar(255) NULL,
+    NazovTyp nvarchar(400) NULL,
     KodTyp nvarchar(50) NULL
 )
 GO
