@@ -207,8 +207,13 @@ Public Module Admin
                 NpgsqlConnection.ClearAllPools()
                 Pg(r, "DROP DATABASE IF EXISTS " & Db(pgm) & " WITH (FORCE)")
                 Pg(r, "CREATE DATABASE " & Db(pgm) & " TEMPLATE template1")
+                ' schema public uz v novej databaze je
+                Dim zoznamSubor = Path.GetTempFileName()
+                File.WriteAllLines(zoznamSubor, zoznam.Split(vbLf(0)).Where(Function(x) Not x.Contains(" SCHEMA - public ")))
                 Dim vystup As String = Nothing
-                If Not Spusti(r, "pg_restore", {"--no-owner", "-d", pgm, f}, vystup) Then
+                Dim ok = Spusti(r, "pg_restore", {"--no-owner", "-L", zoznamSubor, "-d", pgm, f}, vystup)
+                File.Delete(zoznamSubor)
+                If Not ok Then
                     Throw New SqlChyba(3013, "RESTORE DATABASE is terminating abnormally. " & vystup)
                 End If
                 o.Sprava(&HAB, 3014, 0, "RESTORE DATABASE successfully processed.")

@@ -285,10 +285,16 @@ Public Class Preklad
                             End If
                         End If
                     End If
-                    If (u = "LIKE") AndAlso nasl IsNot Nothing AndAlso nasl.Typ = TypTokenu.Retazec AndAlso nasl.Hodnota.Contains("[") Then
-                        t.Vystup = "SIMILAR TO"
-                        nasl.Vystup = Literal(Regex.Replace(nasl.Hodnota, "[|*+?{}()\\]", "\$0"))
+                    If u = "LIKE" Then
+                        ' porovnanie bez ohladu na velkost pismen ako v SQL Serveri; [abc] ako SIMILAR TO
+                        t.Vystup = "ILIKE"
+                        If nasl IsNot Nothing AndAlso nasl.Typ = TypTokenu.Retazec AndAlso nasl.Hodnota.Contains("[") Then
+                            t.Vystup = "SIMILAR TO"
+                            nasl.Vystup = Literal(Regex.Replace(nasl.Hodnota, "[|*+?{}()\\]", "\$0"))
+                        End If
                     End If
+                    If u = "SUM" AndAlso nasl IsNot Nothing AndAlso nasl.JeSym("(") Then t.Vystup = "tds.sum"
+                    If u = "AVG" AndAlso nasl IsNot Nothing AndAlso nasl.JeSym("(") Then t.Vystup = "tds.avg"
             End Select
         Next
     End Sub
@@ -335,7 +341,7 @@ Public Class Preklad
     End Sub
 
     ''' <summary>Translates a SELECT/INSERT/UPDATE/DELETE statement.</summary>
-    Public Shared Function Dml(l As List(Of Token), aliasy As List(Of String)) As String
+    Public Shared Function Dml(l As List(Of Token), aliasy As List(Of String), Optional jeDatum As Func(Of String, Boolean) = Nothing) As String
         Dim v = Vyznamne(l)
         Dim hlbka = 0
         For Each t In v
@@ -344,6 +350,21 @@ Public Class Preklad
             If t.JeSym("(") Then hlbka += 1
         Next
         Spolocne(v, aliasy)
+        ' '' porovnane so stlpcom datetime je v SQL Serveri 1900-01-01
+        If jeDatum IsNot Nothing Then
+            Dim porovnanie = {"=", "<>", "<", ">", "<=", ">=", "!="}
+            For i = 0 To v.Count - 1
+                If v(i).Vystup <> "''" Then Continue For
+                Dim st As Token = Nothing
+                If i >= 2 AndAlso v(i - 1).Typ = TypTokenu.Symbol AndAlso porovnanie.Contains(v(i - 1).Text) Then
+                    st = v(i - 2)
+                ElseIf i + 2 < v.Count AndAlso v(i + 1).Typ = TypTokenu.Symbol AndAlso porovnanie.Contains(v(i + 1).Text) Then
+                    st = v(i + 2)
+                    If i + 4 < v.Count AndAlso v(i + 3).JeSym(".") Then st = v(i + 4)
+                End If
+                If st IsNot Nothing AndAlso (st.Typ = TypTokenu.Slovo OrElse st.Typ = TypTokenu.QSlovo) AndAlso jeDatum(st.Meno()) Then v(i).Vystup = "'19000101'"
+            Next
+        End If
         Dim zamokPocet = False
         For i = 0 To v.Count - 1
             If Not v(i).Je("SELECT") Then Continue For

@@ -25,6 +25,7 @@ Public Class Relacia
     Private Shared sPocitadlo As Long
     Private mMena As Dictionary(Of String, String)
     Private mText As String = ""
+    Private mDatumy As HashSet(Of String)
     Private mTdsVerzia As Byte() = {&H74, 0, 0, 4}
     ''' <summary>Error texts of the last batch (the loader mode prints them).</summary>
     Public ReadOnly Chyby As New List(Of String)
@@ -398,7 +399,8 @@ Public Class Relacia
                 Dim m = Regex.Match(cely, "^\s*SELECT\s+SCOPE_IDENTITY\s*\(\s*\)\s*(AS\s+\S+\s*)?FROM\s+[\w\[\]\.]+(\s+WITH\s*\(\s*\w+\s*\))?\s*$", RegexOptions.IgnoreCase)
                 If m.Success Then l = Preklad.Tokeny("SELECT SCOPE_IDENTITY() " & m.Groups(1).Value)
                 Dim aliasy As New List(Of String)
-                Vysledok(Preklad.Dml(l, aliasy), o, done, aliasy, l)
+                NacitajMena()
+                Vysledok(Preklad.Dml(l, aliasy, Function(s) mDatumy.Contains(s.ToLowerInvariant())), o, done, aliasy, l)
         End Select
     End Sub
 
@@ -497,6 +499,15 @@ Public Class Relacia
     Private Sub NacitajMena()
         If mMena IsNot Nothing Then Exit Sub
         mMena = New Dictionary(Of String, String)
+        mDatumy = New HashSet(Of String)
+        Using cmd As New NpgsqlCommand("SELECT lower(column_name) FROM information_schema.columns WHERE table_schema = 'public' GROUP BY 1 HAVING bool_and(data_type LIKE 'timestamp%')", Pg)
+            Chranene(Function()
+                         Using r = cmd.ExecuteReader()
+                             While r.Read() : mDatumy.Add(r.GetString(0)) : End While
+                         End Using
+                         Return Nothing
+                     End Function)
+        End Using
         Try
             Using cmd As New NpgsqlCommand("SELECT lname, name FROM public.tds_names", Pg)
                 Chranene(Function()

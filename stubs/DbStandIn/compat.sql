@@ -51,8 +51,9 @@ CREATE OR REPLACE FUNCTION tds.serverproperty(text) RETURNS text STABLE LANGUAGE
   SELECT CASE lower($1) WHEN 'machinename' THEN 'localhost' WHEN 'servername' THEN 'localhost'
     WHEN 'edition' THEN 'Express Edition (PostgreSQL ' || current_setting('server_version') || ')'
     WHEN 'productversion' THEN '11.0.7001.0' WHEN 'productlevel' THEN 'SP4' ELSE NULL END $$;
-CREATE OR REPLACE FUNCTION tds.db_name() RETURNS text STABLE LANGUAGE sql AS 'SELECT tds.sqlname(current_database())::text';
-CREATE OR REPLACE FUNCTION tds.db_name(integer) RETURNS text STABLE LANGUAGE sql AS 'SELECT tds.sqlname(datname)::text FROM pg_database WHERE oid = $1';
+DROP FUNCTION IF EXISTS tds.db_name(), tds.db_name(integer);
+CREATE OR REPLACE FUNCTION tds.db_name() RETURNS tds.citext STABLE LANGUAGE sql AS 'SELECT tds.sqlname(current_database())';
+CREATE OR REPLACE FUNCTION tds.db_name(integer) RETURNS tds.citext STABLE LANGUAGE sql AS 'SELECT tds.sqlname(datname) FROM pg_database WHERE oid = $1';
 CREATE OR REPLACE FUNCTION tds.user_id(text) RETURNS integer STABLE LANGUAGE sql AS 'SELECT oid::int FROM pg_roles WHERE lower(rolname) = lower($1)';
 CREATE OR REPLACE FUNCTION tds.tds_version() RETURNS text STABLE LANGUAGE sql AS $$
   SELECT 'Microsoft SQL Server 2012 (SP4) - 11.0.7001.0 (stand-in over ' || version() || ')'$$;
@@ -70,3 +71,18 @@ CREATE OR REPLACE VIEW sys.sysusers AS SELECT oid::int AS uid, rolname::tds.cite
 CREATE OR REPLACE VIEW sys.database_principals AS SELECT name, uid AS principal_id, 'S'::text AS type FROM sys.sysusers;
 CREATE OR REPLACE VIEW sys.schemas AS SELECT nspname::tds.citext AS name, oid::int AS schema_id, nspowner::int AS principal_id FROM pg_namespace;
 GRANT SELECT ON ALL TABLES IN SCHEMA sys TO PUBLIC;
+-- SUM a AVG celych cisel su v SQL Serveri int (AVG delenim celych cisel)
+CREATE OR REPLACE FUNCTION tds.sum_krok(integer, smallint) RETURNS integer IMMUTABLE LANGUAGE sql AS 'SELECT CASE WHEN $2 IS NULL THEN $1 ELSE coalesce($1, 0) + $2 END';
+CREATE OR REPLACE FUNCTION tds.avg_krok(bigint[], integer) RETURNS bigint[] IMMUTABLE LANGUAGE sql AS 'SELECT CASE WHEN $2 IS NULL THEN $1 ELSE ARRAY[$1[1] + $2, $1[2] + 1] END';
+CREATE OR REPLACE FUNCTION tds.avg_int(bigint[]) RETURNS integer IMMUTABLE LANGUAGE sql AS 'SELECT CASE WHEN $1[2] = 0 THEN NULL ELSE ($1[1] / $1[2])::int END';
+DO $$ BEGIN
+  CREATE AGGREGATE tds.sum(integer) (SFUNC = int4pl, STYPE = integer);
+  CREATE AGGREGATE tds.sum(smallint) (SFUNC = tds.sum_krok, STYPE = integer);
+  CREATE AGGREGATE tds.sum(bigint) (SFUNC = int8pl, STYPE = bigint);
+  CREATE AGGREGATE tds.sum(numeric) (SFUNC = numeric_add, STYPE = numeric);
+  CREATE AGGREGATE tds.sum(double precision) (SFUNC = float8pl, STYPE = double precision);
+  CREATE AGGREGATE tds.sum(real) (SFUNC = float4pl, STYPE = real);
+  CREATE AGGREGATE tds.avg(integer) (SFUNC = tds.avg_krok, STYPE = bigint[], INITCOND = '{0,0}', FINALFUNC = tds.avg_int);
+  CREATE AGGREGATE tds.avg(numeric) (SFUNC = numeric_avg_accum, STYPE = internal, FINALFUNC = numeric_avg);
+  CREATE AGGREGATE tds.avg(double precision) (SFUNC = float8_accum, STYPE = double precision[], INITCOND = '{0,0,0}', FINALFUNC = float8_avg);
+EXCEPTION WHEN duplicate_function OR duplicate_object THEN NULL; END $$;
