@@ -1,0 +1,1 @@
+<%@ Application Inherits="galroLia.Global_asax" Language="C#" %>
