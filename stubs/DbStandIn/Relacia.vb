@@ -155,7 +155,7 @@ Public Class Relacia
     Private Function Otvor(pgDb As String) As NpgsqlConnection
         Dim csb As New NpgsqlConnectionStringBuilder With {
             .Host = Program.PgHost, .Port = Program.PgPort, .Username = mUzivatel, .Password = mHeslo,
-            .Database = pgDb, .SearchPath = "public,tds,sys", .ApplicationName = "DbStandIn", .Timeout = 15, .IncludeErrorDetail = True}
+            .Database = pgDb, .SearchPath = "public,tds,sys", .ApplicationName = "DbStandIn", .Timeout = 15, .IncludeErrorDetail = True, .Pooling = False}
         Dim c As New NpgsqlConnection(csb.ConnectionString)
         c.Open()
         Return c
@@ -485,7 +485,7 @@ Public Class Relacia
         Threading.Tasks.Task.Run(Sub()
                                      While Not t.IsCancellationRequested
                                          Try
-                                             If mKlient.Available > 0 Then cmd.Cancel() : Exit While
+                                             If mKlient.Client.Poll(0, SelectMode.SelectRead) Then cmd.Cancel() : Exit While
                                          Catch
                                              Exit While
                                          End Try
