@@ -133,13 +133,20 @@ Public Class Preklad
             Dim hlbka = 0
             Dim prvy As Token = Nothing, pred As Token = Nothing
             Dim ifTelo = False    ' za podmienkou IF ide jeho prikaz
+            Dim hodnoty = False   ' INSERT uz ma VALUES
             For Each t In Tokeny(davka)
                 Dim vyz = t.Typ <> TypTokenu.Medzera AndAlso t.Typ <> TypTokenu.Komentar
                 If vyz AndAlso hlbka = 0 Then
                     If t.JeSym(";") Then
                         If prvy IsNot Nothing Then vysledok.Add(akt)
-                        akt = New List(Of Token) : prvy = Nothing : pred = Nothing : ifTelo = False
+                        akt = New List(Of Token) : prvy = Nothing : pred = Nothing : ifTelo = False : hodnoty = False
                         Continue For
+                    End If
+                    If prvy IsNot Nothing AndAlso t.Je("VALUES") Then hodnoty = True
+                    ' INSERT ... VALUES (...) SELECT ..., UPDATE/DELETE ... SELECT: SELECT zacina novy prikaz
+                    If prvy IsNot Nothing AndAlso t.Je("SELECT") AndAlso ((prvy.Je("INSERT") AndAlso hodnoty) OrElse prvy.Je("UPDATE", "DELETE")) Then
+                        vysledok.Add(akt)
+                        akt = New List(Of Token) : prvy = Nothing : hodnoty = False
                     End If
                     If prvy IsNot Nothing AndAlso t.Je(Zaciatky) AndAlso Not ifTelo Then
                         Dim pu = pred.U()
@@ -149,7 +156,7 @@ Public Class Preklad
                         If prvy.Je("ALTER") AndAlso t.Je("ALTER", "DROP") Then deli = False
                         If deli Then
                             vysledok.Add(akt)
-                            akt = New List(Of Token) : prvy = Nothing
+                            akt = New List(Of Token) : prvy = Nothing : hodnoty = False
                         End If
                     End If
                     ifTelo = False
