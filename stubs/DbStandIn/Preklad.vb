@@ -371,6 +371,21 @@ Public Class Preklad
                 End If
                 If st IsNot Nothing AndAlso (st.Typ = TypTokenu.Slovo OrElse st.Typ = TypTokenu.QSlovo) AndAlso jeDatum(st.Meno()) Then v(i).Vystup = "'19000101'"
             Next
+            ' INSERT INTO t (stlpce) VALUES (hodnoty): podla poradia
+            Dim iStl = v.FindIndex(Function(t) t.JeSym("("))
+            Dim iVal = v.FindIndex(Function(t) t.Je("VALUES"))
+            If v.Count > 0 AndAlso v(0).Je("INSERT") AndAlso iStl > 0 AndAlso iVal > iStl AndAlso iVal + 1 < v.Count AndAlso v(iVal + 1).JeSym("(") Then
+                Dim stlpce = v.GetRange(iStl + 1, Zatvorka(v, iStl) - iStl - 1).Where(Function(t) Not t.JeSym(",")).ToList()
+                Dim k = 0, h = 0, zac = iVal + 2
+                For j = iVal + 2 To Zatvorka(v, iVal + 1)
+                    If v(j).JeSym("(") Then h += 1
+                    If v(j).JeSym(")") Then h -= 1
+                    If h < 0 OrElse (h = 0 AndAlso v(j).JeSym(",")) Then
+                        If j - zac = 1 AndAlso v(zac).Vystup = "''" AndAlso k < stlpce.Count AndAlso jeDatum(stlpce(k).Meno()) Then v(zac).Vystup = "'19000101'"
+                        k += 1 : zac = j + 1
+                    End If
+                Next
+            End If
         End If
         Dim zamokPocet = False
         For i = 0 To v.Count - 1

@@ -485,8 +485,12 @@ Public Class Relacia
         Threading.Tasks.Task.Run(Sub()
                                      While Not t.IsCancellationRequested
                                          Try
-                                             If mKlient.Client.Poll(0, SelectMode.SelectRead) Then cmd.Cancel() : Exit While
-                                         Catch
+                                             If mKlient.Client.Poll(0, SelectMode.SelectRead) Then
+                                                 If Program.Zaznam Then Console.Error.WriteLine("DbStandIn: attention, cancelling")
+                                                 cmd.Cancel() : Exit While
+                                             End If
+                                         Catch ex As Exception
+                                             If Program.Zaznam Then Console.Error.WriteLine("DbStandIn: cancel " & ex.Message)
                                              Exit While
                                          End Try
                                          Threading.Thread.Sleep(100)
