@@ -1,8 +1,8 @@
 <%@ Page Language="C#" AutoEventWireup="false" MasterPageFile="~/Site.Master" Inherits="galroLia.EmployeeAttendancePage" Title="Dochádzka" %>
 <asp:Content ContentPlaceHolderID="MainContent" runat="server">
-  <asp:ImageButton ID="cmdPrint" runat="server" AlternateText="Tlač" ToolTip="Tlač" />
-  <asp:ImageButton ID="cmdExcel" runat="server" AlternateText="Excel" ToolTip="Excel" />
-  <asp:ImageButton ID="PeriodCloseButton" runat="server" AlternateText="Uzávierka" ToolTip="Uzávierka" Visible="false" />
+  <asp:ImageButton ID="cmdPrint" runat="server" ImageUrl="~/images/tlac.png" AlternateText="Tlač" ToolTip="Tlač" />
+  <asp:ImageButton ID="cmdExcel" runat="server" ImageUrl="~/images/excel.png" AlternateText="Excel" ToolTip="Excel" />
+  <asp:ImageButton ID="PeriodCloseButton" runat="server" ImageUrl="~/images/uzav.png" AlternateText="Uzávierka" ToolTip="Uzávierka" Visible="false" />
   <br />
   <asp:Literal ID="ltlVyhDoch" runat="server" />
   <br />

@@ -12,11 +12,11 @@
     <asp:Label ID="lblObdobieDo" runat="server" />
     <asp:TextBox ID="txtDatumDo" runat="server" />
     <ajaxToolkit:CalendarExtender ID="txtDatumDo_CalendarExtender" runat="server" TargetControlID="txtDatumDo" Format="dd.MM.yyyy" />
-    <asp:ImageButton ID="cmdPredMes" runat="server" AlternateText="Predchádzajúci mesiac" ToolTip="Predchádzajúci mesiac" />
-    <asp:ImageButton ID="cmdDoVcera" runat="server" AlternateText="Do včera" ToolTip="Do včera" />
-    <asp:ImageButton ID="cmdAktPoDnesok" runat="server" AlternateText="Aktuálny mesiac po dnešok" ToolTip="Aktuálny mesiac po dnešok" />
-    <asp:ImageButton ID="cmdAktMes" runat="server" AlternateText="Aktuálny mesiac" ToolTip="Aktuálny mesiac" />
-    <asp:ImageButton ID="cmdNaslMes" runat="server" AlternateText="Nasledujúci mesiac" ToolTip="Nasledujúci mesiac" />
+    <asp:ImageButton ID="cmdPredMes" runat="server" ImageUrl="~/images/predmes.png" AlternateText="Predchádzajúci mesiac" ToolTip="Predchádzajúci mesiac" />
+    <asp:ImageButton ID="cmdDoVcera" runat="server" ImageUrl="~/images/dovcera.png" AlternateText="Do včera" ToolTip="Do včera" />
+    <asp:ImageButton ID="cmdAktPoDnesok" runat="server" ImageUrl="~/images/aktpodnesok.png" AlternateText="Aktuálny mesiac po dnešok" ToolTip="Aktuálny mesiac po dnešok" />
+    <asp:ImageButton ID="cmdAktMes" runat="server" ImageUrl="~/images/aktmes.png" AlternateText="Aktuálny mesiac" ToolTip="Aktuálny mesiac" />
+    <asp:ImageButton ID="cmdNaslMes" runat="server" ImageUrl="~/images/naslmes.png" AlternateText="Nasledujúci mesiac" ToolTip="Nasledujúci mesiac" />
   </ContentTemplate></asp:UpdatePanel>
   <asp:Panel ID="pnlVed" runat="server">
     <asp:RadioButton ID="opPrihlasZam" runat="server" GroupName="zam" Checked="true" />

@@ -1,6 +1,6 @@
 <%@ Page Language="C#" AutoEventWireup="false" MasterPageFile="~/Site.Master" Inherits="galroLia.wpgElZiadSchval" Title="Schvaľovanie žiadostí" %>
 <asp:Content ContentPlaceHolderID="MainContent" runat="server">
-  <asp:ImageButton ID="cmdExcel" runat="server" AlternateText="Excel" ToolTip="Excel" />
+  <asp:ImageButton ID="cmdExcel" runat="server" ImageUrl="~/images/excel.png" AlternateText="Excel" ToolTip="Excel" />
   <br />
   <asp:Literal ID="lblNadpis" runat="server" />
   <br />

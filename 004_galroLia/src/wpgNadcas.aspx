@@ -1,6 +1,6 @@
 <%@ Page Language="C#" AutoEventWireup="false" MasterPageFile="~/Site.Master" Inherits="galroLia.wpgNadcas" Title="Prehľad nadčasov" %>
 <asp:Content ContentPlaceHolderID="MainContent" runat="server">
-  <asp:ImageButton ID="cmdExcel" runat="server" AlternateText="Excel" ToolTip="Excel" />
+  <asp:ImageButton ID="cmdExcel" runat="server" ImageUrl="~/images/excel.png" AlternateText="Excel" ToolTip="Excel" />
   <br />
   <asp:Literal ID="ltlpgname" runat="server" />
   <br />
@@ -14,9 +14,9 @@
     <asp:Label ID="lblObdobieDo" runat="server" />
     <asp:TextBox ID="txtDatumDo" runat="server" />
     <ajaxToolkit:CalendarExtender ID="txtDatumDo_CalendarExtender" runat="server" TargetControlID="txtDatumDo" Format="dd.MM.yyyy" />
-    <asp:ImageButton ID="cmdPredMes" runat="server" AlternateText="Predchádzajúci mesiac" ToolTip="Predchádzajúci mesiac" />
-    <asp:ImageButton ID="cmdAktMes" runat="server" AlternateText="Aktuálny mesiac" ToolTip="Aktuálny mesiac" />
-    <asp:ImageButton ID="cmdNaslMes" runat="server" AlternateText="Nasledujúci mesiac" ToolTip="Nasledujúci mesiac" />
+    <asp:ImageButton ID="cmdPredMes" runat="server" ImageUrl="~/images/predmes.png" AlternateText="Predchádzajúci mesiac" ToolTip="Predchádzajúci mesiac" />
+    <asp:ImageButton ID="cmdAktMes" runat="server" ImageUrl="~/images/aktmes.png" AlternateText="Aktuálny mesiac" ToolTip="Aktuálny mesiac" />
+    <asp:ImageButton ID="cmdNaslMes" runat="server" ImageUrl="~/images/naslmes.png" AlternateText="Nasledujúci mesiac" ToolTip="Nasledujúci mesiac" />
   </ContentTemplate></asp:UpdatePanel>
   <br />
   <asp:Label ID="lblOrg" runat="server" />
