@@ -1,0 +1,68 @@
+Imports System.Reflection
+Imports System.Web
+Imports System.Web.SessionState
+Imports System.Web.UI.WebControls
+Imports CalriTro
+
+''' <summary>
+''' Sign-in (login.aspx) against the SVYDO database of the SQL Server stand-in (stubs/start-db
+''' starts it before the tests): the licence check of dsSC runs before any password is looked at.
+''' </summary>
+Public Class PrihlasenieTests
+
+    ' login.aspx with the controls its markup declares (made before the request: Mono's Page reads the configuration of the current one)
+    Private Class LoginStranka
+        Inherits galroLia.login
+        Public Sub New()
+            txtUserName = New TextBox With {.Text = "Admin"}
+            txtPassword = New TextBox
+            lblInfo = New UI.HtmlControls.HtmlGenericControl("div")
+            lblInfoText = New Label
+        End Sub
+        Public Function Kontrola() As Boolean
+            Return CBool(GetType(galroLia.login).GetMethod("KontrolaLicLoginANastavenia", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Me, {True, ""}))
+        End Function
+        Public ReadOnly Property Info As String
+            Get
+                Return lblInfoText.Text
+            End Get
+        End Property
+    End Class
+
+    ' a request with its own session, and in it the settings as LoadNastavenia reads them from bin\SvydoDB.xml
+    Private Shared Sub Relacia(heslo As String)
+        Dim ctx As New HttpContext(New Hosting.SimpleWorkerRequest("/", IO.Path.GetTempPath(), "login.aspx", "", New IO.StringWriter))
+        SessionStateUtility.AddHttpSessionStateToContext(ctx, New HttpSessionStateContainer("t", New SessionStateItemCollection,
+            New HttpStaticObjectsCollection, 20, True, HttpCookieMode.UseCookies, SessionStateMode.InProc, False))
+        HttpContext.Current = ctx
+        Dim gl As New CGlobalLibrary
+        gl.Nastavenia = New CNastavenia
+        gl.Nastavenia.NastaveniaConn.Server = "127.0.0.1"
+        gl.Nastavenia.NastaveniaConn.Databaza = "SVYDO"
+        gl.Nastavenia.NastaveniaConn.DBUser = "sa"
+        gl.Nastavenia.NastaveniaConn.DBPassword = heslo
+        galroLia.GlobalObj.Globallib = gl
+    End Sub
+
+    Private Shared Function Stranka() As LoginStranka
+        HttpContext.Current = Nothing
+        Return New LoginStranka
+    End Function
+
+    <Fact>
+    Public Sub Prihlasenie_BezLicencieVdsSC_Odmietne()
+        Dim p = Stranka()
+        Relacia("svydo")
+        Assert.False(p.Kontrola())
+        Assert.Equal("Nie je zadané licenčné číslo.", p.Info)
+    End Sub
+
+    <Fact>
+    Public Sub Prihlasenie_DatabazaNedostupna_UkazeChybuSpojenia()
+        Dim p = Stranka()
+        Relacia("zle")
+        Assert.False(p.Kontrola())
+        Assert.Contains("Login failed", p.Info)
+    End Sub
+
+End Class
