@@ -255,6 +255,15 @@ Public Class Preklad
                     Continue For
                 End If
             End If
+            ' SQL Server porovnava retazce bez koncovych medzier: stlpec = 'abc  ' -> rtrim(stlpec) = 'abc'
+            If (t.Typ = TypTokenu.Retazec OrElse t.Typ = TypTokenu.Premenna) AndAlso t.Vystup.EndsWith(" '") AndAlso i >= 3 AndAlso (v(i - 1).JeSym("=") OrElse v(i - 1).JeSym("<>")) Then
+                Dim k = i - 2
+                While k >= 3 AndAlso v(k - 1).JeSym(".") : k -= 2 : End While
+                If (v(i - 2).Typ = TypTokenu.Slovo OrElse v(i - 2).Typ = TypTokenu.QSlovo) AndAlso (v(k - 1).Je("WHERE", "AND", "OR", "ON", "NOT", "WHEN", "HAVING") OrElse v(k - 1).JeSym("(")) Then
+                    t.Vystup = t.Vystup.Substring(0, t.Vystup.Length - 1).TrimEnd(" "c) & "'"
+                    v(k).Vystup = "rtrim(" & v(k).Vystup : v(i - 2).Vystup &= ")::tds.citext"
+                End If
+            End If
             Select Case t.Typ
                 Case TypTokenu.QSlovo
                     t.Vystup = MenoPg(t.Hodnota)

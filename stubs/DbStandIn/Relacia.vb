@@ -143,6 +143,11 @@ Public Class Relacia
         Catch ex As NpgsqlException
             Throw New SqlChyba(18456, "Login failed for user '" & uzivatel & "'. " & ex.Message, 14)
         End Try
+        ' login bez hesla (svydo; PostgreSQL mu veri na 127.0.0.1) ide len s prazdnym heslom, ako v SQL Serveri
+        If heslo <> "" AndAlso True.Equals(New NpgsqlCommand("SELECT tds.bez_hesla()", Pg).ExecuteScalar()) Then
+            Pg.Dispose() : Pg = Nothing
+            Throw New SqlChyba(18456, "Login failed for user '" & uzivatel & "'.", 14)
+        End If
         Try
             PrepniDb(db)
         Catch ex As SqlChyba

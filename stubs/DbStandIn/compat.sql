@@ -16,6 +16,9 @@ DO $$ BEGIN
   CREATE OPERATOR tds.+ (LEFTARG = text, RIGHTARG = text, FUNCTION = pg_catalog.textcat);
 EXCEPTION WHEN duplicate_function OR duplicate_object THEN NULL; END $$;
 UPDATE pg_cast SET castcontext = 'a' WHERE castsource = 'integer'::regtype AND casttarget = 'boolean'::regtype;
+-- login bez hesla (start-db: svydo): stand-in ho pusti len s prazdnym heslom
+CREATE OR REPLACE FUNCTION tds.bez_hesla() RETURNS boolean STABLE SECURITY DEFINER LANGUAGE sql AS
+  'SELECT rolpassword IS NULL FROM pg_catalog.pg_authid WHERE rolname = session_user';
 CREATE OR REPLACE FUNCTION tds.getdate() RETURNS timestamp(3) VOLATILE LANGUAGE sql AS 'SELECT localtimestamp(3)';
 CREATE OR REPLACE FUNCTION tds.sqlname(name) RETURNS tds.citext IMMUTABLE LANGUAGE sql AS $$SELECT CASE $1 WHEN 'postgres' THEN 'master' ELSE $1::text END::tds.citext$$;
 CREATE OR REPLACE FUNCTION tds.datepart_unit(text) RETURNS text IMMUTABLE LANGUAGE sql AS $$
