@@ -39,15 +39,15 @@ Public Class CPrint
             cl = pd.DefaultPageSettings.Margins.Left
             rw = pd.DefaultPageSettings.Margins.Top
             txt = GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
-            G.DrawString(txt, gFontHlavVlastnik, Brushes.Black, cl, rw)
+            G.DrawString(txt, Main.[Global].gFontHlavVlastnik, Brushes.Black, cl, rw)
         Else
             cl = pd.DefaultPageSettings.Margins.Left
             rw = pd.DefaultPageSettings.Margins.Top
             txt = GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
-            G.DrawString(txt, gFontHlavVlastnikMaly, Brushes.Black, cl, rw)
-            rw = pd.DefaultPageSettings.Margins.Top + gFontHlavVlastnikMaly.GetHeight(G) + 2
+            G.DrawString(txt, Main.[Global].gFontHlavVlastnikMaly, Brushes.Black, cl, rw)
+            rw = pd.DefaultPageSettings.Margins.Top + Main.[Global].gFontHlavVlastnikMaly.GetHeight(G) + 2
             txt = NazovOrg
-            G.DrawString(txt, gFontHlavVlastnik, Brushes.Black, cl, rw)
+            G.DrawString(txt, Main.[Global].gFontHlavVlastnik, Brushes.Black, cl, rw)
         End If
     End Sub
     Public Shared Sub PrintPageNumber2(ByVal G As Graphics, ByVal pd As PrintDocument, ByVal CisloStrany As Integer)
@@ -63,7 +63,7 @@ Public Class CPrint
         End If
         rw = pd.DefaultPageSettings.Margins.Top
         txt = GlobalLib.PrelozTextSlovnik("Strana:", "") & " " & CisloStrany
-        G.DrawString(txt, gFontHlavZostavy, Brushes.Black, cl, rw)
+        G.DrawString(txt, Main.[Global].gFontHlavZostavy, Brushes.Black, cl, rw)
     End Sub
     Public Shared Sub PrintCopy2(ByVal G As Graphics, ByVal pd As PrintDocument)
         Dim cl As Integer
@@ -77,7 +77,7 @@ Public Class CPrint
         ' Header rows sit below the top margin: page number at 0, date and time at 18.
         rw = pd.DefaultPageSettings.Margins.Top + 36
         txt = "JalbeTec, s.r.o"
-        G.DrawString(txt, gFontHlavZostavy, Brushes.Black, cl, rw)
+        G.DrawString(txt, Main.[Global].gFontHlavZostavy, Brushes.Black, cl, rw)
     End Sub
     Public Shared Sub PrintVerziaApv2(ByVal G As Graphics, ByVal pd As PrintDocument)
         Dim cl As Integer
@@ -91,7 +91,7 @@ Public Class CPrint
         rw = pd.DefaultPageSettings.Margins.Top + 34
         txt = "10.00.04"
         ' Drawn 2 units right of the other right-side items.
-        G.DrawString(txt, gFontUdajovA6, Brushes.Black, cl + 2, rw)
+        G.DrawString(txt, Main.[Global].gFontUdajovA6, Brushes.Black, cl + 2, rw)
     End Sub
     Public Shared Sub PrintDateTime2(ByVal G As Graphics, ByVal pd As PrintDocument)
         Dim cl As Integer
@@ -107,7 +107,7 @@ Public Class CPrint
             ' Today and Now are read separately, so near midnight the date and time can come from
             ' different days.
             txt = Date.Today.ToShortDateString & " " & Date.Now.ToShortTimeString
-            G.DrawString(txt, gFontHlavZostavy, Brushes.Black, cl, rw)
+            G.DrawString(txt, Main.[Global].gFontHlavZostavy, Brushes.Black, cl, rw)
         End If
     End Sub
 #End Region
@@ -118,12 +118,12 @@ Public Class CPrint
         ' The footer's top sits one unit above the bottom margin, less the font height; landscape
         ' uses Width as the page height.
         If pd.DefaultPageSettings.Landscape = False Then
-            rw = pd.DefaultPageSettings.PaperSize.Height - pd.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            rw = pd.DefaultPageSettings.PaperSize.Height - pd.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         Else
-            rw = pd.DefaultPageSettings.PaperSize.Width - pd.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            rw = pd.DefaultPageSettings.PaperSize.Width - pd.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         End If
         cl = pd.DefaultPageSettings.Margins.Left
-        G.DrawString(GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPata1, gFontHlavUdajovA6B, Brushes.Black, cl, rw)
+        G.DrawString(GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPata1, Main.[Global].gFontHlavUdajovA6B, Brushes.Black, cl, rw)
     End Sub
 #End Region
 

@@ -173,22 +173,22 @@ Public Class CPrintDZ1a
             System.Windows.Forms.Application.DoEvents()
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-            mFontUdajov = gFontUdajovA8
-            mFontHlavUdajov = gFontHlavUdajovA8B
-            mFontUdajovMaly = gFontUdajovA7
-            mFontHlavUdajovMaly = gFontHlavUdajovA7B
-            mFontHlavZostavy = gFontHlavZostavy
-            mFontHlavVlastnik = gFontHlavVlastnik
-            mFontNadpis1Zostavy = gFontNadpis1Zostavy
-            mFontNadpis2Zostavy = gFontNadpis2Zostavy
-            mFontHlavVelky = gFontHlavVelky
+            mFontUdajov = Main.[Global].gFontUdajovA8
+            mFontHlavUdajov = Main.[Global].gFontHlavUdajovA8B
+            mFontUdajovMaly = Main.[Global].gFontUdajovA7
+            mFontHlavUdajovMaly = Main.[Global].gFontHlavUdajovA7B
+            mFontHlavZostavy = Main.[Global].gFontHlavZostavy
+            mFontHlavVlastnik = Main.[Global].gFontHlavVlastnik
+            mFontNadpis1Zostavy = Main.[Global].gFontNadpis1Zostavy
+            mFontNadpis2Zostavy = Main.[Global].gFontNadpis2Zostavy
+            mFontHlavVelky = Main.[Global].gFontHlavVelky
 
             'Denny prehlad
             mFontUdajovDennyPrehlad = New Font(GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost))
             mFontHlavUdajovDennyPrehlad = New Font(GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
             ' A configured font that is missing on this computer is replaced with Arial at the
             ' same size. The column header font is one point smaller and bold.
-            If JeFontNaPC(mFontUdajovDennyPrehlad.Name) = False Then
+            If Main.GlobalLib.JeFontNaPC(mFontUdajovDennyPrehlad.Name) = False Then
                 mFontUdajovDennyPrehlad = New Font("Arial", CInt(GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost))
                 mFontHlavUdajovDennyPrehlad = New Font("Arial", CInt(GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
             End If
@@ -280,7 +280,7 @@ Public Class CPrintDZ1a
         Dim s As String
 
         mSizeWDen = e.Graphics.MeasureString(cWDen, Me.mFontUdajovDennyPrehlad)
-        If Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
             mSizeWDatum = e.Graphics.MeasureString(cWDatumDD, Me.mFontUdajovDennyPrehlad)
         Else
             mSizeWDatum = e.Graphics.MeasureString(cWDatum, Me.mFontUdajovDennyPrehlad)
@@ -611,13 +611,13 @@ Public Class CPrintDZ1a
 
                 If mPageRestloaded Then
                     'Tlac obdobia
-                    e.Graphics.DrawString(PrelozTextSlovnik("Obdobie", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, mXDennyPrehladpalc(0), YHlav)
+                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Obdobie", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, mXDennyPrehladpalc(0), YHlav)
                     s = xHlavLabel.xlblOd & " - " & xHlavLabel.xlblDo
                     e.Graphics.DrawString(s, mFontHlavUdajov, System.Drawing.Brushes.Black, 180, YHlav)
                 End If
                 If mPageRestloaded Then
                     'Tlac org. utvaru
-                    e.Graphics.DrawString(PrelozTextSlovnik("Org. útvar", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, 600, YHlav)
+                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Org. útvar", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, 600, YHlav)
                     e.Graphics.DrawString(OrgUtvarZam, mFontUdajov, System.Drawing.Brushes.Black, 680, YHlav)
                 End If
 
@@ -625,24 +625,24 @@ Public Class CPrintDZ1a
 
                 If mPageRestloaded Then
                     'tlac meno, priezvisko, titul a Osobne cislo
-                    If Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then
                         YHlav = YHlav + 1
-                        e.Graphics.DrawString(PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", mFontHlavUdajov _
+                        e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", mFontHlavUdajov _
                                               , System.Drawing.Brushes.Black, mXDennyPrehladpalc(0), YHlav + 3)
                         e.Graphics.DrawString(priezviskoMenoTitul, mFontHlavVelky, System.Drawing.Brushes.Black, 180, YHlav - 2)
                     Else
-                        e.Graphics.DrawString(PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", mFontHlavUdajov _
+                        e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", mFontHlavUdajov _
                                               , System.Drawing.Brushes.Black, mXDennyPrehladpalc(0), YHlav)
                         e.Graphics.DrawString(priezviskoMenoTitul, mFontNadpis2Zostavy, System.Drawing.Brushes.Black, 180, YHlav - 3)
                     End If
                     s = mTableSumarDoch.Rows(mItmZam)("OsCislo") & ""
-                    If Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then
-                        e.Graphics.DrawString(PrelozTextSlovnik("Os. číslo", "") & ":", mFontHlavUdajov _
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then
+                        e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Os. číslo", "") & ":", mFontHlavUdajov _
                                               , System.Drawing.Brushes.Black, 600, YHlav + 3)
                         e.Graphics.DrawString(s, mFontHlavVelky, System.Drawing.Brushes.Black, 680, YHlav - 2)
                         YHlav = YHlav + 5
                     Else
-                        e.Graphics.DrawString(PrelozTextSlovnik("Os. číslo", "") & ":", mFontHlavUdajov _
+                        e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Os. číslo", "") & ":", mFontHlavUdajov _
                                               , System.Drawing.Brushes.Black, 600, YHlav)
                         e.Graphics.DrawString(s, mFontUdajov, System.Drawing.Brushes.Black, 680, YHlav)
                     End If
@@ -651,7 +651,7 @@ Public Class CPrintDZ1a
                 If mPageRestloaded Then
                     If GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacFuncZam = "1" Then
                         YHlav = YHlav + (1 * vyskaTextuHlavicky) + 2
-                        e.Graphics.DrawString(PrelozTextSlovnik("Funkcia", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, mXDennyPrehladpalc(0), YHlav)
+                        e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Funkcia", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, mXDennyPrehladpalc(0), YHlav)
                         e.Graphics.DrawString(Funkcia, mFontUdajov, System.Drawing.Brushes.Black, 180, YHlav)
 
                     End If
@@ -1472,7 +1472,7 @@ Public Class CPrintDZ1a
     ''' column.
     ''' </summary>
     Private Sub VytlacHlavStlpca(ByVal index As Integer, ByVal str As String, ByVal g As Graphics, ByVal f As Font, ByVal sy As Integer)
-        str = PrelozTextSlovnik(str, "")
+        str = Main.GlobalLib.PrelozTextSlovnik(str, "")
         If mWDennyPrehladpalc(index) <> 0 Then
             Dim ix As Integer = CGlobalFrm.VratXZarovnanieStred(mXDennyPrehladpalc(index), mWDennyPrehladpalc(index), g, f, str)
             g.DrawString(str, mFontHlavUdajovDennyPrehlad, Brushes.Black, ix, sy)
@@ -1494,7 +1494,7 @@ Public Class CPrintDZ1a
             OrgUtvarZam = ZamestnanecTable.KodOrg
             KodSkupZam = ZamestnanecTable.KodSkup
             Funkcia = ZamestnanecTable.Funkcia
-            VratZamestnanca = CeleMenoZam(ZamestnanecTable)
+            VratZamestnanca = Main.GlobalLib.CeleMenoZam(ZamestnanecTable)
         Else
             ZamestnanecTable = Nothing
         End If
@@ -1543,12 +1543,12 @@ Public Class CPrintDZ1a
             x = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         End If
         y = PrintDocument1.DefaultPageSettings.Margins.Top
-        G.DrawString(PrelozTextSlovnik("Strana:", "") & " " & mCisloStrany _
+        G.DrawString(Main.GlobalLib.PrelozTextSlovnik("Strana:", "") & " " & mCisloStrany _
                               , mFontHlavZostavy, System.Drawing.Brushes.Black, x, y)
     End Sub
 
     Public Sub PrintDateTime(ByVal G As Graphics)
-        If Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
             Dim x, y As Integer
             x = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
             If PrintDocument1.DefaultPageSettings.Landscape Then
@@ -1571,7 +1571,7 @@ Public Class CPrintDZ1a
 
         Dim y As Integer = PrintDocument1.DefaultPageSettings.Margins.Top + 34
         Dim Verzia As String = "10.00.04"
-        G.DrawString(Verzia, gFontUdajovA6 _
+        G.DrawString(Verzia, Main.[Global].gFontUdajovA6 _
                                , System.Drawing.Brushes.Black, x + 2, y)
     End Sub
 
@@ -1580,18 +1580,18 @@ Public Class CPrintDZ1a
             Dim x, y As Integer
             x = PrintDocument1.DefaultPageSettings.Margins.Left
             y = PrintDocument1.DefaultPageSettings.Margins.Top
-            Dim s As String = Nastavenia.NastaveniaLicenc.Vlastnik
+            Dim s As String = Main.GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
             G.DrawString(s, mFontHlavVlastnik, System.Drawing.Brushes.Black, x, y)
         Else
             Dim x, y As Integer
             x = PrintDocument1.DefaultPageSettings.Margins.Left
             y = PrintDocument1.DefaultPageSettings.Margins.Top
-            Dim s As String = Nastavenia.NastaveniaLicenc.Vlastnik
-            G.DrawString(s, gFontHlavVlastnikMaly, System.Drawing.Brushes.Black, x, y)
+            Dim s As String = Main.GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
+            G.DrawString(s, Main.[Global].gFontHlavVlastnikMaly, System.Drawing.Brushes.Black, x, y)
             ' The organisation name goes one small-font line plus 2 units below the owner line.
-            y = PrintDocument1.DefaultPageSettings.Margins.Top + gFontHlavVlastnikMaly.GetHeight(G) + 2
+            y = PrintDocument1.DefaultPageSettings.Margins.Top + Main.[Global].gFontHlavVlastnikMaly.GetHeight(G) + 2
             s = xNazovOrg
-            G.DrawString(s, gFontHlavVlastnik, System.Drawing.Brushes.Black, x, y)
+            G.DrawString(s, Main.[Global].gFontHlavVlastnik, System.Drawing.Brushes.Black, x, y)
         End If
     End Sub
 
@@ -1649,12 +1649,12 @@ Public Class CPrintDZ1a
         If Not PrintDocument1.DefaultPageSettings.Landscape Then
             ' The footer sits one font height plus 1 unit above the bottom margin. In landscape
             ' the paper width is taken as the height.
-            y = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            y = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         Else
-            y = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            y = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         End If
         x = PrintDocument1.DefaultPageSettings.Margins.Left
-        G.DrawString(Nastavenia.NastaveniaTLZ2.TlacPata1, gFontHlavUdajovA6B _
+        G.DrawString(Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPata1, Main.[Global].gFontHlavUdajovA6B _
                                , System.Drawing.Brushes.Black, x, y)
     End Sub
     Private Sub PrintDocument1_EndPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.EndPrint

@@ -139,9 +139,9 @@ Public Class CPrintDZ1b
         ' Working-time definitions are loaded only for the two features that read memTPracDoby:
         ' schedule intervals and the pause interval in the break column. They stay Nothing
         ' otherwise. Option Compare Text makes these string comparisons case-insensitive.
-        If (Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "1" AndAlso Nastavenia.PrerusPREST <> "") Or Nastavenia.NastaveniaTLZ1.T1IntDoba = "1" Then
+        If (Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "1" AndAlso Main.GlobalLib.Nastavenia.PrerusPREST <> "") Or Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1IntDoba = "1" Then
             Dim vDobaOp As New DobaOp
-            vDobaOp.Init(DBConnection, False, "", "", False)
+            vDobaOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
             vDobaOp.LoadData()
             memTPracDoby = vDobaOp.cisDataTable
         End If
@@ -180,12 +180,12 @@ Public Class CPrintDZ1b
 
         ' Settings hold margins that are multiplied by 10 into PrintDocument units, which are
         ' hundredths of an inch. A setting of 5 becomes 50, that is half an inch.
-        PrintDocument1.DefaultPageSettings.Margins.Left = Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
-        PrintDocument1.DefaultPageSettings.Margins.Right = Nastavenia.NastaveniaTLZ.mOkrajRight * 10
-        PrintDocument1.DefaultPageSettings.Margins.Top = Nastavenia.NastaveniaTLZ.mOkrajTop * 10
-        PrintDocument1.DefaultPageSettings.Margins.Bottom = Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
+        PrintDocument1.DefaultPageSettings.Margins.Left = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
+        PrintDocument1.DefaultPageSettings.Margins.Right = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajRight * 10
+        PrintDocument1.DefaultPageSettings.Margins.Top = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajTop * 10
+        PrintDocument1.DefaultPageSettings.Margins.Bottom = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
 
-        If Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
             PrintDocument1.DefaultPageSettings.Landscape = False
         Else
             PrintDocument1.DefaultPageSettings.Landscape = True
@@ -204,25 +204,25 @@ Public Class CPrintDZ1b
             Cursor.Current = Cursors.WaitCursor
 
 
-            mFontUdajov = gFontUdajovA8
-            mFontHlavUdajov = gFontHlavUdajovA8B
-            mFontUdajovMaly = gFontUdajovA7
-            mFontHlavUdajovMaly = gFontHlavUdajovA7B
-            mFontHlavZostavy = gFontHlavZostavy
-            mFontHlavVlastnik = gFontHlavVlastnik
-            mFontNadpis1Zostavy = gFontNadpis1Zostavy
-            mFontNadpis2Zostavy = gFontNadpis2Zostavy
+            mFontUdajov = Main.[Global].gFontUdajovA8
+            mFontHlavUdajov = Main.[Global].gFontHlavUdajovA8B
+            mFontUdajovMaly = Main.[Global].gFontUdajovA7
+            mFontHlavUdajovMaly = Main.[Global].gFontHlavUdajovA7B
+            mFontHlavZostavy = Main.[Global].gFontHlavZostavy
+            mFontHlavVlastnik = Main.[Global].gFontHlavVlastnik
+            mFontNadpis1Zostavy = Main.[Global].gFontNadpis1Zostavy
+            mFontNadpis2Zostavy = Main.[Global].gFontNadpis2Zostavy
 
 
-            mFontUdajovDennyPrehlad = New Font(Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost))
+            mFontUdajovDennyPrehlad = New Font(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost))
 
             ' The daily-table heading font is one point smaller than the data font and bold.
-            mFontHlavUdajovDennyPrehlad = New Font(Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
+            mFontHlavUdajovDennyPrehlad = New Font(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
             ' If the configured font is not installed, both daily-table fonts fall back to Arial
             ' at the same sizes.
-            If JeFontNaPC(mFontUdajovDennyPrehlad.Name) = False Then
-                mFontUdajovDennyPrehlad = New Font("Arial", CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost))
-                mFontHlavUdajovDennyPrehlad = New Font("Arial", CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
+            If Main.GlobalLib.JeFontNaPC(mFontUdajovDennyPrehlad.Name) = False Then
+                mFontUdajovDennyPrehlad = New Font("Arial", CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost))
+                mFontHlavUdajovDennyPrehlad = New Font("Arial", CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
             End If
 
 
@@ -241,7 +241,7 @@ Public Class CPrintDZ1b
 
             mNadpis1Zostavy = xNazovZostavy
 
-            PrintPreviewDialog1.Text = PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
+            PrintPreviewDialog1.Text = Main.GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
             PrintPreviewDialog1.StartPosition = FormStartPosition.CenterScreen
             PrintPreviewDialog1.WindowState = FormWindowState.Maximized
             PrintPreviewDialog1.Document = PrintDocument1
@@ -292,7 +292,7 @@ Public Class CPrintDZ1b
         ' Column widths come from measuring sample strings in the current font, so a larger
         ' configured font widens the table. Widths are rounded up to whole units.
         mSizeWDen = e.Graphics.MeasureString(cWDen, mFontUdajovDennyPrehlad)
-        If Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
             mSizeWDatum = e.Graphics.MeasureString(cWDatumDD, mFontUdajovDennyPrehlad)
         Else
             mSizeWDatum = e.Graphics.MeasureString(cWDatum, mFontUdajovDennyPrehlad)
@@ -319,33 +319,33 @@ Public Class CPrintDZ1b
         ' OdpracIPp and OdpracIsV, 16 to 19 MzZv values.
         mWDennyPrehladpalc(0) = mSizeWDen.Width
         mWDennyPrehladpalc(1) = mSizeWDatum.Width
-        If Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "1" Then
             mWDennyPrehladpalc(2) = mSizeWDatum.Width
             ' The width doubles because the schedule interval is drawn from the middle of this
             ' column, next to the schedule code.
-            If Nastavenia.NastaveniaTLZ1.T1IntDoba = "1" Then mWDennyPrehladpalc(2) = mSizeWDatum.Width * 2
+            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1IntDoba = "1" Then mWDennyPrehladpalc(2) = mSizeWDatum.Width * 2
         Else
             mWDennyPrehladpalc(2) = 0
         End If
         mWDennyPrehladpalc(3) = mSizeWCas.Width
         mWDennyPrehladpalc(4) = mSizeWCas.Width
-        If Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
             mWDennyPrehladpalc(5) = mSizeWPriznak.Width
         Else
             mWDennyPrehladpalc(5) = 0
         End If
-        If Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
             mWDennyPrehladpalc(6) = mSizeWPriznak.Width
         Else
             mWDennyPrehladpalc(6) = 0
         End If
         mWDennyPrehladpalc(7) = mSizeWCas.Width
-        If Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
             mWDennyPrehladpalc(8) = mSizeWCas.Width
         Else
             mWDennyPrehladpalc(8) = 0
         End If
-        If Nastavenia.NeodSvVyh = "1" Then
+        If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
             mWDennyPrehladpalc(9) = mSizeWCas.Width
         Else
             mWDennyPrehladpalc(9) = 0
@@ -354,34 +354,34 @@ Public Class CPrintDZ1b
         mWDennyPrehladpalc(11) = mSizeWMinusCas.Width
 
         ' With this combination the +/- and overtime columns collapse to zero width.
-        If Nastavenia.FondPocetPdSv = "1" And Nastavenia.ZobrazNadRozd = "0" Then
+        If Main.GlobalLib.Nastavenia.FondPocetPdSv = "1" And Main.GlobalLib.Nastavenia.ZobrazNadRozd = "0" Then
             mWDennyPrehladpalc(10) = 0
             mWDennyPrehladpalc(11) = 0
         End If
 
-        If Nastavenia.ZobrazPripl = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
             mWDennyPrehladpalc(12) = mSizeWCas.Width
         Else
             mWDennyPrehladpalc(12) = 0
         End If
 
-        If Nastavenia.ZobrazPriplNo = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then
             mWDennyPrehladpalc(13) = mSizeWCas.Width
         Else
             mWDennyPrehladpalc(13) = 0
         End If
 
-        If Nastavenia.ZobrazOdpr1 = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Then
             mWDennyPrehladpalc(14) = mSizeWCas.Width
             mWDennyPrehladpalc(15) = mSizeWCas.Width
         Else
             mWDennyPrehladpalc(14) = 0
             mWDennyPrehladpalc(15) = 0
         End If
-        If Nastavenia.ZobrazMZ = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
             ' ZobrazMZPSN selects a single MzZvPp column (16) or separate MzZvSo and MzZvNe
             ' columns (17, 18). Column 19, MzZvsV, is shown in both cases.
-            If Nastavenia.ZobrazMZPSN = "0" Then
+            If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                 mWDennyPrehladpalc(16) = mSizeWCas.Width
                 mWDennyPrehladpalc(17) = 0
                 mWDennyPrehladpalc(18) = 0
@@ -410,9 +410,9 @@ Public Class CPrintDZ1b
         ' interval, because its cells can hold a pause interval taken from the schedule.
         For i = cIndexStlpecPrerus To mPocetStlpcovDP - 1
             mWDennyPrehladpalc(i) = mSizeWCas.Width
-            If Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "1" Then
-                If Nastavenia.PrerusPREST <> "" Then
-                    If mTableDennyPrehlad.Columns(i).ColumnName.ToUpper = Nastavenia.PrerusPREST Then
+            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "1" Then
+                If Main.GlobalLib.Nastavenia.PrerusPREST <> "" Then
+                    If mTableDennyPrehlad.Columns(i).ColumnName.ToUpper = Main.GlobalLib.Nastavenia.PrerusPREST Then
                         mWDennyPrehladpalc(i) = mSizeWCasInt.Width
                     End If
                 End If
@@ -436,9 +436,9 @@ Public Class CPrintDZ1b
                 For i = cIndexStlpecPrerus To mPocetStlpcovDP - 1
                     If mTableDennyPrehlad.Columns(i).ColumnName.ToUpper = arrPrerus(j).ToUpper Then
                         mWDennyPrehladpalc(i) = mSizeWCas.Width
-                        If Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "1" Then
-                            If Nastavenia.PrerusPREST <> "" Then
-                                If mTableDennyPrehlad.Columns(i).ColumnName.ToUpper = Nastavenia.PrerusPREST Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "1" Then
+                            If Main.GlobalLib.Nastavenia.PrerusPREST <> "" Then
+                                If mTableDennyPrehlad.Columns(i).ColumnName.ToUpper = Main.GlobalLib.Nastavenia.PrerusPREST Then
                                     mWDennyPrehladpalc(i) = mSizeWCasInt.Width
                                 End If
                             End If
@@ -541,7 +541,7 @@ Public Class CPrintDZ1b
 
                 If vTlacZamestnanca Then
 
-                    If Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Then
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Then
                         Dim vZam As New Zamestnanec
                         NacitajZam(Nothing, mTableSumarDoch.Rows(mItmZam)("OsCislo"), vZam)
                         If Not vZam Is Nothing Then
@@ -551,8 +551,8 @@ Public Class CPrintDZ1b
 
                     ' A fixed note text replaces the employee's own note when both are enabled.
                     ' <-TAB-> and <-NR-> become a tab and a line break.
-                    If Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
-                        vPozn = Nastavenia.NastaveniaTLZ1.T1TlacPozn400Text
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
+                        vPozn = Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400Text
                         vPozn = Replace(vPozn, "<-TAB->", Chr(9))
                         vPozn = Replace(vPozn, "<-NR->", vbNewLine)
                     End If
@@ -567,12 +567,12 @@ Public Class CPrintDZ1b
                     ' employee.
                     Dim y As Int32 = mY + vRaminko
                     If TestPrint Then
-                        e.Graphics.DrawString(PrelozTextSlovnik("Obdobie", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, mXDennyPrehladpalc(0), y)
+                        e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Obdobie", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, mXDennyPrehladpalc(0), y)
                         Dim vTextyOdDo As String = xHlavLabel.xlblOd & " - " & xHlavLabel.xlblDo
                         e.Graphics.DrawString(vTextyOdDo, mFontHlavUdajov, System.Drawing.Brushes.Black, 180, y)
                     End If
                     If TestPrint Then
-                        e.Graphics.DrawString(PrelozTextSlovnik("Org. útvar", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, 600, y)
+                        e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Org. útvar", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, 600, y)
                         Dim ZamestnanecTemp As Zamestnanec
                         VratZamestnanca(mTableSumarDoch.Rows(mItmZam)("OsCislo"), ZamestnanecTemp)
                         e.Graphics.DrawString(ZamestnanecTemp.KodOrg, mFontUdajov, System.Drawing.Brushes.Black, 680, y)
@@ -581,12 +581,12 @@ Public Class CPrintDZ1b
                     y = y + 1 * vVyskaRiadka + 2
 
                     If TestPrint Then
-                        e.Graphics.DrawString(PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, mXDennyPrehladpalc(0), y)
+                        e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, mXDennyPrehladpalc(0), y)
                         Dim vNazovZam As String
                         Dim ZamestnanecTemp As Zamestnanec
                         vNazovZam = VratZamestnanca(mTableSumarDoch.Rows(mItmZam)("OsCislo"), ZamestnanecTemp)
                         e.Graphics.DrawString(vNazovZam, mFontNadpis2Zostavy, System.Drawing.Brushes.Black, 180, y - 3)
-                        e.Graphics.DrawString(PrelozTextSlovnik("Os. číslo", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, 600, y)
+                        e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Os. číslo", "") & ":", mFontHlavUdajov, System.Drawing.Brushes.Black, 600, y)
                         vNazovZam = mTableSumarDoch.Rows(mItmZam)("OsCislo") & ""
                         e.Graphics.DrawString(vNazovZam, mFontUdajov, System.Drawing.Brushes.Black, 680, y)
 
@@ -611,7 +611,7 @@ Public Class CPrintDZ1b
                             Dim vPL As String = Vystup(mTableSumarDoch.Rows(mItmZam)("Fond") & "")
                             e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
                         End If
-                        If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                             If TestPrint Then
                                 vY1zamorka = y + 10
                                 vX1zamorka = vX3 - 10
@@ -631,7 +631,7 @@ Public Class CPrintDZ1b
                                 Dim vPL As String = Vystup(mTableSumarDoch.Rows(mItmZam)("NadcasMinMesiac") & "")
                                 e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
                             End If
-                            If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblROdpracovaneL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX4, y)
                                 e.Graphics.DrawString(xHlavLabel.xlblRNadcasL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX5, y)
                             End If
@@ -642,7 +642,7 @@ Public Class CPrintDZ1b
                             Dim vPL As String = Vystup(mTableSumarDoch.Rows(mItmZam)("OdpracovaneSum") & "")
                             e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
 
-                            If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblPracDniL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX3, y)
                                 vPL = Vystup(mTableSumarDoch.Rows(mItmZam)("OdpracPracDniSum") & "")
                                 e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX4, y)
@@ -655,7 +655,7 @@ Public Class CPrintDZ1b
                             e.Graphics.DrawString(xHlavLabel.xlblNahradaL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX1, y)
                             Dim vPL As String = Vystup(mTableSumarDoch.Rows(mItmZam)("OdpracNahradaSum") & "")
                             e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
-                            If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblSvPripL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX3, y)
                                 vPL = Vystup(mTableSumarDoch.Rows(mItmZam)("OdpracSvSum") & "")
                                 e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX4, y)
@@ -668,7 +668,7 @@ Public Class CPrintDZ1b
                             e.Graphics.DrawString(xHlavLabel.xlblNeodpracSoZapocL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX1, y)
                             Dim vPL As String = Vystup(mTableSumarDoch.Rows(mItmZam)("NeodpracSoZapocSum") & "")
                             e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
-                            If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblPpPripL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX3, y)
                                 vPL = Vystup(mTableSumarDoch.Rows(mItmZam)("OdpracPpSum") & "")
                                 e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX4, y)
@@ -681,7 +681,7 @@ Public Class CPrintDZ1b
                             e.Graphics.DrawString(xHlavLabel.xlblNeodpracSvL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX1, y)
                             Dim vPL As String = Vystup(mTableSumarDoch.Rows(mItmZam)("NeodpracSvSum") & "")
                             e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
-                            If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblSvPpPripSoL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX3, y)
                                 vPL = Vystup(mTableSumarDoch.Rows(mItmZam)("OdpracPpSoSum") & "")
                                 e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX4, y)
@@ -694,7 +694,7 @@ Public Class CPrintDZ1b
                             e.Graphics.DrawString(xHlavLabel.xlblRozdielL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX1, y)
                             Dim vPL As String = Vystup(mTableSumarDoch.Rows(mItmZam)("RozdielSum") & "")
                             e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
-                            If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblSvPpPripNeL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX3, y)
                                 vPL = Vystup(mTableSumarDoch.Rows(mItmZam)("OdpracPpNeSum") & "")
                                 e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX4, y)
@@ -707,7 +707,7 @@ Public Class CPrintDZ1b
                             e.Graphics.DrawString(xHlavLabel.xlblNadcasL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX1, y)
                             Dim vPL As String = Vystup(mTableSumarDoch.Rows(mItmZam)("Nadcas") & "")
                             e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
-                            If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblSvPpPripL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX3, y)
                                 vPL = Vystup(mTableSumarDoch.Rows(mItmZam)("OdpracSvPpSum") & "")
                                 e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX4, y)
@@ -717,12 +717,12 @@ Public Class CPrintDZ1b
                         End If
                         y = y + 1 * vVyskaRiadka
                         If TestPrint Then
-                            If Nastavenia.ZobrazOdprBezNadc = "1" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazOdprBezNadc = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblOdpracBezNadcasL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX1, y)
                                 Dim vPL As String = Vystup(mTableSumarDoch.Rows(mItmZam)("OdpracBezNadcasSum") & "")
                                 e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
                             End If
-                            If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblSvPpPripAleboL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX3, y)
                                 Dim vPL As String = Vystup(mTableSumarDoch.Rows(mItmZam)("NadcasSvPp2") & "")
                                 e.Graphics.DrawString(vPL, mFontUdajov, System.Drawing.Brushes.Black, vX5, y)
@@ -733,12 +733,12 @@ Public Class CPrintDZ1b
                         ' up to NadcasSvPp2.
                         vY2zamorka = y
                         If TestPrint Then
-                            If Nastavenia.ZobrazUzav = "1" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazUzav = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcCelkL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX1, y)
                                 Dim vV As String = Vystup(mTableSumarDoch.Rows(mItmZam)("AktUzavNadcCelkSum") & "")
                                 e.Graphics.DrawString(vV, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
                             End If
-                            If Nastavenia.ZobrazSumPoPripl = "1" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazSumPoPripl = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblPopolPripL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX3, y)
                                 Dim vV As String = Vystup(mTableSumarDoch.Rows(mItmZam)("PopolPrip") & "")
                                 e.Graphics.DrawString(vV, mFontUdajov, System.Drawing.Brushes.Black, vX4, y)
@@ -746,7 +746,7 @@ Public Class CPrintDZ1b
                         End If
                         y = y + 1 * vVyskaRiadka
                         If TestPrint Then
-                            If Nastavenia.ZobrazUzav = "1" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazUzav = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPreplatL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX1, y)
                                 Dim vV As String = Vystup(mTableSumarDoch.Rows(mItmZam)("AktUzavNadcPreplatSum") & "")
                                 e.Graphics.DrawString(vV, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
@@ -757,14 +757,14 @@ Public Class CPrintDZ1b
                         End If
                         y = y + 1 * vVyskaRiadka
                         If TestPrint Then
-                            If Nastavenia.ZobrazUzav = "1" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazUzav = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPrenosL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX1, y)
                                 Dim vV As String = Vystup(mTableSumarDoch.Rows(mItmZam)("AktUzavNadcPrenosSum") & "")
                                 e.Graphics.DrawString(vV, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
                             End If
-                            If Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
                                 e.Graphics.DrawString("Mzdové zvýhodnenia:", mFontHlavUdajov, System.Drawing.Brushes.Black, vX3, y)
-                                If Nastavenia.ZobrazMZPSN = "0" Then
+                                If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                                     e.Graphics.DrawString(xHlavLabel.xlblMzPpL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX3 + 150, y)
                                     ' MzZv totals are printed as stored, without Vystup
                                     ' formatting.
@@ -785,7 +785,7 @@ Public Class CPrintDZ1b
                             e.Graphics.DrawString(xHlavLabel.xlblAbsenL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX1, y)
                             Dim vV1 As String = Vystup(mTableSumarDoch.Rows(mItmZam)("Absencie") & "")
                             e.Graphics.DrawString(vV1, mFontUdajov, System.Drawing.Brushes.Black, vX2, y)
-                            If Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblMzSvL, mFontHlavUdajov, System.Drawing.Brushes.Black, vX3 + 150, y)
                                 Dim vV As String = mTableSumarDoch.Rows(mItmZam)("MzZvSvSum") & ""
                                 e.Graphics.DrawString(vV, mFontUdajov, System.Drawing.Brushes.Black, vX3 + 210, y)
@@ -808,7 +808,7 @@ Public Class CPrintDZ1b
 
                     ' Landscape keeps only a small gap before the daily table because it has less
                     ' height.
-                    If Nastavenia.NastaveniaTLZ1.Orientacia = "1" Then
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "1" Then
                         y = y + 3
                     Else
                         y = y + 20
@@ -822,16 +822,16 @@ Public Class CPrintDZ1b
                         e.Graphics.DrawString("", mFontHlavUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(0), y)
 
                         VytlacHlavStlpca(1, VratTextDatumDen(), e.Graphics, mFontHlavUdajovDennyPrehlad, y)
-                        If Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "1" Then
                             VytlacHlavStlpca(2, "Prac.doba", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         End If
                         VytlacHlavStlpca(3, "Prích.", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         VytlacHlavStlpca(4, "Odch.", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
 
-                        If Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
                             VytlacHlavStlpca(5, "", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         End If
-                        If Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
                             VytlacHlavStlpca(6, "", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         End If
 
@@ -839,33 +839,33 @@ Public Class CPrintDZ1b
                         ' The worked column's heading is the abbreviation of the code in
                         ' xKodStlpcaOdprac. Its cell value is read from the column of that name.
                         VytlacHlavStlpca(7, VratSkratkuPrerusenia(xKodStlpcaOdprac), e.Graphics, mFontHlavUdajovDennyPrehlad, y)
-                        If Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
                             VytlacHlavStlpca(8, "Náhr.", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         End If
 
-                        If Nastavenia.NeodSvVyh = "1" Then
+                        If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
                             VytlacHlavStlpca(9, "Náh.sv.", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         End If
 
                         VytlacHlavStlpca(10, "+/-", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         VytlacHlavStlpca(11, "Nadčas", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
 
-                        If Nastavenia.ZobrazPripl = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
                             VytlacHlavStlpca(12, "Po.pr.", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         End If
-                        If Nastavenia.ZobrazPriplNo = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then
                             VytlacHlavStlpca(13, "No.pr.", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         End If
 
-                        If Nastavenia.ZobrazOdpr1 = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Then
                             VytlacHlavStlpca(14, "Od.pp.", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                             VytlacHlavStlpca(15, "Od.sv.", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         End If
 
-                        If Nastavenia.ZobrazMZ = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
 
 
-                            If Nastavenia.ZobrazMZPSN = "0" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                                 VytlacHlavStlpca(16, "MZ-Pp", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                             Else
                                 VytlacHlavStlpca(17, "MZ-So", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
@@ -876,7 +876,7 @@ Public Class CPrintDZ1b
                             VytlacHlavStlpca(19, "MZ-Sv", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
 
                         End If
-                        If Nastavenia.NeodSvZP = "1" Then
+                        If Main.GlobalLib.Nastavenia.NeodSvZP = "1" Then
                             VytlacHlavStlpca(20, "Prác.sv.", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         End If
 
@@ -902,8 +902,8 @@ Public Class CPrintDZ1b
                     ' The configured row spacing applies in portrait only; landscape keeps 1. A
                     ' row is font height plus spacing above and below, for example 14 + 2 + 2 =
                     ' 18.
-                    If Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
-                        vMedzeraDP = Nastavenia.NastaveniaTLZ1.T1MedzeraDP
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
+                        vMedzeraDP = Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1MedzeraDP
                     End If
 
                     vHeightRiadok = mFontUdajovDennyPrehlad.GetHeight(e.Graphics) + vMedzeraDP + vMedzeraDP
@@ -922,14 +922,14 @@ Public Class CPrintDZ1b
                             ' Otherwise it colours the background of those two cells and the text
                             ' stays black. Codes 1, 3 and 2 map to FarbaPP, FarbaSVPP and FarbaSV;
                             ' any other code is plain.
-                            If Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0" Then
                                 Sviatok = mDrDennyPrehlad(mItmDennyPrehlad)("Sviatok") & ""
                                 If (Sviatok = "1") Then
-                                    farba = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaPP))
+                                    farba = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP))
                                 ElseIf (Sviatok = "3") Then
-                                    farba = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaSVPP))
+                                    farba = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP))
                                 ElseIf (Sviatok = "2") Then
-                                    farba = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaSV))
+                                    farba = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV))
                                 Else
                                     farba = Brushes.Black
                                 End If
@@ -938,11 +938,11 @@ Public Class CPrintDZ1b
                                 farba = Brushes.Black
                                 vFarbaText = mDrDennyPrehlad(mItmDennyPrehlad)("Sviatok") & ""
                                 If (vFarbaText = "1") Then
-                                    vFarbaPozadi = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaPP))
+                                    vFarbaPozadi = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP))
                                 ElseIf (vFarbaText = "3") Then
-                                    vFarbaPozadi = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaSVPP))
+                                    vFarbaPozadi = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP))
                                 ElseIf (vFarbaText = "2") Then
-                                    vFarbaPozadi = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaSV))
+                                    vFarbaPozadi = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV))
                                 Else
                                     vFarbaPozadi = Brushes.White
                                 End If
@@ -960,7 +960,7 @@ Public Class CPrintDZ1b
 
                             vText = mDrDennyPrehlad(mItmDennyPrehlad)("Datum") & ""
                             ' Values that are not dates are printed unchanged.
-                            If Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
                                 If IsDate(vText) Then vText = Format(CDate(vText), "dd.")
                             Else
                                 If IsDate(vText) Then vText = Format(CDate(vText), "dd.MM.yyyy")
@@ -971,10 +971,10 @@ Public Class CPrintDZ1b
                             End If
 
                             e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, farba, mXDennyPrehladpalc(1), mY + vMedzeraDP)
-                            If Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "1" Then
                                 vText = mDrDennyPrehlad(mItmDennyPrehlad)("DobaPreDen") & ""
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(2), mY + vMedzeraDP)
-                                If Nastavenia.NastaveniaTLZ1.T1IntDoba = "1" Then
+                                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1IntDoba = "1" Then
 
                                     ' The interval is shown only when the schedule code matches
                                     ' exactly one definition. Type P uses CasPritOd–Do and type R
@@ -1008,11 +1008,11 @@ Public Class CPrintDZ1b
                             vText = mDrDennyPrehlad(mItmDennyPrehlad)("Odchod") & ""
                             e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(4), mY + vMedzeraDP)
 
-                            If Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
                                 vText = mDrDennyPrehlad(mItmDennyPrehlad)("ManualEvidPrer") & ""
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(5), mY + vMedzeraDP)
                             End If
-                            If Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
                                 vText = mDrDennyPrehlad(mItmDennyPrehlad)("KorekciaDenPrehl") & ""
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(6), mY + vMedzeraDP)
                             End If
@@ -1021,12 +1021,12 @@ Public Class CPrintDZ1b
                             vText = Vystup(vText)
                             e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(7), mY + vMedzeraDP)
 
-                            If Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
+                            If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
                                 vText = mDrDennyPrehlad(mItmDennyPrehlad)("OdpracNahrada") & ""
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(8), mY + vMedzeraDP)
                             End If
 
-                            If Nastavenia.NeodSvVyh = "1" Then
+                            If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
                                 vText = mDrDennyPrehlad(mItmDennyPrehlad)("NeodpracSv") & ""
                                 vText = Vystup(vText)
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(9), mY + vMedzeraDP)
@@ -1046,17 +1046,17 @@ Public Class CPrintDZ1b
                             e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(11), mY + vMedzeraDP)
 
 
-                            If Nastavenia.ZobrazPripl = "1" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
                                 vText = mDrDennyPrehlad(mItmDennyPrehlad)("PopolPrip") & ""
                                 vText = Vystup(vText)
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(12), mY + vMedzeraDP)
                             End If
-                            If Nastavenia.ZobrazPriplNo = "1" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then
                                 vText = mDrDennyPrehlad(mItmDennyPrehlad)("NocnyPrip") & ""
                                 vText = Vystup(vText)
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(13), mY + vMedzeraDP)
                             End If
-                            If Nastavenia.ZobrazOdpr1 = "1" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Then
                                 vText = mDrDennyPrehlad(mItmDennyPrehlad)("OdpracIPp") & ""
                                 vText = Vystup(vText)
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(14), mY + vMedzeraDP)
@@ -1065,9 +1065,9 @@ Public Class CPrintDZ1b
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(15), mY + vMedzeraDP)
                             End If
 
-                            If Nastavenia.ZobrazMZ = "1" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
 
-                                If Nastavenia.ZobrazMZPSN = "0" Then
+                                If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                                     vText = mDrDennyPrehlad(mItmDennyPrehlad)("MzZvPp") & ""
                                     ' MzZv day values always use the time format, even in report
                                     ' 17.
@@ -1087,7 +1087,7 @@ Public Class CPrintDZ1b
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(19), mY + vMedzeraDP)
                             End If
 
-                            If Nastavenia.NeodSvZP = "1" Then
+                            If Main.GlobalLib.Nastavenia.NeodSvZP = "1" Then
                                 vText = mDrDennyPrehlad(mItmDennyPrehlad)("OdprCezSv") & ""
                                 vText = Vystup(vText)
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(18), mY + vMedzeraDP)
@@ -1097,9 +1097,9 @@ Public Class CPrintDZ1b
                             For vindex = cIndexStlpecPrerus To mPocetStlpcovDP - 1
                                 If mWDennyPrehladpalc(vindex) > 0 Then
                                     Dim vMaSaHMTime As Boolean = False
-                                    If Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "1" Then
-                                        If Nastavenia.PrerusPREST <> "" Then
-                                            If mTableDennyPrehlad.Columns(vindex).ColumnName.ToUpper = Nastavenia.PrerusPREST Then
+                                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "1" Then
+                                        If Main.GlobalLib.Nastavenia.PrerusPREST <> "" Then
+                                            If mTableDennyPrehlad.Columns(vindex).ColumnName.ToUpper = Main.GlobalLib.Nastavenia.PrerusPREST Then
                                                 ' In the break column, a positive value on a day
                                                 ' with a schedule whose pause length is positive is
                                                 ' replaced by the pause interval. For example,
@@ -1275,7 +1275,7 @@ Public Class CPrintDZ1b
 
                     ' The cost-centre/order breakdown exists only for report 18 (cost centre,
                     ' order, wage, duration) and report 19 (order and duration).
-                    If Nastavenia.VyhHZM = "1" Then
+                    If Main.GlobalLib.Nastavenia.VyhHZM = "1" Then
                         If IndexZostavy = 18 Then
 
                             y = y + 3
@@ -1440,7 +1440,7 @@ Public Class CPrintDZ1b
                     ' breakdowns.
                     mY = y
 
-                    If Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Or Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Or Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
                         With PrintDocument1.DefaultPageSettings
 
                             Dim vHeight As Int32
@@ -1529,7 +1529,7 @@ Public Class CPrintDZ1b
     ''' heading.
     ''' </summary>
     Private Sub VytlacHlavStlpca(ByVal index As Int32, ByVal str As String, ByVal g As System.Drawing.Graphics, ByVal f As System.Drawing.Font, ByVal sy As Int32)
-        str = PrelozTextSlovnik(str, "")
+        str = Main.GlobalLib.PrelozTextSlovnik(str, "")
         If mWDennyPrehladpalc(index) <> 0 Then
             Dim vx As Int32 = VratXZarovnanieStred(mXDennyPrehladpalc(index), mWDennyPrehladpalc(index), g, f, str)
             g.DrawString(str, mFontHlavUdajovDennyPrehlad, System.Drawing.Brushes.Black, vx, sy)
@@ -1544,7 +1544,7 @@ Public Class CPrintDZ1b
         z = New Zamestnanec
         NacitajZam(Nothing, OsCislo, z)
         If Not z Is Nothing Then
-            VratZamestnanca = CeleMenoZam(z)
+            VratZamestnanca = Main.GlobalLib.CeleMenoZam(z)
         Else
             z = Nothing
         End If
@@ -1586,14 +1586,14 @@ Public Class CPrintDZ1b
         End If
 
         Dim myypos As Int32 = PrintDocument1.DefaultPageSettings.Margins.Top
-        G.DrawString(PrelozTextSlovnik("Strana:", "") & " " & mCisloStrany, mFontHlavZostavy, Brushes.Black, x, myypos)
+        G.DrawString(Main.GlobalLib.PrelozTextSlovnik("Strana:", "") & " " & mCisloStrany, mFontHlavZostavy, Brushes.Black, x, myypos)
     End Sub
 
     ''' <summary>
     ''' Date and time appear only when TlacDatumCas is "1".
     ''' </summary>
     Public Sub PrintDateTime(ByVal G As Graphics)
-        If Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
             Dim x As Int32
             If PrintDocument1.DefaultPageSettings.Landscape = True Then
                 x = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
@@ -1619,7 +1619,7 @@ Public Class CPrintDZ1b
         Dim y As Int32 = PrintDocument1.DefaultPageSettings.Margins.Top + 34
         Dim NazovUct As String
         NazovUct = "10.00.04"
-        G.DrawString(NazovUct, gFontUdajovA6, Brushes.Black, x + 2, y)
+        G.DrawString(NazovUct, Main.[Global].gFontUdajovA6, Brushes.Black, x + 2, y)
     End Sub
 
     ''' <summary>
@@ -1634,7 +1634,7 @@ Public Class CPrintDZ1b
             Dim myypos As Int32
             myypos = PrintDocument1.DefaultPageSettings.Margins.Top
             Dim NazovFi As String
-            NazovFi = Nastavenia.NastaveniaLicenc.Vlastnik
+            NazovFi = Main.GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
             G.DrawString(NazovFi, mFontHlavVlastnik, Brushes.Black, myxpos, myypos)
         Else
             Dim myxpos As Int32
@@ -1642,11 +1642,11 @@ Public Class CPrintDZ1b
             Dim myypos As Int32
             myypos = PrintDocument1.DefaultPageSettings.Margins.Top
             Dim NazovFi As String
-            NazovFi = Nastavenia.NastaveniaLicenc.Vlastnik
-            G.DrawString(NazovFi, gFontHlavVlastnikMaly, Brushes.Black, myxpos, myypos)
-            myypos = PrintDocument1.DefaultPageSettings.Margins.Top + gFontHlavVlastnikMaly.GetHeight(G) + 2
+            NazovFi = Main.GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
+            G.DrawString(NazovFi, Main.[Global].gFontHlavVlastnikMaly, Brushes.Black, myxpos, myypos)
+            myypos = PrintDocument1.DefaultPageSettings.Margins.Top + Main.[Global].gFontHlavVlastnikMaly.GetHeight(G) + 2
             NazovFi = xNazovOrg
-            G.DrawString(NazovFi, gFontHlavVlastnik, Brushes.Black, myxpos, myypos)
+            G.DrawString(NazovFi, Main.[Global].gFontHlavVlastnik, Brushes.Black, myxpos, myypos)
         End If
     End Sub
 
@@ -1715,13 +1715,13 @@ Public Class CPrintDZ1b
     Sub PrintPata1(ByVal G As Graphics)
         Dim myypos As Int32
         If Not PrintDocument1.DefaultPageSettings.Landscape = True Then
-            myypos = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            myypos = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         Else
-            myypos = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            myypos = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         End If
         Dim myxpos As Int32
         myxpos = PrintDocument1.DefaultPageSettings.Margins.Left
-        G.DrawString(Nastavenia.NastaveniaTLZ2.TlacPata1, gFontHlavUdajovA6B, Brushes.Black, myxpos, myypos)
+        G.DrawString(Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPata1, Main.[Global].gFontHlavUdajovA6B, Brushes.Black, myxpos, myypos)
     End Sub
 
     Private Sub PrintDocument1_EndPrint(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.EndPrint

@@ -97,30 +97,30 @@ Public Class CPrintDZ2
         ' takes the other font set.
         If Pismo = "ARIAL NARROW" Then
             If Velkost = 6 Then
-                mFontUdajov = gFontUdajovAN6
-                mFontHlavUdajov = gFontHlavUdajovAN6B
+                mFontUdajov = Main.[Global].gFontUdajovAN6
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovAN6B
             ElseIf Velkost = 7 Then
-                mFontUdajov = gFontUdajovAN7
-                mFontHlavUdajov = gFontHlavUdajovAN7B
+                mFontUdajov = Main.[Global].gFontUdajovAN7
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovAN7B
             Else
-                mFontUdajov = gFontUdajovAN8
-                mFontHlavUdajov = gFontHlavUdajovAN8B
+                mFontUdajov = Main.[Global].gFontUdajovAN8
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovAN8B
             End If
         Else
             If Velkost = 6 Then
-                mFontUdajov = gFontUdajovA6
-                mFontHlavUdajov = gFontHlavUdajovA6B
+                mFontUdajov = Main.[Global].gFontUdajovA6
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovA6B
             ElseIf Velkost = 7 Then
-                mFontUdajov = gFontUdajovA7
-                mFontHlavUdajov = gFontHlavUdajovA7B
+                mFontUdajov = Main.[Global].gFontUdajovA7
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovA7B
             Else
-                mFontUdajov = gFontUdajovA8
-                mFontHlavUdajov = gFontHlavUdajovA8B
+                mFontUdajov = Main.[Global].gFontUdajovA8
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovA8B
             End If
         End If
 
-        mFontHlavZostavy = gFontHlavZostavy
-        mFontNadpis1Zostavy = gFontNadpis1Zostavy
+        mFontHlavZostavy = Main.[Global].gFontHlavZostavy
+        mFontNadpis1Zostavy = Main.[Global].gFontNadpis1Zostavy
 
         Return True
 
@@ -248,10 +248,10 @@ Public Class CPrintDZ2
 
     Public Sub TlacZostavy()
 
-        PrintDocument1.DefaultPageSettings.Margins.Left = Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
-        PrintDocument1.DefaultPageSettings.Margins.Right = Nastavenia.NastaveniaTLZ.mOkrajRight * 10
-        PrintDocument1.DefaultPageSettings.Margins.Top = Nastavenia.NastaveniaTLZ.mOkrajTop * 10
-        PrintDocument1.DefaultPageSettings.Margins.Bottom = Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
+        PrintDocument1.DefaultPageSettings.Margins.Left = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
+        PrintDocument1.DefaultPageSettings.Margins.Right = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajRight * 10
+        PrintDocument1.DefaultPageSettings.Margins.Top = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajTop * 10
+        PrintDocument1.DefaultPageSettings.Margins.Bottom = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
 
         If TlacNaVysku = True Then
             PrintDocument1.DefaultPageSettings.Landscape = False
@@ -287,7 +287,7 @@ Public Class CPrintDZ2
             mNadpis1Zostavy = xNazovZostavy
             mNadpis2Zostavy = xNazovZostavy2
 
-            PrintPreviewDialog1.Text = PrelozTextSlovnik("Evidencia dochádzky", "")
+            PrintPreviewDialog1.Text = Main.GlobalLib.PrelozTextSlovnik("Evidencia dochádzky", "")
             PrintPreviewDialog1.StartPosition = FormStartPosition.CenterScreen
             PrintPreviewDialog1.WindowState = FormWindowState.Maximized
             PrintPreviewDialog1.Document = PrintDocument1
@@ -538,23 +538,23 @@ Public Class CPrintDZ2
 
             i = pd.DefaultPageSettings.Margins.Left
             j = pd.DefaultPageSettings.Margins.Top
-            mText = Nastavenia.NastaveniaLicenc.Vlastnik
+            mText = Main.GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
 
-            G.DrawString(mText, gFontHlavVlastnik, Brushes.Black, i, j)
+            G.DrawString(mText, Main.[Global].gFontHlavVlastnik, Brushes.Black, i, j)
 
         Else
 
             i = pd.DefaultPageSettings.Margins.Left
             j = pd.DefaultPageSettings.Margins.Top
-            mText = Nastavenia.NastaveniaLicenc.Vlastnik
+            mText = Main.GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
 
-            G.DrawString(mText, gFontHlavVlastnikMaly, Brushes.Black, i, j)
+            G.DrawString(mText, Main.[Global].gFontHlavVlastnikMaly, Brushes.Black, i, j)
 
-            j = pd.DefaultPageSettings.Margins.Top + gFontHlavVlastnikMaly.GetHeight(G) + 2
+            j = pd.DefaultPageSettings.Margins.Top + Main.[Global].gFontHlavVlastnikMaly.GetHeight(G) + 2
 
             mText = xNazovOrg
 
-            G.DrawString(mText, gFontHlavVlastnik, Brushes.Black, i, j)
+            G.DrawString(mText, Main.[Global].gFontHlavVlastnik, Brushes.Black, i, j)
 
         End If
 

@@ -62,39 +62,39 @@ Public Class CPrintDZ4
         ' Arial set, and any size other than 6 or 7 uses size 8.
         If Pismo = "ARIAL NARROW" Then
             If Velkost = 6 Then
-                mFontUdajov = gFontUdajovAN6
-                mFontHlavUdajov = gFontHlavUdajovAN6B
+                mFontUdajov = Main.[Global].gFontUdajovAN6
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovAN6B
             ElseIf Velkost = 7 Then
-                mFontUdajov = gFontUdajovAN7
-                mFontHlavUdajov = gFontHlavUdajovAN7B
+                mFontUdajov = Main.[Global].gFontUdajovAN7
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovAN7B
             Else
-                mFontUdajov = gFontUdajovAN8
-                mFontHlavUdajov = gFontHlavUdajovAN8B
+                mFontUdajov = Main.[Global].gFontUdajovAN8
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovAN8B
             End If
         Else
             If Velkost = 6 Then
-                mFontUdajov = gFontUdajovA6
-                mFontHlavUdajov = gFontHlavUdajovA6B
+                mFontUdajov = Main.[Global].gFontUdajovA6
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovA6B
             ElseIf Velkost = 7 Then
-                mFontUdajov = gFontUdajovA7
-                mFontHlavUdajov = gFontHlavUdajovA7B
+                mFontUdajov = Main.[Global].gFontUdajovA7
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovA7B
             Else
-                mFontUdajov = gFontUdajovA8
-                mFontHlavUdajov = gFontHlavUdajovA8B
+                mFontUdajov = Main.[Global].gFontUdajovA8
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovA8B
             End If
         End If
-        mFontHlavZostavy = gFontHlavZostavy
-        mFontNadpis1Zostavy = gFontNadpis1Zostavy
+        mFontHlavZostavy = Main.[Global].gFontHlavZostavy
+        mFontNadpis1Zostavy = Main.[Global].gFontNadpis1Zostavy
         Return True
     End Function
     Public Sub NastavSirkuStlpcaCm(ByVal Index As Integer, ByVal SirkaCm As Single)
         mWcm(Index) = SirkaCm
     End Sub
     Public Sub TlacZostavy()
-        PrintDocument1.DefaultPageSettings.Margins.Left = Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
-        PrintDocument1.DefaultPageSettings.Margins.Right = Nastavenia.NastaveniaTLZ.mOkrajRight * 10
-        PrintDocument1.DefaultPageSettings.Margins.Top = Nastavenia.NastaveniaTLZ.mOkrajTop * 10
-        PrintDocument1.DefaultPageSettings.Margins.Bottom = Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
+        PrintDocument1.DefaultPageSettings.Margins.Left = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
+        PrintDocument1.DefaultPageSettings.Margins.Right = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajRight * 10
+        PrintDocument1.DefaultPageSettings.Margins.Top = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajTop * 10
+        PrintDocument1.DefaultPageSettings.Margins.Bottom = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
         If TlacNaVysku Then
             PrintDocument1.DefaultPageSettings.Landscape = False
         Else
@@ -121,7 +121,7 @@ Public Class CPrintDZ4
             End If
             mNadpis1Zostavy = xNazovZostavy
             mNadpis2Zostavy = xNazovZostavy2
-            PrintPreviewDialog1.Text = PrelozTextSlovnik("Evidencia dochádzky", "")
+            PrintPreviewDialog1.Text = Main.GlobalLib.PrelozTextSlovnik("Evidencia dochádzky", "")
             PrintPreviewDialog1.StartPosition = FormStartPosition.CenterScreen
             PrintPreviewDialog1.WindowState = FormWindowState.Maximized
             PrintPreviewDialog1.Document = PrintDocument1

@@ -81,38 +81,38 @@ Public Class CPrintDZ7
         ' the 8-point data font with a 7-point bold header font.
         If Pismo = "ARIAL NARROW" Then
             If Velkost = 6 Then
-                mFontUdajov = gFontUdajovAN6
-                mFontUdajovB = gFontHlavUdajovAN6B
-                mFontHlavUdajov = gFontHlavUdajovAN6B
+                mFontUdajov = Main.[Global].gFontUdajovAN6
+                mFontUdajovB = Main.[Global].gFontHlavUdajovAN6B
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovAN6B
             ElseIf Velkost = 7 Then
-                mFontUdajov = gFontUdajovAN7
-                mFontUdajovB = gFontHlavUdajovAN7B
-                mFontHlavUdajov = gFontHlavUdajovAN7B
+                mFontUdajov = Main.[Global].gFontUdajovAN7
+                mFontUdajovB = Main.[Global].gFontHlavUdajovAN7B
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovAN7B
             Else
-                mFontUdajov = gFontUdajovAN8
-                mFontUdajovB = gFontHlavUdajovAN8B
-                mFontHlavUdajov = gFontHlavUdajovAN7B
+                mFontUdajov = Main.[Global].gFontUdajovAN8
+                mFontUdajovB = Main.[Global].gFontHlavUdajovAN8B
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovAN7B
             End If
 
         Else
             If Velkost = 6 Then
-                mFontUdajov = gFontUdajovA6
-                mFontUdajovB = gFontHlavUdajovA6B
-                mFontHlavUdajov = gFontHlavUdajovA6B
+                mFontUdajov = Main.[Global].gFontUdajovA6
+                mFontUdajovB = Main.[Global].gFontHlavUdajovA6B
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovA6B
             ElseIf Velkost = 7 Then
-                mFontUdajov = gFontUdajovA7
-                mFontUdajovB = gFontHlavUdajovA7B
-                mFontHlavUdajov = gFontHlavUdajovA7B
+                mFontUdajov = Main.[Global].gFontUdajovA7
+                mFontUdajovB = Main.[Global].gFontHlavUdajovA7B
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovA7B
             Else
-                mFontUdajov = gFontUdajovA8
-                mFontUdajovB = gFontHlavUdajovA8B
-                mFontHlavUdajov = gFontHlavUdajovA7B
+                mFontUdajov = Main.[Global].gFontUdajovA8
+                mFontUdajovB = Main.[Global].gFontHlavUdajovA8B
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovA7B
             End If
 
         End If
-        mFontUdajovMaly = gFontUdajovA6
-        mFontHlavZostavy = gFontHlavZostavy
-        mFontNadpis1Zostavy = gFontNadpis1Zostavy
+        mFontUdajovMaly = Main.[Global].gFontUdajovA6
+        mFontHlavZostavy = Main.[Global].gFontHlavZostavy
+        mFontNadpis1Zostavy = Main.[Global].gFontNadpis1Zostavy
 
         Return True
 
@@ -127,10 +127,10 @@ Public Class CPrintDZ7
     Sub TlacZostavy()
 
         ' Margins are in hundredths of an inch. The stored values are scaled by 10 before use.
-        PrintDocument1.DefaultPageSettings.Margins.Left = Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
-        PrintDocument1.DefaultPageSettings.Margins.Right = Nastavenia.NastaveniaTLZ.mOkrajRight * 10
-        PrintDocument1.DefaultPageSettings.Margins.Top = Nastavenia.NastaveniaTLZ.mOkrajTop * 10
-        PrintDocument1.DefaultPageSettings.Margins.Bottom = Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
+        PrintDocument1.DefaultPageSettings.Margins.Left = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
+        PrintDocument1.DefaultPageSettings.Margins.Right = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajRight * 10
+        PrintDocument1.DefaultPageSettings.Margins.Top = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajTop * 10
+        PrintDocument1.DefaultPageSettings.Margins.Bottom = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
 
         If TlacNaVysku = True Then
             PrintDocument1.DefaultPageSettings.Landscape = False
@@ -162,7 +162,7 @@ Public Class CPrintDZ7
             mNadpis2Zostavy = xNazovZostavy2
 
 
-            PrintPreviewDialog1.Text = PrelozTextSlovnik("Evidencia dochádzky", "")
+            PrintPreviewDialog1.Text = Main.GlobalLib.PrelozTextSlovnik("Evidencia dochádzky", "")
 
             PrintPreviewDialog1.StartPosition = FormStartPosition.CenterScreen
             PrintPreviewDialog1.WindowState = FormWindowState.Maximized

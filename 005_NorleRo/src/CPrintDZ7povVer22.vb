@@ -82,31 +82,31 @@ Public Class CPrintDZ7povVer22
         ' the ...8 fonts.
         If Pismo = "ARIAL NARROW" Then
             If Velkost = 6 Then
-                mFontUdajov = gFontUdajovAN6
-                mFontHlavUdajov = gFontHlavUdajovAN6B
+                mFontUdajov = Main.[Global].gFontUdajovAN6
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovAN6B
             ElseIf Velkost = 7 Then
-                mFontUdajov = gFontUdajovAN7
-                mFontHlavUdajov = gFontHlavUdajovAN7B
+                mFontUdajov = Main.[Global].gFontUdajovAN7
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovAN7B
             Else
-                mFontUdajov = gFontUdajovAN8
-                mFontHlavUdajov = gFontHlavUdajovAN8B
+                mFontUdajov = Main.[Global].gFontUdajovAN8
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovAN8B
             End If
         Else
             If Velkost = 6 Then
-                mFontUdajov = gFontUdajovA6
-                mFontHlavUdajov = gFontHlavUdajovA6B
+                mFontUdajov = Main.[Global].gFontUdajovA6
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovA6B
             ElseIf Velkost = 7 Then
-                mFontUdajov = gFontUdajovA7
-                mFontHlavUdajov = gFontHlavUdajovA7B
+                mFontUdajov = Main.[Global].gFontUdajovA7
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovA7B
             Else
-                mFontUdajov = gFontUdajovA8
-                mFontHlavUdajov = gFontHlavUdajovA8B
+                mFontUdajov = Main.[Global].gFontUdajovA8
+                mFontHlavUdajov = Main.[Global].gFontHlavUdajovA8B
             End If
         End If
 
-        mFontUdajovMaly = gFontUdajovA6
-        mFontHlavZostavy = gFontHlavZostavy
-        mFontNadpis1Zostavy = gFontNadpis1Zostavy
+        mFontUdajovMaly = Main.[Global].gFontUdajovA6
+        mFontHlavZostavy = Main.[Global].gFontHlavZostavy
+        mFontNadpis1Zostavy = Main.[Global].gFontNadpis1Zostavy
 
 
         Return True

@@ -118,17 +118,17 @@ Public Class CPrintUzavDZ2
             PrintDocument1.DefaultPageSettings = PageSetupDialog1.PageSettings
             Application.DoEvents()
             Cursor.Current = Cursors.WaitCursor
-            mFontUdajov = gFontUdajovA8
-            mFontHlavUdajov = gFontHlavUdajovA8B
+            mFontUdajov = Main.[Global].gFontUdajovA8
+            mFontHlavUdajov = Main.[Global].gFontHlavUdajovA8B
 
-            mFontUdajovMaly = gFontUdajovA7
-            mFontHlavUdajovMaly = gFontHlavUdajovA7B
+            mFontUdajovMaly = Main.[Global].gFontUdajovA7
+            mFontHlavUdajovMaly = Main.[Global].gFontHlavUdajovA7B
 
-            mFontHlavZostavy = gFontHlavZostavy
-            mFontHlavVlastnik = gFontHlavVlastnik
-            mFontNadpis1Zostavy = gFontNadpis1Zostavy
-            mFontNadpis2Zostavy = gFontNadpis2Zostavy
-            mFontHlavVelky = gFontHlavVelky
+            mFontHlavZostavy = Main.[Global].gFontHlavZostavy
+            mFontHlavVlastnik = Main.[Global].gFontHlavVlastnik
+            mFontNadpis1Zostavy = Main.[Global].gFontNadpis1Zostavy
+            mFontNadpis2Zostavy = Main.[Global].gFontNadpis2Zostavy
+            mFontHlavVelky = Main.[Global].gFontHlavVelky
 
             mFontUdajovDennyPrehlad = New Font(GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost))
             mFontHlavUdajovDennyPrehlad = New Font(GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
@@ -1114,7 +1114,7 @@ Public Class CPrintUzavDZ2
 
         l_y = PrintDocument1.DefaultPageSettings.Margins.Top + 34
         Dim pverzia As String = "10.00.04"
-        G.DrawString(pverzia, gFontUdajovA6, Brushes.Black, l_x + 2, l_y)
+        G.DrawString(pverzia, Main.[Global].gFontUdajovA6, Brushes.Black, l_x + 2, l_y)
     End Sub
 
     Public Sub PrintOwner(ByVal G As Graphics)
@@ -1185,12 +1185,12 @@ Public Class CPrintUzavDZ2
 
         If PrintDocument1.DefaultPageSettings.Landscape = False Then
             'pata
-            l_y = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            l_y = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         Else
-            l_y = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            l_y = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         End If
         l_x = PrintDocument1.DefaultPageSettings.Margins.Left
-        G.DrawString(GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPata1, gFontHlavUdajovA6B, Brushes.Black, l_x, l_y)
+        G.DrawString(GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPata1, Main.[Global].gFontHlavUdajovA6B, Brushes.Black, l_x, l_y)
     End Sub
 
     ''' <summary>

@@ -111,11 +111,11 @@ Public Class CPrintUzavDZ4
         Cursor.Current = Cursors.Default
         ' Page margins are in hundredths of an inch. The stored margin settings are multiplied by
         ' 10 to get that unit.
-        PrintDocument1.DefaultPageSettings.Margins.Left = Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
-        PrintDocument1.DefaultPageSettings.Margins.Right = Nastavenia.NastaveniaTLZ.mOkrajRight * 10
-        PrintDocument1.DefaultPageSettings.Margins.Top = Nastavenia.NastaveniaTLZ.mOkrajTop * 10
-        PrintDocument1.DefaultPageSettings.Margins.Bottom = Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
-        If Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
+        PrintDocument1.DefaultPageSettings.Margins.Left = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
+        PrintDocument1.DefaultPageSettings.Margins.Right = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajRight * 10
+        PrintDocument1.DefaultPageSettings.Margins.Top = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajTop * 10
+        PrintDocument1.DefaultPageSettings.Margins.Bottom = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
             PrintDocument1.DefaultPageSettings.Landscape = False 'na vysku
         Else
             PrintDocument1.DefaultPageSettings.Landscape = True  'na rozsirku
@@ -141,12 +141,12 @@ Public Class CPrintUzavDZ4
 
         ' The header font of the daily overview is one point smaller than the data font and bold.
         ' Both fall back to Arial at the same sizes when the configured font is not installed.
-        mFontUdajovDennyPrehlad = New Font(Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost))
-        mFontHlavUdajovDennyPrehlad = New Font(Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
+        mFontUdajovDennyPrehlad = New Font(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost))
+        mFontHlavUdajovDennyPrehlad = New Font(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
 
-        If JeFontNaPC(mFontUdajovDennyPrehlad.Name) = False Then
-            mFontUdajovDennyPrehlad = New Font("Arial", CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost))
-            mFontHlavUdajovDennyPrehlad = New Font("Arial", CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
+        If Main.GlobalLib.JeFontNaPC(mFontUdajovDennyPrehlad.Name) = False Then
+            mFontUdajovDennyPrehlad = New Font("Arial", CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost))
+            mFontHlavUdajovDennyPrehlad = New Font("Arial", CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
         End If
 
         With PrintDocument1.DefaultPageSettings
@@ -216,7 +216,7 @@ Public Class CPrintUzavDZ4
         ' Column widths come from measuring sample text in the daily overview font, and are
         ' recomputed on every page because the font and settings are used through this Graphics.
         mSizeWDen = e.Graphics.MeasureString(cWDen, mFontUdajovDennyPrehlad)
-        If Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
             mSizeWDatum = e.Graphics.MeasureString(cWDatumDD, mFontUdajovDennyPrehlad)
         Else
             mSizeWDatum = e.Graphics.MeasureString(cWDatum, mFontUdajovDennyPrehlad)
@@ -243,23 +243,23 @@ Public Class CPrintUzavDZ4
         mWDennyPrehladpalc(1) = CInt(mSizeWDatum.Width)
         mWDennyPrehladpalc(2) = CInt(mSizeWCas.Width)
         mWDennyPrehladpalc(3) = CInt(mSizeWCas.Width)
-        If Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
             mWDennyPrehladpalc(4) = CInt(mSizeWPriznak.Width)
         Else
             mWDennyPrehladpalc(4) = 0
         End If
-        If Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
             mWDennyPrehladpalc(5) = CInt(mSizeWPriznak.Width)
         Else
             mWDennyPrehladpalc(5) = 0
         End If
         mWDennyPrehladpalc(6) = CInt(mSizeWCas.Width)
-        If Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
             mWDennyPrehladpalc(7) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(7) = 0
         End If
-        If Nastavenia.NeodSvVyh = "1" Then
+        If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
             mWDennyPrehladpalc(8) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(8) = 0
@@ -267,21 +267,21 @@ Public Class CPrintUzavDZ4
         mWDennyPrehladpalc(9) = CInt(mSizeWMinusCas.Width)
         mWDennyPrehladpalc(10) = CInt(mSizeWMinusCas.Width)
         ' The +/- and overtime columns are hidden when both of these settings hold.
-        If Nastavenia.FondPocetPdSv = "1" And Nastavenia.ZobrazNadRozd = "0" Then
+        If Main.GlobalLib.Nastavenia.FondPocetPdSv = "1" And Main.GlobalLib.Nastavenia.ZobrazNadRozd = "0" Then
             mWDennyPrehladpalc(9) = 0
             mWDennyPrehladpalc(10) = 0
         End If
-        If Nastavenia.ZobrazPripl = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
             mWDennyPrehladpalc(11) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(11) = 0
         End If
-        If Nastavenia.ZobrazPriplNo = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then
             mWDennyPrehladpalc(12) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(12) = 0
         End If
-        If Nastavenia.ZobrazOdpr1 = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Then
             mWDennyPrehladpalc(13) = CInt(mSizeWCas.Width)
             mWDennyPrehladpalc(14) = CInt(mSizeWCas.Width)
         Else
@@ -290,8 +290,8 @@ Public Class CPrintUzavDZ4
         End If
         ' The wage bonus columns show either one combined column (15) or separate Saturday and
         ' Sunday columns (16, 17). Column 18 is shown whenever bonuses are on.
-        If Nastavenia.ZobrazMZ = "1" Then
-            If Nastavenia.ZobrazMZPSN = "0" Then
+        If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
+            If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                 mWDennyPrehladpalc(15) = CInt(mSizeWCas.Width)
                 mWDennyPrehladpalc(16) = 0
                 mWDennyPrehladpalc(17) = 0
@@ -433,14 +433,14 @@ Public Class CPrintUzavDZ4
             If DoplnitZam Then
                 ' Setting T1TlacPozn400 replaces the employee's own note with fixed text, where
                 ' <-TAB-> becomes a tab and <-NR-> a line break.
-                If Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Then
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Then
                     Dim Zamestnanec1 As New CalriTro.Zamestnanec
                     Dim ZamAutoInc As Object = Nothing
                     CGlobalFrm.NacitajZam(ZamAutoInc, mTableSumarUzav.Rows(mItmZam)("OsCislo"), Zamestnanec1)
                     If Zamestnanec1 IsNot Nothing Then PoznamkaZammest = Zamestnanec1.PoznamkaZam
                 End If
-                If Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
-                    PoznamkaZammest = Nastavenia.NastaveniaTLZ1.T1TlacPozn400Text
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
+                    PoznamkaZammest = Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400Text
                     PoznamkaZammest = Replace(PoznamkaZammest, "<-TAB->", vbTab)
                     PoznamkaZammest = Replace(PoznamkaZammest, "<-NR->", vbCrLf)
                 End If
@@ -474,7 +474,7 @@ Public Class CPrintUzavDZ4
                 If TestTlac Then
                     ' The larger name font is moved up by 2 and its label down by 3 so the two
                     ' stay on one baseline. The extra 3 units below make room for the taller text.
-                    If Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then
                         t += 1
                         e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", mFontHlavUdajov, Brushes.Black, mXDennyPrehladpalc(0), t + 3)
                         e.Graphics.DrawString(OsCislo, mFontHlavVelky, Brushes.Black, 180, t - 2)
@@ -483,7 +483,7 @@ Public Class CPrintUzavDZ4
                         e.Graphics.DrawString(OsCislo, mFontNadpis2Zostavy, Brushes.Black, 180, t - 3)
                     End If
                     Kun = mTableSumarUzav.Rows(mItmZam)("OsCislo") & ""
-                    If Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then
                         t += 1
                         e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Os. číslo", "") & ":", mFontHlavUdajov, Brushes.Black, 440, t + 3)
                         e.Graphics.DrawString(Kun, mFontHlavVelky, Brushes.Black, 500, t - 2)
@@ -495,7 +495,7 @@ Public Class CPrintUzavDZ4
                     VratZamestnanca(mTableSumarUzav.Rows(mItmZam)("OsCislo"), OrgUtvarZam, SkupinaZam)
                     e.Graphics.DrawString(OrgUtvarZam, mFontUdajov, Brushes.Black, 720, t)
                 End If
-                If Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then t += 3
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then t += 3
                 t += cPrirastekY
                 ' The summary block and its frame appear only on the employee's first page. Pages
                 ' that continue the daily overview show only the name line.
@@ -618,7 +618,7 @@ Public Class CPrintUzavDZ4
                         e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPreplatL, mFontHlavUdajov, Brushes.Black, x, t)
                         Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPreplatUzav") & "", VytlacObdobie))
                         e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, y, t)
-                        If Nastavenia.ZobrazSumPoPripl = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazSumPoPripl = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblPopolPripL, mFontHlavUdajov, Brushes.Black, x2, t)
                             Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PrPopUzav") & "", VytlacObdobie))
                             e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2a, t)
@@ -636,10 +636,10 @@ Public Class CPrintUzavDZ4
 
                     t += 1 * yyInt
 
-                    If TestTlac AndAlso Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
+                    If TestTlac AndAlso Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
                         Kun = "Mzdové zvýhodnenia:"
                         e.Graphics.DrawString(Kun, mFontHlavUdajov, Brushes.Black, x2, t)
-                        If Nastavenia.ZobrazMZPSN = "0" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                             e.Graphics.DrawString(xHlavLabel.xlblMzPpL, mFontHlavUdajov, Brushes.Black, x2 + 150, t)
                             Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzPpUzav") & "", VytlacObdobie))
                             e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2b, t)
@@ -683,20 +683,20 @@ Public Class CPrintUzavDZ4
                     e.Graphics.DrawString(CPrint.VratTextDatumDen(), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(1) + 2, t)
                     e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Prích.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(2) + 2, t)
                     e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Odch.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(3) + 2, t)
-                    If Nastavenia.ManualEvidPrer = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(4) + 2, t)
-                    If Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(5) + 2, t)
+                    If Main.GlobalLib.Nastavenia.ManualEvidPrer = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(4) + 2, t)
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(5) + 2, t)
                     e.Graphics.DrawString("Odpr.", mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(6) + 2, t)
-                    If Nastavenia.ZobrazNahr = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Náhr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(7) + 2, t)
-                    If Nastavenia.NeodSvVyh = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Náhr.sv.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(8) + 2, t)
+                    If Main.GlobalLib.Nastavenia.ZobrazNahr = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Náhr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(7) + 2, t)
+                    If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Náhr.sv.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(8) + 2, t)
                     e.Graphics.DrawString("+/-", mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(9) + 2 + 10, t)
                     e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Nadčas", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(10) + 2, t)
-                    If Nastavenia.ZobrazPripl = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Po.pr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(11) + 2, t)
-                    If Nastavenia.ZobrazPriplNo = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("No.pr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(12) + 2, t)
-                    If Nastavenia.ZobrazOdpr1 = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("O-Pr.p.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(13) + 2, t)
-                    If Nastavenia.ZobrazOdpr2 = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("O-Sv.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(14) + 2, t)
+                    If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Po.pr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(11) + 2, t)
+                    If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("No.pr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(12) + 2, t)
+                    If Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("O-Pr.p.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(13) + 2, t)
+                    If Main.GlobalLib.Nastavenia.ZobrazOdpr2 = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("O-Sv.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(14) + 2, t)
 
-                    If Nastavenia.ZobrazMZ = "1" Then
-                        If Nastavenia.ZobrazMZPSN = "0" Then
+                    If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                             e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("MZ-Pp", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(15) + 2, t)
                         Else
                             e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("MZ-So", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(16) + 2, t)
@@ -724,7 +724,7 @@ Public Class CPrintUzavDZ4
                 ' Rows get 1 unit of padding above and below in landscape, and the configured
                 ' padding in portrait. For example, a font height of 12 with padding 2 gives rows
                 ' 16 high.
-                If Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then YVelMedzeraDP = Nastavenia.NastaveniaTLZ1.T1MedzeraDP
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then YVelMedzeraDP = Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1MedzeraDP
                 VyskaRiadku = mFontUdajovDennyPrehlad.GetHeight(e.Graphics) + YVelMedzeraDP + YVelMedzeraDP
                 Dim maRamcekColor As Boolean = False
 
@@ -735,14 +735,14 @@ Public Class CPrintUzavDZ4
                         ' With setting "0", the day and date text is coloured by the Sviatok code
                         ' ("1", "2" or "3"). Otherwise the text stays black and the day cell is
                         ' filled with the colour. Other codes give white.
-                        If Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0" Then
                             PP = mDrDennyPrehlad(mItmDennyPrehlad)("Sviatok") & ""
                             If PP = "1" Then
-                                BrushMedzer = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaPP))
+                                BrushMedzer = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP))
                             ElseIf PP = "3" Then
-                                BrushMedzer = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaSVPP))
+                                BrushMedzer = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP))
                             ElseIf PP = "2" Then
-                                BrushMedzer = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaSV))
+                                BrushMedzer = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV))
                             Else
                                 BrushMedzer = Brushes.Black
                             End If
@@ -752,9 +752,9 @@ Public Class CPrintUzavDZ4
                             Dim PPMedzera As Object
                             PPMedzera = mDrDennyPrehlad(mItmDennyPrehlad)("Sviatok") & ""
                             Select Case PPMedzera
-                                Case "1" : BrushMedzera = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaPP))
-                                Case "3" : BrushMedzera = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaSVPP))
-                                Case "2" : BrushMedzera = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaSV))
+                                Case "1" : BrushMedzera = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP))
+                                Case "3" : BrushMedzera = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP))
+                                Case "2" : BrushMedzera = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV))
                                 Case Else : BrushMedzera = Brushes.White
                             End Select
                         End If
@@ -769,7 +769,7 @@ Public Class CPrintUzavDZ4
                         e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, BrushMedzer, mXDennyPrehladpalc(0) + 2, mY + YVelMedzeraDP)
                         Kun = mDrDennyPrehlad(mItmDennyPrehlad)("Datum") & ""
                         ' Values that are not dates are printed exactly as they are stored.
-                        If Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
                             If IsDate(Kun) Then Kun = Format(CDate(Kun), "dd.")
                         Else
                             If IsDate(Kun) Then Kun = Format(CDate(Kun), "dd.MM.yyyy")
@@ -780,11 +780,11 @@ Public Class CPrintUzavDZ4
                         e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(2), mY + YVelMedzeraDP)
                         Kun = mDrDennyPrehlad(mItmDennyPrehlad)("Odchod") & ""
                         e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(3), mY + YVelMedzeraDP)
-                        If Nastavenia.ManualEvidPrer = "1" Then
+                        If Main.GlobalLib.Nastavenia.ManualEvidPrer = "1" Then
                             Kun = mDrDennyPrehlad(mItmDennyPrehlad)("ManualEvidPrer") & ""
                             e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(4), mY + YVelMedzeraDP)
                         End If
-                        If Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
                             Kun = mDrDennyPrehlad(mItmDennyPrehlad)("KorekciaDenPrehl") & ""
                             e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(5), mY + YVelMedzeraDP)
                         End If
@@ -792,11 +792,11 @@ Public Class CPrintUzavDZ4
                         Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("Odprac") & "")
                         e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(6), mY + YVelMedzeraDP)
 
-                        If Nastavenia.ZobrazNahr = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazNahr = "1" Then
                             Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("OdpracNahrada") & "")
                             e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(7), mY + YVelMedzeraDP)
                         End If
-                        If Nastavenia.NeodSvVyh = "1" Then
+                        If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
                             Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("NeodpracSv") & "")
                             e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(8), mY + YVelMedzeraDP)
                         End If
@@ -809,17 +809,17 @@ Public Class CPrintUzavDZ4
 
                         Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("NadcasDenny") & "")
                         e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(10), mY + YVelMedzeraDP)
-                        If Nastavenia.ZobrazPripl = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
                             Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("PopolPrip") & "")
                             e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(11), mY + YVelMedzeraDP)
                         End If
-                        If Nastavenia.ZobrazPriplNo = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then
                             Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("NocnyPrip") & "")
                             e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(12), mY + YVelMedzeraDP)
                         End If
 
-                        If Nastavenia.ZobrazMZ = "1" Then
-                            If Nastavenia.ZobrazMZPSN = "0" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                                 Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("MzZvPp") & "")
                                 Kun = HMTime.FormatujHMTimePreTlac1(Kun)
                                 e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(15) + YVelMedzeraDP, mY + 1)
@@ -969,7 +969,7 @@ Public Class CPrintUzavDZ4
                     End If
                 End If
 
-                If Nastavenia.RozsNadcasNV = "1" AndAlso IndexZostavy = IndexZostavy Then
+                If Main.GlobalLib.Nastavenia.RozsNadcasNV = "1" AndAlso IndexZostavy = IndexZostavy Then
                     t += 3
                     If TestTlac Then
                         Dim myPen As Pen = New Pen(Drawing.Color.Black, 2)
@@ -1043,7 +1043,7 @@ Public Class CPrintUzavDZ4
                 mY = t
                 ' The note is printed when either the employee note or the fixed text is enabled.
                 ' An empty note then leaves only the separator line.
-                If Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Or Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Or Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
                     With PrintDocument1.DefaultPageSettings
                         Dim FirstRightP As Integer = mPageHeight - t
                         Dim SecRightP As Integer = mPageWidth - 50
@@ -1121,7 +1121,7 @@ Public Class CPrintUzavDZ4
         If Zamestnanec1 IsNot Nothing Then
             OrgUtvarZam = Zamestnanec1.KodOrg
             SkupinaZam = Zamestnanec1.KodSkup
-            Return CeleMenoZam(Zamestnanec1)
+            Return Main.GlobalLib.CeleMenoZam(Zamestnanec1)
         End If
         Zamestnanec1 = Nothing
         Return Nothing
@@ -1165,7 +1165,7 @@ Public Class CPrintUzavDZ4
     End Sub
 
     Public Sub PrintDateTime(ByVal G As Graphics)
-        If Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
             Dim X, Y As Integer
             If PrintDocument1.DefaultPageSettings.Landscape Then
                 X = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
@@ -1262,7 +1262,7 @@ Public Class CPrintUzavDZ4
             Y = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         End If
         X = PrintDocument1.DefaultPageSettings.Margins.Left
-        G.DrawString(Nastavenia.NastaveniaTLZ2.TlacPata1, Main.[Global].gFontHlavUdajovA6B, Brushes.Black, X, Y)
+        G.DrawString(Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPata1, Main.[Global].gFontHlavUdajovA6B, Brushes.Black, X, Y)
     End Sub
 
     ''' <summary>

@@ -123,12 +123,12 @@ Public Class CPrintUzavDZ5
         Cursor.Current = Cursors.Default
 
         'Nastavenie parametrov tlače podla DataTable nastavení z PrinterSetup záznamu
-        PrintDocument1.DefaultPageSettings.Margins.Left = Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
-        PrintDocument1.DefaultPageSettings.Margins.Right = Nastavenia.NastaveniaTLZ.mOkrajRight * 10
-        PrintDocument1.DefaultPageSettings.Margins.Top = Nastavenia.NastaveniaTLZ.mOkrajTop * 10
-        PrintDocument1.DefaultPageSettings.Margins.Bottom = Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
+        PrintDocument1.DefaultPageSettings.Margins.Left = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
+        PrintDocument1.DefaultPageSettings.Margins.Right = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajRight * 10
+        PrintDocument1.DefaultPageSettings.Margins.Top = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajTop * 10
+        PrintDocument1.DefaultPageSettings.Margins.Bottom = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
 
-        If Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
             PrintDocument1.DefaultPageSettings.Landscape = False
         Else
             PrintDocument1.DefaultPageSettings.Landscape = True
@@ -149,14 +149,14 @@ Public Class CPrintUzavDZ5
             Application.DoEvents()
             Cursor.Current = Cursors.WaitCursor
 
-            mFontUdajov = gFontUdajovA8
-            mFontHlavUdajov = gFontHlavUdajovA8B
-            mFontUdajovMaly = gFontUdajovA7
-            mFontHlavUdajovMaly = gFontHlavUdajovA7B
-            mFontHlavZostavy = gFontHlavZostavy
-            mFontHlavVlastnik = gFontHlavVlastnik
-            mFontNadpis1Zostavy = gFontNadpis1Zostavy
-            mFontNadpis2Zostavy = gFontNadpis2Zostavy
+            mFontUdajov = Main.[Global].gFontUdajovA8
+            mFontHlavUdajov = Main.[Global].gFontHlavUdajovA8B
+            mFontUdajovMaly = Main.[Global].gFontUdajovA7
+            mFontHlavUdajovMaly = Main.[Global].gFontHlavUdajovA7B
+            mFontHlavZostavy = Main.[Global].gFontHlavZostavy
+            mFontHlavVlastnik = Main.[Global].gFontHlavVlastnik
+            mFontNadpis1Zostavy = Main.[Global].gFontNadpis1Zostavy
+            mFontNadpis2Zostavy = Main.[Global].gFontNadpis2Zostavy
 
             'Efektívna výška a šírka papiera pre tlač (Výška a šírka papiera mínus okraje)
             With PrintDocument1.DefaultPageSettings
@@ -176,7 +176,7 @@ Public Class CPrintUzavDZ5
 
             ' The preview renders the document, which runs BeginPrint and PrintPage in preview
             ' mode.
-            PrintPreviewDialog1.Text = PrelozTextSlovnik("Uzávierka dochádzky", "")
+            PrintPreviewDialog1.Text = Main.GlobalLib.PrelozTextSlovnik("Uzávierka dochádzky", "")
             PrintPreviewDialog1.StartPosition = FormStartPosition.CenterScreen
             PrintPreviewDialog1.WindowState = FormWindowState.Maximized
             PrintPreviewDialog1.Document = PrintDocument1
@@ -329,11 +329,11 @@ Public Class CPrintUzavDZ5
                 uvnCeleMenoZam = VratZamestnanca(CStr(mTableSumarUzav.Rows(mItmZam).Item("OsCislo")), uvnOrgUtvarZam, uvnSkupinaZam)
 
                 If uvnTlacPattern Then
-                    e.Graphics.DrawString(PrelozTextSlovnik("Obdobie", "") & ":", mFontHlavUdajov, Brushes.Black, PrintDocument1.DefaultPageSettings.Margins.Left, yHlav)
+                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Obdobie", "") & ":", mFontHlavUdajov, Brushes.Black, PrintDocument1.DefaultPageSettings.Margins.Left, yHlav)
                     Text = xHlavLabel.xlblOd & " - " & xHlavLabel.xlblDo
                     e.Graphics.DrawString(Text, mFontHlavUdajov, Brushes.Black, 180, yHlav)
 
-                    e.Graphics.DrawString(PrelozTextSlovnik("Stav", "") & ":", mFontHlavUdajov, Brushes.Black, 440, yHlav)
+                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Stav", "") & ":", mFontHlavUdajov, Brushes.Black, 440, yHlav)
 
                     ' & "" turns DBNull into an empty string. Codes other than 0, 1, 2 and 5 are
                     ' shown without a description.
@@ -351,7 +351,7 @@ Public Class CPrintUzavDZ5
 
                     e.Graphics.DrawString(uvnStav, mFontUdajov, Brushes.Black, 500, yHlav)
 
-                    e.Graphics.DrawString(PrelozTextSlovnik("Skupina", "") & ":", mFontHlavUdajov, Brushes.Black, 650, yHlav)
+                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Skupina", "") & ":", mFontHlavUdajov, Brushes.Black, 650, yHlav)
                     e.Graphics.DrawString(uvnSkupinaZam, mFontUdajov, Brushes.Black, 720, yHlav)
 
                 End If
@@ -360,13 +360,13 @@ Public Class CPrintUzavDZ5
 
                 If uvnTlacPattern Then
 
-                    e.Graphics.DrawString(PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", mFontHlavUdajov, Brushes.Black, PrintDocument1.DefaultPageSettings.Margins.Left, yHlav)
+                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", mFontHlavUdajov, Brushes.Black, PrintDocument1.DefaultPageSettings.Margins.Left, yHlav)
                     e.Graphics.DrawString(uvnCeleMenoZam, mFontNadpis2Zostavy, Brushes.Black, 180, yHlav - 3)
 
-                    e.Graphics.DrawString(PrelozTextSlovnik("Os. číslo", "") & ":", mFontHlavUdajov, Brushes.Black, 440, yHlav)
+                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Os. číslo", "") & ":", mFontHlavUdajov, Brushes.Black, 440, yHlav)
                     Text = mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & ""
                     e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, 500, yHlav)
-                    e.Graphics.DrawString(PrelozTextSlovnik("Org. útvar", "") & ":", mFontHlavUdajov, Brushes.Black, 650, yHlav)
+                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Org. útvar", "") & ":", mFontHlavUdajov, Brushes.Black, 650, yHlav)
                     VratZamestnanca(CStr(mTableSumarUzav.Rows(mItmZam).Item("OsCislo")), uvnOrgUtvarZam, uvnSkupinaZam)
 
                     e.Graphics.DrawString(uvnOrgUtvarZam, mFontUdajov, Brushes.Black, 720, yHlav)
@@ -524,7 +524,7 @@ Public Class CPrintUzavDZ5
                         e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPreplatL, mFontHlavUdajov, Brushes.Black, CiaraStart, yHlav)
                         Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPreplatUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec1, yHlav)
-                        If Nastavenia.ZobrazSumPoPripl = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazSumPoPripl = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblPopolPripL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2, yHlav)
                             Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PrPopUzav") & ""), uvnPriznakCasu))
                             e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec3, yHlav)
@@ -547,9 +547,9 @@ Public Class CPrintUzavDZ5
                     If uvnTlacPattern Then
                         ' When wage bonuses are not printed the row is still reserved, because
                         ' yHlav advances either way and the layout height stays the same.
-                        If Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then 'Keď sa mzdové zvýhodnenia netlačia, vynechajú sa
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then 'Keď sa mzdové zvýhodnenia netlačia, vynechajú sa
                             e.Graphics.DrawString("Mzdové zvýhodnenia:", mFontHlavUdajov, Brushes.Black, CiaraKoniec2, yHlav)
-                            If Nastavenia.ZobrazMZPSN = "0" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblMzPpL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2 + 150, yHlav)
                                 Text = VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzPpUzav") & ""), uvnPriznakCasu)
                                 e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec4, yHlav)
@@ -566,7 +566,7 @@ Public Class CPrintUzavDZ5
                     End If
                     yHlav = yHlav + 1 * VyskaRiadku
                     If uvnTlacPattern Then
-                        If Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblMzSvL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2 + 150, yHlav)
                             Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzSvUzav") & ""), uvnPriznakCasu))
                             e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec2 + 210, yHlav)
@@ -587,8 +587,8 @@ Public Class CPrintUzavDZ5
 
                 mY = yHlav 'Posun na ďalší obsah
 
-                If Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
-                    Medzera = Nastavenia.NastaveniaTLZ1.T1MedzeraDP
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
+                    Medzera = Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1MedzeraDP
                 End If
 
                 yHlav = mY + 3
@@ -748,7 +748,7 @@ Public Class CPrintUzavDZ5
         If Not (uvnZamestnanec Is Nothing) Then
             OrgUtvarZam = uvnZamestnanec.KodOrg
             SkupinaZam = uvnZamestnanec.KodSkup
-            uvnVratZamestnanca = CeleMenoZam(uvnZamestnanec)
+            uvnVratZamestnanca = Main.GlobalLib.CeleMenoZam(uvnZamestnanec)
         Else
             uvnZamestnanec = Nothing
         End If
@@ -786,7 +786,7 @@ Public Class CPrintUzavDZ5
         End If
         Y = PrintDocument1.DefaultPageSettings.Margins.Top
 
-        Text = PrelozTextSlovnik("Strana:", "") & " " & mCisloStrany
+        Text = Main.GlobalLib.PrelozTextSlovnik("Strana:", "") & " " & mCisloStrany
         G.DrawString(Text, mFontHlavZostavy, Brushes.Black, X, Y)
     End Sub
 
@@ -796,7 +796,7 @@ Public Class CPrintUzavDZ5
         Dim Y As Integer
         Dim Text As String
 
-        If Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
             If PrintDocument1.DefaultPageSettings.Landscape Then
                 X = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
             Else
@@ -825,7 +825,7 @@ Public Class CPrintUzavDZ5
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 34
 
         Text = "10.00.04"
-        G.DrawString(Text, gFontUdajovA6, Brushes.Black, X + 2, Y)
+        G.DrawString(Text, Main.[Global].gFontUdajovA6, Brushes.Black, X + 2, Y)
     End Sub
 
     'Tlač názvu vlastníka zostavy
@@ -836,7 +836,7 @@ Public Class CPrintUzavDZ5
 
         X = PrintDocument1.DefaultPageSettings.Margins.Left
         Y = PrintDocument1.DefaultPageSettings.Margins.Top
-        Text = Nastavenia.NastaveniaLicenc.Vlastnik
+        Text = Main.GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
         G.DrawString(Text, mFontHlavVlastnik, Brushes.Black, X, Y)
     End Sub
 
@@ -899,13 +899,13 @@ Public Class CPrintUzavDZ5
         If Not PrintDocument1.DefaultPageSettings.Landscape Then
             ' The footer sits on the bottom margin line, raised by the footer font height plus 1.
             ' In landscape the paper width is the page height.
-            Y = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            Y = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         Else
-            Y = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            Y = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         End If
         X = PrintDocument1.DefaultPageSettings.Margins.Left
 
-        G.DrawString(Nastavenia.NastaveniaTLZ2.TlacPata1, gFontHlavUdajovA6B, Brushes.Black, X, Y)
+        G.DrawString(Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPata1, Main.[Global].gFontHlavUdajovA6B, Brushes.Black, X, Y)
     End Sub
 
     ''' <summary>

@@ -114,12 +114,12 @@ Public Class CPrintUzavDZ6
 
         ' Margins are in hundredths of an inch, and the stored setting is scaled by 10 (a setting
         ' of 10 gives 100, one inch).
-        PrintDocument1.DefaultPageSettings.Margins.Left = Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
-        PrintDocument1.DefaultPageSettings.Margins.Right = Nastavenia.NastaveniaTLZ.mOkrajRight * 10
-        PrintDocument1.DefaultPageSettings.Margins.Top = Nastavenia.NastaveniaTLZ.mOkrajTop * 10
-        PrintDocument1.DefaultPageSettings.Margins.Bottom = Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
+        PrintDocument1.DefaultPageSettings.Margins.Left = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
+        PrintDocument1.DefaultPageSettings.Margins.Right = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajRight * 10
+        PrintDocument1.DefaultPageSettings.Margins.Top = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajTop * 10
+        PrintDocument1.DefaultPageSettings.Margins.Bottom = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
         ' "0" means portrait; any other value means landscape.
-        If Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
             PrintDocument1.DefaultPageSettings.Landscape = False
         Else
             PrintDocument1.DefaultPageSettings.Landscape = True
@@ -137,17 +137,17 @@ Public Class CPrintUzavDZ6
             Windows.Forms.Application.DoEvents()
             Cursor.Current = Cursors.WaitCursor
 
-            mFontUdajov = gFontUdajovA8
-            mFontHlavUdajov = gFontHlavUdajovA8B
+            mFontUdajov = Main.[Global].gFontUdajovA8
+            mFontHlavUdajov = Main.[Global].gFontHlavUdajovA8B
 
-            mFontUdajovMaly = gFontUdajovA7
-            mFontHlavUdajovMaly = gFontHlavUdajovA7B
+            mFontUdajovMaly = Main.[Global].gFontUdajovA7
+            mFontHlavUdajovMaly = Main.[Global].gFontHlavUdajovA7B
 
-            mFontHlavZostavy = gFontHlavZostavy
-            mFontHlavVlastnik = gFontHlavVlastnik
+            mFontHlavZostavy = Main.[Global].gFontHlavZostavy
+            mFontHlavVlastnik = Main.[Global].gFontHlavVlastnik
 
-            mFontNadpis1Zostavy = gFontNadpis1Zostavy
-            mFontNadpis2Zostavy = gFontNadpis2Zostavy
+            mFontNadpis1Zostavy = Main.[Global].gFontNadpis1Zostavy
+            mFontNadpis2Zostavy = Main.[Global].gFontNadpis2Zostavy
 
             ' The grid header font is one point smaller than the grid data font and bold.
             mFontUdajovDennyPrehlad = New Font(GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov,
@@ -221,7 +221,7 @@ Public Class CPrintUzavDZ6
         ' Sample strings are measured with this page's Graphics, so column widths follow the
         ' actual printer or preview device and the chosen font.
         mSizeWDen = e.Graphics.MeasureString(cWDen, mFontUdajovDennyPrehlad)
-        If Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
             mSizeWDatum = e.Graphics.MeasureString(cWDatumDD, mFontUdajovDennyPrehlad)
         Else
             mSizeWDatum = e.Graphics.MeasureString(cWDatum, mFontUdajovDennyPrehlad)
@@ -255,14 +255,14 @@ Public Class CPrintUzavDZ6
 
         mWDennyPrehladpalc(3) = CInt(mSizeWCas.Width)
 
-        If Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
             mWDennyPrehladpalc(4) = CInt(mSizeWPriznak.Width)
         Else
             mWDennyPrehladpalc(4) = 0
         End If
 
         'Korekcia PM
-        If Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
             mWDennyPrehladpalc(5) = CInt(mSizeWPriznak.Width)
         Else
             mWDennyPrehladpalc(5) = 0
@@ -270,13 +270,13 @@ Public Class CPrintUzavDZ6
 
         mWDennyPrehladpalc(6) = CInt(mSizeWCas.Width)
 
-        If Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
             mWDennyPrehladpalc(7) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(7) = 0
         End If
 
-        If Nastavenia.NeodSvVyh = "1" Then
+        If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
             mWDennyPrehladpalc(8) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(8) = 0
@@ -290,19 +290,19 @@ Public Class CPrintUzavDZ6
             mWDennyPrehladpalc(10) = 0
         End If
 
-        If Nastavenia.ZobrazPripl = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
             mWDennyPrehladpalc(11) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(11) = 0
         End If
 
-        If Nastavenia.ZobrazPriplNo = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then
             mWDennyPrehladpalc(12) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(12) = 0
         End If
 
-        If Nastavenia.ZobrazOdpr1 = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Then
             mWDennyPrehladpalc(13) = CInt(mSizeWCas.Width)
             mWDennyPrehladpalc(14) = CInt(mSizeWCas.Width)
         Else
@@ -310,8 +310,8 @@ Public Class CPrintUzavDZ6
             mWDennyPrehladpalc(14) = 0
         End If
 
-        If Nastavenia.ZobrazMZ = "1" Then
-            If Nastavenia.ZobrazMZPSN = "0" Then
+        If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
+            If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                 mWDennyPrehladpalc(15) = CInt(mSizeWCas.Width)
                 mWDennyPrehladpalc(16) = 0
                 mWDennyPrehladpalc(17) = 0
@@ -327,7 +327,7 @@ Public Class CPrintUzavDZ6
             mWDennyPrehladpalc(17) = 0
             mWDennyPrehladpalc(18) = 0
         End If
-        If Nastavenia.NeodSvZP = "1" Then
+        If Main.GlobalLib.Nastavenia.NeodSvZP = "1" Then
             mWDennyPrehladpalc(19) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(19) = 0
@@ -451,7 +451,7 @@ Public Class CPrintUzavDZ6
                 End If
             End If
             If priznakTlac = True Then
-                If Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Then
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Then
                     Dim oZam As New Zamestnanec
                     Dim RowAddr As Object = Nothing
                     CGlobalFrm.NacitajZam(RowAddr, mTableSumarUzav.Rows(mItmZam).Item("OsCislo"), oZam)
@@ -461,8 +461,8 @@ Public Class CPrintUzavDZ6
                 End If
                 ' The fixed note text replaces the employee's own note when both are enabled.
                 ' <-TAB-> and <-NR-> become a tab and a line break.
-                If Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
-                    pozn = Nastavenia.NastaveniaTLZ1.T1TlacPozn400Text
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
+                    pozn = Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400Text
                     pozn = Replace(pozn, "<-TAB->", vbTab)
                     pozn = Replace(pozn, "<-NR->", vbCrLf)
                 End If
@@ -626,7 +626,7 @@ Public Class CPrintUzavDZ6
 
                     xLine = xLine + 1 * mVyskaRiadkyHlav
                     If TlacStrana Then
-                        If Nastavenia.ZobrazSumPoPripl = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazSumPoPripl = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblPopolPripL, mFontHlavUdajov, Brushes.Black, pravyx, xLine)
 
                             Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PrPopUzav") & ""), poc))
@@ -646,11 +646,11 @@ Public Class CPrintUzavDZ6
 
                     xLine = xLine + 1 * mVyskaRiadkyHlav
                     If TlacStrana Then
-                        If Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
                             e.Graphics.DrawString("Mzdové zvýhodnenia:", mFontHlavUdajov, Brushes.Black, pravyx, xLine)
                             ' "0" prints one combined value. Any other value prints two values
                             ' side by side.
-                            If Nastavenia.ZobrazMZPSN = "0" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblMzPpL, mFontHlavUdajov, Brushes.Black, pravyx + 150, xLine)
 
                                 Dim lb As String = HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzPpUzav") & ""), poc)
@@ -695,36 +695,36 @@ Public Class CPrintUzavDZ6
                     e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("Prích.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(2)) + 2, xLine)
                     e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("Odch.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(3)) + 2, xLine)
 
-                    If Nastavenia.ManualEvidPrer = "1" Then
+                    If Main.GlobalLib.Nastavenia.ManualEvidPrer = "1" Then
                         e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(4)) + 2, xLine)
                     End If
 
                     e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(5)) + 2, xLine)
                     e.Graphics.DrawString("Odpr.", mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(6)) + 2, xLine)
 
-                    If Nastavenia.ZobrazNahr = "1" Then
+                    If Main.GlobalLib.Nastavenia.ZobrazNahr = "1" Then
                         e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("Náhr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(7)) + 2, xLine)
                     End If
-                    If Nastavenia.NeodSvVyh = "1" Then
+                    If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
                         e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("Náhr.sv.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(8)) + 2, xLine)
                     End If
                     e.Graphics.DrawString("+/-", mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(9)) + 2 + 10, xLine)
                     '+10 aby zostal vycentrovany kvoli znamienkam a nie cislam
 
                     e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("Nadčas", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(10)) + 2, xLine)
-                    If Nastavenia.ZobrazPripl = "1" Then
+                    If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
                         e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("Po.pr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(11)) + 2, xLine)
                     End If
-                    If Nastavenia.ZobrazPriplNo = "1" Then
+                    If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then
                         e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("No.pr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(12)) + 2, xLine)
                     End If
-                    If Nastavenia.ZobrazOdpr1 = "1" Then
+                    If Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Then
                         e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("O-Pr.p.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(13)) + 2, xLine)
                         e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("O-Sv.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(14)) + 2, xLine)
                     End If
 
-                    If Nastavenia.ZobrazMZ = "1" Then
-                        If Nastavenia.ZobrazMZPSN = "0" Then
+                    If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                             e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("MZ-Pp", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(15)) + 2, xLine)
                         Else
                             e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("MZ-So", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(16)) + 2, xLine)
@@ -750,8 +750,8 @@ Public Class CPrintUzavDZ6
 
 
                 ' The configured row spacing applies only in portrait. Landscape keeps 1.
-                If Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
-                    Ymedzeradok = Nastavenia.NastaveniaTLZ1.T1MedzeraDP
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
+                    Ymedzeradok = Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1MedzeraDP
                 End If
                 ' Row height = font height + spacing above + spacing below. Example: 12 + 1 + 1 =
                 ' 14.
@@ -762,18 +762,18 @@ Public Class CPrintUzavDZ6
                         ' "0" colours the day and date text by day type. Any other value keeps the
                         ' text black and fills only the day cell background with the day-type
                         ' colour.
-                        If Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0" Then
                             Dim typdninastavenie As Object
                             typdninastavenie = mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & ""
                             If typdninastavenie = CStr(1) Then
                                 'sviatky
-                                mBrush = New SolidBrush(Color.FromArgb(CInt(Nastavenia.NastaveniaTLZ1.FarbaPP)))
+                                mBrush = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP)))
                             ElseIf typdninastavenie = CStr(3) Then
                                 'den pracovneho pokoja v sobotu
-                                mBrush = New SolidBrush(Color.FromArgb(CInt(Nastavenia.NastaveniaTLZ1.FarbaSVPP)))
+                                mBrush = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP)))
                             ElseIf typdninastavenie = CStr(2) Then
                                 'sobota/nedela
-                                mBrush = New SolidBrush(Color.FromArgb(CInt(Nastavenia.NastaveniaTLZ1.FarbaSV)))
+                                mBrush = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV)))
                             Else
                                 mBrush = Brushes.Black
                             End If
@@ -785,13 +785,13 @@ Public Class CPrintUzavDZ6
                             typdninastavenie = mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & ""
                             If typdninastavenie = CStr(1) Then
                                 'sviatky
-                                mbrushback = New SolidBrush(Color.FromArgb(CInt(Nastavenia.NastaveniaTLZ1.FarbaPP)))
+                                mbrushback = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP)))
                             ElseIf typdninastavenie = CStr(3) Then
                                 'den pracovneho pokoja v sobotu
-                                mbrushback = New SolidBrush(Color.FromArgb(CInt(Nastavenia.NastaveniaTLZ1.FarbaSVPP)))
+                                mbrushback = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP)))
                             ElseIf typdninastavenie = CStr(2) Then
                                 'sobota/nedela
-                                mbrushback = New SolidBrush(Color.FromArgb(CInt(Nastavenia.NastaveniaTLZ1.FarbaSV)))
+                                mbrushback = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV)))
                             Else
                                 mbrushback = Brushes.White
                             End If
@@ -806,7 +806,7 @@ Public Class CPrintUzavDZ6
                         Dim datum As String
                         datum = mDrDennyPrehlad(mItmDennyPrehlad).Item("Datum") & ""
                         ' Values that are not dates are printed unchanged.
-                        If Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
                             If IsDate(datum) Then
                                 datum = Format(CDate(datum), "dd.")
                             End If
@@ -827,7 +827,7 @@ Public Class CPrintUzavDZ6
                         lbt = mDrDennyPrehlad(mItmDennyPrehlad).Item("Odchod") & ""
                         e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(3), mY + Ymedzeradok)
 
-                        If Nastavenia.ManualEvidPrer = "1" Then
+                        If Main.GlobalLib.Nastavenia.ManualEvidPrer = "1" Then
                             lbt = mDrDennyPrehlad(mItmDennyPrehlad).Item("ManualEvidPrer") & ""
                             e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(4), mY + Ymedzeradok)
                         End If
@@ -838,12 +838,12 @@ Public Class CPrintUzavDZ6
                         lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("Odprac") & "")
                         e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(6), mY + Ymedzeradok)
 
-                        If Nastavenia.ZobrazNahr = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazNahr = "1" Then
                             lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("OdpracNahrada") & "")
                             e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(7), mY + Ymedzeradok)
                         End If
 
-                        If Nastavenia.NeodSvVyh = "1" Then
+                        If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
                             lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("NeodpracSv") & "")
                             e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(8), mY + Ymedzeradok)
                         End If
@@ -854,18 +854,18 @@ Public Class CPrintUzavDZ6
                         lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("NadcasDenny") & "")
                         e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(10), mY + Ymedzeradok)
 
-                        If Nastavenia.ZobrazPripl = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
                             lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("PopolPrip") & "")
                             e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(11), mY + Ymedzeradok)
                         End If
-                        If Nastavenia.ZobrazPriplNo = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then
                             lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("NocnyPrip") & "")
                             e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(12)), mY + Ymedzeradok)
                         End If
 
 
-                        If Nastavenia.ZobrazMZ = "1" Then
-                            If Nastavenia.ZobrazMZPSN = "0" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
+                            If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                                 lbt = mDrDennyPrehlad(mItmDennyPrehlad).Item("MzZvPp") & ""
                                 lbt = HMTime.FormatujHMTimePreTlac1(lbt)
                                 e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(15), mY + 1)
@@ -1221,7 +1221,7 @@ Public Class CPrintUzavDZ6
     End Sub
 
     Public Sub PrintDateTime(ByVal G As Graphics)
-        If Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
             Dim pmX As Integer
             If PrintDocument1.DefaultPageSettings.Landscape Then
                 pmX = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
@@ -1243,12 +1243,12 @@ Public Class CPrintUzavDZ6
         Dim pmY As Integer = PrintDocument1.DefaultPageSettings.Margins.Top + 34
         Dim hlavTextDatumCas As String = "10.00.04"
 
-        G.DrawString(hlavTextDatumCas, gFontUdajovA6, Brushes.Black, pmX + 2, pmY)
+        G.DrawString(hlavTextDatumCas, Main.[Global].gFontUdajovA6, Brushes.Black, pmX + 2, pmY)
     End Sub
     Public Sub PrintOwner(ByVal G As Graphics)
         Dim pmX As Integer = PrintDocument1.DefaultPageSettings.Margins.Left
         Dim pmY As Integer = PrintDocument1.DefaultPageSettings.Margins.Top
-        Dim hlavTextDatumCas As String = Nastavenia.NastaveniaLicenc.Vlastnik
+        Dim hlavTextDatumCas As String = Main.GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
         G.DrawString(hlavTextDatumCas, mFontHlavVlastnik, Brushes.Black, pmX, pmY)
     End Sub
     ''' <summary>
@@ -1308,12 +1308,12 @@ Public Class CPrintUzavDZ6
         Dim mPozY As Integer
         If Not PrintDocument1.DefaultPageSettings.Landscape Then
             mPozX = PrintDocument1.DefaultPageSettings.Margins.Left
-            mPozY = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            mPozY = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         Else
             mPozX = PrintDocument1.DefaultPageSettings.Margins.Left
-            mPozY = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            mPozY = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
         End If
-        G.DrawString(Nastavenia.NastaveniaTLZ2.TlacPata1, gFontHlavUdajovA6B, Brushes.Black, mPozX, mPozY)
+        G.DrawString(Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPata1, Main.[Global].gFontHlavUdajovA6B, Brushes.Black, mPozX, mPozY)
     End Sub
     Private Sub PrintDocument1_EndPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.EndPrint
         mZobrazeniePreview = False

@@ -161,13 +161,13 @@ Public Class CPrintUzavDZ9
         Application.DoEvents()
         Cursor.Current = Cursors.Default
         ' Margins are in hundredths of an inch, and the stored settings are scaled by 10.
-        PrintDocument1.DefaultPageSettings.Margins.Left = Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
-        PrintDocument1.DefaultPageSettings.Margins.Right = Nastavenia.NastaveniaTLZ.mOkrajRight * 10
-        PrintDocument1.DefaultPageSettings.Margins.Top = Nastavenia.NastaveniaTLZ.mOkrajTop * 10
-        PrintDocument1.DefaultPageSettings.Margins.Bottom = Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
+        PrintDocument1.DefaultPageSettings.Margins.Left = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
+        PrintDocument1.DefaultPageSettings.Margins.Right = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajRight * 10
+        PrintDocument1.DefaultPageSettings.Margins.Top = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajTop * 10
+        PrintDocument1.DefaultPageSettings.Margins.Bottom = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
 
         ' "0" means portrait; any other value means landscape.
-        If Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
             PrintDocument1.DefaultPageSettings.Landscape = False
         Else
             PrintDocument1.DefaultPageSettings.Landscape = True
@@ -182,23 +182,23 @@ Public Class CPrintUzavDZ9
             PrintDocument1.DefaultPageSettings = PageSetupDialog1.PageSettings
             Application.DoEvents()
             Cursor.Current = Cursors.WaitCursor
-            mFontUdajov = gFontUdajovA8
-            mFontHlavUdajov = gFontHlavUdajovA8B
-            mFontUdajovMaly = gFontUdajovA7
-            mFontHlavUdajovMaly = gFontHlavUdajovA7B
-            mFontHlavZostavy = gFontHlavZostavy
-            mFontHlavVlastnik = gFontHlavVlastnik
-            mFontNadpis1Zostavy = gFontNadpis1Zostavy
-            mFontNadpis2Zostavy = gFontNadpis2Zostavy
-            mFontHlavVelky = gFontHlavVelky
-            mFontUdajovDennyPrehlad = New Font(Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost))
-            mFontUdajovDennyPrehladBold = New Font(Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost), FontStyle.Bold)
+            mFontUdajov = Main.[Global].gFontUdajovA8
+            mFontHlavUdajov = Main.[Global].gFontHlavUdajovA8B
+            mFontUdajovMaly = Main.[Global].gFontUdajovA7
+            mFontHlavUdajovMaly = Main.[Global].gFontHlavUdajovA7B
+            mFontHlavZostavy = Main.[Global].gFontHlavZostavy
+            mFontHlavVlastnik = Main.[Global].gFontHlavVlastnik
+            mFontNadpis1Zostavy = Main.[Global].gFontNadpis1Zostavy
+            mFontNadpis2Zostavy = Main.[Global].gFontNadpis2Zostavy
+            mFontHlavVelky = Main.[Global].gFontHlavVelky
+            mFontUdajovDennyPrehlad = New Font(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost))
+            mFontUdajovDennyPrehladBold = New Font(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost), FontStyle.Bold)
             ' The header font is one point smaller than the data font.
-            mFontHlavUdajovDennyPrehlad = New Font(Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Regular)
+            mFontHlavUdajovDennyPrehlad = New Font(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Regular)
             ' Falls back to Arial at the same sizes when the configured typeface is not installed.
-            If JeFontNaPC(mFontUdajovDennyPrehlad.Name) = False Then
-                mFontUdajovDennyPrehlad = New Font("Arial", CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost))
-                mFontHlavUdajovDennyPrehlad = New Font("Arial", CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
+            If Main.GlobalLib.JeFontNaPC(mFontUdajovDennyPrehlad.Name) = False Then
+                mFontUdajovDennyPrehlad = New Font("Arial", CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost))
+                mFontHlavUdajovDennyPrehlad = New Font("Arial", CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
             End If
             With PrintDocument1.DefaultPageSettings
                 ' PaperSize does not follow orientation, so landscape swaps width and height.
@@ -255,7 +255,7 @@ Public Class CPrintUzavDZ9
     Private Sub VytlacHlavStlpca(ByVal [index] As Integer, ByVal str As String, ByVal g As Graphics, ByVal f As Font, ByVal sy As Integer, Optional indexDo As Integer = -1)
         Dim iTextX As Integer
         Dim w As Integer
-        str = PrelozTextSlovnik(str, "")
+        str = Main.GlobalLib.PrelozTextSlovnik(str, "")
         If mWDennyPrehladpalc(index) <> 0 Then
             w = mWDennyPrehladpalc(index)
             If indexDo > -1 Then
@@ -557,8 +557,8 @@ Public Class CPrintUzavDZ9
                 ' Extra row spacing from settings applies only in portrait; landscape keeps 1
                 ' unit. Row height is the font height plus this spacing above and below, for
                 ' example 14 + 2 × 3 = 20.
-                If Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
-                    LineHeightPodHlavickou = Nastavenia.NastaveniaTLZ1.T1MedzeraDP
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
+                    LineHeightPodHlavickou = Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1MedzeraDP
                 End If
                 LineHeightHlavicky = mFontUdajovDennyPrehlad.GetHeight(e.Graphics) + LineHeightPodHlavickou + LineHeightPodHlavickou
 
@@ -599,15 +599,15 @@ Public Class CPrintUzavDZ9
                         ' With T1FarbaPiPo set to "0", bSviatok stays False and the date cell is
                         ' not filled. Otherwise the date cell gets the configured colour for codes
                         ' 1, 2 or 3, and white for any other code.
-                        If Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0" Then
                             'Pohotovost
                             Select Case mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & ""
                                 Case "1"
-                                    LineColor = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaPP))
+                                    LineColor = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP))
                                 Case "3"
-                                    LineColor = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaSVPP))
+                                    LineColor = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP))
                                 Case "2"
-                                    LineColor = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaSV))
+                                    LineColor = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV))
                                 Case Else
                                     LineColor = Brushes.Black
                             End Select
@@ -617,11 +617,11 @@ Public Class CPrintUzavDZ9
                             LineColor = Brushes.Black
                             Select Case mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & ""
                                 Case "1"
-                                    Sviatok = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaPP))
+                                    Sviatok = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP))
                                 Case "3"
-                                    Sviatok = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaSVPP))
+                                    Sviatok = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP))
                                 Case "2"
-                                    Sviatok = New SolidBrush(Color.FromArgb(Nastavenia.NastaveniaTLZ1.FarbaSV))
+                                    Sviatok = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV))
                                 Case Else
                                     Sviatok = Brushes.White
                             End Select
@@ -1093,7 +1093,7 @@ Public Class CPrintUzavDZ9
         Dim datumstr As String
 
         ' Printed only when TlacDatumCas is "1".
-        If Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
             If PrintDocument1.DefaultPageSettings.Landscape = True Then
                 OdlHoraR = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
             Else
@@ -1101,7 +1101,7 @@ Public Class CPrintUzavDZ9
             End If
             Yt = PrintDocument1.DefaultPageSettings.Margins.Top
             datumstr = Today.ToShortDateString & " " & DateTime.Now.ToShortTimeString
-            G.DrawString(datumstr, gFontUdajovA6, Brushes.Black, OdlHoraR, Yt)
+            G.DrawString(datumstr, Main.[Global].gFontUdajovA6, Brushes.Black, OdlHoraR, Yt)
         End If
     End Sub
 
@@ -1117,7 +1117,7 @@ Public Class CPrintUzavDZ9
         End If
         Yt = PrintDocument1.DefaultPageSettings.Margins.Top + 10
         datumstr = "10.00.04"
-        G.DrawString(datumstr, gFontUdajovA6, Brushes.Black, OdlHoraR, Yt)
+        G.DrawString(datumstr, Main.[Global].gFontUdajovA6, Brushes.Black, OdlHoraR, Yt)
     End Sub
     Public Sub PrintOwner(ByVal G As Graphics)
         Dim OdlLeft As Integer
@@ -1125,7 +1125,7 @@ Public Class CPrintUzavDZ9
         Dim Vlastnik As String
         OdlLeft = PrintDocument1.DefaultPageSettings.Margins.Left
         Yt = PrintDocument1.DefaultPageSettings.Margins.Top
-        Vlastnik = Nastavenia.NastaveniaLicenc.Vlastnik
+        Vlastnik = Main.GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
         G.DrawString(Vlastnik, mFontHlavVlastnik, Brushes.Black, OdlLeft, Yt)
     End Sub
 
@@ -1202,13 +1202,13 @@ Public Class CPrintUzavDZ9
         Dim Yt As Integer
         Dim OlfL As Integer
         If PrintDocument1.DefaultPageSettings.Landscape = False Then
-            Yt = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            Yt = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
             OlfL = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            Yt = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight(G) - 1
+            Yt = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
             OlfL = PrintDocument1.DefaultPageSettings.Margins.Left
         End If
-        G.DrawString(STR, gFontHlavUdajovA6B, Brushes.Black, OlfL, Yt)
+        G.DrawString(STR, Main.[Global].gFontHlavUdajovA6B, Brushes.Black, OlfL, Yt)
     End Sub
 
     Private Sub PrintDocument1_EndPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.EndPrint

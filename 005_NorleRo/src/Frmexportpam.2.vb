@@ -37,7 +37,7 @@ Partial Public Class frmExportPAM
         For j As Integer = 0 To vPole.Length - 1
             ' Option Compare Text makes this comparison case-insensitive. The loop stops at the
             ' first match.
-            If vPole(j) = Nastavenia.NastaveniaLicenc.PoradCisloLic Then vJe = True
+            If vPole(j) = Main.GlobalLib.Nastavenia.NastaveniaLicenc.PoradCisloLic Then vJe = True
 
             If vJe Then
                 Exit For
@@ -45,7 +45,7 @@ Partial Public Class frmExportPAM
         Next
 
         If Not (vJe) Then
-            MsgBox("Táto verzia exportu nie je určená pre Vaše licenčné číslo (" & Nastavenia.NastaveniaLicenc.PoradCisloLic & ").", MsgBoxStyle.Exclamation)
+            MsgBox("Táto verzia exportu nie je určená pre Vaše licenčné číslo (" & Main.GlobalLib.Nastavenia.NastaveniaLicenc.PoradCisloLic & ").", MsgBoxStyle.Exclamation)
             Return False
         Else
             Return True
@@ -278,9 +278,9 @@ Partial Public Class frmExportPAM
             End If
 
             '' kontrola ci ma uzavreny mesiac
-            If (Nastavenia.NastaveniaPAM.PAMNadcPrepl <> "") Then
+            If (Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPrepl <> "") Then
                 With New UzavOp(False)
-                    .Init(DBConnection, False, "", "", False)
+                    .Init(Main.GlobalLib.DBConnection, False, "", "", False)
                     ' This check reads Me.Rok and Me.Mesiac as the caller set them, because the
                     ' combo values are copied into them only further down.
                     .WhereString = "RokUzav = " & Me.Rok & " AND MesiacUzav = " & Me.Mesiac
@@ -316,20 +316,20 @@ Partial Public Class frmExportPAM
         End If
 
         '' ulozenie posledneho faktu exportu dochadzky
-        Nastavenia.LastPAM = vTypeOut
+        Main.GlobalLib.Nastavenia.LastPAM = vTypeOut
         ' The chosen format is stored before any data is loaded, so it stays saved even when the
         ' export stops later.
-        WriteDBParamOznam("LastPAM", Nastavenia.LastPAM)
+        WriteDBParamOznam("LastPAM", Main.GlobalLib.Nastavenia.LastPAM)
 
         '' ulozenie faktu casovych intervalov
         If (Me.chkCasInt.Checked) Then
             ' PAMObdobie is saved from Checked alone, ignoring visibility, so it can be stored as
             ' "1" while vCasInt stays False for this export.
-            Nastavenia.PAMObdobie = "1"
+            Main.GlobalLib.Nastavenia.PAMObdobie = "1"
         Else
-            Nastavenia.PAMObdobie = "0"
+            Main.GlobalLib.Nastavenia.PAMObdobie = "0"
         End If
-        WriteDBParamOznam("PAMObdobie", Nastavenia.PAMObdobie)
+        WriteDBParamOznam("PAMObdobie", Main.GlobalLib.Nastavenia.PAMObdobie)
 
         Me.Mesiac = CType(Me.cboMesiacF.SelectedValue, Integer)
         Me.Rok = CType(Me.cboRokF.SelectedValue, Integer)
@@ -342,14 +342,14 @@ Partial Public Class frmExportPAM
             Dim vTableSumPrer As DataTable
 
             With New UzavOp(False)
-                .Init(DBConnection, False, "", "", False)
+                .Init(Main.GlobalLib.DBConnection, False, "", "", False)
                 .WhereString = "RokUzav = " & Me.Rok & " AND MesiacUzav = " & Me.Mesiac
                 .LoadData()
                 vTableSumUzav = .cisDataTable
             End With
 
             With New UzavPrerOp
-                .Init(DBConnection, False, "", "", False)
+                .Init(Main.GlobalLib.DBConnection, False, "", "", False)
                 .WhereString = "RokUzav = " & Me.Rok & " AND MesiacUzav = " & Me.Mesiac
                 .LoadData()
                 vTableSumPrer = .cisDataTable
@@ -372,7 +372,7 @@ Partial Public Class frmExportPAM
             End If
 
             With New UzavOp(False)
-                .Init(DBConnection, False, "", "", False)
+                .Init(Main.GlobalLib.DBConnection, False, "", "", False)
                 ' ''Nacitanie zoznamu z DB pre export
                 Dim vSelect As String = "SELECT * FROM dsUzav WITH (nolock) LEFT JOIN dsZamestnanec with (nolock) ON dsUzav.OsCislo = dsZamestnanec.OsCislo"
                 Dim vWhere As String = "RokUzav = " & Rok & " AND MesiacUzav = " & Mesiac
@@ -403,7 +403,7 @@ Partial Public Class frmExportPAM
                 If (vTypeOut = CalriTro.CPaM.TypPAM.AccessDB_reghosp_SOPS) Then
                     ''kontrola ze sa moze poslat dany mesiac
                     Dim vNeexportPAM2 As New PrerusenieNeexportPAMOp
-                    vNeexportPAM2.Init(DBConnection, False, "", "", False)
+                    vNeexportPAM2.Init(Main.GlobalLib.DBConnection, False, "", "", False)
                     Try
                         vNeexportPAM2.NacitajNeexportPAM("", vDataTable)
                     Catch exDB As CDSException
@@ -454,12 +454,12 @@ Partial Public Class frmExportPAM
 
             Dim vTableDenPr As New DataTable
             With New DochZamOAOp("dsDochZamA")
-                .Nastavenia = Nastavenia
+                .Nastavenia = Main.GlobalLib.Nastavenia
             End With
 
             Dim vDochZamOAxA As New DochZamOAx
-            vDochZamOAxA.Nastavenia = Nastavenia
-            vDochZamOAxA.DBConn = DBConnection
+            vDochZamOAxA.Nastavenia = Main.GlobalLib.Nastavenia
+            vDochZamOAxA.DBConn = Main.GlobalLib.DBConnection
             ' This builds the daily overview table once for the month; the loop below fills it for
             ' each employee in the closure list. If one employee fails to load, the whole export
             ' stops.
@@ -467,9 +467,9 @@ Partial Public Class frmExportPAM
 
             ' ''Nacitanie zoznamu z DB pre export
             Dim vTableOp As New UzavPrerOp
-            vTableOp.Init(DBConnection, False, "", "", False)
+            vTableOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
             Dim vTableOpIne As New InePriplZamUzavOp
-            vTableOpIne.Init(DBConnection, False, "", "", False)
+            vTableOpIne.Init(Main.GlobalLib.DBConnection, False, "", "", False)
             '' nacitanie denného prehladu zamestnancov zo zoznamu uzavierok
             For Each vRow As DataRow In mTableUzavPreExport.Rows
                 '' nacitanie dennych prehladov za FO
@@ -481,7 +481,7 @@ Partial Public Class frmExportPAM
                 vTableOp.TableName = "dsUzavPrer WITH (nolock)"
                 vTableOp.LoadData()
                 ''nacitanie iposh priplatkov
-                If (Nastavenia.DB_SumPriplatky) Then
+                If (Main.GlobalLib.Nastavenia.DB_SumPriplatky) Then
                     vTableOpIne.WhereString = ("InePriplRok = " & Rok & " AND InePriplMesiac = " & Mesiac & " AND OsCislo='" & Replace(vRow("OsCislo") & "", "'", "''")) & "'"
                     vTableOpIne.TableName = "dsInePriplZamUzav WITH (nolock)"
                     vTableOpIne.LoadData()

@@ -26,10 +26,10 @@ Public Class frmDBZalMail2
     Public Function Init(ByVal IntVersql As String) As Boolean
         Cursor.Current = Cursors.WaitCursor
 
-        eDirTempLocal.Text = Nastavenia.AdresarZalohaDB
+        eDirTempLocal.Text = Main.GlobalLib.Nastavenia.AdresarZalohaDB
         mIntVerSQL = IntVersql
 
-        If Nastavenia.ZipZalohaDB = "0" Then
+        If Main.GlobalLib.Nastavenia.ZipZalohaDB = "0" Then
             chkZip.Checked = False
         Else
             chkZip.Checked = True
@@ -38,7 +38,7 @@ Public Class frmDBZalMail2
         Dim ServerOK As Boolean
         Dim StrServer As String
         ServerOK = False
-        StrServer = Nastavenia.NastaveniaConn.Server.ToUpper
+        StrServer = Main.GlobalLib.Nastavenia.NastaveniaConn.Server.ToUpper
 
         ' Keeps only the host part of the server name, e.g. "PC01\SQLEXPRESS" becomes "PC01", so
         ' that a named instance is compared by machine name.
@@ -209,12 +209,12 @@ exitf:
 
         Dim newFileDirTempLocal As String = eDirTempLocal.Text
 
-        Nastavenia.AdresarZalohaDB = eDirTempLocal.Text
+        Main.GlobalLib.Nastavenia.AdresarZalohaDB = eDirTempLocal.Text
         ' Settings are saved before the backup runs, so the folder and the ZIP choice persist even
         ' when the backup fails.
-        Nastavenia.ZipZalohaDB = "1"
-        If chkZip.Checked = False Then Nastavenia.ZipZalohaDB = "0"
-        WriteXMLSettingsAPP(False)
+        Main.GlobalLib.Nastavenia.ZipZalohaDB = "1"
+        If chkZip.Checked = False Then Main.GlobalLib.Nastavenia.ZipZalohaDB = "0"
+        Main.[Global].WriteXMLSettingsAPP(False)
 
         cmdPotvrd.Enabled = False
         cmdZrus.Enabled = False
@@ -249,7 +249,7 @@ exitf:
         StrRok = Format(Today.Year, "0000") & Format(Today.Month, "00") & Format(Today.Day, "00")
 
         Dim StrMenoDBatab As String
-        StrMenoDBatab = Nastavenia.NastaveniaConn.Databaza.ToUpper
+        StrMenoDBatab = Main.GlobalLib.Nastavenia.NastaveniaConn.Databaza.ToUpper
 
         Dim fileNameBak As String
         Dim fileNameZip As String
@@ -302,7 +302,7 @@ exitf:
 
 
         Try
-            ctlbasl.Init(DBConnection, False, "", "", False)
+            ctlbasl.Init(Main.GlobalLib.DBConnection, False, "", "", False)
             ' BACKUP TO DISK writes the file through the SQL Server process on the server's own
             ' file system, which is why Init checks that the server is this machine. The closing
             ' bracket and the quote are doubled so the name and path stay inside their delimiters.

@@ -2,7 +2,7 @@ Imports CalriTro
 Imports CalriTro.HMTime
 Imports CalriTro.CMsgText
 Imports CalriTro.Main
-Imports CGlobalFrm
+Imports NorleRo.CGlobalFrm
 Imports ControlLib
 
 

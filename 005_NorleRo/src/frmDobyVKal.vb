@@ -7,7 +7,7 @@ Imports CalriTro.CMsgText
 Imports ControlLib.eBrowseDetailMod
 Imports ControlLib.netBrowseDet
 Imports CalriTro.Main
-Imports CGlobalFrm
+Imports NorleRo.CGlobalFrm
 Imports ControlLib
 
 

@@ -11,7 +11,6 @@ Partial Public Class frmDochZam
 
 #End Region
 
-    Private Property mDochZam As DochZam
 
 
     Private Function FrmCreateCisObj(ByVal o As Object, ByRef NewObj As Object, ByVal CisOp As Object) As Boolean

@@ -41,7 +41,7 @@ Partial Public Class frmDochZam
     ''' Holds whatever connection the global returned at construction; reassigning the global
     ''' connection later does not update this field.
     ''' </summary>
-    Dim dbConn As Main.clsDBConnection = Main.GlobalLib.DBConnection
+    Dim dbConn As CalriTro.CDBConnection = Main.GlobalLib.DBConnection
     Dim mPaintPrvyKrat As Boolean = True
     Dim mVytvorenyArchivPrerus As Boolean = False
 #End Region

@@ -11,11 +11,8 @@ Partial Public Class frmDochZam
 
     Private WithEvents mDochZam As CalriTro.DochZam
 
-    Private WithEvents frmPriebeh As frmDochZamPriebeh
     Private WithEvents frmVyberZostavy As frmDochZamTlac
 
-    Private Const cIndColNadcas As Int32 = 10 + 11
-    Private Const cIndColMzZvSv As Int32 = 11 + 11 + 10
 #End Region
 
 
@@ -35,7 +32,7 @@ Partial Public Class frmDochZam
                 Me.frmInfoPanelTmr.Show()
                 Me.lblMenoZam2.Left = (Me.Width - 300) \ 2
                 Me.lblMenoZam2.Width = 300
-                Me.lblMenoZam2.Text = CeleMenoZam(Me.mZamestnanec)
+                Me.lblMenoZam2.Text = Main.GlobalLib.CeleMenoZam(Me.mZamestnanec)
                 ' Brings this form back to the front after the timer form was shown.
                 Me.Activate()
                 Exit Sub

@@ -88,7 +88,7 @@ Partial Public Class frmDochZam
         ' Width is 120 when ZobrazPovDoba is "1", otherwise 85. Text comes from FormatujDennaNocna
         ' and colour from FormatujBezKalendara. An image from imlIne is drawn right-aligned in the
         ' same cell.
-        If Nastavenia.ZobrazPovDoba = "1" Then oStyle.Width = 120 Else oStyle.Width = 85
+        If Main.GlobalLib.Nastavenia.ZobrazPovDoba = "1" Then oStyle.Width = 120 Else oStyle.Width = 85
         oStyle.NullText = ""
         oStyle.DataFormatter = New CDataGridAColumn.DataFormatterDelegate(AddressOf FormatujDennaNocna)
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujBezKalendara)
@@ -154,7 +154,7 @@ Partial Public Class frmDochZam
         oStyle.HeaderText = ""
         ' The manual interruption marker is cInterval wide only when ManualEvidPrer is "1". It has
         ' no header text.
-        If Nastavenia.ManualEvidPrer = "1" Then oStyle.Width = cInterval Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.ManualEvidPrer = "1" Then oStyle.Width = cInterval Else oStyle.Width = 0
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujManualPrer)
         oStyle.NullText = ""
         oStyle.Alignment = HorizontalAlignment.Center
@@ -204,7 +204,7 @@ Partial Public Class frmDochZam
         oStyle.HeaderText = VratNazovStlpcaDP(oStyle.MappingName)
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorChyba)
-        If Nastavenia.ZobrazOdpracPrac = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.ZobrazOdpracPrac = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
 
@@ -214,7 +214,7 @@ Partial Public Class frmDochZam
         oStyle.HeaderText = VratNazovStlpcaDP(oStyle.MappingName)
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorChyba)
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
-        If Nastavenia.ZobrazNahr = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.ZobrazNahr = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
 
@@ -225,7 +225,7 @@ Partial Public Class frmDochZam
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
         ' Unworked holiday time shows when NeodSvVyh is "1". It is coloured by
         ' FormatujColorNeodpracSviatok rather than FormatujColorChyba.
-        If Nastavenia.NeodSvVyh = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
         oStyle.NullText = ""
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorNeodpracSviatok)
         colstylesDP.Add(oStyle)
@@ -239,7 +239,7 @@ Partial Public Class frmDochZam
         ' PM is hidden only when the fund counts holidays (FondPocetPdSv "1") and the split
         ' overtime display is off (ZobrazNadRozd "0"). The header is cleared too, so no caption
         ' remains for a zero-width column.
-        If Nastavenia.FondPocetPdSv = "1" And Nastavenia.ZobrazNadRozd = "0" Then
+        If Main.GlobalLib.Nastavenia.FondPocetPdSv = "1" And Main.GlobalLib.Nastavenia.ZobrazNadRozd = "0" Then
             oStyle.Width = 0
             oStyle.HeaderText = ""
         End If
@@ -255,7 +255,7 @@ Partial Public Class frmDochZam
         oStyle.Width = cSirkaStlPrer
         ' PMKD has its own switch and does not follow the PM condition. It is hidden only when
         ' ZobrazPMKD is "0".
-        If Nastavenia.ZobrazPMKD = "0" Then
+        If Main.GlobalLib.Nastavenia.ZobrazPMKD = "0" Then
             oStyle.Width = 0
             oStyle.HeaderText = ""
         End If
@@ -272,7 +272,7 @@ Partial Public Class frmDochZam
         oStyle.Width = cSirkaStlPrer
         ' Uses the same hiding condition as PM, so the daily overtime column and PM are shown or
         ' hidden together.
-        If Nastavenia.FondPocetPdSv = "1" And Nastavenia.ZobrazNadRozd = "0" Then
+        If Main.GlobalLib.Nastavenia.FondPocetPdSv = "1" And Main.GlobalLib.Nastavenia.ZobrazNadRozd = "0" Then
             oStyle.Width = 0
             oStyle.HeaderText = ""
         End If
@@ -295,7 +295,7 @@ Partial Public Class frmDochZam
         oStyle = New ControlLib.CDataGridAColumn
         oStyle.MappingName = "NadcasNoPrip"
         oStyle.HeaderText = VratNazovStlpcaDP(oStyle.MappingName)
-        If Nastavenia.SledNadcasNo = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.SledNadcasNo = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
@@ -305,7 +305,7 @@ Partial Public Class frmDochZam
         oStyle.HeaderText = VratNazovStlpcaDP(oStyle.MappingName)
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorChyba)
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
-        If Nastavenia.ZobrazPripl = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
@@ -316,7 +316,7 @@ Partial Public Class frmDochZam
         oStyle.HeaderText = VratNazovStlpcaDP(oStyle.MappingName)
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorChyba)
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
-        If Nastavenia.ZobrazPriplNo = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
 
@@ -326,7 +326,7 @@ Partial Public Class frmDochZam
         oStyle.HeaderText = VratNazovStlpcaDP(oStyle.MappingName)
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorChyba)
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
-        If Nastavenia.ZobrazOdpr1 = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
 
@@ -336,7 +336,7 @@ Partial Public Class frmDochZam
         oStyle.HeaderText = VratNazovStlpcaDP(oStyle.MappingName)
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorChyba)
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
-        If Nastavenia.ZobrazOdpr2 = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.ZobrazOdpr2 = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
 
@@ -346,7 +346,7 @@ Partial Public Class frmDochZam
         oStyle.HeaderText = VratNazovStlpcaDP(oStyle.MappingName)
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorChyba)
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
-        If Nastavenia.ZobrazOdpr3 = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.ZobrazOdpr3 = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
 
@@ -360,7 +360,7 @@ Partial Public Class frmDochZam
         ' Only one meal-voucher layout applies at a time. With ZobrazMZ "1" and ZobrazMZPSN "0",
         ' MzZvPp and MzZvSv show. With both "1", MzZvSo, MzZvNe and MzZvSv show. With ZobrazMZ
         ' "0", all four stay hidden.
-        If Nastavenia.ZobrazMZ = "1" AndAlso Nastavenia.ZobrazMZPSN = "0" Then oStyle.Width = cSirkaStlPrer
+        If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" AndAlso Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then oStyle.Width = cSirkaStlPrer
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
 
@@ -371,7 +371,7 @@ Partial Public Class frmDochZam
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorChyba)
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
         oStyle.Width = 0
-        If Nastavenia.ZobrazMZ = "1" AndAlso Nastavenia.ZobrazMZPSN = "1" Then oStyle.Width = cSirkaStlPrer
+        If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" AndAlso Main.GlobalLib.Nastavenia.ZobrazMZPSN = "1" Then oStyle.Width = cSirkaStlPrer
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
 
@@ -382,7 +382,7 @@ Partial Public Class frmDochZam
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorChyba)
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
         oStyle.Width = 0
-        If Nastavenia.ZobrazMZ = "1" AndAlso Nastavenia.ZobrazMZPSN = "1" Then oStyle.Width = cSirkaStlPrer
+        If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" AndAlso Main.GlobalLib.Nastavenia.ZobrazMZPSN = "1" Then oStyle.Width = cSirkaStlPrer
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
 
@@ -393,7 +393,7 @@ Partial Public Class frmDochZam
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorChyba)
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
         ' MzZvSv depends only on ZobrazMZ, so it shows in both meal-voucher layouts.
-        If Nastavenia.ZobrazMZ = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
 
@@ -469,7 +469,7 @@ Partial Public Class frmDochZam
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorChyba)
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
         ' Work over a holiday shows when NeodSvZP is "1".
-        If Nastavenia.NeodSvZP = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.NeodSvZP = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
 
@@ -479,10 +479,10 @@ Partial Public Class frmDochZam
 
         ' DB_RozsUzav is tested as a Boolean and takes precedence. When it is set, the note column
         ' shows regardless of AbsenAkoPozn.
-        If Nastavenia.DB_RozsUzav Then
+        If Main.GlobalLib.Nastavenia.DB_RozsUzav Then
             oStyle.Width = cInterval
         Else
-            If Nastavenia.AbsenAkoPozn = "1" Then oStyle.Width = cInterval Else oStyle.Width = 0
+            If Main.GlobalLib.Nastavenia.AbsenAkoPozn = "1" Then oStyle.Width = cInterval Else oStyle.Width = 0
         End If
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujPozn)
         oStyle.NullText = ""
@@ -508,7 +508,7 @@ Partial Public Class frmDochZam
         oStyle.HeaderText = "HS"
         ' The cost-centre column shows as an imlIne image at the narrow width, only when VyhHZM is
         ' "1".
-        If Nastavenia.VyhHZM = "1" Then oStyle.Width = cIndColNoPrip Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.VyhHZM = "1" Then oStyle.Width = cIndColNoPrip Else oStyle.Width = 0
         oStyle.ImageAlignment = HorizontalAlignment.Center
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHS)
         oStyle.ImageList = imlIne
@@ -530,7 +530,7 @@ Partial Public Class frmDochZam
         oStyle.HeaderText = "Neodp."
         oStyle.DataColorFormatter = New cdatagridacolumn.DataColorFormatterDelegate(AddressOf FormatujColorChyba)
         oStyle.DataFormatter = New cdatagridacolumn.DataFormatterDelegate(AddressOf FormatujHMTime)
-        If Nastavenia.ZobrazNeod = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
+        If Main.GlobalLib.Nastavenia.ZobrazNeod = "1" Then oStyle.Width = cSirkaStlPrer Else oStyle.Width = 0
         oStyle.NullText = ""
         colstylesDP.Add(oStyle)
 
@@ -581,7 +581,7 @@ Partial Public Class frmDochZam
         ' and its header stays as the style's default.
         oStyle = New ControlLib.CDataGridAColumn
         oStyle.MappingName = "StrListkyDen"
-        If (Nastavenia.StravneListky = "1") Then
+        If (Main.GlobalLib.Nastavenia.StravneListky = "1") Then
             oStyle.HeaderText = "Str."
             oStyle.Width = cIndColNoPrip
         Else
@@ -617,7 +617,7 @@ Partial Public Class frmDochZam
         oStyle = New ControlLib.CDataGridAColumn
         oStyle.MappingName = "PomerTelep"
 
-        If (Nastavenia.TelepVypoc = "1") Then
+        If (Main.GlobalLib.Nastavenia.TelepVypoc = "1") Then
             oStyle.HeaderText = "Telep."
             oStyle.Width = 40
         Else
@@ -659,8 +659,8 @@ Partial Public Class frmDochZam
                 ' 60 and the seconds formatter, and this overrides the caption rule, so even a "#"
                 ' column becomes visible. Split does not trim, so an entry written as "A, B" gives
                 ' " B", which matches no column name.
-                If (Nastavenia.IntDoPrerusZozSek <> "") Then
-                    Dim zaUpravu As String() = Split(Nastavenia.IntDoPrerusZozSek, ",")
+                If (Main.GlobalLib.Nastavenia.IntDoPrerusZozSek <> "") Then
+                    Dim zaUpravu As String() = Split(Main.GlobalLib.Nastavenia.IntDoPrerusZozSek, ",")
 
                     For Each upravaiterator As String In zaUpravu
                         If (upravaiterator = mTableDennyPrehlad.Columns(oStyle.MappingName).ColumnName) Then

@@ -41,11 +41,11 @@ Partial Public Class frmDochZam
     Friend WithEvents lblOdpracovane As System.Windows.Forms.Label
     Friend WithEvents lblPopolPrip As System.Windows.Forms.Label
     Friend WithEvents mnuUzav As System.Windows.Forms.ContextMenu
-    Friend WithEvents MenuItem3 As ControlLib.CAMenuItem
+    Friend WithEvents MenuItem3 As CAMenuItem
     Friend WithEvents mnuTlac As System.Windows.Forms.ContextMenu
-    Friend WithEvents mnuTlacAkt As ControlLib.CAMenuItem
-    Friend WithEvents MenuItem2 As ControlLib.CAMenuItem
-    Friend WithEvents mnuTlacVsetci As ControlLib.CAMenuItem
+    Friend WithEvents mnuTlacAkt As CAMenuItem
+    Friend WithEvents MenuItem2 As CAMenuItem
+    Friend WithEvents mnuTlacVsetci As CAMenuItem
     Friend WithEvents lblNadcasMinMesiac As System.Windows.Forms.Label
     Friend WithEvents lblNadcasMinMesiacL As System.Windows.Forms.Label
     Friend WithEvents lblAbsen As System.Windows.Forms.Label

@@ -39,14 +39,14 @@ Partial Public Class frmDochZamA
 
         col = New ControlLib.CDataGridAColumn
         col.MappingName = "KodPrerus"
-        col.HeaderText = PrelozTextSlovnik("Kód", "")
+        col.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Kód", "")
         col.NullText = ""
         col.Width = cSirkaStlPrer
         colstyles.Add(col)
 
         col = New ControlLib.CDataGridAColumn
         col.MappingName = "SkratkaPrerus"
-        col.HeaderText = PrelozTextSlovnik("Skratka", "")
+        col.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Skratka", "")
         col.NullText = ""
         col.Width = 70
         colstyles.Add(col)
@@ -54,13 +54,13 @@ Partial Public Class frmDochZamA
         col = New ControlLib.CDataGridAColumn
         col.MappingName = "NazovPrerusX"
         col.NullText = ""
-        col.HeaderText = PrelozTextSlovnik("Názov prerušenia", "")
+        col.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Názov prerušenia", "")
         col.Width = cSirkaStlPrer
         colstyles.Add(col)
 
         col = New ControlLib.CDataGridAColumn
         col.MappingName = "DlzkaUzavPrer"
-        col.HeaderText = PrelozTextSlovnik("Sumár", "")
+        col.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Sumár", "")
         col.DataFormatter = AddressOf FormatujHMTime
         col.NullText = ""
         col.Width = 80
@@ -73,14 +73,14 @@ Partial Public Class frmDochZamA
         colstyles = New Collection
         Dim col As New ControlLib.CDataGridAColumn
         col.MappingName = "RokZ"
-        col.HeaderText = PrelozTextSlovnik("Z roku", "")
+        col.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Z roku", "")
         col.NullText = ""
         col.Width = 60
         colstyles.Add(col)
 
         col = New ControlLib.CDataGridAColumn
         col.MappingName = "MesiacZ"
-        col.HeaderText = PrelozTextSlovnik("Z mesiaca", "")
+        col.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Z mesiaca", "")
         col.DataFormatter = AddressOf FormatujMesiac
         col.NullText = ""
         col.Width = 60
@@ -89,13 +89,13 @@ Partial Public Class frmDochZamA
         col = New ControlLib.CDataGridAColumn
         col.MappingName = "Cerpanie"
         col.NullText = ""
-        col.HeaderText = PrelozTextSlovnik("Čerpanie", "")
+        col.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Čerpanie", "")
         col.Width = 60
         colstyles.Add(col)
 
         col = New ControlLib.CDataGridAColumn
         col.MappingName = "TypCerp"
-        col.HeaderText = PrelozTextSlovnik("Typ čerpania", "")
+        col.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Typ čerpania", "")
         col.NullText = ""
         col.DataFormatter = AddressOf FormatujTypCerp
         col.Width = 10
@@ -341,15 +341,15 @@ Partial Public Class frmDochZamA
             ' Nothing.
             Select Case CType(o, String)
                 Case "PP"
-                    Return PrelozTextSlovnik("Popol. príplatok", "")
+                    Return Main.GlobalLib.PrelozTextSlovnik("Popol. príplatok", "")
                 Case "NO"
-                    Return PrelozTextSlovnik("Nočná práca", "")
+                    Return Main.GlobalLib.PrelozTextSlovnik("Nočná práca", "")
                 Case "N"
-                    Return PrelozTextSlovnik("Pružná (kĺzavá) doba", "")
+                    Return Main.GlobalLib.PrelozTextSlovnik("Pružná (kĺzavá) doba", "")
                 Case "NE"
-                    Return PrelozTextSlovnik("Nadčas v nedeľu", "")
+                    Return Main.GlobalLib.PrelozTextSlovnik("Nadčas v nedeľu", "")
                 Case Else
-                    Return PrelozTextSlovnik("Bez príplatku", "")
+                    Return Main.GlobalLib.PrelozTextSlovnik("Bez príplatku", "")
             End Select
         End If
     End Function

@@ -30,7 +30,7 @@ Partial Public Class frmDochZamExp
         ' A cancel returns before any column or row is added.
         If frm.ShowDialog(Me) = DialogResult.Cancel Then Return False
 
-        Dim PocetDesatin = Nastavenia.ExcelPocDesM
+        Dim PocetDesatin = Main.GlobalLib.Nastavenia.ExcelPocDesM
 
 
         ' naplnim tabulku udajmi
@@ -108,7 +108,7 @@ Partial Public Class frmDochZamExp
                                 ' A day counts when the value in that code's column is above zero.
                                 ' The list gets the day number with a trailing comma, for example
                                 ' "D: 3,15,".
-                                If HMTime.StringToDesCislo(r2(r1("KodPrerus")) & "", Nastavenia.ExcelPocDesM) > 0 Then
+                                If HMTime.StringToDesCislo(r2(r1("KodPrerus")) & "", Main.GlobalLib.Nastavenia.ExcelPocDesM) > 0 Then
                                     j += 1
                                     lists = lists + den & ","
                                 End If
@@ -182,7 +182,7 @@ Partial Public Class frmDochZamExp
                 r("OdpracNahradaSum") = HMTime.StringToDesCislo(r1("OdpracNahradaSum") & "", 2)
                 r("RozdielSum") = HMTime.StringToDesCislo(r1("RozdielSum") & "", 2)
 
-                If Nastavenia.SledNadcasPripl = "1" Then
+                If Main.GlobalLib.Nastavenia.SledNadcasPripl = "1" Then
                     ' ciselne (v ramci pripliacku) vo formate PP / NO
                     s_tmp = r1("PopolPrip") & ""                      ' PP / NO
                     ' With SledNadcasPripl = "1" the field holds text like "2:30 / 1:00", and only
@@ -221,7 +221,7 @@ Partial Public Class frmDochZamExp
             dial.DefaultExt = "dbf"
             dial.Filter = "DBF súbory (*.dbf)|*.dbf"
             dial.FileName = Subor
-            dial.InitialDirectory = Nastavenia.DirExport
+            dial.InitialDirectory = Main.GlobalLib.Nastavenia.DirExport
             dial.OverwritePrompt = False
             If dial.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                 Subor = dial.FileName
@@ -257,7 +257,7 @@ Partial Public Class frmDochZamExp
                 If r0("DobaPreDen") & "" <> "" Then
                     For Each z As CalriTro.Zamestnanec In aZam
                         If z.OsCislo = r0("OsCislo") Then
-                            pM = CeleMenoZam(z)
+                            pM = Main.GlobalLib.CeleMenoZam(z)
                             Exit For
                         End If
                     Next

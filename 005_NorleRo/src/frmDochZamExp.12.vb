@@ -26,7 +26,7 @@ Partial Public Class frmDochZamExp
                     ' The target column must already exist in the export table, and it carries no
                     ' year. For 5 March it is DEN5_3, the same name Export_5270 creates.
                     sstlpec = "DEN" & Day(sDat) & "_" & Month(sDat)
-                    c = HMTime.StringToDesCislo(drDenPrehlad(mDochZam.KodStlpcaOdprac) & "", Nastavenia.ExcelPocDesM)
+                    c = HMTime.StringToDesCislo(drDenPrehlad(mDochZam.KodStlpcaOdprac) & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
                     drExport(sstlpec) = c
                     HodDobySpolu = HodDobySpolu + c
                     ' Every matching day goes into HodDoby. Code 1 adds to SoNe, codes 2 and 3 add
@@ -49,11 +49,11 @@ Partial Public Class frmDochZamExp
         ' Summary totals are written only on the first row, so they are not repeated on the other
         ' rows of the same employee.
         If PrvyRiadok Then
-            drExport("SoNeSum") = HMTime.StringToDesCislo(drSumar("OdpracPpSum") & "", Nastavenia.ExcelPocDesM)
+            drExport("SoNeSum") = HMTime.StringToDesCislo(drSumar("OdpracPpSum") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
             ' Holiday total is the sum of two summary fields. For example, 8.5 plus 4 gives 12.5.
-            drExport("SvSum") = HMTime.StringToDesCislo(drSumar("OdpracSvSum") & "", Nastavenia.ExcelPocDesM) + HMTime.StringToDesCislo(drSumar("OdpracSvPpSum") & "", Nastavenia.ExcelPocDesM)
-            drExport("OdpracSum") = HMTime.StringToDesCislo(drSumar("OdpracovaneSum") & "", Nastavenia.ExcelPocDesM)
-            drExport("NadcasSum") = HMTime.StringToDesCislo(drSumar("Nadcas") & "", Nastavenia.ExcelPocDesM)
+            drExport("SvSum") = HMTime.StringToDesCislo(drSumar("OdpracSvSum") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM) + HMTime.StringToDesCislo(drSumar("OdpracSvPpSum") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
+            drExport("OdpracSum") = HMTime.StringToDesCislo(drSumar("OdpracovaneSum") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
+            drExport("NadcasSum") = HMTime.StringToDesCislo(drSumar("Nadcas") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
 
         End If
     End Sub
@@ -77,7 +77,7 @@ Partial Public Class frmDochZamExp
         Dim HoursWorked As Decimal
 
 
-        DesHod = Nastavenia.ExcelPocDesM
+        DesHod = Main.GlobalLib.Nastavenia.ExcelPocDesM
 
 
         TableUdaje.Columns.Add("PC", GetType(Integer))
@@ -137,7 +137,7 @@ Partial Public Class frmDochZamExp
                             sstlpec = "DEN" & Day(dDat) & "_" & Month(dDat)
                             drExportData(sstlpec) = drDPData("Prichod") & ""
                             drExportData2(sstlpec) = drDPData("Odchod") & ""
-                            HoursWorked = HMTime.StringToDesCislo(drDPData(mDochZam.KodStlpcaOdprac) & "", Nastavenia.ExcelPocDesM)
+                            HoursWorked = HMTime.StringToDesCislo(drDPData(mDochZam.KodStlpcaOdprac) & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
                             ' A day with zero hours leaves its cell empty rather than showing 0.
                             If HoursWorked <> 0 Then
                                 drExportData3(sstlpec) = HoursWorked
@@ -151,7 +151,7 @@ Partial Public Class frmDochZamExp
                     Next
                     ' The hour total comes from the summary row, not from adding up the daily
                     ' cells.
-                    drExportData3("HodSum") = HMTime.StringToDesCislo(drZamSum("OdpracovaneSum") & "", Nastavenia.ExcelPocDesM)
+                    drExportData3("HodSum") = HMTime.StringToDesCislo(drZamSum("OdpracovaneSum") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
                     drExportData3("DniSum") = DniPracovne
 
                     TableUdaje.Rows.Add(drExportData)

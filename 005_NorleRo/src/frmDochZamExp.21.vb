@@ -68,11 +68,11 @@ Partial Public Class frmDochZamExp
 
         ' colNazvy stays Nothing when PrerusSC is empty, and every later use is guarded against
         ' that.
-        If Nastavenia.PrerusSC <> "" Then
-            colNazvy = Split(Nastavenia.PrerusSC, ",", , CompareMethod.Text)
+        If Main.GlobalLib.Nastavenia.PrerusSC <> "" Then
+            colNazvy = Split(Main.GlobalLib.Nastavenia.PrerusSC, ",", , CompareMethod.Text)
         End If
 
-        zaokr = Nastavenia.ExcelPocDesM
+        zaokr = Main.GlobalLib.Nastavenia.ExcelPocDesM
 
         TableUdaje.Columns.Add("PC", GetType(String))
         TableUdaje.Columns.Add("OsCislo", GetType(String))
@@ -93,7 +93,7 @@ Partial Public Class frmDochZamExp
 
         TableUdaje.Columns.Add("OdprHod", GetType(String))
         TableUdaje.Columns.Add("OdprDni", GetType(String))
-        If Nastavenia.PrerusSC <> "" Then
+        If Main.GlobalLib.Nastavenia.PrerusSC <> "" Then
             If Not colNazvy Is Nothing Then
                 If colNazvy.Length > 0 Then
                     lenPrer = colNazvy.Length - 1
@@ -134,7 +134,7 @@ Partial Public Class frmDochZamExp
         Dim PcRadok As Integer = 1
 
         Dim objPrerusenieOp As CBaseClass = New PrerusenieOp
-        objPrerusenieOp.Init(DBConnection, False, "", "", False)
+        objPrerusenieOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
         ' Only interruption definitions with PracDoba '3' are loaded, and they are passed to
         ' VratTrvaniaPreruseni for each day.
         objPrerusenieOp.WhereString = "PracDoba='3'"

@@ -13,7 +13,7 @@ Partial Public Class frmExportPAM
     ''' Rebuilds all four target tables and fills them from the summaries. Returns False after
     ''' showing the error if any step throws, otherwise True.
     ''' </summary>
-    Private Function ConvertTablePAM(ByVal Index As CalriTro.CPaM.TypPAM, ByVal Mesiac As Int32, ByVal Rok As Int32, ByVal eVolanie As eVolanie _
+    Private Function ConvertTablePAM(ByVal Index As CalriTro.CPaM.TypPAM, ByVal Mesiac As Int32, ByVal Rok As Int32, ByVal eVolanie As CGlobalFrm.eVolanie _
                                      , ByVal zdrojSum As DataTable, ByVal zdrojPrer As DataTable _
                                      , ByRef cielSum As DataTable, ByRef cielPrerSum As DataTable, ByRef cielTableZam As DataTable, ByRef cielPrerusRozpis As DataTable _
                                      , ByVal SpracujIntervalyPreruseni As Boolean, ByVal WhereZam As String) As Boolean
@@ -36,7 +36,7 @@ Partial Public Class frmExportPAM
             Dim r As DataRow
             ' The CEL branch takes the closing values from zdrojSum and zdrojPrer row by row, with
             ' no check against the selected employees.
-            If eVolanie = eVolanie.CEL Then
+            If eVolanie = CGlobalFrm.eVolanie.eUzav Then
                 For Each DR In zdrojSum.Rows
                     r = cielSum.NewRow
                     r("OsCislo") = DR("OsCislo") & ""

@@ -15,12 +15,12 @@ Partial Public Class frmKalendare
 
         ' When the fund comes from working time, the field holds a daily average and lines up with
         ' the validity date. Otherwise it sits at a fixed offset of 280.
-        If Nastavenia.FondZPracDoby = "1" Then
-            lblDlzkaCelodenne.Text = PrelozTextSlovnik("Denný priemer")
+        If Main.GlobalLib.Nastavenia.FondZPracDoby = "1" Then
+            lblDlzkaCelodenne.Text = Main.GlobalLib.PrelozTextSlovnik("Denný priemer")
             eDlzkaCelodenne.Left = eDatPlatKalOd.Left
             lblInfoCD.Visible = True
         Else
-            lblDlzkaCelodenne.Text = PrelozTextSlovnik("Dĺžka trvania celodenného prerušenia")
+            lblDlzkaCelodenne.Text = Main.GlobalLib.PrelozTextSlovnik("Dĺžka trvania celodenného prerušenia")
             eDlzkaCelodenne.Left = 280
             lblInfoCD.Visible = False
         End If
@@ -31,7 +31,7 @@ Partial Public Class frmKalendare
         gridDobyKal.Init(eBrowseDetailMod.InMemoryMod, mTableDobyKal, vNastMask)
 
         'ak sa pouziva rozsirene uzavierka
-        If Nastavenia.DB_RozsUzav = True Then
+        If Main.GlobalLib.Nastavenia.DB_RozsUzav = True Then
             Dim vNastMaskKalPl As Collection
             NastavGridKalPlan(vNastMaskKalPl)
             gridKalPlan.Init(eBrowseDetailMod.InMemoryMod, mTableKalPlan, vNastMaskKalPl)
@@ -46,31 +46,31 @@ Partial Public Class frmKalendare
         ' leading space and later parts a comma. For example, with work and surcharges enabled the
         ' title reads "Zaokrúhľovanie odpracovanej doby, príplatkov". With none enabled the group
         ' is hidden.
-        If Nastavenia.KalZaokNieOdpr = "0" Then
+        If Main.GlobalLib.Nastavenia.KalZaokNieOdpr = "0" Then
             If zaokrHlav <> "" Then
-                zaokrHlav &= ", " & PrelozTextSlovnik("odpracovanej doby")
+                zaokrHlav &= ", " & Main.GlobalLib.PrelozTextSlovnik("odpracovanej doby")
             Else
-                zaokrHlav = " " & PrelozTextSlovnik("odpracovanej doby")
+                zaokrHlav = " " & Main.GlobalLib.PrelozTextSlovnik("odpracovanej doby")
             End If
         End If
-        If Nastavenia.KalZaokNieNadcas = "0" Then
+        If Main.GlobalLib.Nastavenia.KalZaokNieNadcas = "0" Then
             If zaokrHlav <> "" Then
-                zaokrHlav &= ", " & PrelozTextSlovnik("nadčasov")
+                zaokrHlav &= ", " & Main.GlobalLib.PrelozTextSlovnik("nadčasov")
             Else
-                zaokrHlav = " " & PrelozTextSlovnik("nadčasov")
+                zaokrHlav = " " & Main.GlobalLib.PrelozTextSlovnik("nadčasov")
             End If
         End If
-        If Nastavenia.KalZaokNiePripl = "0" Then
+        If Main.GlobalLib.Nastavenia.KalZaokNiePripl = "0" Then
             If zaokrHlav <> "" Then
-                zaokrHlav &= ", " & PrelozTextSlovnik("príplatkov")
+                zaokrHlav &= ", " & Main.GlobalLib.PrelozTextSlovnik("príplatkov")
             Else
-                zaokrHlav = " " & PrelozTextSlovnik("príplatkov")
+                zaokrHlav = " " & Main.GlobalLib.PrelozTextSlovnik("príplatkov")
             End If
         End If
         If zaokrHlav = "" Then
             grZaoDoch.Visible = False
         Else
-            grZaoDoch.Text = PrelozTextSlovnik("Zaokrúhľovanie") & zaokrHlav
+            grZaoDoch.Text = Main.GlobalLib.PrelozTextSlovnik("Zaokrúhľovanie") & zaokrHlav
         End If
 
     End Sub
@@ -269,7 +269,7 @@ Partial Public Class frmKalendare
         'detail zaznamy
         VyplnDobyKal(o.KodKal)
         'ak sa pouziva rozsirene uzavierka
-        If Nastavenia.DB_RozsUzav = True Then
+        If Main.GlobalLib.Nastavenia.DB_RozsUzav = True Then
             VyplnKalPlan(o.KodKal)
             VyplnKalFond(o.KodKal)
         End If

@@ -136,7 +136,7 @@ Partial Public Class frmKalendare
 
     Private Sub ZobrazPomoc()
 
-        Help.ShowHelp(Me, AppHelpPath, HelpNavigator.Topic, "/pg/frmkalendare.htm")
+        Help.ShowHelp(Me, Main.[Global].AppHelpPath, HelpNavigator.Topic, "/pg/frmkalendare.htm")
 
     End Sub
 

@@ -44,23 +44,23 @@ Partial Public Class frmNastavenia
         End If
 
         'ulozenie Applikacnych parametrov do XML Settings.config
-        Nastavenia.DirExport = eDirExport.Text
-        Nastavenia.DirExportPAM = eDirExportPAM.Text
+        Main.GlobalLib.Nastavenia.DirExport = eDirExport.Text
+        Main.GlobalLib.Nastavenia.DirExportPAM = eDirExportPAM.Text
 
-        Nastavenia.AdresarZalohaDB = eDirBackup.Text
-        Nastavenia.DirPrikNadcas = eDirPrikNadcas.Text
-        Nastavenia.SablPrikNadcas = eSablPrikNadcas.Text
+        Main.GlobalLib.Nastavenia.AdresarZalohaDB = eDirBackup.Text
+        Main.GlobalLib.Nastavenia.DirPrikNadcas = eDirPrikNadcas.Text
+        Main.GlobalLib.Nastavenia.SablPrikNadcas = eSablPrikNadcas.Text
 
-        Nastavenia.SprDirSablonyExcel = eSprDirSablonyExcel.Text
+        Main.GlobalLib.Nastavenia.SprDirSablonyExcel = eSprDirSablonyExcel.Text
 
         ' Flags in these settings are stored as the strings "1" and "0", not as Booleans.
-        If chkAutUpdate.Checked Then Nastavenia.AutUpdate = "1" Else Nastavenia.AutUpdate = "0"
-        Nastavenia.DirUpdate = eDirUpdate.Text
-        If chkProtSpr.Checked Then Nastavenia.ProtSpr = "1" Else Nastavenia.ProtSpr = "0"
-        If chkSpracLog.Checked Then Nastavenia.LogSpr = "1" Else Nastavenia.LogSpr = "0"
-        Nastavenia.LogSprFile = eSpracLog.Text
-        Nastavenia.LogAutCD = eLogAutCD.Text
-        If chkExcelEn.Checked Then Nastavenia.ExcelEn = "1" Else Nastavenia.ExcelEn = "0"
+        If chkAutUpdate.Checked Then Main.GlobalLib.Nastavenia.AutUpdate = "1" Else Main.GlobalLib.Nastavenia.AutUpdate = "0"
+        Main.GlobalLib.Nastavenia.DirUpdate = eDirUpdate.Text
+        If chkProtSpr.Checked Then Main.GlobalLib.Nastavenia.ProtSpr = "1" Else Main.GlobalLib.Nastavenia.ProtSpr = "0"
+        If chkSpracLog.Checked Then Main.GlobalLib.Nastavenia.LogSpr = "1" Else Main.GlobalLib.Nastavenia.LogSpr = "0"
+        Main.GlobalLib.Nastavenia.LogSprFile = eSpracLog.Text
+        Main.GlobalLib.Nastavenia.LogAutCD = eLogAutCD.Text
+        If chkExcelEn.Checked Then Main.GlobalLib.Nastavenia.ExcelEn = "1" Else Main.GlobalLib.Nastavenia.ExcelEn = "0"
 
         ' xuser, xpop, xpoz1 and xpoz2 are passed to WriteXMLSettingsDB and then, on failure,
         ' straight to MessageWDS as the code and three parameters.
@@ -73,7 +73,7 @@ Partial Public Class frmNastavenia
 
         ' Only PristPrava "4" may change the settings in this block. For other users they keep
         ' their loaded values and are written back unchanged.
-        If Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
             ' The two comma lists must not share a code. Items are compared as split, with no
             ' trimming, and Option Compare Text makes the test case-insensitive. For example
             ' "10,20" against "20,30" is rejected on 20, but "10, 20" against "20" passes because
@@ -97,266 +97,266 @@ Partial Public Class frmNastavenia
                     Next
                 Next
             End If
-            If chkPlanCD.Checked Then Nastavenia.PlanCD = "1" Else Nastavenia.PlanCD = "0"
-            Nastavenia.PlanCDzoz = ePlanCDzoz.tbText
-            If chkPlanCDDelPokrCD.Checked Then Nastavenia.PlanCDDelPokrCD = "1" Else Nastavenia.PlanCDDelPokrCD = "0"
+            If chkPlanCD.Checked Then Main.GlobalLib.Nastavenia.PlanCD = "1" Else Main.GlobalLib.Nastavenia.PlanCD = "0"
+            Main.GlobalLib.Nastavenia.PlanCDzoz = ePlanCDzoz.tbText
+            If chkPlanCDDelPokrCD.Checked Then Main.GlobalLib.Nastavenia.PlanCDDelPokrCD = "1" Else Main.GlobalLib.Nastavenia.PlanCDDelPokrCD = "0"
 
             ' PovolEmulatorVed is reset first, so it can be "1" only when chkEmulator and its own
             ' box are both checked.
-            Nastavenia.PovolEmulatorVed = "0"
+            Main.GlobalLib.Nastavenia.PovolEmulatorVed = "0"
             If chkEmulator.Checked Then
-                Nastavenia.ZakazanyEmulator = "1"
-                If chkPovolEmulatorVed.Checked Then Nastavenia.PovolEmulatorVed = "1"
+                Main.GlobalLib.Nastavenia.ZakazanyEmulator = "1"
+                If chkPovolEmulatorVed.Checked Then Main.GlobalLib.Nastavenia.PovolEmulatorVed = "1"
             Else
-                Nastavenia.ZakazanyEmulator = "0"
+                Main.GlobalLib.Nastavenia.ZakazanyEmulator = "0"
             End If
 
-            If chkPovolEmulWebCam.Checked Then Nastavenia.PovolEmulWebCam = "1" Else Nastavenia.PovolEmulWebCam = "0"
+            If chkPovolEmulWebCam.Checked Then Main.GlobalLib.Nastavenia.PovolEmulWebCam = "1" Else Main.GlobalLib.Nastavenia.PovolEmulWebCam = "0"
 
-            If chkEmulatorEvid.Checked Then Nastavenia.EmulatorEvid = "1" Else Nastavenia.EmulatorEvid = "0"
-            If chkEmulatorAdres.Checked Then Nastavenia.EmulatorAdres = "1" Else Nastavenia.EmulatorAdres = "0"
+            If chkEmulatorEvid.Checked Then Main.GlobalLib.Nastavenia.EmulatorEvid = "1" Else Main.GlobalLib.Nastavenia.EmulatorEvid = "0"
+            If chkEmulatorAdres.Checked Then Main.GlobalLib.Nastavenia.EmulatorAdres = "1" Else Main.GlobalLib.Nastavenia.EmulatorAdres = "0"
 
-            If chkZmenyParUzav.Checked Then Nastavenia.ZmenyParUzav = "1" Else Nastavenia.ZmenyParUzav = "0"
+            If chkZmenyParUzav.Checked Then Main.GlobalLib.Nastavenia.ZmenyParUzav = "1" Else Main.GlobalLib.Nastavenia.ZmenyParUzav = "0"
             ' DomenaPovol and WinAuthLocalEnable are always stored with the same value.
             If chkDomenaPovol.Checked Then
-                Nastavenia.DomenaPovol = "1"
-                Nastavenia.WinAuthLocalEnable = "1"
+                Main.GlobalLib.Nastavenia.DomenaPovol = "1"
+                Main.GlobalLib.Nastavenia.WinAuthLocalEnable = "1"
             Else
-                Nastavenia.DomenaPovol = "0"
-                Nastavenia.WinAuthLocalEnable = "0"
+                Main.GlobalLib.Nastavenia.DomenaPovol = "0"
+                Main.GlobalLib.Nastavenia.WinAuthLocalEnable = "0"
             End If
             ' LDAPauth is "1" only with non-blank server text and the box checked. The server text
             ' itself is saved untrimmed in either case.
-            Nastavenia.LDAPauth = "0"
+            Main.GlobalLib.Nastavenia.LDAPauth = "0"
             If Trim(eLDAP.Text) <> "" AndAlso chkLDAP.Checked Then
-                Nastavenia.LDAPauth = "1" 'neprazdny retazec umozni pouzitie
+                Main.GlobalLib.Nastavenia.LDAPauth = "1" 'neprazdny retazec umozni pouzitie
             End If
-            Nastavenia.LDAPserver = eLDAP.Text
+            Main.GlobalLib.Nastavenia.LDAPserver = eLDAP.Text
 
 
             ' An empty box always stores "", whatever the checkbox says. Otherwise the checkbox
             ' prepends "#,", so "A,B" becomes "#,A,B". xEmulZoz is reset before each of the three
             ' lists so one list's marker cannot carry into the next.
             Dim xEmulZoz As String = ""
-            Nastavenia.EmulatorZoznam1 = ""
+            Main.GlobalLib.Nastavenia.EmulatorZoznam1 = ""
             If eEmulatorZoznam1.tbText <> "" Then
                 If chkEmulatorZoznamOkr1.Checked Then xEmulZoz = "#,"
-                Nastavenia.EmulatorZoznam1 = xEmulZoz & eEmulatorZoznam1.tbText
+                Main.GlobalLib.Nastavenia.EmulatorZoznam1 = xEmulZoz & eEmulatorZoznam1.tbText
             End If
 
             xEmulZoz = ""
-            Nastavenia.EmulatorZoznam2 = ""
+            Main.GlobalLib.Nastavenia.EmulatorZoznam2 = ""
             If eEmulatorZoznam2.tbText <> "" Then
                 If chkEmulatorZoznamOkr2.Checked Then xEmulZoz = "#,"
-                Nastavenia.EmulatorZoznam2 = xEmulZoz & eEmulatorZoznam2.tbText
+                Main.GlobalLib.Nastavenia.EmulatorZoznam2 = xEmulZoz & eEmulatorZoznam2.tbText
             End If
 
             xEmulZoz = ""
-            Nastavenia.EmulatorZoznam3 = ""
+            Main.GlobalLib.Nastavenia.EmulatorZoznam3 = ""
             If eEmulatorZoznam3.tbText <> "" Then
                 If chkEmulatorZoznamOkr3.Checked Then xEmulZoz = "#,"
-                Nastavenia.EmulatorZoznam3 = xEmulZoz & eEmulatorZoznam3.tbText
+                Main.GlobalLib.Nastavenia.EmulatorZoznam3 = xEmulZoz & eEmulatorZoznam3.tbText
             End If
 
-            If chkAbsenAkoPozn.Checked Then Nastavenia.AbsenAkoPozn = "1" Else Nastavenia.AbsenAkoPozn = "0"
+            If chkAbsenAkoPozn.Checked Then Main.GlobalLib.Nastavenia.AbsenAkoPozn = "1" Else Main.GlobalLib.Nastavenia.AbsenAkoPozn = "0"
 
             ' These boxes must hold whole numbers. CInt throws on empty or non-numeric text, and
             ' the exception leaves this handler with only part of Nastavenia assigned and nothing
             ' written.
-            Nastavenia.PocetZnKarty = CInt(eCisloKarty.tbText)
-            Nastavenia.PocetZnKartyReader = CInt(eCisloKartyReader.tbText)
-            Nastavenia.CmdTimeout = CInt(eCmdTimeout.tbText)
-            Nastavenia.OfflinePredMes = CInt(eOfflinePredMes.tbText)
+            Main.GlobalLib.Nastavenia.PocetZnKarty = CInt(eCisloKarty.tbText)
+            Main.GlobalLib.Nastavenia.PocetZnKartyReader = CInt(eCisloKartyReader.tbText)
+            Main.GlobalLib.Nastavenia.CmdTimeout = CInt(eCmdTimeout.tbText)
+            Main.GlobalLib.Nastavenia.OfflinePredMes = CInt(eOfflinePredMes.tbText)
 
             ' CStr turns a missing selection into "".
-            Nastavenia.IntervalZalDB = CStr(cboZalDB.SelectedValue)
+            Main.GlobalLib.Nastavenia.IntervalZalDB = CStr(cboZalDB.SelectedValue)
 
-            If chkWarnNoTrans.Checked Then Nastavenia.WarnNoTrans = "1" Else Nastavenia.WarnNoTrans = "0"
-            If chkBezDatVyst.Checked Then Nastavenia.BezDatVyst = "1" Else Nastavenia.BezDatVyst = "0"
+            If chkWarnNoTrans.Checked Then Main.GlobalLib.Nastavenia.WarnNoTrans = "1" Else Main.GlobalLib.Nastavenia.WarnNoTrans = "0"
+            If chkBezDatVyst.Checked Then Main.GlobalLib.Nastavenia.BezDatVyst = "1" Else Main.GlobalLib.Nastavenia.BezDatVyst = "0"
 
-            If chkZamFilterSoSprac.Checked Then Nastavenia.ZamFilterSoSprac = "1" Else Nastavenia.ZamFilterSoSprac = "0"
+            If chkZamFilterSoSprac.Checked Then Main.GlobalLib.Nastavenia.ZamFilterSoSprac = "1" Else Main.GlobalLib.Nastavenia.ZamFilterSoSprac = "0"
 
-            If chkZamStrSys.Checked Then Nastavenia.ZamStrSys = "1" Else Nastavenia.ZamStrSys = "0"
+            If chkZamStrSys.Checked Then Main.GlobalLib.Nastavenia.ZamStrSys = "1" Else Main.GlobalLib.Nastavenia.ZamStrSys = "0"
 
             'kalendar
-            If chkKalZaokNieOdpr.Checked Then Nastavenia.KalZaokNieOdpr = "0" Else Nastavenia.KalZaokNieOdpr = "1"
+            If chkKalZaokNieOdpr.Checked Then Main.GlobalLib.Nastavenia.KalZaokNieOdpr = "0" Else Main.GlobalLib.Nastavenia.KalZaokNieOdpr = "1"
             ' The Nie boxes store inverted values, as on the line above: checked gives "0".
-            If chkKalZaokNieNadcas.Checked Then Nastavenia.KalZaokNieNadcas = "0" Else Nastavenia.KalZaokNieNadcas = "1"
-            If chkKalZaokNiePripl.Checked Then Nastavenia.KalZaokNiePripl = "0" Else Nastavenia.KalZaokNiePripl = "1"
+            If chkKalZaokNieNadcas.Checked Then Main.GlobalLib.Nastavenia.KalZaokNieNadcas = "0" Else Main.GlobalLib.Nastavenia.KalZaokNieNadcas = "1"
+            If chkKalZaokNiePripl.Checked Then Main.GlobalLib.Nastavenia.KalZaokNiePripl = "0" Else Main.GlobalLib.Nastavenia.KalZaokNiePripl = "1"
 
-            If chkKalZaokLenKladny.Checked Then Nastavenia.KalZaokLenKladny = "1" Else Nastavenia.KalZaokLenKladny = "0"
+            If chkKalZaokLenKladny.Checked Then Main.GlobalLib.Nastavenia.KalZaokLenKladny = "1" Else Main.GlobalLib.Nastavenia.KalZaokLenKladny = "0"
 
-            If chkKalZaokOTStred.Checked Then Nastavenia.KalZaokOTStred = "1" Else Nastavenia.KalZaokOTStred = "0"
-            If chkKalZaokObd.Checked Then Nastavenia.KalZaokObd = "1" Else Nastavenia.KalZaokObd = "0"
-            If chkKalZaokPrerUprOdp.Checked Then Nastavenia.KalZaokPrerUprOdp = "1" Else Nastavenia.KalZaokPrerUprOdp = "0"
-            If chkKalZaokNiePriFikt.Checked Then Nastavenia.KalZaokNiePriFikt = "1" Else Nastavenia.KalZaokNiePriFikt = "0"
-            If chkZobrZaokPrOd.Checked Then Nastavenia.ZobrZaokPrOd = "1" Else Nastavenia.ZobrZaokPrOd = "0"
+            If chkKalZaokOTStred.Checked Then Main.GlobalLib.Nastavenia.KalZaokOTStred = "1" Else Main.GlobalLib.Nastavenia.KalZaokOTStred = "0"
+            If chkKalZaokObd.Checked Then Main.GlobalLib.Nastavenia.KalZaokObd = "1" Else Main.GlobalLib.Nastavenia.KalZaokObd = "0"
+            If chkKalZaokPrerUprOdp.Checked Then Main.GlobalLib.Nastavenia.KalZaokPrerUprOdp = "1" Else Main.GlobalLib.Nastavenia.KalZaokPrerUprOdp = "0"
+            If chkKalZaokNiePriFikt.Checked Then Main.GlobalLib.Nastavenia.KalZaokNiePriFikt = "1" Else Main.GlobalLib.Nastavenia.KalZaokNiePriFikt = "0"
+            If chkZobrZaokPrOd.Checked Then Main.GlobalLib.Nastavenia.ZobrZaokPrOd = "1" Else Main.GlobalLib.Nastavenia.ZobrZaokPrOd = "0"
 
-            If opKlzPrvyPrichod.Checked Then Nastavenia.KlzPrvyPrich = "1" Else Nastavenia.KlzPrvyPrich = "0"
-            If chkPruzNadcMoznPrit.Checked Then Nastavenia.PruzNadcMoznPrit = "1" Else Nastavenia.PruzNadcMoznPrit = "0"
+            If opKlzPrvyPrichod.Checked Then Main.GlobalLib.Nastavenia.KlzPrvyPrich = "1" Else Main.GlobalLib.Nastavenia.KlzPrvyPrich = "0"
+            If chkPruzNadcMoznPrit.Checked Then Main.GlobalLib.Nastavenia.PruzNadcMoznPrit = "1" Else Main.GlobalLib.Nastavenia.PruzNadcMoznPrit = "0"
 
-            If chkDMinNadcasAjPreOdpr.Checked Then Nastavenia.DMinNadcasAjPreOdpr = "1" Else Nastavenia.DMinNadcasAjPreOdpr = "0"
-            If chkDMaxNadcasAjPreOdpr.Checked Then Nastavenia.DMaxNadcasAjPreOdpr = "1" Else Nastavenia.DMaxNadcasAjPreOdpr = "0"
-            If chkDMaxDlzkaNahr.Checked Then Nastavenia.DMaxDlzkaNahr = "1" Else Nastavenia.DMaxDlzkaNahr = "0"
+            If chkDMinNadcasAjPreOdpr.Checked Then Main.GlobalLib.Nastavenia.DMinNadcasAjPreOdpr = "1" Else Main.GlobalLib.Nastavenia.DMinNadcasAjPreOdpr = "0"
+            If chkDMaxNadcasAjPreOdpr.Checked Then Main.GlobalLib.Nastavenia.DMaxNadcasAjPreOdpr = "1" Else Main.GlobalLib.Nastavenia.DMaxNadcasAjPreOdpr = "0"
+            If chkDMaxDlzkaNahr.Checked Then Main.GlobalLib.Nastavenia.DMaxDlzkaNahr = "1" Else Main.GlobalLib.Nastavenia.DMaxDlzkaNahr = "0"
             If chkDPevNekrat1.Checked Then
-                Nastavenia.DPevNekrat1 = "1"
+                Main.GlobalLib.Nastavenia.DPevNekrat1 = "1"
                 Dim ddx As Date = eDPevNekrat1Cas.TimeValue
                 ' Date.MinValue is how the time editor reports no time. In that case
                 ' DPevNekrat1Cas is stored as "", and otherwise as the time converted through
                 ' seconds.
                 If ddx > Date.MinValue Then
-                    Nastavenia.DPevNekrat1Cas = HMTime.SekToString(HMTime.TimeToSek(ddx, False))
+                    Main.GlobalLib.Nastavenia.DPevNekrat1Cas = HMTime.SekToString(HMTime.TimeToSek(ddx, False))
                 Else
-                    Nastavenia.DPevNekrat1Cas = ""
+                    Main.GlobalLib.Nastavenia.DPevNekrat1Cas = ""
                 End If
             Else
-                Nastavenia.DPevNekrat1 = "0"
-                Nastavenia.DPevNekrat1Cas = ""
+                Main.GlobalLib.Nastavenia.DPevNekrat1 = "0"
+                Main.GlobalLib.Nastavenia.DPevNekrat1Cas = ""
             End If
 
             ' AutPriradDob codes are 0, 1, 9 and 3 for the listed options. When none of them is
             ' checked the value falls through to "2".
             If opAutDobaLenIn.Checked Then
-                Nastavenia.AutPriradDob = "0"
+                Main.GlobalLib.Nastavenia.AutPriradDob = "0"
             ElseIf opAutDobaInOut.Checked Then
-                Nastavenia.AutPriradDob = "1"
+                Main.GlobalLib.Nastavenia.AutPriradDob = "1"
             ElseIf opAutDobaAlg.Checked Then
-                Nastavenia.AutPriradDob = "9"
+                Main.GlobalLib.Nastavenia.AutPriradDob = "9"
             ElseIf opAutDobaInPred.Checked Then '3 - 10.6.2015
-                Nastavenia.AutPriradDob = "3"
+                Main.GlobalLib.Nastavenia.AutPriradDob = "3"
             Else
-                Nastavenia.AutPriradDob = "2"
+                Main.GlobalLib.Nastavenia.AutPriradDob = "2"
             End If
             ' The interval has already passed the 60 to 14340 second check at the top, so it is
             ' stored as entered.
-            Nastavenia.AutPriradInterval = eAutPriradInterval.TimeValue
-            If chkAutPriradLenPD.Checked Then Nastavenia.AutPriradLenPD = "1" Else Nastavenia.AutPriradLenPD = "0"
-            If chkAutPriradO20.Checked Then Nastavenia.AutPriradO20 = "1" Else Nastavenia.AutPriradO20 = "0"
-            If chkAutPriradNulFond.Checked Then Nastavenia.AutPriradNulFond = "1" Else Nastavenia.AutPriradNulFond = "0"
-            Nastavenia.AutPriradNulFondKod = eAutPriradNulFondKod.tbText
-            If chkAutPriradNulFondNSv.Checked Then Nastavenia.AutPriradNulFondNSv = "1" Else Nastavenia.AutPriradNulFondNSv = "0"
-            If chkAutPriradPreCD.Checked Then Nastavenia.AutPriradPreCD = "1" Else Nastavenia.AutPriradPreCD = "0"
-            If chkAutPriradNieFond0.Checked Then Nastavenia.AutPriradNieFond0 = "1" Else Nastavenia.AutPriradNieFond0 = "0"
-            If chkAutPriradNocInOt.Checked Then Nastavenia.AutPriradNocInOt = "1" Else Nastavenia.AutPriradNocInOt = "0"
+            Main.GlobalLib.Nastavenia.AutPriradInterval = eAutPriradInterval.TimeValue
+            If chkAutPriradLenPD.Checked Then Main.GlobalLib.Nastavenia.AutPriradLenPD = "1" Else Main.GlobalLib.Nastavenia.AutPriradLenPD = "0"
+            If chkAutPriradO20.Checked Then Main.GlobalLib.Nastavenia.AutPriradO20 = "1" Else Main.GlobalLib.Nastavenia.AutPriradO20 = "0"
+            If chkAutPriradNulFond.Checked Then Main.GlobalLib.Nastavenia.AutPriradNulFond = "1" Else Main.GlobalLib.Nastavenia.AutPriradNulFond = "0"
+            Main.GlobalLib.Nastavenia.AutPriradNulFondKod = eAutPriradNulFondKod.tbText
+            If chkAutPriradNulFondNSv.Checked Then Main.GlobalLib.Nastavenia.AutPriradNulFondNSv = "1" Else Main.GlobalLib.Nastavenia.AutPriradNulFondNSv = "0"
+            If chkAutPriradPreCD.Checked Then Main.GlobalLib.Nastavenia.AutPriradPreCD = "1" Else Main.GlobalLib.Nastavenia.AutPriradPreCD = "0"
+            If chkAutPriradNieFond0.Checked Then Main.GlobalLib.Nastavenia.AutPriradNieFond0 = "1" Else Main.GlobalLib.Nastavenia.AutPriradNieFond0 = "0"
+            If chkAutPriradNocInOt.Checked Then Main.GlobalLib.Nastavenia.AutPriradNocInOt = "1" Else Main.GlobalLib.Nastavenia.AutPriradNocInOt = "0"
 
             ' PrenosKarietVer is reset first and becomes "1" only with automatic card transfer
             ' selected.
-            Nastavenia.PrenosKarietVer = "0"
+            Main.GlobalLib.Nastavenia.PrenosKarietVer = "0"
             If opKartAuto.Checked Then
-                Nastavenia.PrenosKariet = "1"
+                Main.GlobalLib.Nastavenia.PrenosKariet = "1"
                 'ak zaskrtnuty, potom nastav 1
-                If chkPrenosKarietVer.Checked Then Nastavenia.PrenosKarietVer = "1"
+                If chkPrenosKarietVer.Checked Then Main.GlobalLib.Nastavenia.PrenosKarietVer = "1"
             Else
-                Nastavenia.PrenosKariet = "0"
+                Main.GlobalLib.Nastavenia.PrenosKariet = "0"
             End If
 
-            If chkDelVstDeakt.Checked Then Nastavenia.DelVstDeakt = "1" Else Nastavenia.DelVstDeakt = "0"
-            If chkDelZamDeakt.Checked Then Nastavenia.DelZamDeakt = "1" Else Nastavenia.DelZamDeakt = "0"
+            If chkDelVstDeakt.Checked Then Main.GlobalLib.Nastavenia.DelVstDeakt = "1" Else Main.GlobalLib.Nastavenia.DelVstDeakt = "0"
+            If chkDelZamDeakt.Checked Then Main.GlobalLib.Nastavenia.DelZamDeakt = "1" Else Main.GlobalLib.Nastavenia.DelZamDeakt = "0"
 
-            If chkCheckVerAPV.Checked Then Nastavenia.CheckVerAPV = "1" Else Nastavenia.CheckVerAPV = "0"
+            If chkCheckVerAPV.Checked Then Main.GlobalLib.Nastavenia.CheckVerAPV = "1" Else Main.GlobalLib.Nastavenia.CheckVerAPV = "0"
 
             ' Stores "0" or "1|day|time", e.g. "1|5|" followed by the HHMM form of the time. When
             ' neither option button is checked, AutZakOprPred keeps its previous value.
             If opAutZakOprPredZiadne.Checked Then
-                Nastavenia.AutZakOprPred = "0"
+                Main.GlobalLib.Nastavenia.AutZakOprPred = "0"
             ElseIf opAutZakOprPredX1.Checked Then
-                Nastavenia.AutZakOprPred = "1|" & eAutZakOprPredX1Den.tbText & "|" & HMTime.FormatHHMM(eAutZakOprPredX1Cas.TimeValue)
+                Main.GlobalLib.Nastavenia.AutZakOprPred = "1|" & eAutZakOprPredX1Den.tbText & "|" & HMTime.FormatHHMM(eAutZakOprPredX1Cas.TimeValue)
             End If
 
             ' CDBezDobyPodlaKal is reset first and becomes "1" only together with opFondDoba.
-            Nastavenia.CDBezDobyPodlaKal = "0"
+            Main.GlobalLib.Nastavenia.CDBezDobyPodlaKal = "0"
 
             If opFondDoba.Checked Then
-                Nastavenia.FondZPracDoby = "1"
+                Main.GlobalLib.Nastavenia.FondZPracDoby = "1"
                 'ak zaskrtnuty, potom nastav 1
-                If chkCDBezDobyPodlaKal.Checked Then Nastavenia.CDBezDobyPodlaKal = "1"
+                If chkCDBezDobyPodlaKal.Checked Then Main.GlobalLib.Nastavenia.CDBezDobyPodlaKal = "1"
             Else
-                Nastavenia.FondZPracDoby = "0"
+                Main.GlobalLib.Nastavenia.FondZPracDoby = "0"
             End If
 
-            If chkManualEvid.Checked Then Nastavenia.ManualEvidPrer = "1" Else Nastavenia.ManualEvidPrer = "0"
+            If chkManualEvid.Checked Then Main.GlobalLib.Nastavenia.ManualEvidPrer = "1" Else Main.GlobalLib.Nastavenia.ManualEvidPrer = "0"
 
-            If chkSkutPauza.Checked Then Nastavenia.SkutPauza = "1" Else Nastavenia.SkutPauza = "0"
-            If chkPauzaPoAjNahr.Checked Then Nastavenia.PauzaPoAjNahr = "1" Else Nastavenia.PauzaPoAjNahr = "0"
+            If chkSkutPauza.Checked Then Main.GlobalLib.Nastavenia.SkutPauza = "1" Else Main.GlobalLib.Nastavenia.SkutPauza = "0"
+            If chkPauzaPoAjNahr.Checked Then Main.GlobalLib.Nastavenia.PauzaPoAjNahr = "1" Else Main.GlobalLib.Nastavenia.PauzaPoAjNahr = "0"
 
-            If chkZobrazPoPripl.Checked Then Nastavenia.ZobrazPripl = "1" Else Nastavenia.ZobrazPripl = "0"
-            If chkZobrazSumPoPripl.Checked Then Nastavenia.ZobrazSumPoPripl = "1" Else Nastavenia.ZobrazSumPoPripl = "0"
-            If chkZobrazPocPrerVKor.Checked Then Nastavenia.ZobrazPocPrerVKor = "1" Else Nastavenia.ZobrazPocPrerVKor = "0"
-            If chkZobrazUpozChyby.Checked Then Nastavenia.ZobrazUpozChyby = "1" Else Nastavenia.ZobrazUpozChyby = "0"
+            If chkZobrazPoPripl.Checked Then Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Else Main.GlobalLib.Nastavenia.ZobrazPripl = "0"
+            If chkZobrazSumPoPripl.Checked Then Main.GlobalLib.Nastavenia.ZobrazSumPoPripl = "1" Else Main.GlobalLib.Nastavenia.ZobrazSumPoPripl = "0"
+            If chkZobrazPocPrerVKor.Checked Then Main.GlobalLib.Nastavenia.ZobrazPocPrerVKor = "1" Else Main.GlobalLib.Nastavenia.ZobrazPocPrerVKor = "0"
+            If chkZobrazUpozChyby.Checked Then Main.GlobalLib.Nastavenia.ZobrazUpozChyby = "1" Else Main.GlobalLib.Nastavenia.ZobrazUpozChyby = "0"
 
-            If chkUzaZobrProt.Checked Then Nastavenia.UzaZobrProt = "1" Else Nastavenia.UzaZobrProt = "0"
-            If chkUzaZobrUzav.Checked Then Nastavenia.UzaZobrUzav = "1" Else Nastavenia.UzaZobrUzav = "0"
+            If chkUzaZobrProt.Checked Then Main.GlobalLib.Nastavenia.UzaZobrProt = "1" Else Main.GlobalLib.Nastavenia.UzaZobrProt = "0"
+            If chkUzaZobrUzav.Checked Then Main.GlobalLib.Nastavenia.UzaZobrUzav = "1" Else Main.GlobalLib.Nastavenia.UzaZobrUzav = "0"
 
-            If chkZobrazOknoKorPripl.Checked Then Nastavenia.ZobrazOknoKorPripl = "1" Else Nastavenia.ZobrazOknoKorPripl = "0"
-            If chkZobrazNoPripl.Checked Then Nastavenia.ZobrazPriplNo = "1" Else Nastavenia.ZobrazPriplNo = "0"
-            If chkZobrazNeod.Checked Then Nastavenia.ZobrazNeod = "1" Else Nastavenia.ZobrazNeod = "0"
-            If chkZobrazRozpisNeod.Checked Then Nastavenia.ZobrazRozpisNeod = "1" Else Nastavenia.ZobrazRozpisNeod = "0"
-            If chkZobrazSledNadcas.Checked Then Nastavenia.ZobrazSledNadcas = "1" Else Nastavenia.ZobrazSledNadcas = "0"
+            If chkZobrazOknoKorPripl.Checked Then Main.GlobalLib.Nastavenia.ZobrazOknoKorPripl = "1" Else Main.GlobalLib.Nastavenia.ZobrazOknoKorPripl = "0"
+            If chkZobrazNoPripl.Checked Then Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Else Main.GlobalLib.Nastavenia.ZobrazPriplNo = "0"
+            If chkZobrazNeod.Checked Then Main.GlobalLib.Nastavenia.ZobrazNeod = "1" Else Main.GlobalLib.Nastavenia.ZobrazNeod = "0"
+            If chkZobrazRozpisNeod.Checked Then Main.GlobalLib.Nastavenia.ZobrazRozpisNeod = "1" Else Main.GlobalLib.Nastavenia.ZobrazRozpisNeod = "0"
+            If chkZobrazSledNadcas.Checked Then Main.GlobalLib.Nastavenia.ZobrazSledNadcas = "1" Else Main.GlobalLib.Nastavenia.ZobrazSledNadcas = "0"
             'RDPPV - MZ
-            If chkZobrazMZ.Checked Then Nastavenia.ZobrazMZ = "1" Else Nastavenia.ZobrazMZ = "0"
+            If chkZobrazMZ.Checked Then Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Else Main.GlobalLib.Nastavenia.ZobrazMZ = "0"
             ' The option button selects "0"; any other choice stores "1".
-            If opZobrazMZvPp.Checked Then Nastavenia.ZobrazMZPSN = "0" Else Nastavenia.ZobrazMZPSN = "1"
-            If chkZobrazOdpr1.Checked Then Nastavenia.ZobrazOdpr1 = "1" Else Nastavenia.ZobrazOdpr1 = "0"
-            If chkZobrazOdpr2.Checked Then Nastavenia.ZobrazOdpr2 = "1" Else Nastavenia.ZobrazOdpr2 = "0"
-            If chkZobrazOdpr3.Checked Then Nastavenia.ZobrazOdpr3 = "1" Else Nastavenia.ZobrazOdpr3 = "0"
-            If chkZobrazNahr.Checked Then Nastavenia.ZobrazNahr = "1" Else Nastavenia.ZobrazNahr = "0"
-            If chkZobrazOdpracPrac.Checked Then Nastavenia.ZobrazOdpracPrac = "1" Else Nastavenia.ZobrazOdpracPrac = "0"
-            If chkZobrazUzav.Checked Then Nastavenia.ZobrazUzav = "1" Else Nastavenia.ZobrazUzav = "0"
-            If chkZobrazOdprBezNadc.Checked Then Nastavenia.ZobrazOdprBezNadc = "1" Else Nastavenia.ZobrazOdprBezNadc = "0"
+            If opZobrazMZvPp.Checked Then Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Else Main.GlobalLib.Nastavenia.ZobrazMZPSN = "1"
+            If chkZobrazOdpr1.Checked Then Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Else Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "0"
+            If chkZobrazOdpr2.Checked Then Main.GlobalLib.Nastavenia.ZobrazOdpr2 = "1" Else Main.GlobalLib.Nastavenia.ZobrazOdpr2 = "0"
+            If chkZobrazOdpr3.Checked Then Main.GlobalLib.Nastavenia.ZobrazOdpr3 = "1" Else Main.GlobalLib.Nastavenia.ZobrazOdpr3 = "0"
+            If chkZobrazNahr.Checked Then Main.GlobalLib.Nastavenia.ZobrazNahr = "1" Else Main.GlobalLib.Nastavenia.ZobrazNahr = "0"
+            If chkZobrazOdpracPrac.Checked Then Main.GlobalLib.Nastavenia.ZobrazOdpracPrac = "1" Else Main.GlobalLib.Nastavenia.ZobrazOdpracPrac = "0"
+            If chkZobrazUzav.Checked Then Main.GlobalLib.Nastavenia.ZobrazUzav = "1" Else Main.GlobalLib.Nastavenia.ZobrazUzav = "0"
+            If chkZobrazOdprBezNadc.Checked Then Main.GlobalLib.Nastavenia.ZobrazOdprBezNadc = "1" Else Main.GlobalLib.Nastavenia.ZobrazOdprBezNadc = "0"
             'print 3(NV) - od 16.8.2018
-            If chkZobrazNadcasNV.Checked Then Nastavenia.ZobrazNadcasNV = "1" Else Nastavenia.ZobrazNadcasNV = "0"
+            If chkZobrazNadcasNV.Checked Then Main.GlobalLib.Nastavenia.ZobrazNadcasNV = "1" Else Main.GlobalLib.Nastavenia.ZobrazNadcasNV = "0"
             'print 4 (nadcas na doplatenie) - od 5.9.2018
-            If chkZobrazNadcas2.Checked Then Nastavenia.ZobrazNadcas2 = "1" Else Nastavenia.ZobrazNadcas2 = "0"
+            If chkZobrazNadcas2.Checked Then Main.GlobalLib.Nastavenia.ZobrazNadcas2 = "1" Else Main.GlobalLib.Nastavenia.ZobrazNadcas2 = "0"
 
 
-            If opFilterDoch0.Checked Then Nastavenia.FilterDoch = "0" Else Nastavenia.FilterDoch = "1"
-            If chkVedCisPredchMesiac.Checked Then Nastavenia.VedCisPredchMesiac = "1" Else Nastavenia.VedCisPredchMesiac = "0"
+            If opFilterDoch0.Checked Then Main.GlobalLib.Nastavenia.FilterDoch = "0" Else Main.GlobalLib.Nastavenia.FilterDoch = "1"
+            If chkVedCisPredchMesiac.Checked Then Main.GlobalLib.Nastavenia.VedCisPredchMesiac = "1" Else Main.GlobalLib.Nastavenia.VedCisPredchMesiac = "0"
 
-            Nastavenia.PrerusPNS = ePrerusPNS.tbText
-            Nastavenia.PrerusSC = ePrerusSC.tbText
-            Nastavenia.PrerusDOV = ePrerusDOV.tbText
-            Nastavenia.PrerusLEK = ePrerusLEK.tbText
-            Nastavenia.PrerusPREST = ePrerusPrest.tbText
-            Nastavenia.PrerusTELEP = ePrerusTelep.tbText
-            Nastavenia.PrerusSUKR = ePrerusSukr.tbText
-            Nastavenia.PrerusNevyhodnotit = ePrerusNevyhodnotit.tbText
-            Nastavenia.PrerusNV = ePrerusNV.tbText
+            Main.GlobalLib.Nastavenia.PrerusPNS = ePrerusPNS.tbText
+            Main.GlobalLib.Nastavenia.PrerusSC = ePrerusSC.tbText
+            Main.GlobalLib.Nastavenia.PrerusDOV = ePrerusDOV.tbText
+            Main.GlobalLib.Nastavenia.PrerusLEK = ePrerusLEK.tbText
+            Main.GlobalLib.Nastavenia.PrerusPREST = ePrerusPrest.tbText
+            Main.GlobalLib.Nastavenia.PrerusTELEP = ePrerusTelep.tbText
+            Main.GlobalLib.Nastavenia.PrerusSUKR = ePrerusSukr.tbText
+            Main.GlobalLib.Nastavenia.PrerusNevyhodnotit = ePrerusNevyhodnotit.tbText
+            Main.GlobalLib.Nastavenia.PrerusNV = ePrerusNV.tbText
 
-            If chkPrerusNVNevytZapN.Checked Then Nastavenia.PrerusNVNevytZapN = "1" Else Nastavenia.PrerusNVNevytZapN = "0"
-            If chkPrerusNVZnizNadcKor.Checked Then Nastavenia.PrerusNVZnizNadcKor = "1" Else Nastavenia.PrerusNVZnizNadcKor = "0"
-            If chkPrerusNVNieUzav.Checked Then Nastavenia.PrerusNVNieUzav = "1" Else Nastavenia.PrerusNVNieUzav = "0"
-            If chkOknoNadcasUzav.Checked Then Nastavenia.OknoNadcasUzav = "1" Else Nastavenia.OknoNadcasUzav = "0"
-            If chkOknoNadcasNV.Checked Then Nastavenia.OknoNadcasNV = "1" Else Nastavenia.OknoNadcasNV = "0"
-            If chkOknoNadcasPlusMiMes.Checked Then Nastavenia.OknoNadcasPlusMiMes = "1" Else Nastavenia.OknoNadcasPlusMiMes = "0"
+            If chkPrerusNVNevytZapN.Checked Then Main.GlobalLib.Nastavenia.PrerusNVNevytZapN = "1" Else Main.GlobalLib.Nastavenia.PrerusNVNevytZapN = "0"
+            If chkPrerusNVZnizNadcKor.Checked Then Main.GlobalLib.Nastavenia.PrerusNVZnizNadcKor = "1" Else Main.GlobalLib.Nastavenia.PrerusNVZnizNadcKor = "0"
+            If chkPrerusNVNieUzav.Checked Then Main.GlobalLib.Nastavenia.PrerusNVNieUzav = "1" Else Main.GlobalLib.Nastavenia.PrerusNVNieUzav = "0"
+            If chkOknoNadcasUzav.Checked Then Main.GlobalLib.Nastavenia.OknoNadcasUzav = "1" Else Main.GlobalLib.Nastavenia.OknoNadcasUzav = "0"
+            If chkOknoNadcasNV.Checked Then Main.GlobalLib.Nastavenia.OknoNadcasNV = "1" Else Main.GlobalLib.Nastavenia.OknoNadcasNV = "0"
+            If chkOknoNadcasPlusMiMes.Checked Then Main.GlobalLib.Nastavenia.OknoNadcasPlusMiMes = "1" Else Main.GlobalLib.Nastavenia.OknoNadcasPlusMiMes = "0"
 
 
-            Nastavenia.PauzaPoOdpracovani = ePauzaPoOdpracovani.TimeValue
+            Main.GlobalLib.Nastavenia.PauzaPoOdpracovani = ePauzaPoOdpracovani.TimeValue
 
-            If chkPauzaAjIneNeodprac.Checked Then Nastavenia.PauzaAjIneNeodprPr = "1" Else Nastavenia.PauzaAjIneNeodprPr = "0"
-            If chkPauzaAjIneOdprac.Checked Then Nastavenia.PauzaAjIneOdprPr = "1" Else Nastavenia.PauzaAjIneOdprPr = "0"
-            If chkPauzaAjIneNahr.Checked Then Nastavenia.PauzaAjIneNahrPr = "1" Else Nastavenia.PauzaAjIneNahrPr = "0"
+            If chkPauzaAjIneNeodprac.Checked Then Main.GlobalLib.Nastavenia.PauzaAjIneNeodprPr = "1" Else Main.GlobalLib.Nastavenia.PauzaAjIneNeodprPr = "0"
+            If chkPauzaAjIneOdprac.Checked Then Main.GlobalLib.Nastavenia.PauzaAjIneOdprPr = "1" Else Main.GlobalLib.Nastavenia.PauzaAjIneOdprPr = "0"
+            If chkPauzaAjIneNahr.Checked Then Main.GlobalLib.Nastavenia.PauzaAjIneNahrPr = "1" Else Main.GlobalLib.Nastavenia.PauzaAjIneNahrPr = "0"
 
-            Nastavenia.Pauza2x = ePauza2x.TimeValue
+            Main.GlobalLib.Nastavenia.Pauza2x = ePauza2x.TimeValue
 
-            Nastavenia.PauzaInd1 = "0"
-            If chkPauzaInd1.Checked Then Nastavenia.PauzaInd1 = "1"
-            Nastavenia.PauzaInd1O = ePauzaInd1O.TimeValue
-            Nastavenia.PauzaInd1T = ePauzaInd1T.TimeValue
+            Main.GlobalLib.Nastavenia.PauzaInd1 = "0"
+            If chkPauzaInd1.Checked Then Main.GlobalLib.Nastavenia.PauzaInd1 = "1"
+            Main.GlobalLib.Nastavenia.PauzaInd1O = ePauzaInd1O.TimeValue
+            Main.GlobalLib.Nastavenia.PauzaInd1T = ePauzaInd1T.TimeValue
 
-            Nastavenia.PauzaInd2 = "0"
-            If chkPauzaInd2.Checked Then Nastavenia.PauzaInd2 = "1"
-            Nastavenia.PauzaInd2O = ePauzaInd2O.TimeValue
-            Nastavenia.PauzaInd2T = ePauzaInd2T.TimeValue
+            Main.GlobalLib.Nastavenia.PauzaInd2 = "0"
+            If chkPauzaInd2.Checked Then Main.GlobalLib.Nastavenia.PauzaInd2 = "1"
+            Main.GlobalLib.Nastavenia.PauzaInd2O = ePauzaInd2O.TimeValue
+            Main.GlobalLib.Nastavenia.PauzaInd2T = ePauzaInd2T.TimeValue
 
-            Nastavenia.PovolEvidCD = eZamCD.tbText  '- povoli pre zamestnancov "CD1;CD2; ...
-            Nastavenia.PrerBezObm = ePrerBezObm.tbText
-            Nastavenia.PriplNavysMzdZvyh = ePriplNavysMzdZvyh.tbText
-            Nastavenia.PrerDochVsetTerm = ePrerDochVsetTerm.tbText
-            Nastavenia.PrerDoplnCDKazdyDen = ePrerDoplnCDKazdyDen.tbText
-            Nastavenia.PrerDoplnCDPoPiSv = ePrerDoplnCDPoPiSv.tbText
-            Nastavenia.PrerDoplnCDPdBezSv = ePrerDoplnCDPdBezSv.tbText
-            Nastavenia.ZmenyCDDalsiDen = eZmenyCDDalsiDen.tbText
-            If opSumarPrerUzavInd.Checked Then Nastavenia.SumarPrerUzavInd = "1" Else Nastavenia.SumarPrerUzavInd = "0"
+            Main.GlobalLib.Nastavenia.PovolEvidCD = eZamCD.tbText  '- povoli pre zamestnancov "CD1;CD2; ...
+            Main.GlobalLib.Nastavenia.PrerBezObm = ePrerBezObm.tbText
+            Main.GlobalLib.Nastavenia.PriplNavysMzdZvyh = ePriplNavysMzdZvyh.tbText
+            Main.GlobalLib.Nastavenia.PrerDochVsetTerm = ePrerDochVsetTerm.tbText
+            Main.GlobalLib.Nastavenia.PrerDoplnCDKazdyDen = ePrerDoplnCDKazdyDen.tbText
+            Main.GlobalLib.Nastavenia.PrerDoplnCDPoPiSv = ePrerDoplnCDPoPiSv.tbText
+            Main.GlobalLib.Nastavenia.PrerDoplnCDPdBezSv = ePrerDoplnCDPdBezSv.tbText
+            Main.GlobalLib.Nastavenia.ZmenyCDDalsiDen = eZmenyCDDalsiDen.tbText
+            If opSumarPrerUzavInd.Checked Then Main.GlobalLib.Nastavenia.SumarPrerUzavInd = "1" Else Main.GlobalLib.Nastavenia.SumarPrerUzavInd = "0"
 
             'sumarizacia prerusenie podla uzavierok
             Dim tSumarUzav As String = ""
@@ -382,26 +382,26 @@ Partial Public Class frmNastavenia
                     tSumarUzav = tSumarUzav & rSumarUzav
                 Next
             End If
-            Nastavenia.SumarPrerUzav = tSumarUzav
+            Main.GlobalLib.Nastavenia.SumarPrerUzav = tSumarUzav
 
             'od 21.9.2021
             Dim pString As String = ""
 
             ' Each entry is "Prer1|Prer2|PrerVyh|" with a trailing pipe, and entries are joined by
             ' commas, e.g. "A|B|C|,D|E|F|". An empty table stores "".
-            If Nastavenia.IntDoPrerusTab.Rows.Count > 0 Then
-                For Each row As DataRow In Nastavenia.IntDoPrerusTab.Rows
+            If Main.GlobalLib.Nastavenia.IntDoPrerusTab.Rows.Count > 0 Then
+                For Each row As DataRow In Main.GlobalLib.Nastavenia.IntDoPrerusTab.Rows
                     Dim rstring As String = ""
                     If pString <> "" Then pString += ","
                     rstring = row("Prer1") & "|" & row("Prer2") & "|" & row("PrerVyh") & "|"
                     pString += rstring
                 Next
             End If
-            Nastavenia.IntDoPrerusZoz = pString
+            Main.GlobalLib.Nastavenia.IntDoPrerusZoz = pString
 
             Dim pString2 As String = ""
-            If Nastavenia.SpecPriplTab.Rows.Count > 0 Then
-                For Each row As DataRow In Nastavenia.SpecPriplTab.Rows
+            If Main.GlobalLib.Nastavenia.SpecPriplTab.Rows.Count > 0 Then
+                For Each row As DataRow In Main.GlobalLib.Nastavenia.SpecPriplTab.Rows
                     Dim rstring As String = ""
                     If pString2 <> "" Then pString2 += ","
                     ' Five fields per entry, again ending with a pipe:
@@ -411,11 +411,11 @@ Partial Public Class frmNastavenia
                     pString2 += rstring
                 Next
             End If
-            Nastavenia.SpecPriplZoz = pString2
+            Main.GlobalLib.Nastavenia.SpecPriplZoz = pString2
 
             Dim pString3 As String = ""
-            If Nastavenia.KorDobaPriplTab.Rows.Count > 0 Then
-                For Each row As DataRow In Nastavenia.KorDobaPriplTab.Rows
+            If Main.GlobalLib.Nastavenia.KorDobaPriplTab.Rows.Count > 0 Then
+                For Each row As DataRow In Main.GlobalLib.Nastavenia.KorDobaPriplTab.Rows
                     Dim rstring As String = ""
                     If pString3 <> "" Then pString3 += ","
                     ' Unlike the two lists above, these entries carry no trailing pipe:
@@ -424,231 +424,231 @@ Partial Public Class frmNastavenia
                     pString3 += rstring
                 Next
             End If
-            Nastavenia.KorDobaPriplZoz = pString3
+            Main.GlobalLib.Nastavenia.KorDobaPriplZoz = pString3
 
-            Nastavenia.PovolEvidovanieCD = eZamEvidovanieCD.tbText '- povoli pre organizacie
+            Main.GlobalLib.Nastavenia.PovolEvidovanieCD = eZamEvidovanieCD.tbText '- povoli pre organizacie
 
-            If chkNeodSvVyh.Checked Then Nastavenia.NeodSvVyh = "1" Else Nastavenia.NeodSvVyh = "0"
-            If chkNeodSvZnizOdpr.Checked Then Nastavenia.NeodSvZnizOdpr = "1" Else Nastavenia.NeodSvZnizOdpr = "0"
-            If chkNeodSvZnizNePr.Checked Then Nastavenia.NeodSvZnizNePr = "1" Else Nastavenia.NeodSvZnizNePr = "0"
-            If chkNeodSvZnizNahr.Checked Then Nastavenia.NeodSvZnizNahr = "1" Else Nastavenia.NeodSvZnizNahr = "0"
-            If chkNeodSvKladNadc.Checked Then Nastavenia.NeodSvKladNadc = "1" Else Nastavenia.NeodSvKladNadc = "0"
-            If chkNeodSvPodlaKal.Checked Then Nastavenia.NeodSvPodlaKal = "1" Else Nastavenia.NeodSvPodlaKal = "0"
+            If chkNeodSvVyh.Checked Then Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Else Main.GlobalLib.Nastavenia.NeodSvVyh = "0"
+            If chkNeodSvZnizOdpr.Checked Then Main.GlobalLib.Nastavenia.NeodSvZnizOdpr = "1" Else Main.GlobalLib.Nastavenia.NeodSvZnizOdpr = "0"
+            If chkNeodSvZnizNePr.Checked Then Main.GlobalLib.Nastavenia.NeodSvZnizNePr = "1" Else Main.GlobalLib.Nastavenia.NeodSvZnizNePr = "0"
+            If chkNeodSvZnizNahr.Checked Then Main.GlobalLib.Nastavenia.NeodSvZnizNahr = "1" Else Main.GlobalLib.Nastavenia.NeodSvZnizNahr = "0"
+            If chkNeodSvKladNadc.Checked Then Main.GlobalLib.Nastavenia.NeodSvKladNadc = "1" Else Main.GlobalLib.Nastavenia.NeodSvKladNadc = "0"
+            If chkNeodSvPodlaKal.Checked Then Main.GlobalLib.Nastavenia.NeodSvPodlaKal = "1" Else Main.GlobalLib.Nastavenia.NeodSvPodlaKal = "0"
 
-            Nastavenia.SpecSv1Datumy = eSpecSv1Datumy.tbText       'viac datumov oddelenych ";"
-            Nastavenia.SpecSv1CDPrer = eSpecSv1CDPrer.tbText
+            Main.GlobalLib.Nastavenia.SpecSv1Datumy = eSpecSv1Datumy.tbText       'viac datumov oddelenych ";"
+            Main.GlobalLib.Nastavenia.SpecSv1CDPrer = eSpecSv1CDPrer.tbText
 
-            If chkVyhHZM.Checked Then Nastavenia.VyhHZM = "1" Else Nastavenia.VyhHZM = "0"
+            If chkVyhHZM.Checked Then Main.GlobalLib.Nastavenia.VyhHZM = "1" Else Main.GlobalLib.Nastavenia.VyhHZM = "0"
 
-            If chkVyhZostCerpDov2.Checked Then Nastavenia.VyhZostCerpDov2 = "1" Else Nastavenia.VyhZostCerpDov2 = "0"
+            If chkVyhZostCerpDov2.Checked Then Main.GlobalLib.Nastavenia.VyhZostCerpDov2 = "1" Else Main.GlobalLib.Nastavenia.VyhZostCerpDov2 = "0"
 
             'od 17.5.2017
-            If chkKombOtInPar.Checked Then Nastavenia.KombOtInPar = "1" Else Nastavenia.KombOtInPar = "0"
-            If chkKombOtOtPar.Checked Then Nastavenia.KombOtOtPar = "1" Else Nastavenia.KombOtOtPar = "0"
+            If chkKombOtInPar.Checked Then Main.GlobalLib.Nastavenia.KombOtInPar = "1" Else Main.GlobalLib.Nastavenia.KombOtInPar = "0"
+            If chkKombOtOtPar.Checked Then Main.GlobalLib.Nastavenia.KombOtOtPar = "1" Else Main.GlobalLib.Nastavenia.KombOtOtPar = "0"
             ' No time stores ""; otherwise the value is kept as seconds in text, e.g. 00:30
             ' becomes "1800". The two Prest intervals below follow the same rule.
             If eKombOtInInt.TimeValue = Date.MinValue Then
-                Nastavenia.KombOtInInt = ""
+                Main.GlobalLib.Nastavenia.KombOtInInt = ""
             Else
-                Nastavenia.KombOtInInt = CStr(HMTime.TimeToSek(eKombOtInInt.TimeValue, False))
+                Main.GlobalLib.Nastavenia.KombOtInInt = CStr(HMTime.TimeToSek(eKombOtInInt.TimeValue, False))
             End If
-            Nastavenia.KombOtInParPrer = eKombOtInParPrer.tbText
+            Main.GlobalLib.Nastavenia.KombOtInParPrer = eKombOtInParPrer.tbText
 
-            If chkPrestAkoSukr.Checked Then Nastavenia.PrestAkoSukr = "1" Else Nastavenia.PrestAkoSukr = "0"
+            If chkPrestAkoSukr.Checked Then Main.GlobalLib.Nastavenia.PrestAkoSukr = "1" Else Main.GlobalLib.Nastavenia.PrestAkoSukr = "0"
 
             'od verzie 9182.38005 - 16.7.2019
-            If chkPrestVzdyCela.Checked Then Nastavenia.PrestVzdyCela = "1" Else Nastavenia.PrestVzdyCela = "0"
+            If chkPrestVzdyCela.Checked Then Main.GlobalLib.Nastavenia.PrestVzdyCela = "1" Else Main.GlobalLib.Nastavenia.PrestVzdyCela = "0"
 
-            If chkPrestKratsiPar.Checked Then Nastavenia.PrestKratsiPar = "1" Else Nastavenia.PrestKratsiPar = "0"
+            If chkPrestKratsiPar.Checked Then Main.GlobalLib.Nastavenia.PrestKratsiPar = "1" Else Main.GlobalLib.Nastavenia.PrestKratsiPar = "0"
             If ePrestKratsiInt.TimeValue = Date.MinValue Then
-                Nastavenia.PrestKratsiInt = ""
+                Main.GlobalLib.Nastavenia.PrestKratsiInt = ""
             Else
-                Nastavenia.PrestKratsiInt = CStr(HMTime.TimeToSek(ePrestKratsiInt.TimeValue, False))
+                Main.GlobalLib.Nastavenia.PrestKratsiInt = CStr(HMTime.TimeToSek(ePrestKratsiInt.TimeValue, False))
             End If
-            If chkPrestTolPar.Checked Then Nastavenia.PrestTolPar = "1" Else Nastavenia.PrestTolPar = "0"
+            If chkPrestTolPar.Checked Then Main.GlobalLib.Nastavenia.PrestTolPar = "1" Else Main.GlobalLib.Nastavenia.PrestTolPar = "0"
             If ePrestTolInt.TimeValue = Date.MinValue Then
-                Nastavenia.PrestTolInt = ""
+                Main.GlobalLib.Nastavenia.PrestTolInt = ""
             Else
-                Nastavenia.PrestTolInt = CStr(HMTime.TimeToSek(ePrestTolInt.TimeValue, False))
+                Main.GlobalLib.Nastavenia.PrestTolInt = CStr(HMTime.TimeToSek(ePrestTolInt.TimeValue, False))
             End If
 
-            If chkRozsNadcasNV.Checked Then Nastavenia.RozsNadcasNV = "1" Else Nastavenia.RozsNadcasNV = "0"
+            If chkRozsNadcasNV.Checked Then Main.GlobalLib.Nastavenia.RozsNadcasNV = "1" Else Main.GlobalLib.Nastavenia.RozsNadcasNV = "0"
 
-            If chkNadcasKladZap.Checked Then Nastavenia.NadcasKladZap = "1" Else Nastavenia.NadcasKladZap = "0"
+            If chkNadcasKladZap.Checked Then Main.GlobalLib.Nastavenia.NadcasKladZap = "1" Else Main.GlobalLib.Nastavenia.NadcasKladZap = "0"
 
-            If chkSchvalPlanPrerus.Checked Then Nastavenia.SchvalPlanPrerus = "1" Else Nastavenia.SchvalPlanPrerus = "0"
-            If chkPauzaPrekrocUpoz.Checked Then Nastavenia.PauzaPrekrocUpoz = "1" Else Nastavenia.PauzaPrekrocUpoz = "0"
-            If chkTelepVypoc.Checked Then Nastavenia.TelepVypoc = "1" Else Nastavenia.TelepVypoc = "0"
+            If chkSchvalPlanPrerus.Checked Then Main.GlobalLib.Nastavenia.SchvalPlanPrerus = "1" Else Main.GlobalLib.Nastavenia.SchvalPlanPrerus = "0"
+            If chkPauzaPrekrocUpoz.Checked Then Main.GlobalLib.Nastavenia.PauzaPrekrocUpoz = "1" Else Main.GlobalLib.Nastavenia.PauzaPrekrocUpoz = "0"
+            If chkTelepVypoc.Checked Then Main.GlobalLib.Nastavenia.TelepVypoc = "1" Else Main.GlobalLib.Nastavenia.TelepVypoc = "0"
 
-            Nastavenia.PrestPriCD = ePrestPriCD.tbText
+            Main.GlobalLib.Nastavenia.PrestPriCD = ePrestPriCD.tbText
 
-            Nastavenia.ElZiadPrer = eElZiadPrer.tbText
+            Main.GlobalLib.Nastavenia.ElZiadPrer = eElZiadPrer.tbText
 
-            Nastavenia.PoldenPrer = ePoldenPrer.tbText
-
-
-            Nastavenia.PrerusUkoncSZ = ePrerusUkoncSZ.tbText
-            Nastavenia.PrerusPrechod = ePrerusPrechod.tbText
+            Main.GlobalLib.Nastavenia.PoldenPrer = ePoldenPrer.tbText
 
 
-            Nastavenia.PrerusStrSys = ePrerusStrSys.tbText
-
-            If chkNadcPracDniVik.Checked Then Nastavenia.NadcPracDniVik = "1" Else Nastavenia.NadcPracDniVik = "0"
-
-            If chkZapNadcKratPriplAN.Checked Then Nastavenia.ZapNadcKratPriplAN = "1" Else Nastavenia.ZapNadcKratPriplAN = "0"
-            Nastavenia.ZapNadcKratPriplZoz = eZapNadcKratPriplZoz.tbText
-
-            Nastavenia.NotifPrerZiad = eNotifPrerZiad.tbText
-            Nastavenia.NotifPrerSchval = eNotifPrerSchval.tbText
-
-            If chkCD00.Checked Then Nastavenia.CD00 = "1" Else Nastavenia.CD00 = "0"
-            If chkPDOpravaOdpr.Checked Then Nastavenia.PDOpravaOdpr = "1" Else Nastavenia.PDOpravaOdpr = "0"
-            If chkNahrUpravaOdpr.Checked Then Nastavenia.NahrUpravaOdpr = "1" Else Nastavenia.NahrUpravaOdpr = "0"
-            If chkNahrUpravaNahr.Checked Then Nastavenia.NahrUpravaNahr = "1" Else Nastavenia.NahrUpravaNahr = "0"
-            If chkNahrUpravaPruOdpr.Checked Then Nastavenia.NahrUpravaPruOdpr = "1" Else Nastavenia.NahrUpravaPruOdpr = "0"
-
-            If chkNezapPlusRozdTol.Checked Then Nastavenia.NezapPlusRozdTol = "1" Else Nastavenia.NezapPlusRozdTol = "0"
-
-            If chkDoplnPruznaNaFond.Checked Then Nastavenia.DoplnPruznaNaFond = "1" Else Nastavenia.DoplnPruznaNaFond = "0"
+            Main.GlobalLib.Nastavenia.PrerusUkoncSZ = ePrerusUkoncSZ.tbText
+            Main.GlobalLib.Nastavenia.PrerusPrechod = ePrerusPrechod.tbText
 
 
-            If chkNekratPopolPrPrest.Checked Then Nastavenia.NekratPopolPrPrest = "1" Else Nastavenia.NekratPopolPrPrest = "0"
-            If chkNekratNocnaPrPrest.Checked Then Nastavenia.NekratNocnaPrPrest = "1" Else Nastavenia.NekratNocnaPrPrest = "0"
+            Main.GlobalLib.Nastavenia.PrerusStrSys = ePrerusStrSys.tbText
+
+            If chkNadcPracDniVik.Checked Then Main.GlobalLib.Nastavenia.NadcPracDniVik = "1" Else Main.GlobalLib.Nastavenia.NadcPracDniVik = "0"
+
+            If chkZapNadcKratPriplAN.Checked Then Main.GlobalLib.Nastavenia.ZapNadcKratPriplAN = "1" Else Main.GlobalLib.Nastavenia.ZapNadcKratPriplAN = "0"
+            Main.GlobalLib.Nastavenia.ZapNadcKratPriplZoz = eZapNadcKratPriplZoz.tbText
+
+            Main.GlobalLib.Nastavenia.NotifPrerZiad = eNotifPrerZiad.tbText
+            Main.GlobalLib.Nastavenia.NotifPrerSchval = eNotifPrerSchval.tbText
+
+            If chkCD00.Checked Then Main.GlobalLib.Nastavenia.CD00 = "1" Else Main.GlobalLib.Nastavenia.CD00 = "0"
+            If chkPDOpravaOdpr.Checked Then Main.GlobalLib.Nastavenia.PDOpravaOdpr = "1" Else Main.GlobalLib.Nastavenia.PDOpravaOdpr = "0"
+            If chkNahrUpravaOdpr.Checked Then Main.GlobalLib.Nastavenia.NahrUpravaOdpr = "1" Else Main.GlobalLib.Nastavenia.NahrUpravaOdpr = "0"
+            If chkNahrUpravaNahr.Checked Then Main.GlobalLib.Nastavenia.NahrUpravaNahr = "1" Else Main.GlobalLib.Nastavenia.NahrUpravaNahr = "0"
+            If chkNahrUpravaPruOdpr.Checked Then Main.GlobalLib.Nastavenia.NahrUpravaPruOdpr = "1" Else Main.GlobalLib.Nastavenia.NahrUpravaPruOdpr = "0"
+
+            If chkNezapPlusRozdTol.Checked Then Main.GlobalLib.Nastavenia.NezapPlusRozdTol = "1" Else Main.GlobalLib.Nastavenia.NezapPlusRozdTol = "0"
+
+            If chkDoplnPruznaNaFond.Checked Then Main.GlobalLib.Nastavenia.DoplnPruznaNaFond = "1" Else Main.GlobalLib.Nastavenia.DoplnPruznaNaFond = "0"
 
 
-            If chkRozdielPlanKalFond.Checked Then Nastavenia.RozdielPlanKalFond = "1" Else Nastavenia.RozdielPlanKalFond = "0"
-            If chkZapNadcAkoKlad.Checked Then Nastavenia.ZapNadcAkoKlad = "1" Else Nastavenia.ZapNadcAkoKlad = "0"
-            If chkNadcAktRozdiel.Checked Then Nastavenia.NadcAktRozdiel = "1" Else Nastavenia.NadcAktRozdiel = "0"
-            If chkNadcPlanKalFond.Checked Then Nastavenia.NadcPlanKalFond = "1" Else Nastavenia.NadcPlanKalFond = "0"
+            If chkNekratPopolPrPrest.Checked Then Main.GlobalLib.Nastavenia.NekratPopolPrPrest = "1" Else Main.GlobalLib.Nastavenia.NekratPopolPrPrest = "0"
+            If chkNekratNocnaPrPrest.Checked Then Main.GlobalLib.Nastavenia.NekratNocnaPrPrest = "1" Else Main.GlobalLib.Nastavenia.NekratNocnaPrPrest = "0"
 
 
-            Nastavenia.PrerusPruzDF = ePrerusPruzDF.Text
-            Nastavenia.PrerusPruzDF2 = ePrerusPruzDF2.Text
-            Nastavenia.PrerusPruzDF2min = ePrerusPruzDF2min.Text
-            Nastavenia.PrerusZamEditNarok = ePrerusZamEditNarok.Text
-            Nastavenia.PrerusIP6 = ePrerusIP6.Text
+            If chkRozdielPlanKalFond.Checked Then Main.GlobalLib.Nastavenia.RozdielPlanKalFond = "1" Else Main.GlobalLib.Nastavenia.RozdielPlanKalFond = "0"
+            If chkZapNadcAkoKlad.Checked Then Main.GlobalLib.Nastavenia.ZapNadcAkoKlad = "1" Else Main.GlobalLib.Nastavenia.ZapNadcAkoKlad = "0"
+            If chkNadcAktRozdiel.Checked Then Main.GlobalLib.Nastavenia.NadcAktRozdiel = "1" Else Main.GlobalLib.Nastavenia.NadcAktRozdiel = "0"
+            If chkNadcPlanKalFond.Checked Then Main.GlobalLib.Nastavenia.NadcPlanKalFond = "1" Else Main.GlobalLib.Nastavenia.NadcPlanKalFond = "0"
 
-            If chkIP5PrepDni.Checked Then Nastavenia.IP5PrepDni = "1" Else Nastavenia.IP5PrepDni = "0"
-            If chkT240Rozdiel1.Checked Then Nastavenia.T240Rozdiel1 = "1" Else Nastavenia.T240Rozdiel1 = "0"
-            If chkKladnyRozdPrest.Checked Then Nastavenia.KladnyRozdPrest = "1" Else Nastavenia.KladnyRozdPrest = "0"
 
-            Nastavenia.CDJadroPruz = eCDJadroPruz.Text
+            Main.GlobalLib.Nastavenia.PrerusPruzDF = ePrerusPruzDF.Text
+            Main.GlobalLib.Nastavenia.PrerusPruzDF2 = ePrerusPruzDF2.Text
+            Main.GlobalLib.Nastavenia.PrerusPruzDF2min = ePrerusPruzDF2min.Text
+            Main.GlobalLib.Nastavenia.PrerusZamEditNarok = ePrerusZamEditNarok.Text
+            Main.GlobalLib.Nastavenia.PrerusIP6 = ePrerusIP6.Text
 
-            If chkCDJadroPruzOdpPres.Checked Then Nastavenia.CDJadroPruzOdpPres = "1" Else Nastavenia.CDJadroPruzOdpPres = "0"
-            If chkPDPruzLenJadro.Checked Then Nastavenia.PDPruzLenJadro = "1" Else Nastavenia.PDPruzLenJadro = "0"
+            If chkIP5PrepDni.Checked Then Main.GlobalLib.Nastavenia.IP5PrepDni = "1" Else Main.GlobalLib.Nastavenia.IP5PrepDni = "0"
+            If chkT240Rozdiel1.Checked Then Main.GlobalLib.Nastavenia.T240Rozdiel1 = "1" Else Main.GlobalLib.Nastavenia.T240Rozdiel1 = "0"
+            If chkKladnyRozdPrest.Checked Then Main.GlobalLib.Nastavenia.KladnyRozdPrest = "1" Else Main.GlobalLib.Nastavenia.KladnyRozdPrest = "0"
 
-            If chkAutCDPredch.Checked Then Nastavenia.AutCDPredch = "1" Else Nastavenia.AutCDPredch = "0"
+            Main.GlobalLib.Nastavenia.CDJadroPruz = eCDJadroPruz.Text
 
-            Nastavenia.PDInOut = ePDInOut.Text
-            Nastavenia.PDPocasDna = ePDPocasDna.Text
-            Nastavenia.PDPoslVzdy = ePDPoslVzdy.Text
+            If chkCDJadroPruzOdpPres.Checked Then Main.GlobalLib.Nastavenia.CDJadroPruzOdpPres = "1" Else Main.GlobalLib.Nastavenia.CDJadroPruzOdpPres = "0"
+            If chkPDPruzLenJadro.Checked Then Main.GlobalLib.Nastavenia.PDPruzLenJadro = "1" Else Main.GlobalLib.Nastavenia.PDPruzLenJadro = "0"
 
-            If chkSledNadcasPripl.Checked Then Nastavenia.SledNadcasPripl = "1" Else Nastavenia.SledNadcasPripl = "0"
+            If chkAutCDPredch.Checked Then Main.GlobalLib.Nastavenia.AutCDPredch = "1" Else Main.GlobalLib.Nastavenia.AutCDPredch = "0"
 
-            If chkSledNadcasNo.Checked Then Nastavenia.SledNadcasNo = "1" Else Nastavenia.SledNadcasNo = "0"
+            Main.GlobalLib.Nastavenia.PDInOut = ePDInOut.Text
+            Main.GlobalLib.Nastavenia.PDPocasDna = ePDPocasDna.Text
+            Main.GlobalLib.Nastavenia.PDPoslVzdy = ePDPoslVzdy.Text
+
+            If chkSledNadcasPripl.Checked Then Main.GlobalLib.Nastavenia.SledNadcasPripl = "1" Else Main.GlobalLib.Nastavenia.SledNadcasPripl = "0"
+
+            If chkSledNadcasNo.Checked Then Main.GlobalLib.Nastavenia.SledNadcasNo = "1" Else Main.GlobalLib.Nastavenia.SledNadcasNo = "0"
             ' When the parent option is off, the dependent flag is forced to "0" rather than taken
             ' from its checkbox.
             If chkSledNadcasNedela.Checked Then
-                Nastavenia.SledNadcasNedela = "1"
-                If chkSledNadNeNoAkoNo.Checked Then Nastavenia.SledNadNeNoAkoNo = "1" Else Nastavenia.SledNadNeNoAkoNo = "0"
+                Main.GlobalLib.Nastavenia.SledNadcasNedela = "1"
+                If chkSledNadNeNoAkoNo.Checked Then Main.GlobalLib.Nastavenia.SledNadNeNoAkoNo = "1" Else Main.GlobalLib.Nastavenia.SledNadNeNoAkoNo = "0"
             Else
-                Nastavenia.SledNadcasNedela = "0"
-                Nastavenia.SledNadNeNoAkoNo = "0"
+                Main.GlobalLib.Nastavenia.SledNadcasNedela = "0"
+                Main.GlobalLib.Nastavenia.SledNadNeNoAkoNo = "0"
             End If
-            If chkNadcasSoAkoPracDen.Checked Then Nastavenia.NadcasSoAkoPracDen = "1" Else Nastavenia.NadcasSoAkoPracDen = "0"
+            If chkNadcasSoAkoPracDen.Checked Then Main.GlobalLib.Nastavenia.NadcasSoAkoPracDen = "1" Else Main.GlobalLib.Nastavenia.NadcasSoAkoPracDen = "0"
 
             ' A path that Directory.Exists does not confirm leaves ZaltaZo at its previous
             ' value, and no message is shown. Only an empty box clears it.
             If eZaltaZo.Text <> "" Then
                 If Directory.Exists(eZaltaZo.Text) Then
-                    Nastavenia.ZaltaZo = eZaltaZo.Text
+                    Main.GlobalLib.Nastavenia.ZaltaZo = eZaltaZo.Text
                 End If
             Else
-                Nastavenia.ZaltaZo = ""
+                Main.GlobalLib.Nastavenia.ZaltaZo = ""
             End If
 
             'mail
-            Nastavenia.MailSMTP = eMailSMTP.Text
-            Nastavenia.MailOdos = eMailOdos.Text
+            Main.GlobalLib.Nastavenia.MailSMTP = eMailSMTP.Text
+            Main.GlobalLib.Nastavenia.MailOdos = eMailOdos.Text
             ' Off is stored here as "" rather than "0", and the same holds for MailUseSSL. The
             ' MailSys flags below use "0", so code reading both sets must treat "" and "0" alike
             ' as off.
-            If chkMailOver.Checked Then Nastavenia.MailOver = "1" Else Nastavenia.MailOver = ""
-            Nastavenia.MailOverKonto = eMailOverKonto.Text
-            Nastavenia.MailOverPwd = eMailOverPwd.Text
-            Nastavenia.MailPort = eMailPort.Text
-            If chkMailUseSSL.Checked Then Nastavenia.MailUseSSL = "1" Else Nastavenia.MailUseSSL = ""
-            Nastavenia.MailPrehPrit = eMailPrehPrit.Text
-            Nastavenia.MailPrehNeskPrich = eMailPrehNeskPrich.Text
-            Nastavenia.MailOSChyby = eMailOSChyby.Text
-            Nastavenia.MailSysSMTP = eMailSysSMTP.Text
-            Nastavenia.MailSysOdos = eMailSysOdos.Text
-            If chkMailSysOver.Checked Then Nastavenia.MailSysOver = "1" Else Nastavenia.MailSysOver = "0"
-            Nastavenia.MailSysOverKonto = eMailSysOverKonto.Text
-            Nastavenia.MailSysOverPwd = eMailSysOverPwd.Text
-            Nastavenia.MailSysPort = eMailSysPort.Text
-            If chkMailSysUseSSL.Checked Then Nastavenia.MailSysUseSSL = "1" Else Nastavenia.MailSysUseSSL = "0"
-            If opMailSysTypWebMail.Checked Then Nastavenia.MailSysTyp = "WM" Else Nastavenia.MailSysTyp = "NM"
+            If chkMailOver.Checked Then Main.GlobalLib.Nastavenia.MailOver = "1" Else Main.GlobalLib.Nastavenia.MailOver = ""
+            Main.GlobalLib.Nastavenia.MailOverKonto = eMailOverKonto.Text
+            Main.GlobalLib.Nastavenia.MailOverPwd = eMailOverPwd.Text
+            Main.GlobalLib.Nastavenia.MailPort = eMailPort.Text
+            If chkMailUseSSL.Checked Then Main.GlobalLib.Nastavenia.MailUseSSL = "1" Else Main.GlobalLib.Nastavenia.MailUseSSL = ""
+            Main.GlobalLib.Nastavenia.MailPrehPrit = eMailPrehPrit.Text
+            Main.GlobalLib.Nastavenia.MailPrehNeskPrich = eMailPrehNeskPrich.Text
+            Main.GlobalLib.Nastavenia.MailOSChyby = eMailOSChyby.Text
+            Main.GlobalLib.Nastavenia.MailSysSMTP = eMailSysSMTP.Text
+            Main.GlobalLib.Nastavenia.MailSysOdos = eMailSysOdos.Text
+            If chkMailSysOver.Checked Then Main.GlobalLib.Nastavenia.MailSysOver = "1" Else Main.GlobalLib.Nastavenia.MailSysOver = "0"
+            Main.GlobalLib.Nastavenia.MailSysOverKonto = eMailSysOverKonto.Text
+            Main.GlobalLib.Nastavenia.MailSysOverPwd = eMailSysOverPwd.Text
+            Main.GlobalLib.Nastavenia.MailSysPort = eMailSysPort.Text
+            If chkMailSysUseSSL.Checked Then Main.GlobalLib.Nastavenia.MailSysUseSSL = "1" Else Main.GlobalLib.Nastavenia.MailSysUseSSL = "0"
+            If opMailSysTypWebMail.Checked Then Main.GlobalLib.Nastavenia.MailSysTyp = "WM" Else Main.GlobalLib.Nastavenia.MailSysTyp = "NM"
 
             'PAM
-            Nastavenia.NastaveniaPAM.PAMMzSv = ePAMMzSv.tbText
-            Nastavenia.NastaveniaPAM.PAMMzPp = ePAMMzPp.tbText
-            Nastavenia.NastaveniaPAM.PAMMzSo = ePAMMzSo.tbText
-            Nastavenia.NastaveniaPAM.PAMMzNe = ePAMMzNe.tbText
-            Nastavenia.NastaveniaPAM.PAMPpPripl = ePAMPpPripl.tbText
-            Nastavenia.NastaveniaPAM.PAMNoPripl = ePAMNoPripl.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcCel = ePAMNadcCel.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcPrenos = ePAMNadcPrenos.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcPrepl = ePAMNadcPrepl.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcPracDni = ePAMNadcPracDni.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcSv = ePAMNadcSv.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcPp = ePAMNadcPp.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcSvPp2 = ePAMNadcSvPp2.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcNe = ePAMNadcNe.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcSo = ePAMNadcSo.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcNoPrip = ePAMNadcNoPrip.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcAktMes = ePAMNadcAktMes.tbText
-            Nastavenia.NastaveniaPAM.PAMOdprCezSv = ePAMOdprCezSv.tbText
-            Nastavenia.NastaveniaPAM.PAMOdpracSv = ePAMOdpracSv.tbText
-            Nastavenia.NastaveniaPAM.PAMOdpracPp = ePAMOdpracPp.tbText
-            Nastavenia.NastaveniaPAM.PAMOdpracSvPp = ePAMOdpracSvPp.tbText
-            Nastavenia.NastaveniaPAM.PAMOdpracSo = ePAMOdpracSo.tbText
-            Nastavenia.NastaveniaPAM.PAMOdpracNe = ePAMOdpracNe.tbText
-            Nastavenia.NastaveniaPAM.PAMFond = ePAMFond.tbText
-            Nastavenia.NastaveniaPAM.PAMFondDen = ePAMFondDen.tbText
-            Nastavenia.NastaveniaPAM.PAMNeodpSv = ePAMNeodpSv.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcPreplPracDni = ePAMNadcPreplPracDni.tbText
-            Nastavenia.NastaveniaPAM.PAMNadcPreplPrPok = ePAMNadcPreplPrPok.tbText
-            Nastavenia.NastaveniaPAM.PAM01PlusPrer = ePAM01PlusPrer.tbText
-            Nastavenia.NastaveniaPAM.PAM02PlusPrer = ePAM02PlusPrer.tbText
-            Nastavenia.NastaveniaPAM.PAMKodObd = ePAMKodOdb.tbText
-            If chkPAMZnizOdprNadcUzav.Checked Then Nastavenia.NastaveniaPAM.PAMZnizOdprNadcUzav = "1" Else Nastavenia.NastaveniaPAM.PAMZnizOdprNadcUzav = "0"
-            If chkPAMRozOsCislo.Checked Then Nastavenia.NastaveniaPAM.PAMRozOsCislo = "1" Else Nastavenia.NastaveniaPAM.PAMRozOsCislo = "0"
-            Nastavenia.NastaveniaPAM.PAMIdentFirma = ePAMIdentFirma.tbText
-            If chkPAMBezPotvrd.Checked Then Nastavenia.NastaveniaPAM.PAMBezPotvrd = "1" Else Nastavenia.NastaveniaPAM.PAMBezPotvrd = "0"
-            If chkPAMZapNahrSvSAP.Checked Then Nastavenia.NastaveniaPAM.PAMZapNahrSvSAP = "1" Else Nastavenia.NastaveniaPAM.PAMZapNahrSvSAP = "0"
-            Nastavenia.NastaveniaPAM.PAMSAPInyDov = ePAMSAPInyDov.tbText
-            If chkPAMVsetkyPolNadc.Checked Then Nastavenia.NastaveniaPAM.PAMVsetkyPolNadc = "1" Else Nastavenia.NastaveniaPAM.PAMVsetkyPolNadc = "0"
-            Nastavenia.NastaveniaPAM.PAMNeexpSkup = ePAMNeexpSkup.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMMzSv = ePAMMzSv.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMMzPp = ePAMMzPp.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMMzSo = ePAMMzSo.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMMzNe = ePAMMzNe.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMPpPripl = ePAMPpPripl.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNoPripl = ePAMNoPripl.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcCel = ePAMNadcCel.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPrenos = ePAMNadcPrenos.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPrepl = ePAMNadcPrepl.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPracDni = ePAMNadcPracDni.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcSv = ePAMNadcSv.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPp = ePAMNadcPp.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcSvPp2 = ePAMNadcSvPp2.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcNe = ePAMNadcNe.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcSo = ePAMNadcSo.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcNoPrip = ePAMNadcNoPrip.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcAktMes = ePAMNadcAktMes.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMOdprCezSv = ePAMOdprCezSv.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracSv = ePAMOdpracSv.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracPp = ePAMOdpracPp.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracSvPp = ePAMOdpracSvPp.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracSo = ePAMOdpracSo.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracNe = ePAMOdpracNe.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMFond = ePAMFond.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen = ePAMFondDen.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNeodpSv = ePAMNeodpSv.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPreplPracDni = ePAMNadcPreplPracDni.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPreplPrPok = ePAMNadcPreplPrPok.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAM01PlusPrer = ePAM01PlusPrer.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAM02PlusPrer = ePAM02PlusPrer.tbText
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMKodObd = ePAMKodOdb.tbText
+            If chkPAMZnizOdprNadcUzav.Checked Then Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMZnizOdprNadcUzav = "1" Else Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMZnizOdprNadcUzav = "0"
+            If chkPAMRozOsCislo.Checked Then Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMRozOsCislo = "1" Else Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMRozOsCislo = "0"
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMIdentFirma = ePAMIdentFirma.tbText
+            If chkPAMBezPotvrd.Checked Then Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMBezPotvrd = "1" Else Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMBezPotvrd = "0"
+            If chkPAMZapNahrSvSAP.Checked Then Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMZapNahrSvSAP = "1" Else Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMZapNahrSvSAP = "0"
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMSAPInyDov = ePAMSAPInyDov.tbText
+            If chkPAMVsetkyPolNadc.Checked Then Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMVsetkyPolNadc = "1" Else Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMVsetkyPolNadc = "0"
+            Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNeexpSkup = ePAMNeexpSkup.tbText
 
-            Nastavenia.StrLPr1KodPrer = eStrLPr1KodPrer.tbText
-            Nastavenia.StrLPr1KodPrer2 = eStrLPr1KodPrer2.Text
+            Main.GlobalLib.Nastavenia.StrLPr1KodPrer = eStrLPr1KodPrer.tbText
+            Main.GlobalLib.Nastavenia.StrLPr1KodPrer2 = eStrLPr1KodPrer2.Text
 
             'tlac
-            Nastavenia.NastaveniaTLZ.mOkrajBottom = CInt(eTOkrajBottom.tbText)
-            Nastavenia.NastaveniaTLZ.mOkrajLeft = CInt(eTOkrajLeft.tbText)
-            Nastavenia.NastaveniaTLZ.mOkrajRight = CInt(eTOkrajRight.tbText)
-            Nastavenia.NastaveniaTLZ.mOkrajTop = CInt(eTOkrajTop.tbText)
+            Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajBottom = CInt(eTOkrajBottom.tbText)
+            Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajLeft = CInt(eTOkrajLeft.tbText)
+            Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajRight = CInt(eTOkrajRight.tbText)
+            Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajTop = CInt(eTOkrajTop.tbText)
 
-            If opT1NaVysku.Checked Then Nastavenia.NastaveniaTLZ1.Orientacia = "0" Else Nastavenia.NastaveniaTLZ1.Orientacia = "1"
+            If opT1NaVysku.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "1"
             ' The font name comes from SelectedItem, while the size on the next line comes from
             ' SelectedValue.
-            Nastavenia.NastaveniaTLZ1.T1FontNazov = CStr(cboT1FontName.SelectedItem)
-            Nastavenia.NastaveniaTLZ1.T1FontVelkost = CStr(cboT1FontVelkost.SelectedValue)
+            Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov = CStr(cboT1FontName.SelectedItem)
+            Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost = CStr(cboT1FontVelkost.SelectedValue)
             ' Int drops the fraction before CInt. A value of 2.7 therefore becomes 2, whereas CInt
             ' alone would round it to 3.
-            Nastavenia.NastaveniaTLZ1.T1MedzeraDP = CInt(Int(cboT1MedzeraDP.SelectedValue))
-            If opT1FarbaPiPo1.Checked Then Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "1" Else Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0"
+            Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1MedzeraDP = CInt(Int(cboT1MedzeraDP.SelectedValue))
+            If opT1FarbaPiPo1.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0"
 
             ' Colors are stored as the signed ARGB integer in text form. Opaque colors come out
             ' negative, e.g. white is "-1" and pure red is "-65536".
@@ -656,43 +656,43 @@ Partial Public Class frmNastavenia
             Dim xArgb As Integer
             xFarba = lblT1FPP.ForeColor
             xArgb = xFarba.ToArgb()
-            Nastavenia.NastaveniaTLZ1.FarbaPP = CStr(xArgb)
+            Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP = CStr(xArgb)
             xFarba = lblT1FSV.ForeColor
             xArgb = xFarba.ToArgb()
-            Nastavenia.NastaveniaTLZ1.FarbaSV = CStr(xArgb)
+            Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV = CStr(xArgb)
             xFarba = lblT1FSVPP.ForeColor
             xArgb = xFarba.ToArgb()
-            Nastavenia.NastaveniaTLZ1.FarbaSVPP = CStr(xArgb)
+            Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP = CStr(xArgb)
 
-            If chkT1TlacPoznZam.Checked Then Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Else Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "0"
-            If chkT1TlacFuncZam.Checked Then Nastavenia.NastaveniaTLZ1.T1TlacFuncZam = "1" Else Nastavenia.NastaveniaTLZ1.T1TlacFuncZam = "0"
-            If chkT1TlacPozn400.Checked Then Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Else Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "0"
-            Nastavenia.NastaveniaTLZ1.T1TlacPozn400Text = eT1TlacPozn400.Text
-            If chkT1TlacNahr.Checked Then Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Else Nastavenia.NastaveniaTLZ1.T1TlacNahr = "0"
-            If chkT1TlacPriznOpr.Checked Then Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Else Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "0"
-            If chkT1TlacPracDoba.Checked Then Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "1" Else Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "0"
-            If chkT1TlacPriznKor.Checked Then Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Else Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "0"
-            If chkT1TlacRozp.Checked Then Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Else Nastavenia.NastaveniaTLZ1.T1TlacRozp = "0"
-            If chkT1VacsiFontMO.Checked Then Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Else Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "0"
-            If chkT1TlacMzdZvyh.Checked Then Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Else Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "0"
-            If chkT1DatumDD.Checked Then Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Else Nastavenia.NastaveniaTLZ1.T1DatumDD = "0"
-            If chkFT1IntPovPrest.Checked Then Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "1" Else Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "0"
-            If chkFT1IntDoba.Checked Then Nastavenia.NastaveniaTLZ1.T1IntDoba = "1" Else Nastavenia.NastaveniaTLZ1.T1IntDoba = "0"
-            If chkT1ZoznPrerus.Checked Then Nastavenia.NastaveniaTLZ1.T1ZoznPrerus = "1" Else Nastavenia.NastaveniaTLZ1.T1ZoznPrerus = "0"
+            If chkT1TlacPoznZam.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "0"
+            If chkT1TlacFuncZam.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacFuncZam = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacFuncZam = "0"
+            If chkT1TlacPozn400.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "0"
+            Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400Text = eT1TlacPozn400.Text
+            If chkT1TlacNahr.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacNahr = "0"
+            If chkT1TlacPriznOpr.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "0"
+            If chkT1TlacPracDoba.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "0"
+            If chkT1TlacPriznKor.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "0"
+            If chkT1TlacRozp.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "0"
+            If chkT1VacsiFontMO.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "0"
+            If chkT1TlacMzdZvyh.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "0"
+            If chkT1DatumDD.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1DatumDD = "0"
+            If chkFT1IntPovPrest.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "0"
+            If chkFT1IntDoba.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1IntDoba = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1IntDoba = "0"
+            If chkT1ZoznPrerus.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1ZoznPrerus = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1ZoznPrerus = "0"
 
             xFarba = lblFarbaIPpozf.BackColor
             xArgb = xFarba.ToArgb()
-            Nastavenia.FarbaIPpoz = CStr(xArgb)
+            Main.GlobalLib.Nastavenia.FarbaIPpoz = CStr(xArgb)
             xFarba = lblFarbaIPpisf.BackColor
             xArgb = xFarba.ToArgb()
-            Nastavenia.FarbaIPpis = CStr(xArgb)
+            Main.GlobalLib.Nastavenia.FarbaIPpis = CStr(xArgb)
             ' A Transparent back color is not saved, so FarbaMDIbcolor keeps its previous value.
             ' Color equality also compares how the color was created, so only the named
             ' Transparent value is skipped, not every color with zero alpha.
             If lblMDIbcolor.BackColor <> Color.Transparent Then
                 xFarba = lblMDIbcolor.BackColor
                 xArgb = xFarba.ToArgb()
-                Nastavenia.FarbaMDIbcolor = CStr(xArgb)
+                Main.GlobalLib.Nastavenia.FarbaMDIbcolor = CStr(xArgb)
             End If
 
             ' The print lists are pipe-joined and written straight to the database here, before
@@ -720,49 +720,49 @@ Partial Public Class frmNastavenia
             CGlobalFrm.WriteDBParamOznam("Tlac2ZoznPrer", tTlac2)
 
             ' Only these two font names can be stored, both in upper case.
-            If opT2FontArial.Checked Then Nastavenia.NastaveniaTLZ2.T2FontNazov = "ARIAL" Else Nastavenia.NastaveniaTLZ2.T2FontNazov = "ARIAL NARROW"
+            If opT2FontArial.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ2.T2FontNazov = "ARIAL" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ2.T2FontNazov = "ARIAL NARROW"
             ' Any choice other than 8 or 7 stores size "6".
             If opT2Pismo8.Checked Then
-                Nastavenia.NastaveniaTLZ2.T2FontVelkost = "8"
+                Main.GlobalLib.Nastavenia.NastaveniaTLZ2.T2FontVelkost = "8"
             ElseIf opT2Pismo7.Checked Then
-                Nastavenia.NastaveniaTLZ2.T2FontVelkost = "7"
+                Main.GlobalLib.Nastavenia.NastaveniaTLZ2.T2FontVelkost = "7"
             Else
-                Nastavenia.NastaveniaTLZ2.T2FontVelkost = "6"
+                Main.GlobalLib.Nastavenia.NastaveniaTLZ2.T2FontVelkost = "6"
             End If
-            If chkT2TlacOsCislo.Checked Then Nastavenia.NastaveniaTLZ2.TlacOsCislo = "1" Else Nastavenia.NastaveniaTLZ2.TlacOsCislo = "0"
-            If chkT2TlacSvPp.Checked Then Nastavenia.NastaveniaTLZ2.TlacSvPp = "1" Else Nastavenia.NastaveniaTLZ2.TlacSvPp = "0"
-            If chkT2TlacOrgUtvar.Checked Then Nastavenia.NastaveniaTLZ2.TlacOrgUtvar = "1" Else Nastavenia.NastaveniaTLZ2.TlacOrgUtvar = "0"
-            If chkTlacDatumCas.Checked Then Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Else Nastavenia.NastaveniaTLZ2.TlacDatumCas = "0"
-            If chkTlacPoradieOsCislo.Checked Then Nastavenia.NastaveniaTLZ2.TlacPoradieOsCislo = "1" Else Nastavenia.NastaveniaTLZ2.TlacPoradieOsCislo = "0"
-            Nastavenia.NastaveniaTLZ2.TlacPata1 = eTlacPata1.tbText
+            If chkT2TlacOsCislo.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacOsCislo = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacOsCislo = "0"
+            If chkT2TlacSvPp.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacSvPp = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacSvPp = "0"
+            If chkT2TlacOrgUtvar.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacOrgUtvar = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacOrgUtvar = "0"
+            If chkTlacDatumCas.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacDatumCas = "0"
+            If chkTlacPoradieOsCislo.Checked Then Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPoradieOsCislo = "1" Else Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPoradieOsCislo = "0"
+            Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPata1 = eTlacPata1.tbText
 
             'excel
-            If opExcelImportACE.Checked Then Nastavenia.ExcelImportProvider = "0" Else Nastavenia.ExcelImportProvider = "1"
-            Nastavenia.ExcelPocDesM = CInt(numExcelPocDesM.Value)
+            If opExcelImportACE.Checked Then Main.GlobalLib.Nastavenia.ExcelImportProvider = "0" Else Main.GlobalLib.Nastavenia.ExcelImportProvider = "1"
+            Main.GlobalLib.Nastavenia.ExcelPocDesM = CInt(numExcelPocDesM.Value)
             ' An empty string here means the standard font; ExcelFontV below uses "" the same way.
-            If opExcFontNAN.Checked Then Nastavenia.ExcelFontN = "AN" Else Nastavenia.ExcelFontN = ""
-            If opExcFontVStd.Checked Then Nastavenia.ExcelFontV = "" Else Nastavenia.ExcelFontV = CStr(numExcFontV.Value)
+            If opExcFontNAN.Checked Then Main.GlobalLib.Nastavenia.ExcelFontN = "AN" Else Main.GlobalLib.Nastavenia.ExcelFontN = ""
+            If opExcFontVStd.Checked Then Main.GlobalLib.Nastavenia.ExcelFontV = "" Else Main.GlobalLib.Nastavenia.ExcelFontV = CStr(numExcFontV.Value)
 
-            If chkPovolElZiadosti.Checked Then Nastavenia.PovolElZiadosti = "1" Else Nastavenia.PovolElZiadosti = "0"
-            Nastavenia.NazovDB = eNazovDB.Text
+            If chkPovolElZiadosti.Checked Then Main.GlobalLib.Nastavenia.PovolElZiadosti = "1" Else Main.GlobalLib.Nastavenia.PovolElZiadosti = "0"
+            Main.GlobalLib.Nastavenia.NazovDB = eNazovDB.Text
 
             'pritomnost
-            If chkPritZobrZamZak.Checked Then Nastavenia.PritZobrZamZak = "1" Else Nastavenia.PritZobrZamZak = "0"
-            If chkPritZobrNeakt.Checked Then Nastavenia.PritZobrNeakt = "1" Else Nastavenia.PritZobrNeakt = "0"
-            If chkPritZobrNepDoby.Checked Then Nastavenia.PritZobrNepDoby = "1" Else Nastavenia.PritZobrNepDoby = "0"
-            If chkPritZobrZamInOt.Checked Then Nastavenia.PritZobrZamInOt = "1" Else Nastavenia.PritZobrZamInOt = "0"
-            If chkPritZobrVedInOt.Checked Then Nastavenia.PritZobrVedInOt = "1" Else Nastavenia.PritZobrVedInOt = "0"
-            If chkPritZobrSnimac.Checked Then Nastavenia.PritZobrSnimac = "1" Else Nastavenia.PritZobrSnimac = "0"
-            If chkPritZobrOsCislo.Checked Then Nastavenia.PritZobrOsCislo = "1" Else Nastavenia.PritZobrOsCislo = "0"
-            If chkPritZobrOrg.Checked Then Nastavenia.PritZobrOrg = "1" Else Nastavenia.PritZobrOrg = "0"
-            If chkPritZobrSkup.Checked Then Nastavenia.PritZobrSkup = "1" Else Nastavenia.PritZobrSkup = "0"
-            If chkPritZobrTel.Checked Then Nastavenia.PritZobrTel = "1" Else Nastavenia.PritZobrTel = "0"
-            If chkPritZobrPodlaVyh.Checked Then Nastavenia.PritZobrPodlaVyh = "1" Else Nastavenia.PritZobrPodlaVyh = "0"
-            If chkPritZobrPrCinn.Checked Then Nastavenia.PritZobrPrCinn = "1" Else Nastavenia.PritZobrPrCinn = "0"
-            If chkPritZobrPrerus.Checked Then Nastavenia.PritZobrPrerus = "1" Else Nastavenia.PritZobrPrerus = "0"
-            If chkPritVedLenPodr.Checked Then Nastavenia.PritVedLenPodr = "1" Else Nastavenia.PritVedLenPodr = "0"
-            If chkPritLenPritNeprit.Checked Then Nastavenia.PritLenPritNeprit = "1" Else Nastavenia.PritLenPritNeprit = "0"
-            If chkPritLenPritNepritVed.Checked Then Nastavenia.PritLenPritNepritVed = "1" Else Nastavenia.PritLenPritNepritVed = "0"
+            If chkPritZobrZamZak.Checked Then Main.GlobalLib.Nastavenia.PritZobrZamZak = "1" Else Main.GlobalLib.Nastavenia.PritZobrZamZak = "0"
+            If chkPritZobrNeakt.Checked Then Main.GlobalLib.Nastavenia.PritZobrNeakt = "1" Else Main.GlobalLib.Nastavenia.PritZobrNeakt = "0"
+            If chkPritZobrNepDoby.Checked Then Main.GlobalLib.Nastavenia.PritZobrNepDoby = "1" Else Main.GlobalLib.Nastavenia.PritZobrNepDoby = "0"
+            If chkPritZobrZamInOt.Checked Then Main.GlobalLib.Nastavenia.PritZobrZamInOt = "1" Else Main.GlobalLib.Nastavenia.PritZobrZamInOt = "0"
+            If chkPritZobrVedInOt.Checked Then Main.GlobalLib.Nastavenia.PritZobrVedInOt = "1" Else Main.GlobalLib.Nastavenia.PritZobrVedInOt = "0"
+            If chkPritZobrSnimac.Checked Then Main.GlobalLib.Nastavenia.PritZobrSnimac = "1" Else Main.GlobalLib.Nastavenia.PritZobrSnimac = "0"
+            If chkPritZobrOsCislo.Checked Then Main.GlobalLib.Nastavenia.PritZobrOsCislo = "1" Else Main.GlobalLib.Nastavenia.PritZobrOsCislo = "0"
+            If chkPritZobrOrg.Checked Then Main.GlobalLib.Nastavenia.PritZobrOrg = "1" Else Main.GlobalLib.Nastavenia.PritZobrOrg = "0"
+            If chkPritZobrSkup.Checked Then Main.GlobalLib.Nastavenia.PritZobrSkup = "1" Else Main.GlobalLib.Nastavenia.PritZobrSkup = "0"
+            If chkPritZobrTel.Checked Then Main.GlobalLib.Nastavenia.PritZobrTel = "1" Else Main.GlobalLib.Nastavenia.PritZobrTel = "0"
+            If chkPritZobrPodlaVyh.Checked Then Main.GlobalLib.Nastavenia.PritZobrPodlaVyh = "1" Else Main.GlobalLib.Nastavenia.PritZobrPodlaVyh = "0"
+            If chkPritZobrPrCinn.Checked Then Main.GlobalLib.Nastavenia.PritZobrPrCinn = "1" Else Main.GlobalLib.Nastavenia.PritZobrPrCinn = "0"
+            If chkPritZobrPrerus.Checked Then Main.GlobalLib.Nastavenia.PritZobrPrerus = "1" Else Main.GlobalLib.Nastavenia.PritZobrPrerus = "0"
+            If chkPritVedLenPodr.Checked Then Main.GlobalLib.Nastavenia.PritVedLenPodr = "1" Else Main.GlobalLib.Nastavenia.PritVedLenPodr = "0"
+            If chkPritLenPritNeprit.Checked Then Main.GlobalLib.Nastavenia.PritLenPritNeprit = "1" Else Main.GlobalLib.Nastavenia.PritLenPritNeprit = "0"
+            If chkPritLenPritNepritVed.Checked Then Main.GlobalLib.Nastavenia.PritLenPritNepritVed = "1" Else Main.GlobalLib.Nastavenia.PritLenPritNepritVed = "0"
 
             ' ZobrZam is a fixed seven-character flag string in the order Org, Skup, Nast, Vyst,
             ' Obm, Vyh, Tol. Only Org and Vyh checked gives "1000010". The meaning of each flag
@@ -775,220 +775,220 @@ Partial Public Class frmNastavenia
             xZobrZam = xZobrZam & IIf(chkZZObm.Checked, "1", "0")
             xZobrZam = xZobrZam & IIf(chkZZVyh.Checked, "1", "0")
             xZobrZam = xZobrZam & IIf(chkZZTol.Checked, "1", "0")
-            Nastavenia.ZobrZam = xZobrZam
+            Main.GlobalLib.Nastavenia.ZobrZam = xZobrZam
 
             'od 17.8.2018
-            Nastavenia.NezobOrg = eNezobOrg.Text
-            Nastavenia.NezobOrgPrit = eNezobOrgPrit.Text
-            Nastavenia.NezobOrgDoch = eNezobOrgDoch.Text
+            Main.GlobalLib.Nastavenia.NezobOrg = eNezobOrg.Text
+            Main.GlobalLib.Nastavenia.NezobOrgPrit = eNezobOrgPrit.Text
+            Main.GlobalLib.Nastavenia.NezobOrgDoch = eNezobOrgDoch.Text
 
             'od 16.6.2020
-            If chkTitulyZaMenom.Checked Then Nastavenia.TitulyZaMenom = "1" Else Nastavenia.TitulyZaMenom = "0"
-            If chkZobrazTyzdDoch.Checked Then Nastavenia.ZobrazTyzdDoch = "1" Else Nastavenia.ZobrazTyzdDoch = "0"
-            If chkZobrazTyzd4M.Checked Then Nastavenia.ZobrazTyzd4M = "1" Else Nastavenia.ZobrazTyzd4M = "0"
+            If chkTitulyZaMenom.Checked Then Main.GlobalLib.Nastavenia.TitulyZaMenom = "1" Else Main.GlobalLib.Nastavenia.TitulyZaMenom = "0"
+            If chkZobrazTyzdDoch.Checked Then Main.GlobalLib.Nastavenia.ZobrazTyzdDoch = "1" Else Main.GlobalLib.Nastavenia.ZobrazTyzdDoch = "0"
+            If chkZobrazTyzd4M.Checked Then Main.GlobalLib.Nastavenia.ZobrazTyzd4M = "1" Else Main.GlobalLib.Nastavenia.ZobrazTyzd4M = "0"
             'od 7.1.2021
-            Nastavenia.CamWebServer = eCamWebServer.Text
-            If opCamTypFTP.Checked Then Nastavenia.CamTyp = "FTP" Else Nastavenia.CamTyp = "CAM"
+            Main.GlobalLib.Nastavenia.CamWebServer = eCamWebServer.Text
+            If opCamTypFTP.Checked Then Main.GlobalLib.Nastavenia.CamTyp = "FTP" Else Main.GlobalLib.Nastavenia.CamTyp = "CAM"
 
             'Od 15.9.2022
-            If chkZobrazVymazPrerus.Checked Then Nastavenia.ZobrazVymazPrerus = "1" Else Nastavenia.ZobrazVymazPrerus = "0"
-            If chkZobrazZaZamOrg.Checked Then Nastavenia.ZobrazZaZamOrg = "1" Else Nastavenia.ZobrazZaZamOrg = "0"
+            If chkZobrazVymazPrerus.Checked Then Main.GlobalLib.Nastavenia.ZobrazVymazPrerus = "1" Else Main.GlobalLib.Nastavenia.ZobrazVymazPrerus = "0"
+            If chkZobrazZaZamOrg.Checked Then Main.GlobalLib.Nastavenia.ZobrazZaZamOrg = "1" Else Main.GlobalLib.Nastavenia.ZobrazZaZamOrg = "0"
 
-            If chkZobrazPrerusSek.Checked Then Nastavenia.ZobrazPrerusSek = "1" Else Nastavenia.ZobrazPrerusSek = "0"
+            If chkZobrazPrerusSek.Checked Then Main.GlobalLib.Nastavenia.ZobrazPrerusSek = "1" Else Main.GlobalLib.Nastavenia.ZobrazPrerusSek = "0"
             ' Inverted again: checked stores "0", and the same holds for the next line.
-            If chkVyhDenNE.Checked Then Nastavenia.VyhDenNE = "0" Else Nastavenia.VyhDenNE = "1"
-            If chkVyhDenNENocna.Checked Then Nastavenia.VyhDenNENocna = "0" Else Nastavenia.VyhDenNENocna = "1"
-            If chkVyhSvPokAkoSv.Checked Then Nastavenia.VyhSvPokAkoSv = "1" Else Nastavenia.VyhSvPokAkoSv = "0"
-            If chkVyhLenInOt.Checked Then Nastavenia.VyhLenInOt = "1" Else Nastavenia.VyhLenInOt = "0"
-            If chkVyhPrePreRovnChyb.Checked Then Nastavenia.VyhPrePreRovnChyb = "1" Else Nastavenia.VyhPrePreRovnChyb = "0"
-            If chkVyhPreOtChyb.Checked Then Nastavenia.VyhPreOtChyb = "1" Else Nastavenia.VyhPreOtChyb = "0"
-            If chkVyhOtPreChyb.Checked Then Nastavenia.VyhOtPreChyb = "1" Else Nastavenia.VyhOtPreChyb = "0"
-            If chkVyhInInChyb.Checked Then Nastavenia.VyhInInChyb = "1" Else Nastavenia.VyhInInChyb = "0"
+            If chkVyhDenNE.Checked Then Main.GlobalLib.Nastavenia.VyhDenNE = "0" Else Main.GlobalLib.Nastavenia.VyhDenNE = "1"
+            If chkVyhDenNENocna.Checked Then Main.GlobalLib.Nastavenia.VyhDenNENocna = "0" Else Main.GlobalLib.Nastavenia.VyhDenNENocna = "1"
+            If chkVyhSvPokAkoSv.Checked Then Main.GlobalLib.Nastavenia.VyhSvPokAkoSv = "1" Else Main.GlobalLib.Nastavenia.VyhSvPokAkoSv = "0"
+            If chkVyhLenInOt.Checked Then Main.GlobalLib.Nastavenia.VyhLenInOt = "1" Else Main.GlobalLib.Nastavenia.VyhLenInOt = "0"
+            If chkVyhPrePreRovnChyb.Checked Then Main.GlobalLib.Nastavenia.VyhPrePreRovnChyb = "1" Else Main.GlobalLib.Nastavenia.VyhPrePreRovnChyb = "0"
+            If chkVyhPreOtChyb.Checked Then Main.GlobalLib.Nastavenia.VyhPreOtChyb = "1" Else Main.GlobalLib.Nastavenia.VyhPreOtChyb = "0"
+            If chkVyhOtPreChyb.Checked Then Main.GlobalLib.Nastavenia.VyhOtPreChyb = "1" Else Main.GlobalLib.Nastavenia.VyhOtPreChyb = "0"
+            If chkVyhInInChyb.Checked Then Main.GlobalLib.Nastavenia.VyhInInChyb = "1" Else Main.GlobalLib.Nastavenia.VyhInInChyb = "0"
 
-            If chkVyhOtOtChyb.Checked Then Nastavenia.VyhOtOtChyb = "1" Else Nastavenia.VyhOtOtChyb = "0"
+            If chkVyhOtOtChyb.Checked Then Main.GlobalLib.Nastavenia.VyhOtOtChyb = "1" Else Main.GlobalLib.Nastavenia.VyhOtOtChyb = "0"
 
-            If chkPrerZPredchDna.Checked Then Nastavenia.PrerZPredchDna = "1" Else Nastavenia.PrerZPredchDna = "0"
-            Nastavenia.PrerZPredchDnaZ = ePrerZPredchDnaZ.tbText
-            Nastavenia.RozsPrerusZoznam = eRozsPrerusZoznam.tbText
-            Nastavenia.RozsPrerusSumar = eRozsPrerusSumar.tbText
+            If chkPrerZPredchDna.Checked Then Main.GlobalLib.Nastavenia.PrerZPredchDna = "1" Else Main.GlobalLib.Nastavenia.PrerZPredchDna = "0"
+            Main.GlobalLib.Nastavenia.PrerZPredchDnaZ = ePrerZPredchDnaZ.tbText
+            Main.GlobalLib.Nastavenia.RozsPrerusZoznam = eRozsPrerusZoznam.tbText
+            Main.GlobalLib.Nastavenia.RozsPrerusSumar = eRozsPrerusSumar.tbText
 
             ' As above, VyhNadcasAkVypnKD0 is "1" only when VyhNadcasAkVypn is also "1".
             If chkVyhNadcasAkVypn.Checked Then
-                Nastavenia.VyhNadcasAkVypn = "1"
-                If chkVyhNadcasAkVypnKD0.Checked Then Nastavenia.VyhNadcasAkVypnKD0 = "1" Else Nastavenia.VyhNadcasAkVypnKD0 = "0"
+                Main.GlobalLib.Nastavenia.VyhNadcasAkVypn = "1"
+                If chkVyhNadcasAkVypnKD0.Checked Then Main.GlobalLib.Nastavenia.VyhNadcasAkVypnKD0 = "1" Else Main.GlobalLib.Nastavenia.VyhNadcasAkVypnKD0 = "0"
             Else
-                Nastavenia.VyhNadcasAkVypn = "0"
-                Nastavenia.VyhNadcasAkVypnKD0 = "0"
+                Main.GlobalLib.Nastavenia.VyhNadcasAkVypn = "0"
+                Main.GlobalLib.Nastavenia.VyhNadcasAkVypnKD0 = "0"
             End If
-            If chkNezZapDenNadcas.Checked Then Nastavenia.NezZapDenNadcas = "1" Else Nastavenia.NezZapDenNadcas = "0"
+            If chkNezZapDenNadcas.Checked Then Main.GlobalLib.Nastavenia.NezZapDenNadcas = "1" Else Main.GlobalLib.Nastavenia.NezZapDenNadcas = "0"
 
             'od 16.5.2023
-            If chkVyhAkChybKor.Checked Then Nastavenia.VyhAkChybKor = "1" Else Nastavenia.VyhAkChybKor = "0"
+            If chkVyhAkChybKor.Checked Then Main.GlobalLib.Nastavenia.VyhAkChybKor = "1" Else Main.GlobalLib.Nastavenia.VyhAkChybKor = "0"
 
             'od 8.12.2023
-            If chkUpozNevyhPoslPrer.Checked Then Nastavenia.UpozNevyhPoslPrer = "1" Else Nastavenia.UpozNevyhPoslPrer = "0"
+            If chkUpozNevyhPoslPrer.Checked Then Main.GlobalLib.Nastavenia.UpozNevyhPoslPrer = "1" Else Main.GlobalLib.Nastavenia.UpozNevyhPoslPrer = "0"
 
             'od 3.8.2023
-            If chkAutDochZobrInOt.Checked Then Nastavenia.AutDochZobrInOt = "1" Else Nastavenia.AutDochZobrInOt = "0"
-            If chkZobrTrvanieSv.Checked Then Nastavenia.ZobrTrvanieSv = "1" Else Nastavenia.ZobrTrvanieSv = "0"
+            If chkAutDochZobrInOt.Checked Then Main.GlobalLib.Nastavenia.AutDochZobrInOt = "1" Else Main.GlobalLib.Nastavenia.AutDochZobrInOt = "0"
+            If chkZobrTrvanieSv.Checked Then Main.GlobalLib.Nastavenia.ZobrTrvanieSv = "1" Else Main.GlobalLib.Nastavenia.ZobrTrvanieSv = "0"
             'od 22.12.2023
-            If chkCasInLenOdprac.Checked Then Nastavenia.CasInLenOdprac = "1" Else Nastavenia.CasInLenOdprac = "0"
+            If chkCasInLenOdprac.Checked Then Main.GlobalLib.Nastavenia.CasInLenOdprac = "1" Else Main.GlobalLib.Nastavenia.CasInLenOdprac = "0"
 
 
-            If chkKorDobyMenuKal.Checked Then Nastavenia.KorDobyMenuKal = "1" Else Nastavenia.KorDobyMenuKal = "0"
+            If chkKorDobyMenuKal.Checked Then Main.GlobalLib.Nastavenia.KorDobyMenuKal = "1" Else Main.GlobalLib.Nastavenia.KorDobyMenuKal = "0"
 
-            Nastavenia.KorDobyMenuDoby = eKorDobyMenuDoby.tbText
-            Nastavenia.DobyNicOdpr = eDobyNicOdpr.tbText
+            Main.GlobalLib.Nastavenia.KorDobyMenuDoby = eKorDobyMenuDoby.tbText
+            Main.GlobalLib.Nastavenia.DobyNicOdpr = eDobyNicOdpr.tbText
 
             'od 1.8.2019
-            If chkStravneListky.Checked Then Nastavenia.StravneListky = "1" Else Nastavenia.StravneListky = "0"
+            If chkStravneListky.Checked Then Main.GlobalLib.Nastavenia.StravneListky = "1" Else Main.GlobalLib.Nastavenia.StravneListky = "0"
 
-            Nastavenia.UpozOdprDobaCas = ""
-            Nastavenia.UpozOdprDobaCas = eUpozOdprDobaCas.Text 'vsetky dni - pomocou ;
-            Nastavenia.UpozOdprDobaPredmet = eUpozOdprDobaPredmet.Text
-            Nastavenia.UpozOdprDobaText = eUpozOdprDobaText.Text
+            Main.GlobalLib.Nastavenia.UpozOdprDobaCas = ""
+            Main.GlobalLib.Nastavenia.UpozOdprDobaCas = eUpozOdprDobaCas.Text 'vsetky dni - pomocou ;
+            Main.GlobalLib.Nastavenia.UpozOdprDobaPredmet = eUpozOdprDobaPredmet.Text
+            Main.GlobalLib.Nastavenia.UpozOdprDobaText = eUpozOdprDobaText.Text
 
-            If chkStrListkyOdprOp.Checked Then Nastavenia.StrListkyOdprOp = "1" Else Nastavenia.StrListkyOdprOp = "0"
+            If chkStrListkyOdprOp.Checked Then Main.GlobalLib.Nastavenia.StrListkyOdprOp = "1" Else Main.GlobalLib.Nastavenia.StrListkyOdprOp = "0"
             ' The time is stored whether or not the matching checkbox is ticked.
-            Nastavenia.StrListkyOdprCas = HMTime.FormatHHMM(eStrListkyOdprCas.TimeValue)
+            Main.GlobalLib.Nastavenia.StrListkyOdprCas = HMTime.FormatHHMM(eStrListkyOdprCas.TimeValue)
 
-            If chkStrListkyOdpr2Op.Checked Then Nastavenia.StrListkyOdpr2Op = "1" Else Nastavenia.StrListkyOdpr2Op = "0"
-            Nastavenia.StrListkyOdpr2Cas = HMTime.FormatHHMM(eStrListkyOdpr2Cas.TimeValue)
+            If chkStrListkyOdpr2Op.Checked Then Main.GlobalLib.Nastavenia.StrListkyOdpr2Op = "1" Else Main.GlobalLib.Nastavenia.StrListkyOdpr2Op = "0"
+            Main.GlobalLib.Nastavenia.StrListkyOdpr2Cas = HMTime.FormatHHMM(eStrListkyOdpr2Cas.TimeValue)
 
-            If chkStrListkyBezSoNe.Checked Then Nastavenia.StrListkyBezSoNe = "1" Else Nastavenia.StrListkyBezSoNe = "0"
-            If chkStrListkyBezSv.Checked Then Nastavenia.StrListkyBezSv = "1" Else Nastavenia.StrListkyBezSv = "0"
-            If chkStrListkyAutCezSv.Checked Then Nastavenia.StrListkyAutCezSv = "1" Else Nastavenia.StrListkyAutCezSv = "0"
-            If chkStrListkyVzdyPrDen.Checked Then Nastavenia.StrListkyVzdyPrDen = "1" Else Nastavenia.StrListkyVzdyPrDen = "0"
+            If chkStrListkyBezSoNe.Checked Then Main.GlobalLib.Nastavenia.StrListkyBezSoNe = "1" Else Main.GlobalLib.Nastavenia.StrListkyBezSoNe = "0"
+            If chkStrListkyBezSv.Checked Then Main.GlobalLib.Nastavenia.StrListkyBezSv = "1" Else Main.GlobalLib.Nastavenia.StrListkyBezSv = "0"
+            If chkStrListkyAutCezSv.Checked Then Main.GlobalLib.Nastavenia.StrListkyAutCezSv = "1" Else Main.GlobalLib.Nastavenia.StrListkyAutCezSv = "0"
+            If chkStrListkyVzdyPrDen.Checked Then Main.GlobalLib.Nastavenia.StrListkyVzdyPrDen = "1" Else Main.GlobalLib.Nastavenia.StrListkyVzdyPrDen = "0"
 
-            Nastavenia.StrListkyOdprBezPrer = eStrListkyOdprBezPrer.tbText
+            Main.GlobalLib.Nastavenia.StrListkyOdprBezPrer = eStrListkyOdprBezPrer.tbText
 
-            If chkStrListkyFondOp.Checked Then Nastavenia.StrListkyFondOp = "1" Else Nastavenia.StrListkyFondOp = "0"
-            Nastavenia.StrListkyFondCas = HMTime.FormatHHMM(eStrListkyFondCas.TimeValue)
+            If chkStrListkyFondOp.Checked Then Main.GlobalLib.Nastavenia.StrListkyFondOp = "1" Else Main.GlobalLib.Nastavenia.StrListkyFondOp = "0"
+            Main.GlobalLib.Nastavenia.StrListkyFondCas = HMTime.FormatHHMM(eStrListkyFondCas.TimeValue)
 
-            Nastavenia.OfflineRozdNoc = HMTime.FormatHHMM(eOfflineRozdNoc.TimeValue)
-            Nastavenia.MaxDenNadcasKor = HMTime.FormatHHMM(eMaxDenNadcasKor.TimeValue)
-            Nastavenia.ExcelJednCas = HMTime.FormatHHMM(eExcelJednCas.TimeValue)
+            Main.GlobalLib.Nastavenia.OfflineRozdNoc = HMTime.FormatHHMM(eOfflineRozdNoc.TimeValue)
+            Main.GlobalLib.Nastavenia.MaxDenNadcasKor = HMTime.FormatHHMM(eMaxDenNadcasKor.TimeValue)
+            Main.GlobalLib.Nastavenia.ExcelJednCas = HMTime.FormatHHMM(eExcelJednCas.TimeValue)
 
             'od 23.7.2019
             If opUplatTolPriplNie.Checked Then
                 ' "0" for none and "B" for option B; anything else, including no selection, stores
                 ' "A".
-                Nastavenia.UplatTolPripl = "0"
+                Main.GlobalLib.Nastavenia.UplatTolPripl = "0"
             ElseIf opUplatTolPriplB.Checked Then
-                Nastavenia.UplatTolPripl = "B"
+                Main.GlobalLib.Nastavenia.UplatTolPripl = "B"
             Else
-                Nastavenia.UplatTolPripl = "A"
+                Main.GlobalLib.Nastavenia.UplatTolPripl = "A"
             End If
 
-            If chkNeodSvZP.Checked Then Nastavenia.NeodSvZP = "1" Else Nastavenia.NeodSvZP = "0"
+            If chkNeodSvZP.Checked Then Main.GlobalLib.Nastavenia.NeodSvZP = "1" Else Main.GlobalLib.Nastavenia.NeodSvZP = "0"
 
             'od verzie 9182.38011 - 20.9.2019
-            If chkVyhPruzBezKladnyRoz.Checked Then Nastavenia.VyhPruzBezKladnyRoz = "1" Else Nastavenia.VyhPruzBezKladnyRoz = "0"
+            If chkVyhPruzBezKladnyRoz.Checked Then Main.GlobalLib.Nastavenia.VyhPruzBezKladnyRoz = "1" Else Main.GlobalLib.Nastavenia.VyhPruzBezKladnyRoz = "0"
 
 
-            If chkPruzNevyhPoPovPrit.Checked Then Nastavenia.PruzNevyhPoPovPrit = "1" Else Nastavenia.PruzNevyhPoPovPrit = "0"
-            Nastavenia.PruzNevyhPoPovPritZ = ePruzNevyhPoPovPritZ.tbText
+            If chkPruzNevyhPoPovPrit.Checked Then Main.GlobalLib.Nastavenia.PruzNevyhPoPovPrit = "1" Else Main.GlobalLib.Nastavenia.PruzNevyhPoPovPrit = "0"
+            Main.GlobalLib.Nastavenia.PruzNevyhPoPovPritZ = ePruzNevyhPoPovPritZ.tbText
 
             'od 9.6.2020
-            If chkTyzBilanc2.Checked Then Nastavenia.TyzBilanc2 = "1" Else Nastavenia.TyzBilanc2 = "0"
-            If chkTyzBilancNAM.Checked Then Nastavenia.TyzBilancNAM = "1" Else Nastavenia.TyzBilancNAM = "0"
+            If chkTyzBilanc2.Checked Then Main.GlobalLib.Nastavenia.TyzBilanc2 = "1" Else Main.GlobalLib.Nastavenia.TyzBilanc2 = "0"
+            If chkTyzBilancNAM.Checked Then Main.GlobalLib.Nastavenia.TyzBilancNAM = "1" Else Main.GlobalLib.Nastavenia.TyzBilancNAM = "0"
 
             'od 20.8.2020 PPV-na poslednú položku v deň výstupu
-            If chkPoslInOt.Checked Then Nastavenia.PoslInOt = "1" Else Nastavenia.PoslInOt = "0"
+            If chkPoslInOt.Checked Then Main.GlobalLib.Nastavenia.PoslInOt = "1" Else Main.GlobalLib.Nastavenia.PoslInOt = "0"
 
             'od 7.6.2022
-            If chkUprOdprRozdBezNadc.Checked Then Nastavenia.UprOdprRozdBezNadc = "1" Else Nastavenia.UprOdprRozdBezNadc = "0"
+            If chkUprOdprRozdBezNadc.Checked Then Main.GlobalLib.Nastavenia.UprOdprRozdBezNadc = "1" Else Main.GlobalLib.Nastavenia.UprOdprRozdBezNadc = "0"
 
 
             'od 25.1.2024
-            If chkUprOdprBezNadc.Checked Then Nastavenia.UprOdprBezNadc = "1" Else Nastavenia.UprOdprBezNadc = "0"
+            If chkUprOdprBezNadc.Checked Then Main.GlobalLib.Nastavenia.UprOdprBezNadc = "1" Else Main.GlobalLib.Nastavenia.UprOdprBezNadc = "0"
 
-            If chkVyhPrikazNadcasUpr1.Checked Then Nastavenia.VyhPrikazNadcasUpr1 = "1" Else Nastavenia.VyhPrikazNadcasUpr1 = "0"
+            If chkVyhPrikazNadcasUpr1.Checked Then Main.GlobalLib.Nastavenia.VyhPrikazNadcasUpr1 = "1" Else Main.GlobalLib.Nastavenia.VyhPrikazNadcasUpr1 = "0"
 
-            If chkDenBezPrerChyba.Checked Then Nastavenia.DenBezPrerChyba = "1" Else Nastavenia.DenBezPrerChyba = "0"
+            If chkDenBezPrerChyba.Checked Then Main.GlobalLib.Nastavenia.DenBezPrerChyba = "1" Else Main.GlobalLib.Nastavenia.DenBezPrerChyba = "0"
 
 
             'od 12-13.4.2022
             If chkFondPocetPdSv.Checked Then
-                Nastavenia.FondPocetPdSv = "1"
+                Main.GlobalLib.Nastavenia.FondPocetPdSv = "1"
             Else
-                Nastavenia.FondPocetPdSv = "0"
+                Main.GlobalLib.Nastavenia.FondPocetPdSv = "0"
             End If
             If chkFondPocetPdSv2.Checked Then
-                Nastavenia.FondPocetPdSv2 = "1"
+                Main.GlobalLib.Nastavenia.FondPocetPdSv2 = "1"
             Else
-                Nastavenia.FondPocetPdSv2 = "0"
+                Main.GlobalLib.Nastavenia.FondPocetPdSv2 = "0"
             End If
 
             'od 10.6.2022
             If chkZobrazNadRozd.Checked Then
-                Nastavenia.ZobrazNadRozd = "1"
+                Main.GlobalLib.Nastavenia.ZobrazNadRozd = "1"
             Else
-                Nastavenia.ZobrazNadRozd = "0"
+                Main.GlobalLib.Nastavenia.ZobrazNadRozd = "0"
             End If
 
             If chkZobrazPMKD.Checked Then
-                Nastavenia.ZobrazPMKD = "1"
+                Main.GlobalLib.Nastavenia.ZobrazPMKD = "1"
             Else
-                Nastavenia.ZobrazPMKD = "0"
+                Main.GlobalLib.Nastavenia.ZobrazPMKD = "0"
             End If
 
             If chkZobrazPovDoba.Checked Then
-                Nastavenia.ZobrazPovDoba = "1"
+                Main.GlobalLib.Nastavenia.ZobrazPovDoba = "1"
             Else
-                Nastavenia.ZobrazPovDoba = "0"
+                Main.GlobalLib.Nastavenia.ZobrazPovDoba = "0"
             End If
 
             'zmena 20161108- DP na 2 dni
-            If chkDennaDo2Dna.Checked Then Nastavenia.DennaDo2Dna = "1" Else Nastavenia.DennaDo2Dna = "0"
-            If chkDennaDo2DnaInePrer.Checked Then Nastavenia.DennaDo2DnaInePrer = "1" Else Nastavenia.DennaDo2DnaInePrer = "0"
-            If chkDennaDo2DnaNieRovnPr.Checked Then Nastavenia.DennaDo2DnaNieRovnPr = "1" Else Nastavenia.DennaDo2DnaNieRovnPr = "0"
-            Nastavenia.DennaDo2DnaZozPrer = eDennaDo2DnaZozPrer.tbText
+            If chkDennaDo2Dna.Checked Then Main.GlobalLib.Nastavenia.DennaDo2Dna = "1" Else Main.GlobalLib.Nastavenia.DennaDo2Dna = "0"
+            If chkDennaDo2DnaInePrer.Checked Then Main.GlobalLib.Nastavenia.DennaDo2DnaInePrer = "1" Else Main.GlobalLib.Nastavenia.DennaDo2DnaInePrer = "0"
+            If chkDennaDo2DnaNieRovnPr.Checked Then Main.GlobalLib.Nastavenia.DennaDo2DnaNieRovnPr = "1" Else Main.GlobalLib.Nastavenia.DennaDo2DnaNieRovnPr = "0"
+            Main.GlobalLib.Nastavenia.DennaDo2DnaZozPrer = eDennaDo2DnaZozPrer.tbText
 
-            Nastavenia.DennaDo2DnaC = "0"
-            Nastavenia.DennaDo2DnaCas = ""
+            Main.GlobalLib.Nastavenia.DennaDo2DnaC = "0"
+            Main.GlobalLib.Nastavenia.DennaDo2DnaCas = ""
             If chkDennaDo2DnaC.Checked Then
-                Nastavenia.DennaDo2DnaC = "1"
+                Main.GlobalLib.Nastavenia.DennaDo2DnaC = "1"
                 Dim pxDatum As Date = eDennaDo2DnaCas.TimeValue
                 ' A checked box with no time stores "00:00". DPevNekrat1Cas instead stores "" in
                 ' the same case, so the two settings differ on an empty time.
                 If pxDatum > Date.MinValue Then
-                    Nastavenia.DennaDo2DnaCas = HMTime.SekToString(HMTime.TimeToSek(pxDatum, False))
+                    Main.GlobalLib.Nastavenia.DennaDo2DnaCas = HMTime.SekToString(HMTime.TimeToSek(pxDatum, False))
                 Else
-                    Nastavenia.DennaDo2DnaCas = "00:00"
+                    Main.GlobalLib.Nastavenia.DennaDo2DnaCas = "00:00"
                 End If
             End If
 
-            Nastavenia.DennaDo2DnaPoslCPar = "0"
-            Nastavenia.DennaDo2DnaPoslCas = ""
+            Main.GlobalLib.Nastavenia.DennaDo2DnaPoslCPar = "0"
+            Main.GlobalLib.Nastavenia.DennaDo2DnaPoslCas = ""
             If chkDennaDo2DnaPoslCPar.Checked Then
-                Nastavenia.DennaDo2DnaPoslCPar = "1"
+                Main.GlobalLib.Nastavenia.DennaDo2DnaPoslCPar = "1"
                 Dim pxDatum As Date = eDennaDo2DnaPoslCas.TimeValue
                 If pxDatum > Date.MinValue Then
-                    Nastavenia.DennaDo2DnaPoslCas = HMTime.SekToString(HMTime.TimeToSek(pxDatum, False))
+                    Main.GlobalLib.Nastavenia.DennaDo2DnaPoslCas = HMTime.SekToString(HMTime.TimeToSek(pxDatum, False))
                 Else
-                    Nastavenia.DennaDo2DnaPoslCas = "00:00"
+                    Main.GlobalLib.Nastavenia.DennaDo2DnaPoslCas = "00:00"
                 End If
             End If
 
             'od 25.4.2023
-            If opPrPVedOS.Checked Then Nastavenia.PPVedOS = "1" Else Nastavenia.PPVedOS = "0"
-            If chkPPVBezEviZam.Checked Then Nastavenia.PPVBezEviZam = "1" Else Nastavenia.PPVBezEviZam = "0"
-            If chkPPVBezEviPrer.Checked Then Nastavenia.PPVBezEviPrer = "1" Else Nastavenia.PPVBezEviPrer = "0"
-            If chkPPVBezExpPAM.Checked Then Nastavenia.PPVBezExpPAM = "1" Else Nastavenia.PPVBezExpPAM = "0"
-            If chkPPVLenZaklUdaje.Checked Then Nastavenia.PPVLenZaklUdaje = "1" Else Nastavenia.PPVLenZaklUdaje = "0"
-            If chkPPVBezVytvUzav.Checked Then Nastavenia.PPVBezVytvUzav = "1" Else Nastavenia.PPVBezVytvUzav = "0"
-            If chkPPVBezNastNadc.Checked Then Nastavenia.PPVBezNastNadc = "1" Else Nastavenia.PPVBezNastNadc = "0"
+            If opPrPVedOS.Checked Then Main.GlobalLib.Nastavenia.PPVedOS = "1" Else Main.GlobalLib.Nastavenia.PPVedOS = "0"
+            If chkPPVBezEviZam.Checked Then Main.GlobalLib.Nastavenia.PPVBezEviZam = "1" Else Main.GlobalLib.Nastavenia.PPVBezEviZam = "0"
+            If chkPPVBezEviPrer.Checked Then Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Else Main.GlobalLib.Nastavenia.PPVBezEviPrer = "0"
+            If chkPPVBezExpPAM.Checked Then Main.GlobalLib.Nastavenia.PPVBezExpPAM = "1" Else Main.GlobalLib.Nastavenia.PPVBezExpPAM = "0"
+            If chkPPVLenZaklUdaje.Checked Then Main.GlobalLib.Nastavenia.PPVLenZaklUdaje = "1" Else Main.GlobalLib.Nastavenia.PPVLenZaklUdaje = "0"
+            If chkPPVBezVytvUzav.Checked Then Main.GlobalLib.Nastavenia.PPVBezVytvUzav = "1" Else Main.GlobalLib.Nastavenia.PPVBezVytvUzav = "0"
+            If chkPPVBezNastNadc.Checked Then Main.GlobalLib.Nastavenia.PPVBezNastNadc = "1" Else Main.GlobalLib.Nastavenia.PPVBezNastNadc = "0"
             'od 2.8.2023
-            If chkPrPVedeEvidZam.Checked Then Nastavenia.PrPVedeEvidZam = "1" Else Nastavenia.PrPVedeEvidZam = "0"
-            If chkPrPVedeEvidZamBO.Checked Then Nastavenia.PrPVedeEvidZamBO = "1" Else Nastavenia.PrPVedeEvidZamBO = "0"
-            If chkPrPZoznam.Checked Then Nastavenia.PrPZoznam = "1" Else Nastavenia.PrPZoznam = "0"
-            If chkPrPVedObmCis.Checked Then Nastavenia.PrPVedObmCis = "1" Else Nastavenia.PrPVedObmCis = "0"
-            If chkPrPVedCisEvZam.Checked Then Nastavenia.PrPVedCisEvZam = "1" Else Nastavenia.PrPVedCisEvZam = "0"
-            If chkPrPVedCisVybOrg.Checked Then Nastavenia.PrPVedCisVybOrg = "1" Else Nastavenia.PrPVedCisVybOrg = "0"
-            If chkPrPVedCisExpPAM.Checked Then Nastavenia.PrPVedCisExpPAM = "1" Else Nastavenia.PrPVedCisExpPAM = "0"
-            If chkPrPVedCisVytvUzav.Checked Then Nastavenia.PrPVedCisVytvUzav = "1" Else Nastavenia.PrPVedCisVytvUzav = "0"
-            If chkPrPVedCisNastNadc.Checked Then Nastavenia.PrPVedCisNastNadc = "1" Else Nastavenia.PrPVedCisNastNadc = "0"
+            If chkPrPVedeEvidZam.Checked Then Main.GlobalLib.Nastavenia.PrPVedeEvidZam = "1" Else Main.GlobalLib.Nastavenia.PrPVedeEvidZam = "0"
+            If chkPrPVedeEvidZamBO.Checked Then Main.GlobalLib.Nastavenia.PrPVedeEvidZamBO = "1" Else Main.GlobalLib.Nastavenia.PrPVedeEvidZamBO = "0"
+            If chkPrPZoznam.Checked Then Main.GlobalLib.Nastavenia.PrPZoznam = "1" Else Main.GlobalLib.Nastavenia.PrPZoznam = "0"
+            If chkPrPVedObmCis.Checked Then Main.GlobalLib.Nastavenia.PrPVedObmCis = "1" Else Main.GlobalLib.Nastavenia.PrPVedObmCis = "0"
+            If chkPrPVedCisEvZam.Checked Then Main.GlobalLib.Nastavenia.PrPVedCisEvZam = "1" Else Main.GlobalLib.Nastavenia.PrPVedCisEvZam = "0"
+            If chkPrPVedCisVybOrg.Checked Then Main.GlobalLib.Nastavenia.PrPVedCisVybOrg = "1" Else Main.GlobalLib.Nastavenia.PrPVedCisVybOrg = "0"
+            If chkPrPVedCisExpPAM.Checked Then Main.GlobalLib.Nastavenia.PrPVedCisExpPAM = "1" Else Main.GlobalLib.Nastavenia.PrPVedCisExpPAM = "0"
+            If chkPrPVedCisVytvUzav.Checked Then Main.GlobalLib.Nastavenia.PrPVedCisVytvUzav = "1" Else Main.GlobalLib.Nastavenia.PrPVedCisVytvUzav = "0"
+            If chkPrPVedCisNastNadc.Checked Then Main.GlobalLib.Nastavenia.PrPVedCisNastNadc = "1" Else Main.GlobalLib.Nastavenia.PrPVedCisNastNadc = "0"
 
         End If
 
@@ -1006,7 +1006,7 @@ Partial Public Class frmNastavenia
         ' The four tables are replaced and the database settings written only for PristPrava "4".
         ' The DeleteInsert calls run first, and their results do not enter resultDB. Other users
         ' get resultDB = True, so only the config writes decide their success.
-        If Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
             mCisNeexportPAM.DeleteInsert(mTableNeexportPAM)
             mCisAthosPAM.DeleteInsert(mTableAthosPAM)
             mCisNahradPAM.DeleteInsert(mTableNahradPAM)
@@ -1019,7 +1019,7 @@ Partial Public Class frmNastavenia
 
         ' The last-settings timestamp and user name are written on every confirm, even when one of
         ' the writes above failed.
-        CGlobalFrm.WriteDBParamServerTime("LastWNastav", Nastavenia.NastaveniaPrihlasZam.MenoPriez)
+        CGlobalFrm.WriteDBParamServerTime("LastWNastav", Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez)
 
         ' Message 116 appears only when all three writes succeeded. A failure in the APP or
         ' database part shows nothing here.

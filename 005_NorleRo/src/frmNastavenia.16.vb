@@ -596,10 +596,10 @@ Partial Public Class frmNastavenia
         Dim useSSL, useOver As String
 
         If Trim(eMailSMTP.Text) = "" Then
-            MessageSYTERIA("100", Me.lblMailSMTP.Text, "", "")
+            MessageWDS("100", Me.lblMailSMTP.Text, "", "")
             eMailSMTP.Focus()
         ElseIf Trim(Me.eMailOdos.Text) = "" Then
-            MessageSYTERIA("100", Me.lblMailOdos.Text, "", "")
+            MessageWDS("100", Me.lblMailOdos.Text, "", "")
             Me.eMailOdos.Focus()
         Else
             ' prejdem aplikaciou

@@ -22,17 +22,17 @@ Partial Class frmPracCinn
     Friend WithEvents eNazovPracCinn As ControlLib.netEditBox
     Friend WithEvents eKodPracCinn As ControlLib.netEditBox
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
-    Friend WithEvents mnuPomoc As ControlLib.CAMenuItem
+    Friend WithEvents mnuPomoc As CAMenuItem
     Friend WithEvents lblNazov As System.Windows.Forms.Label
     Friend WithEvents lblKod As System.Windows.Forms.Label
     Friend WithEvents netBrowseDetail1 As ControlLib.netBrowseDet
-    Friend WithEvents mnuNovyKopiou As ControlLib.CAMenuItem
-    Friend WithEvents mnuExpExcel As ControlLib.CAMenuItem
-    Friend WithEvents MenuItem4 As ControlLib.CAMenuItem
-    Friend WithEvents mnuUdaje As ControlLib.CAMenuItem
-    Friend WithEvents mnuMoznosti As ControlLib.CAMenuItem
+    Friend WithEvents mnuNovyKopiou As CAMenuItem
+    Friend WithEvents mnuExpExcel As CAMenuItem
+    Friend WithEvents MenuItem4 As CAMenuItem
+    Friend WithEvents mnuUdaje As CAMenuItem
+    Friend WithEvents mnuMoznosti As CAMenuItem
     Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
-    Friend WithEvents mnuObnovit As ControlLib.CAMenuItem
+    Friend WithEvents mnuObnovit As CAMenuItem
     'NOTE: The following procedure is required by the Windows Form Designer
     'It can be modified using the Windows Form Designer.  
     'Do not modify it using the code editor.
@@ -44,13 +44,13 @@ Partial Class frmPracCinn
         Me.eKodPracCinn = New ControlLib.netEditBox
         Me.eNazovPracCinn = New ControlLib.netEditBox
         Me.MainMenu1 = New System.Windows.Forms.MainMenu
-        Me.mnuUdaje = New ControlLib.CAMenuItem
-        Me.mnuObnovit = New ControlLib.CAMenuItem
-        Me.MenuItem4 = New ControlLib.CAMenuItem
-        Me.mnuExpExcel = New ControlLib.CAMenuItem
-        Me.mnuMoznosti = New ControlLib.CAMenuItem
-        Me.mnuNovyKopiou = New ControlLib.CAMenuItem
-        Me.mnuPomoc = New ControlLib.CAMenuItem
+        Me.mnuUdaje = New CAMenuItem
+        Me.mnuObnovit = New CAMenuItem
+        Me.MenuItem4 = New CAMenuItem
+        Me.mnuExpExcel = New CAMenuItem
+        Me.mnuMoznosti = New CAMenuItem
+        Me.mnuNovyKopiou = New CAMenuItem
+        Me.mnuPomoc = New CAMenuItem
         Me.netBrowseDetail1 = New ControlLib.netBrowseDet
         Me.ImageList1 = New System.Windows.Forms.ImageList(Me.components)
         Me.SuspendLayout()

@@ -1,7 +1,7 @@
 Option Compare Text
 
 Imports System.Data.SqlClient.SqlParameter
-Imports CGlobalFrm
+Imports NorleRo.CGlobalFrm
 Imports CalriTro.Formularove_frmVýber
 Imports System.Data.SqlClient
 Imports CalriTro.Formularove_Tlač

@@ -53,12 +53,12 @@ Public Class frmZamInePolCis
 			mSearchValue = SearchValue
 		End If
 		If dbConn Is Nothing Then
-			Call MessageSYTERIA("110", "", "", "")
+			Call MessageWDS("110", "", "", "")
 			Result = False
 			Exit Function
 		End If
 		If dbConn.GetStateConn = 0 Then
-			Call MessageSYTERIA("110", "", "", "")
+			Call MessageWDS("110", "", "", "")
 			Result = False
 			Exit Function
 		End If
@@ -97,7 +97,7 @@ Public Class frmZamInePolCis
 				netBrowseDetail1.EnableMultiSelection = False
 				netBrowseDetail1.Init(ModFormulara, mTableM, ColStyles)
 			Else
-				Call MessageSYTERIA("110", "", "", "")
+				Call MessageWDS("110", "", "", "")
 				Cursor.Current = Cursors.Default
 				Result = False
 				Exit Function
@@ -588,7 +588,7 @@ Public Class frmZamInePolCis
 			If Not Me.FrmCreateCisObj(gridCis.CurrentObject.row, o, mCisCis) Then
 				Exit Sub
 			End If
-			If MessageSYTERIA("101", "", "", "") = MsgBoxResult.Yes Then
+			If MessageWDS("101", "", "", "") = MsgBoxResult.Yes Then
 				Cursor.Current = Cursors.WaitCursor
 				' For an item that is already saved, the value is deleted in the database and the
 				' grid is reloaded. For a new item, the row is only removed from the in-memory
@@ -669,7 +669,7 @@ Public Class frmZamInePolCis
 		' Code, name, row, column and width are required. Height, hint text, the text after the
 		' value and the group list may stay empty.
 		If Trim(eZamInePolKod.tbText) = "" Then
-			MessageSYTERIA("100", lblKod1.Text, "", "")
+			MessageWDS("100", lblKod1.Text, "", "")
 			pokracuj = False
 			eZamInePolKod.TextBoxFocus()
 			Exit Sub
@@ -683,25 +683,25 @@ Public Class frmZamInePolCis
 			Exit Sub
 		End If
 		If Trim(eZamInePolText.tbText) = "" Then
-			MessageSYTERIA("100", lblNazov.Text, "", "")
+			MessageWDS("100", lblNazov.Text, "", "")
 			pokracuj = False
 			eZamInePolText.TextBoxFocus()
 			Exit Sub
 		End If
 		If Trim(eZamInePolRiadok.tbText) = "" Then
-			MessageSYTERIA("100", lblRiadok.Text, "", "")
+			MessageWDS("100", lblRiadok.Text, "", "")
 			pokracuj = False
 			eZamInePolRiadok.TextBoxFocus()
 			Exit Sub
 		End If
 		If Trim(eZamInePolStlpec.tbText) = "" Then
-			MessageSYTERIA("100", lblStlpec.Text, "", "")
+			MessageWDS("100", lblStlpec.Text, "", "")
 			pokracuj = False
 			eZamInePolStlpec.TextBoxFocus()
 			Exit Sub
 		End If
 		If Trim(eZamInePolSirka.tbText) = "" Then
-			MessageSYTERIA("100", lblSirka.Text, "", "")
+			MessageWDS("100", lblSirka.Text, "", "")
 			pokracuj = False
 			eZamInePolSirka.TextBoxFocus()
 			Exit Sub
@@ -869,7 +869,7 @@ Public Class frmZamInePolCis
 			Exit Sub
 		End If
 		Dim chyba As Boolean
-		If MessageSYTERIA("101", "", "", "") = MsgBoxResult.Yes Then
+		If MessageWDS("101", "", "", "") = MsgBoxResult.Yes Then
 			System.Windows.Forms.Application.DoEvents()
 			System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
 			If Not FrmTransBegin() Then
@@ -1006,7 +1006,7 @@ koniec:
 				Case 0
 					pokracuj = True
 				Case -1
-					MessageSYTERIA("111", "", "", "")
+					MessageWDS("111", "", "", "")
 					MyCisAndControlRefresh()
 					If Not o Is Nothing Then
 						netBrowseDetail1.FindRow(0, Trim(o.ZamInePolKod), 0)
@@ -1016,7 +1016,7 @@ koniec:
 					netBrowseDetail1.GridFocus()
 					pokracuj = True
 				Case -2
-					MessageSYTERIA("112", "", "", "")
+					MessageWDS("112", "", "", "")
 					Dim pos As Integer = netBrowseDetail1.GetGridPosition
 					MyCisAndControlRefresh()
 					netBrowseDetail1.SetGridPosition(pos)
@@ -1042,7 +1042,7 @@ koniec:
 
 	Private Sub frmZamInePolCis_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
 		If netBrowseDetail1.EnableEdit Then
-			If MessageSYTERIA("102", "", "", "") = MsgBoxResult.No Then
+			If MessageWDS("102", "", "", "") = MsgBoxResult.No Then
 				e.Cancel = True
 				Exit Sub
 			End If
@@ -1106,7 +1106,7 @@ koniec:
 		Try
 			Result = dbConn.LockRecordCount(TableName, where)
 			If Result = 0 Then
-				MessageSYTERIA("115", "", "", "")
+				MessageWDS("115", "", "", "")
 			End If
 			Return Result
 		Catch ex As CDSException

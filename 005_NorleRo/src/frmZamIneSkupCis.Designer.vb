@@ -20,14 +20,14 @@ Partial Class frmZamIneSkupCis
     Friend WithEvents eZamIneSkupText As ControlLib.netEditBox
     Friend WithEvents eZamIneSkupKod As ControlLib.netEditBox
     Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
-    Friend WithEvents mnuPomoc As ControlLib.CAMenuItem
+    Friend WithEvents mnuPomoc As CAMenuItem
     Friend WithEvents lblNazov As System.Windows.Forms.Label
     Friend WithEvents lblKod As System.Windows.Forms.Label
     Friend WithEvents netBrowseDetail1 As ControlLib.netBrowseDet
     Friend WithEvents lblPoznamka As System.Windows.Forms.Label
     Friend WithEvents eZamIneSkupPozn As ControlLib.netEditBox
-    Friend WithEvents mnuUdaje As ControlLib.CAMenuItem
-    Friend WithEvents mnuObnovit As ControlLib.CAMenuItem
+    Friend WithEvents mnuUdaje As CAMenuItem
+    Friend WithEvents mnuObnovit As CAMenuItem
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Me.lblNazov = New System.Windows.Forms.Label()
@@ -35,9 +35,9 @@ Partial Class frmZamIneSkupCis
         Me.eZamIneSkupKod = New ControlLib.netEditBox()
         Me.eZamIneSkupText = New ControlLib.netEditBox()
         Me.MainMenu1 = New System.Windows.Forms.MainMenu(Me.components)
-        Me.mnuUdaje = New ControlLib.CAMenuItem()
-        Me.mnuObnovit = New ControlLib.CAMenuItem()
-        Me.mnuPomoc = New ControlLib.CAMenuItem()
+        Me.mnuUdaje = New CAMenuItem()
+        Me.mnuObnovit = New CAMenuItem()
+        Me.mnuPomoc = New CAMenuItem()
         Me.netBrowseDetail1 = New ControlLib.netBrowseDet()
         Me.eZamIneSkupPozn = New ControlLib.netEditBox()
         Me.lblPoznamka = New System.Windows.Forms.Label()

@@ -16,27 +16,27 @@ Partial Public Class frmZamestnanci
     Private Function NazovStlpca(ByRef OldS As String, ByRef NewS As String) As String
 
         Select Case OldS.ToUpper()
-            Case "OSCISLO" : NewS = PrelozTextSlovnik("Osobné číslo")
-            Case "OSCISLO2" : NewS = PrelozTextSlovnik("Osobné číslo 2")
-            Case "TITUL_P" : NewS = PrelozTextSlovnik("Titul")
-            Case "PRIEZVISKO" : NewS = PrelozTextSlovnik("Priezvisko")
-            Case "MENO" : NewS = PrelozTextSlovnik("Meno")
-            Case "TITUL_Z" : NewS = PrelozTextSlovnik("Titul")
-            Case "KODORG" : NewS = PrelozTextSlovnik("Org. útvar")
-            Case "KODSKUP" : NewS = PrelozTextSlovnik("Skupina")
-            Case "DATNASTUP" : NewS = PrelozTextSlovnik("Dátum nástupu")
-            Case "DATVYSTUP" : NewS = PrelozTextSlovnik("Dátum výstupu")
-            Case "LOGIN" : NewS = PrelozTextSlovnik("Prihlasovacie meno")
-            Case "PRISTUPPRAVA" : NewS = PrelozTextSlovnik("Prístupové práva")
-            Case "TELEFON" : NewS = PrelozTextSlovnik("Telefón")
-            Case "FAX" : NewS = PrelozTextSlovnik("Fax")
-            Case "POZNAMKAZAM" : NewS = PrelozTextSlovnik("Poznámka")
-            Case "FUNKCIA" : NewS = PrelozTextSlovnik("Funkcia")
-            Case "EMAIL" : NewS = PrelozTextSlovnik("E-mail")
-            Case "CISLOKARTYZAM" : NewS = PrelozTextSlovnik("Číslo karty")
+            Case "OSCISLO" : NewS = Main.GlobalLib.PrelozTextSlovnik("Osobné číslo")
+            Case "OSCISLO2" : NewS = Main.GlobalLib.PrelozTextSlovnik("Osobné číslo 2")
+            Case "TITUL_P" : NewS = Main.GlobalLib.PrelozTextSlovnik("Titul")
+            Case "PRIEZVISKO" : NewS = Main.GlobalLib.PrelozTextSlovnik("Priezvisko")
+            Case "MENO" : NewS = Main.GlobalLib.PrelozTextSlovnik("Meno")
+            Case "TITUL_Z" : NewS = Main.GlobalLib.PrelozTextSlovnik("Titul")
+            Case "KODORG" : NewS = Main.GlobalLib.PrelozTextSlovnik("Org. útvar")
+            Case "KODSKUP" : NewS = Main.GlobalLib.PrelozTextSlovnik("Skupina")
+            Case "DATNASTUP" : NewS = Main.GlobalLib.PrelozTextSlovnik("Dátum nástupu")
+            Case "DATVYSTUP" : NewS = Main.GlobalLib.PrelozTextSlovnik("Dátum výstupu")
+            Case "LOGIN" : NewS = Main.GlobalLib.PrelozTextSlovnik("Prihlasovacie meno")
+            Case "PRISTUPPRAVA" : NewS = Main.GlobalLib.PrelozTextSlovnik("Prístupové práva")
+            Case "TELEFON" : NewS = Main.GlobalLib.PrelozTextSlovnik("Telefón")
+            Case "FAX" : NewS = Main.GlobalLib.PrelozTextSlovnik("Fax")
+            Case "POZNAMKAZAM" : NewS = Main.GlobalLib.PrelozTextSlovnik("Poznámka")
+            Case "FUNKCIA" : NewS = Main.GlobalLib.PrelozTextSlovnik("Funkcia")
+            Case "EMAIL" : NewS = Main.GlobalLib.PrelozTextSlovnik("E-mail")
+            Case "CISLOKARTYZAM" : NewS = Main.GlobalLib.PrelozTextSlovnik("Číslo karty")
             ' The caption carries today's date, so it reflects the day the caption is built.
-            Case "PLATNYKALENDAR" : NewS = PrelozTextSlovnik("Platný kalendár ku dňu ") & Date.Today.ToShortDateString()
-            Case "TOLERANCIA" : NewS = PrelozTextSlovnik("Tolerancia dochádzky pri pevnej a kĺzavej prac. dobe")
+            Case "PLATNYKALENDAR" : NewS = Main.GlobalLib.PrelozTextSlovnik("Platný kalendár ku dňu ") & Date.Today.ToShortDateString()
+            Case "TOLERANCIA" : NewS = Main.GlobalLib.PrelozTextSlovnik("Tolerancia dochádzky pri pevnej a kĺzavej prac. dobe")
             Case Else : NewS = OldS
         End Select
 
@@ -60,7 +60,7 @@ Partial Public Class frmZamestnanci
     End Sub
 
     Private Sub ZobrazPomoc()
-        Help.ShowHelp(Me, AppHelpPath, HelpNavigator.Topic, "/pg/frmZamestnanci.htm")
+        Help.ShowHelp(Me, Main.[Global].AppHelpPath, HelpNavigator.Topic, "/pg/frmZamestnanci.htm")
     End Sub
 
     Private Sub mnuTlac_Click(ByVal sender As Object, ByVal e As System.EventArgs)
@@ -212,7 +212,7 @@ Partial Public Class frmZamestnanci
         Col1 = New CDataGridAColumn
         With Col1
             .MappingName = "NazovPrerus"
-            .HeaderText = PrelozTextSlovnik("Prerušenie")
+            .HeaderText = Main.GlobalLib.PrelozTextSlovnik("Prerušenie")
             .Width = 200
             .NullText = ""
         End With

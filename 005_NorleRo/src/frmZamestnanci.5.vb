@@ -24,7 +24,7 @@ Partial Public Class frmZamestnanci
 
         Dim ts As New CDataGridAColumn
         ts.MappingName = "OsCislo"
-        ts.HeaderText = PrelozTextSlovnik("Osobné číslo", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Osobné číslo", "")
         ts.DataColorFormatter = AddressOf FormatujColorAutDoch
         ts.Width = 80
         colstyles.Add(ts)
@@ -34,7 +34,7 @@ Partial Public Class frmZamestnanci
         If GlobalLib.Nastavenia.DB_Zam2 Then
             ts = New CDataGridAColumn
             ts.MappingName = "OsCislo2"
-            ts.HeaderText = PrelozTextSlovnik("Osobné číslo 2", "")
+            ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Osobné číslo 2", "")
             ts.NullText = ""
             ts.Width = 90
             colstyles.Add(ts)
@@ -43,25 +43,25 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "Priezvisko"
-        ts.HeaderText = PrelozTextSlovnik("Priezvisko", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Priezvisko", "")
         ts.Width = 100
         colstyles.Add(ts)
 
         ts = New CDataGridAColumn
         ts.MappingName = "Meno"
-        ts.HeaderText = PrelozTextSlovnik("Meno", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Meno", "")
         ts.Width = 65
         colstyles.Add(ts)
 
         ts = New CDataGridAColumn
         ts.MappingName = "KodOrg"
-        ts.HeaderText = PrelozTextSlovnik("Org. útvar", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Org. útvar", "")
         ts.NullText = ""
         ' ZobrZam is read as a string of per-column flags: KodOrg, KodSkup, DatNastup, DatVystup,
         ' Obm, Vyh and Tolerancia use positions 1 to 7. Width 0 hides a column but keeps it in the
         ' style list. For example, "1010000" shows only KodOrg and DatNastup. Mid returns "" past
         ' the end of the string, so a shorter string hides the remaining columns.
-        If Mid(Nastavenia.ZobrZam, 1, 1) = "1" Then
+        If Mid(Main.GlobalLib.Nastavenia.ZobrZam, 1, 1) = "1" Then
             ts.Width = 80
         Else
             ts.Width = 0
@@ -79,9 +79,9 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "KodSkup"
-        ts.HeaderText = PrelozTextSlovnik("Skupina", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Skupina", "")
         ts.NullText = ""
-        If Mid(Nastavenia.ZobrZam, 2, 1) = "1" Then
+        If Mid(Main.GlobalLib.Nastavenia.ZobrZam, 2, 1) = "1" Then
             ts.Width = 80
         Else
             ts.Width = 0
@@ -90,9 +90,9 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "DatNastup"
-        ts.HeaderText = PrelozTextSlovnik("Dát. nástupu", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Dát. nástupu", "")
         ts.Format = "dd.MM.yyyy"
-        If Mid(Nastavenia.ZobrZam, 3, 1) = "1" Then
+        If Mid(Main.GlobalLib.Nastavenia.ZobrZam, 3, 1) = "1" Then
             ts.Width = 80
         Else
             ts.Width = 0
@@ -101,10 +101,10 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "DatVystup"
-        ts.HeaderText = PrelozTextSlovnik("Dát. výstupu", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Dát. výstupu", "")
         ts.Format = "dd.MM.yyyy"
         ts.NullText = ""
-        If Mid(Nastavenia.ZobrZam, 4, 1) = "1" Then
+        If Mid(Main.GlobalLib.Nastavenia.ZobrZam, 4, 1) = "1" Then
             ts.Width = 80
         Else
             ts.Width = 0
@@ -113,10 +113,10 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "Obm"
-        ts.HeaderText = PrelozTextSlovnik("Obmedzenie", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Obmedzenie", "")
         ts.DataFormatter = AddressOf FormatujZaradenieObm
         ts.NullText = ""
-        If Mid(Nastavenia.ZobrZam, 5, 1) = "1" Then
+        If Mid(Main.GlobalLib.Nastavenia.ZobrZam, 5, 1) = "1" Then
             ts.Width = 80
         Else
             ts.Width = 0
@@ -125,10 +125,10 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "Vyh"
-        ts.HeaderText = PrelozTextSlovnik("Vyhodnotenie", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Vyhodnotenie", "")
         ts.DataFormatter = AddressOf FormatujZaradenieVyh
         ts.NullText = ""
-        If Mid(Nastavenia.ZobrZam, 6, 1) = "1" Then
+        If Mid(Main.GlobalLib.Nastavenia.ZobrZam, 6, 1) = "1" Then
             ts.Width = 80
         Else
             ts.Width = 0
@@ -138,9 +138,9 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "Tolerancia"
-        ts.HeaderText = PrelozTextSlovnik("Tol.", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Tol.", "")
         ts.NullText = ""
-        If Mid(Nastavenia.ZobrZam, 7, 1) = "1" Then
+        If Mid(Main.GlobalLib.Nastavenia.ZobrZam, 7, 1) = "1" Then
             ts.Width = 30
         Else
             ts.Width = 0
@@ -149,7 +149,7 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "PlatnyKalendar"
-        ts.HeaderText = PrelozTextSlovnik("Platný kalendár", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Platný kalendár", "")
         ts.Alignment = HorizontalAlignment.Left
         ts.NullText = ""
         ts.ImageAlignment = HorizontalAlignment.Left
@@ -160,10 +160,10 @@ Partial Public Class frmZamestnanci
         colstyles.Add(ts)
 
         ' And evaluates both conditions, unlike AndAlso.
-        If GlobalLib.Nastavenia.DB_ZamEvidKarta And Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
+        If GlobalLib.Nastavenia.DB_ZamEvidKarta And Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
             ts = New CDataGridAColumn
             ts.MappingName = "ZamInePolHodnota"
-            ts.HeaderText = PrelozTextSlovnik("Skupiny príst. ev. karty", "")
+            ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Skupiny príst. ev. karty", "")
             ts.NullText = ""
             ts.Width = 120
             colstyles.Add(ts)
@@ -339,20 +339,20 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "OsCisloL"
-        ts.HeaderText = PrelozTextSlovnik("Osobné číslo", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Osobné číslo", "")
         ts.Width = 80
         colstyles.Add(ts)
 
         ts = New CDataGridAColumn
         ts.MappingName = "KodOrg"
-        ts.HeaderText = PrelozTextSlovnik("Org. útvar", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Org. útvar", "")
         ts.NullText = ""
         ts.Width = 80
         colstyles.Add(ts)
 
         ts = New CDataGridAColumn
         ts.MappingName = "KodSkup"
-        ts.HeaderText = PrelozTextSlovnik("Skupina", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Skupina", "")
         ts.NullText = ""
         ts.Width = 80
         colstyles.Add(ts)
@@ -436,13 +436,13 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "KodOrg"
-        ts.HeaderText = PrelozTextSlovnik("Kód", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Kód", "")
         ts.Width = 80
         colstyles.Add(ts)
 
         ts = New CDataGridAColumn
         ts.MappingName = "NazovOrg"
-        ts.HeaderText = PrelozTextSlovnik("Organizačný útvar", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Organizačný útvar", "")
         ts.Width = 200
 
         colstyles.Add(ts)
@@ -495,12 +495,12 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "KodKal"
-        ts.HeaderText = PrelozTextSlovnik("Kalendár", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Kalendár", "")
         ts.Width = 140
         colstyles.Add(ts)
         ts = New CDataGridAColumn
         ts.MappingName = "DatZamKalOd"
-        ts.HeaderText = PrelozTextSlovnik("Platnosť od", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Platnosť od", "")
         ts.Width = 80
         ts.Format = "dd.MM.yyyy"
         ts.NullText = ""
@@ -508,7 +508,7 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "DatZamKalDo"
-        ts.HeaderText = PrelozTextSlovnik("Platnosť do", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Platnosť do", "")
         ts.Format = "dd.MM.yyyy"
         ts.NullText = ""
         ts.Width = 80
@@ -527,7 +527,7 @@ Partial Public Class frmZamestnanci
 
         ts = New CDataGridAColumn
         ts.MappingName = "KodDoba"
-        ts.HeaderText = PrelozTextSlovnik("Pracovná doba", "")
+        ts.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Pracovná doba", "")
         ts.Width = 130
         ts.ImageAlignment = HorizontalAlignment.Right
         ts.DataFormatter = AddressOf FormatujDennaNocna

@@ -32,7 +32,7 @@ Partial Public Class frmZamestnanci
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "KodPrerus"
-        cs.HeaderText = PrelozTextSlovnik("Kód", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Kód", "")
         cs.Width = 35
         cs.NullText = ""
         colstyles.Add(cs)
@@ -40,21 +40,21 @@ Partial Public Class frmZamestnanci
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "SkratkaPrerus"
-        cs.HeaderText = PrelozTextSlovnik("", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("", "")
         cs.Width = 40
         cs.NullText = ""
         colstyles.Add(cs)
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "NazovPrerus"
-        cs.HeaderText = PrelozTextSlovnik("Názov prerušenia", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Názov prerušenia", "")
         cs.Width = 100
         cs.NullText = ""
         colstyles.Add(cs)
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "DatZamPriplOd"
-        cs.HeaderText = PrelozTextSlovnik("Platnosť od", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Platnosť od", "")
         cs.Width = 65
         cs.Format = "dd.MM.yyyy"
         cs.NullText = ""
@@ -62,7 +62,7 @@ Partial Public Class frmZamestnanci
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "DatZamPriplDo"
-        cs.HeaderText = PrelozTextSlovnik("Platnosť do", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Platnosť do", "")
         cs.Format = "dd.MM.yyyy"
         cs.NullText = ""
         cs.Width = 65
@@ -70,7 +70,7 @@ Partial Public Class frmZamestnanci
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "ZamPriplOd"
-        cs.HeaderText = PrelozTextSlovnik("Od", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Od", "")
         cs.Format = "HH:mm"
         cs.NullText = ""
         cs.Width = 40
@@ -78,7 +78,7 @@ Partial Public Class frmZamestnanci
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "ZamPriplDo"
-        cs.HeaderText = PrelozTextSlovnik("Do", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Do", "")
         cs.Format = "HH:mm"
         cs.NullText = ""
         cs.Width = 40
@@ -88,7 +88,7 @@ Partial Public Class frmZamestnanci
         ' Minimum and maximum are shown as times, with the same HH:mm format as the from/to
         ' columns.
         cs.MappingName = "ZamPriplMin"
-        cs.HeaderText = PrelozTextSlovnik("Min.", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Min.", "")
         cs.Format = "HH:mm"
         cs.NullText = ""
         cs.Width = 40
@@ -96,7 +96,7 @@ Partial Public Class frmZamestnanci
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "ZamPriplMax"
-        cs.HeaderText = PrelozTextSlovnik("Max.", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Max.", "")
         cs.Format = "HH:mm"
         cs.NullText = ""
         cs.Width = 40
@@ -104,7 +104,7 @@ Partial Public Class frmZamestnanci
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "ZamPriplPerc"
-        cs.HeaderText = PrelozTextSlovnik("Perc.", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Perc.", "")
         cs.Format = "#0.00"
         cs.NullText = ""
         cs.Width = 40
@@ -112,7 +112,7 @@ Partial Public Class frmZamestnanci
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "ZamPriplTyp"
-        cs.HeaderText = PrelozTextSlovnik("Dni", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Dni", "")
         cs.NullText = ""
         cs.Width = 50
         colstyles.Add(cs)
@@ -135,7 +135,7 @@ Partial Public Class frmZamestnanci
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "InePriplKod"
-        cs.HeaderText = PrelozTextSlovnik("", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("", "")
         cs.Width = 40
         cs.NullText = ""
         colstyles.Add(cs)
@@ -143,14 +143,14 @@ Partial Public Class frmZamestnanci
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "InePriplText"
-        cs.HeaderText = PrelozTextSlovnik("Názov príplatku", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Názov príplatku", "")
         cs.Width = 100
         cs.NullText = ""
         colstyles.Add(cs)
 
         cs = New ControlLib.CDataGridAColumn()
         cs.MappingName = "InePriplHodn"
-        cs.HeaderText = PrelozTextSlovnik("Preddefinovaná hodnota", "")
+        cs.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Preddefinovaná hodnota", "")
         cs.NullText = ""
         cs.Width = 160
         colstyles.Add(cs)
@@ -212,12 +212,12 @@ Partial Public Class frmZamestnanci
         Dim cSQL As String
 
         ' With PrPZoznam other than "1" the access grids are never touched, not even cleared.
-        If Nastavenia.PrPZoznam <> "1" Then Exit Sub
+        If Main.GlobalLib.Nastavenia.PrPZoznam <> "1" Then Exit Sub
 
         ' The group grid loads only when PPVedOS is "0", and the department grid in VyplnZamOrg
         ' only when it is "1". So at most one of the two is refreshed per call, and the other
         ' keeps its previous rows.
-        If Nastavenia.PPVedOS = "0" Then
+        If Main.GlobalLib.Nastavenia.PPVedOS = "0" Then
 
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             gridPrSkup.WarningHide()
@@ -260,9 +260,9 @@ Partial Public Class frmZamestnanci
         Dim pom As String
         Dim cSQL As String
 
-        If Nastavenia.PrPZoznam <> "1" Then Exit Sub
+        If Main.GlobalLib.Nastavenia.PrPZoznam <> "1" Then Exit Sub
 
-        If Nastavenia.PPVedOS = "1" Then
+        If Main.GlobalLib.Nastavenia.PPVedOS = "1" Then
 
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
             gridPrOrg.WarningHide()
@@ -303,7 +303,7 @@ Partial Public Class frmZamestnanci
         Dim pom As String
         Dim cSQL As String
 
-        If Nastavenia.PrPZoznam <> "1" Then Exit Sub
+        If Main.GlobalLib.Nastavenia.PrPZoznam <> "1" Then Exit Sub
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         gridPrZam.WarningHide()
@@ -399,12 +399,12 @@ Partial Public Class frmZamestnanci
 
         ' Option Compare Text makes this comparison case-insensitive, so a licence number starting
         ' with "y" counts as a demo licence too.
-        If Mid(Nastavenia.NastaveniaLicenc.PoradCisloLic, 1, 1) = "Y" Then
-            If Nastavenia.NastaveniaLicenc.Verzia = "0" Then
+        If Mid(Main.GlobalLib.Nastavenia.NastaveniaLicenc.PoradCisloLic, 1, 1) = "Y" Then
+            If Main.GlobalLib.Nastavenia.NastaveniaLicenc.Verzia = "0" Then
                 ' The limit is checked against the rows in mTableM, using strict less-than. With
                 ' PocetZam = 10, adding is still allowed at 10 rows and refused only once the
                 ' table holds 11.
-                If Nastavenia.NastaveniaLicenc.PocetZam < mTableM.Rows.Count Then
+                If Main.GlobalLib.Nastavenia.NastaveniaLicenc.PocetZam < mTableM.Rows.Count Then
                     MsgBox("V demoverzii nie je možné zaevidovať ďalšieho zamestnanca", MsgBoxStyle.Exclamation)
                     pokracuj = False
                     Exit Sub
@@ -461,9 +461,9 @@ Partial Public Class frmZamestnanci
         eOsCislo.tbText = ""
         ' These controls are written only when their DB_Zam option is on, the same rule as in
         ' ClearDetail.
-        If Nastavenia.DB_Zam2 Then eOsCislo2.tbText = ""
-        If Nastavenia.DB_Zam3 Then eCisloKarty2.tbText = ""
-        If Nastavenia.DB_Zam4 Then eAdresa.tbText = ""
+        If Main.GlobalLib.Nastavenia.DB_Zam2 Then eOsCislo2.tbText = ""
+        If Main.GlobalLib.Nastavenia.DB_Zam3 Then eCisloKarty2.tbText = ""
+        If Main.GlobalLib.Nastavenia.DB_Zam4 Then eAdresa.tbText = ""
         eTitul_P.tbText = ""
         eMeno.tbText = ""
         ePriezvisko.tbText = ""
@@ -481,9 +481,9 @@ Partial Public Class frmZamestnanci
     ''' </summary>
     Private Sub ClearDetail()
         eOsCislo.tbText = ""
-        If Nastavenia.DB_Zam2 Then eOsCislo2.tbText = ""
-        If Nastavenia.DB_Zam3 Then eCisloKarty2.tbText = ""
-        If Nastavenia.DB_Zam4 Then eAdresa.tbText = ""
+        If Main.GlobalLib.Nastavenia.DB_Zam2 Then eOsCislo2.tbText = ""
+        If Main.GlobalLib.Nastavenia.DB_Zam3 Then eCisloKarty2.tbText = ""
+        If Main.GlobalLib.Nastavenia.DB_Zam4 Then eAdresa.tbText = ""
         chkAktivnyAN.cbChecked = False
         eTitul_P.tbText = ""
         ePriezvisko.tbText = ""
@@ -535,11 +535,11 @@ Partial Public Class frmZamestnanci
         VyplnZamList(Nothing)
 
         ' These grids are reloaded only when their database option is on.
-        If Nastavenia.DB_RozsUzav Then VyplnZamPrerNarok(Nothing)
-        If Nastavenia.DB_Rozs2 Then VyplnZamPripl(Nothing)
-        If Nastavenia.DB_ZamPlanFond Then VyplnZamPlan(Nothing)
+        If Main.GlobalLib.Nastavenia.DB_RozsUzav Then VyplnZamPrerNarok(Nothing)
+        If Main.GlobalLib.Nastavenia.DB_Rozs2 Then VyplnZamPripl(Nothing)
+        If Main.GlobalLib.Nastavenia.DB_ZamPlanFond Then VyplnZamPlan(Nothing)
 
-        If Nastavenia.DB_PristSystem Then
+        If Main.GlobalLib.Nastavenia.DB_PristSystem Then
             chkPSudaje.cbChecked = False
             chkPSnastav.cbChecked = False
             chkPSLenPreddef.cbChecked = False
@@ -553,7 +553,7 @@ Partial Public Class frmZamestnanci
         eKodZaradenie1.Clear()
         eKodZaradenie2.Clear()
         eKodKategoria1.Clear()
-        If Nastavenia.DB_ZamPrava2 Then
+        If Main.GlobalLib.Nastavenia.DB_ZamPrava2 Then
             chkRozsirene.cbChecked = False
             chkPP2EvidZamZakaz.Checked = False
             chkPP2EvidZamPP.Checked = False

@@ -34,7 +34,7 @@ Public Class frmZamestnanciLogin
         Dim UspesnychZamestnancovS As String
         Dim NeuspesnychZamestnancov As Integer
 
-        ZamestnanciClsOP.Init(DBConnection, False, "", "", False)
+        ZamestnanciClsOP.Init(Main.GlobalLib.DBConnection, False, "", "", False)
         ZamestnanciClsOP.TableName = "dsZamestnanec"
         ' With opVsetkym checked, LoginWhere stays Nothing. VB compares Nothing as equal to "", so
         ' no " AND " is added and only the PristupPrava<>'4' condition applies.
@@ -49,7 +49,7 @@ Public Class frmZamestnanciLogin
         LoginWhere &= "PristupPrava<>'4'"
         ZamestnanciClsOP.WhereString = LoginWhere
 
-        ZamestnanecClsOP.Init(DBConnection, False, "", "", False)
+        ZamestnanecClsOP.Init(Main.GlobalLib.DBConnection, False, "", "", False)
         ZamestnanecClsOP.TableName = "dsZamestnanec"
 
         Try
@@ -223,7 +223,7 @@ Public Class frmZamestnanciLogin
 
     Private Function FrmTransBegin() As Boolean
         Try
-            mTransNumber = DBConnection.TransBegin
+            mTransNumber = Main.GlobalLib.DBConnection.TransBegin
             Return True
         Catch oEx As CDSException
             CGlobalFrm.MessageException(oEx)
@@ -237,7 +237,7 @@ Public Class frmZamestnanciLogin
     Private Function FrmTransCommit() As Boolean
         If mTransNumber > -1 Then
             Try
-                DBConnection.TransCommit(mTransNumber)
+                Main.GlobalLib.DBConnection.TransCommit(mTransNumber)
                 Return True
             Catch oEx As CDSException
                 CGlobalFrm.MessageException(oEx)
@@ -253,7 +253,7 @@ Public Class frmZamestnanciLogin
         ' Rollback sets mTransNumber to -1, so a second rollback call does nothing.
         If mTransNumber > -1 Then
             Try
-                DBConnection.TransRollBack(mTransNumber)
+                Main.GlobalLib.DBConnection.TransRollBack(mTransNumber)
                 mTransNumber = -1
                 Return True
             Catch oEx As CDSException

@@ -106,13 +106,13 @@ Public Class xCPrintDZ6
         Cursor.Current = Cursors.Default
         ' Margins are in hundredths of an inch, and each stored value is multiplied by 10.
         ' Example: 5 gives 50, half an inch.
-        PrintDocument1.DefaultPageSettings.Margins.Left = Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
-        PrintDocument1.DefaultPageSettings.Margins.Right = Nastavenia.NastaveniaTLZ.mOkrajRight * 10
-        PrintDocument1.DefaultPageSettings.Margins.Top = Nastavenia.NastaveniaTLZ.mOkrajTop * 10
-        PrintDocument1.DefaultPageSettings.Margins.Bottom = Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
+        PrintDocument1.DefaultPageSettings.Margins.Left = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajLeft * 10
+        PrintDocument1.DefaultPageSettings.Margins.Right = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajRight * 10
+        PrintDocument1.DefaultPageSettings.Margins.Top = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajTop * 10
+        PrintDocument1.DefaultPageSettings.Margins.Bottom = Main.GlobalLib.Nastavenia.NastaveniaTLZ.mOkrajBottom * 10
 
         ' Orientacia "0" is portrait; any other value is landscape.
-        If Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
             PrintDocument1.DefaultPageSettings.Landscape = False
         Else
             PrintDocument1.DefaultPageSettings.Landscape = True
@@ -138,15 +138,15 @@ Public Class xCPrintDZ6
 
             ' The header font is one point smaller and bold. T1FontVelkost must be at least 2,
             ' since Font rejects a size of 0 or less.
-            mFontUdajovDennyPrehlad = New Font(Nastavenia.NastaveniaTLZ1.T1FontNazov, _
-                    CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost))
-            mFontHlavUdajovDennyPrehlad = New Font(Nastavenia.NastaveniaTLZ1.T1FontNazov, _
-                    CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
+            mFontUdajovDennyPrehlad = New Font(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, _
+                    CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost))
+            mFontHlavUdajovDennyPrehlad = New Font(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov, _
+                    CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
 
             ' Falls back to Arial at the same sizes when the configured font is not installed.
-            If Not JeFontNaPC(mFontUdajovDennyPrehlad.Name) Then
-                mFontUdajovDennyPrehlad = New Font("Arial", CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost))
-                mFontHlavUdajovDennyPrehlad = New Font("Arial", CInt(Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
+            If Not Main.GlobalLib.JeFontNaPC(mFontUdajovDennyPrehlad.Name) Then
+                mFontUdajovDennyPrehlad = New Font("Arial", CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost))
+                mFontHlavUdajovDennyPrehlad = New Font("Arial", CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontVelkost) - 1, FontStyle.Bold)
             End If
 
             ' The printable size is fixed here, once per report. PaperSize is in portrait
@@ -164,7 +164,7 @@ Public Class xCPrintDZ6
             End If
 
             mNadpis1Zostavy = Me.xNazovZostavy
-            PrintPreviewDialog1.Text = PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
+            PrintPreviewDialog1.Text = Main.GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
             PrintPreviewDialog1.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
             PrintPreviewDialog1.WindowState = System.Windows.Forms.FormWindowState.Maximized
             PrintPreviewDialog1.Document = PrintDocument1
@@ -295,12 +295,12 @@ Public Class xCPrintDZ6
 
         mWDennyPrehladpalc(3) = CInt(mSizeWCas.Width)
 
-        If Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
             mWDennyPrehladpalc(4) = CInt(mSizeWPriznak.Width)
         Else
             mWDennyPrehladpalc(4) = 0
         End If
-        If Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
             mWDennyPrehladpalc(5) = CInt(mSizeWPriznak.Width)
         Else
             mWDennyPrehladpalc(5) = 0
@@ -309,12 +309,12 @@ Public Class xCPrintDZ6
         'Kod odpracovaneho casu nebude v sirke stlpca zapocitane v prerusovany
         mWDennyPrehladpalc(6) = CInt(mSizeWCas.Width)
 
-        If Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
+        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
             mWDennyPrehladpalc(7) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(7) = 0
         End If
-        If Nastavenia.NeodSvVyh = "1" Then
+        If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
             mWDennyPrehladpalc(8) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(8) = 0
@@ -324,23 +324,23 @@ Public Class xCPrintDZ6
         ' only when FondPocetPdSv is "1" and ZobrazNadRozd is "0".
         mWDennyPrehladpalc(9) = CInt(mSizeWMinusCas.Width)
         mWDennyPrehladpalc(10) = CInt(mSizeWMinusCas.Width)
-        If Nastavenia.FondPocetPdSv = "1" And Nastavenia.ZobrazNadRozd = "0" Then
+        If Main.GlobalLib.Nastavenia.FondPocetPdSv = "1" And Main.GlobalLib.Nastavenia.ZobrazNadRozd = "0" Then
             mWDennyPrehladpalc(9) = 0
             mWDennyPrehladpalc(10) = 0
         End If
 
-        If Nastavenia.ZobrazPripl = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
             mWDennyPrehladpalc(11) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(11) = 0
         End If
-        If Nastavenia.ZobrazPriplNo = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then
             mWDennyPrehladpalc(12) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(12) = 0
         End If
 
-        If Nastavenia.ZobrazOdpr1 = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Then
             mWDennyPrehladpalc(13) = CInt(mSizeWCas.Width)
             mWDennyPrehladpalc(14) = CInt(mSizeWCas.Width)
         Else
@@ -348,14 +348,14 @@ Public Class xCPrintDZ6
             mWDennyPrehladpalc(14) = 0
         End If
 
-        If Nastavenia.ZobrazMZ = "1" Then
+        If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
             mWDennyPrehladpalc(15) = CInt(mSizeWCas.Width)
             mWDennyPrehladpalc(16) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(15) = 0
             mWDennyPrehladpalc(16) = 0
         End If
-        If Nastavenia.NeodSvZP = "1" Then
+        If Main.GlobalLib.Nastavenia.NeodSvZP = "1" Then
             mWDennyPrehladpalc(17) = CInt(mSizeWCas.Width)
         Else
             mWDennyPrehladpalc(17) = 0
@@ -466,7 +466,7 @@ Public Class xCPrintDZ6
 
             If lVytlacZam Then
 
-                If Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Then
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Then
                     lZamestnanec = New Zamestnanec
                     NacitajZam(Nothing, mTableSumarDoch.Rows(mItmZam).Item("OsCislo"), lZamestnanec)
                     If Not lZamestnanec Is Nothing Then lText = lZamestnanec.PoznamkaZam
@@ -474,8 +474,8 @@ Public Class xCPrintDZ6
 
                 ' The configured text replaces the employee's own note when both options are
                 ' on. "<-TAB->" becomes a tab and "<-NR->" a line break.
-                If Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
-                    lText = Nastavenia.NastaveniaTLZ1.T1TlacPozn400Text
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
+                    lText = Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400Text
                     lText = Replace(lText, "<-TAB->", vbTab)
                     lText = Replace(lText, "<-NR->", vbCrLf)
                 End If
@@ -492,7 +492,7 @@ Public Class xCPrintDZ6
                 lY11 = mY + iR
                 If lVytlac Then
 
-                    e.Graphics.DrawString(PrelozTextSlovnik("Obdobie", "") & ":", _
+                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Obdobie", "") & ":", _
                                                             mFontHlavUdajov, Brushes.Black, mXDennyPrehladpalc(0), lY11)
 
                     lStr = xHlavLabel.xlblOd & " - " & xHlavLabel.xlblDo
@@ -500,7 +500,7 @@ Public Class xCPrintDZ6
                 End If
                 If lVytlac Then
 
-                    e.Graphics.DrawString(PrelozTextSlovnik("Org. útvar", "") & ":", _
+                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Org. útvar", "") & ":", _
                                                             mFontHlavUdajov, Brushes.Black, 600, lY11)
                     ' Called only for its ByRef output. If the employee cannot be loaded,
                     ' lOrgUtvar keeps its previous value.
@@ -512,13 +512,13 @@ Public Class xCPrintDZ6
 
                 If lVytlac Then
 
-                    e.Graphics.DrawString(PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", _
+                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", _
                                                             mFontHlavUdajov, Brushes.Black, mXDennyPrehladpalc(0), lY11)
 
                     lStr = VratZamestnanca(mTableSumarDoch.Rows(mItmZam).Item("OsCislo"), lOrgUtvar)
                     e.Graphics.DrawString(lStr, mFontNadpis2Zostavy, Brushes.Black, 180, lY11 - 3)
 
-                    e.Graphics.DrawString(PrelozTextSlovnik("Os. číslo", "") & ":", _
+                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Os. číslo", "") & ":", _
                                                             mFontHlavUdajov, Brushes.Black, 600, lY11)
                     lStr = mTableSumarDoch.Rows(mItmZam).Item("OsCislo") & ""
 
@@ -552,7 +552,7 @@ Public Class xCPrintDZ6
                     ' Frame around the breakdown columns: its top is 10 below this row, its
                     ' left side 10 left of lX2, and its right side 100 past lX, clamped to 10
                     ' inside the right margin.
-                    If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                         If lVytlac Then
                             lY11S = lY11 + 10
                             lX1S = lX2 - 10
@@ -569,7 +569,7 @@ Public Class xCPrintDZ6
                         lStr = mTableSumarDoch.Rows(mItmZam).Item("OdpracovaneSum") & ""
                         e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX12, lY11)
 
-                        If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblROdpracovaneL, mFontHlavUdajov, Brushes.Black, lX21, lY11)
                             e.Graphics.DrawString(xHlavLabel.xlblRNadcasL, mFontHlavUdajov, Brushes.Black, lX, lY11)
                         End If
@@ -582,7 +582,7 @@ Public Class xCPrintDZ6
 
                         lStr = mTableSumarDoch.Rows(mItmZam).Item("OdpracNahradaSum") & ""
                         e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX12, lY11)
-                        If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblPracDniL, mFontHlavUdajov, Brushes.Black, lX2, lY11)
                             lStr = mTableSumarDoch.Rows(mItmZam).Item("OdpracPracDniSum") & ""
                             e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX21, lY11)
@@ -599,7 +599,7 @@ Public Class xCPrintDZ6
 
                         lStr = mTableSumarDoch.Rows(mItmZam).Item("NeodpracSoZapocSum") & ""
                         e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX12, lY11)
-                        If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblSvPripL, mFontHlavUdajov, Brushes.Black, lX2, lY11)
                             lStr = mTableSumarDoch.Rows(mItmZam).Item("OdpracSvSum") & ""
                             e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX21, lY11)
@@ -614,7 +614,7 @@ Public Class xCPrintDZ6
                         e.Graphics.DrawString(xHlavLabel.xlblNeodpracSvL, mFontHlavUdajov, Brushes.Black, lX1, lY11)
                         lStr = mTableSumarDoch.Rows(mItmZam).Item("NeodpracSvSum") & ""
                         e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX12, lY11)
-                        If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblPpPripL, mFontHlavUdajov, Brushes.Black, lX2, lY11)
                             lStr = mTableSumarDoch.Rows(mItmZam).Item("OdpracPpSum") & ""
                             e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX21, lY11)
@@ -629,7 +629,7 @@ Public Class xCPrintDZ6
                         e.Graphics.DrawString(xHlavLabel.xlblRozdielL, mFontHlavUdajov, Brushes.Black, lX1, lY11)
                         lStr = mTableSumarDoch.Rows(mItmZam).Item("RozdielSum") & ""
                         e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX12, lY11)
-                        If Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacRozp = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblSvPpPripL, mFontHlavUdajov, Brushes.Black, lX2, lY11)
                             lStr = mTableSumarDoch.Rows(mItmZam).Item("OdpracSvPpSum") & ""
                             e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX21, lY11)
@@ -652,7 +652,7 @@ Public Class xCPrintDZ6
 
                     If lVytlac Then
 
-                        If Nastavenia.ZobrazOdprBezNadc = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazOdprBezNadc = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblOdpracBezNadcasL, mFontHlavUdajov, Brushes.Black, lX1, lY11)
                             lStr = mTableSumarDoch.Rows(mItmZam).Item("OdpracBezNadcasSum") & ""
                             e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX12, lY11)
@@ -665,7 +665,7 @@ Public Class xCPrintDZ6
 
                     If lVytlac Then
 
-                        If Nastavenia.ZobrazUzav = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazUzav = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcCelkL, mFontHlavUdajov, Brushes.Black, lX1, lY11)
                             lStr = mTableSumarDoch.Rows(mItmZam).Item("AktUzavNadcCelkSum") & ""
                             e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX12, lY11)
@@ -681,13 +681,13 @@ Public Class xCPrintDZ6
 
                     If lVytlac Then
 
-                        If Nastavenia.ZobrazUzav = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazUzav = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPreplatL, mFontHlavUdajov, Brushes.Black, lX1, lY11)
                             lStr = mTableSumarDoch.Rows(mItmZam).Item("AktUzavNadcPreplatSum") & ""
                             e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX12, lY11)
                         End If
 
-                        If Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblMzPpL, mFontHlavUdajov, Brushes.Black, lX2, lY11)
                             lStr = mTableSumarDoch.Rows(mItmZam).Item("MzZvPpSum") & ""
                             e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX - 10, lY11)
@@ -698,13 +698,13 @@ Public Class xCPrintDZ6
 
                     If lVytlac Then
 
-                        If Nastavenia.ZobrazUzav = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazUzav = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPrenosL, mFontHlavUdajov, Brushes.Black, lX1, lY11)
                             lStr = mTableSumarDoch.Rows(mItmZam).Item("AktUzavNadcPrenosSum") & ""
                             e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX12, lY11)
                         End If
 
-                        If Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblMzSvL, mFontHlavUdajov, Brushes.Black, lX2, lY11)
                             lStr = mTableSumarDoch.Rows(mItmZam).Item("MzZvSvSum") & ""
                             e.Graphics.DrawString(lStr, mFontUdajov, Brushes.Black, lX - 10, lY11)
@@ -728,7 +728,7 @@ Public Class xCPrintDZ6
                                                  mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, lY11)
                 End If
                 ' Portrait ("0") leaves more space before the column headers than landscape.
-                If Nastavenia.NastaveniaTLZ1.Orientacia = "1" Then
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "1" Then
                     lY11 = lY11 + 3
                 Else
                     lY11 = lY11 + 20
@@ -740,40 +740,40 @@ Public Class xCPrintDZ6
                     VytlacHlavStlpca(1, "Dátum", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                     VytlacHlavStlpca(2, "Prích.", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                     VytlacHlavStlpca(3, "Odch.", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
-                    If Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
                         VytlacHlavStlpca(4, "", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                     End If
-                    If Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
                         VytlacHlavStlpca(5, "", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                     End If
 
                     ' The caption of the worked-time column is the abbreviation of
                     ' xKodStlpcaOdprac, or the code itself when none is defined.
                     VytlacHlavStlpca(6, VratSkratkuPrerusenia(xKodStlpcaOdprac), e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
-                    If Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
+                    If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
                         VytlacHlavStlpca(7, "Náhr.", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                     End If
-                    If Nastavenia.NeodSvVyh = "1" Then
+                    If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
                         VytlacHlavStlpca(8, "Náh.sv.", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                     End If
                     VytlacHlavStlpca(9, "+/-", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                     VytlacHlavStlpca(10, "Nadčas", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
-                    If Nastavenia.ZobrazPripl = "1" Then
+                    If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
                         VytlacHlavStlpca(11, "Po.pr.", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                     End If
-                    If Nastavenia.ZobrazPriplNo = "1" Then
+                    If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then
                         VytlacHlavStlpca(12, "No.pr.", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                     End If
-                    If Nastavenia.ZobrazOdpr1 = "1" Then
+                    If Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Then
                         VytlacHlavStlpca(13, "Od.pp.", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                         VytlacHlavStlpca(14, "Od.sv.", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                     End If
-                    If Nastavenia.ZobrazMZ = "1" Then
+                    If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
                         VytlacHlavStlpca(15, "MZ-Pp", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                         VytlacHlavStlpca(16, "MZ-Sv", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                     End If
 
-                    If Nastavenia.NeodSvZP = "1" Then
+                    If Main.GlobalLib.Nastavenia.NeodSvZP = "1" Then
                         VytlacHlavStlpca(17, "Prác.sv.", e.Graphics, mFontHlavUdajovDennyPrehlad, lY11)
                     End If
 
@@ -798,8 +798,8 @@ Public Class xCPrintDZ6
                 ' Row padding is 1 unit in landscape and T1MedzeraDP in portrait. It is added
                 ' above and below the text, and the text starts one padding below the row top.
                 ' Example: font height 13 and padding 2 give rows of 17.
-                If Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
-                    lVyskaSirkaRiadkaDennyPrehlad = Nastavenia.NastaveniaTLZ1.T1MedzeraDP
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "0" Then
+                    lVyskaSirkaRiadkaDennyPrehlad = Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1MedzeraDP
                 End If
                 lVyskaRiadku = mFontUdajovDennyPrehlad.GetHeight() + _
                 lVyskaSirkaRiadkaDennyPrehlad + lVyskaSirkaRiadkaDennyPrehlad
@@ -814,13 +814,13 @@ Public Class xCPrintDZ6
                         ' black and those two cells are filled with the colour, white on
                         ' ordinary days. Colours are packed ARGB integers, so a value with a
                         ' zero alpha byte gives an invisible brush.
-                        If Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0" Then
                             If mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & "" = "1" Then
-                                lFarbaText = New SolidBrush(Color.FromArgb(CInt(Nastavenia.NastaveniaTLZ1.FarbaPP)))
+                                lFarbaText = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP)))
                             ElseIf mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & "" = "3" Then
-                                lFarbaText = New SolidBrush(Color.FromArgb(CInt(Nastavenia.NastaveniaTLZ1.FarbaSVPP)))
+                                lFarbaText = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP)))
                             ElseIf mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & "" = "2" Then
-                                lFarbaText = New SolidBrush(Color.FromArgb(CInt(Nastavenia.NastaveniaTLZ1.FarbaSV)))
+                                lFarbaText = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV)))
                             Else
                                 lFarbaText = Brushes.Black
                             End If
@@ -828,11 +828,11 @@ Public Class xCPrintDZ6
                             lFarbaSviatok = True
                             lFarbaText = Brushes.Black
                             If mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & "" = "1" Then
-                                lFarbaZvyraznenie = New SolidBrush(Color.FromArgb(CInt(Nastavenia.NastaveniaTLZ1.FarbaPP)))
+                                lFarbaZvyraznenie = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP)))
                             ElseIf mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & "" = "3" Then
-                                lFarbaZvyraznenie = New SolidBrush(Color.FromArgb(CInt(Nastavenia.NastaveniaTLZ1.FarbaSVPP)))
+                                lFarbaZvyraznenie = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP)))
                             ElseIf mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & "" = "2" Then
-                                lFarbaZvyraznenie = New SolidBrush(Color.FromArgb(CInt(Nastavenia.NastaveniaTLZ1.FarbaSV)))
+                                lFarbaZvyraznenie = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV)))
                             Else
                                 lFarbaZvyraznenie = Brushes.White
                             End If
@@ -861,12 +861,12 @@ Public Class xCPrintDZ6
                         e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
                                                 mXDennyPrehladpalc(3), mY + lVyskaSirkaRiadkaDennyPrehlad)
 
-                        If Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznOpr = "1" Then
                             lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("ManualEvidPrer") & ""
                             e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
                                                 mXDennyPrehladpalc(4), mY + lVyskaSirkaRiadkaDennyPrehlad)
                         End If
-                        If Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
                             lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("KorekciaDenPrehl") & ""
                             e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
                                                 mXDennyPrehladpalc(5), mY + lVyskaSirkaRiadkaDennyPrehlad)
@@ -877,13 +877,13 @@ Public Class xCPrintDZ6
                         e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
                                                 mXDennyPrehladpalc(6), mY + lVyskaSirkaRiadkaDennyPrehlad)
 
-                        If Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacNahr = "1" Then
                             lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("OdpracNahrada") & ""
                             e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
                                                 mXDennyPrehladpalc(7), mY + lVyskaSirkaRiadkaDennyPrehlad)
                         End If
 
-                        If Nastavenia.NeodSvVyh = "1" Then
+                        If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
                             lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("NeodpracSv") & ""
                             lStr = FormatujHMTimePreTlac(lStr)
                             e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
@@ -903,14 +903,14 @@ Public Class xCPrintDZ6
                         e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
                                                 mXDennyPrehladpalc(10), mY + lVyskaSirkaRiadkaDennyPrehlad)
 
-                        If Nastavenia.ZobrazPripl = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
                             lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("PopolPrip") & ""
                             lStr = FormatujHMTimePreTlac(lStr)
                             e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
                                                 mXDennyPrehladpalc(11), mY + lVyskaSirkaRiadkaDennyPrehlad)
                         End If
 
-                        If Nastavenia.ZobrazPriplNo = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then
                             lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("NocnyPrip") & ""
                             lStr = FormatujHMTimePreTlac(lStr)
                             e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
@@ -918,7 +918,7 @@ Public Class xCPrintDZ6
 
                         End If
 
-                        If Nastavenia.ZobrazOdpr1 = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Then
                             lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("OdpracIPp") & ""
                             lStr = FormatujHMTimePreTlac(lStr)
                             e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
@@ -930,7 +930,7 @@ Public Class xCPrintDZ6
                                                 mXDennyPrehladpalc(14), mY + lVyskaSirkaRiadkaDennyPrehlad)
                         End If
 
-                        If Nastavenia.ZobrazMZ = "1" Then
+                        If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
                             lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("MzZvPp") & ""
                             lStr = FormatujHMTimePreTlac(lStr)
                             e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
@@ -942,7 +942,7 @@ Public Class xCPrintDZ6
                                                 mXDennyPrehladpalc(16), mY + lVyskaSirkaRiadkaDennyPrehlad)
                         End If
 
-                        If Nastavenia.NeodSvZP = "1" Then
+                        If Main.GlobalLib.Nastavenia.NeodSvZP = "1" Then
                             lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("OdprCezSv") & ""
                             lStr = FormatujHMTimePreTlac(lStr)
                             e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
@@ -1107,7 +1107,7 @@ Public Class xCPrintDZ6
                 ' the cursor; with LineLimit only whole lines are counted. If it does not fit
                 ' under the 95 % limit, it moves to the next page, where the daily rows and
                 ' absence totals are not repeated.
-                If Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Or Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
+                If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPoznZam = "1" Or Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPozn400 = "1" Then
                     With PrintDocument1.DefaultPageSettings
                         lVyskaS = mPageHeight - lY11
                         lSirkaS = mPageWidth - 50
@@ -1181,7 +1181,7 @@ Public Class xCPrintDZ6
     ''' </summary>
     Private Sub VytlacHlavStlpca(ByVal index As Integer, ByVal str As String, _
                             ByVal g As Graphics, ByVal f As Font, ByVal sy As Integer)
-        str = PrelozTextSlovnik(str, "")
+        str = Main.GlobalLib.PrelozTextSlovnik(str, "")
         If mWDennyPrehladpalc(index) = 0 Then Exit Sub
         Dim lx As Integer = VratXZarovnanieStred(mXDennyPrehladpalc(index), mWDennyPrehladpalc(index), g, f, str)
         Dim PriorMatrix As System.Drawing.Drawing2D.Matrix
@@ -1204,7 +1204,7 @@ Public Class xCPrintDZ6
         If Not loZamestnanec Is Nothing Then
             OrgUtvarZam = loZamestnanec.KodOrg
 
-            Return CeleMenoZam(loZamestnanec)
+            Return Main.GlobalLib.CeleMenoZam(loZamestnanec)
         Else
             loZamestnanec = Nothing
             Exit Function
@@ -1247,7 +1247,7 @@ Public Class xCPrintDZ6
             xPos = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         End If
         yPos = PrintDocument1.DefaultPageSettings.Margins.Top
-        G.DrawString(PrelozTextSlovnik("Strana:", "") & " " & CStr(mCisloStrany), mFontHlavZostavy, Brushes.Black, xPos, yPos)
+        G.DrawString(Main.GlobalLib.PrelozTextSlovnik("Strana:", "") & " " & CStr(mCisloStrany), mFontHlavZostavy, Brushes.Black, xPos, yPos)
     End Sub
 
     Public Sub PrintDateTime(ByVal G As Graphics)
@@ -1286,16 +1286,16 @@ Public Class xCPrintDZ6
             Dim lx, ly As Integer
             lx = PrintDocument1.DefaultPageSettings.Margins.Left
             ly = PrintDocument1.DefaultPageSettings.Margins.Top
-            s = Nastavenia.NastaveniaLicenc.Vlastnik
+            s = Main.GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
             G.DrawString(s, mFontHlavVlastnik, Brushes.Black, lx, ly)
         Else
             Dim s As String
             Dim lx, ly As Integer
             lx = PrintDocument1.DefaultPageSettings.Margins.Left
             ly = PrintDocument1.DefaultPageSettings.Margins.Top
-            s = Nastavenia.NastaveniaLicenc.Vlastnik
+            s = Main.GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
             G.DrawString(s, [Global].gFontHlavVlastnikMaly, Brushes.Black, lx, ly)
-            ly = PrintDocument1.DefaultPageSettings.Margins.Top + gFontHlavVlastnikMaly.GetHeight + 2
+            ly = PrintDocument1.DefaultPageSettings.Margins.Top + Main.[Global].gFontHlavVlastnikMaly.GetHeight + 2
             s = xNazovOrg
             G.DrawString(s, [Global].gFontHlavVlastnik, Brushes.Black, lx, ly)
         End If
@@ -1364,12 +1364,12 @@ Public Class xCPrintDZ6
     Public Sub PrintPata1(ByVal G As Graphics)
         Dim xPos, yPos As Integer
         If PrintDocument1.DefaultPageSettings.Landscape = False Then
-            yPos = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight - 1
+            yPos = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight - 1
         Else
-            yPos = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - gFontHlavUdajovA6B.GetHeight - 1
+            yPos = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight - 1
         End If
         xPos = PrintDocument1.DefaultPageSettings.Margins.Left
-        G.DrawString(Nastavenia.NastaveniaTLZ2.TlacPata1, gFontHlavUdajovA6B, Brushes.Black, xPos, yPos)
+        G.DrawString(Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacPata1, Main.[Global].gFontHlavUdajovA6B, Brushes.Black, xPos, yPos)
 
     End Sub
 
