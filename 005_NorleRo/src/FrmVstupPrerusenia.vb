@@ -272,88 +272,88 @@ Public Class frmVstupPrerusenia
         ' branches that allow editing.
         mMozeZrusitOdstranenie = False
         If mTableM.Rows.Count > 0 Then
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button2, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button4, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button5, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button6, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton2, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton5, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton6, True)
         Else
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button2, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button4, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button5, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button6, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton2, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton5, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton6, False)
         End If
 
         If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Or _
            Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or _
            Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Vlozit, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Opravit, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Odstranit, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button1, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button3, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button4, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button6, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton1, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton3, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton6, False)
 
         ElseIf (Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" _
             Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "3" _
             Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "6") _
             AndAlso Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
 
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Vlozit, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Opravit, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Odstranit, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button1, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button3, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button4, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button6, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton1, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton3, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton6, False)
 
         ElseIf Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Then
             ' A user with code "2" looking at their own entries cannot insert, edit, delete,
             ' restore or move them. Only the bulk button stays on.
             If eZam.tbText = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo Then
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Vlozit, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Opravit, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Odstranit, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button1, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button3, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button4, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button6, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton1, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton3, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton6, False)
             Else
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Vlozit, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button1, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button3, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button4, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton1, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton3, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, True)
                 mMozeZrusitOdstranenie = True
 
                 If mTableM.Rows.Count > 0 Then
-                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Opravit, True)
-                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Odstranit, True)
-                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button6, True)
+                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, True)
+                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
+                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton6, True)
                 Else
-                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Opravit, False)
-                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Odstranit, False)
-                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button6, False)
+                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton6, False)
                 End If
             End If
 
         Else
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Vlozit, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button1, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button3, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button4, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button6, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton1, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton3, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton6, True)
             mMozeZrusitOdstranenie = True
 
             If mTableM.Rows.Count > 0 Then
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Opravit, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Odstranit, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button4, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button6, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton6, True)
             Else
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Opravit, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Odstranit, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button4, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bl_Button6, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton6, False)
             End If
         End If
 
@@ -599,14 +599,13 @@ Public Class frmVstupPrerusenia
     Private Sub NastavDetail()
 
         NetBrowseDet1.ButtonVybrat.Visible = False
-        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.bl_Vlozit, Main.GlobalLib.PrelozTextSlovnik("Nové"))
-        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.bl_Button1, Main.GlobalLib.PrelozTextSlovnik("Celodenné"))
-        NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.bl_Button1, True)
-        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.bl_Button3, Main.GlobalLib.PrelozTextSlovnik("Hromadne"))
-        NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.bl_Button3, True)
+        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Nové"))
+        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton1, Main.GlobalLib.PrelozTextSlovnik("Celodenné"))
+        NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton1, True)
+        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton3, Main.GlobalLib.PrelozTextSlovnik("Hromadne"))
+        NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton3, True)
 
-        NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.bl_Tlac, False)
-        NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.bl_Filter, False)
+        NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnFilterOn, False)
         NetBrowseDet1.ButtonVlozit.Top = 4
         NetBrowseDet1.ButtonOpravit.Top = 34
         NetBrowseDet1.ButtonOdstranit.Top = 64
@@ -614,16 +613,16 @@ Public Class frmVstupPrerusenia
         NetBrowseDet1.Button3.Top = 204
         NetBrowseDet1.Button2.Top = 234
         NetBrowseDet1.Button2.Visible = True
-        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.bl_Button2, "Výstup")
+        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton2, "Výstup")
         NetBrowseDet1.Button4.Top = 94
         NetBrowseDet1.Button4.Visible = True
-        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.bl_Button4, Main.GlobalLib.PrelozTextSlovnik("Zrušiť odstr."))
+        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton4, Main.GlobalLib.PrelozTextSlovnik("Zrušiť odstr."))
         NetBrowseDet1.Button4.TextAlign = ContentAlignment.MiddleCenter
         NetBrowseDet1.Button4.ImageIndex = 0
 
         NetBrowseDet1.Button6.Top = 124
         NetBrowseDet1.Button6.Visible = True
-        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.bl_Button6, Main.GlobalLib.PrelozTextSlovnik("     Posun"))
+        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton6, Main.GlobalLib.PrelozTextSlovnik("     Posun"))
         NetBrowseDet1.Button6.TextAlign = ContentAlignment.MiddleCenter
         NetBrowseDet1.Button6.ImageAlign = ContentAlignment.MiddleLeft
         NetBrowseDet1.Button6.ImageList = imlButtons
@@ -631,8 +630,8 @@ Public Class frmVstupPrerusenia
         NetBrowseDet1.NastavTooltip(NetBrowseDet1.Button6, "Posun pred predchádzajúce prerušenie zaevidované v tej istej minúte")
 
         If Main.GlobalLib.Nastavenia.DB_Foto Or Main.GlobalLib.Nastavenia.DB_Foto2 Then
-            NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.bl_Button5, "Video")
-            NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.bl_Button5, True)
+            NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton5, "Video")
+            NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton5, True)
             NetBrowseDet1.Button5.Top = 264
         End If
 

@@ -273,7 +273,7 @@ Public Class frmAbsencie
     End Sub
 
     Private Sub NastavDetail()
-        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.bVloz, GlobalLib.PrelozTextSlovnik("Nová", ""))
+        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Nová", ""))
     End Sub
 
     ''' <summary>

@@ -439,7 +439,7 @@ Partial Public Class frmDoby
             Me.lblKodSAP.Visible = True
             Me.eKodSAP.Visible = True
         End If
-        Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.BtnNovy, Main.GlobalLib.PrelozTextSlovnik("Nová", ""))
+        Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Nová", ""))
 
         ' grid Ine priplatky
         Dim colstyles4 As Collection
@@ -449,15 +449,10 @@ Partial Public Class frmDoby
         ' The edit button is hidden, so allowances are only added, deleted or copied from this
         ' grid.
         gridInePripl.MasterOnly = True
-        gridInePripl.ButtonVisible(eButtons.BtnUpravit, False)
-        gridInePripl.ButtonPosition(eButtons.BtnNovy, 0)
-        gridInePripl.ButtonText(eButtons.BtnNovy, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        gridInePripl.ButtonPosition(eButtons.BtnVymazat, 1)
-        gridInePripl.ButtonPosition(eButtons.BtnKopia, 2)
-        gridInePripl.ButtonVisible(eButtons.btnNextRecord, False)
-        gridInePripl.ButtonVisible(eButtons.btnLastRecord, False)
-        gridInePripl.ButtonVisible(eButtons.btnFirstRecord, False)
-        gridInePripl.ButtonVisible(eButtons.BtnAktual, False)
+        gridInePripl.ButtonVisible(eButtons.btnOpravit, False)
+        gridInePripl.ButtonPosition(eButtons.btnVlozit, 0)
+        gridInePripl.ButtonText(eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        gridInePripl.ButtonPosition(eButtons.btnOdstranit, 1)
 
 
         ' All sub-grids are initialised in modal insert mode whatever mode the main form uses.
@@ -472,20 +467,15 @@ Partial Public Class frmDoby
 
         gridObmedz.EnableMultiSelection = False
         gridObmedz.MasterOnly = True
-        gridObmedz.ButtonVisible(eButtons.BtnUpravit, False)
-        gridObmedz.ButtonPosition(eButtons.BtnDetail, 0)
-        gridObmedz.ButtonVisible(eButtons.BtnDetail, True)
-        gridObmedz.ButtonText(eButtons.BtnDetail, Main.GlobalLib.PrelozTextSlovnik("Detail", ""))
-        gridObmedz.ButtonEnable(eButtons.BtnDetail, True)
+        gridObmedz.ButtonVisible(eButtons.btnOpravit, False)
+        gridObmedz.ButtonPosition(eButtons.btnButton1, 0)
+        gridObmedz.ButtonVisible(eButtons.btnButton1, True)
+        gridObmedz.ButtonText(eButtons.btnButton1, Main.GlobalLib.PrelozTextSlovnik("Detail", ""))
+        gridObmedz.ButtonEnable(eButtons.btnButton1, True)
 
-        gridObmedz.ButtonPosition(eButtons.BtnNovy, 1)
-        gridObmedz.ButtonText(eButtons.BtnNovy, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        gridObmedz.ButtonPosition(eButtons.BtnVymazat, 2)
-        gridObmedz.ButtonPosition(eButtons.BtnKopia, 3)
-        gridObmedz.ButtonVisible(eButtons.btnNextRecord, False)
-        gridObmedz.ButtonVisible(eButtons.btnLastRecord, False)
-        gridObmedz.ButtonVisible(eButtons.btnFirstRecord, False)
-        gridObmedz.ButtonVisible(eButtons.BtnAktual, False)
+        gridObmedz.ButtonPosition(eButtons.btnVlozit, 1)
+        gridObmedz.ButtonText(eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        gridObmedz.ButtonPosition(eButtons.btnOdstranit, 2)
 
         ' The restrictions grid starts bound to an empty table. Only the local reference is
         ' cleared afterwards.
@@ -497,15 +487,10 @@ Partial Public Class frmDoby
 
         gridPauzy.EnableMultiSelection = False
         gridPauzy.MasterOnly = True
-        gridPauzy.ButtonVisible(eButtons.BtnUpravit, False)
-        gridPauzy.ButtonPosition(eButtons.BtnNovy, 0)
-        gridPauzy.ButtonText(eButtons.BtnNovy, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        gridPauzy.ButtonPosition(eButtons.BtnVymazat, 1)
-        gridPauzy.ButtonPosition(eButtons.BtnKopia, 2)
-        gridPauzy.ButtonVisible(eButtons.btnNextRecord, False)
-        gridPauzy.ButtonVisible(eButtons.btnLastRecord, False)
-        gridPauzy.ButtonVisible(eButtons.btnFirstRecord, False)
-        gridPauzy.ButtonVisible(eButtons.BtnAktual, False)
+        gridPauzy.ButtonVisible(eButtons.btnOpravit, False)
+        gridPauzy.ButtonPosition(eButtons.btnVlozit, 0)
+        gridPauzy.ButtonText(eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        gridPauzy.ButtonPosition(eButtons.btnOdstranit, 1)
 
         gridPauzy.Init(eBrowseDetailMod.VkladanieModal, mTablePauzy, colstyles3)
     End Sub

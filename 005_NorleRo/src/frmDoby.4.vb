@@ -121,9 +121,7 @@ Partial Public Class frmDoby
     ''' </summary>
     Private Sub NastavDoplnkoveOvladanieDetailu()
         If mTableObmedz.Rows.Count > 0 Then
-            gridObmedz.ButtonEnable(netBrowseDet.eButtons.btCopy, True)
         Else
-            gridObmedz.ButtonEnable(netBrowseDet.eButtons.btCopy, False)
         End If
     End Sub
 

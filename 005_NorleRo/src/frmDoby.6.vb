@@ -167,23 +167,23 @@ Partial Public Class frmDoby
         NastavDoplnkoveOvladanieDetailu()
     End Sub
     Private Sub NastavTlacidlaGridObmedzEDIT()
-        gridObmedz.ButtonEnable(eButtons.Uprav, True)
-        gridObmedz.ButtonEnable(eButtons.Odstran, True)
-        gridObmedz.ButtonEnable(eButtons.Vyhodnot, True)
+        gridObmedz.ButtonEnable(eButtons.btnOpravit, True)
+        gridObmedz.ButtonEnable(eButtons.btnOdstranit, True)
+        gridObmedz.ButtonEnable(eButtons.btnButton1, True)
         ' Edit, delete and evaluate need a selected row, so they stay off while the table is
         ' empty.
         If mTableObmedz.Rows.Count = 0 Then
-            gridObmedz.ButtonEnable(eButtons.Uprav, False)
-            gridObmedz.ButtonEnable(eButtons.Odstran, False)
-            gridObmedz.ButtonEnable(eButtons.Vyhodnot, False)
+            gridObmedz.ButtonEnable(eButtons.btnOpravit, False)
+            gridObmedz.ButtonEnable(eButtons.btnOdstranit, False)
+            gridObmedz.ButtonEnable(eButtons.btnButton1, False)
         End If
     End Sub
     Private Sub NastavTlacidlaGridPauzyEDIT()
-        gridPauzy.ButtonEnable(eButtons.Uprav, True)
-        gridPauzy.ButtonEnable(eButtons.Odstran, True)
+        gridPauzy.ButtonEnable(eButtons.btnOpravit, True)
+        gridPauzy.ButtonEnable(eButtons.btnOdstranit, True)
         If mTablePauzy.Rows.Count = 0 Then
-            gridPauzy.ButtonEnable(eButtons.Uprav, False)
-            gridPauzy.ButtonEnable(eButtons.Odstran, False)
+            gridPauzy.ButtonEnable(eButtons.btnOpravit, False)
+            gridPauzy.ButtonEnable(eButtons.btnOdstranit, False)
         End If
     End Sub
 

@@ -662,12 +662,12 @@ Partial Public Class frmDoby
     Private Sub NastavTlacidlaGridInePriplEDIT()
 
         ' Edit and delete are enabled only while there is at least one allowance to act on.
-        Me.gridInePripl.ButtonEnable(eButtons.butOpravit, True)
-        Me.gridInePripl.ButtonEnable(eButtons.butOdstranit, True)
+        Me.gridInePripl.ButtonEnable(eButtons.btnOpravit, True)
+        Me.gridInePripl.ButtonEnable(eButtons.btnOdstranit, True)
 
         If mTableInePripl.Rows.Count = 0 Then
-            Me.gridInePripl.ButtonEnable(eButtons.butOpravit, False)
-            Me.gridInePripl.ButtonEnable(eButtons.butOdstranit, False)
+            Me.gridInePripl.ButtonEnable(eButtons.btnOpravit, False)
+            Me.gridInePripl.ButtonEnable(eButtons.btnOdstranit, False)
         End If
     End Sub
     Private Sub gridInePripl_OnVlozit()

@@ -69,28 +69,26 @@ Partial Public Class frmDobyVKal
 
             '--- Skrytie buttonov
 
-            netBrowseDetail1.ButtonVisible(eButtons.Action, False)
-            netBrowseDetail1.ButtonVisible(eButtons.NewRecord, False)
-            netBrowseDetail1.ButtonVisible(eButtons.EditRecord, False)
-            netBrowseDetail1.ButtonVisible(eButtons.DeleteRecord, False)
-            netBrowseDetail1.ButtonVisible(eButtons.Copy, False)
-            netBrowseDetail1.ButtonVisible(eButtons.Filter, False)
+            netBrowseDetail1.ButtonVisible(eButtons.btnVlozit, False)
+            netBrowseDetail1.ButtonVisible(eButtons.btnOpravit, False)
+            netBrowseDetail1.ButtonVisible(eButtons.btnOdstranit, False)
+            netBrowseDetail1.ButtonVisible(eButtons.btnFilterOn, False)
 
             '--- Button "Export" XLS
 
-            netBrowseDetail1.ButtonVisible(eButtons.Export, True)
+            netBrowseDetail1.ButtonVisible(eButtons.btnButton2, True)
             ' The leading spaces leave room for the image, which is aligned to the left of the
             ' text.
-            netBrowseDetail1.ButtonText(eButtons.Export, "      Export")
-            netBrowseDetail1.ButtonEnable(eButtons.Export, True)
+            netBrowseDetail1.ButtonText(eButtons.btnButton2, "      Export")
+            netBrowseDetail1.ButtonEnable(eButtons.btnButton2, True)
             netBrowseDetail1.Button2.Top = 4
             netBrowseDetail1.Button2.TextAlign = ContentAlignment.MiddleCenter
             netBrowseDetail1.Button2.ImageAlign = ContentAlignment.MiddleLeft
             netBrowseDetail1.Button2.ImageList = imlButtons
             netBrowseDetail1.Button2.ImageIndex = 0 'xls export obrazok
 
-            netBrowseDetail1.ButtonVisible(eButtons.Potvrdit, True)
-            netBrowseDetail1.ButtonEnable(eButtons.Potvrdit, True)
+            netBrowseDetail1.ButtonVisible(eButtons.btnButtonOK, True)
+            netBrowseDetail1.ButtonEnable(eButtons.btnButtonOK, True)
             netBrowseDetail1.ButtonOK.Top = 150
 
             ' Export stays disabled for an empty table.

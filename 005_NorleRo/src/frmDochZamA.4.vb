@@ -207,14 +207,10 @@ Partial Public Class frmDochZamA
         NastavGridUzavPrer(colstylesDP2)
         gridUzavPrer.EnableMultiSelection = False
         gridUzavPrer.MasterOnly = True
-        gridUzavPrer.ButtonVisible(eButtons.TopTable, False)
-        gridUzavPrer.ButtonEnable(eButtons.Refresh, True)
-        gridUzavPrer.ButtonPosition(eButtons.New, 0) : gridUzavPrer.ButtonText(eButtons.New, GlobalLib.PrelozTextSlovnik("Pridať"))
-        gridUzavPrer.ButtonPosition(eButtons.Edit, 1)
-        gridUzavPrer.ButtonPosition(eButtons.Delete, 2)
-        gridUzavPrer.ButtonVisible(eButtons.Copy, False) : gridUzavPrer.ButtonVisible(eButtons.Details, False)
-        gridUzavPrer.ButtonVisible(eButtons.Find, False)
-        gridUzavPrer.ButtonVisible(eButtons.Print, False)
+        gridUzavPrer.ButtonEnable(eButtons.btnObnovit, True)
+        gridUzavPrer.ButtonPosition(eButtons.btnVlozit, 0) : gridUzavPrer.ButtonText(eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať"))
+        gridUzavPrer.ButtonPosition(eButtons.btnOpravit, 1)
+        gridUzavPrer.ButtonPosition(eButtons.btnOdstranit, 2)
         gridUzavPrer.Init(eBrowseDetailMod.eTable, mTableSumarUzavPrer, colstylesDP2)
         gridUzavPrer.SetAutoColWidth(4, False)
 

@@ -97,22 +97,21 @@ Public Class frmDochZamExpFPrer
         NastavGrid(colstyles1)
         netBrowseDetail1.Init(eBrowseDetailMod.Grid, TableZoznam, colstyles1)
         netBrowseDetail1.SetLastColWidth()
-        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Vlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Odstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
+        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnOdstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         netBrowseDetail1.ButtonOdstranit.Top = 70
-        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.Pozriet, False)
-        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.Filter, False)
+        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnFilterOn, False)
         NastavTlacidlaBrowse()
 
         Return True
     End Function
 
     Private Sub NastavTlacidlaBrowse()
-        netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Vlozit, True)
+        netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnVlozit, True)
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Odstranit, True)
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Odstranit, False)
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
     End Sub
 
@@ -223,7 +222,7 @@ Public Class frmDochZamExpFPrer
             TableZoznam.Rows.Add(row)
         End If
 
-        If TableZoznam.Rows.Count > 0 Then netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Odstranit, True)
+        If TableZoznam.Rows.Count > 0 Then netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
     End Sub
 
     Private Sub netBrowseDetail1_OnOdstranit() Handles netBrowseDetail1.OnOdstranit

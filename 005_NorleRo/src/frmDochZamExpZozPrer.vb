@@ -262,12 +262,12 @@ Public Class frmDochZamExpZozPrer
 
         ModFormulara = eBrowseDetailMod.Browse
         netBrowseDetail1.Init(ModFormulara, TableZoznam, gridColumns)
-        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Add) = GlobalLib.PrelozTextSlovnik("Pridať", "")
-        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Delete) = GlobalLib.PrelozTextSlovnik("Odobrať", "")
+        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         ' Export42 widens the form and the grid so the extra "+" column and its button fit.
         If mModZoznam = eModZoznam.Export42 Then
-            netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Func2) = GlobalLib.PrelozTextSlovnik("Zobraz ako +", "")
-            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.Func2) = True
+            netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnButton1, GlobalLib.PrelozTextSlovnik("Zobraz ako +", ""))
+            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
 
             netBrowseDetail1.Button1.Top = 150
             netBrowseDetail1.Button1.Height = 35
@@ -279,8 +279,8 @@ Public Class frmDochZamExpZozPrer
         ' This block must stay after the Export42 block. When meal tickets also apply, its larger
         ' widths (832/720/712) overwrite the earlier ones.
         If mModZoznam = eModZoznam.Export42 And GlobalLib.Nastavenia.StravneListky <> "1" Then
-            netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Func) = GlobalLib.PrelozTextSlovnik("Str. lístky", "")
-            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.Func) = True
+            netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnOpravit, GlobalLib.PrelozTextSlovnik("Str. lístky", ""))
+            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnOpravit, True)
 
             netBrowseDetail1.ButtonOpravit.Top = 110
             netBrowseDetail1.ButtonOpravit.Height = 35
@@ -289,12 +289,11 @@ Public Class frmDochZamExpZozPrer
             netBrowseDetail1.Width = 720
             GroupBox1.Width = 712
         Else
-            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.Func) = False
+            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
         End If
 
         netBrowseDetail1.ButtonOdstranit.Top = 70
 
-        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.Detail) = False
         netBrowseDetail1.SetAutoColWidth(2) = False
     End Function
 
@@ -626,11 +625,11 @@ Public Class frmDochZamExpZozPrer
         ' Delete and Func are enabled only while the list has rows, so neither acts on an empty
         ' grid.
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Delete) = True
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Func) = True
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
         Else
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Delete) = False
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Func) = False
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
         End If
 
     End Sub
@@ -640,9 +639,9 @@ Public Class frmDochZamExpZozPrer
         ' over Rows therefore never sees removed rows.
         TableZoznam.Rows.Remove(netBrowseDetail1.CurrentObject.Row)
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Delete) = True
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Delete) = False
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
         netBrowseDetail1.GridFocus()
     End Sub

@@ -132,12 +132,11 @@ Public Class frmDochZamExpZozPrer2
         ' Column index 2 is NazovPrerus, the only column sized to fill the remaining width.
         netBrowseDetail1.SetAutoColWidth(2, False)
 
-        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Vlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať"))
-        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Odstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať"))
+        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať"))
+        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať"))
 
         netBrowseDetail1.ButtonOdstranit.Top = 70
-        netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Vybrat, False)
-        netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Partner, False)
+        netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnVybrat, False)
 
 
     End Function
@@ -349,7 +348,7 @@ Public Class frmDochZamExpZozPrer2
         End If
 
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, True)
+            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         End If
     End Sub
     Private Sub netBrowseDetail1_OnOdstranit() Handles netBrowseDetail1.OnOdstranit
@@ -357,9 +356,9 @@ Public Class frmDochZamExpZozPrer2
         ' becomes empty.
         TableZoznam.Rows.Remove(netBrowseDetail1.CurrentObject.Row)
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, True)
+            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, False)
+            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         End If
         netBrowseDetail1.GridFocus()
     End Sub

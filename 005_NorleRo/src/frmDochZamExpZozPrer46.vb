@@ -115,20 +115,18 @@ Public Class frmDochZamExpZozPrer46
         gridKD.Init(eBrowseDetailMod.modZobrazit, TableZoznamPrerKD, arrZoznamKD)
         gridKD.SetLastColWidth()
 
-        gridKD.ButtonText(netBrowseDet.eButtons.Vloz, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        gridKD.ButtonText(netBrowseDet.eButtons.Odstran, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
+        gridKD.ButtonText(netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        gridKD.ButtonText(netBrowseDet.eButtons.btnOdstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         gridKD.ButtonOdstranit.Top = 70
-        gridKD.ButtonVisible(netBrowseDet.eButtons.Oprav, False)
-        gridKD.ButtonVisible(netBrowseDet.eButtons.Vloz_kopiu, False)
+        gridKD.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
         gridO.Init(eBrowseDetailMod.modZobrazit, TableZoznamIneOdprac, arrZoznamO)
         gridO.SetLastColWidth()
 
-        gridO.ButtonText(netBrowseDet.eButtons.Vloz, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        gridO.ButtonText(netBrowseDet.eButtons.Odstran, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
+        gridO.ButtonText(netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        gridO.ButtonText(netBrowseDet.eButtons.btnOdstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         gridO.ButtonOdstranit.Top = 70
-        gridO.ButtonVisible(netBrowseDet.eButtons.Oprav, False)
-        gridO.ButtonVisible(netBrowseDet.eButtons.Vloz_kopiu, False)
+        gridO.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
     End Function
 
@@ -276,7 +274,7 @@ Public Class frmDochZamExpZozPrer46
         End If
 
         If TableZoznamPrerKD.Rows.Count > 0 Then
-            gridKD.ButtonEnable(eButtons.Odstran, True)
+            gridKD.ButtonEnable(eButtons.btnOdstranit, True)
         End If
 
     End Sub
@@ -293,7 +291,7 @@ Public Class frmDochZamExpZozPrer46
         End If
 
         If TableZoznamIneOdprac.Rows.Count > 0 Then
-            gridO.ButtonEnable(eButtons.Odstran, True)
+            gridO.ButtonEnable(eButtons.btnOdstranit, True)
         End If
 
     End Sub
@@ -305,9 +303,9 @@ Public Class frmDochZamExpZozPrer46
         TableZoznamPrerKD.Rows.Remove(gridKD.CurrentObject.Row)
 
         If TableZoznamPrerKD.Rows.Count > 0 Then
-            gridKD.ButtonEnable(eButtons.Odstran, True)
+            gridKD.ButtonEnable(eButtons.btnOdstranit, True)
         Else
-            gridKD.ButtonEnable(eButtons.Odstran, False)
+            gridKD.ButtonEnable(eButtons.btnOdstranit, False)
         End If
         gridKD.GridFocus()
 
@@ -318,9 +316,9 @@ Public Class frmDochZamExpZozPrer46
         TableZoznamIneOdprac.Rows.Remove(gridO.CurrentObject.Row)
 
         If TableZoznamIneOdprac.Rows.Count > 0 Then
-            gridO.ButtonEnable(eButtons.Odstran, True)
+            gridO.ButtonEnable(eButtons.btnOdstranit, True)
         Else
-            gridO.ButtonEnable(eButtons.Odstran, False)
+            gridO.ButtonEnable(eButtons.btnOdstranit, False)
         End If
         gridO.GridFocus()
 

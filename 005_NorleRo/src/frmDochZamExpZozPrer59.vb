@@ -115,19 +115,17 @@ Public Class frmDochZamExpZozPrer59
 
         gridKD.Init(ControlLib.eBrowseDetailMod.vytvorenie, TableZoznamPrerKD, ColstylesPovolene)
         gridKD.SetLastColWidth()
-        gridKD.ButtonText(ControlLib.netBrowseDet.eButtons.btVlozitNovy, GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        gridKD.ButtonText(ControlLib.netBrowseDet.eButtons.btOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
+        gridKD.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        gridKD.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         gridKD.ButtonOdstranit.Top = 70
-        gridKD.ButtonVisible(ControlLib.netBrowseDet.eButtons.btUpravitExistujuci, False)
-        gridKD.ButtonVisible(ControlLib.netBrowseDet.eButtons.btZobrazit, False)
+        gridKD.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
 
         gridO.Init(ControlLib.eBrowseDetailMod.vytvorenie, TableZoznamIneOdprac, ColstylesMzdove)
         gridO.SetLastColWidth()
-        gridO.ButtonText(ControlLib.netBrowseDet.eButtons.btVlozitNovy, GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        gridO.ButtonText(ControlLib.netBrowseDet.eButtons.btOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
+        gridO.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        gridO.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         gridO.ButtonOdstranit.Top = 70
-        gridO.ButtonVisible(ControlLib.netBrowseDet.eButtons.btUpravitExistujuci, False)
-        gridO.ButtonVisible(ControlLib.netBrowseDet.eButtons.btZobrazit, False)
+        gridO.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
 
     End Function
     Private Sub NastavGrid(ByRef colstyles As Collection)
@@ -270,7 +268,7 @@ Public Class frmDochZamExpZozPrer59
         ' The remove button is disabled when the list becomes empty, so adding a row must enable
         ' it again.
         If Me.TableZoznamPrerKD.Rows.Count > 0 Then
-            Me.gridKD.ButtonEnable(ControlLib.netBrowseDet.eButtons.btOdstranit, True)
+            Me.gridKD.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         End If
     End Sub
 
@@ -291,7 +289,7 @@ Public Class frmDochZamExpZozPrer59
         End If
 
         If Me.TableZoznamIneOdprac.Rows.Count > 0 Then
-            Me.gridO.ButtonEnable(ControlLib.netBrowseDet.eButtons.btOdstranit, True)
+            Me.gridO.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         End If
     End Sub
     Private Sub gridKD_OnOdstranit() Handles gridKD.OnOdstranit
@@ -299,9 +297,9 @@ Public Class frmDochZamExpZozPrer59
         ' current row exists.
         Me.TableZoznamPrerKD.Rows.Remove(gridKD.CurrentObject.Row)
         If TableZoznamPrerKD.Rows.Count > 0 Then
-            Me.gridKD.ButtonEnable(ControlLib.netBrowseDet.eButtons.btOdstranit, True)
+            Me.gridKD.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            Me.gridKD.ButtonEnable(ControlLib.netBrowseDet.eButtons.btOdstranit, False)
+            Me.gridKD.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         End If
         gridKD.GridFocus()
     End Sub
@@ -309,9 +307,9 @@ Public Class frmDochZamExpZozPrer59
     Private Sub gridO_OnOdstranit() Handles gridO.OnOdstranit
         Me.TableZoznamIneOdprac.Rows.Remove(gridO.CurrentObject.Row)
         If TableZoznamIneOdprac.Rows.Count > 0 Then
-            Me.gridO.ButtonEnable(ControlLib.netBrowseDet.eButtons.btOdstranit, True)
+            Me.gridO.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            Me.gridO.ButtonEnable(ControlLib.netBrowseDet.eButtons.btOdstranit, False)
+            Me.gridO.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         End If
         gridO.GridFocus()
     End Sub

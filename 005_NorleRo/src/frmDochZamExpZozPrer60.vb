@@ -112,20 +112,20 @@ Public Class frmDochZamExpZozPrer60
         gridKD.Init(ControlLib.eBrowseDetailMod.TabuDetail, TableZoznam2, colstyles)
         gridKD.SetLastColWidth()
 
-        gridKD.ButtonText(netBrowseDet.eButtons.VlozitNew, GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        gridKD.ButtonText(netBrowseDet.eButtons.Odstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
+        gridKD.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        gridKD.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         gridKD.ButtonOdstranit.Top = 70
-        gridKD.ButtonVisible(netBrowseDet.eButtons.Vlozit, False)
-        gridKD.ButtonVisible(netBrowseDet.eButtons.Zmenit, False)
+        gridKD.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
+        gridKD.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
         gridO.Init(ControlLib.eBrowseDetailMod.TabuDetail, TableZoznam1, colstyles1)
         gridO.SetLastColWidth()
 
-        gridO.ButtonText(netBrowseDet.eButtons.VlozitNew, GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        gridO.ButtonText(netBrowseDet.eButtons.Odstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
+        gridO.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        gridO.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         gridO.ButtonOdstranit.Top = 70
-        gridO.ButtonVisible(netBrowseDet.eButtons.Vlozit, False)
-        gridO.ButtonVisible(netBrowseDet.eButtons.Zmenit, False)
+        gridO.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
+        gridO.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
     End Function
 
     ''' <summary>
@@ -248,7 +248,7 @@ Public Class frmDochZamExpZozPrer60
             NewRow("InePriplText") = frmP1.VybranyObjekt.InePriplText
             TableZoznam2.Rows.Add(NewRow)
         End If
-        If TableZoznam2.Rows.Count > 0 Then gridKD.ButtonEnable(netBrowseDet.eButtons.Odstranit, True)
+        If TableZoznam2.Rows.Count > 0 Then gridKD.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
     End Sub
 
     Private Sub frmP2_OnVybranyZaznam() Handles frmP2.OnVybranyZaznam
@@ -259,7 +259,7 @@ Public Class frmDochZamExpZozPrer60
             NewRow("InePriplText") = frmP2.VybranyObjekt.InePriplText
             TableZoznam1.Rows.Add(NewRow)
         End If
-        If TableZoznam1.Rows.Count > 0 Then gridO.ButtonEnable(netBrowseDet.eButtons.Odstranit, True)
+        If TableZoznam1.Rows.Count > 0 Then gridO.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
     End Sub
 
     Private Sub gridKD_OnOdstranit() Handles gridKD.OnOdstranit
@@ -267,9 +267,9 @@ Public Class frmDochZamExpZozPrer60
         ' Removes the current row, and then disables Remove when the list becomes empty.
         TableZoznam2.Rows.Remove(gridKD.CurrentObject.Row)
         If TableZoznam2.Rows.Count > 0 Then
-            gridKD.ButtonEnable(netBrowseDet.eButtons.Odstranit, True)
+            gridKD.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            gridKD.ButtonEnable(netBrowseDet.eButtons.Odstranit, False)
+            gridKD.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
         gridKD.GridFocus()
     End Sub
@@ -278,9 +278,9 @@ Public Class frmDochZamExpZozPrer60
 
         TableZoznam1.Rows.Remove(gridO.CurrentObject.Row)
         If TableZoznam1.Rows.Count > 0 Then
-            gridO.ButtonEnable(netBrowseDet.eButtons.Odstranit, True)
+            gridO.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            gridO.ButtonEnable(netBrowseDet.eButtons.Odstranit, False)
+            gridO.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
         gridO.GridFocus()
     End Sub

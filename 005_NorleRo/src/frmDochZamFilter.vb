@@ -91,11 +91,10 @@ Public Class frmDochZamFilter
 
         netBrowseDetail1.SetLastColWidth()
 
-        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Vlozit, GlobalLib.PrelozTextSlovnik("Pridať"))
-        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Odstranit, GlobalLib.PrelozTextSlovnik("Odobrať"))
+        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať"))
+        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať"))
         netBrowseDetail1.ButtonOdstranit.Top = 70
-        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.Zmenit, False)
-        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.Docasne, False)
+        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
         ' These three tooltips were set in Slovak above and are translated here by reading their
         ' text back.
         ToolTip1.SetToolTip(cmdObdAkt, GlobalLib.PrelozTextSlovnik(ToolTip1.GetToolTip(cmdObdAkt)))
@@ -791,15 +790,15 @@ Public Class frmDochZamFilter
             datarow("NazovOrg") = frmO.VybranyObjekt.NazovOrg
             TableZoznam.Rows.Add(datarow)
         End If
-        If TableZoznam.Rows.Count > 0 Then netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Odstranit, True)
+        If TableZoznam.Rows.Count > 0 Then netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
     End Sub
 
     Private Sub netBrowseDetail1_OnOdstranit() Handles netBrowseDetail1.OnOdstranit
         TableZoznam.Rows.Remove(netBrowseDetail1.CurrentObject.Row)
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Odstranit, True)
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Odstranit, False)
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
         netBrowseDetail1.GridFocus()
     End Sub

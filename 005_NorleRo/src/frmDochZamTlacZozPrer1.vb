@@ -101,12 +101,12 @@ Public Class frmDochZamTlacZozPrer1
         netBrowseDetail1.Init(ModFormulara, TableZoznam, gStyles)
         netBrowseDetail1.SetAutoColWidth(2, False)
 
-        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Vlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Odstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
+        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
 
         netBrowseDetail1.ButtonOdstranit.Top = 70
-        netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Pridat, False)
-        netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Opravit, False)
+        netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
+        netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
 
 
     End Function
@@ -223,7 +223,7 @@ Public Class frmDochZamTlacZozPrer1
         End If
 
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, True)
+            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         End If
     End Sub
 
@@ -231,9 +231,9 @@ Public Class frmDochZamTlacZozPrer1
         ' The Remove button stays enabled only while rows remain.
         TableZoznam.Rows.Remove(netBrowseDetail1.CurrentObject.Row)
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, True)
+            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, False)
+            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         End If
         netBrowseDetail1.GridFocus()
     End Sub

@@ -136,11 +136,9 @@ Public Class frmDochZamTlacZozPrer2
 
         netBrowseDetail1.Init(ModFormulara, TableZoznam, colstyles)
         netBrowseDetail1.SetAutoColWidth(2, False)
-        netBrowseDetail1.ButtonText(eButtons.VlozBU, Main.GlobalLib.PrelozTextSlovnik("Pridať"))
-        netBrowseDetail1.ButtonText(eButtons.OdoberBU, Main.GlobalLib.PrelozTextSlovnik("Odobrať"))
+        netBrowseDetail1.ButtonText(eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať"))
+        netBrowseDetail1.ButtonText(eButtons.btnOdstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať"))
         netBrowseDetail1.ButtonOdstranit.Top = 70
-        netBrowseDetail1.ButtonVisible(eButtons.PridajBU, False)
-        netBrowseDetail1.ButtonVisible(eButtons.UlozBU, False)
 
         Return retval
     End Function
@@ -291,7 +289,7 @@ Public Class frmDochZamTlacZozPrer2
         End If
 
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(eButtons.OdoberBU, True)
+            netBrowseDetail1.ButtonEnable(eButtons.btnOdstranit, True)
         End If
     End Sub
 
@@ -301,9 +299,9 @@ Public Class frmDochZamTlacZozPrer2
         TableZoznam.Rows.Remove(netBrowseDetail1.CurrentObject.Row)
 
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(eButtons.OdoberBU, True)
+            netBrowseDetail1.ButtonEnable(eButtons.btnOdstranit, True)
         Else
-            netBrowseDetail1.ButtonEnable(eButtons.OdoberBU, False)
+            netBrowseDetail1.ButtonEnable(eButtons.btnOdstranit, False)
         End If
 
         netBrowseDetail1.GridFocus()

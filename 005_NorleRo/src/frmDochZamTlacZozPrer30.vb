@@ -143,19 +143,17 @@ Public Class frmDochZamTlacZozPrer30
 
         Me.gridPrerus.Init(eBrowseDetailMod.Zaznam, Me.TableZoznamPrerus, polozkaZoznamCol)
         Me.gridPrerus.SetLastColWidth()
-        Me.gridPrerus.ButtonText(netBrowseDet.eButtons.Vlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        Me.gridPrerus.ButtonText(netBrowseDet.eButtons.Odstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
+        Me.gridPrerus.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        Me.gridPrerus.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         Me.gridPrerus.ButtonOdstranit.Top = 70
-        Me.gridPrerus.ButtonVisible(netBrowseDet.eButtons.Detail, False)
-        Me.gridPrerus.ButtonVisible(netBrowseDet.eButtons.Opravit, False)
+        Me.gridPrerus.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
         Me.gridPripl.Init(eBrowseDetailMod.Zaznam, Me.TableZoznamSumPripl, polozkaZoznamCol2)
         Me.gridPripl.SetLastColWidth()
-        Me.gridPripl.ButtonText(netBrowseDet.eButtons.Vlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        Me.gridPripl.ButtonText(netBrowseDet.eButtons.Odstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
+        Me.gridPripl.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        Me.gridPripl.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         Me.gridPripl.ButtonOdstranit.Top = 70
-        Me.gridPripl.ButtonVisible(netBrowseDet.eButtons.Detail, False)
-        Me.gridPripl.ButtonVisible(netBrowseDet.eButtons.Opravit, False)
+        Me.gridPripl.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
     End Function
 
     Private Sub NastavGrid1(ByRef colstyles As Collection)
@@ -303,7 +301,7 @@ Public Class frmDochZamTlacZozPrer30
         End If
         ' The remove button is re-enabled once the list is non-empty. It is disabled when the last
         ' row is removed.
-        If Me.TableZoznamPrerus.Rows.Count > 0 Then Me.gridPrerus.ButtonEnable(netBrowseDet.eButtons.Odstranit, True)
+        If Me.TableZoznamPrerus.Rows.Count > 0 Then Me.gridPrerus.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
     End Sub
 
     Private Sub frmPRIPL_OnVybranyZaznam() Handles frmPRIPL.OnVybranyZaznam
@@ -315,7 +313,7 @@ Public Class frmDochZamTlacZozPrer30
             dr1("InePriplText") = frmPRIPL.VybranyObjekt.InePriplText
             Me.TableZoznamSumPripl.Rows.Add(dr1)
         End If
-        If Me.TableZoznamSumPripl.Rows.Count > 0 Then Me.gridPripl.ButtonEnable(netBrowseDet.eButtons.Odstranit, True)
+        If Me.TableZoznamSumPripl.Rows.Count > 0 Then Me.gridPripl.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
     End Sub
 
 
@@ -324,18 +322,18 @@ Public Class frmDochZamTlacZozPrer30
         ' count, so removal cannot be pressed on an empty list.
         Me.TableZoznamPrerus.Rows.Remove(Me.gridPrerus.CurrentObject.Row)
         If Me.TableZoznamPrerus.Rows.Count > 0 Then
-            Me.gridPrerus.ButtonEnable(netBrowseDet.eButtons.Odstranit, True)
+            Me.gridPrerus.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            Me.gridPrerus.ButtonEnable(netBrowseDet.eButtons.Odstranit, False)
+            Me.gridPrerus.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
         Me.gridPrerus.GridFocus()
     End Sub
     Private Sub gridPripl_OnOdstranit() Handles gridPripl.OnOdstranit
         Me.TableZoznamSumPripl.Rows.Remove(Me.gridPripl.CurrentObject.Row)
         If Me.TableZoznamSumPripl.Rows.Count > 0 Then
-            Me.gridPripl.ButtonEnable(netBrowseDet.eButtons.Odstranit, True)
+            Me.gridPripl.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            Me.gridPripl.ButtonEnable(netBrowseDet.eButtons.Odstranit, False)
+            Me.gridPripl.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
         Me.gridPripl.GridFocus()
     End Sub

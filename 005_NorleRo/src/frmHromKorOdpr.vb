@@ -101,11 +101,10 @@ Public Class frmHromKorOdpr
         NastavGrid(colstyles)
         netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.bdmVyber, TableZoznam, colstyles)
         netBrowseDetail1.SetLastColWidth()
-        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.bdbVbenew, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.bdbOdstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
+        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         netBrowseDetail1.ButtonOdstranit.Top = 70
-        netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.bdbEdit, False)
-        netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.bdbPrehlad, False)
+        netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
 
         Init = True
     End Function
@@ -952,7 +951,7 @@ Public Class frmHromKorOdpr
             TableZoznam.Rows.Add(NovyRiadok)
         End If
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bdbOdstranit, True)
+            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         End If
     End Sub
 
@@ -961,9 +960,9 @@ Public Class frmHromKorOdpr
         TableZoznam.Rows.Remove(netBrowseDetail1.CurrentObject.Row)
         ' The remove button stays enabled only while the list has rows.
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bdbOdstranit, True)
+            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bdbOdstranit, False)
+            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         End If
         netBrowseDetail1.GridFocus()
     End Sub

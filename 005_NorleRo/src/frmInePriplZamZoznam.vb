@@ -126,9 +126,9 @@ Public Class frmInePriplZamZoznam
                 gridZam.EnableMultiSelection = True
                 ' The employee list is for selection only, so its add, edit and delete buttons are
                 ' hidden.
-                gridZam.ButtonVisible(netBrowseDet.eButtons.addButton, False)
-                gridZam.ButtonVisible(netBrowseDet.eButtons.editButton, False)
-                gridZam.ButtonVisible(netBrowseDet.eButtons.delButton, False)
+                gridZam.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
+                gridZam.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
+                gridZam.ButtonVisible(netBrowseDet.eButtons.btnOdstranit, False)
 
                 Dim colstylesGDMasZam As Collection
 

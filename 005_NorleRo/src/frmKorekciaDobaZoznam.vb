@@ -62,15 +62,9 @@ Public Class frmKorekciaDobaZoznam
             ' inicializacia browsedetailu
             netBrowseDetail1.Init(ModFormulara, Table, colstyles)
             'nastav spodne buttony
-            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.ButtonF9, False)
-            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.ButtonF10, False)
-            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.ButtonHistoryChange, False)
-            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.ButtonHistoryDelete, False)
-            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.ButtonDataFromOtherPeriod, False)
-            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.ButtonInfo, False)
-            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.ButtonExport, True)
-            netBrowseDetail1.ButtonText(netBrowseDet.eButtons.ButtonExport, "      Export")
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.ButtonExport, True)
+            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnButton2, True)
+            netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnButton2, "      Export")
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnButton2, True)
 
             netBrowseDetail1.Button2.Top = 4
             netBrowseDetail1.Button2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -78,8 +72,8 @@ Public Class frmKorekciaDobaZoznam
             netBrowseDetail1.Button2.ImageList = Me.imlButtons
             netBrowseDetail1.Button2.ImageIndex = 0
 
-            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.ButtonOK, True)
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.ButtonOK, True)
+            netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnButtonOK, True)
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnButtonOK, True)
             netBrowseDetail1.ButtonOK.Top = 150
             ' Button2 raises OnButton2, which exports the table. It is disabled for an empty list.
             If Table.Rows.Count > 0 Then

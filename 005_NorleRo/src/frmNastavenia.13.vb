@@ -49,9 +49,9 @@ Partial Public Class frmNastavenia
 		' list leaves nothing to remove.
 		mTableTlac1Zoznam.Rows.Remove(gridTlac1.CurrentObject.Row)
 		If mTableTlac1Zoznam.Rows.Count > 0 Then
-			gridTlac1.ButtonEnable(ControlLib.netBrowseDet.eButtons.ebDelete, True)
+			gridTlac1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
 		Else
-			gridTlac1.ButtonEnable(ControlLib.netBrowseDet.eButtons.ebDelete, False)
+			gridTlac1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
 		End If
 		' Returns focus to the grid after the toolbar action.
 		gridTlac1.GridFocus()
@@ -69,7 +69,7 @@ Partial Public Class frmNastavenia
 		' Adding can only raise the row count, so Delete is only ever switched on here and never
 		' off.
 		If mTableTlac1Zoznam.Rows.Count > 0 Then
-			gridTlac1.ButtonEnable(ControlLib.netBrowseDet.eButtons.ebDelete, True)
+			gridTlac1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
 		End If
 	End Sub
 
@@ -91,9 +91,9 @@ Partial Public Class frmNastavenia
 		' Delete stays enabled only while the second list still has rows.
 		mTableTlac2Zoznam.Rows.Remove(gridTlac2.CurrentObject.Row)
 		If mTableTlac2Zoznam.Rows.Count > 0 Then
-			gridTlac2.ButtonEnable(ControlLib.netBrowseDet.eButtons.ebDelete, True)
+			gridTlac2.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
 		Else
-			gridTlac2.ButtonEnable(ControlLib.netBrowseDet.eButtons.ebDelete, False)
+			gridTlac2.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
 		End If
 		gridTlac2.GridFocus()
 	End Sub
@@ -108,7 +108,7 @@ Partial Public Class frmNastavenia
 			mTableTlac2Zoznam.Rows.Add(noverow)
 		End If
 		If mTableTlac2Zoznam.Rows.Count > 0 Then
-			gridTlac2.ButtonEnable(ControlLib.netBrowseDet.eButtons.ebDelete, True)
+			gridTlac2.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
 		End If
 	End Sub
 
@@ -292,11 +292,11 @@ Partial Public Class frmNastavenia
 	''' state the add and remove handlers maintain.
 	''' </summary>
 	Private Sub NastavTlacidlaGridTlac1()
-		gridTlac1.ButtonEnable(ControlLib.netBrowseDet.eButtons.ebInsert, True)
+		gridTlac1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, True)
 		If mTableTlac1Zoznam.Rows.Count > 0 Then
-			gridTlac1.ButtonEnable(ControlLib.netBrowseDet.eButtons.ebDelete, True)
+			gridTlac1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
 		Else
-			gridTlac1.ButtonEnable(ControlLib.netBrowseDet.eButtons.ebDelete, False)
+			gridTlac1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
 		End If
 	End Sub
 
@@ -304,11 +304,11 @@ Partial Public Class frmNastavenia
 	''' Same rule as NastavTlacidlaGridTlac1, applied to the second list.
 	''' </summary>
 	Private Sub NastavTlacidlaGridTlac2()
-		gridTlac2.ButtonEnable(ControlLib.netBrowseDet.eButtons.ebInsert, True)
+		gridTlac2.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, True)
 		If mTableTlac2Zoznam.Rows.Count > 0 Then
-			gridTlac2.ButtonEnable(ControlLib.netBrowseDet.eButtons.ebDelete, True)
+			gridTlac2.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
 		Else
-			gridTlac2.ButtonEnable(ControlLib.netBrowseDet.eButtons.ebDelete, False)
+			gridTlac2.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
 		End If
 	End Sub
 

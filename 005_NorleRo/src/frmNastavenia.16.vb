@@ -483,9 +483,9 @@ Partial Public Class frmNastavenia
     Private Sub NastavTlacidlaBrowseSumarUzav()
 
         If mTableSumarPrerUzav.Rows.Count > 0 Then
-            Me.gridSumarPrerUzav.ButtonEnable(netBrowseDet.eButtons.odstranit, True)
+            Me.gridSumarPrerUzav.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            Me.gridSumarPrerUzav.ButtonEnable(netBrowseDet.eButtons.odstranit, False)
+            Me.gridSumarPrerUzav.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
 
     End Sub

@@ -141,11 +141,11 @@ Partial Public Class frmNastavenia
 
     Private Sub NastavTlacidlaBrowseNeexportPAM()
         If mTableNeexportPAM.Rows.Count > 0 Then
-            gridNeexportPAM.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, True)
-            gridNeexportPAM.ButtonEnable(ControlLib.netBrowseDet.eButtons.btEdit, True)
+            gridNeexportPAM.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
+            gridNeexportPAM.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, True)
         Else
-            gridNeexportPAM.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, False)
-            gridNeexportPAM.ButtonEnable(ControlLib.netBrowseDet.eButtons.btEdit, False)
+            gridNeexportPAM.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+            gridNeexportPAM.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
         End If
     End Sub
 
@@ -216,11 +216,11 @@ Partial Public Class frmNastavenia
 
     Private Sub NastavTlacidlaBrowseAthosPAM()
         If mTableAthosPAM.Rows.Count > 0 Then
-            gridAthos.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, True)
-            gridAthos.ButtonEnable(ControlLib.netBrowseDet.eButtons.btEdit, True)
+            gridAthos.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
+            gridAthos.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, True)
         Else
-            gridAthos.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, False)
-            gridAthos.ButtonEnable(ControlLib.netBrowseDet.eButtons.btEdit, False)
+            gridAthos.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+            gridAthos.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
         End If
     End Sub
 
@@ -287,11 +287,11 @@ Partial Public Class frmNastavenia
 
     Private Sub NastavTlacidlaBrowsePamNahradPAM()
         If mTableNahradPAM.Rows.Count > 0 Then
-            gridPamNahrad.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, True)
-            gridPamNahrad.ButtonEnable(ControlLib.netBrowseDet.eButtons.btEdit, True)
+            gridPamNahrad.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
+            gridPamNahrad.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, True)
         Else
-            gridPamNahrad.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, False)
-            gridPamNahrad.ButtonEnable(ControlLib.netBrowseDet.eButtons.btEdit, False)
+            gridPamNahrad.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+            gridPamNahrad.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
         End If
     End Sub
 
@@ -354,11 +354,11 @@ Partial Public Class frmNastavenia
 
     Private Sub NastavTlacidlaBrowseElZiadPozn()
         If mTableElZiadPozn.Rows.Count > 0 Then
-            gridElZiadPozn.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, True)
-            gridElZiadPozn.ButtonEnable(ControlLib.netBrowseDet.eButtons.btEdit, True)
+            gridElZiadPozn.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
+            gridElZiadPozn.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, True)
         Else
-            gridElZiadPozn.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, False)
-            gridElZiadPozn.ButtonEnable(ControlLib.netBrowseDet.eButtons.btEdit, False)
+            gridElZiadPozn.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+            gridElZiadPozn.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
         End If
     End Sub
 
@@ -535,9 +535,9 @@ Partial Public Class frmNastavenia
     ''' </summary>
     Private Sub NastavTlacidlaBrowseIntDoPrerus()
         If Main.GlobalLib.Nastavenia.IntDoPrerusTab.Rows.Count > 0 Then
-            gridIntDoPrerus.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, True)
+            gridIntDoPrerus.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            gridIntDoPrerus.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, False)
+            gridIntDoPrerus.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         End If
     End Sub
 
@@ -578,9 +578,9 @@ Partial Public Class frmNastavenia
 
     Private Sub NastavTlacidlaBrowseSpecPripl()
         If Main.GlobalLib.Nastavenia.SpecPriplTab.Rows.Count > 0 Then
-            gridSpecPripl.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, True)
+            gridSpecPripl.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            gridSpecPripl.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, False)
+            gridSpecPripl.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         End If
     End Sub
 
@@ -622,9 +622,9 @@ Partial Public Class frmNastavenia
 
     Private Sub NastavTlacidlaBrowseKorDobaPripl()
         If Main.GlobalLib.Nastavenia.KorDobaPriplTab.Rows.Count > 0 Then
-            gridKorDobaPripl.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, True)
+            gridKorDobaPripl.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            gridKorDobaPripl.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, False)
+            gridKorDobaPripl.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         End If
     End Sub
 

@@ -112,12 +112,12 @@ Public Class frmOSJedalnyListok
             netBrowseDetail1.Init(ModFormulara, mTableM, ColTab)
             ' Button8 is labelled Import and Button10 Zobraziť. Button10 is also enabled or
             ' disabled with the row count on every refresh.
-            netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Button8, GlobalLib.PrelozTextSlovnik("Import",""))
-            netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Button8, True)
-            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Button8, True)
-            netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Button10, GlobalLib.PrelozTextSlovnik("Zobraziť",""))
-            netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Button10, True)
-            netBrowseDetail1.ButtonPosition(ControlLib.netBrowseDet.eButtons.Button10, 0)
+            netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton1, GlobalLib.PrelozTextSlovnik("Import",""))
+            netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton1, True)
+            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton1, True)
+            netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton3, GlobalLib.PrelozTextSlovnik("Zobraziť",""))
+            netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton3, True)
+            netBrowseDetail1.ButtonPosition(ControlLib.netBrowseDet.eButtons.btnButton3, 0)
 
         Else
             CMsgText.MessageWDS("110", "", "", "")
@@ -337,13 +337,13 @@ Public Class frmOSJedalnyListok
 			' Edit, ordering (Button3) and Button10 are disabled on an empty period. Button1 opens
 			' the import menu and always stays enabled.
 			If mTableM.Rows.Count > 0 Then
-				netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Button2, True)
-				netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Button3, True)
-				netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Button10, True)
+				netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton2, True)
+				netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton3, True)
+				netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton3, True)
 			Else
-				netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Button2, False)
-				netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Button3, False)
-				netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Button10, False)
+				netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton2, False)
+				netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton3, False)
+				netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton3, False)
       End If
     Catch ex As CDSException
       CGlobalFrm.MessageException(ex)

@@ -118,31 +118,31 @@ Public Class frmOSObjednavky
             gridMennyPrehlad.ButtonVlozit.Visible = False
             gridMennyPrehlad.ButtonOpravit.Visible = False
             gridMennyPrehlad.ButtonOdstranit.Visible = False
-            gridMennyPrehlad.ButtonText(netBrowseDet.eButtons.None8) = Main.GlobalLib.PrelozTextSlovnik("Export")
-            gridMennyPrehlad.ButtonVisible(netBrowseDet.eButtons.None8) = True
-            gridMennyPrehlad.ButtonPosition(netBrowseDet.eButtons.None8) = 0
-            gridMennyPrehlad.ButtonText(netBrowseDet.eButtons.None9) = Main.GlobalLib.PrelozTextSlovnik("Výdaj k objednávke")
-            gridMennyPrehlad.ButtonVisible(netBrowseDet.eButtons.None9) = True
-            gridMennyPrehlad.ButtonPosition(netBrowseDet.eButtons.None9) = 3
+            gridMennyPrehlad.ButtonText(netBrowseDet.eButtons.btnButton1, Main.GlobalLib.PrelozTextSlovnik("Export"))
+            gridMennyPrehlad.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+            gridMennyPrehlad.ButtonPosition(netBrowseDet.eButtons.btnButton1, 0)
+            gridMennyPrehlad.ButtonText(netBrowseDet.eButtons.btnButton2, Main.GlobalLib.PrelozTextSlovnik("Výdaj k objednávke"))
+            gridMennyPrehlad.ButtonVisible(netBrowseDet.eButtons.btnButton2, True)
+            gridMennyPrehlad.ButtonPosition(netBrowseDet.eButtons.btnButton2, 3)
             gridMennyPrehlad.Button2.Height = 60
-            gridMennyPrehlad.ButtonText(netBrowseDet.eButtons.None10) = Main.GlobalLib.PrelozTextSlovnik("Výdaj bez objednávky")
-            gridMennyPrehlad.ButtonVisible(netBrowseDet.eButtons.None10) = True
-            gridMennyPrehlad.ButtonPosition(netBrowseDet.eButtons.None10) = 5
+            gridMennyPrehlad.ButtonText(netBrowseDet.eButtons.btnButton3, Main.GlobalLib.PrelozTextSlovnik("Výdaj bez objednávky"))
+            gridMennyPrehlad.ButtonVisible(netBrowseDet.eButtons.btnButton3, True)
+            gridMennyPrehlad.ButtonPosition(netBrowseDet.eButtons.btnButton3, 5)
             gridMennyPrehlad.Button3.Height = 60
 
             gridSumar.ButtonVlozit.Visible = False
             gridSumar.ButtonOpravit.Visible = False
             gridSumar.ButtonOdstranit.Visible = False
-            gridSumar.ButtonText(netBrowseDet.eButtons.None8) = Main.GlobalLib.PrelozTextSlovnik("Export")
-            gridSumar.ButtonVisible(netBrowseDet.eButtons.None8) = True
-            gridSumar.ButtonPosition(netBrowseDet.eButtons.None8) = 0
+            gridSumar.ButtonText(netBrowseDet.eButtons.btnButton1, Main.GlobalLib.PrelozTextSlovnik("Export"))
+            gridSumar.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+            gridSumar.ButtonPosition(netBrowseDet.eButtons.btnButton1, 0)
 
             gridSumZam.ButtonVlozit.Visible = False
             gridSumZam.ButtonOpravit.Visible = False
             gridSumZam.ButtonOdstranit.Visible = False
-            gridSumZam.ButtonText(netBrowseDet.eButtons.None8) = Main.GlobalLib.PrelozTextSlovnik("Export")
-            gridSumZam.ButtonVisible(netBrowseDet.eButtons.None8) = True
-            gridSumZam.ButtonPosition(netBrowseDet.eButtons.None8) = 0
+            gridSumZam.ButtonText(netBrowseDet.eButtons.btnButton1, Main.GlobalLib.PrelozTextSlovnik("Export"))
+            gridSumZam.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+            gridSumZam.ButtonPosition(netBrowseDet.eButtons.btnButton1, 0)
 
             gridZmenyObj.EnableMultiSelection = False
             gridZmenyObj.Init(ModFormulara, mTableM3, colStylesLog)
@@ -158,8 +158,8 @@ Public Class frmOSObjednavky
     End Function
 
     Private Sub NastavButtonExport()
-        gridMennyPrehlad.ButtonEnable(netBrowseDet.eButtons.None8) = True
-        gridSumar.ButtonEnable(netBrowseDet.eButtons.None8) = True
+        gridMennyPrehlad.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
+        gridSumar.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
     End Sub
 
     ''' <summary>

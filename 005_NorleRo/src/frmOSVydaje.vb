@@ -155,17 +155,17 @@ Public Class frmOSVydaje
 
                 ' With insert, edit and delete hidden, the InsertColumn button is relabelled
                 ' Export and moved to the first position.
-                gridMennyPrehlad.ButtonText(netBrowseDet.eButtons.InsertColumn, Main.GlobalLib.PrelozTextSlovnik("Export", ""))
-                gridMennyPrehlad.ButtonVisible(netBrowseDet.eButtons.InsertColumn, True)
-                gridMennyPrehlad.ButtonPosition(netBrowseDet.eButtons.InsertColumn, 0)
+                gridMennyPrehlad.ButtonText(netBrowseDet.eButtons.btnButton1, Main.GlobalLib.PrelozTextSlovnik("Export", ""))
+                gridMennyPrehlad.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+                gridMennyPrehlad.ButtonPosition(netBrowseDet.eButtons.btnButton1, 0)
 
                 gridSumar.ButtonVlozit.Visible = False
                 gridSumar.ButtonOpravit.Visible = False
                 gridSumar.ButtonOdstranit.Visible = False
 
-                gridSumar.ButtonText(netBrowseDet.eButtons.InsertColumn, Main.GlobalLib.PrelozTextSlovnik("Export", ""))
-                gridSumar.ButtonVisible(netBrowseDet.eButtons.InsertColumn, True)
-                gridSumar.ButtonPosition(netBrowseDet.eButtons.InsertColumn, 0)
+                gridSumar.ButtonText(netBrowseDet.eButtons.btnButton1, Main.GlobalLib.PrelozTextSlovnik("Export", ""))
+                gridSumar.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+                gridSumar.ButtonPosition(netBrowseDet.eButtons.btnButton1, 0)
 
                 gridZmenyObj.EnableMultiSelection = False
                 ' The history grid starts with the log loaded for IDVyd 0 in Init, which gives it
@@ -189,8 +189,8 @@ Public Class frmOSVydaje
 
     End Function
     Private Sub NastavButtonExport()
-        gridMennyPrehlad.ButtonEnable(netBrowseDet.eButtons.InsertColumn, True)
-        gridSumar.ButtonEnable(netBrowseDet.eButtons.InsertColumn, True)
+        gridMennyPrehlad.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
+        gridSumar.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
 
     End Sub
     Private Sub gridMennyPrehlad_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles gridMennyPrehlad.Load

@@ -167,9 +167,9 @@ Public Class frmOrgStrukt
 
     Private Sub NastavDetail()
         ' Button1 opens the tree view; it shows only the image from ImageList1.
-        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.Button1, True)
-        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Button1, Main.GlobalLib.PrelozTextSlovnik("", ""))
-        netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Button1, True)
+        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnButton1, Main.GlobalLib.PrelozTextSlovnik("", ""))
+        netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
         netBrowseDetail1.Button1.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         netBrowseDetail1.Button1.ImageAlign = System.Drawing.ContentAlignment.MiddleCenter
         netBrowseDetail1.Button1.ImageList = Me.ImageList1

@@ -320,15 +320,10 @@ Public Class frmPSAutomod
         NastavGridPasma(colStyles)
         gridPasma.EnableMultiSelection = False
         gridPasma.MasterOnly = True
-        gridPasma.ButtonVisible(eButtons.bbtnPrintView, False)
-        gridPasma.ButtonPosition(eButtons.bbtnVlozit, 0)
-        gridPasma.ButtonText(eButtons.bbtnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        gridPasma.ButtonPosition(eButtons.bbtnOpravit, 1)
-        gridPasma.ButtonPosition(eButtons.bbtnOdstranit, 2)
-        gridPasma.ButtonVisible(eButtons.bbtnLockRecord, False)
-        gridPasma.ButtonVisible(eButtons.bbtnUnLockRecord, False)
-        gridPasma.ButtonVisible(eButtons.bbtnUserList, False)
-        gridPasma.ButtonVisible(eButtons.bbtnUserLogInOut, False)
+        gridPasma.ButtonPosition(eButtons.btnVlozit, 0)
+        gridPasma.ButtonText(eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        gridPasma.ButtonPosition(eButtons.btnOpravit, 1)
+        gridPasma.ButtonPosition(eButtons.btnOdstranit, 2)
         gridPasma.Init(eBrowseDetailMod.Browse, mTable, colStyles)
         mTable = Nothing
     End Sub
@@ -368,10 +363,8 @@ Public Class frmPSAutomod
     Private Sub NastavDoplnkoveOvladanieDetailu()
         ' The overview button is enabled only when the automod has at least one band.
         If mTablePasma.Rows.Count > 0 Then
-            gridPasma.ButtonEnable(eButtons.bbtnPrehlad, True)
             Exit Sub
         End If
-        gridPasma.ButtonEnable(eButtons.bbtnPrehlad, False)
     End Sub
 
     Private Sub VyplnPasmaAutomodu(ByVal o As CalriTro.PSAutomod)
@@ -1031,14 +1024,12 @@ Public Class frmPSAutomod
     End Sub
 
     Private Sub NastavTlacidlagridPasmaEDIT()
-        gridPasma.ButtonEnable(eButtons.bbtnOpravit, True)
-        gridPasma.ButtonEnable(eButtons.bbtnOdstranit, True)
-        gridPasma.ButtonEnable(eButtons.bbtnPrehlad, True)
+        gridPasma.ButtonEnable(eButtons.btnOpravit, True)
+        gridPasma.ButtonEnable(eButtons.btnOdstranit, True)
         ' With no bands left, edit, delete and overview are disabled again.
         If mTablePasma.Rows.Count = 0 Then
-            gridPasma.ButtonEnable(eButtons.bbtnOpravit, False)
-            gridPasma.ButtonEnable(eButtons.bbtnOdstranit, False)
-            gridPasma.ButtonEnable(eButtons.bbtnPrehlad, False)
+            gridPasma.ButtonEnable(eButtons.btnOpravit, False)
+            gridPasma.ButtonEnable(eButtons.btnOdstranit, False)
         End If
     End Sub
 

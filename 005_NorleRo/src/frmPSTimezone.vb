@@ -421,7 +421,7 @@ Public Class frmPSTimezone
     'nastavenie detailu
     Private Sub NastavDetail()
 
-        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.tlacNovy, GlobalLib.PrelozTextSlovnik("Nové"))
+        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Nové"))
 
         Dim prazdnaTable As New DataTable()
         Dim vStlpce As Collection
@@ -471,9 +471,7 @@ Public Class frmPSTimezone
     Private Sub NastavDoplnkoveOvladanieDetailu()
         'Ak je kolekcia prazdna, zrus moznost oznacit a opravit zaznam
         If mTablePasma.Rows.Count > 0 Then
-            gridPasma.ButtonEnable(netBrowseDet.eButtons.tlacOznacit, True)
         Else
-            gridPasma.ButtonEnable(netBrowseDet.eButtons.tlacOznacit, False)
         End If
     End Sub
     Private Sub VyplnPasmaZony(ByVal o As PSTimezone)
@@ -1179,15 +1177,13 @@ Public Class frmPSTimezone
         NastavDoplnkoveOvladanieDetailu()
     End Sub
     Private Sub NastavTlacidlagridPasmaEDIT()
-        gridPasma.ButtonEnable(netBrowseDet.eButtons.tlacOpravit, True)
-        gridPasma.ButtonEnable(netBrowseDet.eButtons.tlacOdstranit, True)
-        gridPasma.ButtonEnable(netBrowseDet.eButtons.tlacOznacit, True)
+        gridPasma.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+        gridPasma.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
         ' With no bands, there is nothing to edit, delete or mark, so all three buttons are
         ' switched off.
         If mTablePasma.Rows.Count = 0 Then
-            gridPasma.ButtonEnable(netBrowseDet.eButtons.tlacOpravit, False)
-            gridPasma.ButtonEnable(netBrowseDet.eButtons.tlacOdstranit, False)
-            gridPasma.ButtonEnable(netBrowseDet.eButtons.tlacOznacit, False)
+            gridPasma.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+            gridPasma.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
     End Sub
 

@@ -96,9 +96,9 @@ Public Class frmPSZamPreddef
                 ePocet.Text = mTableZam.Rows.Count
 
                 gridZam.EnableMultiSelection = True
-                gridZam.ButtonVisible(netBrowseDet.eButtons.NewButton, False)
-                gridZam.ButtonVisible(netBrowseDet.eButtons.EditButton, False)
-                gridZam.ButtonVisible(netBrowseDet.eButtons.DelButton, False)
+                gridZam.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
+                gridZam.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
+                gridZam.ButtonVisible(netBrowseDet.eButtons.btnOdstranit, False)
 
                 'formatovanie datagridu zamestnancov
                 Dim gridStyle As Collection

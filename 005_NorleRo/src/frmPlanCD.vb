@@ -135,10 +135,8 @@ Public Class frmPlanCD
             End Try
 
             NastavGrid(ColStyles)
-            NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btInsert, False)
-            NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btEdit, False)
-            NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btCopy, False)
-            NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btView, False)
+            NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
             NetBrowseDet1.EnableMultiSelection = False
             NetBrowseDet1.Init(ControlLib.eBrowseDetailMod.TreeBrowse, mTableM, ColStyles)
             Me.NetBrowseDet1.SetAutoColWidth(IndexNazovPrer, False)
@@ -151,9 +149,9 @@ Public Class frmPlanCD
 
     Private Sub NastavOdstranit()
         If Me.mTableM.Rows.Count = 0 Then
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         Else
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btDelete, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         End If
     End Sub
 

@@ -82,16 +82,14 @@ Public Class frmPlatneKarty
 
             netBrowseDetail1.EnableMultiSelection = False
             netBrowseDetail1.Init(ModFormulara, mTableM, mColNastaveniaStlpcov)
-            netBrowseDetail1.ButtonVisible(eButtons.tlbNew, False)
-            netBrowseDetail1.ButtonVisible(eButtons.tlbDelete, False)
-            netBrowseDetail1.ButtonVisible(eButtons.tlbPrint, False)
-            netBrowseDetail1.ButtonVisible(eButtons.Vlastneftery, False)
-            netBrowseDetail1.ButtonVisible(eButtons.tlbOk, False)
-            netBrowseDetail1.ButtonVisible(eButtons.tlbCancel, False)
+            netBrowseDetail1.ButtonVisible(eButtons.btnVlozit, False)
+            netBrowseDetail1.ButtonVisible(eButtons.btnOdstranit, False)
+            netBrowseDetail1.ButtonVisible(eButtons.btnButtonOK, False)
+            netBrowseDetail1.ButtonVisible(eButtons.btnButtonZrusit, False)
 
-            netBrowseDetail1.ButtonVisible(eButtons.Button1, True)
-            netBrowseDetail1.ButtonText(eButtons.Button1, "      Export")
-            netBrowseDetail1.ButtonEnable(eButtons.Button1, True)
+            netBrowseDetail1.ButtonVisible(eButtons.btnButton1, True)
+            netBrowseDetail1.ButtonText(eButtons.btnButton1, "      Export")
+            netBrowseDetail1.ButtonEnable(eButtons.btnButton1, True)
             netBrowseDetail1.Button2.Top = 4
             netBrowseDetail1.Button2.TextAlign = ContentAlignment.MiddleCenter
             netBrowseDetail1.Button2.ImageAlign = ContentAlignment.MiddleLeft

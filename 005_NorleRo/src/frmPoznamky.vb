@@ -237,7 +237,7 @@ Partial Public Class frmPoznamky
     Private Sub NastavDetail()
 
         'Ak chcem nastavit text buttonov, ak nechcem defaultny alebo ak chcem vypnut niektore buttony z Default Buttons Is eButtons
-        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.eVlozit, Main.GlobalLib.PrelozTextSlovnik("Nová", ""))
+        netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Nová", ""))
     End Sub
 
     Private Sub netBrowseDetail1_OnShowDetail(ByVal current As Object) Handles netBrowseDetail1.OnShowDetail

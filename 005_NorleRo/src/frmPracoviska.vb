@@ -129,7 +129,7 @@ Public Class frmPracoviska
 
             ' colstyles is Nothing until NastavGrid fills it through ByRef.
             NastavGrid(colstyles)
-            Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.NewRecord, Main.GlobalLib.PrelozTextSlovnik("Nové", ""))
+            Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Nové", ""))
 
             Me.netBrowseDetail1.EnableMultiSelection = Me.MultiVyber
 

@@ -210,7 +210,7 @@ Public Class frmPreruseniaA
     End Sub
 
     Private Sub NastavDetail()
-        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Novy, GlobalLib.PrelozTextSlovnik("Nové", ""))
+        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Nové", ""))
         lblCD0.Text = GlobalLib.PrelozTextID("lblCD0", "1 - Vždy v deň evidencie, ak nie je iné prerušenie v rámci dňa, alebo je posledné v rámci dňa.")
         ' Options 2 and 4 each have two texts. VyplnDetail chooses between the fictitious-duration
         ' wording and the half-day wording.

@@ -334,8 +334,6 @@ Partial Public Class frmPritomnost
             NetBrowseDetail1.ButtonVlozit.Visible = False
 
             'Musime vypnut pretoze nechceme povolit davkove spracovanie
-            NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.davkSpr, False)
-            NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.ZoznamVyber, False)
 
             ' Overview mode hides Detail and Attendance. Statistics and the other menu are
             ' hidden after the first processing, below.
@@ -349,16 +347,16 @@ Partial Public Class frmPritomnost
                 NetBrowseDetail1.ButtonOdstranit.Enabled = True
                 NetBrowseDetail1.ButtonOdstranit.Visible = True
             Else
-                NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Opravit, False)
-                NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Opravit, False)
-                NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Odstranit, False)
-                NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, False)
+                NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+                NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+                NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+                NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
             End If
 
             ' Tlač
-            NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Tlac1, True)
-            NetBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Tlac1, GlobalLib.PrelozTextSlovnik("    Tlač", ""))
-            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Tlac1, True)
+            NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton1, True)
+            NetBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton1, GlobalLib.PrelozTextSlovnik("    Tlač", ""))
+            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton1, True)
             NetBrowseDetail1.Button1.TextAlign = ContentAlignment.MiddleCenter
             NetBrowseDetail1.Button1.ImageAlign = ContentAlignment.MiddleLeft
             NetBrowseDetail1.Button1.ImageList = imlButtons
@@ -366,9 +364,9 @@ Partial Public Class frmPritomnost
             NetBrowseDetail1.Button1.Top = 64
 
             ' Export
-            NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Tlac2, True)
-            NetBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Tlac2, GlobalLib.PrelozTextSlovnik("      Export", ""))
-            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Tlac2, True)
+            NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton2, True)
+            NetBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton2, GlobalLib.PrelozTextSlovnik("      Export", ""))
+            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton2, True)
             NetBrowseDetail1.Button2.Top = 94
             NetBrowseDetail1.Button2.TextAlign = ContentAlignment.MiddleCenter
             NetBrowseDetail1.Button2.ImageAlign = ContentAlignment.MiddleLeft
@@ -376,9 +374,9 @@ Partial Public Class frmPritomnost
             NetBrowseDetail1.Button2.ImageIndex = 0
 
             ' Automat. tlač
-            NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Tlac3, True)
-            NetBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Tlac3, GlobalLib.PrelozTextSlovnik("      Aut. tlač", ""))
-            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Tlac3, True)
+            NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton3, True)
+            NetBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton3, GlobalLib.PrelozTextSlovnik("      Aut. tlač", ""))
+            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton3, True)
             NetBrowseDetail1.Button3.Top = 154
             NetBrowseDetail1.Button3.TextAlign = ContentAlignment.MiddleCenter
 
@@ -388,16 +386,16 @@ Partial Public Class frmPritomnost
 
 
             ' Iné
-            NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Tlac5, True)
-            NetBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Tlac5, GlobalLib.PrelozTextSlovnik("Iné", ""))
-            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Tlac5, True)
+            NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton5, True)
+            NetBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton5, GlobalLib.PrelozTextSlovnik("Iné", ""))
+            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton5, True)
             NetBrowseDetail1.Button5.Top = 184
             NetBrowseDetail1.Button5.TextAlign = ContentAlignment.MiddleCenter
 
             'Štatistika
-            NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Tlac4, True)
-            NetBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Tlac4, GlobalLib.PrelozTextSlovnik("Štatistika", ""))
-            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Tlac4, True)
+            NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton4, True)
+            NetBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton4, GlobalLib.PrelozTextSlovnik("Štatistika", ""))
+            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, True)
             NetBrowseDetail1.Button4.Top = 214
             NetBrowseDetail1.Button4.TextAlign = ContentAlignment.MiddleCenter
 
@@ -419,10 +417,10 @@ Partial Public Class frmPritomnost
                 ' processes again and starts the one-minute timer, while mInit is still True.
                 chkRefresh.Checked = True
                 ' Štatistika
-                NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Tlac4, False)
+                NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton4, False)
 
                 ' Iné
-                NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Tlac5, False)
+                NetBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton5, False)
                 ShowInTaskbar = True
             End If
 
@@ -993,11 +991,11 @@ Partial Public Class frmPritomnost
 
     Private Sub NetBrowseDetail1_OnShowDetail(ByVal current As Object) Handles NetBrowseDetail1.OnShowDetail
         If Not current Is Nothing Then
-            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Opravit, True)
-            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, True)
+            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, True)
+            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Opravit, False)
-            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, False)
+            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+            NetBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         End If
     End Sub
 

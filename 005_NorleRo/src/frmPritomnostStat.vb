@@ -54,13 +54,13 @@ Public Class frmPritomnostStat
 
         Me.netBrowseDetail1.SetLastColWidth()
 
-        Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Vlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
-        Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.Odstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
+        Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
+        Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
 
         Me.netBrowseDetail1.ButtonOdstranit.Top = 70
 
-        Me.netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Modifikovat, False)
-        Me.netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Vymazat, False)
+        Me.netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+        Me.netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
     End Function
 
     Private Sub NastavGrid(ByRef colstyles As Collection)
@@ -200,18 +200,18 @@ Public Class frmPritomnostStat
                 Me.chkOrgPod.Enabled = True
             End If
             Me.netBrowseDetail1.Enabled = False
-            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Vlozit, False)
-            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, False)
+            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
+            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         Else
             Me.eOrg.EnableEdit = False
             Me.chkOrgPod.EnableEdit = False
             Me.netBrowseDetail1.Enabled = True
-            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Vlozit, True)
+            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, True)
             ' Remove is enabled only while the list has rows.
             If Me.TableZoznam.Rows.Count > 0 Then
-                Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, True)
+                Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
             Else
-                Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, False)
+                Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
             End If
         End If
     End Sub
@@ -240,7 +240,7 @@ Public Class frmPritomnostStat
             Me.TableZoznam.Rows.Add(row)
         End If
 
-        If Me.TableZoznam.Rows.Count > 0 Then Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, True)
+        If Me.TableZoznam.Rows.Count > 0 Then Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
     End Sub
 
     Private Sub netBrowseDetail1_OnOdstranit() Handles netBrowseDetail1.OnOdstranit
@@ -248,9 +248,9 @@ Public Class frmPritomnostStat
         ' is empty.
         Me.TableZoznam.Rows.Remove(Me.netBrowseDetail1.CurrentObject.Row)
         If Me.TableZoznam.Rows.Count > 0 Then
-            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, True)
+            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, False)
+            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         End If
         Me.netBrowseDetail1.GridFocus()
     End Sub

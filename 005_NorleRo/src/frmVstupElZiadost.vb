@@ -84,10 +84,8 @@ Public Class frmVstupElZiadost
             NastavGrid(colstyles)
             ' The grid offers no new, update, view or column setup buttons; delete is the only
             ' edit left.
-            NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.cmdNew, False)
-            NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.cmdUpdate, False)
-            NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.cmdView, False)
-            NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.cmdColsSetup, False)
+            NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
             NetBrowseDet1.EnableMultiSelection = CType(False, Object)
             NetBrowseDet1.Init(eBrowseDetailMod.eMaster, mTableZiad, colstyles)
             NetBrowseDet1.SetLastColWidth()
@@ -323,7 +321,7 @@ Public Class frmVstupElZiadost
     ''' Runs after every load so Delete is never enabled on an empty list.
     ''' </summary>
     Private Sub NastavOdstranit()
-        If mTableZiad.Rows.Count = 0 Then NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.cmdDelete, False) Else NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.cmdDelete, True)
+        If mTableZiad.Rows.Count = 0 Then NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False) Else NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
     End Sub
     Private Function SQLFrm(ByVal PovinnyZam As Boolean) As String
         Dim SqlW As String

@@ -91,10 +91,8 @@ Public Class frmVstupElZiadostPrehlad
             ' before the grid is initialised with it.
             NastavGrid(st)
 
-            Me.NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Modify, False)
-            Me.NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Insert, False)
-            Me.NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Copy, False)
-            Me.NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Detail, False)
+            Me.NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+            Me.NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
 
             Me.NetBrowseDet1.EnableMultiSelection = False
 
@@ -309,9 +307,9 @@ Public Class frmVstupElZiadostPrehlad
         ' Delete depends only on whether rows exist. The date rule is checked when the button is
         ' pressed.
         If mTableZiad.Rows.Count = 0 Then
-            Me.NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Delete, False)
+            Me.NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
         Else
-            Me.NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Delete, True)
+            Me.NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         End If
     End Sub
 

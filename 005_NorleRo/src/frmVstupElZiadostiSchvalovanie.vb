@@ -60,8 +60,8 @@ Public Class frmVstupElZiadostiSchvalovanie
             End If
 
             If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
-                NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.Specialne, True)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Specialne, True)
+                NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnButton2, True)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, True)
             End If
 
             ' Message 110 is shown and False returned when there is no connection object or the
@@ -129,16 +129,16 @@ Public Class frmVstupElZiadostiSchvalovanie
     ''' </summary>
     Private Sub NastavTlacidlaPristPrava()
         If mTableM.Rows.Count > 0 Then
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Opravit, True)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Odstranit, False)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Postup_1, True)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
         Else
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Opravit, False)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Odstranit, False)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Postup_1, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton1, False)
         End If
         If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Specialne, True)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, True)
         End If
 
     End Sub
@@ -347,12 +347,12 @@ Public Class frmVstupElZiadostiSchvalovanie
         NetBrowseDet1.ButtonVlozit.Visible = False
 
 
-        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.Opravit, GlobalLib.PrelozTextSlovnik("Schváliť", ""))
-        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.Postup_1, GlobalLib.PrelozTextSlovnik("Zamietnuť", ""))
-        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.Specialne, GlobalLib.PrelozTextSlovnik("Odstrániť zobrazené", ""))
+        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnOpravit, GlobalLib.PrelozTextSlovnik("Schváliť", ""))
+        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnButton1, GlobalLib.PrelozTextSlovnik("Zamietnuť", ""))
+        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnButton2, GlobalLib.PrelozTextSlovnik("Odstrániť zobrazené", ""))
 
-        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.Vybrat, False)
-        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.Vlozit, False)
+        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnVybrat, False)
+        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
 
         NetBrowseDet1.ButtonOpravit.Top = 34
 

@@ -207,13 +207,13 @@ Public Class frmVstupPrerusPlanSchval
     Private Sub NastavTlacidlaPristPrava()
 
         If mTableM.Rows.Count > 0 Then
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.tlacidloOpravit, True)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.tlacidloKoniec, True)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.tlacidloOdstranit, True)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnExit, True)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.tlacidloOpravit, False)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.tlacidloKoniec, False)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.tlacidloOdstranit, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnExit, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
     End Sub
 
@@ -514,10 +514,9 @@ Public Class frmVstupPrerusPlanSchval
         NetBrowseDet1.ButtonVlozit.Visible = False
         NetBrowseDet1.Button1.Visible = True
 
-        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.tlacidloOpravit, Main.GlobalLib.PrelozTextSlovnik("Schváliť"))
-        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.tlacidloKoniec, Main.GlobalLib.PrelozTextSlovnik("Schváliť všetky"))
-        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.tlacidloPotvrd, False)
-        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.tlacidloPrerus, False)
+        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnOpravit, Main.GlobalLib.PrelozTextSlovnik("Schváliť"))
+        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnExit, Main.GlobalLib.PrelozTextSlovnik("Schváliť všetky"))
+        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnButtonOK, False)
 
         NetBrowseDet1.ButtonOpravit.Top = 34
         NetBrowseDet1.Button1.Top = 64

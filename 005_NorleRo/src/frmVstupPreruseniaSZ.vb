@@ -233,81 +233,64 @@ Public Class frmVstupPreruseniaSZ
         ' Export and Navigacia depend only on the row count. User4 and Rucny_vstup are set here
         ' first and then overridden by the branches below.
         If mTableM.Rows.Count > 0 Then
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Export, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.User4, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Navigacia, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Rucny_vstup, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton2, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, True)
         Else
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Export, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.User4, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Navigacia, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Rucny_vstup, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton2, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, False)
         End If
 
         ' Rights "0", "1" and "5" get a read-only button set, matching the read-only grid mode set
         ' in Init.
         If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Nove, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Oprava, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Zrus, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.FilterNastav, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Tlac, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.User4, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Rucny_vstup, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnFilterOn, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, False)
         ElseIf (Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "3" _
             Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "6") AndAlso Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Nove, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Oprava, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Zrus, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.FilterNastav, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Tlac, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.User4, False)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Rucny_vstup, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnFilterOn, False)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, False)
         ElseIf Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Then
             If eZam.tbText = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo Then
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Nove, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Oprava, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Zrus, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.FilterNastav, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Tlac, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.User4, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Rucny_vstup, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnFilterOn, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, False)
             Else
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Nove, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.FilterNastav, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Tlac, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.User4, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnFilterOn, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, True)
                 ' mMozeZrusitOdstranenie is True only in the two branches that allow editing.
                 mMozeZrusitOdstranenie = True
                 ' Edit, delete and Rucny_vstup need a current row, so they follow the row count
                 ' even when the right allows them.
                 If mTableM.Rows.Count > 0 Then
-                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Oprava, True)
-                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Zrus, True)
-                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Rucny_vstup, True)
+                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, True)
+                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
                 Else
-                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Oprava, False)
-                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Zrus, False)
-                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Rucny_vstup, False)
+                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+                    NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
                 End If
             End If
         Else
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Nove, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.FilterNastav, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Tlac, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.User4, True)
-            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Rucny_vstup, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnFilterOn, True)
+            NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, True)
             mMozeZrusitOdstranenie = True
             If mTableM.Rows.Count > 0 Then
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Oprava, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Zrus, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.User4, True)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Rucny_vstup, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, True)
             Else
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Oprava, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Zrus, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.User4, False)
-                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.Rucny_vstup, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+                NetBrowseDet1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnButton4, False)
             End If
 
         End If
@@ -581,9 +564,8 @@ Public Class frmVstupPreruseniaSZ
     Private Sub NastavDetail()
         NetBrowseDet1.ButtonVybrat.Visible = False
 
-        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.Nove, Main.GlobalLib.PrelozTextSlovnik("Nové", ""))
-        NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.TlacGrid, False)
-        NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.Filter, False)
+        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Nové", ""))
+        NetBrowseDet1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnFilterOn, False)
         NetBrowseDet1.ButtonVlozit.Top = 4
         NetBrowseDet1.ButtonOpravit.Top = 34
         NetBrowseDet1.ButtonOdstranit.Top = 64
@@ -591,7 +573,7 @@ Public Class frmVstupPreruseniaSZ
         NetBrowseDet1.Button3.Top = 204
         NetBrowseDet1.Button2.Top = 234
         NetBrowseDet1.Button2.Visible = True
-        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.Export, "     Export")
+        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton2, "     Export")
         NetBrowseDet1.Button2.TextAlign = ContentAlignment.MiddleCenter
         NetBrowseDet1.Button2.ImageAlign = ContentAlignment.MiddleLeft
         NetBrowseDet1.Button2.ImageList = imlButtons
@@ -599,7 +581,7 @@ Public Class frmVstupPreruseniaSZ
 
         NetBrowseDet1.Button4.Top = 94
         NetBrowseDet1.Button4.Visible = True
-        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.User4, Main.GlobalLib.PrelozTextSlovnik("Zrušiť odstr.", ""))
+        NetBrowseDet1.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton4, Main.GlobalLib.PrelozTextSlovnik("Zrušiť odstr.", ""))
         NetBrowseDet1.Button4.TextAlign = ContentAlignment.MiddleCenter
         NetBrowseDet1.Button4.ImageIndex = 0
     End Sub

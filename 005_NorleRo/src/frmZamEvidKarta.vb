@@ -193,9 +193,9 @@ Public Class frmZamEvidKarta
                         grid.Init(ControlLib.eBrowseDetailMod.modOprava, table, colstyles)
                     End If
 
-                    grid.ButtonVisible(ControlLib.netBrowseDet.eButtons.Button1, True)
-                    grid.ButtonPosition(ControlLib.netBrowseDet.eButtons.Button1, 5)
-                    grid.ButtonText(ControlLib.netBrowseDet.eButtons.Button1, "Export")
+                    grid.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton1, True)
+                    grid.ButtonPosition(ControlLib.netBrowseDet.eButtons.btnButton1, 5)
+                    grid.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton1, "Export")
                     AddHandler grid.OnButton1, New ControlLib.netBrowseDet.OnButton1EventHandler(AddressOf nbd_OnButton1)
                     AddHandler grid.OnVlozit, New ControlLib.netBrowseDet.OnVlozitEventHandler(AddressOf nbd_OnVlozit)
                     AddHandler grid.OnOdstranit, New ControlLib.netBrowseDet.OnOdstranitEventHandler(AddressOf nbd_OnOdstranit)
@@ -296,9 +296,9 @@ Public Class frmZamEvidKarta
                     Else
                         grid.Init(ControlLib.eBrowseDetailMod.modOprava, tableR, colstyles)
                     End If
-                    grid.ButtonVisible(ControlLib.netBrowseDet.eButtons.Button1, True)
-                    grid.ButtonPosition(ControlLib.netBrowseDet.eButtons.Button1, 5)
-                    grid.ButtonText(ControlLib.netBrowseDet.eButtons.Button1, "Export")
+                    grid.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton1, True)
+                    grid.ButtonPosition(ControlLib.netBrowseDet.eButtons.btnButton1, 5)
+                    grid.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton1, "Export")
                     AddHandler grid.OnButton1, New ControlLib.netBrowseDet.OnButton1EventHandler(AddressOf nbd_OnButton1)
                     AddHandler grid.OnVlozit, New ControlLib.netBrowseDet.OnVlozitEventHandler(AddressOf nbd_OnVlozit)
                     AddHandler grid.OnOdstranit, New ControlLib.netBrowseDet.OnOdstranitEventHandler(AddressOf nbd_OnOdstranit)

@@ -160,19 +160,14 @@ Public Class frmZamEvidKartaGridDetail
             End If
             Me.netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.bdmEvid, TableZoznamZamHromadne, Colstyles)
 
-            Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.bdbtnVlozit) = Main.GlobalLib.PrelozTextSlovnik("Pridať", "")
-            Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.bdbtnOdstranit) = "Odobrať"
+            Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
+            Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, "Odobrať")
 
-            Me.netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.bdbtnZmenit) = False
-            Me.netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.bdbtnKopirovat) = False
+            Me.netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
             Me.netBrowseDetail1.ButtonOdstranit.Top = 70
 
 
-            Me.netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.bdbtnIdentif) = False
-            Me.netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.bdbtnCena) = False
 
-            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bdbtnIdentif) = True
-            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bdbtnCena) = True
 
 
             'zvacsi form pre extra parameter
@@ -521,7 +516,7 @@ Public Class frmZamEvidKartaGridDetail
         End If
 
         If TableZoznamZamHromadne.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bdbtnOdstranit) = True
+            netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         End If
 
     End Sub
@@ -533,10 +528,10 @@ Public Class frmZamEvidKartaGridDetail
         TableZoznamZamHromadne.Rows.Remove(Me.netBrowseDetail1.CurrentObject.Row)
 
         If TableZoznamZamHromadne.Rows.Count > 0 Then
-            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bdbtnOdstranit) = True
+            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         Else
             ' Removal is disabled once the list is empty, so there is no current row to remove.
-            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.bdbtnOdstranit) = False
+            Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
 
 
         End If

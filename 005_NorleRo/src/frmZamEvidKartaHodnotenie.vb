@@ -96,11 +96,8 @@ Public Class frmZamEvidKartaHodnotenie
         NastavGridRiadok(colstyles, cols, colnames)
         nbd.EnableMultiSelection = False
         nbd.Init(2, dt, colstyles)
-        nbd.ButtonVisible(ControlLib.netBrowseDet.eButtons.button1, True)
-        nbd.ButtonVisible(ControlLib.netBrowseDet.eButtons.ButtonExportXLS, True)
-        nbd.ButtonPosition(ControlLib.netBrowseDet.eButtons.ButtonExportXLS, 5)
-        nbd.ButtonText(ControlLib.netBrowseDet.eButtons.button1, "Zobraziť")
-        nbd.ButtonText(ControlLib.netBrowseDet.eButtons.ButtonExportXLS, "Export")
+        nbd.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton1, True)
+        nbd.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton1, "Zobraziť")
 
         ' The add button opens the same edit dialog in modOprava mode instead of inserting a new
         ' row.
@@ -130,13 +127,10 @@ Public Class frmZamEvidKartaHodnotenie
         nbd2.EnableMultiSelection = False
 
         nbd2.Init(2, dt2, colstyles2)
-        nbd2.ButtonVisible(ControlLib.netBrowseDet.eButtons.button1, True)
-        nbd2.ButtonVisible(ControlLib.netBrowseDet.eButtons.Add, False)
-        nbd2.ButtonVisible(ControlLib.netBrowseDet.eButtons.Edit, False)
-        nbd2.ButtonVisible(ControlLib.netBrowseDet.eButtons.ButtonExportXLS, True)
-        nbd2.ButtonPosition(ControlLib.netBrowseDet.eButtons.ButtonExportXLS, 5)
-        nbd2.ButtonText(ControlLib.netBrowseDet.eButtons.button1, "Zobraziť")
-        nbd2.ButtonText(ControlLib.netBrowseDet.eButtons.ButtonExportXLS, "Export")
+        nbd2.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton1, True)
+        nbd2.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
+        nbd2.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+        nbd2.ButtonText(ControlLib.netBrowseDet.eButtons.btnButton1, "Zobraziť")
 
         AddHandler nbd2.OnVlozit, AddressOf nbd2_OnZobrazit
         AddHandler nbd2.OnButton1, AddressOf nbd2_OnButton1

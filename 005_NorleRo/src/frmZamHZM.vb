@@ -203,52 +203,52 @@ Public Class frmZamHZM
     ''' </summary>
     Private Sub NastavTlacidlaPristPrava()
         'Nastavi rozne obmedzenia pre prístupove prava
-        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button9, True)
+        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, True)
         If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button1, False)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button2, False)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button3, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton1, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton3, False)
         ElseIf Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "3" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "6" Then
             If Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button1, False)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button2, False)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button3, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton1, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton3, False)
             Else
                 If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Then
                     'ak test vlastny zamestnanec
                     If eZam.tbText = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo Then
-                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button1, False)
-                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button2, False)
-                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button3, False)
+                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton1, False)
+                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, False)
+                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton3, False)
                     Else
-                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button1, True)
+                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
                         If mTableM.Rows.Count > 0 Then        'mozem oprav/odstran podriadenych
-                            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button2, True)
-                            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button3, True)
+                            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, True)
+                            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton3, True)
                         Else
-                            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button2, False)
-                            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button3, False)
+                            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, False)
+                            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton3, False)
                         End If
                     End If
                 Else
-                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button1, True)
+                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
                     If mTableM.Rows.Count > 0 Then        'mozem oprav/odstran podriadenych
-                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button2, True)
-                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button3, True)
+                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, True)
+                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton3, True)
                     Else
-                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button2, False)
-                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button3, False)
+                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, False)
+                        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton3, False)
                     End If
                 End If
             End If
         Else
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button1, True)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
             If mTableM.Rows.Count > 0 Then        'mozem oprav/odstran podriadenych
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button2, True)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button3, True)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, True)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton3, True)
             Else
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button2, False)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Button3, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton3, False)
             End If
         End If
 
@@ -433,9 +433,9 @@ Public Class frmZamHZM
 
         'nastavim specificke popisky pre buttony, viditelnost, ...
         NetBrowseDet1.ButtonVybrat.Visible = False
-        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.Button1, Main.GlobalLib.PrelozTextSlovnik("Nové", ""))
-        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.Button4, False) 'Unid
-        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.Button5, False) 'Zapisat/storno
+        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnButton1, Main.GlobalLib.PrelozTextSlovnik("Nové", ""))
+        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnButton4, False) 'Unid
+        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnButton5, False) 'Zapisat/storno
 
         ' The three standard buttons are stacked 30 pixels apart.
         NetBrowseDet1.ButtonVlozit.Top = 4
@@ -447,7 +447,7 @@ Public Class frmZamHZM
         NetBrowseDet1.Button2.Top = 234
         NetBrowseDet1.Button2.Visible = True
 
-        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.Button9, "     Export")
+        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnButton2, "     Export")
         NetBrowseDet1.Button2.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         NetBrowseDet1.Button2.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
         NetBrowseDet1.Button2.ImageList = imlButtons

@@ -256,41 +256,41 @@ Partial Public Class frmZamHZM2
     ''' </summary>
     Private Sub NastavTlacidlaPristPrava()
         'Nastavenie prav na upravu zaznamov
-        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.User1, True)
+        NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, True)
 
         If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.[New], False)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Change, False)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Delete, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         ElseIf (Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "3" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "6") AndAlso Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.[New], False)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Change, False)
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Delete, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         ElseIf Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Then
 
             If eZam.tbText = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo Then
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.[New], False)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Change, False)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Delete, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnVlozit, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
             Else
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.[New], True)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnVlozit, True)
                 If mTableM.Rows.Count > 0 Then
-                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Change, True)
-                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Delete, True)
+                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
                 Else
-                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Change, False)
-                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Delete, False)
+                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
                 End If
             End If
 
         Else
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.[New], True)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnVlozit, True)
             If mTableM.Rows.Count > 0 Then
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Change, True)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Delete, True)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
             Else
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Change, False)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.Delete, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
             End If
         End If
     End Sub
@@ -497,10 +497,8 @@ Partial Public Class frmZamHZM2
         'Nastavenie menovky tlacidla NEW
         NetBrowseDet1.ButtonVybrat.Visible = False
 
-        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.[New], Main.GlobalLib.PrelozTextSlovnik("Nové", ""))
+        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Nové", ""))
 
-        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.Copy, False)
-        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.Print, False)
 
         NetBrowseDet1.ButtonVlozit.Top = 4
         NetBrowseDet1.ButtonOpravit.Top = 34
@@ -512,7 +510,7 @@ Partial Public Class frmZamHZM2
         NetBrowseDet1.Button2.Top = 234
         NetBrowseDet1.Button2.Visible = True
 
-        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.User1, "     Export")
+        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnButton2, "     Export")
 
         NetBrowseDet1.Button2.TextAlign = ContentAlignment.MiddleCenter
 

@@ -286,28 +286,25 @@ Public Class frmZamInePolCis
 
 	Private Sub NastavDetail()
 
-		netBrowseDetail1.ButtonPosition(netBrowseDet.eButtons.Button1, 120)
-		netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.Button1, True)
-		netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Button1, "Náhľad")
-		netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.Button1, True)
+		netBrowseDetail1.ButtonPosition(netBrowseDet.eButtons.btnButton1, 120)
+		netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+		netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnButton1, "Náhľad")
+		netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
 
 		Dim styleCis As Collection
 		NastavGridCis(styleCis)
 		gridCis.EnableMultiSelection = False
 		gridCis.MasterOnly = True
-		gridCis.ButtonVisible(netBrowseDet.eButtons.[SELECT], False)
-		gridCis.ButtonPosition(netBrowseDet.eButtons.Button1, 0)
-		gridCis.ButtonVisible(netBrowseDet.eButtons.Button1, True)
-		gridCis.ButtonText(netBrowseDet.eButtons.Button1, "Detail")
-		gridCis.ButtonEnable(netBrowseDet.eButtons.Button1, True)
-		gridCis.ButtonPosition(netBrowseDet.eButtons.INSERT, 1)
-		gridCis.ButtonText(netBrowseDet.eButtons.INSERT, GlobalLib.PrelozTextSlovnik("Pridať", ""))
-		gridCis.ButtonPosition(netBrowseDet.eButtons.DELETE, 2)
-		gridCis.ButtonPosition(netBrowseDet.eButtons.EDIT, 3)
-		gridCis.ButtonVisible(netBrowseDet.eButtons.FIND, False)
-		gridCis.ButtonVisible(netBrowseDet.eButtons.FIRST_RECORD, False)
-		gridCis.ButtonVisible(netBrowseDet.eButtons.FREE_SELECT, False)
-		gridCis.ButtonVisible(netBrowseDet.eButtons.REFRESH, False)
+		gridCis.ButtonVisible(netBrowseDet.eButtons.btnVybrat, False)
+		gridCis.ButtonPosition(netBrowseDet.eButtons.btnButton1, 0)
+		gridCis.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+		gridCis.ButtonText(netBrowseDet.eButtons.btnButton1, "Detail")
+		gridCis.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
+		gridCis.ButtonPosition(netBrowseDet.eButtons.btnVlozit, 1)
+		gridCis.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+		gridCis.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 2)
+		gridCis.ButtonPosition(netBrowseDet.eButtons.btnOpravit, 3)
+		gridCis.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 		gridCis.Init(eBrowseDetailMod.modZobrazenie, mTablePol, styleCis)
 
 	End Sub
@@ -316,9 +313,9 @@ Public Class frmZamInePolCis
 
 		' The Detail button needs a current value row.
 		If mTablePol.Rows.Count > 0 Then
-			gridCis.ButtonEnable(netBrowseDet.eButtons.Button1, True)
+			gridCis.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
 		Else
-			gridCis.ButtonEnable(netBrowseDet.eButtons.Button1, False)
+			gridCis.ButtonEnable(netBrowseDet.eButtons.btnButton1, False)
 		End If
 
 	End Sub
@@ -472,16 +469,16 @@ Public Class frmZamInePolCis
 	End Sub
 
 	Private Sub NastavTlacidlaGridCisEDIT()
-		gridCis.ButtonEnable(netBrowseDet.eButtons.DELETE, True)
-		gridCis.ButtonEnable(netBrowseDet.eButtons.EDIT, True)
-		gridCis.ButtonEnable(netBrowseDet.eButtons.Button1, True)
+		gridCis.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
+		gridCis.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+		gridCis.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
 
 		' With no values, delete, edit and detail cannot be used, because each needs a current
 		' row.
 		If mTablePol.Rows.Count = 0 Then
-			gridCis.ButtonEnable(netBrowseDet.eButtons.DELETE, False)
-			gridCis.ButtonEnable(netBrowseDet.eButtons.EDIT, False)
-			gridCis.ButtonEnable(netBrowseDet.eButtons.Button1, False)
+			gridCis.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
+			gridCis.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+			gridCis.ButtonEnable(netBrowseDet.eButtons.btnButton1, False)
 		End If
 	End Sub
 

@@ -250,22 +250,22 @@ Public Class frmZamPrCinn
 
         'Enable pre master okno
         If mTableM.Rows.Count > 0 Then
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnVyriesVst, True)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, True)
         Else
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnVyriesVst, False)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnButton2, False)
         End If
 
         Select Case GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava
             Case "0", "1", "5"
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnNew, False)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOprav, False)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstran, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnVlozit, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
                 Exit Sub
             Case "2", "3", "6"
                 If GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
-                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnNew, False)
-                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOprav, False)
-                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstran, False)
+                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnVlozit, False)
+                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
                     Exit Sub
                 End If
         End Select
@@ -273,27 +273,27 @@ Public Class frmZamPrCinn
             ' With no employee chosen the text differs from OsCislo, so code "2" falls into the
             ' enabling branch.
             If eZam.tbText = GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo Then
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnNew, False)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOprav, False)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstran, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnVlozit, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
             Else
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnNew, True)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnVlozit, True)
                 If mTableM.Rows.Count > 0 Then
-                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOprav, True)
-                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstran, True)
+                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
                 Else
-                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOprav, False)
-                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstran, False)
+                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+                    NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
                 End If
             End If
         Else    'pre 3 a zam. mimo skupiny bez certifikatu
-            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnNew, True)
+            NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnVlozit, True)
             If mTableM.Rows.Count > 0 Then
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOprav, True)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstran, True)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
             Else
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOprav, False)
-                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstran, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+                NetBrowseDet1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
             End If
         End If
 
@@ -502,9 +502,7 @@ Public Class frmZamPrCinn
 
         NetBrowseDet1.ButtonVybrat.Visible = False
 
-        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnNew, GlobalLib.PrelozTextSlovnik("Nové", ""))
-        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnNewVst, False)
-        NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnImport, False)
+        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Nové", ""))
 
         NetBrowseDet1.ButtonVlozit.Top = 4
         NetBrowseDet1.ButtonOpravit.Top = 34
@@ -516,7 +514,7 @@ Public Class frmZamPrCinn
         NetBrowseDet1.Button2.Top = 234
         NetBrowseDet1.Button2.Visible = True
 
-        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnVyriesVst, "     Export")
+        NetBrowseDet1.ButtonText(netBrowseDet.eButtons.btnButton2, "     Export")
         NetBrowseDet1.Button2.TextAlign = ContentAlignment.MiddleCenter
         NetBrowseDet1.Button2.ImageAlign = ContentAlignment.MiddleLeft
         NetBrowseDet1.Button2.ImageList = imlButtons

@@ -150,37 +150,37 @@ Partial Public Class frmZamestnanci
     ''' rows.
     ''' </summary>
     Private Sub NastavTlacidlaGridZamKalEDIT()
-        gridZamKal.ButtonEnable(netBrowseDet.eButtons.bUpravit, True)
-        gridZamKal.ButtonEnable(netBrowseDet.eButtons.bZmazat, True)
-        gridZamKal.ButtonEnable(netBrowseDet.eButtons.bButton1, True)
+        gridZamKal.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+        gridZamKal.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
+        gridZamKal.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
         If mTableZamKal.Rows.Count = 0 Then
-            gridZamKal.ButtonEnable(netBrowseDet.eButtons.bUpravit, False)
-            gridZamKal.ButtonEnable(netBrowseDet.eButtons.bZmazat, False)
-            gridZamKal.ButtonEnable(netBrowseDet.eButtons.bButton1, False)
+            gridZamKal.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+            gridZamKal.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
+            gridZamKal.ButtonEnable(netBrowseDet.eButtons.btnButton1, False)
         End If
     End Sub
 
     Private Sub NastavTlacidlagridInePriplPreddefEDIT()
-        gridInePriplPreddef.ButtonEnable(netBrowseDet.eButtons.bUpravit, True)
-        gridInePriplPreddef.ButtonEnable(netBrowseDet.eButtons.bZmazat, True)
-        gridInePriplPreddef.ButtonEnable(netBrowseDet.eButtons.bButton1, True)
+        gridInePriplPreddef.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+        gridInePriplPreddef.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
+        gridInePriplPreddef.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
         ' A table that is not loaded yet is treated like an empty one.
         If mTableInePriplPreddef Is Nothing OrElse mTableInePriplPreddef.Rows.Count = 0 Then
-            gridInePriplPreddef.ButtonEnable(netBrowseDet.eButtons.bUpravit, False)
-            gridInePriplPreddef.ButtonEnable(netBrowseDet.eButtons.bZmazat, False)
-            gridInePriplPreddef.ButtonEnable(netBrowseDet.eButtons.bButton1, False)
+            gridInePriplPreddef.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+            gridInePriplPreddef.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
+            gridInePriplPreddef.ButtonEnable(netBrowseDet.eButtons.btnButton1, False)
         End If
     End Sub
 
     Private Sub NastavTlacidlaGridZamPriplEDIT()
-        gridZamPripl.ButtonEnable(netBrowseDet.eButtons.bUpravit, True)
-        gridZamPripl.ButtonEnable(netBrowseDet.eButtons.bZmazat, True)
-        gridZamPripl.ButtonEnable(netBrowseDet.eButtons.bButton1, True)
+        gridZamPripl.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+        gridZamPripl.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
+        gridZamPripl.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
         ' A table that is not loaded yet is treated like an empty one.
         If mTableZamPripl Is Nothing OrElse mTableZamPripl.Rows.Count = 0 Then
-            gridZamPripl.ButtonEnable(netBrowseDet.eButtons.bUpravit, False)
-            gridZamPripl.ButtonEnable(netBrowseDet.eButtons.bZmazat, False)
-            gridZamPripl.ButtonEnable(netBrowseDet.eButtons.bButton1, False)
+            gridZamPripl.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+            gridZamPripl.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
+            gridZamPripl.ButtonEnable(netBrowseDet.eButtons.btnButton1, False)
         End If
     End Sub
 
@@ -234,23 +234,23 @@ Partial Public Class frmZamestnanci
     ''' Button 2 stays enabled even when the group list is empty.
     ''' </summary>
     Private Sub NastavTlacidlaGridZamSkupEDIT()
-        gridPrSkup.ButtonEnable(netBrowseDet.eButtons.bButton2, True)
-        gridPrSkup.ButtonEnable(netBrowseDet.eButtons.bUpravit, True)
-        gridPrSkup.ButtonEnable(netBrowseDet.eButtons.bZmazat, True)
+        gridPrSkup.ButtonEnable(netBrowseDet.eButtons.btnButton2, True)
+        gridPrSkup.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+        gridPrSkup.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
 
         If mTableZamSkup.Rows.Count = 0 Then
-            gridPrSkup.ButtonEnable(netBrowseDet.eButtons.bUpravit, False)
-            gridPrSkup.ButtonEnable(netBrowseDet.eButtons.bZmazat, False)
+            gridPrSkup.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+            gridPrSkup.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
     End Sub
 
     Private Sub NastavTlacidlaGridZamOrgEDIT()
-        gridPrOrg.ButtonEnable(netBrowseDet.eButtons.bUpravit, True)
-        gridPrOrg.ButtonEnable(netBrowseDet.eButtons.bZmazat, True)
+        gridPrOrg.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
+        gridPrOrg.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
 
         If mTableZamOrg.Rows.Count = 0 Then
-            gridPrOrg.ButtonEnable(netBrowseDet.eButtons.bUpravit, False)
-            gridPrOrg.ButtonEnable(netBrowseDet.eButtons.bZmazat, False)
+            gridPrOrg.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+            gridPrOrg.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
     End Sub
 
@@ -259,12 +259,12 @@ Partial Public Class frmZamestnanci
     ''' exist.
     ''' </summary>
     Private Sub NastavTlacidlaGridZamListEDIT()
-        gridPrZam.ButtonEnable(netBrowseDet.eButtons.bUpravit, False)
-        gridPrZam.ButtonEnable(netBrowseDet.eButtons.bZmazat, True)
+        gridPrZam.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+        gridPrZam.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
 
         If mTableZamList.Rows.Count = 0 Then
-            gridPrZam.ButtonEnable(netBrowseDet.eButtons.bUpravit, False)
-            gridPrZam.ButtonEnable(netBrowseDet.eButtons.bZmazat, False)
+            gridPrZam.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
+            gridPrZam.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
     End Sub
 

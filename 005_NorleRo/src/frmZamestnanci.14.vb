@@ -348,7 +348,7 @@ Partial Public Class frmZamestnanci
         End If
         ' Insert stays enabled whenever the list has rows, whatever NastavTlacidlaGridZamListEDIT
         ' has set.
-        If mTableZamList.Rows.Count > 0 Then gridPrZam.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnInsert, True)
+        If mTableZamList.Rows.Count > 0 Then gridPrZam.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, True)
     End Sub
 #End Region
 

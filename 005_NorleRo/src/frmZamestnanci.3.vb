@@ -372,11 +372,11 @@ Partial Public Class frmZamestnanci
             ' With DB_ZamEvidKarta, the filter button is disabled and Button2 is moved directly
             ' under Button1. Levels 1 to 6 re-enable the button.
             If GlobalLib.Nastavenia.DB_ZamEvidKarta = True Then
-                netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.cmdFilter, False)
+                netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnFilterOn, False)
                 netBrowseDetail1.Button2.Top = netBrowseDetail1.Button1.Top + netBrowseDetail1.Button1.Height
                 If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "6" Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" _
                     Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "3" Then
-                    netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.cmdFilter, True)
+                    netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnFilterOn, True)
                 End If
 
             End If

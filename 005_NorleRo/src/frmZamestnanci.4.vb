@@ -26,13 +26,13 @@ Partial Public Class frmZamestnanci
 
 		'ak je zapunute jemne 
 		If GlobalLib.Nastavenia.DB_ZamEvidKarta Then
-			netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.DalsieFunkcie, True)
-			netBrowseDetail1.ButtonText(netBrowseDet.eButtons.DalsieFunkcie, "Evidenčná karta")
+			netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+			netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnButton1, "Evidenčná karta")
 			netBrowseDetail1.Button1.Top = 200
 			netBrowseDetail1.Button1.Height = 50
 
-			netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.Specialne, True)
-			netBrowseDetail1.ButtonText(netBrowseDet.eButtons.Specialne, "Možnosti")
+			netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnButton2, True)
+			netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnButton2, "Možnosti")
 			' Button2 is stacked directly under Button1, at 200 + 50 = 250.
 			netBrowseDetail1.Button2.Top = netBrowseDetail1.Button1.Top + netBrowseDetail1.Button1.Height
 		End If
@@ -65,21 +65,18 @@ Partial Public Class frmZamestnanci
 		gridZamKal.MasterOnly = True
 
 		'zablokujem navigacne tl. na upravy
-		gridZamKal.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+		gridZamKal.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
-		gridZamKal.ButtonPosition(netBrowseDet.eButtons.DalsieFunkcie, 0)
-		gridZamKal.ButtonVisible(netBrowseDet.eButtons.DalsieFunkcie, True)
-		gridZamKal.ButtonText(netBrowseDet.eButtons.DalsieFunkcie, "Detail")
-		gridZamKal.ButtonEnable(netBrowseDet.eButtons.DalsieFunkcie, True)
+		gridZamKal.ButtonPosition(netBrowseDet.eButtons.btnButton1, 0)
+		gridZamKal.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+		gridZamKal.ButtonText(netBrowseDet.eButtons.btnButton1, "Detail")
+		gridZamKal.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
 
-		gridZamKal.ButtonPosition(netBrowseDet.eButtons.Pridat, 1)
-		gridZamKal.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
-		gridZamKal.ButtonPosition(netBrowseDet.eButtons.Zrusit, 2)
-		gridZamKal.ButtonPosition(netBrowseDet.eButtons.Zmazat, 3)
-		gridZamKal.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
-		gridZamKal.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
-		gridZamKal.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
-		gridZamKal.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+		gridZamKal.ButtonPosition(netBrowseDet.eButtons.btnVlozit, 1)
+		gridZamKal.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+		gridZamKal.ButtonPosition(netBrowseDet.eButtons.btnButtonZrusit, 2)
+		gridZamKal.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 3)
+		gridZamKal.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
 		gridZamKal.Init(eBrowseDetailMod.dgNormal, mTableZamKal, col2)
 
@@ -109,28 +106,25 @@ Partial Public Class frmZamestnanci
 				gridPrSkup.EnableMultiSelection = False
 				gridPrSkup.MasterOnly = True
 
-				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
-				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.DalsieFunkcie, 0)
-				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.DalsieFunkcie, True)
-				gridPrSkup.ButtonText(netBrowseDet.eButtons.DalsieFunkcie, "Detail")
-				gridPrSkup.ButtonEnable(netBrowseDet.eButtons.DalsieFunkcie, True)
+				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.btnButton1, 0)
+				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+				gridPrSkup.ButtonText(netBrowseDet.eButtons.btnButton1, "Detail")
+				gridPrSkup.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
 
-				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.Pridat, 1)
-				gridPrSkup.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.btnVlozit, 1)
+				gridPrSkup.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
 
-				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.Specialne, 2)
-				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.Specialne, True)
-				gridPrSkup.ButtonText(netBrowseDet.eButtons.Specialne, "Pridať viac")
+				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.btnButton2, 2)
+				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.btnButton2, True)
+				gridPrSkup.ButtonText(netBrowseDet.eButtons.btnButton2, "Pridať viac")
 				' "Pridať viac" starts disabled and is not enabled anywhere in NastavDetail.
-				gridPrSkup.ButtonEnable(netBrowseDet.eButtons.Specialne, False)
+				gridPrSkup.ButtonEnable(netBrowseDet.eButtons.btnButton2, False)
 
-				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.Zrusit, 3)
-				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.Zmazat, 4)
-				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
-				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
-				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
-				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.btnButtonZrusit, 3)
+				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 4)
+				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
 				gridPrSkup.Init(eBrowseDetailMod.dgNormal, mTableZamSkup, col6)
 			Else
@@ -138,22 +132,19 @@ Partial Public Class frmZamestnanci
 				gridPrOrg.EnableMultiSelection = False
 				gridPrOrg.MasterOnly = True
 
-				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
-				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.DalsieFunkcie, 0)
-				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.DalsieFunkcie, True)
-				gridPrOrg.ButtonText(netBrowseDet.eButtons.DalsieFunkcie, "Detail")
-				gridPrOrg.ButtonEnable(netBrowseDet.eButtons.DalsieFunkcie, True)
+				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.btnButton1, 0)
+				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+				gridPrOrg.ButtonText(netBrowseDet.eButtons.btnButton1, "Detail")
+				gridPrOrg.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
 
-				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.Pridat, 1)
-				gridPrOrg.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.btnVlozit, 1)
+				gridPrOrg.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
 
-				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.Zrusit, 2)
-				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.Zmazat, 3)
-				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
-				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
-				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
-				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.btnButtonZrusit, 2)
+				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 3)
+				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
 				gridPrOrg.Init(eBrowseDetailMod.dgNormal, mTableZamOrg, col7)
 			End If
@@ -162,22 +153,19 @@ Partial Public Class frmZamestnanci
 			gridPrZam.EnableMultiSelection = False
 			gridPrZam.MasterOnly = True
 
-			gridPrZam.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+			gridPrZam.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
-			gridPrZam.ButtonPosition(netBrowseDet.eButtons.DalsieFunkcie, 0)
-			gridPrZam.ButtonVisible(netBrowseDet.eButtons.DalsieFunkcie, True)
-			gridPrZam.ButtonText(netBrowseDet.eButtons.DalsieFunkcie, "Detail")
-			gridPrZam.ButtonEnable(netBrowseDet.eButtons.DalsieFunkcie, True)
+			gridPrZam.ButtonPosition(netBrowseDet.eButtons.btnButton1, 0)
+			gridPrZam.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+			gridPrZam.ButtonText(netBrowseDet.eButtons.btnButton1, "Detail")
+			gridPrZam.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
 
-			gridPrZam.ButtonPosition(netBrowseDet.eButtons.Pridat, 1)
-			gridPrZam.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+			gridPrZam.ButtonPosition(netBrowseDet.eButtons.btnVlozit, 1)
+			gridPrZam.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
 
-			gridPrZam.ButtonPosition(netBrowseDet.eButtons.Zrusit, 2)
-			gridPrZam.ButtonPosition(netBrowseDet.eButtons.Zmazat, 3)
-			gridPrZam.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
-			gridPrZam.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
-			gridPrZam.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
-			gridPrZam.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+			gridPrZam.ButtonPosition(netBrowseDet.eButtons.btnButtonZrusit, 2)
+			gridPrZam.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 3)
+			gridPrZam.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
 			gridPrZam.Init(eBrowseDetailMod.dgNormal, mTableZamList, col5)
 
@@ -206,22 +194,19 @@ Partial Public Class frmZamestnanci
 			gridZamPripl.EnableMultiSelection = False
 			gridZamPripl.MasterOnly = True
 
-			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
-			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.DalsieFunkcie, 0)
-			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.DalsieFunkcie, True)
-			gridZamPripl.ButtonText(netBrowseDet.eButtons.DalsieFunkcie, "Detail")
-			gridZamPripl.ButtonEnable(netBrowseDet.eButtons.DalsieFunkcie, True)
+			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.btnButton1, 0)
+			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.btnButton1, True)
+			gridZamPripl.ButtonText(netBrowseDet.eButtons.btnButton1, "Detail")
+			gridZamPripl.ButtonEnable(netBrowseDet.eButtons.btnButton1, True)
 
-			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.Pridat, 1)
-			gridZamPripl.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.btnVlozit, 1)
+			gridZamPripl.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
 
-			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.Zrusit, 2)
-			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.Zmazat, 3)
-			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
-			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
-			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
-			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.btnButtonZrusit, 2)
+			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 3)
+			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
 			gridZamPripl.Init(eBrowseDetailMod.dgNormal, mTableZamPripl, col)
 		Else
@@ -238,17 +223,14 @@ Partial Public Class frmZamestnanci
 			gridInePriplPreddef.EnableMultiSelection = False
 			gridInePriplPreddef.MasterOnly = True
 
-			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
-			gridInePriplPreddef.ButtonPosition(netBrowseDet.eButtons.Pridat, 1)
-			gridInePriplPreddef.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+			gridInePriplPreddef.ButtonPosition(netBrowseDet.eButtons.btnVlozit, 1)
+			gridInePriplPreddef.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
 
-			gridInePriplPreddef.ButtonPosition(netBrowseDet.eButtons.Zrusit, 2)
-			gridInePriplPreddef.ButtonPosition(netBrowseDet.eButtons.Zmazat, 3)
-			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
-			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
-			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
-			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+			gridInePriplPreddef.ButtonPosition(netBrowseDet.eButtons.btnButtonZrusit, 2)
+			gridInePriplPreddef.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 3)
+			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
 			gridInePriplPreddef.Init(eBrowseDetailMod.dgNormal, mTableInePriplPreddef, col)
 		Else
@@ -262,26 +244,22 @@ Partial Public Class frmZamestnanci
 		gridZamPrerusKon.MasterOnly = True
 
 
-		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 		' For interruptions, Zrusit is hidden, so Pridat and Zmazat take positions 0 and 1.
-		gridZamPrerusKon.ButtonPosition(netBrowseDet.eButtons.Pridat, 0)
-		gridZamPrerusKon.ButtonText(netBrowseDet.eButtons.Pridat, GlobalLib.PrelozTextSlovnik("Pridať", ""))
+		gridZamPrerusKon.ButtonPosition(netBrowseDet.eButtons.btnVlozit, 0)
+		gridZamPrerusKon.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
 
-		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.Zrusit, False)
-		gridZamPrerusKon.ButtonPosition(netBrowseDet.eButtons.Zmazat, 1)
-		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
-		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
-		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.Pohlad, False)
-		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.Pripajacie, False)
+		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.btnButtonZrusit, False)
+		gridZamPrerusKon.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 1)
+		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
 		gridZamPrerusKon.Init(eBrowseDetailMod.dgNormal, mTableZamPrerusKon, col8)
 
 		NastavGridZamPlan(col3)
 		' Unlike the other grids, this one hides its buttons after Init.
 		gridZamPlan.Init(eBrowseDetailMod.dgNormal, mTableZamPlan, col3)
-		gridZamPlan.ButtonVisible(netBrowseDet.eButtons.Tlacit, False)
-		gridZamPlan.ButtonVisible(netBrowseDet.eButtons.Obnovit, False)
-		gridZamPlan.ButtonVisible(netBrowseDet.eButtons.Upravit, False)
+		gridZamPlan.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
+		gridZamPlan.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 	End Sub
 
 	''' <summary>

@@ -371,15 +371,11 @@ Partial Public Class frmZamestnanci
     ''' </summary>
     Private Sub NastavDoplnkoveOvladanieDetailu()
         If Me.mTableZamKal.Rows.Count > 0 Then
-            Me.gridZamKal.ButtonEnable(ControlLib.netBrowseDet.eButtons.bPrint, True)
         Else
-            Me.gridZamKal.ButtonEnable(ControlLib.netBrowseDet.eButtons.bPrint, False)
         End If
 
         If Me.mTableZamPripl.Rows.Count > 0 Then
-            Me.gridZamPripl.ButtonEnable(ControlLib.netBrowseDet.eButtons.bPrint, True)
         Else
-            Me.gridZamPripl.ButtonEnable(ControlLib.netBrowseDet.eButtons.bPrint, False)
         End If
 
     End Sub

@@ -244,13 +244,13 @@ Partial Public Class frmZamestnanci
                     ' Otherwise the organisations grid is edited.
                     If GlobalLib.Nastavenia.PPVedOS = "0" Then
                         gridPrSkup.RefreshControl(eBrowseDetailMod.modEdit)
-                        gridPrSkup.ButtonEnable(netBrowseDet.eButtons.btSHIFT, True)
+                        gridPrSkup.ButtonEnable(netBrowseDet.eButtons.btnButton2, True)
                     Else
                         gridPrOrg.RefreshControl(eBrowseDetailMod.modEdit)
                     End If
                     gridPrZam.RefreshControl(eBrowseDetailMod.modEdit)
                     ' The employees rights grid is put in edit mode, but its ADD button stays off.
-                    gridPrZam.ButtonEnable(netBrowseDet.eButtons.btADD, False)
+                    gridPrZam.ButtonEnable(netBrowseDet.eButtons.btnVlozit, False)
                 End If
             End If
         Else
@@ -259,7 +259,7 @@ Partial Public Class frmZamestnanci
             If GlobalLib.Nastavenia.PrPZoznam = "1" Then
                 If GlobalLib.Nastavenia.PPVedOS = "0" Then
                     gridPrSkup.RefreshControl()
-                    gridPrSkup.ButtonEnable(netBrowseDet.eButtons.btSHIFT, False)
+                    gridPrSkup.ButtonEnable(netBrowseDet.eButtons.btnButton2, False)
                 Else
                     gridPrOrg.RefreshControl()
                 End If
@@ -311,9 +311,9 @@ Partial Public Class frmZamestnanci
     ''' EDIT is allowed only when the table has at least one row.
     ''' </summary>
     Private Sub NastavTlacidlaGridZamPrerusKonEDIT()
-        gridZamPrerusKon.ButtonEnable(netBrowseDet.eButtons.btEDIT, True)
+        gridZamPrerusKon.ButtonEnable(netBrowseDet.eButtons.btnOpravit, True)
         If mTableZamPrerusKon.Rows.Count = 0 Then
-            gridZamPrerusKon.ButtonEnable(netBrowseDet.eButtons.btEDIT, False)
+            gridZamPrerusKon.ButtonEnable(netBrowseDet.eButtons.btnOpravit, False)
         End If
     End Sub
 

@@ -140,7 +140,6 @@ Public Class frmZamestnanci2J
             'potrebne dat pre zamestnancov da sa pridavat
 
             If GlobalLib.Nastavenia.DB_ZamEvidKarta Then
-                netBrowseDetail1.ButtonEnable(eButtons.eButKopiou, False)
                 netBrowseDetail1.Button2.Top = netBrowseDetail1.Button1.Top + netBrowseDetail1.Button1.Height
 
                 If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Or _
@@ -149,7 +148,6 @@ Public Class frmZamestnanci2J
                 GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or _
                 GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Or _
                 GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "3" Then
-                    netBrowseDetail1.ButtonEnable(eButtons.eButKopiou, True)
                 End If
 
             End If

@@ -60,11 +60,11 @@ Partial Public Class frmZamestnanciExportPrerNarok
 
 
         netBrowseDetail1.SetLastColWidth()
-        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.bPridat, GlobalLib.PrelozTextSlovnik("Pridať"))
-        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.bOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať"))
+        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať"))
+        netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať"))
         netBrowseDetail1.ButtonOdstranit.Top = 70
-        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.bUloz, False)
-        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.bZrus, False)
+        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnButtonOK, False)
+        netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnButtonZrusit, False)
         ' This replaces the designer date with January 1 of the current year.
         eDatum.DateValue = DateSerial(Now.Year, 1, 1)
         Return True
@@ -194,7 +194,7 @@ Partial Public Class frmZamestnanciExportPrerNarok
             TableZoznam.Rows.Add(drNew)
         End If
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.bOdstranit, True)
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
         End If
     End Sub
 
@@ -204,9 +204,9 @@ Partial Public Class frmZamestnanciExportPrerNarok
 
         'end - zmazanie z datovej tabulky
         If TableZoznam.Rows.Count > 0 Then
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.bOdstranit, True)
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
         Else
-            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.bOdstranit, False)
+            netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
         End If
 
         netBrowseDetail1.GridFocus()

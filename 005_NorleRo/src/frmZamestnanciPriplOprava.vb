@@ -108,15 +108,11 @@ Public Class frmZamestnanciPriplOprava
         If Me.mTableM.Rows.Count > 0 Then
             ' Button2 is the Export button set up in NastavDetail. It is enabled, together with
             ' buttExport, print and bulk edit, only while rows are loaded.
-            NetBrowseDet1.ButtonEnable(eButtons.buttButton2) = True
-            NetBrowseDet1.ButtonEnable(eButtons.buttExport) = True
-            NetBrowseDet1.ButtonEnable(eButtons.buttTlacit) = True
-            NetBrowseDet1.ButtonEnable(eButtons.buttHromOpr) = True
+            NetBrowseDet1.ButtonEnable(eButtons.btnButton2, True)
+            NetBrowseDet1.ButtonEnable(eButtons.btnButton2, True)
         Else
-            NetBrowseDet1.ButtonEnable(eButtons.buttButton2) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttExport) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttTlacit) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttHromOpr) = False
+            NetBrowseDet1.ButtonEnable(eButtons.btnButton2, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnButton2, False)
         End If
 
         ' For every PristPrava other than "4", an empty employee filter empties the loaded table,
@@ -128,13 +124,12 @@ Public Class frmZamestnanciPriplOprava
                 mTableM.Clear()
                 NetBrowseDet1.SetDataBinding(mTableM)
             End If
-            NetBrowseDet1.ButtonEnable(eButtons.buttNovy) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttVlozit) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttOpravit) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttOdstranit) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttExport) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttHromOpr) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttFilter) = True
+            NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnOpravit, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnOdstranit, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnButton2, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnFilterOn, True)
         End If
 
         ' Rights "0", "1" and "5" get a read-only screen: new, insert, edit, delete, filter,
@@ -142,13 +137,12 @@ Public Class frmZamestnanciPriplOprava
         If Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Or
            Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or
            Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-            NetBrowseDet1.ButtonEnable(eButtons.buttNovy) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttVlozit) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttOpravit) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttOdstranit) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttFilter) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttExport) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttHromOpr) = False
+            NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnOpravit, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnOdstranit, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnFilterOn, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnButton2, False)
             Exit Sub
         End If
 
@@ -159,13 +153,12 @@ Public Class frmZamestnanciPriplOprava
            Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "6") AndAlso Global.Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
 
             ' Rights "2", "3" and "6" get the same read-only state when PPVBezEviPrer is "1".
-            NetBrowseDet1.ButtonEnable(eButtons.buttNovy) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttVlozit) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttOpravit) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttOdstranit) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttFilter) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttExport) = False
-            NetBrowseDet1.ButtonEnable(eButtons.buttHromOpr) = False
+            NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnOpravit, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnOdstranit, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnFilterOn, False)
+            NetBrowseDet1.ButtonEnable(eButtons.btnButton2, False)
             Exit Sub
         End If
 
@@ -177,49 +170,43 @@ Public Class frmZamestnanciPriplOprava
             'Osoby, ktorej pri prihlasovani do aplikacie bolo umoznene pristupit k zaznamom prerusenia len pre vybraneho zamestnanca
             If eZam.tbText = Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo Then 'kontrola ci dany zamestnanec  vybrany filtrom je np. tym istym ktorym je prihlaseny uzivatel
                 'ak je
-                NetBrowseDet1.ButtonEnable(eButtons.buttNovy) = False
-                NetBrowseDet1.ButtonEnable(eButtons.buttVlozit) = False
-                NetBrowseDet1.ButtonEnable(eButtons.buttOpravit) = False
-                NetBrowseDet1.ButtonEnable(eButtons.buttOdstranit) = False
-                NetBrowseDet1.ButtonEnable(eButtons.buttFilter) = True
-                NetBrowseDet1.ButtonEnable(eButtons.buttExport) = False
-                NetBrowseDet1.ButtonEnable(eButtons.buttHromOpr) = False
+                NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
+                NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
+                NetBrowseDet1.ButtonEnable(eButtons.btnOpravit, False)
+                NetBrowseDet1.ButtonEnable(eButtons.btnOdstranit, False)
+                NetBrowseDet1.ButtonEnable(eButtons.btnFilterOn, True)
+                NetBrowseDet1.ButtonEnable(eButtons.btnButton2, False)
             Else
                 'ak nie je
-                NetBrowseDet1.ButtonEnable(eButtons.buttNovy) = True
-                NetBrowseDet1.ButtonEnable(eButtons.buttOdstranit) = True
-                NetBrowseDet1.ButtonEnable(eButtons.buttFilter) = True
-                NetBrowseDet1.ButtonEnable(eButtons.buttExport) = True
+                NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, True)
+                NetBrowseDet1.ButtonEnable(eButtons.btnOdstranit, True)
+                NetBrowseDet1.ButtonEnable(eButtons.btnFilterOn, True)
+                NetBrowseDet1.ButtonEnable(eButtons.btnButton2, True)
                 If mTableM.Rows.Count > 0 Then ' ak existuju zaznamy
-                    NetBrowseDet1.ButtonEnable(eButtons.buttVlozit) = True
-                    NetBrowseDet1.ButtonEnable(eButtons.buttOpravit) = True
-                    NetBrowseDet1.ButtonEnable(eButtons.buttHromOpr) = True
+                    NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, True)
+                    NetBrowseDet1.ButtonEnable(eButtons.btnOpravit, True)
 
                 Else
-                    NetBrowseDet1.ButtonEnable(eButtons.buttVlozit) = False
-                    NetBrowseDet1.ButtonEnable(eButtons.buttOpravit) = False
-                    NetBrowseDet1.ButtonEnable(eButtons.buttHromOpr) = False
+                    NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
+                    NetBrowseDet1.ButtonEnable(eButtons.btnOpravit, False)
                 End If
             End If
         Else
             'ostatne povolenia na prerusenia -> povolenie vsetko
-            NetBrowseDet1.ButtonEnable(eButtons.buttNovy) = True
-            NetBrowseDet1.ButtonEnable(eButtons.buttOdstranit) = True
-            NetBrowseDet1.ButtonEnable(eButtons.buttFilter) = True
-            NetBrowseDet1.ButtonEnable(eButtons.buttExport) = True
-            NetBrowseDet1.ButtonEnable(eButtons.buttHromOpr) = True
+            NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, True)
+            NetBrowseDet1.ButtonEnable(eButtons.btnOdstranit, True)
+            NetBrowseDet1.ButtonEnable(eButtons.btnFilterOn, True)
+            NetBrowseDet1.ButtonEnable(eButtons.btnButton2, True)
             ' Insert and edit need at least one loaded row. With no rows, export and bulk edit are
             ' switched off again.
             If mTableM.Rows.Count > 0 Then ' ak existuju zaznamy
-                NetBrowseDet1.ButtonEnable(eButtons.buttVlozit) = True
-                NetBrowseDet1.ButtonEnable(eButtons.buttOpravit) = True
-                NetBrowseDet1.ButtonEnable(eButtons.buttExport) = True
-                NetBrowseDet1.ButtonEnable(eButtons.buttHromOpr) = True
+                NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, True)
+                NetBrowseDet1.ButtonEnable(eButtons.btnOpravit, True)
+                NetBrowseDet1.ButtonEnable(eButtons.btnButton2, True)
             Else
-                NetBrowseDet1.ButtonEnable(eButtons.buttVlozit) = False
-                NetBrowseDet1.ButtonEnable(eButtons.buttOpravit) = False
-                NetBrowseDet1.ButtonEnable(eButtons.buttExport) = False
-                NetBrowseDet1.ButtonEnable(eButtons.buttHromOpr) = False
+                NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
+                NetBrowseDet1.ButtonEnable(eButtons.btnOpravit, False)
+                NetBrowseDet1.ButtonEnable(eButtons.btnButton2, False)
 
             End If
 
@@ -376,9 +363,8 @@ Public Class frmZamestnanciPriplOprava
 #Region "NastavDetail"
     Private Sub NastavDetail()
         NetBrowseDet1.ButtonVybrat.Visible = False
-        NetBrowseDet1.ButtonText(eButtons.buttNovy) = "Nový"
-        NetBrowseDet1.ButtonVisible(eButtons.buttZmazat) = False
-        NetBrowseDet1.ButtonVisible(eButtons.buttMazatZoznam) = False
+        NetBrowseDet1.ButtonText(eButtons.btnVlozit, "Nový")
+        NetBrowseDet1.ButtonVisible(eButtons.btnOdstranit, False)
         NetBrowseDet1.ButtonVlozit.Top = 4
         NetBrowseDet1.ButtonOpravit.Top = 34
         NetBrowseDet1.ButtonOdstranit.Top = 64
@@ -386,7 +372,7 @@ Public Class frmZamestnanciPriplOprava
         NetBrowseDet1.Button2.Visible = True
 
         ' The leading spaces leave room for the image aligned to the left.
-        NetBrowseDet1.ButtonText(eButtons.buttButton2) = "     Export"
+        NetBrowseDet1.ButtonText(eButtons.btnButton2, "     Export")
         NetBrowseDet1.Button2.TextAlign = ContentAlignment.MiddleCenter
         NetBrowseDet1.Button2.ImageAlign = ContentAlignment.MiddleLeft
         NetBrowseDet1.Button2.ImageList = imlButtons

@@ -98,9 +98,9 @@ Public Class frmZamestnanciTerm
                 mTableZam = mCisZam.cisDataTable
                 lblPocet.Text = CStr(mTableZam.Rows.Count)
                 gridZam.EnableMultiSelection = True
-                gridZam.ButtonVisible(netBrowseDet.eButtons.eButtonAdd, False)
-                gridZam.ButtonVisible(netBrowseDet.eButtons.eButtonEdit, False)
-                gridZam.ButtonVisible(netBrowseDet.eButtons.eButtonDel, False)
+                gridZam.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
+                gridZam.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
+                gridZam.ButtonVisible(netBrowseDet.eButtons.btnOdstranit, False)
                 NastavGridZam(colstylesZam)
                 gridZam.EnableMultiSelection = True
                 gridZam.Init(eBrowseDetailMod.eDetNoEditOnlyMaster, mTableZam, colstylesZam)

@@ -50,17 +50,12 @@ Public Class frmZoznamZam
 		ModFormulara = eBrowseDetailMod.Browse
 		netBrowseDetail1.Init(ModFormulara, TableZoznam, colstyles)
 
-		netBrowseDetail1.ButtonText(netBrowseDet.eButtons.bPridat, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
-		netBrowseDetail1.ButtonText(netBrowseDet.eButtons.bOdstranit, "Odobrať")
-		netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.bKopirovat, False)
-		netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.bZmenit, False)
+		netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
+		netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnOdstranit, "Odobrať")
+		netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
 		netBrowseDetail1.ButtonOdstranit.Top = 70
-		netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.bDalsie1, True)
-		netBrowseDetail1.ButtonVisible(netBrowseDet.eButtons.bDalsie2, True)
 
-		netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.bDalsie1, True)
-		netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.bDalsie2, True)
 
 		Init = True
 
@@ -213,7 +208,7 @@ Public Class frmZoznamZam
 			ZoznamZamOp.PridajRiadok(TableZoznam, frmZ.VybranyObjekt)
 		End If
 		If TableZoznam.Rows.Count > 0 Then
-			netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.bOdstranit, True)
+			netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
 		End If
 
 	End Sub
@@ -223,9 +218,9 @@ Public Class frmZoznamZam
 		' Removes the selected row, and the remove button is disabled once the list is empty.
 		TableZoznam.Rows.Remove(netBrowseDetail1.CurrentObject.Row)
 		If TableZoznam.Rows.Count > 0 Then
-			netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.bOdstranit, True)
+			netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, True)
 		Else
-			netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.bOdstranit, False)
+			netBrowseDetail1.ButtonEnable(netBrowseDet.eButtons.btnOdstranit, False)
 		End If
 		netBrowseDetail1.GridFocus()
 

@@ -279,14 +279,14 @@ Partial Public Class frmZamestnanci
     ''' Insert always stays enabled. Edit and delete are disabled when the plan table is empty.
     ''' </summary>
     Private Sub NastavTlacidlaGridZamPlanEDIT()
-        gridZamPlan.ButtonEnable(ControlLib.netBrowseDet.eButtons.Vlozit, True)
-        gridZamPlan.ButtonEnable(ControlLib.netBrowseDet.eButtons.Opravit, True)
-        gridZamPlan.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, True)
+        gridZamPlan.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, True)
+        gridZamPlan.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, True)
+        gridZamPlan.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
 
         'po refreshi
         If mTableZamPlan.Rows.Count = 0 Then
-            gridZamPlan.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, False)
-            gridZamPlan.ButtonEnable(ControlLib.netBrowseDet.eButtons.Opravit, False)
+            gridZamPlan.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+            gridZamPlan.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
         End If
     End Sub
 
@@ -511,8 +511,8 @@ Partial Public Class frmZamestnanci
 
         ' Edit and delete stay enabled as long as the list has any row.
         If mTableZamSkup.Rows.Count > 0 Then
-            gridPrSkup.ButtonEnable(ControlLib.netBrowseDet.eButtons.Opravit, True)
-            gridPrSkup.ButtonEnable(ControlLib.netBrowseDet.eButtons.Odstranit, True)
+            gridPrSkup.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOpravit, True)
+            gridPrSkup.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnOdstranit, True)
         End If
 
     End Sub
