@@ -32,7 +32,7 @@ Module Main
         ' Name pattern is cZalohaName1 & database & "_" & yyyyMMdd & ".bak", with month and day
         ' zero-padded, so database SVYDO gives "ZalohaDB_SVYDO_" followed by eight digits and
         ' ".bak". Backups made twice on the same day get the same name.
-        NazovSuboruZalohy = cZalohaName1 & DBnazov & "_" & Year(Date.Today).ToString & Format(Month(Date.Today), "00") & Format(Day(Date.Today), "00") & ".bak"
+        NazovSuboruZalohy = cZalohaName1 & DBnazov & "_" & Year(Date.Today).ToString & Format(Month(Date.Today), "00") & Format(DateAndTime.Day(Date.Today), "00") & ".bak"
     End Function
 
     ''' <summary>
@@ -156,7 +156,7 @@ Module Main
         If mAutoMod Then
             ' Builds the same name as NazovSuboruZalohy, so both must be changed together.
             Dim NazovSuboraZalohy As String =
-                cZalohaName1 & gDatabase & "_" & Year(Date.Today).ToString & Format(Month(Date.Today), "00") & Format(Day(Date.Today), "00") & ".bak"
+                cZalohaName1 & gDatabase & "_" & Year(Date.Today).ToString & Format(Month(Date.Today), "00") & Format(DateAndTime.Day(Date.Today), "00") & ".bak"
 
             'Procedúra pre automatickú zálohu
 

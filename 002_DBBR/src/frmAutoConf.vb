@@ -148,7 +148,7 @@ Public Class frmAutoConf
         Dim gPwdResult As String
         gPwdResult = gPwd
 
-        Dim t As Crypto = New Crypto("CRYPTO_KEY_PLACEHOLDER")
+        Dim t As Crypto = New Crypto(ck1 & ck2)
         gPwdResult = t.StringEncrypt(gPwdResult)
 
         WriteXMLSettingsDB(gSuborXML, gDir, gUser, gPwdResult, gAutentif, gTempDir, gDeleteBakFilesTempDir, gServer, gDatabase, gZip)

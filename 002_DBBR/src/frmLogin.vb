@@ -67,7 +67,7 @@ Public Class frmLogin
 
         'šifrovanie hesla a zápis do konfiguráku
         Dim newPass As String = gPwd
-        Dim oCrypto As Crypto = New Crypto("CRYPTO_KEY_PLACEHOLDER")
+        Dim oCrypto As Crypto = New Crypto(ck1 & ck2)
         newPass = oCrypto.StringEncrypt(newPass)
         WriteXMLSettingsDB(gSuborXML, gDir, gUser, newPass, gAutentif, gTempDir, gDeleteBakFilesTempDir, gServer, gDatabase, gZip)
 

@@ -571,7 +571,7 @@ Partial Public Class frmMain
             gDir = Mid$(AdresarSuborDest, 1, InStrRev(AdresarSuborDest, "\") - 1)
             gDir = DoplnLomitko(gDir)
             Dim temp As String = gPwd
-            Dim cPwd As New Crypto("REPLACE_WITH_KEY")
+            Dim cPwd As New Crypto(ck1 & ck2)
             temp = cPwd.StringEncrypt(temp)
             ' Settings are rewritten after every manual run, so the next start reopens gDir,
             ' gTempDir and the zip choice. The password passes through Crypto.StringEncrypt before
@@ -1109,7 +1109,7 @@ Partial Public Class frmMain
     End Function
 
     Private Sub ZipFile(ByVal InFile As String, ByVal zipFileName As String)
-        Dim crc As New ICSharpCode.SharpZipLib.Checksums.Crc32()
+        Dim crc As New ICSharpCode.SharpZipLib.Checksum.Crc32()
         ' File.Create overwrites any existing archive of that name.
         Dim s As ICSharpCode.SharpZipLib.Zip.ZipOutputStream = New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(System.IO.File.Create(zipFileName))
 
