@@ -231,17 +231,6 @@ Partial Public Class frmMain
         End If
     End Sub
 
-    Private Sub NastavAtribut(ByVal Adresar As String)
-        ' Recursion sets every file below Adresar to Archive only, clearing ReadOnly, Hidden and
-        ' System. A missing or unreadable folder throws.
-        For Each mFile As String In Directory.GetFiles(Adresar)
-            File.SetAttributes(mFile, FileAttributes.Archive)
-        Next
-        For Each mdir As String In Directory.GetDirectories(Adresar)
-            NastavAtribut(mdir)
-        Next
-    End Sub
-
     Private Sub ZobrazParametrePrenosov()
         'zobrazenie niektorych nastaveni pri starte aplikacie
         Dim mPrenosUkoncenie As String

@@ -1851,7 +1851,7 @@ Public Class CParam
                 If gParamXMLConfig.PwdCrypto <> "" Then
                     ' All three decryptions in this method (conn, connSEC and Net2) build Crypto
                     ' with the same key argument.
-                    Dim oCrypto As New Crypto("CRYPTO_KEY_PLACEHOLDER")
+                    Dim oCrypto As New Crypto("YOUR_CRYPTO_KEY_")
                     gParamXMLConfig.Pwd = oCrypto.StringDecrypt(gParamXMLConfig.PwdCrypto)
                     oCrypto = Nothing
                 End If
@@ -1873,7 +1873,7 @@ Public Class CParam
                 gParamXMLConfig.PwdCryptoSEC = f.GetSetting("connSEC", "Pwd", "")
                 gParamXMLConfig.PwdSEC = ""
                 If gParamXMLConfig.PwdCryptoSEC <> "" Then
-                    Dim oCrypto As New Crypto("CRYPTO_KEY_PLACEHOLDER")
+                    Dim oCrypto As New Crypto("YOUR_CRYPTO_KEY_")
                     gParamXMLConfig.PwdSEC = oCrypto.StringDecrypt(gParamXMLConfig.PwdCryptoSEC)
                     oCrypto = Nothing
                 End If
@@ -2074,7 +2074,7 @@ Public Class CParam
                 ' N2Pwd keeps the encrypted text from the file and N2PwdDecode the decrypted one.
                 ' An empty N2Pwd leaves N2PwdDecode as "".
                 If Not gParamXMLConfig.N2Pwd = "" Then
-                    Dim oCrypto As New Crypto("CRYPTO_KEY_PLACEHOLDER")
+                    Dim oCrypto As New Crypto("YOUR_CRYPTO_KEY_")
                     gParamXMLConfig.N2PwdDecode = oCrypto.StringDecrypt(gParamXMLConfig.N2Pwd)
                     oCrypto = Nothing
                 End If

@@ -12,12 +12,6 @@ Partial Public Class ZaltazoService
     Inherits System.ServiceProcess.ServiceBase
 
     ''' <summary>
-    ''' Set on each balance run in PrenosUdajovUpload and holds the connection and settings of that
-    ''' run.
-    ''' </summary>
-    Private Property mSpracBilanc As SpracovanieBilancie
-
-    ''' <summary>
     ''' Rewrites transrep in place so that records of terminal clock carry the number intclock.
     ''' Returns 0 when transrep is missing or the rewrite completes, and -5 on any exception.
     ''' </summary>

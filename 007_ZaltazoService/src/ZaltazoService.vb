@@ -28,6 +28,10 @@ Partial Public Class ZaltazoService
     Const cPocetOpak As Integer = 30
 
     Dim WithEvents mPokracCD As PokracovanieCD
+    ''' <summary>
+    ''' Set on each balance run in PrenosUdajovUpload and holds the connection and settings of that
+    ''' run.
+    ''' </summary>
     Dim WithEvents mSpracBilanc As SpracovanieBilancie
     Dim WithEvents mSpracPrit As SpracovaniePritomnosti
     Dim mTimer As Threading.Timer

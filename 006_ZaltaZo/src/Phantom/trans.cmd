@@ -1,0 +1,5 @@
+CLOCK = 01,127.0.0.1
+MEDIA = TCP
+BAUD = 9600
+PORT = 3001
+ExitPhantom
