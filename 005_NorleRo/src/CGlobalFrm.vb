@@ -689,20 +689,20 @@ Public Class CGlobalFrm
                                 Case "4", "2", "3"
                                     frm.modFormulara = 6
                                 Case Else
-                                    frm.modFormulara = ControlLib.eBrowseDetailMod.Vyber
+                                    frm.modFormulara = ControlLib.eBrowseDetailMod.modVyber
                             End Select
                         Else
                             If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
                                 frm.modFormulara = 6
                             Else
-                                frm.modFormulara = ControlLib.eBrowseDetailMod.Vyber
+                                frm.modFormulara = ControlLib.eBrowseDetailMod.modVyber
                             End If
                         End If
                     Else
-                        frm.modFormulara = ControlLib.eBrowseDetailMod.Vyber
+                        frm.modFormulara = ControlLib.eBrowseDetailMod.modVyber
                     End If
                 Else
-                    frm.modFormulara = ControlLib.eBrowseDetailMod.Prezentacia
+                    frm.modFormulara = ControlLib.eBrowseDetailMod.modZobraz
                 End If
                 frm.WhereString = WherePreFrm
                 ' Not every picker form has OrderString, and a late-bound set on a missing

@@ -26,7 +26,7 @@ Partial Public Class frmMain
 
         If Main.GlobalLib.Nastavenia.DB_Zak2 Then
             Dim frmZaklad As New frmZakazka2Cis
-            frmZaklad.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+            frmZaklad.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
             ' When Init returns False the dialog is not shown. Most handlers in this form follow
             ' the same Init-then-ShowDialog pattern.
             If frmZaklad.Init("", "") Then
@@ -35,7 +35,7 @@ Partial Public Class frmMain
             frmZaklad = Nothing
         Else
             Dim frmZaklad As New frmZakazka
-            frmZaklad.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+            frmZaklad.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
             If frmZaklad.Init("", "") Then
                 frmZaklad.ShowDialog(Me)
             End If
@@ -68,7 +68,7 @@ Partial Public Class frmMain
 
         ' This code list opens in detail mode, unlike the other code lists here, which open in
         ' browse mode.
-        Dim frm As New frmPSTypyZaz : frm.ModFormulara = ControlLib.eBrowseDetailMod.eModDetail : frm.Init("", "") : frm.ShowDialog(Me)
+        Dim frm As New frmPSTypyZaz : frm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled) : frm.Init("", "") : frm.ShowDialog(Me)
 
     End Sub
 
@@ -161,7 +161,7 @@ Partial Public Class frmMain
 
     Private Sub mnuHSZFormaty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHSZFormaty.Click
 
-        Dim frmZakFormaty As New frmZakazkaFormaty : frmZakFormaty.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim frmZakFormaty As New frmZakazkaFormaty : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If frmZakFormaty.Init("", "") Then
             frmZakFormaty.ShowDialog(Me)
         End If
@@ -184,7 +184,7 @@ Partial Public Class frmMain
 
     Private Sub mnuOSDruh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOSDruh.Click
 
-        Dim frmZakFormaty As New frmOSDruhStrava : frmZakFormaty.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim frmZakFormaty As New frmOSDruhStrava : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If frmZakFormaty.Init("", "") Then
             frmZakFormaty.ShowDialog(Me)
         End If
@@ -194,7 +194,7 @@ Partial Public Class frmMain
 
     Private Sub mnuOSJedalnyListok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOSJedalnyListok.Click
 
-        Dim frmZakFormaty As New frmOSJedalnyListok : frmZakFormaty.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim frmZakFormaty As New frmOSJedalnyListok : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If frmZakFormaty.Init("", "") Then
             frmZakFormaty.ShowDialog(Me)
         End If
@@ -244,7 +244,7 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        Dim frmZakFormaty As New frmOSObjednavanie : frmZakFormaty.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim frmZakFormaty As New frmOSObjednavanie : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         frmZakFormaty.ModOpravaVydaj = True
         If frmZakFormaty.Init(zOS) Then
             frmZakFormaty.ShowDialog(Me)
@@ -266,7 +266,7 @@ Partial Public Class frmMain
 
     Private Sub mnuOSPrehladObj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOSPrehladObj.Click
 
-        Dim frmZakFormaty As New frmOSObjednavky : frmZakFormaty.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim frmZakFormaty As New frmOSObjednavky : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If frmZakFormaty.Init("", "") Then
             frmZakFormaty.ShowDialog(Me)
         End If
@@ -275,7 +275,7 @@ Partial Public Class frmMain
     End Sub
     Private Sub mnuOSAlergeny_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOSAlergeny.Click
 
-        Dim frmZakFormaty As New frmOSAlergen : frmZakFormaty.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim frmZakFormaty As New frmOSAlergen : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If frmZakFormaty.Init("", "") Then
             frmZakFormaty.ShowDialog(Me)
         End If
@@ -285,7 +285,7 @@ Partial Public Class frmMain
 
     Private Sub mnuOSUpravaVydaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Dim frmZakFormaty As New frmOSVydaje : frmZakFormaty.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim frmZakFormaty As New frmOSVydaje : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If frmZakFormaty.Init("", "") Then
             frmZakFormaty.ShowDialog(Me)
         End If
@@ -295,7 +295,7 @@ Partial Public Class frmMain
 
     Private Sub mnuZamZarad1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuZamZarad1.Click
 
-        Dim frmZakFormaty As New frmZamZaradenie1 : frmZakFormaty.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim frmZakFormaty As New frmZamZaradenie1 : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If frmZakFormaty.Init("", "") Then
             frmZakFormaty.ShowDialog(Me)
         End If
@@ -305,7 +305,7 @@ Partial Public Class frmMain
 
     Private Sub mnuZamZarad2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuZamZarad2.Click
 
-        Dim frmZakFormaty As New frmZamZaradenie2 : frmZakFormaty.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim frmZakFormaty As New frmZamZaradenie2 : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If frmZakFormaty.Init("", "") Then
             frmZakFormaty.ShowDialog(Me)
         End If
@@ -315,7 +315,7 @@ Partial Public Class frmMain
 
     Private Sub mnuZamKateg1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuZamKateg1.Click
 
-        Dim frmZakFormaty As New frmZamKategoria1 : frmZakFormaty.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim frmZakFormaty As New frmZamKategoria1 : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If frmZakFormaty.Init("", "") Then
             frmZakFormaty.ShowDialog(Me)
         End If
@@ -383,7 +383,7 @@ Partial Public Class frmMain
 
     Private Sub mnuSumPriplatky_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSumPriplatky.Click
 
-        Dim frmInePriplCis As New frmInePriplCis : frmInePriplCis.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim frmInePriplCis As New frmInePriplCis : frmInePriplCis.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If frmInePriplCis.Init("", "") Then
             frmInePriplCis.ShowDialog(Me)
         End If
@@ -412,7 +412,7 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub mnuPolEvidZam_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPolEvidZam.Click
-        Dim Frm As New frmZamInePolCis() : Frm.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim Frm As New frmZamInePolCis() : Frm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If Frm.Init("", "") Then
             Frm.ShowDialog(Me)
 
@@ -421,7 +421,7 @@ Partial Public Class frmMain
 
     End Sub
     Private Sub mnuZalEvidZam_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuZalEvidZam.Click
-        Dim Frm As New frmZamIneZalCis() : Frm.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim Frm As New frmZamIneZalCis() : Frm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If Frm.Init("", "") Then
             Frm.ShowDialog(Me)
 
@@ -430,7 +430,7 @@ Partial Public Class frmMain
 
     End Sub
     Private Sub mnuTabEvidZam_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTabEvidZam.Click
-        Dim Frm As New frmZamIneGriCis() : Frm.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim Frm As New frmZamIneGriCis() : Frm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If Frm.Init("", "") Then
             Frm.ShowDialog(Me)
 
@@ -439,7 +439,7 @@ Partial Public Class frmMain
 
     End Sub
     Private Sub mnuSkuEvidZam_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSkuEvidZam.Click
-        Dim Frm As New frmZamIneSkupCis() : Frm.ModFormulara = ControlLib.eBrowseDetailMod.eModBrowse
+        Dim Frm As New frmZamIneSkupCis() : Frm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If Frm.Init("", "", False) Then
             Frm.ShowDialog(Me)
 

@@ -83,7 +83,7 @@ Public Class frmVstupPrerusenia
 
         mCaption = Text
 
-        mModFormulara = ControlLib.eBrowseDetailMod.Browse
+        mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
 
         mInit = True
         mToolTipGrid.ReshowDelay = 0
@@ -152,18 +152,18 @@ Public Class frmVstupPrerusenia
         If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "Z" Then
             CGlobalFrm.NacitajZam(eZam, Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo)
             If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then
-                mModFormulara = ControlLib.eBrowseDetailMod.OnlyForView
+                mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
             End If
             eZam.EnableEdit = False
         ElseIf Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
             lblZam.Font = New Font(lblZam.Font, FontStyle.Regular)
         Else
             If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-                mModFormulara = ControlLib.eBrowseDetailMod.OnlyForView
+                mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
             End If
 
             If Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
-                mModFormulara = ControlLib.eBrowseDetailMod.OnlyForView
+                mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
             End If
         End If
 

@@ -101,7 +101,7 @@ Public Class frmAbsencie
             eZamF.EnableEdit = False
             opZam.EnableEdit = False
             opOrg.EnableEdit = False
-            If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then ModFormulara = eBrowseDetailMod.Browse
+            If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then ModFormulara = eBrowseDetailMod.modZobraz
         ElseIf GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava <> "4" Then
             opOrg.rbChecked = True
             chkOrgPod.cbChecked = True
@@ -111,7 +111,7 @@ Public Class frmAbsencie
             'Ak filter sa nastavi na organizacny utvar
             opZam_CheckedChanged(eOrgF, New System.EventArgs)
             ' Right 1 may filter by its org unit but not change data.
-            If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Then ModFormulara = eBrowseDetailMod.Browse
+            If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Then ModFormulara = eBrowseDetailMod.modZobraz
         End If
 
         ' Kept for netBrowseDetail1_Load, which moves the grid to the row whose column has this
@@ -166,7 +166,7 @@ Public Class frmAbsencie
             netBrowseDetail1.EnableMultiSelection = False
             netBrowseDetail1.Init(ModFormulara, mTableM, colstyles)
             ' Copying a record is meaningless when no record can be inserted.
-            If ModFormulara = eBrowseDetailMod.Browse Then mnuVlozitKopiou.Enabled = False
+            If ModFormulara = eBrowseDetailMod.modZobraz Then mnuVlozitKopiou.Enabled = False
             ' Repeated after the grid Init so rights 0 and Z end with the filter locked whatever
             ' state was set in between.
             If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "Z" Then

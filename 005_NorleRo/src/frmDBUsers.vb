@@ -67,7 +67,7 @@ Public Class frmDBUsers
 
             ' NastavGrid creates and fills colstyles ByRef before the grid is initialised with it.
             Call NastavGrid(colstyles)
-            NetBrowseDetail1.Init(ControlLib.eBrowseDetailMod.Fialove, mTableM, colstyles)
+            NetBrowseDetail1.Init(ControlLib.eBrowseDetailMod.modEditacia, mTableM, colstyles)
         Else
             CMsgText.MessageWDS("110", "", "", "")
             System.Windows.Forms.Cursor.Current = Cursors.Default

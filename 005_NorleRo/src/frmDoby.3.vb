@@ -119,12 +119,12 @@ Partial Public Class frmDoby
             ' With single selection, only one working-time type drives the detail at a time.
             netBrowseDetail1.EnableMultiSelection = False
             netBrowseDetail1.Init(ModFormulara, mTableM, colstyles)
-            If ModFormulara = eBrowseDetailMod.VkladanieModal Then
+            If ModFormulara = eBrowseDetailMod.modEditacia Then
                 ' Copy-as-new is not offered when the form itself runs in modal insert mode.
                 mnuNovyKopiou.Enabled = False
             End If
             ' ak nie je pristupovy klud tak zakazat
-            If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" AndAlso ModFormulara <> eBrowseDetailMod.VkladanieModal Then
+            If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" AndAlso ModFormulara <> eBrowseDetailMod.modEditacia Then
                 ' Code change and SAP import are enabled only here, when PristPrava equals "4"
                 ' and the form is not in modal insert mode. SAP import also needs DB_RozsUzav,
                 ' the same flag that adds the SAP column and shows the SAP field.
@@ -456,7 +456,7 @@ Partial Public Class frmDoby
 
 
         ' All sub-grids are initialised in modal insert mode whatever mode the main form uses.
-        gridInePripl.Init(eBrowseDetailMod.VkladanieModal, mTableInePripl, colstyles4)
+        gridInePripl.Init(eBrowseDetailMod.modEditacia, mTableInePripl, colstyles4)
 
 
         'grid obmedzeni
@@ -479,7 +479,7 @@ Partial Public Class frmDoby
 
         ' The restrictions grid starts bound to an empty table. Only the local reference is
         ' cleared afterwards.
-        gridObmedz.Init(eBrowseDetailMod.VkladanieModal, table, colstyles)
+        gridObmedz.Init(eBrowseDetailMod.modEditacia, table, colstyles)
         table = Nothing
         ' grid pauzyy
         Dim colstyles3 As Collection
@@ -492,7 +492,7 @@ Partial Public Class frmDoby
         gridPauzy.ButtonText(eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
         gridPauzy.ButtonPosition(eButtons.btnOdstranit, 1)
 
-        gridPauzy.Init(eBrowseDetailMod.VkladanieModal, mTablePauzy, colstyles3)
+        gridPauzy.Init(eBrowseDetailMod.modEditacia, mTablePauzy, colstyles3)
     End Sub
 
     Private Sub netBrowseDetail1_OnShowDetail(ByVal current As Object) Handles netBrowseDetail1.OnShowDetail

@@ -318,15 +318,15 @@ Partial Public Class frmDoby
         eNeplatKon.EnableEdit = enabledetail
         eTolerancia.EnableEdit = enabledetail
         If enabledetail Then
-            gridInePripl.RefreshControl(eBrowseDetailMod.bdmDetail, -1, False)
+            gridInePripl.RefreshControl(eBrowseDetailMod.modEditacia, -1, False)
         Else
-            gridInePripl.RefreshControl(eBrowseDetailMod.bdmEmpty, -1, False)
+            gridInePripl.RefreshControl(eBrowseDetailMod.modZobraz, -1, False)
         End If
 
         If enabledetail Then
-            gridObmedz.RefreshControl(eBrowseDetailMod.bdmDetail, -1, False)
+            gridObmedz.RefreshControl(eBrowseDetailMod.modEditacia, -1, False)
         Else
-            gridObmedz.RefreshControl(eBrowseDetailMod.bdmEmpty, -1, False)
+            gridObmedz.RefreshControl(eBrowseDetailMod.modZobraz, -1, False)
         End If
         ePauzaDlzka.EnableEdit = enabledetail
         ' Break start, end and interruption become editable only when a break length is entered.
@@ -346,9 +346,9 @@ Partial Public Class frmDoby
         ' The other-breaks grid is editable only while editing and only when a main break length
         ' exists.
         If enabledetail AndAlso ePauzaDlzka.ZadanyCas Then
-            gridPauzy.RefreshControl(eBrowseDetailMod.bdmDetail, -1, False)
+            gridPauzy.RefreshControl(eBrowseDetailMod.modEditacia, -1, False)
         Else
-            gridPauzy.RefreshControl(eBrowseDetailMod.bdmEmpty, -1, False)
+            gridPauzy.RefreshControl(eBrowseDetailMod.modZobraz, -1, False)
         End If
     End Sub
 

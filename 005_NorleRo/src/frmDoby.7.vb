@@ -275,12 +275,12 @@ Partial Public Class frmDoby
                 Me.ePauzaDo.EnableEdit = True
                 Me.ePauzaPrerus.EnableEdit = True
 
-                gridPauzy.RefreshControl(eBrowseDetailMod.mEdit, -1, False)
+                gridPauzy.RefreshControl(eBrowseDetailMod.modEditacia, -1, False)
             Else
                 Me.ePauzaOd.EnableEdit = False
                 Me.ePauzaDo.EnableEdit = False
                 Me.ePauzaPrerus.EnableEdit = False
-                gridPauzy.RefreshControl(eBrowseDetailMod.mBrowse, -1, False)
+                gridPauzy.RefreshControl(eBrowseDetailMod.modZobraz, -1, False)
             End If
         End If
     End Sub

@@ -362,10 +362,10 @@ Partial Public Class frmDochZam
         ' Rights "4" open the period code for editing. ReadOnlyF is True exactly in that mode, and
         ' only then are the codes reloaded and attendance recalculated after the dialog closes.
         If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
-            KodDobaF.ModFormulara = eBrowseDetailMod.eUpravit
+            KodDobaF.ModFormulara = eBrowseDetailMod.modEditacia
             ReadOnlyF = True
         Else
-            KodDobaF.ModFormulara = eBrowseDetailMod.eZobrazit
+            KodDobaF.ModFormulara = eBrowseDetailMod.modZobraz
             ReadOnlyF = False
         End If
         ' The period code is read from the grid cell under the context menu.

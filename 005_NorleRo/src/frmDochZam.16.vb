@@ -56,10 +56,10 @@ Partial Public Class frmDochZam
         ' Only PristPrava "4" opens the calendar form for adding. Calendars and attendance are
         ' reloaded only in that case.
         If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
-            frm.ModFormulara = ControlLib.eBrowseDetailMod.pridavanie
+            frm.ModFormulara = ControlLib.eBrowseDetailMod.modEditacia
             zobr = True
         Else
-            frm.ModFormulara = ControlLib.eBrowseDetailMod.zobrazenie
+            frm.ModFormulara = ControlLib.eBrowseDetailMod.modZobraz
             zobr = False
         End If
 
@@ -101,7 +101,7 @@ Partial Public Class frmDochZam
             ' data before the refresh.
             If GlobalLib.Nastavenia.DB_RozsUzav Then 'Rozsireny model
                 frm1 = New frmPoznamky
-                frm1.ModFormulara = ControlLib.eBrowseDetailMod.pridavanie
+                frm1.ModFormulara = ControlLib.eBrowseDetailMod.modEditacia
                 frm1.OsCislo = mZamestnanec.OsCislo
                 frm1.Datum = Datum
                 If frm1.Init("OsCislo", mZamestnanec.OsCislo) Then
@@ -112,7 +112,7 @@ Partial Public Class frmDochZam
                 frm1 = Nothing
             Else
                 frm = New frmAbsencie
-                frm.ModFormulara = ControlLib.eBrowseDetailMod.pridavanie
+                frm.ModFormulara = ControlLib.eBrowseDetailMod.modEditacia
                 frm.OsCislo = mZamestnanec.OsCislo
                 frm.Datum = Datum
                 If frm.Init("OsCislo", mZamestnanec.OsCislo) Then

@@ -215,7 +215,7 @@ Partial Public Class frmDochZam
             End If
         End If
 
-        frmKorekcieOdpr.ModFormulara = eBrowseDetailMod.modFind
+        frmKorekcieOdpr.ModFormulara = eBrowseDetailMod.modVyber
 
         ' ZmenaUdajov is checked even when Init fails and no dialog was shown. The corrections are
         ' reloaded before the view is refreshed, so the refresh uses the new data.
@@ -241,7 +241,7 @@ Partial Public Class frmDochZam
             End If
         End If
 
-        frmKorekciePrer.ModFormulara = eBrowseDetailMod.modFind
+        frmKorekciePrer.ModFormulara = eBrowseDetailMod.modVyber
 
         If frmKorekciePrer.Init("", "") Then frmKorekciePrer.ShowDialog(Me)
 

@@ -425,48 +425,48 @@ Partial Public Class frmDochZam
 			gridDennyPrehlad.EnableMultiSelection = False	 'True podla pid2784
 			' Grids are initialized here, before any employee is evaluated. After the loop, three
 			' of them are rebound to their tables.
-			gridDennyPrehlad.Init(eBrowseDetailMod.Browse, mTableDennyPrehlad, collGridDD)
+			gridDennyPrehlad.Init(eBrowseDetailMod.modZobraz, mTableDennyPrehlad, collGridDD)
 			gridDennyPrehlad.AllowGridSorting = False
 
 			Dim collGridSP As New Collection
 			NastavGridSumarPrer(collGridSP)
 			gridSumarPrer.EnableMultiSelection = False	 'True podla pid2784
-			gridSumarPrer.Init(eBrowseDetailMod.Browse, mTableSumarPrer, collGridSP)
+			gridSumarPrer.Init(eBrowseDetailMod.modZobraz, mTableSumarPrer, collGridSP)
 
 			Dim collGridSPU As New Collection
 			NastavGridSumarPrerUzav(collGridSPU)
 			gridSumarPrerUzav.EnableMultiSelection = False	 'True podla pid2784
-			gridSumarPrerUzav.Init(eBrowseDetailMod.Browse, mTableSumarPrerUzav, collGridSPU)
+			gridSumarPrerUzav.Init(eBrowseDetailMod.modZobraz, mTableSumarPrerUzav, collGridSPU)
 
 			Dim collGridSCD As New Collection
 			NastavGridSumarCD(collGridSCD)
 			gridSumarCD.EnableMultiSelection = False	' True
-			gridSumarCD.Init(eBrowseDetailMod.Browse, mTableSumarCD, collGridSCD)
+			gridSumarCD.Init(eBrowseDetailMod.modZobraz, mTableSumarCD, collGridSCD)
 
 			Dim collGridSP2 As New Collection
 			NastavGridSumarPrehlad(collGridSP2)
 			gridSumarPrehlad.EnableMultiSelection = False	 ' True
-			gridSumarPrehlad.Init(eBrowseDetailMod.Browse, mTableSumarDoch, collGridSP2)
+			gridSumarPrehlad.Init(eBrowseDetailMod.modZobraz, mTableSumarDoch, collGridSP2)
 
 			Dim collGiridProtok As New Collection
 			NastavGridProtokol(collGiridProtok)
 			gridProtokol.EnableMultiSelection = False	 ' True
-			gridProtokol.Init(eBrowseDetailMod.Browse, mTableProtokol, collGiridProtok)
+			gridProtokol.Init(eBrowseDetailMod.modZobraz, mTableProtokol, collGiridProtok)
 
 			Dim collGridTyzdDoch As New Collection
 			NastavGridTyzdDoch(collGridTyzdDoch)
 			gridTyzdDoch.EnableMultiSelection = False	' True
-			gridTyzdDoch.Init(eBrowseDetailMod.Browse, mTableTyzdDoch, collGridTyzdDoch)
+			gridTyzdDoch.Init(eBrowseDetailMod.modZobraz, mTableTyzdDoch, collGridTyzdDoch)
 
 			Dim collGridNadcasNV As New Collection
 			NastavGridNadcasNV(mTableNadcasNV, collGridNadcasNV)
 			gridNadcasNV.EnableMultiSelection = False	 ' True
-			gridNadcasNV.Init(eBrowseDetailMod.Browse, mTableNadcasNV, collGridNadcasNV)
+			gridNadcasNV.Init(eBrowseDetailMod.modZobraz, mTableNadcasNV, collGridNadcasNV)
 
 			Dim collGridSP22 As New Collection
 			Me.NastavgridSumarnePriplatky(collGridSP22)
 			gridSumarnePriplatky.EnableMultiSelection = False	 ' True
-			gridSumarnePriplatky.Init(eBrowseDetailMod.OnLine, mTableSumarPripl, collGridSP22)
+			gridSumarnePriplatky.Init(eBrowseDetailMod.modZobraz, mTableSumarPripl, collGridSP22)
 
 			'---------------------------------------------------------------------------
 			'Skrytie jednotlivych zaloziek v tabDoch
@@ -514,7 +514,7 @@ Partial Public Class frmDochZam
 				Dim collGridTelep As New Collection
 				NastavGridTelepraca(collGridTelep)
 				gridTelepraca.EnableMultiSelection = False	 ' True
-				gridTelepraca.Init(eBrowseDetailMod.Browse, mTableTelepraca, collGridTelep)
+				gridTelepraca.Init(eBrowseDetailMod.modZobraz, mTableTelepraca, collGridTelep)
 				tabDoch.TabPages.Add(tabTelepraca)
 			End If
 
@@ -523,7 +523,7 @@ Partial Public Class frmDochZam
 				Dim collGridSZak2 As New Collection
 				NastavGridZak2(collGridSZak2)
 				gridZak2.EnableMultiSelection = False
-				gridZak2.Init(eBrowseDetailMod.Browse, mTableSumZak2, collGridSZak2)
+				gridZak2.Init(eBrowseDetailMod.modZobraz, mTableSumZak2, collGridSZak2)
 				tabDoch.TabPages.Add(tabZak2)
 			End If
 			'09072014 <<
@@ -535,7 +535,7 @@ Partial Public Class frmDochZam
 				Dim collGridNadcas As New Collection
 				NastavGridProtokolNadcas(collGridNadcas)
 				gridNadcas.EnableMultiSelection = False		 ' True
-				gridNadcas.Init(eBrowseDetailMod.Browse, mTableIntervalNadcas, collGridNadcas)
+				gridNadcas.Init(eBrowseDetailMod.modZobraz, mTableIntervalNadcas, collGridNadcas)
 				tabDoch.TabPages.Add(tabNadcasPripl)
 			End If
 

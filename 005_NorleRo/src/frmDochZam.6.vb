@@ -307,7 +307,7 @@ Partial Public Class frmDochZam
             cmdNadcasy.Enabled = True
             ' The summary supplements grid follows the same edit or read-only decision as the
             ' buttons.
-            gridSumarnePriplatky.RefreshControl(ControlLib.eBrowseDetailMod.BrowseDetailEdit, 0, False)
+            gridSumarnePriplatky.RefreshControl(ControlLib.eBrowseDetailMod.modEditacia, 0, False)
         Else
             cmdUzavDoch.Enabled = False
             chkNadcas.Enabled = False
@@ -320,7 +320,7 @@ Partial Public Class frmDochZam
             ' shown only when DB_ZamEvidKarta is set.
             cmdHodnotenie.Visible = False
             cmdNadcasy.Enabled = False
-            gridSumarnePriplatky.RefreshControl(ControlLib.eBrowseDetailMod.BrowseDetailRead, 0, False)
+            gridSumarnePriplatky.RefreshControl(ControlLib.eBrowseDetailMod.modZobraz, 0, False)
         End If
     End Sub
 

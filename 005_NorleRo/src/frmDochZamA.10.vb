@@ -84,7 +84,7 @@ Partial Public Class frmDochZamA
             Dim ColCol As New Collection
             NastavGridDennyPrehlad(ColCol)
             gridDennyPrehlad.EnableMultiSelection = False
-            gridDennyPrehlad.Init(ControlLib.eBrowseDetailMod.eDoubleControl, mTableDennyPrehlad, ColCol)
+            gridDennyPrehlad.Init(ControlLib.eBrowseDetailMod.modZobraz, mTableDennyPrehlad, ColCol)
             gridDennyPrehlad.AllowGridSorting = False
 
             NaplnCboZam(ObdobieOd)

@@ -198,7 +198,7 @@ Partial Public Class frmDochZamA
         ' netGridOdpr
         gridDennyPrehlad.EnableMultiSelection = False
         ' The column styles have to be filled before Init binds the table.
-        gridDennyPrehlad.Init(eBrowseDetailMod.eTable, mTableDennyPrehlad, colstylesDP)
+        gridDennyPrehlad.Init(eBrowseDetailMod.modZobraz, mTableDennyPrehlad, colstylesDP)
         gridDennyPrehlad.AllowGridSorting = False
         ' ************* netBrowseDet - prerusenia uzavierok************
 
@@ -211,7 +211,7 @@ Partial Public Class frmDochZamA
         gridUzavPrer.ButtonPosition(eButtons.btnVlozit, 0) : gridUzavPrer.ButtonText(eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať"))
         gridUzavPrer.ButtonPosition(eButtons.btnOpravit, 1)
         gridUzavPrer.ButtonPosition(eButtons.btnOdstranit, 2)
-        gridUzavPrer.Init(eBrowseDetailMod.eTable, mTableSumarUzavPrer, colstylesDP2)
+        gridUzavPrer.Init(eBrowseDetailMod.modZobraz, mTableSumarUzavPrer, colstylesDP2)
         gridUzavPrer.SetAutoColWidth(4, False)
 
         ' *************** netbrowseDet Nadcasy NV ********************
@@ -225,7 +225,7 @@ Partial Public Class frmDochZamA
           End If
           ' netGridOdpr
           gridNadcasNV.EnableMultiSelection = False
-          gridNadcasNV.Init(eBrowseDetailMod.eTable, mTableNadcasyNV, colstylesDP3)
+          gridNadcasNV.Init(eBrowseDetailMod.modZobraz, mTableNadcasyNV, colstylesDP3)
           gridNadcasNV.AllowGridSorting = False
 
           ' *************** netbrowseDet - nadcasy cerpanie ********************
@@ -235,7 +235,7 @@ Partial Public Class frmDochZamA
           NastavGridNadcasyCerp(colstylesDPC)
           ' netGridOdpr
           gridNadcasCerp.EnableMultiSelection = False
-          gridNadcasCerp.Init(eBrowseDetailMod.eTable, mTableNadcasyCerpanie, colstylesDPC)
+          gridNadcasCerp.Init(eBrowseDetailMod.modZobraz, mTableNadcasyCerpanie, colstylesDPC)
           gridNadcasCerp.AllowGridSorting = False
         End If
 
@@ -245,7 +245,7 @@ Partial Public Class frmDochZamA
           Dim colstylesDP4 As New Collection
           NastavGridSumPripl(colstylesDP4)
           gridSumPripl.EnableMultiSelection = False
-          gridSumPripl.Init(eBrowseDetailMod.eTable, mTableSumPripl, colstylesDP4)
+          gridSumPripl.Init(eBrowseDetailMod.modZobraz, mTableSumPripl, colstylesDP4)
           gridSumPripl.AllowGridSorting = False
         End If
 

@@ -338,9 +338,9 @@ Partial Public Class frmDochZamA
 
         ' The interruption grid follows the same mode, so records can be added only while editing.
         If enable Then
-            gridUzavPrer.RefreshControl(ControlLib.eBrowseDetailMod.eEdit, -1, False)
+            gridUzavPrer.RefreshControl(ControlLib.eBrowseDetailMod.modEditacia, -1, False)
         Else
-            gridUzavPrer.RefreshControl(ControlLib.eBrowseDetailMod.eBrowse, -1, False)
+            gridUzavPrer.RefreshControl(ControlLib.eBrowseDetailMod.modZobraz, -1, False)
         End If
 
         If Main.GlobalLib.Nastavenia.RozsNadcasNV = "1" Then

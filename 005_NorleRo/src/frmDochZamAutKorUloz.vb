@@ -29,7 +29,7 @@ Public Class frmDochZamAutKorUloz
         NastavGrid(colstyles)
 
         ' Browse-only mode. Rows are viewed here, not edited, before the save.
-        ModFormulara = ControlLib.eBrowseDetailMod.vyber
+        ModFormulara = ControlLib.eBrowseDetailMod.modVyber
 
         netBrowseDetail1.Init(ModFormulara, TableZoznam, colstyles)
         netBrowseDetail1.SetLastColWidth()

@@ -260,7 +260,7 @@ Public Class frmDochZamExpZozPrer
 
         NastavGrid(gridColumns)
 
-        ModFormulara = eBrowseDetailMod.Browse
+        ModFormulara = eBrowseDetailMod.modZobraz
         netBrowseDetail1.Init(ModFormulara, TableZoznam, gridColumns)
         netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
         netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
@@ -578,7 +578,7 @@ Public Class frmDochZamExpZozPrer
     ''' </summary>
     Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
         frmP = New frmPrerusenia
-        frmP.ModFormulara = eBrowseDetailMod.MultiVyber
+        frmP.ModFormulara = eBrowseDetailMod.modVyber
         Dim pr As String
         If GlobalLib.Nastavenia.PrerusPrechod <> "" Then
             ' When PrerusStrSys is also set, the next assignment replaces this clause instead of

@@ -127,7 +127,7 @@ Public Class frmDochZamExpZozPrer2
         Dim colstyles As Collection
         NastavGrid(colstyles)
 
-        ModFormulara = ControlLib.eBrowseDetailMod.Browse
+        ModFormulara = ControlLib.eBrowseDetailMod.modZobraz
         netBrowseDetail1.Init(ModFormulara, Me.TableZoznam, colstyles)
         ' Column index 2 is NazovPrerus, the only column sized to fill the remaining width.
         netBrowseDetail1.SetAutoColWidth(2, False)
@@ -313,7 +313,7 @@ Public Class frmDochZamExpZozPrer2
 
 
         frmP = New frmPrerusenia
-        frmP.ModFormulara = ControlLib.eBrowseDetailMod.Vyber
+        frmP.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
         ' Only non-arrival absence types of type 1 or 2 can be picked.
         frmP.WhereString = "PrichodAN = 0 AND (TypPrerus ='1' OR TypPrerus ='2')"
         frmP.MultiVyber = True

@@ -113,14 +113,14 @@ Public Class frmDochZamExpZozPrer59
         NastavGrid(ColstylesMzdove)
 
 
-        gridKD.Init(ControlLib.eBrowseDetailMod.vytvorenie, TableZoznamPrerKD, ColstylesPovolene)
+        gridKD.Init(ControlLib.eBrowseDetailMod.modEditacia, TableZoznamPrerKD, ColstylesPovolene)
         gridKD.SetLastColWidth()
         gridKD.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
         gridKD.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         gridKD.ButtonOdstranit.Top = 70
         gridKD.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
 
-        gridO.Init(ControlLib.eBrowseDetailMod.vytvorenie, TableZoznamIneOdprac, ColstylesMzdove)
+        gridO.Init(ControlLib.eBrowseDetailMod.modEditacia, TableZoznamIneOdprac, ColstylesMzdove)
         gridO.SetLastColWidth()
         gridO.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
         gridO.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))

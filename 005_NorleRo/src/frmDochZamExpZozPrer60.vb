@@ -109,7 +109,7 @@ Public Class frmDochZamExpZozPrer60
         Dim colstyles1 As Collection
         NastavGrid(colstyles1)
 
-        gridKD.Init(ControlLib.eBrowseDetailMod.TabuDetail, TableZoznam2, colstyles)
+        gridKD.Init(ControlLib.eBrowseDetailMod.modZobraz, TableZoznam2, colstyles)
         gridKD.SetLastColWidth()
 
         gridKD.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
@@ -118,7 +118,7 @@ Public Class frmDochZamExpZozPrer60
         gridKD.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
         gridKD.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
-        gridO.Init(ControlLib.eBrowseDetailMod.TabuDetail, TableZoznam1, colstyles1)
+        gridO.Init(ControlLib.eBrowseDetailMod.modZobraz, TableZoznam1, colstyles1)
         gridO.SetLastColWidth()
 
         gridO.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
@@ -225,7 +225,7 @@ Public Class frmDochZamExpZozPrer60
         ' The field must be WithEvents so that OnVybranyZaznam reaches the handler below. Setting
         ' it to Nothing after the dialog closes detaches that handler.
         frmP1 = New frmInePriplCis
-        frmP1.ModFormulara = ControlLib.eBrowseDetailMod.eVyber
+        frmP1.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
         If frmP1.Init("", "") Then frmP1.ShowDialog(Me)
         frmP1 = Nothing
     End Sub
@@ -233,7 +233,7 @@ Public Class frmDochZamExpZozPrer60
     Private Sub gridO_OnVlozit() Handles gridO.OnVlozit
 
         frmP2 = New frmInePriplCis
-        frmP2.ModFormulara = ControlLib.eBrowseDetailMod.eVyber
+        frmP2.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
         If frmP2.Init("", "") Then frmP2.ShowDialog(Me)
         frmP2 = Nothing
     End Sub

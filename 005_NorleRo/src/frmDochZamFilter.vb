@@ -86,7 +86,7 @@ Public Class frmDochZamFilter
         ' NastavGrid creates colstyles through its ByRef parameter, so it must run before
         ' netBrowseDetail1.Init, which would otherwise get Nothing.
         NastavGrid(colstyles)
-        ModFormulara = eBrowseDetailMod.DataModify
+        ModFormulara = eBrowseDetailMod.modEditacia
         netBrowseDetail1.Init(ModFormulara, TableZoznam, colstyles)
 
         netBrowseDetail1.SetLastColWidth()
@@ -773,7 +773,7 @@ Public Class frmDochZamFilter
     ''' </summary>
     Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
         frmO = New frmOrgStrukt
-        frmO.ModFormulara = eBrowseDetailMod.OnlyBrowse
+        frmO.ModFormulara = eBrowseDetailMod.modZobraz
         frmO.MultiVyber = True
         frmO.WhereString = GlobalLib.WherePrePristupNaOrgUtvar()
         If frmO.Init() Then frmO.ShowDialog(Me)

@@ -84,7 +84,7 @@ Partial Public Class frmDochZamFilter2
 
             Dim col1 As Collection
             NastavGridSkup(col1)
-            ModFormulara = eBrowseDetailMod.bdmReadOnlyDetailVPlnomRezime
+            ModFormulara = eBrowseDetailMod.modZobraz
             GridZoznamSkupOrg.Init(ModFormulara, TableZoznamSkup, col1)
         Else
             Dim zoznamOrg As New CalriTro.OrgStruktOp
@@ -104,7 +104,7 @@ Partial Public Class frmDochZamFilter2
 
             Dim col1 As Collection
             NastavGridOrg(col1)
-            ModFormulara = eBrowseDetailMod.bdmReadOnlyDetailVPlnomRezime
+            ModFormulara = eBrowseDetailMod.modZobraz
             GridZoznamSkupOrg.Init(ModFormulara, TableZoznamOrg, col1)
         End If
 
@@ -144,7 +144,7 @@ Partial Public Class frmDochZamFilter2
         NacitajZamestnancov()
         Dim col As Collection
         NastavGridZam(col)
-        ModFormulara = eBrowseDetailMod.bdmReadOnlyDetailVPlnomRezime
+        ModFormulara = eBrowseDetailMod.modZobraz
         GridZoznamZam.Init(ModFormulara, TableZoznamZam, col)
 
         ' Users with rights "0" or "Z" lose the bulk tab and can only process a single employee.

@@ -265,7 +265,7 @@ Public Class frmDochZamIP2
         Dim colstylesDP As New Collection
         NastavGridDennyPrehlad(colstylesDP)
         gridDennyPrehlad.EnableMultiSelection = False
-        gridDennyPrehlad.Init(ControlLib.eBrowseDetailMod.bdGridCustom, mTableDennyPrehlad, colstylesDP)
+        gridDennyPrehlad.Init(ControlLib.eBrowseDetailMod.modZobraz, mTableDennyPrehlad, colstylesDP)
         gridDennyPrehlad.AllowGridSorting = False
         gridDennyPrehlad.SetDataBinding(mTableDennyPrehlad)
 

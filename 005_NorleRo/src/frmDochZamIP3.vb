@@ -217,7 +217,7 @@ Public Class frmDochZamIP3
         NastavGridDennyPrehlad(colstylesDP)
 
         Me.gridDennyPrehlad.EnableMultiSelection = False
-        Me.gridDennyPrehlad.Init(ControlLib.eBrowseDetailMod.FocusedModeRowoSelection, mTableDennyPrehlad, colstylesDP)
+        Me.gridDennyPrehlad.Init(ControlLib.eBrowseDetailMod.modZobraz, mTableDennyPrehlad, colstylesDP)
         ' Sorting is switched off after Init so the rows stay in date order.
         Me.gridDennyPrehlad.AllowGridSorting = False
         Me.gridDennyPrehlad.SetDataBinding(mTableDennyPrehlad)

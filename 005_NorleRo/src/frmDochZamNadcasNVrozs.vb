@@ -103,7 +103,7 @@ Public Class frmDochZamNadcasNVrozs
 
             'prihlasenie objektov uzavierky
             netBrowseDetail1.EnableMultiSelection = True
-            netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.Zobraz, mTableShowHistory, ColumnStyles)
+            netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.modZobraz, mTableShowHistory, ColumnStyles)
 
             'nastavenie datumoveho kontajneru
             eObdobie.Text = Strings.Right(" " & ZaciatokObd.Month, 2) & " / " & ZaciatokObd.Year

@@ -117,7 +117,7 @@ Public Class frmDochZamNadcasNVrozs2
             NastavGrid(cs)
             ' This overrides the designer setting of False.
             netBrowseDetail1.EnableMultiSelection = True
-            netBrowseDetail1.Init(eBrowseDetailMod.HistoryDetail, mTableShowHistory, cs)
+            netBrowseDetail1.Init(eBrowseDetailMod.modZobraz, mTableShowHistory, cs)
 
 
             EnableEdit = False

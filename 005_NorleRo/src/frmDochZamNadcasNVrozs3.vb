@@ -93,7 +93,7 @@ Public Class frmDochZamNadcasNVrozs3
                 NastavGrid(colstyles)
                 ' This overrides the designer's False before the grid is initialised.
                 netBrowseDetail1.EnableMultiSelection = True
-                netBrowseDetail1.Init(eBrowseDetailMod.Browse, mTableShowHistory, colstyles)
+                netBrowseDetail1.Init(eBrowseDetailMod.modZobraz, mTableShowHistory, colstyles)
 
                 ' The month is padded to two characters, so month 3 shows as " 3" and month 11 as
                 ' "11".

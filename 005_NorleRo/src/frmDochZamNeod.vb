@@ -45,7 +45,7 @@ Public Class frmDochZamNeod
             ' of that view see them too.
             TableIntervalyNeod.DefaultView.RowFilter = "OsCislo = '" & OsCislo & "' AND Datum = '" & Format(Datum, "dd.MM.yyyy") & "'"
             TableIntervalyNeod.DefaultView.Sort = "SkratkaPrerus ASC, CasOd ASC"
-            gridNeod.Init(eBrowseDetailMod.Browse, TableIntervalyNeod, oColstyles)
+            gridNeod.Init(eBrowseDetailMod.modZobraz, TableIntervalyNeod, oColstyles)
 
             'Vytvorim datovy zdroj pre gridSum
             Dim tableSum As New DataTable
@@ -73,7 +73,7 @@ Public Class frmDochZamNeod
             ocolstyles2 = New Collection
             NastavGridSumar(ocolstyles2)
             gridSum.EnableMultiSelection = False
-            gridSum.Init(eBrowseDetailMod.Browse, tableSum, ocolstyles2)
+            gridSum.Init(eBrowseDetailMod.modZobraz, tableSum, ocolstyles2)
         Catch ex As Exception
             MsgBox(ex.Message)
             Return False

@@ -49,7 +49,7 @@ Public Class frmDochZamOShow
         Dim oColstyles As Collection
         'inicializacia gridu pre zobrazovanie udajov
         NastavGrid(oColstyles)
-        netBrowseDetail1.Init(eBrowseDetailMod.Browse, mTableM, oColstyles)
+        netBrowseDetail1.Init(eBrowseDetailMod.modZobraz, mTableM, oColstyles)
     End Function
 
     Private Sub NastavGrid(ByRef colstyles As Collection)

@@ -24,7 +24,7 @@ Public Class frmDochZamRozdiel
         NastavGridShow(colstyles)
 
         netBrowseDetail1.EnableMultiSelection = False
-        netBrowseDetail1.Init(eBrowseDetailMod.eUpravyZamHodn, Table, colstyles)
+        netBrowseDetail1.Init(eBrowseDetailMod.modEditacia, Table, colstyles)
         Application.DoEvents()
         ' The wait cursor stays until netBrowseDetail1_Load puts back the default.
         Cursor.Current = Cursors.WaitCursor

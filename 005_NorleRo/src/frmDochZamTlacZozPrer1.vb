@@ -97,7 +97,7 @@ Public Class frmDochZamTlacZozPrer1
 
         Dim gStyles As Collection
         Call NastavGrid(gStyles)
-        ModFormulara = ControlLib.eBrowseDetailMod.Zobraz
+        ModFormulara = ControlLib.eBrowseDetailMod.modZobraz
         netBrowseDetail1.Init(ModFormulara, TableZoznam, gStyles)
         netBrowseDetail1.SetAutoColWidth(2, False)
 
@@ -198,7 +198,7 @@ Public Class frmDochZamTlacZozPrer1
 
     Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
         frmP = New frmPrerusenia
-        frmP.ModFormulara = ControlLib.eBrowseDetailMod.Vyber
+        frmP.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
         frmP.WhereString = "PrichodAN = 0 AND (TypPrerus ='1' OR TypPrerus ='2')"
         frmP.MultiVyber = True
         If frmP.Init("", "") Then

@@ -132,7 +132,7 @@ Public Class frmDochZamTlacZozPrer2
         Dim colstyles As Collection = Nothing
         NastavGrid(colstyles)
 
-        ModFormulara = ControlLib.eBrowseDetailMod.Pridavanie
+        ModFormulara = ControlLib.eBrowseDetailMod.modVyber
 
         netBrowseDetail1.Init(ModFormulara, TableZoznam, colstyles)
         netBrowseDetail1.SetAutoColWidth(2, False)
@@ -257,7 +257,7 @@ Public Class frmDochZamTlacZozPrer2
 
     Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
         frmP = New frmPrerusenia
-        frmP.ModFormulara = ControlLib.eBrowseDetailMod.VyberZoznamu
+        frmP.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
 
         ' Only absence types with PrichodAN = 0 and TypPrerus 1 or 2 are offered.
         frmP.WhereString = "PrichodAN = 0 AND (TypPrerus ='1' OR TypPrerus ='2')"

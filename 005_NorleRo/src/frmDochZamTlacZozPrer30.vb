@@ -141,14 +141,14 @@ Public Class frmDochZamTlacZozPrer30
         Me.NastavGrid1(polozkaZoznamCol)
         Me.NastavGrid2(polozkaZoznamCol2)
 
-        Me.gridPrerus.Init(eBrowseDetailMod.Zaznam, Me.TableZoznamPrerus, polozkaZoznamCol)
+        Me.gridPrerus.Init(eBrowseDetailMod.modZobraz, Me.TableZoznamPrerus, polozkaZoznamCol)
         Me.gridPrerus.SetLastColWidth()
         Me.gridPrerus.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
         Me.gridPrerus.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         Me.gridPrerus.ButtonOdstranit.Top = 70
         Me.gridPrerus.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
-        Me.gridPripl.Init(eBrowseDetailMod.Zaznam, Me.TableZoznamSumPripl, polozkaZoznamCol2)
+        Me.gridPripl.Init(eBrowseDetailMod.modZobraz, Me.TableZoznamSumPripl, polozkaZoznamCol2)
         Me.gridPripl.SetLastColWidth()
         Me.gridPripl.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
         Me.gridPripl.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
@@ -266,7 +266,7 @@ Public Class frmDochZamTlacZozPrer30
 
     Private Sub gridPrerus_OnVlozit() Handles gridPrerus.OnVlozit
         frmPRERUS = New frmPrerusenia
-        frmPRERUS.ModFormulara = eBrowseDetailMod.Vyberovy
+        frmPRERUS.ModFormulara = eBrowseDetailMod.modVyber
         ' The picker offers only absence types with PrichodAN = 0. MultiVyber lets several be
         ' picked in one visit.
         frmPRERUS.WhereString = "PrichodAN = 0 "
@@ -281,7 +281,7 @@ Public Class frmDochZamTlacZozPrer30
 
     Private Sub gridPripl_OnVlozit() Handles gridPripl.OnVlozit
         frmPRIPL = New frmInePriplCis
-        frmPRIPL.ModFormulara = eBrowseDetailMod.Vyberovy
+        frmPRIPL.ModFormulara = eBrowseDetailMod.modVyber
         If frmPRIPL.Init("", "") = True Then
             frmPRIPL.ShowDialog(Me)
         End If

@@ -123,7 +123,7 @@ Public Class frmExportPAMFilter
                 TableZoznamSkup.Rows.Add(rowNew)
             Next
             NastavGridSkup(clnstylesSkup)
-            ModFormulara = ControlLib.eBrowseDetailMod.eFixColNoEdit
+            ModFormulara = ControlLib.eBrowseDetailMod.modZobraz
             GridZoznamSkupOrg.Init(ModFormulara, TableZoznamSkup, clnstylesSkup)
         Else
             Dim org As New CalriTro.OrgStruktOp
@@ -139,7 +139,7 @@ Public Class frmExportPAMFilter
                 TableZoznamOrg.Rows.Add(rowNew)
             Next
             NastavGridOrg(clnstylesorg)
-            ModFormulara = ControlLib.eBrowseDetailMod.eFixColNoEdit
+            ModFormulara = ControlLib.eBrowseDetailMod.modZobraz
             GridZoznamSkupOrg.Init(ModFormulara, TableZoznamOrg, clnstylesorg)
         End If
 
@@ -147,7 +147,7 @@ Public Class frmExportPAMFilter
         ' eKodOrg.
         NacitajZamestnancov("", True, eKodOrg.Text)
         NastavGridZam(clnstyles)
-        ModFormulara = ControlLib.eBrowseDetailMod.eFixColNoEdit
+        ModFormulara = ControlLib.eBrowseDetailMod.modZobraz
         GridZoznamZam.Init(ModFormulara, TableZoznamZam, clnstyles)
 
 

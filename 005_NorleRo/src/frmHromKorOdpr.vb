@@ -99,7 +99,7 @@ Public Class frmHromKorOdpr
 
         Dim colstyles As Collection
         NastavGrid(colstyles)
-        netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.bdmVyber, TableZoznam, colstyles)
+        netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.modVyber, TableZoznam, colstyles)
         netBrowseDetail1.SetLastColWidth()
         netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
         netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))
@@ -934,7 +934,7 @@ Public Class frmHromKorOdpr
     ''' </summary>
     Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
         frmO = New frmSkupiny
-        frmO.ModFormulara = ControlLib.eBrowseDetailMod.bdmPridat
+        frmO.ModFormulara = ControlLib.eBrowseDetailMod.modEditacia
         frmO.WhereString = Main.GlobalLib.WherePrePristupNaSkup()
         If frmO.Init("", "", True) Then
             frmO.ShowDialog(Me)

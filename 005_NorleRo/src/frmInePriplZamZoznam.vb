@@ -100,7 +100,7 @@ Public Class frmInePriplZamZoznam
                 NastavGridSumarnePriplatky(colstylesGDMas)
 
                 gridPripl.EnableMultiSelection = False
-                gridPripl.Init(eBrowseDetailMod.browseMaster, mCisInePripl.cisDataTable, colstylesGDMas)
+                gridPripl.Init(eBrowseDetailMod.modEditacia, mCisInePripl.cisDataTable, colstylesGDMas)
 
                 mCisZam = New ZamestnanecOp(True, Date.Today)
                 ' This condition is taken once from Date.Today, so the employee list does not
@@ -134,7 +134,7 @@ Public Class frmInePriplZamZoznam
 
                 NastavGridZam(colstylesGDMasZam)
                 gridZam.EnableMultiSelection = True
-                gridZam.Init(eBrowseDetailMod.browseMasterDetail, mTableZam, colstylesGDMasZam)
+                gridZam.Init(eBrowseDetailMod.modEditacia, mTableZam, colstylesGDMasZam)
 
                 gridZam.SetAutoColWidth(cGridZamAC, True)
 

@@ -97,7 +97,7 @@ Public Class frmKalGen
 
             NastavGridDoby(cols)
             gridDoby.EnableMultiSelection = False
-            gridDoby.Init(Global.ControlLib.eBrowseDetailMod.Browse, mTableDoby, cols)
+            gridDoby.Init(Global.ControlLib.eBrowseDetailMod.modZobraz, mTableDoby, cols)
             gridDoby.SetLastColWidth()
         End If
 
@@ -112,7 +112,7 @@ Public Class frmKalGen
 
         NastavGridShow(cols1)
         NetBrowseDet1.EnableMultiSelection = False
-        NetBrowseDet1.Init(Global.ControlLib.eBrowseDetailMod.Detail, mTableShow, cols1)
+        NetBrowseDet1.Init(Global.ControlLib.eBrowseDetailMod.modEditacia, mTableShow, cols1)
         NetBrowseDet1.SetLastColWidth()
 
         ' From January to May the view runs from 15 December of last year to the end of this year.
@@ -919,7 +919,7 @@ Public Class frmKalGen
         Dim Doby As frmDoby
 
         Doby = New frmDoby
-        Doby.ModFormulara = Global.ControlLib.eBrowseDetailMod.Detail
+        Doby.ModFormulara = Global.ControlLib.eBrowseDetailMod.modEditacia
         ' Without a selected schedule, the detail form opens with no preset key. The grid position
         ' is restored after the refresh.
         If d Is Nothing Then

@@ -102,7 +102,7 @@ Partial Public Class frmKalendare
             netBrowseDetail1.Init(ModFormulara, mTableM, colstyles)
 
             ' ak je hodnota pre zamestnanca 1 tak nemozem robit kopiu kalendara
-            If ModFormulara = eBrowseDetailMod.vysBrowse Then
+            If ModFormulara = eBrowseDetailMod.modZobraz Then
                 mnuNovyKopiou.Enabled = False
                 mnuImportPlan.Enabled = False
                 mnuImportFond.Enabled = False
@@ -110,7 +110,7 @@ Partial Public Class frmKalendare
 
             ' Only rights level "4" outside vysBrowse enables these menus. The three plan/fund
             ' menus additionally need DB_RozsUzav.
-            If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" AndAlso Not ModFormulara = eBrowseDetailMod.vysBrowse Then
+            If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" AndAlso Not ModFormulara = eBrowseDetailMod.modZobraz Then
                 mnuZmenaKodu.Enabled = True
                 mnuNovyKopiou.Enabled = True
                 If GlobalLib.Nastavenia.DB_RozsUzav Then

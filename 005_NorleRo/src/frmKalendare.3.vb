@@ -28,17 +28,17 @@ Partial Public Class frmKalendare
         Dim vNastMask As Collection
         NastavGridDobyKal(vNastMask)
         ' The periods grid edits mTableDobyKal in memory, using the column mask built just above.
-        gridDobyKal.Init(eBrowseDetailMod.InMemoryMod, mTableDobyKal, vNastMask)
+        gridDobyKal.Init(eBrowseDetailMod.modEditacia, mTableDobyKal, vNastMask)
 
         'ak sa pouziva rozsirene uzavierka
         If Main.GlobalLib.Nastavenia.DB_RozsUzav = True Then
             Dim vNastMaskKalPl As Collection
             NastavGridKalPlan(vNastMaskKalPl)
-            gridKalPlan.Init(eBrowseDetailMod.InMemoryMod, mTableKalPlan, vNastMaskKalPl)
+            gridKalPlan.Init(eBrowseDetailMod.modEditacia, mTableKalPlan, vNastMaskKalPl)
 
             Dim vNastMaskF As Collection
             NastavGridKalFond(vNastMaskF)
-            gridKalFond.Init(eBrowseDetailMod.InMemoryMod, mTableKalFond, vNastMaskF)
+            gridKalFond.Init(eBrowseDetailMod.modEditacia, mTableKalFond, vNastMaskF)
         End If
 
         Dim zaokrHlav As String = ""

@@ -85,7 +85,7 @@ Public Class frmKartaTlac
                     ' NastavGrid replaces mKolNast through ByRef, so it need not be created here.
                     Me.NastavGrid(mKolNast)
                     Me.gridLog.EnableMultiSelection = False
-                    Me.gridLog.Init(ControlLib.eBrowseDetailMod.View, m_table, mKolNast)
+                    Me.gridLog.Init(ControlLib.eBrowseDetailMod.modZobraz, m_table, mKolNast)
                     Me.gridLog.SetLastColWidth()
 
                 Catch db As CDSException ' presmeruje databazove

@@ -111,7 +111,7 @@ Public Class frmKorekcieDoba
 
             NastavGridDoby(GridStylesDoby)
             gridDoby.EnableMultiSelection = False
-            gridDoby.Init(eBrowseDetailMod.eBrowse, mTableDoby, GridStylesDoby)
+            gridDoby.Init(eBrowseDetailMod.modZobraz, mTableDoby, GridStylesDoby)
             gridDoby.SetLastColWidth()
         End If
 
@@ -128,7 +128,7 @@ Public Class frmKorekcieDoba
         NastavGridShow(CisDobyTypes)
 
         NetBrowseDet1.EnableMultiSelection = False
-        NetBrowseDet1.Init(eBrowseDetailMod.eDetail, mTableShow, CisDobyTypes)
+        NetBrowseDet1.Init(eBrowseDetailMod.modEditacia, mTableShow, CisDobyTypes)
         NetBrowseDet1.SetLastColWidth()
 
         'doplnenie prebehlych datumov
@@ -816,9 +816,9 @@ Public Class frmKorekcieDoba
 
         ' Only rights "4" open the time dialog in editable detail mode; all others browse.
         If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
-            mFrmDoby.ModFormulara = eBrowseDetailMod.eDetail
+            mFrmDoby.ModFormulara = eBrowseDetailMod.modEditacia
         Else
-            mFrmDoby.ModFormulara = eBrowseDetailMod.eBrowse
+            mFrmDoby.ModFormulara = eBrowseDetailMod.modZobraz
         End If
         If Not (objDoba Is Nothing) Then
             If (mFrmDoby.Init("KodDoba", objDoba.KodDoba) = True) Then

@@ -140,7 +140,7 @@ Public Class frmKorekcieOdpr
             Me.opZam.EnableEdit = False
             Me.opOrg.EnableEdit = False
 
-            Me.ModFormulara = eBrowseDetailMod.Normalny
+            Me.ModFormulara = eBrowseDetailMod.modEditacia
 
         ElseIf GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
 
@@ -181,7 +181,7 @@ Public Class frmKorekcieOdpr
             ' caller.
             If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Then
                 'mzdovar
-                Me.ModFormulara = eBrowseDetailMod.Normalny
+                Me.ModFormulara = eBrowseDetailMod.modEditacia
             End If
 
         End If

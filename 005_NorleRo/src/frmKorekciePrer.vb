@@ -107,7 +107,7 @@ Partial Public Class frmKorekciePrer
             eZamF.EnableEdit = False
             opZam.EnableEdit = False
             opOrg.EnableEdit = False
-            ModFormulara = eBrowseDetailMod.eAddEdit
+            ModFormulara = eBrowseDetailMod.modEditacia
         ElseIf Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava <> "4" Then
             If OsCislo = "" Then 'Prihlaseny je povereny pre danu Org
                 opOrg.rbChecked = True
@@ -125,7 +125,7 @@ Partial Public Class frmKorekciePrer
             ' on a change event.
             Call opZam_CheckedChanged(eOrg, New System.EventArgs)
             If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Then
-                ModFormulara = eBrowseDetailMod.eAddEdit
+                ModFormulara = eBrowseDetailMod.modEditacia
             End If
         Else
             If OsCislo <> "" Then

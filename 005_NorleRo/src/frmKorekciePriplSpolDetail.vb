@@ -207,7 +207,7 @@ Public Class frmKorekciePriplSpolDetail
         posl_text = mCisVstupy.SQLOp & " WHERE " & where_string
         posl_text &= " ORDER BY  d.VstupDat ASC, d.VstupCas ASC, IDVstup ASC "
         mCisVstupy.LoadData(posl_text)
-        gridPrerusenia.Init(ControlLib.eBrowseDetailMod.msdReadOnly, mCisVstupy.cisDataTable, col_style)
+        gridPrerusenia.Init(ControlLib.eBrowseDetailMod.modZobraz, mCisVstupy.cisDataTable, col_style)
         mInit = False
         Init = True
 

@@ -20,7 +20,7 @@ Partial Public Class frmMain
     Private Sub mnuSviatky_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSviatky.Click
         Dim vFrm As New frmSviatky()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         ' The dialog only opens when Init returns True. Handlers that call Init without checking
         ' it always show their dialog.
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
@@ -39,7 +39,7 @@ Partial Public Class frmMain
 
 		Dim vFrm As New frmOrgStrukt()
 
-		vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+		vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
 		If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
 		vFrm = Nothing
 
@@ -55,14 +55,14 @@ Partial Public Class frmMain
     Private Sub mnuNeopravnenyVstup_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNeopravnenyVstup.Click
         Dim vFrm As New frmNeopravnenyVstup()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
     Private Sub mnuPritomnost_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPritomnost.Click
         Dim vFrm As New frmPritomnost()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init() Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -70,21 +70,21 @@ Partial Public Class frmMain
 
         Dim vFrm As New frmPrerusenia()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
     Private Sub mnuPreruseniaA_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPreruseniaA.Click
         Dim vFrm As New frmPreruseniaA()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
     Private Sub mnuAbsencie_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuAbsencie.Click
         Dim vFrm As New frmAbsencie()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -108,7 +108,7 @@ Partial Public Class frmMain
 
         Dim vFrm As New frmKalendare()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -178,14 +178,14 @@ Partial Public Class frmMain
     Private Sub mnuChybneVstupy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuChybneVstupy.Click
         Dim vFrm As New frmVstupChyba()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
     Private Sub mnuPlatneKarty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPlatneKarty.Click
         Dim vFrm As New frmPlatneKarty()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -256,7 +256,7 @@ Partial Public Class frmMain
 
         Dim vFrm As New frmKorekcieOdpr()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -264,7 +264,7 @@ Partial Public Class frmMain
 
         Dim vFrm As New frmKorekciePrer()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -514,7 +514,7 @@ Partial Public Class frmMain
 
         Dim vFrm As New frmMzdoveFormy()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         vFrm.Init("", "")
         vFrm.ShowDialog(Me)
 
@@ -616,7 +616,7 @@ Partial Public Class frmMain
         Dim vFrm As New frmXSamsStav
 
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -625,7 +625,7 @@ Partial Public Class frmMain
 
         Dim vFrm As New frmXSamsprer()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
 
@@ -637,7 +637,7 @@ Partial Public Class frmMain
         If GlobalLib.Nastavenia.DB_RozsUzav = False Then
             Dim vFrm As New frmUzav()
 
-            vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+            vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
             If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
             vFrm = Nothing
         End If
@@ -706,14 +706,14 @@ Partial Public Class frmMain
 		If GlobalLib.Nastavenia.DB_RozsUzav Then
 			Dim vFrm As New frmPoznamky()
 
-			vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+			vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
 			If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
 			vFrm = Nothing
 		Else
 			If GlobalLib.Nastavenia.AbsenAkoPozn = "1" Then
 				Dim vFrm As New frmAbsencie()
 
-				vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+				vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
 				If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
 				vFrm = Nothing
 			End If
@@ -742,7 +742,7 @@ Partial Public Class frmMain
     Private Sub mnuDruhyNadcasov_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDruhyNadcasov.Click
 
         Dim vFrm As New frmDruhNadcasu()
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         vFrm.Init("", "")
         vFrm.ShowDialog(Me)
 
@@ -758,7 +758,7 @@ Partial Public Class frmMain
     Private Sub mnuPracoviska_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPracoviska.Click
         Dim vFrm As New frmPracoviska()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -766,7 +766,7 @@ Partial Public Class frmMain
     Private Sub mnuCinnosti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuCinnosti.Click
         Dim vFrm As New frmPracCinn()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -782,7 +782,7 @@ Partial Public Class frmMain
     Private Sub mnuPSMaster_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPSMaster.Click
         Dim vFrm As New frmPSMaster()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -790,7 +790,7 @@ Partial Public Class frmMain
     Private Sub mnuPSAccess_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPSAccess.Click
         Dim vFrm As New frmPSAccess()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -798,7 +798,7 @@ Partial Public Class frmMain
     Private Sub mnuCasPasma_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPSCasPasma.Click
         Dim vFrm As New frmPSTimezone()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -806,7 +806,7 @@ Partial Public Class frmMain
     Private Sub mnuPSAutomody_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPSAutomody.Click
         Dim vFrm As New frmPSAutomod()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -814,7 +814,7 @@ Partial Public Class frmMain
     Private Sub mnuPSPreddef_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPSPreddef.Click
         Dim vFrm As New frmPSPreddef()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -822,7 +822,7 @@ Partial Public Class frmMain
     Private Sub mnuHospodStred_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHospodStred.Click
         Dim vFrm As New frmHospodStred()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub
@@ -830,7 +830,7 @@ Partial Public Class frmMain
     Private Sub mnuMzdy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuMzdy.Click
         Dim vFrm As New frmMzda()
 
-        vFrm.ModFormulara = ControlLib.eBrowseDetailMod.eBDModeNewSearch
+        vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
         If vFrm.Init("", "") Then vFrm.ShowDialog(Me)
         vFrm = Nothing
     End Sub

@@ -1024,7 +1024,7 @@ Partial Public Class frmNastavenia
         ' first and then Init, holds for every grid below.
         NastavGridPAM(prtDS)
         GridPAM.EnableMultiSelection = False
-        GridPAM.Init(ControlLib.eBrowseDetailMod.bdmBrowse, mTablePAM, prtDS)
+        GridPAM.Init(ControlLib.eBrowseDetailMod.modZobraz, mTablePAM, prtDS)
         GridPAM.SetAutoColWidth(1, False)
 
 
@@ -1045,7 +1045,7 @@ Partial Public Class frmNastavenia
         End Try
         NastavGridNeexportPAM(neexpPAMDS)
         gridNeexportPAM.EnableMultiSelection = False
-        gridNeexportPAM.Init(ControlLib.eBrowseDetailMod.bdmDetail, mTableNeexportPAM, neexpPAMDS)
+        gridNeexportPAM.Init(ControlLib.eBrowseDetailMod.modEditacia, mTableNeexportPAM, neexpPAMDS)
         gridNeexportPAM.SetLastColWidth()
 
         mCisAthosPAM = New PAMAthosOp
@@ -1084,12 +1084,12 @@ Partial Public Class frmNastavenia
 
         NastavgridAthos(athosDS)
         gridAthos.EnableMultiSelection = False
-        gridAthos.Init(ControlLib.eBrowseDetailMod.bdmDetail, mTableAthosPAM, athosDS)
+        gridAthos.Init(ControlLib.eBrowseDetailMod.modEditacia, mTableAthosPAM, athosDS)
         gridAthos.SetLastColWidth()
 
         NastavgridPamNahrad(nahradDS)
         gridPamNahrad.EnableMultiSelection = False
-        gridPamNahrad.Init(ControlLib.eBrowseDetailMod.bdmDetail, mTableNahradPAM, nahradDS)
+        gridPamNahrad.Init(ControlLib.eBrowseDetailMod.modEditacia, mTableNahradPAM, nahradDS)
         gridPamNahrad.SetLastColWidth()
 
         mCisElZiadPozn = New ElZiadostPoznOp
@@ -1110,7 +1110,7 @@ Partial Public Class frmNastavenia
 
         NastavgridElZiadPozn(elZiadDS)
         gridElZiadPozn.EnableMultiSelection = False
-        gridElZiadPozn.Init(ControlLib.eBrowseDetailMod.bdmDetail, mTableElZiadPozn, elZiadDS)
+        gridElZiadPozn.Init(ControlLib.eBrowseDetailMod.modEditacia, mTableElZiadPozn, elZiadDS)
         gridElZiadPozn.SetLastColWidth()
 
         If GlobalLib.Nastavenia.SumarPrerUzavInd = "1" Then
@@ -1171,7 +1171,7 @@ Partial Public Class frmNastavenia
                 mTableSumarPrerUzav.Rows.Add(noveSumarPrerUzav)
             Next
         End If
-        gridSumarPrerUzav.Init(ControlLib.eBrowseDetailMod.bdmDetail, mTableSumarPrerUzav, sumarPrerUzavDS)
+        gridSumarPrerUzav.Init(ControlLib.eBrowseDetailMod.modEditacia, mTableSumarPrerUzav, sumarPrerUzavDS)
         gridSumarPrerUzav.SetLastColWidth()
 
 
@@ -1186,7 +1186,7 @@ Partial Public Class frmNastavenia
         gridIntDoPrerus.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, "Odobrať")
         ' Unlike the summary grid, this grid and the two below are bound to tables held on
         ' GlobalLib.Nastavenia rather than to a table built here.
-        gridIntDoPrerus.Init(ControlLib.eBrowseDetailMod.bdmDetail, GlobalLib.Nastavenia.IntDoPrerusTab, intDoPrerusDS)
+        gridIntDoPrerus.Init(ControlLib.eBrowseDetailMod.modEditacia, GlobalLib.Nastavenia.IntDoPrerusTab, intDoPrerusDS)
         gridIntDoPrerus.SetLastColWidth()
 
         NastavGridSpecPripl(specPriplDS)
@@ -1198,7 +1198,7 @@ Partial Public Class frmNastavenia
         gridSpecPripl.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnFilterOn, False)
         gridSpecPripl.ButtonPosition(ControlLib.netBrowseDet.eButtons.btnOdstranit, 1)
         gridSpecPripl.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, "Odobrať")
-        gridSpecPripl.Init(ControlLib.eBrowseDetailMod.bdmDetail, GlobalLib.Nastavenia.SpecPriplTab, specPriplDS)
+        gridSpecPripl.Init(ControlLib.eBrowseDetailMod.modEditacia, GlobalLib.Nastavenia.SpecPriplTab, specPriplDS)
         gridSpecPripl.SetLastColWidth()
 
         NastavGridKorDobaPripl(korDobaPriplDS)
@@ -1210,7 +1210,7 @@ Partial Public Class frmNastavenia
         gridKorDobaPripl.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnFilterOn, False)
         gridKorDobaPripl.ButtonPosition(ControlLib.netBrowseDet.eButtons.btnOdstranit, 1)
         gridKorDobaPripl.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, "Odobrať")
-        gridKorDobaPripl.Init(ControlLib.eBrowseDetailMod.bdmDetail, GlobalLib.Nastavenia.KorDobaPriplTab, korDobaPriplDS)
+        gridKorDobaPripl.Init(ControlLib.eBrowseDetailMod.modEditacia, GlobalLib.Nastavenia.KorDobaPriplTab, korDobaPriplDS)
         gridKorDobaPripl.SetAutoColWidth(1, False)
 
         '== Tlac ========================================
@@ -1394,7 +1394,7 @@ Partial Public Class frmNastavenia
         ' Both print grids take their column layout from NastavGridTlac1, each with its own
         ' collection. The button settings are applied after Init.
         NastavGridTlac1(cisStrTyp)
-        gridTlac1.Init(ControlLib.eBrowseDetailMod.bdmDetail, mTableTlac1Zoznam, cisStrTyp)
+        gridTlac1.Init(ControlLib.eBrowseDetailMod.modEditacia, mTableTlac1Zoznam, cisStrTyp)
         gridTlac1.SetLastColWidth()
         gridTlac1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
         gridTlac1.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
@@ -1404,7 +1404,7 @@ Partial Public Class frmNastavenia
         NastavTlacidlaGridTlac1()
 
         NastavGridTlac1(cisStrTyp2)
-        gridTlac2.Init(ControlLib.eBrowseDetailMod.bdmDetail, mTableTlac2Zoznam, cisStrTyp2)
+        gridTlac2.Init(ControlLib.eBrowseDetailMod.modEditacia, mTableTlac2Zoznam, cisStrTyp2)
         gridTlac2.SetLastColWidth()
         gridTlac2.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
         gridTlac2.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))

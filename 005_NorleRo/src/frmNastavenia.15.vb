@@ -295,7 +295,7 @@ Partial Public Class frmNastavenia
 
         Dim frm As New frmPrerusenia
 
-        frm.ModFormulara = eBrowseDetailMod.edbFixedPosun
+        frm.ModFormulara = eBrowseDetailMod.modEditacia
         ' The list is refreshed only when Init succeeded, and only after the modal dialog has
         ' closed.
         If frm.Init("", "") Then

@@ -79,7 +79,7 @@ Partial Public Class frmOSNastavenia
         ' gridPristup.Init uses colstyles.
         NastavGrid(colstyles)
         gridPristup.EnableMultiSelection = False
-        gridPristup.Init(ControlLib.eBrowseDetailMod.eInitAll, data.cisDataTable, colstyles)
+        gridPristup.Init(ControlLib.eBrowseDetailMod.modEditacia, data.cisDataTable, colstyles)
         gridPristup.SetAutoColWidth(1, False)
 
         If Main.GlobalLib.Nastavenia.NastaveniaOS.NarokZobrazit = "1" Then chkNarokZobrazit.Checked = True

@@ -94,7 +94,7 @@ Public Class frmOrgStruktTree
             End Try
             ' Fills tmpcolstyles through ByRef. It has no value before this call.
             NastavGridZam(tmpcolstyles)
-            netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.BrowseOnly, mTableD, tmpcolstyles)
+            netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.modZobraz, mTableD, tmpcolstyles)
             NetTreeDetail1.Init(ControlLib.eTreeDetailMod.TreeOnly, mTableM)
             ' Needs mTableM loaded and the control initialised. ExpandAll follows once the nodes
             ' exist.

@@ -95,7 +95,7 @@ Public Class frmPSAutomod
             netBrowseDetail1.Init(ModFormulara, mTableM, colstyles)
 
             ' In browse mode creating a copy is not offered.
-            If ModFormulara = eBrowseDetailMod.Browse Then
+            If ModFormulara = eBrowseDetailMod.modZobraz Then
                 mnuNovyKopiou.Enabled = False
             End If
         Else
@@ -324,7 +324,7 @@ Public Class frmPSAutomod
         gridPasma.ButtonText(eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
         gridPasma.ButtonPosition(eButtons.btnOpravit, 1)
         gridPasma.ButtonPosition(eButtons.btnOdstranit, 2)
-        gridPasma.Init(eBrowseDetailMod.Browse, mTable, colStyles)
+        gridPasma.Init(eBrowseDetailMod.modZobraz, mTable, colStyles)
         mTable = Nothing
     End Sub
 
@@ -454,9 +454,9 @@ Public Class frmPSAutomod
         eNazovAM.EnableEdit = enabledetail
         ePoznamkaAM.EnableEdit = enabledetail
         If enabledetail Then
-            gridPasma.RefreshControl(eBrowseDetailMod.Opravit, -1, False)
+            gridPasma.RefreshControl(eBrowseDetailMod.modEditacia, -1, False)
         Else
-            gridPasma.RefreshControl(eBrowseDetailMod.Browse, -1, False)
+            gridPasma.RefreshControl(eBrowseDetailMod.modZobraz, -1, False)
         End If
     End Sub
 

@@ -60,7 +60,7 @@ Public Class frmPSPreddefPasma
                 Dim colstyles As Collection
                 NastavGridTimezone(colstyles)
                 gridTZ.EnableMultiSelection = False
-                gridTZ.Init(eBrowseDetailMod.FormReadOnly, mTableTimezone, colstyles)
+                gridTZ.Init(eBrowseDetailMod.modZobraz, mTableTimezone, colstyles)
                 gridTZ.SetLastColWidth()
                 mCisM.LoadData(mSQL)
                 mTableM = mCisM.cisDataTable
@@ -78,7 +78,7 @@ Public Class frmPSPreddefPasma
         Dim colstyles2 As Collection
         NastavGridShow(colstyles2)
         NetBrowseDet1.EnableMultiSelection = False
-        NetBrowseDet1.Init(eBrowseDetailMod.FormReadOnly, mTableM, colstyles2)
+        NetBrowseDet1.Init(eBrowseDetailMod.modZobraz, mTableM, colstyles2)
         NetBrowseDet1.SetLastColWidth()
         Init = True
         mInit = False
@@ -434,7 +434,7 @@ CleanUp:
             End Try
         End If
         Dim frmCasovaZona As New frmPSTimezone
-        frmCasovaZona.ModFormulara = eBrowseDetailMod.FormReadOnly
+        frmCasovaZona.ModFormulara = eBrowseDetailMod.modZobraz
         If objTimezone IsNot Nothing Then
             ' The detail opens read-only; when no zone is selected, it opens with an empty key.
             If frmCasovaZona.Init("IDTZ", objTimezone.IDTZ) Then frmCasovaZona.ShowDialog(Me)

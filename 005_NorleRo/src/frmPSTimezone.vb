@@ -129,7 +129,7 @@ Public Class frmPSTimezone
             netBrowseDetail1.Init(ModFormulara, mTableM, vStlpce)
 
             ' In select mode the form only picks a zone, so copy is disabled.
-            If ModFormulara = eBrowseDetailMod.browsedetailSelect Then
+            If ModFormulara = eBrowseDetailMod.modVyber Then
                 mnuNovyKopiou.Enabled = False
             End If
         Else  'dbConn.GetStateConn() = 1
@@ -431,7 +431,7 @@ Public Class frmPSTimezone
         gridPasma.EnableMultiSelection = False
         ' The band grid starts empty and read-only. VyplnPasmaZony binds the rows of the shown
         ' zone later.
-        gridPasma.Init(eBrowseDetailMod.browsedetailSelect, prazdnaTable, vStlpce)
+        gridPasma.Init(eBrowseDetailMod.modVyber, prazdnaTable, vStlpce)
         prazdnaTable = Nothing
     End Sub
 #End Region
@@ -569,9 +569,9 @@ Public Class frmPSTimezone
 
         If enabledetail Then
             ' Band editing is allowed only while the zone detail is editable.
-            gridPasma.RefreshControl(eBrowseDetailMod.browsedetailNewEdit)
+            gridPasma.RefreshControl(eBrowseDetailMod.modEditacia)
         Else
-            gridPasma.RefreshControl(eBrowseDetailMod.browsedetailSelect)
+            gridPasma.RefreshControl(eBrowseDetailMod.modVyber)
         End If
     End Sub
 

@@ -104,7 +104,7 @@ Public Class frmPSVstupPrerusenia
         mCaption = Me.Text
 
 
-        mModFormulara = ControlLib.eBrowseDetailMod.R
+        mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
 
 
         Dim pomZam As Object
@@ -189,18 +189,18 @@ Public Class frmPSVstupPrerusenia
             pomZam = eZam
             CGlobalFrm.NacitajZam(pomZam, GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo, Nothing)
             eZam = pomZam
-            If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then mModFormulara = ControlLib.eBrowseDetailMod.R
+            If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
             eZam.EnableEdit = False
         ElseIf GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
             lblZam.Font = New Font(lblZam.Font, FontStyle.Regular)
 
         Else
             If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-                mModFormulara = ControlLib.eBrowseDetailMod.R
+                mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
             End If
 
             ' predpokladany READONLY mod pre PPVBezEviPrer = 1
-            If GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then mModFormulara = ControlLib.eBrowseDetailMod.R
+            If GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
         End If
 
 

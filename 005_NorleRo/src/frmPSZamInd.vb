@@ -429,7 +429,7 @@ Public Class frmPSZamInd
 
     Private Sub cmdCopy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdCopy.Click
         Dim fr As New frmPSPreddef
-        fr.ModFormulara = ControlLib.eBrowseDetailMod.JeLookUp
+        fr.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
         If fr.Init("", "") Then
             Call fr.ShowDialog(Me)
             If fr.VybranyObjekt Is Nothing Then

@@ -75,7 +75,7 @@ Public Class frmPSZamPreddef
 
                 'inicializacia grid controla
                 gridPreddef.EnableMultiSelection = True
-                gridPreddef.Init(eBrowseDetailMod.BrowseDet, mCisPreddef.cisDataTable, gridStylePreddef)
+                gridPreddef.Init(eBrowseDetailMod.modEditacia, mCisPreddef.cisDataTable, gridStylePreddef)
 
                 'nacitanie tabulku zamestnancov
                 mCisZam = New ZamestnanecOp(True, Date.Today)
@@ -106,7 +106,7 @@ Public Class frmPSZamPreddef
 
                 'inicializacia grid controla
                 gridZam.EnableMultiSelection = True
-                gridZam.Init(eBrowseDetailMod.BrowseDetRaster, mTableZam, gridStyle)
+                gridZam.Init(eBrowseDetailMod.modEditacia, mTableZam, gridStyle)
                 gridZam.SetAutoColWidth(cGridZamAC, True)
 
 
@@ -490,7 +490,7 @@ Public Class frmPSZamPreddef
         End If
 
         Dim frmPSPreddef As New frmPSPreddef
-        frmPSPreddef.ModFormulara = eBrowseDetailMod.BrowseDet
+        frmPSPreddef.ModFormulara = eBrowseDetailMod.modEditacia
         ' With no profile selected, the detail form is opened with an empty key.
         If Not preddefinovany Is Nothing Then
             If frmPSPreddef.Init("IDDEF", preddefinovany.IDDEF) Then

@@ -138,7 +138,7 @@ Public Class frmPlanCD
             NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
             NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
             NetBrowseDet1.EnableMultiSelection = False
-            NetBrowseDet1.Init(ControlLib.eBrowseDetailMod.TreeBrowse, mTableM, ColStyles)
+            NetBrowseDet1.Init(ControlLib.eBrowseDetailMod.modEditacia, mTableM, ColStyles)
             Me.NetBrowseDet1.SetAutoColWidth(IndexNazovPrer, False)
             NastavOdstranit()
 

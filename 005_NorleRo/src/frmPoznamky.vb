@@ -62,7 +62,7 @@ Partial Public Class frmPoznamky
             Me.eZamF.EnableEdit = False
             Me.opZam.EnableEdit = False
             Me.opOrg.EnableEdit = False
-            Me.ModFormulara = ControlLib.eBrowseDetailMod.eReadOnly
+            Me.ModFormulara = ControlLib.eBrowseDetailMod.modZobraz
         ElseIf Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava <> "4" Then
             '"4" - môže uvažovať ako keby aj pracovník
             Me.opOrg.rbChecked = True
@@ -76,7 +76,7 @@ Partial Public Class frmPoznamky
             ' enables chkOrgPod.
             Me.opZam_CheckedChanged(Me.eOrgF, New System.EventArgs)
             If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Then
-                Me.ModFormulara = ControlLib.eBrowseDetailMod.eReadOnly
+                Me.ModFormulara = ControlLib.eBrowseDetailMod.modZobraz
             End If
         End If
 
@@ -138,7 +138,7 @@ Partial Public Class frmPoznamky
             'Inicializuje browse detail
             netBrowseDetail1.Init(ModFormulara, mTableM, colstyles)
             ' Read-only users must not start a copy from the menu either.
-            If Me.ModFormulara = ControlLib.eBrowseDetailMod.eReadOnly Then
+            If Me.ModFormulara = ControlLib.eBrowseDetailMod.modZobraz Then
                 mnuVlozitKopiou.Enabled = False
             End If
 

@@ -139,15 +139,15 @@ Public Class frmPracCinn
             End If
         End With
 
-        If ModFormulara = eBrowseDetailMod.SearchDialog Then
+        If ModFormulara = eBrowseDetailMod.modVyber Then
             Me.mnuNovyKopiou.Enabled = False
         End If
 
         ' EnabledEdit is tested as a flag, so copying is disabled whenever that bit is set,
         ' whatever other bits are set.
-        If (mModFormulara And eBrowseDetailMod.EnabledEdit) = eBrowseDetailMod.EnabledEdit Then Me.mnuNovyKopiou.Enabled = False
+        If (mModFormulara And eBrowseDetailMod.modEditacia) = eBrowseDetailMod.modEditacia Then Me.mnuNovyKopiou.Enabled = False
 
-        If mModFormulara = eBrowseDetailMod.DisabledEdit Then
+        If mModFormulara = eBrowseDetailMod.modZobraz Then
             Me.mnuNovyKopiou.Enabled = False
 
         End If

@@ -110,19 +110,19 @@ Public Class frmPracoviska
                 Cursor.Current = Cursors.Default
                 Return False
             End Try
-            If Me.ModFormulara = ControlLib.eBrowseDetailMod.ShowDetail Then
+            If Me.ModFormulara = ControlLib.eBrowseDetailMod.modZobraz Then
                 Me.mnuNovyKopiou.Enabled = False
                 Me.mnuImport.Enabled = False
             End If
 
             ' Bitwise test also catches combined modes that include ShowDetail, which the equality
             ' test above misses.
-            If (mModFormulara And ControlLib.eBrowseDetailMod.ShowDetail) = ControlLib.eBrowseDetailMod.ShowDetail Then
+            If (mModFormulara And ControlLib.eBrowseDetailMod.modZobraz) = ControlLib.eBrowseDetailMod.modZobraz Then
                 Me.mnuNovyKopiou.Enabled = False
                 Me.mnuImport.Enabled = False
             End If
 
-            If mModFormulara = ControlLib.eBrowseDetailMod.ShowGrid Then
+            If mModFormulara = ControlLib.eBrowseDetailMod.modZobraz Then
                 Me.mnuNovyKopiou.Enabled = False
                 Me.mnuImport.Enabled = False
             End If

@@ -119,7 +119,7 @@ Public Class frmPreruseniaA
             NastavDetail()
 
             netBrowseDetail1.EnableMultiSelection = MultiVyber
-            netBrowseDetail1.Init(ModFormulara + eBrowseDetailMod.KalendarModuleMode, mTableM, coll)
+            netBrowseDetail1.Init(ModFormulara, mTableM, coll)
         Else
             CMsgText.MessageWDS("110", "", "", "")
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default

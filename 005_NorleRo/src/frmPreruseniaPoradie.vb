@@ -74,7 +74,7 @@ Partial Class frmPreruseniaPoradie
             NastavGrid(colstyles)
 
             netBrowseDetail1.EnableMultiSelection = False
-            netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.DataGridAColumn, mTableM, colstyles)
+            netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.modEditacia, mTableM, colstyles)
         Else
             CMsgText.MessageWDS("110")
             Cursor.Current = Cursors.Default

@@ -74,7 +74,7 @@ Public Class frmPrezerBackup
         NastavGrid(colstylesSP)
 
         gridZaloha.EnableMultiSelection = False
-        gridZaloha.Init(eBrowseDetailMod.eNetFormat, mTableZaloha, colstylesSP)
+        gridZaloha.Init(eBrowseDetailMod.modZobraz, mTableZaloha, colstylesSP)
         gridZaloha.SetLastColWidth()
         Return True
     End Function

@@ -114,7 +114,7 @@ Public Class frmPrikazNadcasPrehlad
             NastavGrid(colstylesm)
 
             netBrowseDetail1.EnableMultiSelection = True
-            netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.emPrimarnyDetail, mTableM, colstylesm)
+            netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.modEditacia, mTableM, colstylesm)
 
         Else
             CMsgText.MessageWDS("110", "", "", "")

@@ -49,7 +49,7 @@ Public Class frmPritomnostStat
 
         Dim colstyles As Collection
         Me.NastavGrid(colstyles)
-        Me.ModFormulara = ControlLib.eBrowseDetailMod.Update
+        Me.ModFormulara = ControlLib.eBrowseDetailMod.modEditacia
         Me.netBrowseDetail1.Init(Me.ModFormulara, Me.TableZoznam, colstyles)
 
         Me.netBrowseDetail1.SetLastColWidth()
@@ -220,7 +220,7 @@ Public Class frmPritomnostStat
 
     Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
         Me.frmO = New frmOrgStrukt
-        frmO.ModFormulara = ControlLib.eBrowseDetailMod.Select
+        frmO.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
         Me.frmO.MultiVyber = True
         If Me.frmO.Init("", "") Then
             Me.frmO.ShowDialog(Me)

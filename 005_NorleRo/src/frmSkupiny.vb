@@ -309,7 +309,7 @@ Public Class frmSkupiny
         NastavGridZalozkaZam(ColZamestnanci)
         GridZamSkupiny.EnableMultiSelection = False
         GridZamSkupiny.GridOnly = True
-        GridZamSkupiny.Init(eBrowseDetailMod.REFRESH, tabZamestnanci, ColZamestnanci)
+        GridZamSkupiny.Init(eBrowseDetailMod.modEditacia, tabZamestnanci, ColZamestnanci)
 
         'Vyplnenie zamestnancov skupiny
         Dim Skup As New Zamestnanec
@@ -517,7 +517,7 @@ Public Class frmSkupiny
             eNazovSkup.EnableEdit = True
             ePoznamkaSkup.EnableEdit = True
             cmdFarbaPoz.Enabled = True
-            GridZamSkupiny.RefreshControl(eBrowseDetailMod.INSERT_UPDATE, -1, False)
+            GridZamSkupiny.RefreshControl(eBrowseDetailMod.modEditacia, -1, False)
 
             ' prenastavenie doplnkoveho ovladania detailu
             NastavDoplnkoveOvladanieDetailu()
@@ -531,7 +531,7 @@ Public Class frmSkupiny
             eNazovSkup.EnableEdit = False
             ePoznamkaSkup.EnableEdit = False
             cmdFarbaPoz.Enabled = False
-            GridZamSkupiny.RefreshControl(eBrowseDetailMod.REFRESH, -1, False)
+            GridZamSkupiny.RefreshControl(eBrowseDetailMod.modEditacia, -1, False)
             mDeleteZam = Nothing
 
         End If

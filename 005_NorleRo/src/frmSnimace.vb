@@ -95,7 +95,7 @@ Public Class frmSnimace
             ' select-only modes keep the bulk actions off even for admins. Assigning to units also
             ' needs DB_SnimaceZarad.
             If (GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4") Then 'zobrazuje len ak je prihlaseny ako admin
-                If ModFormulara = eBrowseDetailMod.ReadOnlyMod Or ModFormulara = eBrowseDetailMod.VyberOnlyMod Then
+                If ModFormulara = eBrowseDetailMod.modZobraz Or ModFormulara = eBrowseDetailMod.modVyber Then
                     mnuHromZmenaKodov.Enabled = False
                     mnuImport.Enabled = False
                     mnuPriradOrg.Enabled = False

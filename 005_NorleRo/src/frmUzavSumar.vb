@@ -39,7 +39,7 @@ Public Class frmUzavSumar
         Call NastavGrid(colstyles)
 
         netBrowseDetail1.EnableMultiSelection = False
-        Call netBrowseDetail1.Init(eBrowseDetailMod.cBrowseBasic, TableUzavPrer, colstyles)
+        Call netBrowseDetail1.Init(eBrowseDetailMod.modZobraz, TableUzavPrer, colstyles)
         netBrowseDetail1.AllowGridSorting = False
 
         Return True

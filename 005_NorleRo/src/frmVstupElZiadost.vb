@@ -87,7 +87,7 @@ Public Class frmVstupElZiadost
             NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
             NetBrowseDet1.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
             NetBrowseDet1.EnableMultiSelection = CType(False, Object)
-            NetBrowseDet1.Init(eBrowseDetailMod.eMaster, mTableZiad, colstyles)
+            NetBrowseDet1.Init(eBrowseDetailMod.modZobraz, mTableZiad, colstyles)
             NetBrowseDet1.SetLastColWidth()
             NastavOdstranit()
         End If

@@ -96,7 +96,7 @@ Public Class frmVstupElZiadostPrehlad
 
             Me.NetBrowseDet1.EnableMultiSelection = False
 
-            Me.NetBrowseDet1.Init(ControlLib.eBrowseDetailMod.Master, mTableZiad, st)
+            Me.NetBrowseDet1.Init(ControlLib.eBrowseDetailMod.modZobraz, mTableZiad, st)
             NetBrowseDet1.SetLastColWidth()
 
             Call NastavOdstranit()

@@ -38,7 +38,7 @@ Public Class frmVstupElZiadostiSchvalovanie
         Init = False
         [Global].JazykovaVerzia(Me)
 
-        mModFormulara = eBrowseDetailMod.ModFormBrowse
+        mModFormulara = eBrowseDetailMod.modEditacia
         mInit = True
         mToolTipGrid.ReshowDelay = 0
         ' Rights "0" and "Z" end here with False, before the connection or the grid is touched.
@@ -52,10 +52,10 @@ Public Class frmVstupElZiadostiSchvalovanie
                 ' Rights "1" or "5", or PPVBezEviPrer "1", switch the browser to
                 ' ModFormularVystup. Right "4" keeps ModFormBrowse.
                 If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-                    mModFormulara = eBrowseDetailMod.ModFormularVystup
+                    mModFormulara = eBrowseDetailMod.modZobraz
                 End If
                 If GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
-                    mModFormulara = eBrowseDetailMod.ModFormularVystup
+                    mModFormulara = eBrowseDetailMod.modZobraz
                 End If
             End If
 

@@ -78,7 +78,7 @@ Public Class frmVstupPrerusPlanSchval
 
         Call Main.Global.JazykovaVerzia(Me)
 
-        mModFormulara = eBrowseDetailMod.OnlyEdit
+        mModFormulara = eBrowseDetailMod.modEditacia
         mInit = True
         mToolTipGrid.ReshowDelay = 0
 
@@ -95,12 +95,12 @@ Public Class frmVstupPrerusPlanSchval
         Else
             If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" _
                     Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-                mModFormulara = eBrowseDetailMod.OnlyView
+                mModFormulara = eBrowseDetailMod.modZobraz
 
             End If
 
             If Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
-                mModFormulara = eBrowseDetailMod.OnlyView
+                mModFormulara = eBrowseDetailMod.modZobraz
 
             End If
 

@@ -136,7 +136,7 @@ Public Class frmVstupPrerusVolby
             Else
                 NetBrowseDet1.EnableMultiSelection = False
             End If
-            NetBrowseDet1.Init(ControlLib.eBrowseDetailMod.eSElect, mTableM, aColStyles)
+            NetBrowseDet1.Init(ControlLib.eBrowseDetailMod.modVyber, mTableM, aColStyles)
         Else
             Call CMsgText.MessageWDS("110", "", "", "")
             System.Windows.Forms.Cursor.Current = Cursors.Default

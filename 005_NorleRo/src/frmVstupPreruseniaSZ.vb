@@ -63,7 +63,7 @@ Public Class frmVstupPreruseniaSZ
         Main.[Global].JazykovaVerzia(Me)
 
         mCaption = Me.Text
-        mModFormulara = ControlLib.eBrowseDetailMod.Browse
+        mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
         ' While mInit is True, the change handlers do not start the OK-button blink caused by
         ' filling the filter boxes here. It is cleared only after a successful load.
         mInit = True
@@ -127,7 +127,7 @@ Public Class frmVstupPreruseniaSZ
         If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "Z" Then
             CGlobalFrm.NacitajZam(eZam, Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo, Nothing)
             If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then
-                mModFormulara = ControlLib.eBrowseDetailMod.ReadOnly
+                mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
             End If
             eZam.EnableEdit = False
         ElseIf Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
@@ -136,10 +136,10 @@ Public Class frmVstupPreruseniaSZ
             ' Rights "1" and "5" are read-only. PPVBezEviPrer = "1" also makes every right that
             ' reaches this branch read-only.
             If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-                mModFormulara = ControlLib.eBrowseDetailMod.ReadOnly
+                mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
             End If
             If Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
-                mModFormulara = ControlLib.eBrowseDetailMod.ReadOnly
+                mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
             End If
         End If
 

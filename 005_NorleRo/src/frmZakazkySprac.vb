@@ -459,7 +459,7 @@ Public Class frmZakazkySprac
             ' VratNazovStlpcaDP, so this must run after the tables are taken from mZakazkySprac.
             NastavGridDennyPrehlad(coldp)
             gridDennyPrehlad.EnableMultiSelection = False
-            gridDennyPrehlad.Init(eBrowseDetailMod.BrowseDetailGD, mTableDennyPrehlad, coldp)
+            gridDennyPrehlad.Init(eBrowseDetailMod.modZobraz, mTableDennyPrehlad, coldp)
 
             gridDennyPrehlad.AllowGridSorting = False
 
@@ -467,12 +467,12 @@ Public Class frmZakazkySprac
             colsp = New Collection()
             NastavgridSumarZakObd(colsp)
             gridSumarZakObd.EnableMultiSelection = False
-            gridSumarZakObd.Init(eBrowseDetailMod.BrowseDetailGD, mTableSumarZakObd, colsp)
+            gridSumarZakObd.Init(eBrowseDetailMod.modZobraz, mTableSumarZakObd, colsp)
 
             colsrzd = New Collection()
             NastavgridRozpisZakDen(colsrzd)
             gridRozpisZakDen.EnableMultiSelection = False
-            gridRozpisZakDen.Init(eBrowseDetailMod.BrowseDetailGD, mTableRozpisZakDen, colsrzd)
+            gridRozpisZakDen.Init(eBrowseDetailMod.modZobraz, mTableRozpisZakDen, colsrzd)
 
             'tabulka s chybami
             mTableChyby = New DataTable

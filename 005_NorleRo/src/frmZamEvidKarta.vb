@@ -188,9 +188,9 @@ Public Class frmZamEvidKarta
                     grid.EnableMultiSelection = False
                     'UMOŽNENIE EDITÁCIE
                     If mModReadOnly = True Then
-                        grid.Init(ControlLib.eBrowseDetailMod.modProhliadka, table, colstyles)
+                        grid.Init(ControlLib.eBrowseDetailMod.modZobraz, table, colstyles)
                     Else
-                        grid.Init(ControlLib.eBrowseDetailMod.modOprava, table, colstyles)
+                        grid.Init(ControlLib.eBrowseDetailMod.modEditacia, table, colstyles)
                     End If
 
                     grid.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton1, True)
@@ -292,9 +292,9 @@ Public Class frmZamEvidKarta
                     grid.EnableMultiSelection = False
                     'UMOŽNENIE EDITÁCIE RIADKOV
                     If mModReadOnly = True Then
-                        grid.Init(ControlLib.eBrowseDetailMod.modProhliadka, tableR, colstyles)
+                        grid.Init(ControlLib.eBrowseDetailMod.modZobraz, tableR, colstyles)
                     Else
-                        grid.Init(ControlLib.eBrowseDetailMod.modOprava, tableR, colstyles)
+                        grid.Init(ControlLib.eBrowseDetailMod.modEditacia, tableR, colstyles)
                     End If
                     grid.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButton1, True)
                     grid.ButtonPosition(ControlLib.netBrowseDet.eButtons.btnButton1, 5)
@@ -499,7 +499,7 @@ Public Class frmZamEvidKarta
         If Not cmdZrus.Focused Then
 
             wherestring = "KodOrg = '" & SqlText(text) & "'"
-            If ModFrm = ControlLib.eBrowseDetailMod.modProhliadka Then
+            If ModFrm = ControlLib.eBrowseDetailMod.modZobraz Then
                 make = True
             Else
                 make = False

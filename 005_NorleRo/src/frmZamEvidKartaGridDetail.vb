@@ -158,7 +158,7 @@ Public Class frmZamEvidKartaGridDetail
                 TableZoznamZamHromadne = New DataTable()
                 ZoznamZamOp.VytvorTable(TableZoznamZamHromadne)
             End If
-            Me.netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.bdmEvid, TableZoznamZamHromadne, Colstyles)
+            Me.netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.modEditacia, TableZoznamZamHromadne, Colstyles)
 
             Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
             Me.netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, "Odobrať")
@@ -491,7 +491,7 @@ Public Class frmZamEvidKartaGridDetail
     Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
 
         frmZ = New frmZamestnanci
-        frmZ.ModFormulara = ControlLib.eBrowseDetailMod.bdmSearch
+        frmZ.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
 
         frmZ.WhereString = WhereZam
         If frmZ.Init("", "") Then

@@ -44,7 +44,7 @@ Public Class frmZamHZM
         mCaption = Me.Text
 
         'Nastavi prezentacne premenne
-        mModFormulara = eBrowseDetailMod.modDefault
+        mModFormulara = eBrowseDetailMod.modEditacia
         ' While mInit is True, the change handlers of eZam and the date boxes do not start the
         ' confirm button blinking, so the values set below do not look like unapplied filter
         ' changes.
@@ -87,17 +87,17 @@ Public Class frmZamHZM
             CGlobalFrm.NacitajZam(eZam, Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo, Nothing)
             'nastavi mod formulara
             If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then
-                mModFormulara = eBrowseDetailMod.modEnableBrowse
+                mModFormulara = eBrowseDetailMod.modZobraz
             End If
             eZam.EnableEdit = False
         ElseIf Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava <> "4" Then   'oznacuje vlastne prava
             If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
                 'vlastny zamestnanec alebo pre cely samosprav ale LEN POZERANIE
-                mModFormulara = eBrowseDetailMod.modEnableBrowse
+                mModFormulara = eBrowseDetailMod.modZobraz
             End If
             If Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
                 'Bez prist prava len z menu, nie vo vsetkych oknach s prac. vyk.
-                mModFormulara = eBrowseDetailMod.modEnableBrowse
+                mModFormulara = eBrowseDetailMod.modZobraz
             End If
             'po predchadzajucom sa tam pridaju este mozne obmeday neskor pocas inicializcie
         Else

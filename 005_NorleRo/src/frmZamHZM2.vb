@@ -68,7 +68,7 @@ Partial Public Class frmZamHZM2
         mCaption = Text
 
         'Default
-        mModFormulara = eBrowseDetailMod.Prehliadanie
+        mModFormulara = eBrowseDetailMod.modZobraz
 
         mInit = True
 
@@ -110,7 +110,7 @@ Partial Public Class frmZamHZM2
 
             'Len na prehliadanie
             If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then
-                mModFormulara = eBrowseDetailMod.Detail
+                mModFormulara = eBrowseDetailMod.modEditacia
             End If
 
             eZam.EnableEdit = False
@@ -122,12 +122,12 @@ Partial Public Class frmZamHZM2
             Else
                 'Len na prehliadanie
                 If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-                    mModFormulara = eBrowseDetailMod.Detail
+                    mModFormulara = eBrowseDetailMod.modEditacia
                 End If
 
                 'Len na prehliadanie
                 If Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
-                    mModFormulara = eBrowseDetailMod.Detail
+                    mModFormulara = eBrowseDetailMod.modEditacia
                 End If
 
             End If

@@ -305,7 +305,7 @@ Public Class frmZamInePolCis
 		gridCis.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 2)
 		gridCis.ButtonPosition(netBrowseDet.eButtons.btnOpravit, 3)
 		gridCis.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
-		gridCis.Init(eBrowseDetailMod.modZobrazenie, mTablePol, styleCis)
+		gridCis.Init(eBrowseDetailMod.modZobraz, mTablePol, styleCis)
 
 	End Sub
 
@@ -462,9 +462,9 @@ Public Class frmZamInePolCis
 			chkCiselnik.EnableEdit = False
 		End If
 		If enabledetail Then
-			gridCis.RefreshControl(eBrowseDetailMod.modEdit, -1, False)
+			gridCis.RefreshControl(eBrowseDetailMod.modEditacia, -1, False)
 		Else
-			gridCis.RefreshControl(eBrowseDetailMod.modZobrazenie, -1, False)
+			gridCis.RefreshControl(eBrowseDetailMod.modZobraz, -1, False)
 		End If
 	End Sub
 
@@ -1460,7 +1460,7 @@ koniec:
 
 	Private Sub netBrowseDetail1_OnButton1(ByRef obj As Object) Handles netBrowseDetail1.OnButton1
 		Dim frm As New frmZamEvidKarta
-		frm.ModFrm = eBrowseDetailMod.modZobrazenie
+		frm.ModFrm = eBrowseDetailMod.modZobraz
 		' The record card opens in view mode with an empty OsCislo.
 		frm.OsCislo = ""
 		frm.Init()

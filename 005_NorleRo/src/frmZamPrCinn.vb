@@ -145,7 +145,7 @@ Public Class frmZamPrCinn
             'zapis z menu Zoznam zamestnancov
             Call CGlobalFrm.NacitajZam(eZam, GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo, Nothing)
             If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then
-                mModFormulara = eBrowseDetailMod.modNovy
+                mModFormulara = eBrowseDetailMod.modEditacia
             End If
             eZam.EnableEdit = False
         Else
@@ -155,10 +155,10 @@ Public Class frmZamPrCinn
             Else
                 If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" _
                 Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-                    mModFormulara = eBrowseDetailMod.modNovy
+                    mModFormulara = eBrowseDetailMod.modEditacia
                 End If
                 ' This setting forces modNovy for every right that reaches this branch.
-                If GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then mModFormulara = eBrowseDetailMod.modNovy
+                If GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then mModFormulara = eBrowseDetailMod.modEditacia
             End If
         End If
 

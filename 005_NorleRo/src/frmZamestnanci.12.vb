@@ -79,7 +79,7 @@ Partial Public Class frmZamestnanci
             If FrmCreateCisObj(gridZamKal.CurrentObject.Row, o, mCisZamKal) = False Then Exit Sub
         End If
         If Not o Is Nothing Then
-            f.ModFormulara = eBrowseDetailMod.modUpravaZaznamu
+            f.ModFormulara = eBrowseDetailMod.modEditacia
             If f.Init("KodKal", o.KodKal) Then f.ShowDialog(Me)
             f = Nothing
         End If
@@ -504,7 +504,7 @@ Partial Public Class frmZamestnanci
 
         ' The clicked grid row is used directly as an index into mTableDobyKal.
         mKodDoba = mTableDobyKal.Rows(row).Item("KodDoba")
-        f.ModFormulara = eBrowseDetailMod.modUpravaZaznamu
+        f.ModFormulara = eBrowseDetailMod.modEditacia
         If f.Init("KodDoba", mKodDoba) Then f.ShowDialog(Me)
     End Sub
 

@@ -320,7 +320,7 @@ Partial Public Class frmZamestnanci
         ' OnVybranyZaznam is handled by frmZ_OnVybranyZaznam only while frmZ holds that instance.
         ' Setting it to Nothing afterwards detaches the handler.
         frmZ = New frmZamestnanci
-        frmZ.ModFormulara = ControlLib.eBrowseDetailMod.modFindList
+        frmZ.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
         If frmZ.Init() Then frmZ.ShowDialog(Me)
         frmZ = Nothing
     End Sub

@@ -178,7 +178,7 @@ Partial Public Class frmZamestnanci
         ' message 110.
         If dbConn.GetStateConn = 1 Then
             If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then
-                ModFormulara = eBrowseDetailMod.BrowseMod
+                ModFormulara = eBrowseDetailMod.modZobraz
                 mnuImport.Enabled = False
                 mnuExpPreImport.Enabled = False
             End If
@@ -186,7 +186,7 @@ Partial Public Class frmZamestnanci
                 ' ModFormulara is a flag set, so CInt <> 0 means some right is still present
                 ' before it is narrowed to edit only.
                 If GlobalLib.Nastavenia.PrPVedeEvidZamBO = "0" AndAlso CInt(ModFormulara) <> 0 Then
-                    ModFormulara = eBrowseDetailMod.ModEdit
+                    ModFormulara = eBrowseDetailMod.modEditacia
                 End If
                 mnuImport.Enabled = False
                 mnuExpPreImport.Enabled = False
@@ -200,31 +200,31 @@ Partial Public Class frmZamestnanci
                 If GlobalLib.Nastavenia.PPVBezEviZam = "1" Then
                     If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPravaVedCiselniky Then
                         If GlobalLib.Nastavenia.PrPVedCisEvZam = "0" Then
-                            If (ModFormulara And eBrowseDetailMod.ModEdit) = eBrowseDetailMod.ModEdit Then
-                                ModFormulara = eBrowseDetailMod.ModEdit
+                            If (ModFormulara And eBrowseDetailMod.modEditacia) = eBrowseDetailMod.modEditacia Then
+                                ModFormulara = eBrowseDetailMod.modEditacia
                             Else
-                                If (ModFormulara And eBrowseDetailMod.ModAdd) = eBrowseDetailMod.ModAdd Then ModFormulara = eBrowseDetailMod.BrowseMod
+                                If (ModFormulara And eBrowseDetailMod.modEditacia) = eBrowseDetailMod.modEditacia Then ModFormulara = eBrowseDetailMod.modZobraz
                             End If
                         End If
                     Else
-                        If (ModFormulara And eBrowseDetailMod.ModEdit) = eBrowseDetailMod.ModEdit Then
-                            ModFormulara = eBrowseDetailMod.ModEdit
+                        If (ModFormulara And eBrowseDetailMod.modEditacia) = eBrowseDetailMod.modEditacia Then
+                            ModFormulara = eBrowseDetailMod.modEditacia
                         Else
-                            If (ModFormulara And eBrowseDetailMod.ModAdd) = eBrowseDetailMod.ModAdd Then ModFormulara = eBrowseDetailMod.BrowseMod
+                            If (ModFormulara And eBrowseDetailMod.modEditacia) = eBrowseDetailMod.modEditacia Then ModFormulara = eBrowseDetailMod.modZobraz
                         End If
                     End If
                 End If
                 ' This compares for exactly ModAdd, not a flag test, so combined modes are left
                 ' unchanged.
-                If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" AndAlso ModFormulara = eBrowseDetailMod.ModAdd Then
-                    ModFormulara = eBrowseDetailMod.BrowseMod
+                If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" AndAlso ModFormulara = eBrowseDetailMod.modEditacia Then
+                    ModFormulara = eBrowseDetailMod.modZobraz
                     mnuImport.Enabled = False
                     mnuExpPreImport.Enabled = False
                 End If
                 If GlobalLib.Nastavenia.DB_ZamPrava2 Then
                     If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristupPrava2Obj.EvidZamZakaz = "1" Then
-                        If ModFormulara = eBrowseDetailMod.ModAdd Then
-                            ModFormulara = eBrowseDetailMod.BrowseMod
+                        If ModFormulara = eBrowseDetailMod.modEditacia Then
+                            ModFormulara = eBrowseDetailMod.modZobraz
                             mnuImport.Enabled = False
                             mnuExpPreImport.Enabled = False
                         End If
@@ -355,10 +355,10 @@ Partial Public Class frmZamestnanci
             netBrowseDetail1.EnableMultiSelection = True
             ' cmdFilter is always added to the form mode, so the filter button is requested even
             ' in browse mode.
-            netBrowseDetail1.Init(ModFormulara + eBrowseDetailMod.cmdFilter, mTableM, lColSearch)
+            netBrowseDetail1.Init(ModFormulara + eBrowseDetailMod.modFilterEnabled, mTableM, lColSearch)
             ' This check runs after the level-4 menu enabling and overrides it for browse-only or
             ' edit-only modes.
-            If ModFormulara = eBrowseDetailMod.BrowseMod Or ModFormulara = eBrowseDetailMod.ModEdit Then
+            If ModFormulara = eBrowseDetailMod.modZobraz Or ModFormulara = eBrowseDetailMod.modEditacia Then
                 mnuImport.Enabled = False
                 mnuExpPreImport.Enabled = False
                 mnuMoznosti.Enabled = False

@@ -55,7 +55,7 @@ Partial Public Class frmZamestnanci
 		' Each NastavGrid routine fills its ByRef collection with column styles, and Init then
 		' receives that collection.
 		NastavGridDobyKal(col1)
-		gridDobyKal.Init(eBrowseDetailMod.dgNormal, mTableDobyKal, col1)
+		gridDobyKal.Init(eBrowseDetailMod.modEditacia, mTableDobyKal, col1)
 
 		'Grid zamestnanecke_kalendare
 		Dim col2 As Collection
@@ -78,7 +78,7 @@ Partial Public Class frmZamestnanci
 		gridZamKal.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 3)
 		gridZamKal.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
-		gridZamKal.Init(eBrowseDetailMod.dgNormal, mTableZamKal, col2)
+		gridZamKal.Init(eBrowseDetailMod.modEditacia, mTableZamKal, col2)
 
 		Dim col3 As Collection
 		Dim col5 As Collection
@@ -126,7 +126,7 @@ Partial Public Class frmZamestnanci
 				gridPrSkup.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 4)
 				gridPrSkup.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
-				gridPrSkup.Init(eBrowseDetailMod.dgNormal, mTableZamSkup, col6)
+				gridPrSkup.Init(eBrowseDetailMod.modEditacia, mTableZamSkup, col6)
 			Else
 				NastavGridZamOrg(col7)
 				gridPrOrg.EnableMultiSelection = False
@@ -146,7 +146,7 @@ Partial Public Class frmZamestnanci
 				gridPrOrg.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 3)
 				gridPrOrg.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
-				gridPrOrg.Init(eBrowseDetailMod.dgNormal, mTableZamOrg, col7)
+				gridPrOrg.Init(eBrowseDetailMod.modEditacia, mTableZamOrg, col7)
 			End If
 			'Grid so vsetkymi zamestnancami ( prislusnimi k org. skupine / org. jednotke)
 			NastavGridZamList(col5)
@@ -167,7 +167,7 @@ Partial Public Class frmZamestnanci
 			gridPrZam.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 3)
 			gridPrZam.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
-			gridPrZam.Init(eBrowseDetailMod.dgNormal, mTableZamList, col5)
+			gridPrZam.Init(eBrowseDetailMod.modEditacia, mTableZamList, col5)
 
 		End If
 
@@ -175,7 +175,7 @@ Partial Public Class frmZamestnanci
 		If GlobalLib.Nastavenia.DB_RozsUzav Then
 			Dim col As Collection
 			NastavGridZamPrerNarok(col)
-			gridZamPrerNarok.Init(eBrowseDetailMod.dgNormal, mTableZamPrerNarok, col)
+			gridZamPrerNarok.Init(eBrowseDetailMod.modEditacia, mTableZamPrerNarok, col)
 		End If
 
 		' The check boxes are only made visible here. With DB_PristSystem off, they keep the
@@ -208,10 +208,10 @@ Partial Public Class frmZamestnanci
 			gridZamPripl.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 3)
 			gridZamPripl.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
-			gridZamPripl.Init(eBrowseDetailMod.dgNormal, mTableZamPripl, col)
+			gridZamPripl.Init(eBrowseDetailMod.modEditacia, mTableZamPripl, col)
 		Else
 			gridZamPripl.GridOnly = True
-			gridZamPripl.Init(eBrowseDetailMod.dgNormal, mTableZamPripl, Nothing)
+			gridZamPripl.Init(eBrowseDetailMod.modEditacia, mTableZamPripl, Nothing)
 		End If
 
 		If GlobalLib.Nastavenia.DB_SumPriplatky2 Then
@@ -232,10 +232,10 @@ Partial Public Class frmZamestnanci
 			gridInePriplPreddef.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 3)
 			gridInePriplPreddef.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
-			gridInePriplPreddef.Init(eBrowseDetailMod.dgNormal, mTableInePriplPreddef, col)
+			gridInePriplPreddef.Init(eBrowseDetailMod.modEditacia, mTableInePriplPreddef, col)
 		Else
 			gridInePriplPreddef.GridOnly = True
-			gridInePriplPreddef.Init(eBrowseDetailMod.dgNormal, mTableInePriplPreddef, Nothing)
+			gridInePriplPreddef.Init(eBrowseDetailMod.modEditacia, mTableInePriplPreddef, Nothing)
 		End If
 
 		Dim col8 As Collection
@@ -253,11 +253,11 @@ Partial Public Class frmZamestnanci
 		gridZamPrerusKon.ButtonPosition(netBrowseDet.eButtons.btnOdstranit, 1)
 		gridZamPrerusKon.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 
-		gridZamPrerusKon.Init(eBrowseDetailMod.dgNormal, mTableZamPrerusKon, col8)
+		gridZamPrerusKon.Init(eBrowseDetailMod.modEditacia, mTableZamPrerusKon, col8)
 
 		NastavGridZamPlan(col3)
 		' Unlike the other grids, this one hides its buttons after Init.
-		gridZamPlan.Init(eBrowseDetailMod.dgNormal, mTableZamPlan, col3)
+		gridZamPlan.Init(eBrowseDetailMod.modEditacia, mTableZamPlan, col3)
 		gridZamPlan.ButtonVisible(netBrowseDet.eButtons.btnObnovit, False)
 		gridZamPlan.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 	End Sub

@@ -15,7 +15,7 @@ Partial Public Class frmZamestnanci
         Me.mnuUdaje.Enabled = Not enabledetail
         Me.eHladaj.Enabled = Not enabledetail
 
-        If ModFormulara = eBrowseDetailMod.modDokoncenie Or ModFormulara = eBrowseDetailMod.modCisFirma Then
+        If ModFormulara = eBrowseDetailMod.modVyber Or ModFormulara = eBrowseDetailMod.modZobraz Then
             Me.mnuImport.Enabled = False
             Me.mnuExpPreImport.Enabled = False
 
@@ -236,19 +236,19 @@ Partial Public Class frmZamestnanci
         ' grids enter edit mode only with PrPZoznam "1" and PristPrava "4". They are returned to
         ' view mode for everyone.
         If enabledetail Then
-            gridZamKal.RefreshControl(eBrowseDetailMod.modEdit)
+            gridZamKal.RefreshControl(eBrowseDetailMod.modEditacia)
 
             If GlobalLib.Nastavenia.PrPZoznam = "1" Then
                 If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
                     ' PPVedOS "0" means the groups grid is edited, with its SHIFT button.
                     ' Otherwise the organisations grid is edited.
                     If GlobalLib.Nastavenia.PPVedOS = "0" Then
-                        gridPrSkup.RefreshControl(eBrowseDetailMod.modEdit)
+                        gridPrSkup.RefreshControl(eBrowseDetailMod.modEditacia)
                         gridPrSkup.ButtonEnable(netBrowseDet.eButtons.btnButton2, True)
                     Else
-                        gridPrOrg.RefreshControl(eBrowseDetailMod.modEdit)
+                        gridPrOrg.RefreshControl(eBrowseDetailMod.modEditacia)
                     End If
-                    gridPrZam.RefreshControl(eBrowseDetailMod.modEdit)
+                    gridPrZam.RefreshControl(eBrowseDetailMod.modEditacia)
                     ' The employees rights grid is put in edit mode, but its ADD button stays off.
                     gridPrZam.ButtonEnable(netBrowseDet.eButtons.btnVlozit, False)
                 End If
@@ -269,7 +269,7 @@ Partial Public Class frmZamestnanci
 
         If GlobalLib.Nastavenia.DB_ZamPlanFond Then
             If enabledetail Then
-                gridZamPlan.RefreshControl(eBrowseDetailMod.modEdit)
+                gridZamPlan.RefreshControl(eBrowseDetailMod.modEditacia)
             Else
                 gridZamPlan.RefreshControl()
             End If
@@ -277,7 +277,7 @@ Partial Public Class frmZamestnanci
 
         If GlobalLib.Nastavenia.DB_Rozs2 Then
             If enabledetail Then
-                gridZamPripl.RefreshControl(eBrowseDetailMod.modEdit)
+                gridZamPripl.RefreshControl(eBrowseDetailMod.modEditacia)
             Else
                 gridZamPripl.RefreshControl()
             End If
@@ -285,7 +285,7 @@ Partial Public Class frmZamestnanci
 
         If GlobalLib.Nastavenia.DB_SumPriplatky2 Then
             If enabledetail Then
-                gridInePriplPreddef.RefreshControl(eBrowseDetailMod.modEdit)
+                gridInePriplPreddef.RefreshControl(eBrowseDetailMod.modEditacia)
             Else
                 gridInePriplPreddef.RefreshControl()
             End If
@@ -293,14 +293,14 @@ Partial Public Class frmZamestnanci
 
 
         If enabledetail Then
-            gridZamPrerusKon.RefreshControl(eBrowseDetailMod.modEdit)
+            gridZamPrerusKon.RefreshControl(eBrowseDetailMod.modEditacia)
         Else
             gridZamPrerusKon.RefreshControl()
         End If
 
         If GlobalLib.Nastavenia.DB_ZamPlanFond Then
             If enabledetail Then
-                gridZamPlan.RefreshControl(eBrowseDetailMod.modEdit)
+                gridZamPlan.RefreshControl(eBrowseDetailMod.modEditacia)
             Else
                 gridZamPlan.RefreshControl()
             End If

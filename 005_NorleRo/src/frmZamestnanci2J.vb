@@ -112,7 +112,7 @@ Public Class frmZamestnanci2J
         ' State 0 was rejected above. Any state other than 1 also ends here with message 110.
         If dbConn.GetStateConn() = 1 Then
 
-            ModFormulara = eBrowseDetailMod.eBrowseModBrowse
+            ModFormulara = eBrowseDetailMod.modZobraz
 
             Try
                 mCisM.LoadData(FormSQL())

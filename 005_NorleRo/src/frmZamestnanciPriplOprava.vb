@@ -38,7 +38,7 @@ Public Class frmZamestnanciPriplOprava
         Global.Main.Global.JazykovaVerzia(Me)
         Me.mCaption = Me.Text
 
-        mModFormulara = eBrowseDetailMod.modOprava
+        mModFormulara = eBrowseDetailMod.modEditacia
 
         ' While this is True, the filter change handlers do nothing, so values set during setup do
         ' not make the OK button blink.

@@ -71,7 +71,7 @@ Public Class frmZamestnanciTerm
                 mCisTerm.LoadData()
                 NastavGridTerm(colstyles)
                 gridTerm.EnableMultiSelection = True
-                gridTerm.Init(eBrowseDetailMod.eDetNoEdit, mCisTerm.cisDataTable, colstyles)
+                gridTerm.Init(eBrowseDetailMod.modZobraz, mCisTerm.cisDataTable, colstyles)
 
                 'vytvorim filter pre prvu obrazovku na ktorej sa da nastavit filter a ktory sa da odobrat 
                 'aj ked sa u na dalsej nedostanem a je nulovy
@@ -103,7 +103,7 @@ Public Class frmZamestnanciTerm
                 gridZam.ButtonVisible(netBrowseDet.eButtons.btnOdstranit, False)
                 NastavGridZam(colstylesZam)
                 gridZam.EnableMultiSelection = True
-                gridZam.Init(eBrowseDetailMod.eDetNoEditOnlyMaster, mTableZam, colstylesZam)
+                gridZam.Init(eBrowseDetailMod.modZobraz, mTableZam, colstylesZam)
                 gridZam.SetLastColWidth()
 
             Catch gEx As CDSException

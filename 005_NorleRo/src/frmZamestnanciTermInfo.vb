@@ -35,7 +35,7 @@ Partial Public Class frmZamestnanciTermInfo
             NastavGridTerm(colstyles)
             ' Set before gridTerm.Init, overriding the designer's False.
             Me.gridTerm.EnableMultiSelection = True
-            Me.gridTerm.Init(eBrowseDetailMod.bdmExistujuciRoweZnak, Me.TableTerm, colstyles)
+            Me.gridTerm.Init(eBrowseDetailMod.modZobraz, Me.TableTerm, colstyles)
 
         Catch ex As CDSException
             CGlobalFrm.MessageException(ex)

@@ -44,7 +44,7 @@ Public Class frmZamestnanciVyber
         ' GridZoznamZam.Init, which takes that collection.
         NastavGridZam(coldetstyles)
 
-        ModFormulara = ControlLib.eBrowseDetailMod.InsertListOK
+        ModFormulara = ControlLib.eBrowseDetailMod.modEditacia
         GridZoznamZam.Init(ModFormulara, TableZoznamZam, coldetstyles)
         ' Starts with the logged-in user's row selected when it is in the list.
         GridZoznamZam.IncHladanie(Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo, "OsCislo")

@@ -47,7 +47,7 @@ Public Class frmZoznamZam
 			ZoznamZamOp.VytvorTable(TableZoznam)
 		End If
 
-		ModFormulara = eBrowseDetailMod.Browse
+		ModFormulara = eBrowseDetailMod.modZobraz
 		netBrowseDetail1.Init(ModFormulara, TableZoznam, colstyles)
 
 		netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
@@ -192,7 +192,7 @@ Public Class frmZoznamZam
 		' frmZ is held WithEvents so that selections raised while the dialog is open reach
 		' frmZ_OnVybranyZaznam. Clearing it afterwards ends that handling.
 		frmZ = New frmZamestnanci()
-		frmZ.ModFormulara = eBrowseDetailMod.Insert
+		frmZ.ModFormulara = eBrowseDetailMod.modEditacia
 		frmZ.WhereString = WhereZam
 		If frmZ.Init("", "") Then
 			frmZ.ShowDialog(Me)

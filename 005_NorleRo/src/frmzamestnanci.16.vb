@@ -481,7 +481,7 @@ Partial Public Class frmZamestnanci
         ' frmSk is declared WithEvents, so OnVybranyZaznam fires while the picker is open.
         ' Clearing it afterwards detaches the handler.
         frmSk = New frmSkupiny
-        frmSk.ModFormulara = ControlLib.eBrowseDetailMod.modVSelect
+        frmSk.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
 
         If frmSk.Init("", "", True) Then
             frmSk.ShowDialog(Me)
