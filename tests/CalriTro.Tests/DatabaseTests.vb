@@ -103,4 +103,69 @@ Public Class DatabaseTests
         gl.DBConnection.CloseConnection()
     End Sub
 
+    ' a row of the test's own, its values as parameters, inside the connection's transaction
+    Private Shared Sub Vloz(db As CDBConnection, tabulka As String, ParamArray stlpceHodnoty() As Object)
+        Dim stlpce As New List(Of String)
+        Dim cmd As New SqlClient.SqlCommand("", db.DBConnMSS, db.DBTransMSS)
+        For i = 0 To stlpceHodnoty.Length - 1 Step 2
+            stlpce.Add(stlpceHodnoty(i))
+            cmd.Parameters.AddWithValue("@" & stlpceHodnoty(i), stlpceHodnoty(i + 1))
+        Next
+        cmd.CommandText = "INSERT INTO " & tabulka & " (" & String.Join(", ", stlpce) & ") VALUES (@" & String.Join(", @", stlpce) & ")"
+        cmd.ExecuteNonQuery()
+    End Sub
+
+    ' the evaluation job as 004's EmployeeAttendancePage.Spracuj and 005's frmDochZam call it: one day of one employee
+    <Fact>
+    Public Sub DochZam_SpracujDochadzkuZamZaDen()
+        Dim gl = Pripoj()
+        gl.NacitajDBNastavenia()
+        Dim db = gl.DBConnection
+        Dim t = db.TransBegin()
+        Try
+            Dim den = #3/5/2024#
+            Dim cas = Function(h As Integer, m As Integer) New DateTime(1899, 12, 30, h, m, 0)
+            For Each p In {({"IN", "Príchod", True, "0", ""}), ({"T-OUT", "Odchod", False, "0", ""}), ({"T-LEK", "Lekár", False, "1", "0"})}
+                Vloz(db, "dsPrerusenie", "KodPrerus", p(0), "NazovPrerus", p(1), "SkratkaPrerus", p(0), "PrichodAN", p(2), "TypPrerus", p(3), "PracDoba", p(4),
+                     "PrioritaAN", False, "CelodenneAN", False, "PoradCislo", 1, "PrerusTerm", False)
+            Next
+            Vloz(db, "dsZamestnanec", "OsCislo", "T-DZ1", "Meno", "Jana", "Priezvisko", "Testová", "DatNastup", #1/1/2020#, "SledNadcasAN", False,
+                 "Tolerancia", 0, "AktivnyAN", True, "AutDoplnanie", "0", "DovolenkaNarok", 25, "DovolenkaNarokMinRok", 0)
+            Vloz(db, "dsKalendar", "KodKal", "T-KAL", "NazovKal", "Test", "DatPlatKalOd", #1/1/2024#, "PrioritaKalAN", False, "DlzkaCelodenne", cas(8, 0))
+            Vloz(db, "dsDoba", "TypDoba", "P", "KodDoba", "T-R", "NazovDoba", "Ranná", "CasMoznyOd", cas(5, 0), "CasMoznyDo", cas(20, 0),
+                 "CasPritOd", cas(7, 0), "CasPritDo", cas(15, 30), "DennyFond", cas(8, 0), "NocnaAN", False)
+            Vloz(db, "dsDobyKal", "DatVRoku", den, "KodKal", "T-KAL", "KodDoba", "T-R")
+            Vloz(db, "dsZamKal", "KodKal", "T-KAL", "OsCislo", "T-DZ1", "DatZamKalOd", #1/1/2024#)
+            For Each v In {({6, 55, "IN"}), ({9, 0, "T-LEK"}), ({10, 30, "IN"}), ({15, 40, "T-OUT"})}
+                Vloz(db, "dsVstup", "OsCislo", "T-DZ1", "KartaZam", "77", "KodSposobSnim", "T", "VstupDat", den, "VstupCas", cas(v(0), v(1)), "Prerusenie", v(2))
+            Next
+
+            Dim zamOp As New ZamestnanecOp
+            zamOp.Nastavenia = gl.Nastavenia
+            zamOp.Init(db, True, "OsCislo='T-DZ1'", "", False)
+            zamOp.LoadData()
+            Dim dz As New DochZam With {.GlobalLibX = gl, .DBConn = db, .Nastavenia = gl.Nastavenia, .AktualnyCas = #3/10/2024#, .ObdobieOd = den, .ObdobieDo = den,
+                                        .SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eJedenZam, .Zam = "T-DZ1", .OrgUtvar = ""}
+            Dim chyby As New List(Of String)
+            AddHandler dz.OnMessageException, Sub(e) chyby.Add(e.ToString())
+            AddHandler dz.OnShowMessage, Sub(m) chyby.Add(m)
+            dz.InitA()
+            Assert.True(dz.InitB())
+            For Each zz As Zamestnanec In zamOp.Data()
+                Assert.True(dz.SpracujDochadzkuZam(den, den, zz, False))
+            Next
+            Assert.Empty(chyby)
+
+            ' 7:00-9:00 and 10:30-15:30 inside the shift; the unpaid doctor's visit is short of the 8:00 fund
+            Dim d = dz.TableDennyPrehlad.Rows(0)
+            Assert.Equal({"06:55", "15:40", "07:00", "01:30", "-01:00"}, {d("Prichod"), d("Odchod"), d("T-OUT"), d("T-LEK"), d("PM")})
+            Assert.Equal("07:00", dz.TableSumarDoch.Rows(0)("OdpracovaneSum"))
+            Dim lek = dz.TableSumarPrer.Select("KodPrerus='T-LEK'")(0)
+            Assert.Equal({"01:30", "0.19"}, {lek("SumarPrerus"), CDec(lek("SumarPrerusDni")).ToString(Globalization.CultureInfo.InvariantCulture)})
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
 End Class
