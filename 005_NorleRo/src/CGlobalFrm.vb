@@ -426,7 +426,7 @@ Public Class CGlobalFrm
     Public Shared Function WritePAMLineToFile(ByVal riadok As String, ByVal subor As String, ByVal typ As CalriTro.CPaM.TypPAM, Optional ByVal conn As Object = Nothing) As String
         ' Return "" means success, and any other text is the error to show.
         Select Case typ
-            Case CalriTro.CPaM.TypPAM.eviden
+            Case CalriTro.CPaM.TypPAM.DatalockSpin
                 ' The VFP OLE DB provider opens the folder as the database. Errors from Open
                 ' are not caught here and reach the caller.
                 Dim connString As String = "Provider=VFPOLEDB.1;Data Source=" & VratAdresarSuboru(subor) & ";"
@@ -446,7 +446,7 @@ Public Class CGlobalFrm
 
                 CN.Close()
                 CN = Nothing
-            Case CalriTro.CPaM.TypPAM.priaspravo
+            Case CalriTro.CPaM.TypPAM.Athos
                 Dim writer As IO.TextWriter
                 Dim src() As String
                 Dim i As Integer
@@ -1725,7 +1725,7 @@ Public Class CGlobalFrm
         End If
         frmDoch.ObdobieDo = ObdobieDo
         frmDoch.ObdobieOd = ObdobieOd
-        frmDoch.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.Organizacia
+        frmDoch.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eOrg
         frmDoch.ModZobrazFrm = frmDochZam.eModFrm.bilancia
         frmDoch.Init()
 

@@ -1291,7 +1291,7 @@ Public Class CPrintDZ1a
                                     ' Only for IndexZostavy 24 is a positive day count appended in
                                     ' parentheses, passed through zaokruhlenie2 to two places.
                                     If mDrSumarPrerus(ii - 1)("SumarPrerusDni") > 0 Then
-                                        PocetDniPrerusenia = " (" & zaokruhlenie2(CDec(mDrSumarPrerus(ii - 1)("SumarPrerusDni")), eSposobZaokruhlovania.AritmHore, 2) & ")"
+                                        PocetDniPrerusenia = " (" & zaokruhlenie2(CDec(mDrSumarPrerus(ii - 1)("SumarPrerusDni")), eSposobZaokruhlovania.matematicky, 2) & ")"
                                     End If
                                     e.Graphics.DrawString(HMTime.FormatujHMTimePreTlac1((mDrSumarPrerus(ii - 1)("SumarPrerus") & "")) & PocetDniPrerusenia, Me.mFontUdajov, Brushes.Black, mXPrerusSumar + 45 + ((RiadokPrerus - 1) * 110), YHlav)
                                 Else

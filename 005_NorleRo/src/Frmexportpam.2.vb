@@ -256,7 +256,7 @@ Partial Public Class frmExportPAM
         End If
 
         '' kontrola licencie pre SAP cez priamy zapis do databazy
-        If (vTypeOut = CalriTro.CPaM.TypPAM.AccessDB_SAP_CES AndAlso Not (KontrolaLicSAP())) Then
+        If (vTypeOut = CalriTro.CPaM.TypPAM.SAPces AndAlso Not (KontrolaLicSAP())) Then
             Return
         End If
 
@@ -266,13 +266,13 @@ Partial Public Class frmExportPAM
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
         If (Volanie = eVolanie.eDoch) Then
-            If (vTypeOut = CalriTro.CPaM.TypPAM.SAP) Then
+            If (vTypeOut = CalriTro.CPaM.TypPAM.SAPtxt) Then
                 MsgBox("Z okna spracovanej dochádzky nie je možný export do SAP.", MsgBoxStyle.Exclamation)
                 Exit Sub
-            ElseIf (vTypeOut = CalriTro.CPaM.TypPAM.MAGMA_HCM_uzav Or vTypeOut = CalriTro.CPaM.TypPAM.MAGMA_HCM_uzavSumDen Or vTypeOut = CalriTro.CPaM.TypPAM.AccessDB_SOMI) Then
+            ElseIf (vTypeOut = CalriTro.CPaM.TypPAM.MagmaHcm Or vTypeOut = CalriTro.CPaM.TypPAM.MagmaHcm2 Or vTypeOut = CalriTro.CPaM.TypPAM.Somi) Then
                 MsgBox("Z okna spracovanej dochádzky nie je možný export do MAGMA HCM.", MsgBoxStyle.Exclamation)
                 Exit Sub
-            ElseIf (vTypeOut = CalriTro.CPaM.TypPAM.AccessDB_FMS) Then
+            ElseIf (vTypeOut = CalriTro.CPaM.TypPAM.SofCom) Then
                 MsgBox("Z okna spracovanej dochádzky nie je možný export do SofCom basic.sk.", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
@@ -301,13 +301,13 @@ Partial Public Class frmExportPAM
             ' From the extended closure window SAP, MAGMA HCM and SofCom exports are allowed; from
             ' standard closures they are refused here.
             If (Volanie <> eVolanie.eUzavRozs) Then
-                If (vTypeOut = CalriTro.CPaM.TypPAM.SAP) Then
+                If (vTypeOut = CalriTro.CPaM.TypPAM.SAPtxt) Then
                     MsgBox("Z okna štandardných uzávierok dochádzky nie je možný export do SAP.", MsgBoxStyle.Exclamation)
                     Exit Sub
-                ElseIf (vTypeOut = CalriTro.CPaM.TypPAM.MAGMA_HCM_uzav Or vTypeOut = CalriTro.CPaM.TypPAM.MAGMA_HCM_uzavSumDen Or vTypeOut = CalriTro.CPaM.TypPAM.AccessDB_SOMI) Then
+                ElseIf (vTypeOut = CalriTro.CPaM.TypPAM.MagmaHcm Or vTypeOut = CalriTro.CPaM.TypPAM.MagmaHcm2 Or vTypeOut = CalriTro.CPaM.TypPAM.Somi) Then
                     MsgBox("Z okna štandardných uzávierok dochádzky nie je možný export do MAGMA HCM.", MsgBoxStyle.Exclamation)
                     Exit Sub
-                ElseIf (vTypeOut = CalriTro.CPaM.TypPAM.AccessDB_FMS) Then
+                ElseIf (vTypeOut = CalriTro.CPaM.TypPAM.SofCom) Then
                     MsgBox("Z okna štandardných uzávierok dochádzky nie je možný export do SofCom basic.sk.", MsgBoxStyle.Exclamation)
                     Exit Sub
                 End If
@@ -400,7 +400,7 @@ Partial Public Class frmExportPAM
                         vWhere = vWhere & " AND " & vWherePristupKZ
                     End If
                 End If
-                If (vTypeOut = CalriTro.CPaM.TypPAM.AccessDB_reghosp_SOPS) Then
+                If (vTypeOut = CalriTro.CPaM.TypPAM.Ecosun) Then
                     ''kontrola ze sa moze poslat dany mesiac
                     Dim vNeexportPAM2 As New PrerusenieNeexportPAMOp
                     vNeexportPAM2.Init(Main.GlobalLib.DBConnection, False, "", "", False)
@@ -491,7 +491,7 @@ Partial Public Class frmExportPAM
             vTableUzavPrer = vTableOp.cisDataTable
             vTableInePrip = vTableOpIne.cisDataTable
 
-            If (vTypeOut = CalriTro.CPaM.TypPAM.SAP) Then
+            If (vTypeOut = CalriTro.CPaM.TypPAM.SAPtxt) Then
 
                 ''vytvor tabuky pre export
                 If (Not (ConvertTablePAM_SAP_RozsUzav(Me.Mesiac, Me.Rok, Me.mTableUzavPreExport, vTableDenPr, vTableUzavPrer, vTablePAM, vNadcPAM, vTablePAMExt, vTableRozdelKod, CType(Me.WhereZam, String)))) Then
@@ -500,11 +500,11 @@ Partial Public Class frmExportPAM
                     Exit Sub
                 End If
 
-            ElseIf (vTypeOut = CalriTro.CPaM.TypPAM.MAGMA_HCM_uzav Or vTypeOut = CalriTro.CPaM.TypPAM.MAGMA_HCM_uzavSumDen) Then
+            ElseIf (vTypeOut = CalriTro.CPaM.TypPAM.MagmaHcm Or vTypeOut = CalriTro.CPaM.TypPAM.MagmaHcm2) Then
                 Dim vSumarDennyPreh As Boolean = True
                 ' The daily summing variant turns the daily summary off, which matches its
                 ' description: data exported per day is not exported as a sum as well.
-                If (vTypeOut = CalriTro.CPaM.TypPAM.MAGMA_HCM_uzavSumDen) Then vSumarDennyPreh = False
+                If (vTypeOut = CalriTro.CPaM.TypPAM.MagmaHcm2) Then vSumarDennyPreh = False
 
                 ''vytvor tabuky pre export
                 If (Not (ConvertTablePAM_MAGMA_RozsUzav(Me.Mesiac, Me.Rok, Me.mTableUzavPreExport, vTableDenPr, vTableUzavPrer, vTablePAM, vNadcPAM, vTablePAMExt, vTableRozdelKod, CType(Me.WhereZam, String), vSumarDennyPreh))) Then
@@ -514,7 +514,7 @@ Partial Public Class frmExportPAM
                 End If
 
                 '' konverzia dat pre SOMI systemy
-            ElseIf (vTypeOut = CalriTro.CPaM.TypPAM.AccessDB_SOMI) Then
+            ElseIf (vTypeOut = CalriTro.CPaM.TypPAM.Somi) Then
                 ' SOMI conversion always asks for the daily summary.
                 Dim vSumarDennyPreh As Boolean = True
                 If (Not (ConvertTablePAM_SOMI_RozsUzav(Me.Mesiac, Me.Rok, Me.mTableUzavPreExport, vTableDenPr, vTableUzavPrer, vTablePAM, vNadcPAM, vTablePAMExt, vTableRozdelKod, CType(Me.WhereZam, String), vSumarDennyPreh))) Then
@@ -541,7 +541,7 @@ Partial Public Class frmExportPAM
             End If
             ' SAP export works only from attendance closures, never from the processed attendance
             ' sums.
-            If (vTypeOut = CalriTro.CPaM.TypPAM.SAP) Then
+            If (vTypeOut = CalriTro.CPaM.TypPAM.SAPtxt) Then
                 MsgBox("Export do SAP je možný len z uzávierok dochádzky.", MsgBoxStyle.Information)
                 Exit Sub
             End If

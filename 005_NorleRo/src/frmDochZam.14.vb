@@ -152,9 +152,9 @@ Partial Public Class frmDochZam
             frmDochZamA.ZobrazOsCislo = osCislo
             ' Only the filter that matches the processing mode is passed: organisational unit or
             ' user group.
-            If SpracovaniePodla = eSpracovaniePodla.PodlaOrgStr Then
+            If SpracovaniePodla = eSpracovaniePodla.eOrg Then
                 frmDochZamA.KodOrg = Me.OrgUtvar
-            ElseIf SpracovaniePodla = eSpracovaniePodla.PodlaSkup Then
+            ElseIf SpracovaniePodla = eSpracovaniePodla.eSkup Then
                 frmDochZamA.KodSkup = Me.KodSkup
             End If
 

@@ -226,7 +226,7 @@ Partial Public Class frmDochZam
         TlacFrm.mHlavDZ1a = HlavDZ1
 
         TlacFrm.OsCislo = OsCislo
-        If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.Utvar Then
+        If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eOrg Then
             Dim org As New CalriTro.OrgStrukt
             ' OrgUtvar may carry % wildcards for LIKE filters elsewhere. They are stripped here so
             ' the unit name is looked up by its exact code.
@@ -291,7 +291,7 @@ Partial Public Class frmDochZam
         Dim VyberZam As Boolean
 
         Select Case SpracovaniePodla
-            Case CGlobalLibrary.eSpracovaniePodla.PrihlasenyZamestnanec
+            Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
                 VyberZam = True
 
                 'PRISTUP K PODRIADENYM ZAMESTNANCOM
@@ -310,28 +310,28 @@ Partial Public Class frmDochZam
                     Case Else
 
                 End Select
-            Case CGlobalLibrary.eSpracovaniePodla.Zamestnanec
+            Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
                 WhereSQ = "dsZamestnanec.OsCislo='" & Replace(Zam, "'", "''") & "'"
                 ' A fixed employee is not limited to active records, so the active condition below
                 ' is skipped.
                 VyberZam = False
 
-            Case CGlobalLibrary.eSpracovaniePodla.Utvar
+            Case CGlobalLibrary.eSpracovaniePodla.eOrg
                 ' LIKE is used because OrgUtvar may hold % wildcards and match a whole branch of
                 ' units.
                 WhereSQ = "dsZamestnanec.KodOrg like '" & Replace(OrgUtvar, "'", "''") & "'"
                 VyberZam = True
-            Case CGlobalLibrary.eSpracovaniePodla.Organizacia
+            Case CGlobalLibrary.eSpracovaniePodla.eOrg
                 If Not ZoznamOrg Is Nothing Then
                     WhereSQ = CalriTro.CGlobalLibrary.VratWhereOrg(ZoznamOrg, "dsZamestnanec")
                     VyberZam = True
                 End If
-            Case CGlobalLibrary.eSpracovaniePodla.Skupina
+            Case CGlobalLibrary.eSpracovaniePodla.eSkup
                 If Not ZoznamSkup Is Nothing Then
                     WhereSQ = CalriTro.CGlobalLibrary.VratWhereSkup(ZoznamSkup, "dsZamestnanec")
                     VyberZam = True
                 End If
-            Case CGlobalLibrary.eSpracovaniePodla.KSkupina
+            Case CGlobalLibrary.eSpracovaniePodla.eSkup
                 WhereSQ = "dsZamestnanec.KodSkup like '" & Replace(KodSkup, "'", "''") & "'"
                 VyberZam = True
 

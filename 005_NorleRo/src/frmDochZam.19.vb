@@ -138,7 +138,7 @@ Partial Public Class frmDochZam
             Dim frmOffline As New frmDochZam0
             frmOffline.ObdobieOd = ObdobieOd
             frmOffline.ObdobieDo = ObdobieDo
-            frmOffline.SpracovaniePodla = eSpracovaniePodla.Zamestnanec
+            frmOffline.SpracovaniePodla = eSpracovaniePodla.eJedenZam
             frmOffline.Zam = mZamestnanec.OsCislo
             If frmOffline.Init("Offline spracovanie FRM " & mZamestnanec.OsCislo) Then
                 frmOffline.SpracovanieOffline()

@@ -97,7 +97,7 @@ Partial Public Class frmDochZam
 			PS = SpracovaniePodla
 
 			Select Case PS
-				Case eSpracovaniePodla.PrePristupneZam
+				Case eSpracovaniePodla.eVsetciZam
 
 					LenAktivni = True
 					Dim WhereZam As String = String.Empty
@@ -137,7 +137,7 @@ Partial Public Class frmDochZam
 					End If
 
 					aWhereZam = WhereZam
-				Case eSpracovaniePodla.SamostStranu
+				Case eSpracovaniePodla.eJedenZam
 					' Single quotes are doubled so the personal number stays one SQL string
 					' literal.
 					aWhereZam = "OsCislo='" & Replace(Zam, "'", "''") & "'"
@@ -150,7 +150,7 @@ Partial Public Class frmDochZam
 						Me.mnuHromKorOdprDobyVsetkym.Enabled = False
 					End If
 
-				Case eSpracovaniePodla.PodUtvar
+				Case eSpracovaniePodla.eOrg
 					LenAktivni = True
 					Dim tter As Boolean
 					Dim UtvarNaza As String
@@ -166,7 +166,7 @@ Partial Public Class frmDochZam
 					End If
 
 					aWhereZam = Main.GlobalLib.WherePrePristupKZamestnancomNaUtvare(UtvarNaza, tter, "dsZamestnanec")
-				Case eSpracovaniePodla.VyberOrg
+				Case eSpracovaniePodla.eZoznamOrg
 					If ZoznamOrg Is Nothing Then Exit Select
 					LenAktivni = True
 					Dim zozOrg As String
@@ -178,7 +178,7 @@ Partial Public Class frmDochZam
 						aWhereZam = zozOrg
 					End If
 
-				Case eSpracovaniePodla.VyberSkup
+				Case eSpracovaniePodla.eZoznamSkup
 					If ZoznamSkup Is Nothing Then Exit Select
 					LenAktivni = True
 					Dim zozSkup As String
@@ -189,7 +189,7 @@ Partial Public Class frmDochZam
 					Else
 						aWhereZam = zozSkup
 					End If
-				Case eSpracovaniePodla.KodSkupinyPracovnikov
+				Case eSpracovaniePodla.eSkup
 					' Only quotes are escaped; any wildcard characters in KodSkup still take
 					' effect in the LIKE.
 					aWhereZam = "KodSkup like '" & Replace(KodSkup, "'", "''") & "'"
@@ -283,15 +283,15 @@ Partial Public Class frmDochZam
 
 				Else
 					Select Case SpracovaniePodla
-						Case eSpracovaniePodla.PrePristupneZam
+						Case eSpracovaniePodla.eVsetciZam
 							CMsgText.MessageWDS("152", "", "", "")
-						Case eSpracovaniePodla.SamostStranu
+						Case eSpracovaniePodla.eJedenZam
 							CMsgText.MessageWDS("153", "", "", "")
-						Case eSpracovaniePodla.PodUtvar
+						Case eSpracovaniePodla.eOrg
 							CMsgText.MessageWDS("154", "", "", "")
-						Case eSpracovaniePodla.KodSkupinyPracovnikov
+						Case eSpracovaniePodla.eSkup
 							CMsgText.MessageWDS("315", "", "", "")
-						Case eSpracovaniePodla.VyberOrg, eSpracovaniePodla.VyberSkup
+						Case eSpracovaniePodla.eZoznamOrg, eSpracovaniePodla.eZoznamSkup
 							CMsgText.MessageWDS("329", "", "", "")
 					End Select
 					Return False

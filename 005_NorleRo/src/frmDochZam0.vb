@@ -60,7 +60,7 @@ Public Class frmDochZam0
             aZam = New ArrayList
 
             Select Case SpracovaniePodla
-                Case CGlobalLibrary.eSpracovaniePodla.zamestnanec
+                Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
                     ' Single quotes are doubled so the personal number stays one SQL literal, e.g.
                     ' O'Neil becomes O''Neil.
                     whr = "OsCislo='" & Replace(Zam, "'", "''") & "'"

@@ -94,12 +94,12 @@ Partial Public Class frmDochZamExp
                 FondSum = HMTime.StringToDesCislo(riadok("Fond") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
                 ' Hours become days at 8 hours each, rounded with zaokNiz to ExcelPocDesM
                 ' decimals; a fund of 168 hours gives 21.
-                riadok_export("Fondd") = CGlobalLibrary.zaokruhlenie2(FondSum / fondH, CGlobalLibrary.eSposobZaokruhlovania.zaokNiz, Main.GlobalLib.Nastavenia.ExcelPocDesM)
+                riadok_export("Fondd") = CGlobalLibrary.zaokruhlenie2(FondSum / fondH, CGlobalLibrary.eSposobZaokruhlovania.dole, Main.GlobalLib.Nastavenia.ExcelPocDesM)
                 RozdielSum = HMTime.StringToDesCislo(riadok("RozdielSum") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
-                riadok_export("Rozdiel") = CGlobalLibrary.zaokruhlenie2(RozdielSum / fondH, CGlobalLibrary.eSposobZaokruhlovania.zaokNiz, Main.GlobalLib.Nastavenia.ExcelPocDesM)
+                riadok_export("Rozdiel") = CGlobalLibrary.zaokruhlenie2(RozdielSum / fondH, CGlobalLibrary.eSposobZaokruhlovania.dole, Main.GlobalLib.Nastavenia.ExcelPocDesM)
                 OdpracovaneSum = HMTime.StringToDesCislo(riadok("OdpracovaneSum") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
                 NeodpracSvSum = HMTime.StringToDesCislo(riadok("NeodpracSvSum") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
-                riadok_export("NahrSv") = CGlobalLibrary.zaokruhlenie2(NeodpracSvSum / fondH, CGlobalLibrary.eSposobZaokruhlovania.zaokNiz, Main.GlobalLib.Nastavenia.ExcelPocDesM)
+                riadok_export("NahrSv") = CGlobalLibrary.zaokruhlenie2(NeodpracSvSum / fondH, CGlobalLibrary.eSposobZaokruhlovania.dole, Main.GlobalLib.Nastavenia.ExcelPocDesM)
                 For i As Integer = 0 To dni_obdobia
                     Dim datumDen As Date = DateAdd(DateInterval.Day, i, ObdobieOd)
                     Dim podmienka As String = "OsCislo='" & riadok("OsCislo") & "' AND " &
@@ -264,11 +264,11 @@ Partial Public Class frmDochZamExp
                     ' An employee with no sum for a type leaves that column DBNull.
                     If prerSumar.Length > 0 Then
                         Dim sumarPrer As Decimal = HMTime.StringToDesCislo(prerSumar(0)("SumarPrerus"), Main.GlobalLib.Nastavenia.ExcelPocDesM)
-                        riadok_export("PRER_" & riadokPrer("KodPrerus")) = CGlobalLibrary.zaokruhlenie2(sumarPrer / fondH, CGlobalLibrary.eSposobZaokruhlovania.zaokNiz, Main.GlobalLib.Nastavenia.ExcelPocDesM)
+                        riadok_export("PRER_" & riadokPrer("KodPrerus")) = CGlobalLibrary.zaokruhlenie2(sumarPrer / fondH, CGlobalLibrary.eSposobZaokruhlovania.dole, Main.GlobalLib.Nastavenia.ExcelPocDesM)
                     End If
                 Next
-                riadok_export("OdprPd") = CGlobalLibrary.zaokruhlenie2(pocet_dni, CGlobalLibrary.eSposobZaokruhlovania.zaokNiz, Main.GlobalLib.Nastavenia.ExcelPocDesM)
-                riadok_export("OdprSd") = CGlobalLibrary.zaokruhlenie2(OdpracovaneSum / fondH, CGlobalLibrary.eSposobZaokruhlovania.zaokNiz, Main.GlobalLib.Nastavenia.ExcelPocDesM)
+                riadok_export("OdprPd") = CGlobalLibrary.zaokruhlenie2(pocet_dni, CGlobalLibrary.eSposobZaokruhlovania.dole, Main.GlobalLib.Nastavenia.ExcelPocDesM)
+                riadok_export("OdprSd") = CGlobalLibrary.zaokruhlenie2(OdpracovaneSum / fondH, CGlobalLibrary.eSposobZaokruhlovania.dole, Main.GlobalLib.Nastavenia.ExcelPocDesM)
 
                 TableUdaje.Rows.Add(riadok_export)
 

@@ -468,7 +468,7 @@ Partial Public Class frmDochZamExp
 						index2 = InStr(rowTableSumarDoch("DovolDniSum"), "(", CompareMethod.Text)
 						If index2 > 0 Then
 							sTextDni = Trim(Mid(rowTableSumarDoch("DovolDniSum"), 1, index2 - 1))
-							rowUdaje("DovCelkomDni") = CGlobalLibrary.zaokruhlenie2(sTextDni, CGlobalLibrary.eSposobZaokruhlovania.Matem, iSumarFondStupnik)
+							rowUdaje("DovCelkomDni") = CGlobalLibrary.zaokruhlenie2(sTextDni, CGlobalLibrary.eSposobZaokruhlovania.matematicky, iSumarFondStupnik)
 							sTextHod = Trim(Mid(rowTableSumarDoch("DovolDniSum"), index2 + 1).Replace(")", ""))
 							rowUdaje("DovCelkomHod") = HMTime.StringToDesCislo(sTextHod, iSumarFondStupnik)
 						End If
@@ -481,7 +481,7 @@ Partial Public Class frmDochZamExp
 						index2 = InStr(rowTableSumarDoch("DovolDniZostSum"), "(", CompareMethod.Text)
 						If index2 > 0 Then
 							sTextDni = Trim(Mid(rowTableSumarDoch("DovolDniZostSum"), 1, index2 - 1))
-							rowUdaje("DovZostatokDni") = CGlobalLibrary.zaokruhlenie2(sTextDni, CGlobalLibrary.eSposobZaokruhlovania.Matem, iSumarFondStupnik)
+							rowUdaje("DovZostatokDni") = CGlobalLibrary.zaokruhlenie2(sTextDni, CGlobalLibrary.eSposobZaokruhlovania.matematicky, iSumarFondStupnik)
 						End If
 
 					End If

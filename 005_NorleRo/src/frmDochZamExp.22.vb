@@ -226,7 +226,7 @@ Partial Public Class frmDochZamExp
 
             ' A day count, when present, is added directly and the hours are ignored.
             If StringCisloToDecimal(novyDen) > 0 Then
-                StrignNovePov = zaokruhlenie2(StringCisloToDecimal(novyDen) + StringCisloToDecimal(pov), eSposobZaokruhlovania.SpOkruhHodnotu, 1)
+                StrignNovePov = zaokruhlenie2(StringCisloToDecimal(novyDen) + StringCisloToDecimal(pov), eSposobZaokruhlovania.matematicky, 1)
             Else
 
                 Dim WhereStr As String
@@ -242,10 +242,10 @@ Partial Public Class frmDochZamExp
                 ' Turns hours into a fraction of a full day from the calendar and working time.
                 ' For example, pov 1.5, novyCas 4:00 and an 8-hour full day give 1.5 + 0.5 = 2.0.
                 ' A zero full-day length makes the Decimal division throw.
-                StrignNovePov = zaokruhlenie2(StringCisloToDecimal(pov) + (HMTime.StringToHod(novyCas) / DlzkaCelodenne), eSposobZaokruhlovania.SpOkruhHodnotu, 1)
+                StrignNovePov = zaokruhlenie2(StringCisloToDecimal(pov) + (HMTime.StringToHod(novyCas) / DlzkaCelodenne), eSposobZaokruhlovania.matematicky, 1)
             End If
         Else
-            StrignNovePov = zaokruhlenie2(StringCisloToDecimal(StringCisloToDecimal(pov) + HMTime.StringToHod(novyCas)), eSposobZaokruhlovania.SpOkruhHodnotu, 1)
+            StrignNovePov = zaokruhlenie2(StringCisloToDecimal(StringCisloToDecimal(pov) + HMTime.StringToHod(novyCas)), eSposobZaokruhlovania.matematicky, 1)
         End If
 
         Return StrignNovePov

@@ -327,7 +327,7 @@ Partial Public Class frmDochZamExp
                 dxxx.AktualnyCas = Date.Now
                 dxxx.ObdobieOd = DateSerial(Date.Today.Year, Date.Today.Month, 1)
                 dxxx.ObdobieDo = DateSerial(Date.Today.Year, Date.Today.Month, DateTime.DaysInMonth(Date.Today.Year, Date.Today.Month))
-                dxxx.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.Pre_zamestnanca
+                dxxx.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eJedenZam
                 dxxx.Zam = z.OsCislo
                 dxxx.OrgUtvar = ""
                 dxxx.InitA()

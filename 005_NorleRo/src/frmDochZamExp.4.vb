@@ -84,7 +84,7 @@ Partial Public Class frmDochZamExp
 					If deDesCislo > 0 Then
 						' Vacation is written as a fraction of the day's fund, e.g. 4 h of an 8 h
 						' fund gives 0.5. With no fund the day counts as one whole vacation day.
-						nR.Item("RD") = CGlobalLibrary.zaokruhlenie2(deTimeValue / deDesCislo, CGlobalLibrary.eSposobZaokruhlovania.ZaokrHodn, GlobalLib.Nastavenia.ExcelPocDesM)
+						nR.Item("RD") = CGlobalLibrary.zaokruhlenie2(deTimeValue / deDesCislo, CGlobalLibrary.eSposobZaokruhlovania.matematicky, GlobalLib.Nastavenia.ExcelPocDesM)
 					Else
 						nR.Item("RD") = 1
 					End If
@@ -351,7 +351,7 @@ Partial Public Class frmDochZamExp
 									zRow.Item("Odchod") = ""
 									Dim nDenRozdiel As Integer = HMTime.StringToSek(cRow2.Item(mDochZam.KodStlpcaOdprac) & "") - HMTime.StringToSek((cRow2.Item("Fond") & ""))
 									If nDenRozdiel > 0 Then
-										Dim deDenRozdiel As Decimal = CGlobalLibrary.zaokruhlenie2(HMTime.StringToDesCislo(HMTime.SekToString(nDenRozdiel), -1), CGlobalLibrary.eSposobZaokruhlovania.ZaokrNahor, 0)
+										Dim deDenRozdiel As Decimal = CGlobalLibrary.zaokruhlenie2(HMTime.StringToDesCislo(HMTime.SekToString(nDenRozdiel), -1), CGlobalLibrary.eSposobZaokruhlovania.hore, 0)
 										zRow.Item("Prichod") = HMTime.DesCisloToString(HMTime.StringToDesCislo(cRow2.Item("Prichod") & "", -1) + deDenRozdiel)
 									End If
 								End If

@@ -173,28 +173,28 @@ Partial Public Class frmDochZamExp
 
 
                         ' All per-centre figures are rounded naturally to one decimal.
-                        Row.Item(RowHospDat("KodHospodStred") & "_ODPR") = zaokruhlenie2(Hodiny, eSposobZaokruhlovania.ePrirodzene, 1)
-                        Row.Item(RowHospDat("KodHospodStred") & "_VYKON") = zaokruhlenie2(HZM_Pol4, eSposobZaokruhlovania.ePrirodzene, 1)
-                        Row.Item(RowHospDat("KodHospodStred") & "_PLPLAN") = zaokruhlenie2(VykPodlaPlanuPercento, eSposobZaokruhlovania.ePrirodzene, 1)
-                        Row.Item(RowHospDat("KodHospodStred") & "_MZDA") = zaokruhlenie2(VykPodlaPlanuMzda, eSposobZaokruhlovania.ePrirodzene, 1)
+                        Row.Item(RowHospDat("KodHospodStred") & "_ODPR") = zaokruhlenie2(Hodiny, eSposobZaokruhlovania.matematicky, 1)
+                        Row.Item(RowHospDat("KodHospodStred") & "_VYKON") = zaokruhlenie2(HZM_Pol4, eSposobZaokruhlovania.matematicky, 1)
+                        Row.Item(RowHospDat("KodHospodStred") & "_PLPLAN") = zaokruhlenie2(VykPodlaPlanuPercento, eSposobZaokruhlovania.matematicky, 1)
+                        Row.Item(RowHospDat("KodHospodStred") & "_MZDA") = zaokruhlenie2(VykPodlaPlanuMzda, eSposobZaokruhlovania.matematicky, 1)
 
                         ' The unrounded value is accumulated, so HSCELKOMMZDA can differ from the
                         ' sum of the rounded _MZDA columns.
                         HospodStredMzdaPL += VykPodlaPlanuMzda
                     Next
 
-                    Row.Item("HSCELKOMCAS") = zaokruhlenie2(HospodStredCasPL, eSposobZaokruhlovania.ePrirodzene, 1)
-                    Row.Item("HSCELKOMMZDA") = zaokruhlenie2(HospodStredMzdaPL, eSposobZaokruhlovania.ePrirodzene, 1)
+                    Row.Item("HSCELKOMCAS") = zaokruhlenie2(HospodStredCasPL, eSposobZaokruhlovania.matematicky, 1)
+                    Row.Item("HSCELKOMMZDA") = zaokruhlenie2(HospodStredMzdaPL, eSposobZaokruhlovania.matematicky, 1)
 
                     ' Time not booked on any cost centre is worked time minus the unrounded sum of
                     ' all HZM durations. It uses ODPRACOVANE already rounded to one decimal, and
                     ' it is negative when HZM time exceeds worked time. For example, 160.0 − 150.5
                     ' = 9.5.
-                    Row.Item("CASVREZII") = zaokruhlenie2(Row.Item("ODPRACOVANE") - HospodStredCasPL, eSposobZaokruhlovania.ePrirodzene, 1)
+                    Row.Item("CASVREZII") = zaokruhlenie2(Row.Item("ODPRACOVANE") - HospodStredCasPL, eSposobZaokruhlovania.matematicky, 1)
 
                     ' This multiplies the already rounded CASVREZII by the hourly wage. For
                     ' example, 9.5 h × 6 = 57.0.
-                    Row.Item("VARZLOZKAMZDY") = zaokruhlenie2(Row.Item("CASVREZII") * Zam.MzdaHod, eSposobZaokruhlovania.ePrirodzene, 1)
+                    Row.Item("VARZLOZKAMZDY") = zaokruhlenie2(Row.Item("CASVREZII") * Zam.MzdaHod, eSposobZaokruhlovania.matematicky, 1)
 
                     PodZam = Nothing
 

@@ -436,14 +436,14 @@ Public Class frmDochZamFilter
             ofrm.ObdobieOd = eObdobieOd.DateValue
             ofrm.ObdobieDo = eObdobieDo.DateValue
             If opVsZam.rbChecked = True Then
-                ofrm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VsetciZam
+                ofrm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eVsetciZam
                 ofrm.KodSkup = eSkup.tbText
                 ofrm.LenVeduci = chkVeduci.cbChecked
             ElseIf opZam.rbChecked = True Then
-                ofrm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.PodlaZam
+                ofrm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eJedenZam
                 ofrm.Zam = eZam.tbText
             ElseIf opOrg.rbChecked = True Then
-                ofrm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.PodlaOrg
+                ofrm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eOrg
                 If chkOrgPod.cbChecked = True Then
                     ' With subunits the unit code gets a trailing "%", e.g. 12 becomes 12%.
                     ' Without subunits the exact code is passed.
@@ -454,11 +454,11 @@ Public Class frmDochZamFilter
                 ofrm.KodSkup = eSkup.tbText
                 ofrm.LenVeduci = chkVeduci.cbChecked
             ElseIf opSkup.rbChecked = True Then
-                ofrm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.PodlaSkup
+                ofrm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eSkup
                 ofrm.KodSkup = eSkup.tbText
                 ofrm.LenVeduci = chkVeduci.cbChecked
             Else
-                ofrm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.PodlaZoznam
+                ofrm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZoznamOrg
                 Dim Buff As ArrayList = New ArrayList
                 For Each curRow As DataRow In TableZoznam.Rows
                     Buff.Add(curRow("KodOrg") & "")
@@ -493,13 +493,13 @@ Public Class frmDochZamFilter
             zak.ObdobieOd = eObdobieOd.DateValue
             zak.ObdobieDo = eObdobieDo.DateValue
             If opVsZam.rbChecked = True Then
-                zak.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VsetciZam
+                zak.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eVsetciZam
                 zak.KodSkup = eSkup.tbText
             ElseIf opZam.rbChecked = True Then
-                zak.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.PodlaZam
+                zak.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eJedenZam
                 zak.Zam = eZam.tbText
             ElseIf opOrg.rbChecked = True Then
-                zak.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.PodlaOrg
+                zak.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eOrg
                 If chkOrgPod.cbChecked = True Then
                     zak.OrgUtvar = eOrg.tbText & "%"
                 Else
@@ -507,10 +507,10 @@ Public Class frmDochZamFilter
                 End If
                 zak.KodSkup = eSkup.tbText
             ElseIf opSkup.rbChecked = True Then
-                zak.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.PodlaSkup
+                zak.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eSkup
                 zak.KodSkup = eSkup.tbText
             Else
-                zak.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.PodlaZoznam
+                zak.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZoznamOrg
                 Dim Buff As ArrayList = New ArrayList
 
                 For Each curRow As DataRow In TableZoznam.Rows

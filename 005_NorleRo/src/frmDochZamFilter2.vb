@@ -401,11 +401,11 @@ Partial Public Class frmDochZamFilter2
 
         If TabControl1.SelectedTab Is TabHrom Then
             If opVsZam.rbChecked = True Then
-                Frm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.ESpracVsZam
+                Frm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eVsetciZam
             Else
                 If Main.GlobalLib.Nastavenia.PPVedOS = "0" Then
                     'Zoznam org. stuktúr alebo skupin 
-                    Frm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.ESpracSkupiny
+                    Frm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eSkup
                     ' Only codes of rows marked "1" are passed on. An empty list stops without
                     ' opening the processing window.
                     Dim ZoznamSkup As New ArrayList
@@ -422,7 +422,7 @@ Partial Public Class frmDochZamFilter2
                     Frm.ZoznamSkup = ZoznamSkup
                 Else
                     'Organizačné štruktúry
-                    Frm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.ESpracOrgStrukt
+                    Frm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eOrg
                     Dim ZoznamOrg As New ArrayList
                     For Each row As DataRow In TableZoznamOrg.Rows
                         If row.Item("Spracovat") = "1" Then
@@ -437,7 +437,7 @@ Partial Public Class frmDochZamFilter2
                 End If
             End If
         Else
-            Frm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.ESpracJedenZam
+            Frm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eJedenZam
             ' Individual tab: the personal number of the employee row under the cursor.
             Frm.Zam = Me.GridZoznamZam.CurrentObject.row.item("OsCislo")
         End If

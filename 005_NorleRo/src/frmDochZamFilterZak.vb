@@ -269,12 +269,12 @@ Public Class frmDochZamFilterZak
         fZakazkySprac.ObdobieOd = eObdobieOd.DateValue
         fZakazkySprac.ObdobieDo = eObdobieDo.DateValue
         If opVsZam.rbChecked Then
-            fZakazkySprac.SpracovaniePodla = eSpracovaniePodla.Vsetci
+            fZakazkySprac.SpracovaniePodla = eSpracovaniePodla.eVsetciZam
         ElseIf opZam.rbChecked Then
-            fZakazkySprac.SpracovaniePodla = eSpracovaniePodla.Zamestnanec
+            fZakazkySprac.SpracovaniePodla = eSpracovaniePodla.eJedenZam
             fZakazkySprac.Zam = eZam.tbText
         ElseIf opOrg.rbChecked Then
-            fZakazkySprac.SpracovaniePodla = eSpracovaniePodla.Org
+            fZakazkySprac.SpracovaniePodla = eSpracovaniePodla.eOrg
             ' The trailing % makes the unit code a prefix, so sub-units whose codes start with it
             ' are included.
             If chkOrgPod.cbChecked Then
@@ -283,7 +283,7 @@ Public Class frmDochZamFilterZak
                 fZakazkySprac.OrgUtvar = eOrg.tbText
             End If
         ElseIf opZak.rbChecked Then
-            fZakazkySprac.SpracovaniePodla = eSpracovaniePodla.Zakazka
+            fZakazkySprac.SpracovaniePodla = eSpracovaniePodla.eZakazka
             fZakazkySprac.KodZakazka = eZak.tbText
         End If
         fZakazkySprac.OwnerPrePriebeh = Me

@@ -2966,7 +2966,7 @@ Partial Public Class frmDochZamTlac
                                         ' CInt rounds halves to even, so a value of 2.5 becomes 2.
                                         row("YYYYY" & r1("InePriplKod")) = CInt(hodnota)
                                     Case "DC"
-                                        row("YYYYY" & r1("InePriplKod")) = CGlobalLibrary.zaokruhlenie2(CDec(hodnota), CalriTro.CGlobalLibrary.eSposobZaokruhlovania.Aritm, 2)
+                                        row("YYYYY" & r1("InePriplKod")) = CGlobalLibrary.zaokruhlenie2(CDec(hodnota), CalriTro.CGlobalLibrary.eSposobZaokruhlovania.matematicky, 2)
                                     Case "TX"
                                         row("YYYYY" & r1("InePriplKod")) = hodnota
                                 End Select
@@ -3015,7 +3015,7 @@ Partial Public Class frmDochZamTlac
                                                 Case "CA"
                                                     cPrisp = CalriTro.HMTime.StringToDesCislo(hodnota, 2)
                                                 Case "CC", "DC"
-                                                    cPrisp = CGlobalLibrary.zaokruhlenie2(CDec(hodnota), CalriTro.CGlobalLibrary.eSposobZaokruhlovania.Aritm, 2)
+                                                    cPrisp = CGlobalLibrary.zaokruhlenie2(CDec(hodnota), CalriTro.CGlobalLibrary.eSposobZaokruhlovania.matematicky, 2)
                                                 Case "TX"
                                             End Select
 
@@ -3046,7 +3046,7 @@ Partial Public Class frmDochZamTlac
                     If SucetJe Then
                         ' Sums are rounded to two decimals in the Aritm mode and formatted with
                         ' #0.00, so 7.5 prints as 7.50 and 0 prints as 0.00.
-                        row1(r2.ColumnName) = Format(CGlobalLibrary.zaokruhlenie2(cSuma, CGlobalLibrary.eSposobZaokruhlovania.Aritm, 2), "#0.00")
+                        row1(r2.ColumnName) = Format(CGlobalLibrary.zaokruhlenie2(cSuma, CGlobalLibrary.eSposobZaokruhlovania.matematicky, 2), "#0.00")
                     End If
 
                 Next

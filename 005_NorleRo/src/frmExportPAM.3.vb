@@ -210,7 +210,7 @@ Partial Public Class frmExportPAM
 
                     If PrerusenieDo <> "" Then
                         If CalriTro.HMTime.StringToSek(rows(g)("Fond") & "") > 0 Then
-                            If Index = CalriTro.CPaM.TypPAM.PAMFondDenPercPrip Then
+                            If Index = CalriTro.CPaM.TypPAM.Anasoft Then
                                 ' Adds the share of the day's fund taken by the absence; for
                                 ' example, 4:00 out of an 8:00 fund adds 0.5. Days without a
                                 ' positive fund add nothing, so there is never a division by zero.
@@ -239,12 +239,12 @@ Partial Public Class frmExportPAM
                     ' whether it closes here.
                     If SumarPrerusenia <> "" Then
                         'Preruseny Koniec
-                        If Index = CalriTro.CPaM.TypPAM.PAMNadcPreplPracDni Then
+                        If Index = CalriTro.CPaM.TypPAM.Somi Then
                             ' For this type each day with a value becomes its own row.
                             JedinecnyIntervalPrerusenia = True
                         End If
                         ' For this type a run ends on the first day that is not fully absent.
-                        If Index = CalriTro.CPaM.TypPAM.PAMNadcPreplPrPok AndAlso CalriTro.HMTime.StringToSek(rows(g)("Fond") & "") <> CalriTro.HMTime.StringToSek(PrerusenieDo) Then
+                        If Index = CalriTro.CPaM.TypPAM.KrosOlymp AndAlso CalriTro.HMTime.StringToSek(rows(g)("Fond") & "") <> CalriTro.HMTime.StringToSek(PrerusenieDo) Then
                             JedinecnyIntervalPrerusenia = True
                         End If
 
@@ -257,7 +257,7 @@ Partial Public Class frmExportPAM
 
                             ' A run of more than one full day is written with an empty Sumar for
                             ' this type.
-                            If Index = CalriTro.CPaM.TypPAM.PAMOdpracSv AndAlso PocetDniPrerus > 1 Then
+                            If Index = CalriTro.CPaM.TypPAM.Athos AndAlso PocetDniPrerus > 1 Then
                                 SumarPrerusenia = ""
                             End If
 
@@ -269,7 +269,7 @@ Partial Public Class frmExportPAM
                             PrerusenieDoNasl = CalriTro.HMTime.VratCasBezKorekcie(rows(g + 1).Item(tablePrerus.Rows(f)("KodPrerus")) & "")
 
                             'Pocet Prerusenych dni (Dni Neodpracovane)
-                            If Index = CalriTro.CPaM.TypPAM.PAMOdpracPracDni Then
+                            If Index = CalriTro.CPaM.TypPAM.Fenix Then
                                 ' The run goes on only while each day is absent for its whole fund
                                 ' and the next day has the same length; a partial day closes its
                                 ' run at once.
@@ -277,18 +277,18 @@ Partial Public Class frmExportPAM
                                     JedinecnyIntervalPrerusenia = True
                                 End If
 
-                            ElseIf Index = CalriTro.CPaM.TypPAM.PAMOdpracSvPp Then
+                            ElseIf Index = CalriTro.CPaM.TypPAM.Wecko Then
                                 If CalriTro.HMTime.StringToSek(PrerusenieDoNasl) <> CalriTro.HMTime.StringToSek(PrerusenieDo) Or CalriTro.HMTime.StringToSek(PrerusenieDo) <> CalriTro.HMTime.StringToSek(rows(g)("Fond") & "") Then
                                     JedinecnyIntervalPrerusenia = True
                                 End If
 
 
-                            ElseIf Index = CalriTro.CPaM.TypPAM.PAMNadcasSvPp2 Then
+                            ElseIf Index = CalriTro.CPaM.TypPAM.Softip3 Then
                                 ' Every day closes its own run for this type.
                                 JedinecnyIntervalPrerusenia = True
 
 
-                            ElseIf Index = CalriTro.CPaM.TypPAM.PAMNadcasSo Then
+                            ElseIf Index = CalriTro.CPaM.TypPAM.SofCom Then
                                 If CalriTro.HMTime.StringToSek(PrerusenieDoNasl) <> CalriTro.HMTime.StringToSek(PrerusenieDo) Or CalriTro.HMTime.StringToSek(PrerusenieDo) <> CalriTro.HMTime.StringToSek(rows(g)("Fond") & "") Then
                                     JedinecnyIntervalPrerusenia = True
                                     ' A run that ends on a full-fund day is written with an empty
@@ -303,7 +303,7 @@ Partial Public Class frmExportPAM
                                 ' compared case-insensitively under Option Compare Text. An empty
                                 ' next day also closes it.
                                 JedinecnyIntervalPrerusenia = True
-                                If Index = CalriTro.CPaM.TypPAM.PAMOdpracSv AndAlso PocetDniPrerus > 1 Then
+                                If Index = CalriTro.CPaM.TypPAM.Athos AndAlso PocetDniPrerus > 1 Then
                                     SumarPrerusenia = ""
                                 End If
                             End If
@@ -319,10 +319,10 @@ KoniecOpakovania:
 
                             rowRozpisCiel("DatumOd") = TeoretPrerusCasOd.ToShortDateString
                             rowRozpisCiel("DatumDo") = TeoretPrerusCasDo.ToShortDateString
-                            If Index = CalriTro.CPaM.TypPAM.PAMFondDenPercPrip Then
+                            If Index = CalriTro.CPaM.TypPAM.Anasoft Then
                                 ' Rounded arithmetically to two decimals. The other types store
                                 ' the count of full days instead.
-                                rowRozpisCiel("SumarDni") = CalriTro.CGlobalLibrary.zaokruhlenie2(SumarPrerusenyFondDni, CalriTro.CGlobalLibrary.eSposobZaokruhlovania.aritmeticky, 2)
+                                rowRozpisCiel("SumarDni") = CalriTro.CGlobalLibrary.zaokruhlenie2(SumarPrerusenyFondDni, CalriTro.CGlobalLibrary.eSposobZaokruhlovania.matematicky, 2)
                             Else
                                 rowRozpisCiel("SumarDni") = PocetDniPrerus
                             End If

@@ -48,7 +48,7 @@ Partial Public Class frmExportPAM
          Dim tbPrerusenia As DataTable = opPrerr.cisDataTable
 
          'Rozpis - zostatok
-         If Index = TypPAM._25 Then
+         If Index = TypPAM.SofCom Then
             Dim opDoba As New CalriTro.DobaOp
             opDoba.Init(Main.GlobalLib.DBConnection, False, "", "", False)
             opDoba.LoadData()
@@ -220,9 +220,9 @@ Partial Public Class frmExportPAM
             'Prerusenie
             If SpracujIntervalyPreruseni Then SpracujIntervalyPreruseniStd(Index, aRow.Item("OsCislo"), opPrerr.cisDataTable, zdrojDennyPrehlad, cielPrerusRozpis)
 
-            ' Daily funds are exported only for TypPAM._21 and only when a PAM daily-fund setting
+            ' Daily funds are exported only for TypPAM.Softip3 and only when a PAM daily-fund setting
             ' is filled in.
-            If Index = TypPAM._21 Then
+            If Index = TypPAM.Softip3 Then
                'fond den
                If Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen <> "" Then SpracujDenneFondy(aRow.Item("OsCislo"), zdrojDennyPrehlad, cielPrerusRozpis)
             End If

@@ -53,7 +53,7 @@ Partial Public Class frmExportPAM
 #Region "Nastavenie filtra pre save-dialog"
 
         Select Case Index
-            Case CPaM.TypPAM.PAM_PREDZP
+            Case CPaM.TypPAM.SoftipPacket
                 ' Each format picks a default file name from the month and year. Format(eMes,
                 ' "00") pads month 3 to "03", and Format(eRok, "0000") always gives four digits.
                 ExportPamFile = Format(eMes, "00") & "_" & Format(eRok, "0000") & "ExportPaM" & ".txt"
@@ -61,43 +61,43 @@ Partial Public Class frmExportPAM
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_DOTSK
+            Case CPaM.TypPAM.HeliosXml
                 ExportPamFile = "exp" & Format(eMes, "00") & Format(eRok, "0000") & ".xml"
                 d.DefaultExt = "xml"
                 d.Filter = "XML súbory (*.xml)|*.xml|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_PROCES
+            Case CPaM.TypPAM.MRP
                 ExportPamFile = Format(eMes, "00") & "_" & Format(eRok, "0000") & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_ATRIBUTY
+            Case CPaM.TypPAM.DatalockW
                 ExportPamFile = "ds" & Format(eMes, "00") & Format(eRok, "0000") & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_DRUHY_SPRAVCOVSKE
+            Case CPaM.TypPAM.HUMAN
                 ExportPamFile = "dsHUMAN_" & Format(eMes, "00") & "_" & Format(eRok, "0000") & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_DRUHY_SPRAVCOVSKE2
+            Case CPaM.TypPAM.HUMAN2
                 ExportPamFile = "dsHUMAN2_" & Format(eMes, "00") & "_" & Format(eRok, "0000") & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_PRERUSENIE
+            Case CPaM.TypPAM.Ecosun
                 ExportPamFile = "exp" & Format(eMes, "00") & Format(eRok, "0000") & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_PRERUSENIE_TOTALTOOLS
+            Case CPaM.TypPAM.SAPtxt
                 ' The underscore is added only when an identifier is given, so an empty
                 ' IdentExportSubor yields "SAP_" & YYYY & MM & ".txt" with no trailing underscore.
                 If IdentExportSubor <> "" Then
@@ -109,7 +109,7 @@ Partial Public Class frmExportPAM
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_ZMIMP
+            Case CPaM.TypPAM.HeliosTxt
                 ' ZMIMP and ZMIMPRESOW1 both use this fixed name, so each export of either format
                 ' targets the same default file.
                 ExportPamFile = "MZDZMIMP.TXT"
@@ -117,7 +117,7 @@ Partial Public Class frmExportPAM
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                 "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_ASC
+            Case CPaM.TypPAM.DatalockSpin
                 ' The template is checked before any dialog opens, so the user is not asked for a
                 ' path that could not be filled.
                 Dim spinFile As String = Application.StartupPath & "\PAM\" & "DTL_SPIN.dbf"
@@ -130,61 +130,61 @@ Partial Public Class frmExportPAM
                 d.Filter = "DBF súbory (*.dbf)|*.dbf|" & _
 "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_CITIS
+            Case CPaM.TypPAM.Amulet
                 ExportPamFile = Format(eMes, "00") & "_" & Format(eRok, "0000") & ".dat"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.dat)|*.dat|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAMRF1, CPaM.TypPAM.PAMRF2
+            Case CPaM.TypPAM.MagmaHcm, CPaM.TypPAM.MagmaHcm2
                 ExportPamFile = "magma" & Format(eMes, "00") & "_" & Format(eRok, "0000") & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_G_SOMI
+            Case CPaM.TypPAM.Somi
                 ExportPamFile = "somi" & Format(eMes, "00") & "_" & Format(eRok, "0000") & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_RPD
+            Case CPaM.TypPAM.Wecko
                 ExportPamFile = "mz" & Format(eRok, "0000") & Format(eMes, "00") & ".csv"
                 d.DefaultExt = "csv"
                 d.Filter = "CSV súbory (*.csv)|*.csv|" & _
                 "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_Anasoft
+            Case CPaM.TypPAM.Anasoft
                 ExportPamFile = "anasoft" & Format(eMes, "00") & "_" & Format(eRok, "0000") & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                                "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_ZMIMPRESOW1
+            Case CPaM.TypPAM.HeliosTxt
                 ExportPamFile = "MZDZMIMP.TXT"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                 "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_RPD_CSOB
+            Case CPaM.TypPAM.SAPmssr1
                 ExportPamFile = Format(eRok, "0000") & Format(eMes, "00") & "IT2001.csv"
                 d.DefaultExt = "csv"
                 d.Filter = "CSV súbory (*.csv)|*.txt|" & _
                 "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_MONEYS3
+            Case CPaM.TypPAM.MoneyS3
                 ExportPamFile = "MoneyS3" & Format(eMes, "00") & "_" & Format(eRok, "0000") & ".xml"
                 d.DefaultExt = "xml"
                 d.Filter = "XML súbory (*.xml)|*.xml|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_ATHOS
+            Case CPaM.TypPAM.Athos
                 ' The default name is fixed and the only filter is all files.
                 ExportPamFile = "dbod.006"
                 d.DefaultExt = ""
                 d.Filter = "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_DSMZ
+            Case CPaM.TypPAM.Fenix
                 ' The name combines the logged-in operator's OsCislo, the last digit of the year
                 ' and the two-digit month.
                 ExportPamFile = "DSMZ" & GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo & Strings.Right(Format(eRok, "0000"), 1) & Format(eMes, "00") & ".csv"
@@ -192,25 +192,25 @@ Partial Public Class frmExportPAM
                 d.Filter = "CSV súbory (*.csv)|*.csv|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_SOFTIP
+            Case CPaM.TypPAM.SoftipProfit
                 ExportPamFile = Format(eMes, "00") & "_" & Format(eRok, "0000") & "ExportSoftip" & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_RPD_UNIBANKA
+            Case CPaM.TypPAM.SAPmssr1
                 ExportPamFile = "IMP_" & Format(eRok, "0000") & Format(eMes, "00") & "_IT2001.csv"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_G_SOMI2
+            Case CPaM.TypPAM.Somi2
                 ExportPamFile = "Somi_" & Format(eMes, "00") & "_" & Format(eRok, "0000") & ".csv"
                 d.DefaultExt = "csv"
                 d.Filter = "CSV súbory (*.csv)|*.csv|" & _
                             "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.PAM_G_SOMI_MEZ_DATA_TRANS
+            Case CPaM.TypPAM.Somi2
                 ExportPamFile = "ZALTAZO" & Format(eRok, "0000") & Format(eMes, "00") & ".csv"
                 d.DefaultExt = "csv"
                 d.Filter = "CSV súbory (*.csv)|*.csv|" & _
@@ -218,7 +218,7 @@ Partial Public Class frmExportPAM
 
             ' No file name is set here, so ExportPamFile stays empty and the folder dialog below
             ' is shown instead of the save dialog.
-            Case CPaM.TypPAM.PAM_KALENDAR
+            Case CPaM.TypPAM.KrosOlymp
                 'Nemá súbor
 
         End Select
@@ -268,7 +268,7 @@ Partial Public Class frmExportPAM
 
         ' The calendar export writes MM_YYYY.dat with the regular lines and KMM_YYYY.dat with the
         ' day records, both in the chosen folder.
-        If Index = CPaM.TypPAM.PAM_KALENDAR Then
+        If Index = CPaM.TypPAM.KrosOlymp Then
             ExportPamFile = cestaAtributy & Format(eMes, "00") & "_" & Format(eRok, "0000") & ".dat"
             cestaKalendar = cestaAtributy & "K" & Format(eMes, "00") & "_" & Format(eRok, "0000") & ".dat"
         End If
@@ -277,7 +277,7 @@ Partial Public Class frmExportPAM
 
             ' For these two formats an existing file is kept and new lines are added to it.
             ' Answering No cancels the export.
-            Case CPaM.TypPAM.PAM_PRERUSENIE, CPaM.TypPAM.PAM_PRERUSENIE_TOTALTOOLS
+            Case CPaM.TypPAM.Ecosun, CPaM.TypPAM.SAPtxt
                 If System.IO.File.Exists(ExportPamFile) Then
                     If MsgBox("Zadaný súbor už existuje - doplniť do daného súboru ďalšie údaje?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                         Return False
@@ -303,7 +303,7 @@ Partial Public Class frmExportPAM
 
                 ' The calendar's second file is confirmed and deleted on its own, with the same
                 ' question.
-                If Index = CPaM.TypPAM.PAM_KALENDAR Then
+                If Index = CPaM.TypPAM.KrosOlymp Then
                     If cestaKalendar <> "" AndAlso System.IO.File.Exists(cestaKalendar) Then
                         If CMsgText.MessageWDS("185", "", "", "") = MsgBoxResult.No Then
                             Return False
@@ -326,7 +326,7 @@ Partial Public Class frmExportPAM
         Select Case Index
             ' The ASC export starts from a copy of the DBF template whose existence was checked
             ' before the dialog.
-            Case CPaM.TypPAM.PAM_ASC
+            Case CPaM.TypPAM.DatalockSpin
                 Try
                     IO.File.Copy(Application.StartupPath & "\PAM\" & "DTL_SPIN.dbf", ExportPamFile, Index)
                 Catch ex As Exception
@@ -344,14 +344,14 @@ Partial Public Class frmExportPAM
         i = 0
         ' The MoneyS3 object is created only for that format. Every later use of myMoney sits
         ' behind the same Index test.
-        If Index = CPaM.TypPAM.PAM_MONEYS3 Then myMoney = New MoneyS3.MoneyData
+        If Index = CPaM.TypPAM.MoneyS3 Then myMoney = New MoneyS3.MoneyData
         'hlavicka
 #Region "Priprava hlavicky"
         Select Case Index
 
             ' The XML header declares windows-1250 and opens TabPredzp. The closing tag is written
             ' only after the employee loop.
-            Case CPaM.TypPAM.PAM_DOTSK
+            Case CPaM.TypPAM.HeliosXml
                 novaVeta = "<?xml version=""1.0"" encoding=""windows-1250""?>"
                 CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
 
@@ -364,7 +364,7 @@ Partial Public Class frmExportPAM
 
             ' This is the DSMZ column header row; the data rows follow it in the same
             ' semicolon-separated order.
-            Case CPaM.TypPAM.PAM_DSMZ
+            Case CPaM.TypPAM.Fenix
                 novaVeta = "oscis;" & _
                            "kmz;" & _
                            "hds;" & _
@@ -404,7 +404,7 @@ Partial Public Class frmExportPAM
 #Region "Natiahnutie tabulky atributy z DB"
         ' The Athos coefficient table is loaded only for ATHOS. For other formats tTableAthos
         ' stays Nothing, and the coefficient step further down is skipped.
-        If Index = CPaM.TypPAM.PAM_ATHOS Then
+        If Index = CPaM.TypPAM.Athos Then
             tPAMAthosOp = New PAMAthosOp
             tPAMAthosOp.Init(GlobalLib.DBConnection, False, "", "", False)
             Try
@@ -450,7 +450,7 @@ Partial Public Class frmExportPAM
         tOp = New UzavOp(False)
         tOp.Init(GlobalLib.DBConnection, False, "", "", False)
 
-        If Index = CPaM.TypPAM.PAM_MONEYS3 Then
+        If Index = CPaM.TypPAM.MoneyS3 Then
             myMoney.Obdobi = New MoneyS3.MoneyDataObdobi
             myMoney.Obdobi.Mesic = eMes
             myMoney.Obdobi.Rok = eRok
@@ -469,7 +469,7 @@ Partial Public Class frmExportPAM
             ' Appending "" turns a DBNull personal number into an empty string before CStr.
             myID = CStr(dr("OsCislo") & "")
 
-            If Index = CPaM.TypPAM.PAM_MONEYS3 Then
+            If Index = CPaM.TypPAM.MoneyS3 Then
                 myMoneyZamestnanec = New MoneyS3.MoneyDataZamestnanec
                 myMoneyZamestnanec.OsobniCislo = myID
                 ' Slot i is filled before the exclusion check. Because i advances only for
@@ -505,7 +505,7 @@ Partial Public Class frmExportPAM
                 Select Case Index
                     ' TOTALTOOLS writes one line per breakdown row of the employee, each carrying
                     ' its own DatumOd and DatumDo.
-                    Case CPaM.TypPAM.PAM_PRERUSENIE_TOTALTOOLS
+                    Case CPaM.TypPAM.SAPtxt
                         daRow = TablePrerusRozpis.Select("OsCislo='" & myID & "'")
                         For Each drPrerus In daRow
 
@@ -522,7 +522,7 @@ Partial Public Class frmExportPAM
 
                     ' RF1 and RF2 write the breakdown rows as TOTALTOOLS does, then add the
                     ' worked-time line below.
-                    Case CPaM.TypPAM.PAMRF1, CPaM.TypPAM.PAMRF2
+                    Case CPaM.TypPAM.MagmaHcm, CPaM.TypPAM.MagmaHcm2
                         daRow = TablePrerusRozpis.Select("OsCislo='" & myID & "'")
                         For Each drPrerus In daRow
 
@@ -584,7 +584,7 @@ Partial Public Class frmExportPAM
 
                     ' G_SOMI follows the RF1/RF2 steps but also passes day counts,
                     ' PAMOdpracovaneDni for the monthly total.
-                    Case CPaM.TypPAM.PAM_G_SOMI
+                    Case CPaM.TypPAM.Somi
                         daRow = TablePrerusRozpis.Select("OsCislo='" & myID & "'")
                         For Each drPrerus In daRow
                             myIDIdent = CStr(drPrerus("KodPAM") & "")
@@ -685,12 +685,12 @@ Partial Public Class frmExportPAM
                 ' last day of the month and prefixes every code with four spaces.
                 Select Case Index
 
-                    Case CPaM.TypPAM.PAM_PRERUSENIE_TOTALTOOLS
+                    Case CPaM.TypPAM.SAPtxt
                         tZac = DateSerial(Rok, Mesiac, System.DateTime.DaysInMonth(Rok, Mesiac))
                         tKon = DateSerial(Rok, Mesiac, System.DateTime.DaysInMonth(Rok, Mesiac))
                         tMedzera = "    "
 
-                    Case CPaM.TypPAM.PAM_ATHOS
+                    Case CPaM.TypPAM.Athos
                         ' For ATHOS, tMedzera stays Nothing, which concatenates as an empty
                         ' string, and tKon stays Date.MinValue.
                         tZac = DateSerial(Rok, Mesiac, System.DateTime.DaysInMonth(Rok, Mesiac))
@@ -714,7 +714,7 @@ Partial Public Class frmExportPAM
 
                     Select Case Index
                         ' Only G_SOMI sends the fund day count alongside the hours.
-                        Case CPaM.TypPAM.PAM_G_SOMI
+                        Case CPaM.TypPAM.Somi
                             novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
                                                            tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, CDec(dr("PAMFondDni")), "", "", "")
                         Case Else
@@ -1070,9 +1070,9 @@ Partial Public Class frmExportPAM
                 ' These formats take interruption codes straight from the summary rows and skip
                 ' rows without KodPAM. Both date arguments are tKon.
                 Select Case Index
-                    Case CPaM.TypPAM.PAM_PRERUSENIE_TOTALTOOLS, _
-                        CPaM.TypPAM.PAMRF1, _
-                        CPaM.TypPAM.PAMRF2
+                    Case CPaM.TypPAM.SAPtxt, _
+                        CPaM.TypPAM.MagmaHcm, _
+                        CPaM.TypPAM.MagmaHcm2
                         daRow = TableSumPrer.Select("OsCislo='" & myID & "'")
                         For il = 0 To daRow.Length - 1
 
@@ -1100,7 +1100,7 @@ Partial Public Class frmExportPAM
 
                     ' G_SOMI handles interruptions the same way but also passes each row's
                     ' PocetDni.
-                    Case CPaM.TypPAM.PAM_G_SOMI
+                    Case CPaM.TypPAM.Somi
                         daRow = TableSumPrer.Select("OsCislo='" & myID & "'")
                         For il = 0 To daRow.Length - 1
 
@@ -1178,9 +1178,9 @@ Partial Public Class frmExportPAM
                                         For ri = 0 To tRows.Length - 1
                                             myIDBarCode = CStr(tRows(ri)("Sumar") & "")
 
-                                            If Index = CPaM.TypPAM.PAM_RPD_CSOB Then
+                                            If Index = CPaM.TypPAM.SAPmssr1 Then
                                                 vsetko = True
-                                            ElseIf Index = CPaM.TypPAM.PAM_DSMZ Then
+                                            ElseIf Index = CPaM.TypPAM.Fenix Then
                                                 vsetko = True
                                             End If
 
@@ -1191,7 +1191,7 @@ Partial Public Class frmExportPAM
                                                 CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
                                             End If
 
-                                            If Index = CPaM.TypPAM.PAM_MONEYS3 Then
+                                            If Index = CPaM.TypPAM.MoneyS3 Then
                                                 ' The absence array grows by one element per
                                                 ' interval. ReDim Preserve to upper bound Length
                                                 ' gives a new slot at index Length, which is the
@@ -1223,7 +1223,7 @@ Partial Public Class frmExportPAM
                         ' SOFTIP adds one line per breakdown row carrying the daily-fund code,
                         ' using DatumOd as both start and end so that each line covers a single
                         ' day.
-                        If Index = CPaM.TypPAM.PAM_SOFTIP AndAlso GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen <> "" Then
+                        If Index = CPaM.TypPAM.SoftipProfit AndAlso GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen <> "" Then
                             For Each drFond As DataRow In TablePrerusRozpis.Select("OsCislo='" & myID & "' AND KodPAM ='" & GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen & "'")
                                 novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, CStr(drFond("KodPAM")), CStr(drFond("Sumar")), eRok, eMes, _
                                                                tTableNeexport, tTableNahradKod, drFond("DatumOd"), drFond("DatumOd"), podpis, vsetko, 0D, tNazov, "", "")
@@ -1264,7 +1264,7 @@ Partial Public Class frmExportPAM
 
                 ' Calendar records go to the K file, one fixed-width line per day row of the
                 ' employee.
-                If Index = CPaM.TypPAM.PAM_KALENDAR Then
+                If Index = CPaM.TypPAM.KrosOlymp Then
                     daRow = TableRozpisKalendar.Select("OsCislo='" & myID & "'")
                     For Each drPrerus In daRow
                         ' Each field is padded with spaces and then cut to length, so short values
@@ -1305,7 +1305,7 @@ Partial Public Class frmExportPAM
                 End If
 
                 ' i advances only here, so the next exported employee fills the next slot.
-                If Index = CPaM.TypPAM.PAM_MONEYS3 Then
+                If Index = CPaM.TypPAM.MoneyS3 Then
                     myMoney.SeznamZamestnancu(i) = myMoneyZamestnanec
                     i += 1
                 End If
@@ -1316,11 +1316,11 @@ Partial Public Class frmExportPAM
 
         Select Case Index
             ' This closes the element opened in the DOTSK header.
-            Case CPaM.TypPAM.PAM_DOTSK
+            Case CPaM.TypPAM.HeliosXml
                 novaVeta = "</TabPredzp>"
                 CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
 
-            Case CPaM.TypPAM.PAM_MONEYS3
+            Case CPaM.TypPAM.MoneyS3
                 Dim serializer As New System.Xml.Serialization.XmlSerializer(GetType(MoneyS3.MoneyData))
                 ' StreamWriter(path) creates or overwrites the file. The whole MoneyS3 document is
                 ' written at this point in one step, after all employees.
@@ -1333,7 +1333,7 @@ Partial Public Class frmExportPAM
             ' Checks the ATHOS file against the closings prepared for export. Each closing's
             ' personal number is counted on the file lines whose zero-based index is a multiple of
             ' 4.
-            Case CPaM.TypPAM.PAM_ATHOS
+            Case CPaM.TypPAM.Athos
 
                 Dim RowsDeleteCount As Integer = 0
                 Dim RowsCount As Integer = 0

@@ -2247,7 +2247,7 @@ Partial Public Class frmPritomnost
             frm.ObdobieOd = DateSerial(Date.Today.Year, Date.Today.Month, 1)
             frm.ObdobieDo = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
         End If
-        frm.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.Prac
+        frm.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eJedenZam
         frm.Zam = NetBrowseDetail1.CurrentObject.row.item("OsCislo")
         frm.OwnerPrePriebeh = Me
         If frm.Init(False) Then frm.ShowDialog(Me)

@@ -114,7 +114,7 @@ Public Class frmZakazkySprac
         If mPaintPrvyKrat Then
 
             mPaintPrvyKrat = False
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 If mTableChyby.Rows.Count > 0 Then
                     ZobrazOknoChyby()
                 End If
@@ -134,7 +134,7 @@ Public Class frmZakazkySprac
 
         mZobrazDoch = True
 
-        If SpracovaniePodla <> CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+        If SpracovaniePodla <> CGlobalLibrary.eSpracovaniePodla.eZakazka Then
             ' Needs Init to have succeeded with at least one employee. The direct call fills the
             ' view, because setting an index that is already selected raises no
             ' SelectedIndexChanged.
@@ -175,7 +175,7 @@ Public Class frmZakazkySprac
 
 
         'nastavenie aktualneho obdobia
-        If SpracovaniePodla <> CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+        If SpracovaniePodla <> CGlobalLibrary.eSpracovaniePodla.eZakazka Then
             lblOd.Text = ObdobieOd
             lblDo.Text = ObdobieDo
         End If
@@ -192,7 +192,7 @@ Public Class frmZakazkySprac
 
         'nacitanie zoznamu zamestnancov a ich pripojenie na cbo
 
-        If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+        If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
             eZak.Visible = True
             lblZak.Visible = True
             lblOsCisloL.Visible = False
@@ -212,7 +212,7 @@ Public Class frmZakazkySprac
             aZam = New ArrayList
 
             Select Case SpracovaniePodla
-                Case CGlobalLibrary.eSpracovaniePodla.VedSpracZam
+                Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
                     lOprOK = True
                     Select Case GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava
                         ' Rights "0" and "Z" get no list at all, and rights "1" to "3" are
@@ -234,13 +234,13 @@ Public Class frmZakazkySprac
                         Where = Where & pomOrg
                     End If
 
-                Case CGlobalLibrary.eSpracovaniePodla.VedSpracOs
+                Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
                     ' Quotes are doubled for the SQL literal. lOprOK stays False, so the active
                     ' flag and employment period below are not added, and the employee with this
                     ' number is loaded even if inactive or outside the period.
                     Where = "OsCislo='" & Replace(Zam, "'", "''") & "'"
                     lOprOK = False
-                Case CGlobalLibrary.eSpracovaniePodla.VedSpracOrgUtvar
+                Case CGlobalLibrary.eSpracovaniePodla.eOrg
                     lOprOK = True
                     Dim Zahrn_Podriadene As Boolean
                     Dim pomOrgUtvar As String
@@ -254,7 +254,7 @@ Public Class frmZakazkySprac
                         pomOrgUtvar = OrgUtvar
                     End If
                     Where = GlobalLib.WherePrePristupKZamestnancomNaUtvare(pomOrgUtvar, Zahrn_Podriadene, "dsZamestnanec")
-                Case CGlobalLibrary.eSpracovaniePodla.VedSpracOrg
+                Case CGlobalLibrary.eSpracovaniePodla.eZoznamOrg
                     If Not ZoznamOrg Is Nothing Then
                         Dim pomWhereOrg As String
                         lOprOK = True
@@ -269,7 +269,7 @@ Public Class frmZakazkySprac
                         End If
                     End If
 
-                Case CGlobalLibrary.eSpracovaniePodla.VedSpracSkup
+                Case CGlobalLibrary.eSpracovaniePodla.eZoznamSkup
                     If Not ZoznamSkup Is Nothing Then
                         Dim pomWhereSkup As String
                         lOprOK = True
@@ -285,7 +285,7 @@ Public Class frmZakazkySprac
 
 
                     End If
-                Case CGlobalLibrary.eSpracovaniePodla.VedSpracPoSkup
+                Case CGlobalLibrary.eSpracovaniePodla.eSkup
                     Where = "KodSkup like '" & Replace(KodSkup, "'", "''") & "'"
                     lOprOK = True
                 Case Else
@@ -372,19 +372,19 @@ Public Class frmZakazkySprac
                 End With
             Else
                 Select Case SpracovaniePodla
-                    Case CGlobalLibrary.eSpracovaniePodla.VedSpracZam
+                    Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
                         'V tabuľke Zamestnanec sa nenašiel žiadny spracovávaný zamestnanec
                         CMsgText.MessageWDS("152")
-                    Case CGlobalLibrary.eSpracovaniePodla.VedSpracOs
+                    Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
                         'V tabuľke Zamestnanec sa nenašiel žiadny spracovávaný zamestnanec so zadaným osobným číslom
                         CMsgText.MessageWDS("153")
-                    Case CGlobalLibrary.eSpracovaniePodla.VedSpracOrgUtvar
+                    Case CGlobalLibrary.eSpracovaniePodla.eOrg
                         'V tabuľke Zamestnanec sa nenašiel žiadny spracovávaný zamestnanec z vybraného organizačného útvaru
                         CMsgText.MessageWDS("154")
-                    Case CGlobalLibrary.eSpracovaniePodla.VedSpracPoSkup
+                    Case CGlobalLibrary.eSpracovaniePodla.eSkup
                         'V tabuľke Zamestnanec sa nenašiel žiadny spracovávaný zamestnanec z vybraného typu skupiny ved.šk.
                         CMsgText.MessageWDS("315")
-                    Case CGlobalLibrary.eSpracovaniePodla.VedSpracOrg, CGlobalLibrary.eSpracovaniePodla.VedSpracSkup
+                    Case CGlobalLibrary.eSpracovaniePodla.eZoznamOrg, CGlobalLibrary.eSpracovaniePodla.eZoznamSkup
                         'V tabuľke Zamestnanec sa nenašiel žiadny spracovávaný zamestnanec z vybranej skupiny.
                         CMsgText.MessageWDS("329")
                 End Select
@@ -484,7 +484,7 @@ Public Class frmZakazkySprac
             mTableChyby.Columns.Add("Chyba", GetType(System.String))
             mTableChyby.Columns.Add("Popis", GetType(System.String))
 
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
 
                 ' A failed order run is only logged, and the form still opens. The period labels
                 ' change only when processing set a date; MinValue means none was set.
@@ -772,7 +772,7 @@ Public Class frmZakazkySprac
             .HeaderText = VratNazovStlpcaDP(.MappingName)
             ' In order mode the order columns are hidden and the employee name is shown. In
             ' employee mode it is the other way round.
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 .Width = 0
             Else
                 .Width = 90
@@ -788,7 +788,7 @@ Public Class frmZakazkySprac
         With colstyle
             .MappingName = "NazovZakazka"
             .HeaderText = VratNazovStlpcaDP(.MappingName)
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 .Width = 0
             Else
                 .Width = 100
@@ -803,7 +803,7 @@ Public Class frmZakazkySprac
         With colstyle
             .MappingName = "PriezMeno"
             .HeaderText = VratNazovStlpcaDP(.MappingName)
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 .Width = 170
             Else
                 .Width = 0
@@ -844,7 +844,7 @@ Public Class frmZakazkySprac
         With colstyle
             .MappingName = "PriezMeno"
             .HeaderText = GlobalLib.PrelozTextSlovnik("Priezvisko, meno")
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 .Width = 250
             Else
                 .Width = 0
@@ -859,7 +859,7 @@ Public Class frmZakazkySprac
         With colstyle
             .MappingName = "KodZakazka"
             .HeaderText = GlobalLib.PrelozTextSlovnik("Kód")
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 .Width = 0
             Else
                 .Width = 90
@@ -874,7 +874,7 @@ Public Class frmZakazkySprac
         With colstyle
             .MappingName = "NazovZakazka"
             .HeaderText = GlobalLib.PrelozTextSlovnik("Názov zákazky")
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 .Width = 0
             Else
                 .Width = 160
@@ -914,7 +914,7 @@ Public Class frmZakazkySprac
         With colstyle
             .MappingName = "KodZakazka"
             .HeaderText = GlobalLib.PrelozTextSlovnik("Kód")
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 .Width = 0
             Else
                 .Width = 90
@@ -928,7 +928,7 @@ Public Class frmZakazkySprac
         With colstyle
             .MappingName = "NazovZakazka"
             .HeaderText = GlobalLib.PrelozTextSlovnik("Názov zákazky")
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 .Width = 0
             Else
                 .Width = 160
@@ -942,7 +942,7 @@ Public Class frmZakazkySprac
         With colstyle
             .MappingName = "PriezMeno"
             .HeaderText = GlobalLib.PrelozTextSlovnik("Priezvisko, meno")
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 .Width = 250
             Else
                 .Width = 0
@@ -1049,7 +1049,7 @@ Public Class frmZakazkySprac
         Return out
     End Function
     Private Sub gridSumarZakObd_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles gridSumarZakObd.Load
-        If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+        If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
             gridSumarZakObd.SetAutoColWidth(2, False)
         Else
             gridSumarZakObd.SetAutoColWidth(3, False)
@@ -1335,14 +1335,14 @@ Public Class frmZakazkySprac
                 ' by date.
                 mTableDennyPrehlad.DefaultView.RowFilter = "OsCislo = '" & mZamestnanec.OsCislo & "'"
                 mTableDennyPrehlad.DefaultView.Sort = "Datum ASC"
-                If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+                If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                     gridDennyPrehlad.SetAutoColWidth(10, False)
                 Else
                     gridDennyPrehlad.SetAutoColWidth(9, False)
                 End If
 
                 mTableSumarZakObd.DefaultView.RowFilter = "OsCislo = '" & mZamestnanec.OsCislo & "'"
-                If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+                If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                     gridSumarZakObd.SetAutoColWidth(2, False)
                 Else
                     gridSumarZakObd.SetAutoColWidth(3, False)
@@ -1366,13 +1366,13 @@ Public Class frmZakazkySprac
             ' Order mode has no employee filter, so all employees' days for the order appear
             ' together, sorted by date.
             mTableDennyPrehlad.DefaultView.Sort = "Datum ASC"
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 gridDennyPrehlad.SetAutoColWidth(10, False)
             Else
                 gridDennyPrehlad.SetAutoColWidth(9, False)
             End If
 
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 gridSumarZakObd.SetAutoColWidth(2, False)
             Else
                 gridSumarZakObd.SetAutoColWidth(3, False)
@@ -1429,7 +1429,7 @@ Public Class frmZakazkySprac
 #Region "Pomocne funkcie zadefinovane v globalnej libi - FrmCreateCisObj"
     Private Sub frmZakazkySprac_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         SkryPriebeh()
-        If SpracovaniePodla <> CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+        If SpracovaniePodla <> CGlobalLibrary.eSpracovaniePodla.eZakazka Then
             ' Closing drops the computed results of all processed employees. With more than one
             ' employee the user must confirm with message 205, and No cancels closing.
             If aZam.Count > 1 Then
@@ -1466,7 +1466,7 @@ Public Class frmZakazkySprac
         Dim frmVstupPrerusenia As New frmVstupPreruseniaSZ
         frmVstupPrerusenia.OsCislo = lblOsCislo.Text
 
-        If SpracovaniePodla <> CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+        If SpracovaniePodla <> CGlobalLibrary.eSpracovaniePodla.eZakazka Then
             If Not (gridDennyPrehlad.CurrentObject Is Nothing) Then
                 ' In employee mode the form gets the current day and the processed period. In
                 ' order mode it gets only the order code.
@@ -1529,7 +1529,7 @@ Public Class frmZakazkySprac
         ' Here OrgUtvar goes into LIKE, so a trailing "%" acts as a wildcard rather than meaning
         ' subordinate units.
         Select Case SpracovaniePodla
-            Case CGlobalLibrary.eSpracovaniePodla.VedSpracZam
+            Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
                 lOprOK = True
                 Select Case GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava
                     Case "0", "Z"
@@ -1537,23 +1537,23 @@ Public Class frmZakazkySprac
                     Case "1", "2", "3"
                         Where = GlobalLib.WherePrePristupKZamestnancom("dsZamestnanec")
                 End Select
-            Case CGlobalLibrary.eSpracovaniePodla.VedSpracOs
+            Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
                 Where = "dsZamestnanec.OsCislo='" & Replace(Zam, "'", "''") & "'"
                 lOprOK = False
-            Case CGlobalLibrary.eSpracovaniePodla.VedSpracOrgUtvar
+            Case CGlobalLibrary.eSpracovaniePodla.eOrg
                 Where = "dsZamestnanec.KodOrg like '" & Replace(OrgUtvar, "'", "''") & "'"
                 lOprOK = True
-            Case CGlobalLibrary.eSpracovaniePodla.VedSpracOrg
+            Case CGlobalLibrary.eSpracovaniePodla.eZoznamOrg
                 If Not ZoznamOrg Is Nothing Then
                     Where = CGlobalLibrary.VratWhereOrg(ZoznamOrg, "dsZamestnanec")
                     lOprOK = True
                 End If
-            Case CGlobalLibrary.eSpracovaniePodla.VedSpracSkup
+            Case CGlobalLibrary.eSpracovaniePodla.eZoznamSkup
                 If Not ZoznamSkup Is Nothing Then
                     Where = CGlobalLibrary.VratWhereSkup(ZoznamSkup, "dsZamestnanec")
                     lOprOK = True
                 End If
-            Case CGlobalLibrary.eSpracovaniePodla.VedSpracPoSkup
+            Case CGlobalLibrary.eSpracovaniePodla.eSkup
                 Where = "dsZamestnanec.KodSkup like '" & Replace(KodSkup, "'", "''") & "'"
                 lOprOK = True
         End Select
@@ -1702,7 +1702,7 @@ Public Class frmZakazkySprac
             Dim OsCisloS As String = CStr(current.row.item("OsCislo") & "")
 
 
-            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+            If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                 ' In order mode the interval grid shows every employee's intervals for the chosen
                 ' day. In employee mode it is limited to that employee, and a row without OsCislo
                 ' keeps the previous filter.
@@ -1787,7 +1787,7 @@ Public Class frmZakazkySprac
 
         Dim mySumarPrehladRow, row As DataRow
 
-        If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+        If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
 
             mySumarPrehlad.Columns.Add("Datum", GetType(Date))
             mySumarPrehlad.Columns.Add("OsCislo", GetType(String))
@@ -1846,7 +1846,7 @@ Public Class frmZakazkySprac
 
         Dim myRozpisRow, row As DataRow
 
-        If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.VedSpracZakazka Then
+        If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
 
             myRozpis.Columns.Add("Datum", GetType(Date))
             myRozpis.Columns.Add("OsCislo", GetType(String))
