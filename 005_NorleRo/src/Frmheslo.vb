@@ -59,7 +59,7 @@ Public Class frmHeslo
             Exit Sub
         Else
             Select Case oDb.GetStateConn
-                Case CalriTro.ConnectionState.Closed
+                Case ConnectionState.Closed
                     CMsgText.MessageWDS("110", "", "", "")
                     pokracuj = False
                     Exit Sub

@@ -49,7 +49,7 @@ Public Class frmDBUsers
         mCisM.Init(dbConn, False, "", "", False)
 
         ' Data is loaded only on an active connection; any other state ends Init with False.
-        If dbConn.GetStateConn = EConnectionState.AktivneSpojenie Then 'zisti stav spojenia
+        If dbConn.GetStateConn = ConnectionState.Open Then 'zisti stav spojenia
 
             Try
                 mCisM.LoadData(mSql)

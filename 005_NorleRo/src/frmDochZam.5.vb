@@ -46,7 +46,7 @@ Partial Public Class frmDochZam
 			If dbConn Is Nothing Then
 				CMsgText.MessageWDS("110", "", "", "")
 				Return False
-			ElseIf dbConn.GetStateConn = dbConn.eConnState.StateClosed Then
+			ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
 				CMsgText.MessageWDS("110", "", "", "")
 				Return False
 			End If
@@ -730,7 +730,7 @@ Partial Public Class frmDochZam
 
 			o_PlatnaKarta.Init(dbConn, False, "", "", False)
 
-			If dbConn.GetStateConn = dbConn.eConnState.StateOpen Then
+			If dbConn.GetStateConn = ConnectionState.Open Then
 
 				Try
 					' In balance mode every row of dsPlatnaKarta is deleted first, then one row is

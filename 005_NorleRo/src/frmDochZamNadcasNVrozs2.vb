@@ -58,7 +58,7 @@ Public Class frmDochZamNadcasNVrozs2
         Dim cs As Collection
         Dim EnableEdit As Boolean
 
-        Global.Main.Global.JazykovaVerzia(Me)
+        Global.NorleRo.Main.Global.JazykovaVerzia(Me)
 
         Me.mInit = True
 

@@ -16,7 +16,7 @@ Public Class frmDochZamUzavProt
     Function Init() As Boolean
 
         ' ##############################GLOBAL###############################
-        Global.Main.Global.JazykovaVerzia(Me)
+        Global.NorleRo.Main.Global.JazykovaVerzia(Me)
         ' ##############################VSEOBECNE###############################
         eProtokol.Text = Protokol
         If Upozornenie = True Then MsgBox("Niektoré uzávierky neboli vytvorené.", MsgBoxStyle.Exclamation)
@@ -31,8 +31,8 @@ Public Class frmDochZamUzavProt
         dlgSave.DefaultExt = "txt"
         dlgSave.Filter = "Textové súbory (*.txt)|*.txt|Všetky súbory (*.*)|*.*"
         ' An unset or missing export folder leaves the dialog's default folder.
-        If Global.Main.GlobalLib.Nastavenia.DirExport <> "" AndAlso System.IO.Directory.Exists(Global.Main.GlobalLib.Nastavenia.DirExport) = True Then
-            dlgSave.InitialDirectory = Global.Main.GlobalLib.Nastavenia.DirExport
+        If Global.NorleRo.Main.GlobalLib.Nastavenia.DirExport <> "" AndAlso System.IO.Directory.Exists(Global.NorleRo.Main.GlobalLib.Nastavenia.DirExport) = True Then
+            dlgSave.InitialDirectory = Global.NorleRo.Main.GlobalLib.Nastavenia.DirExport
         End If
         dlgSave.FileName = SubProt
         ' Overwrite is confirmed with message 185 below, so the dialog's own prompt is off to

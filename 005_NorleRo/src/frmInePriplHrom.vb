@@ -28,10 +28,10 @@ Public Class frmInePriplHrom
         [Global].JazykovaVerzia(Me)
         ' GetStateConn returning 0 is treated like a missing connection: the form refuses to open.
         If dbConn Is Nothing Then
-            CMsgText.MessageSYTERIA("110", "", "", "")
+            CMsgText.MessageWDS("110", "", "", "")
             Return False
         ElseIf dbConn.GetStateConn = 0 Then
-            CMsgText.MessageSYTERIA("110", "", "", "")
+            CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
         Application.DoEvents()
@@ -225,47 +225,47 @@ Public Class frmInePriplHrom
         If opZam.rbChecked Then
             ' The value is trimmed, so a code made only of spaces counts as missing.
             If Trim(eZam.tbText) = "" Then
-                CMsgText.MessageSYTERIA("100", lblZam.Text, "", "")
+                CMsgText.MessageWDS("100", lblZam.Text, "", "")
                 eZam.TextBoxFocus()
                 Return False
             End If
         ElseIf opVybrZam.rbChecked Then
             ' Both the never-opened list and a list with no rows give the same message.
             If mTablePreDoplnenie Is Nothing Then
-                CMsgText.MessageSYTERIA("280", "", "", "")
+                CMsgText.MessageWDS("280", "", "", "")
                 cmdZoznamZam.Focus()
                 Return False
             ElseIf mTablePreDoplnenie.Rows.Count = 0 Then
-                CMsgText.MessageSYTERIA("280", "", "", "")
+                CMsgText.MessageWDS("280", "", "", "")
                 cmdZoznamZam.Focus()
                 Return False
             End If
         ElseIf opOrg.rbChecked Then
             If Trim(eOrg.tbText) = "" Then
-                CMsgText.MessageSYTERIA("100", lblOrg.Text, "", "")
+                CMsgText.MessageWDS("100", lblOrg.Text, "", "")
                 eOrg.TextBoxFocus()
                 Return False
             End If
         ElseIf opSkup.rbChecked AndAlso Trim(eSkup.tbText) = "" Then
-            CMsgText.MessageSYTERIA("100", lblSkup.Text, "", "")
+            CMsgText.MessageWDS("100", lblSkup.Text, "", "")
             eSkup.TextBoxFocus()
             Return False
         End If
 
         If ePrerus.tbText = "" Then
-            CMsgText.MessageSYTERIA("100", lblPrerus.Text, "", "")
+            CMsgText.MessageWDS("100", lblPrerus.Text, "", "")
             ePrerus.TextBoxFocus()
             Return False
         ElseIf cboRok.SelectedIndex = 0 Then
-            CMsgText.MessageSYTERIA("100", lblRok.Text, "", "")
+            CMsgText.MessageWDS("100", lblRok.Text, "", "")
             cboRok.Focus()
             Return False
         ElseIf cboMesiacOd.SelectedIndex = 0 Then
-            CMsgText.MessageSYTERIA("100", lblMesiacOd.Text, "", "")
+            CMsgText.MessageWDS("100", lblMesiacOd.Text, "", "")
             cboMesiacOd.Focus()
             Return False
         ElseIf cboMesiacDo.SelectedIndex = 0 Then
-            CMsgText.MessageSYTERIA("100", lblDo.Text, "", "")
+            CMsgText.MessageWDS("100", lblDo.Text, "", "")
             cboMesiacDo.Focus()
             Return False
         ElseIf cboMesiacOd.SelectedIndex > cboMesiacDo.SelectedIndex Then

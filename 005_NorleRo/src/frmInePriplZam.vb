@@ -47,7 +47,7 @@ Public Class frmInePriplZam
             Init = False
             Exit Function
         Else
-            If dbConn.GetStateConn() = CDBConnection.DataState.CLOSED Then
+            If dbConn.GetStateConn() = ConnectionState.Closed Then
                 ' Ak nie je pripojenie otvorené, nic nerob a vrát príslušné hlásenie
                 CMsgText.MessageWDS("110", "", "", "")
                 Init = False
@@ -63,7 +63,7 @@ Public Class frmInePriplZam
         mCisZazn.Init(dbConn, False, mWhere, "", False)
 
         ' Checked again after mCisZazn.Init. Any state other than OPENED reports message 110.
-        If dbConn.GetStateConn() = CDBConnection.DataState.OPENED Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
             Try
                 Dim mCiselnikOp As InePriplCisOp
                 mCiselnikOp = New InePriplCisOp

@@ -27,7 +27,7 @@ Partial Public Class frmKalendare
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
-        ElseIf dbConn.GetStateConn = CDBConnection.ConnState.Closed Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -72,7 +72,7 @@ Partial Public Class frmKalendare
         cboZaokPrerus.ValueMember = "Kod"
 
         'prenesenie dat
-        If dbConn.GetStateConn = CDBConnection.ConnState.Open Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable

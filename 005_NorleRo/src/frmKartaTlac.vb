@@ -47,7 +47,7 @@ Public Class frmKartaTlac
                 CMsgText.MessageWDS("110")
                 Return False
             End If
-            If dbConn.GetStateConn = ConnState.Closed Then
+            If dbConn.GetStateConn = ConnectionState.Closed Then
                 CMsgText.MessageWDS("110")
                 Return False
             End If
@@ -55,7 +55,7 @@ Public Class frmKartaTlac
             mCisM.Init(dbConn, False)
             mFoto = New KartaFoto
             ' A state that is neither Closed nor Open also ends in message 110.
-            If dbConn.GetStateConn = ConnState.Open Then
+            If dbConn.GetStateConn = ConnectionState.Open Then
                 Try
                     ' Poziadavky na database 
                     mCisM.WhereString = "OsCislo ='" & Replace(Zam.OsCislo, "'", "''") & "'"

@@ -144,11 +144,11 @@ Partial Public Class frmKorekciePrer
 
         ' Both checks show message 110 and stop before any data is read.
         If dbConn Is Nothing Then
-            CMsgText.MessageSYTERIA("110", "", "", "")
+            CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
         If dbConn.GetStateConn = ConnectionState.Closed Then
-            CMsgText.MessageSYTERIA("110", "", "", "")
+            CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
 
@@ -204,7 +204,7 @@ Partial Public Class frmKorekciePrer
                 opOrg.EnableEdit = False
             End If
         Else
-            CMsgText.MessageSYTERIA("110", "", "", "")
+            CMsgText.MessageWDS("110", "", "", "")
             System.Windows.Forms.Cursor.Current = Cursors.Default
             Return False
         End If
@@ -496,28 +496,28 @@ Partial Public Class frmKorekciePrer
         ' Required fields are checked in screen order, and focus goes to the first empty one.
         ' Message 100 names the field by its label.
         If Trim(eZam.tbText) = "" Then
-            CMsgText.MessageSYTERIA("100", lblOsCislo.Text, "", "")
+            CMsgText.MessageWDS("100", lblOsCislo.Text, "", "")
             pokracuj = False
             eZam.TextBoxFocus()
             Exit Sub
         End If
 
         If eDatum.DateValue = Nothing Then
-            CMsgText.MessageSYTERIA("100", lblDatum.Text, "", "")
+            CMsgText.MessageWDS("100", lblDatum.Text, "", "")
             pokracuj = False
             eDatum.Focus()
             Exit Sub
         End If
 
         If Trim(ePrerus.tbText) = "" Then
-            CMsgText.MessageSYTERIA("100", lblPrerus.Text, "", "")
+            CMsgText.MessageWDS("100", lblPrerus.Text, "", "")
             pokracuj = False
             ePrerus.TextBoxFocus()
             Exit Sub
         End If
 
         If eKorOdpr.TimeValue = Nothing Then
-            CMsgText.MessageSYTERIA("100", lblKorOdpr.Text, "", "")
+            CMsgText.MessageWDS("100", lblKorOdpr.Text, "", "")
             pokracuj = False
             eKorOdpr.Focus()
             Exit Sub
@@ -531,7 +531,7 @@ Partial Public Class frmKorekciePrer
             If netBrowseDetail1.NovyZaznam Then IDPom = 0 Else IDPom = mIDKorekcia
             ' The check is given the employee, the date and the interruption code.
             If mCisM.KontrolaDuplicity(eZam.tbText, eDatum.DateValue, ePrerus.tbText, IDPom) Then
-                CMsgText.MessageSYTERIA("219", "prerušenia", "", "")
+                CMsgText.MessageWDS("219", "prerušenia", "", "")
                 pokracuj = False
                 eZam.TextBoxFocus()
                 Exit Sub
@@ -688,7 +688,7 @@ Partial Public Class frmKorekciePrer
                 If Not CGlobalFrm.PristupPravaVlozenieOprava(akt.OsCislo, False) Then
                     Exit Sub
                 End If
-                If CMsgText.MessageSYTERIA("101", "", "", "") = vbYes Then
+                If CMsgText.MessageWDS("101", "", "", "") = vbYes Then
                     Application.DoEvents()
                     System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
                     'synchronizácia online
@@ -841,7 +841,7 @@ Partial Public Class frmKorekciePrer
                 Case 0
                     pokracuj = True
                 Case -1 'zaznam bol zmeneny
-                    CMsgText.MessageSYTERIA("111", "", "", "")
+                    CMsgText.MessageWDS("111", "", "", "")
                     'obnovenie Browse
                     MyCisAndControlRefresh()
                     'vyhladanie zaznamu
@@ -856,7 +856,7 @@ Partial Public Class frmKorekciePrer
                     ' place.
                     pokracuj = True
                 Case -2 'zaznam bol vymazany
-                    CMsgText.MessageSYTERIA("112", "", "", "")
+                    CMsgText.MessageWDS("112", "", "", "")
                     Dim poz As Integer
                     poz = netBrowseDetail1.GetGridPosition
                     'obnovenie Browse
@@ -911,7 +911,7 @@ Partial Public Class frmKorekciePrer
 
     Private Sub frmKorekciePrer_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         If netBrowseDetail1.EnableEdit Then ' ak nie je ukonceny detail
-            If CMsgText.MessageSYTERIA("102", "", "", "") = vbNo Then
+            If CMsgText.MessageWDS("102", "", "", "") = vbNo Then
                 ' Cancelling the close leaves the detail and its transaction as they are.
                 e.Cancel = True
                 Exit Sub
@@ -1154,13 +1154,13 @@ Partial Public Class frmKorekciePrer
         If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava <> "4" Then
             If opZam.Checked Then
                 If eZamF.tbText = "" Then
-                    CMsgText.MessageSYTERIA("100", lblZam.Text, "", "")
+                    CMsgText.MessageWDS("100", lblZam.Text, "", "")
                     If eZamF.EnableEdit Then eZamF.TextBoxFocus()
                     Exit Sub
                 End If
             Else
                 If eOrg.tbText = "" Then
-                    CMsgText.MessageSYTERIA("100", lblOrg.Text, "", "")
+                    CMsgText.MessageWDS("100", lblOrg.Text, "", "")
                     If eOrg.EnableEdit Then eOrg.TextBoxFocus()
                     Exit Sub
                 End If

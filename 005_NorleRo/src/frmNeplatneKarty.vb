@@ -52,7 +52,7 @@ Public Class frmNeplatneKarty
       Init = False
       Exit Function
     End If
-    If dbConn.GetStateConn = CDBConnection.efdbConnState.dbConnClose Then
+    If dbConn.GetStateConn = ConnectionState.Closed Then
       CMsgText.MessageWDS("110", "", "", "")
       Init = False
       Exit Function
@@ -67,7 +67,7 @@ Public Class frmNeplatneKarty
 
     mCisM.TableName = "dsNeplatnaKarta"
     mCisM.Init(dbConn, False, vWhere, vOrderBy, False)
-    If dbConn.GetStateConn = CDBConnection.efdbConnState.dbConnOpen Then
+    If dbConn.GetStateConn = ConnectionState.Open Then
       Try
         mCisM.LoadData()
         mTableM = mCisM.cisDataTable

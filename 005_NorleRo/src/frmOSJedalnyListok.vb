@@ -56,7 +56,7 @@ Public Class frmOSJedalnyListok
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
-        If dbConn.GetStateConn = CDBConnection.eStateConnection.eStateClose Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -89,7 +89,7 @@ Public Class frmOSJedalnyListok
         mCisM.TableName = "osJedalnyListok"
         mCisM.Init(dbConn, False, WDS, ch, False)
 
-        If dbConn.GetStateConn = CDBConnection.eStateConnection.eStateOpen Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
 
             Try
                 mCisM.LoadData(FormSQL)

@@ -44,10 +44,10 @@ Public Class frmOSObjednavky
         ' A missing connection and a connection whose state is 0 are reported with the same
         ' message, and Init returns False.
         If dbConn Is Nothing Then
-            CMsgText.MessageSYTERIA("110")
+            CMsgText.MessageWDS("110")
             Return False
         ElseIf dbConn.GetStateConn = 0 Then
-            CMsgText.MessageSYTERIA("110")
+            CMsgText.MessageWDS("110")
             Return False
         Else
             System.Windows.Forms.Application.DoEvents()
@@ -104,7 +104,7 @@ Public Class frmOSObjednavky
                     Return False
                 End Try
             Else
-                CMsgText.MessageSYTERIA("110")
+                CMsgText.MessageWDS("110")
                 System.Windows.Forms.Cursor.Current = Cursors.Default
                 Return False
             End If
@@ -797,13 +797,13 @@ Public Class frmOSObjednavky
     ''' </summary>
     Private Sub cmdPotvrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPotvrd.Click
         If eDatumOd.DateValue = Date.MinValue Then
-            CMsgText.MessageSYTERIA("100", Label1.Text & " " & Label5.Text)
+            CMsgText.MessageWDS("100", Label1.Text & " " & Label5.Text)
             eDatumOd.Focus()
             Exit Sub
         End If
 
         If eDatumDo.DateValue = Date.MinValue Then
-            CMsgText.MessageSYTERIA("100", Label1.Text & " " & Label2.Text)
+            CMsgText.MessageWDS("100", Label1.Text & " " & Label2.Text)
             eDatumDo.Focus()
             Exit Sub
         End If

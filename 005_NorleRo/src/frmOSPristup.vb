@@ -28,7 +28,7 @@ Public Class frmOSPristup
             MessageWDS("110", "", "", "")
             Init = False
         Else
-            If dbConn.GetStateConn = CDBConnection.eDBState.adNotOpen Then
+            If dbConn.GetStateConn = ConnectionState.Closed Then
                 MessageWDS("110", "", "", "")
                 Init = False
             Else
@@ -41,7 +41,7 @@ Public Class frmOSPristup
                 ' literal of the filter, which limits loading to that one employee.
                 filter = "OsCislo = '" & Replace(OsCislo, "'", "''") & "'"
                 mCisM.Init(dbConn, False, filter, "", False)
-                If dbConn.GetStateConn = CDBConnection.eDBState.adStateOpen Then
+                If dbConn.GetStateConn = ConnectionState.Open Then
                     Try
                         ' A non-empty OsCislo means editing an existing rights record; an empty
                         ' one means creating a new record.

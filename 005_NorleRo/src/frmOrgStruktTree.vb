@@ -58,7 +58,7 @@ Public Class frmOrgStruktTree
             Exit Function
         End If
 
-        If dbConn.GetStateConn = DataView_DB.connClose Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Init = False
             Exit Function
@@ -79,7 +79,7 @@ Public Class frmOrgStruktTree
         mCisD.TableName = "dsZamestnanec"
         mCisD.Init(dbConn, False, "", "", False)
 
-        If dbConn.GetStateConn() = DataView_DB.connOpen Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable

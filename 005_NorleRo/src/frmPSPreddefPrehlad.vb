@@ -48,13 +48,13 @@ Public Class frmPSPreddefPrehlad
             Return False
         End If
 
-        If (dbConn.GetStateConn = CDBConnection.STAV_CONN.CONN_CLOSE) Then
+        If (dbConn.GetStateConn = ConnectionState.Closed) Then
             MessageWDS("110", "", "", "")
             Return False
         End If
 
         ' Any state other than open or closed skips loading, yet Init still returns True.
-        If (dbConn.GetStateConn = CDBConnection.STAV_CONN.CONN_OPEN) Then
+        If (dbConn.GetStateConn = ConnectionState.Open) Then
 
             Try
                 CisOp = New PSPreddefOp

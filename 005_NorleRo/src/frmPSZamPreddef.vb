@@ -12,7 +12,7 @@ Public Class frmPSZamPreddef
     Private Const cGridZamAC As Integer = 4
 
     Public Zam As Zamestnanec
-    Private dbConn As CDBConnection = Global.Main.GlobalLib.DBConnection
+    Private dbConn As CDBConnection = Global.NorleRo.Main.GlobalLib.DBConnection
 
     Private mUlozenyPreddef As Boolean
     Private mCisZam As ZamestnanecOp
@@ -563,46 +563,46 @@ Public Class frmPSZamPreddef
 
         colstyle = New CDataGridAColumn
         colstyle.MappingName = "OsCislo"
-        colstyle.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Osobné číslo", "")
+        colstyle.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Osobné číslo", "")
         colstyle.Width = 80
         colstyles.Add(colstyle)
 
         colstyle = New CDataGridAColumn
         colstyle.MappingName = "Priezvisko"
-        colstyle.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Priezvisko", "")
+        colstyle.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Priezvisko", "")
         colstyle.Width = 100
         colstyles.Add(colstyle)
 
         colstyle = New CDataGridAColumn
         colstyle.MappingName = "Meno"
-        colstyle.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Meno", "")
+        colstyle.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Meno", "")
         colstyle.Width = 70
         colstyles.Add(colstyle)
 
         colstyle = New CDataGridAColumn
         colstyle.MappingName = "KodOrg"
-        colstyle.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("", "")
+        colstyle.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("", "")
         colstyle.NullText = ""
         colstyle.Width = 0
         colstyles.Add(colstyle)
 
         colstyle = New CDataGridAColumn
         colstyle.MappingName = "NazovOrg"
-        colstyle.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Org. útvar", "")
+        colstyle.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Org. útvar", "")
         colstyle.NullText = ""
         colstyle.Width = 20
         colstyles.Add(colstyle)
 
         colstyle = New CDataGridAColumn
         colstyle.MappingName = "KodSkup"
-        colstyle.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("", "")
+        colstyle.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("", "")
         colstyle.NullText = ""
         colstyle.Width = 0
         colstyles.Add(colstyle)
 
         colstyle = New CDataGridAColumn
         colstyle.MappingName = "NazovSkup"
-        colstyle.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Skupina", "")
+        colstyle.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Skupina", "")
         colstyle.NullText = ""
         colstyle.Width = 120
         colstyles.Add(colstyle)
@@ -639,7 +639,7 @@ Public Class frmPSZamPreddef
         ' or moving a column before it shifts both indexes.
         colstyle = New CDataGridAColumn
         colstyle.MappingName = "NazovDef"
-        colstyle.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Prístup", "")
+        colstyle.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Prístup", "")
         colstyle.NullText = ""
         If mSiroky Then
             colstyle.Width = 290
@@ -668,7 +668,7 @@ Public Class frmPSZamPreddef
 
         colstyle = New CDataGridAColumn
         colstyle.MappingName = "NazovDef"
-        colstyle.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Názov prístupu", "")
+        colstyle.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Názov prístupu", "")
         ' The width of 2 is expected to be replaced, because the first paint calls SetLastColWidth
         ' on this grid.
         colstyle.Width = 2

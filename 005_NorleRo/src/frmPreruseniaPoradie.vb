@@ -31,7 +31,7 @@ Partial Class frmPreruseniaPoradie
             CMsgText.MessageWDS("110")
             Return False
         End If
-        If dbConn.GetStateConn = CalriTro.ConnectionState.adStateClosed Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         End If
@@ -49,7 +49,7 @@ Partial Class frmPreruseniaPoradie
         mCisM.TableName = "dsPrerusenie"
         mCisM.Init(dbConn, False, Filter, order, False)
 
-        If dbConn.GetStateConn = CalriTro.ConnectionState.adStateOpen Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable

@@ -30,7 +30,7 @@ Partial Public Class frmSnimaceZaradenie
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
-        ElseIf dbConn.GetStateConn() = CDBConnection.enumState.conNotValid Then
+        ElseIf dbConn.GetStateConn() = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -38,7 +38,7 @@ Partial Public Class frmSnimaceZaradenie
         mUlozeny = True 'pri inicializacii este nie su v zozname datagrid-u pridane ziadne zaznamy ktore by sa museli ulozit
         ' Only a connected state loads data. Any other state that is not conNotValid skips loading
         ' and Init still returns True with empty grids.
-        If dbConn.GetStateConn() = CDBConnection.enumState.conConnect Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
             Try
                 'snímače
                 mCisTerm = New SnimacOp

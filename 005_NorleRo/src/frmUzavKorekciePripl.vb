@@ -40,14 +40,14 @@ Public Class frmUzavKorekciePripl
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
-        If dbConn.GetStateConn = CDBConnection.DBConnectionState.StateUndefined Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
         Application.DoEvents()
         Cursor.Current = Cursors.WaitCursor
         '(DATABAZA) - zmeny
-        If dbConn.GetStateConn = CDBConnection.DBConnectionState.Ready Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 Dim zam As New Zamestnanec
                 ' Turns the comma-separated setting into a quoted SQL list, so "A,B" becomes

@@ -92,7 +92,7 @@ Public Class frmVstupChyba
         End If
 
         'ak nie je URealneSpojenieSDB
-        If dbConn.GetStateConn() = ConnState.Berealne Then
+        If dbConn.GetStateConn() = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Init = False
             Exit Function
@@ -113,7 +113,7 @@ Public Class frmVstupChyba
         mCisM.Init(dbConn, False, WhereStr, OrderStr, False)
         ' The state is checked again after mCisM.Init; without a real connection nothing is loaded
         ' and message 110 is shown, as in the checks above.
-        If dbConn.GetStateConn() = ConnState.Realne Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable

@@ -31,7 +31,7 @@ Public Class frmVstupDetail
             Return False
         End If
 
-        If dbConn.GetStateConn = CDBConnection.StateConn.CLOSED Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         End If
@@ -44,7 +44,7 @@ Public Class frmVstupDetail
         Dim strWhere As String = "IDVstup = " + IDVstup
         mCisM.Init(dbConn, False, strWhere, "", False)
 
-        If dbConn.GetStateConn = CDBConnection.StateConn.OPEN Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 If CInt(IDVstup) > -1 Then
                     Me.Text = "Oprava prerušenia"

@@ -70,7 +70,7 @@ Public Class frmVstupElZiadostiSchvalovanie
                 CMsgText.MessageWDS("110", "", "", "")
                 Init = False
                 Exit Function
-            ElseIf dbConn.GetStateConn = CDBConnection.eConnectionState.State_Closed Then
+            ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
                 CMsgText.MessageWDS("110", "", "", "")
                 Init = False
                 Exit Function
@@ -82,7 +82,7 @@ Public Class frmVstupElZiadostiSchvalovanie
                 mCisM.Init(dbConn, False, "", "", False)
 
                 ' Data is loaded only if the connection is still open after mCisM.Init.
-                If dbConn.GetStateConn = CDBConnection.eConnectionState.State_Opened Then
+                If dbConn.GetStateConn = ConnectionState.Open Then
 
                     Try
                         mCisM.LoadData(SQLFrm)

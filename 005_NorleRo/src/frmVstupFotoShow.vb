@@ -22,7 +22,7 @@ Public Class frmVstupFotoShow
             CMsgText.MessageWDS("110", "", "", "") 'INF_OVERENIE_PRAV_NEPREHLASENE
             Return False
         Else
-            If dbConn.GetStateConn() = CalriTro.CDBConnection.enumDBConnStateConnUni.enumDBConnSCClose Then
+            If dbConn.GetStateConn() = ConnectionState.Closed Then
                 CMsgText.MessageWDS("110", "", "", "") 'INF_OVERENIE_PRAV_NEPREHLASENE
                 Return False
             End If
@@ -35,7 +35,7 @@ Public Class frmVstupFotoShow
         mCisM.Init(dbConn, False, "", "", False)
         mVstupF = New CalriTro.VstupFoto
 
-        If dbConn.GetStateConn = CalriTro.CDBConnection.enumDBConnStateConnUni.enumDBConnSCOpen Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Dim TimeO As Date
             Dim strPar As String
             Try

@@ -146,11 +146,11 @@ Public Class frmVstupPreruseniaSZ
         ' No connection, or a closed one, makes Init return False before anything is loaded, so
         ' the caller should not show the form.
         If dbConn Is Nothing Then
-            CMsgText.MessageSYTERIA("110", "", "", "")
+            CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
         If dbConn.GetStateConn = 0 Then
-            CMsgText.MessageSYTERIA("110", "", "", "")
+            CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
 
@@ -213,7 +213,7 @@ Public Class frmVstupPreruseniaSZ
             NastavDetail()
             NastavTlacidlaPristPrava()
         Else
-            CMsgText.MessageSYTERIA("110", "", "", "")
+            CMsgText.MessageWDS("110", "", "", "")
             Cursor.Current = Cursors.Default
             Return False
         End If
@@ -847,7 +847,7 @@ Public Class frmVstupPreruseniaSZ
 
             If Main.GlobalLib.Nastavenia.DelVstDeakt = "1" Then
                 If dr("KodSposobSnim") = "D" Then
-                    CMsgText.MessageSYTERIA("298", "", "", "")
+                    CMsgText.MessageWDS("298", "", "", "")
                     Exit Sub
                 End If
             End If
@@ -861,7 +861,7 @@ Public Class frmVstupPreruseniaSZ
                 AnoNie = frm.ShowDialog(Me)
                 poznText = frm.poznamka
             Else
-                AnoNie = CMsgText.MessageSYTERIA("101", "", "", "")
+                AnoNie = CMsgText.MessageWDS("101", "", "", "")
             End If
 
             ' frmVstupOdstranit must return DialogResult.Yes to proceed. DialogResult.Yes and
@@ -946,7 +946,7 @@ Public Class frmVstupPreruseniaSZ
         ' for deletion.
         If Main.GlobalLib.Nastavenia.DelVstDeakt = "1" Then
             If dr("KodSposobSnim") = "D" Then
-                CMsgText.MessageSYTERIA("298", "", "", "")
+                CMsgText.MessageWDS("298", "", "", "")
                 Exit Sub
             End If
         End If
@@ -997,7 +997,7 @@ Public Class frmVstupPreruseniaSZ
 
         If mZaDen = True Then
             If eDatum.DateValue = CStr("00:00:00") Then
-                CMsgText.MessageSYTERIA("100", opZaDen.Text, "", "")
+                CMsgText.MessageWDS("100", opZaDen.Text, "", "")
                 eDatum.Focus()
                 Return False
             End If
@@ -1014,7 +1014,7 @@ Public Class frmVstupPreruseniaSZ
         ' No employee and an open period on both ends would load every allowed employee for all
         ' dates, so the user must confirm first.
         If eZam.tbText = "" And opObdobie.Checked = True And eObdobieOd.DateValue = CDate("00:00:00") And eObdobieDo.DateValue = CDate("00:00:00") Then
-            If CMsgText.MessageSYTERIA("283", "", "", "") = MsgBoxResult.No Then
+            If CMsgText.MessageWDS("283", "", "", "") = MsgBoxResult.No Then
                 Exit Sub
             End If
         End If
@@ -1257,7 +1257,7 @@ Public Class frmVstupPreruseniaSZ
                             tempKodPovPrer = mCurrentVstup.Prerusenie
                         Else
                             If tempKodPovPrer.ToUpper() <> mCurrentVstup.Prerusenie Then
-                                CMsgText.MessageSYTERIA("289", "", "", "")
+                                CMsgText.MessageWDS("289", "", "", "")
                                 pokracuj = False
                                 Cursor.Current = Cursors.Default
                                 Exit Sub
@@ -1408,7 +1408,7 @@ Public Class frmVstupPreruseniaSZ
         Try
             Dim pom As Long = dbConn.LockRecordCount(TableName, where)
             If pom = 0 Then
-                CMsgText.MessageSYTERIA("115", "", "", "")
+                CMsgText.MessageWDS("115", "", "", "")
             End If
             Return pom
         Catch CDBEx As CalriTro.CDSException
@@ -1495,12 +1495,12 @@ Public Class frmVstupPreruseniaSZ
 
             'Nejedná sa o deaktivovaný vstup
             If dr("KodSposobSnim") <> "D" Then
-                CMsgText.MessageSYTERIA("313", "", "", "")
+                CMsgText.MessageWDS("313", "", "", "")
                 Exit Sub
             End If
 
             Dim AnoNie As Microsoft.VisualBasic.MsgBoxResult
-            AnoNie = CMsgText.MessageSYTERIA("314", "", "", "")
+            AnoNie = CMsgText.MessageWDS("314", "", "", "")
 
             If AnoNie = MsgBoxResult.Yes Then
                 Try

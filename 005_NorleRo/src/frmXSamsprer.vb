@@ -91,7 +91,7 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
         If dbConn Is Nothing Then
             MessageWDS("110", "", "", "")
             Return Init
-        ElseIf dbConn.GetStateConn = DBObjectState.Closed Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             MessageWDS("110", "", "", "")
             Return Init
         Else
@@ -107,7 +107,7 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
             ' mWhereString is passed as the filter. No sort string is set.
             mCisM.Init(dbConn, False, filterstring, sortstring, False)
 
-            If dbConn.GetStateConn = DBObjectState.Opened Then
+            If dbConn.GetStateConn = ConnectionState.Open Then
                 Try
                     'naplnenie systémovej tabuľky
                     CType(mCisM, CBaseClass).LoadData()

@@ -954,7 +954,7 @@ Public Class frmZamEvidKarta
         Dim t As DataTable = nbd.DataTable
         Dim p As Integer = nbd.GetGridPosition
         If nbd.DataTable.Rows.Count > 0 Then
-            If CMsgText.MessageSYTERIA("101", "", "", "") <> MsgBoxResult.No Then
+            If CMsgText.MessageWDS("101", "", "", "") <> MsgBoxResult.No Then
                 ' Delete only marks the current row "D"; it stays in the grid, grayed, until the
                 ' save removes it. Any answer except No confirms.
                 CType(nbd.CurrentObject.row, DataRow)("Stav") = "D"

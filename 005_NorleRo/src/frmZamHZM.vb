@@ -109,7 +109,7 @@ Public Class frmZamHZM
             Exit Function
         End If
 
-        If dbConn.GetStateConn() = GlobalLib.ConnState.Closed Then ' spojenie NIE JE aktívne
+        If dbConn.GetStateConn() = ConnectionState.Closed Then ' spojenie NIE JE aktívne
             ' zobrazí správu pri nemožnosti pripojenia
             CMsgText.MessageWDS("110", "", "", "")
             Exit Function
@@ -123,7 +123,7 @@ Public Class frmZamHZM
         mCisM = New ZamHZMOp(True)
         mCisM.Init(dbConn, False, "", "", False)
 
-        If dbConn.GetStateConn() = GlobalLib.ConnState.Opened Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
 
             'Nahraju data do tabulky
             Try

@@ -140,7 +140,7 @@ Partial Public Class frmZamHZM2
             Exit Function
         End If
 
-        If dbConn.GetStateConn = eDBConnState.Closed Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Exit Function
         End If
@@ -160,7 +160,7 @@ Partial Public Class frmZamHZM2
         mCisM.Init(dbConn, False, "", "", False)
 
         'DB Pripojenie ok
-        If dbConn.GetStateConn = eDBConnState.Opened Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
 
             Try
 

@@ -53,7 +53,7 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
             Return False
         End If
 
-        If dbConn.GetStateConn() = enumStavDB.ZatvorenePripojenie Then
+        If dbConn.GetStateConn() = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If

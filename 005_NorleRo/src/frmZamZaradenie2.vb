@@ -5,7 +5,7 @@ Imports CalriTro
 Public Class frmZamZaradenie2
     Inherits System.Windows.Forms.Form
 
-    Private dbConn As CDBConnection = Global.Main.GlobalLib.DBConnection
+    Private dbConn As CDBConnection = Global.NorleRo.Main.GlobalLib.DBConnection
 
     Private mCisM As ZamZaradenie2Op
     Private mTableM As DataTable
@@ -44,7 +44,7 @@ Public Class frmZamZaradenie2
 
         Init = False
 
-        Global.Main.Global.JazykovaVerzia(Me)
+        Global.NorleRo.Main.Global.JazykovaVerzia(Me)
 
         ' The search column and value are kept only when a column is given. netBrowseDetail1_Load
         ' uses them to place the grid on the matching row.
@@ -109,7 +109,7 @@ Public Class frmZamZaradenie2
             Me.netBrowseDetail1.Init(Me.ModFormulara, mTableM, colStyles)
 
             ' Only access level "4" keeps the Možnosti menu, which holds the copy command.
-            If Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava <> "4" Then
+            If Global.NorleRo.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava <> "4" Then
                 Me.mnuMoznosti.Enabled = False
             End If
 
@@ -146,14 +146,14 @@ Public Class frmZamZaradenie2
         Dim oCol As ControlLib.CDataGridAColumn
         oCol = New ControlLib.CDataGridAColumn
         oCol.MappingName = "KodZaradenie2"
-        oCol.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Kód")
+        oCol.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Kód")
         oCol.Width = 80
         oCol.NullText = ""
         colstyles.Add(oCol)
 
         oCol = New ControlLib.CDataGridAColumn
         oCol.MappingName = "NazovZaradenie2"
-        oCol.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Názov")
+        oCol.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Názov")
         ' The name column is the last one; SetLastColWidth is called on load and after every
         ' refresh.
         oCol.Width = 2
@@ -880,7 +880,7 @@ Public Class frmZamZaradenie2
 
     Private Sub ZobrazPomoc()
 
-        Help.ShowHelp(Me, Global.Main.Global.AppHelpPath, HelpNavigator.Topic, "/pg/frmZamZaradenie2.htm")
+        Help.ShowHelp(Me, Global.NorleRo.Main.Global.AppHelpPath, HelpNavigator.Topic, "/pg/frmZamZaradenie2.htm")
 
     End Sub
 
@@ -912,11 +912,11 @@ Public Class frmZamZaradenie2
         ' option every column would fall to Case Else and keep its raw name.
         Select Case OldS.ToUpper()
             Case "KodZaradenie2"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Kód")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Kód")
             Case "NazovZaradenie2"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Názov")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Názov")
             Case "PoznamkaZaradenie2"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Poznámka")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Poznámka")
             Case Else
                 NewS = OldS
         End Select

@@ -22,7 +22,7 @@ Public Class frmZamestnanciPriplOprava
     Private mCaption As String
     Private mIndexCol As Integer = 2
     Private mModFormulara As eBrowseDetailMod
-    Private dbConn As CalriTro.CDBConnection = Global.Main.GlobalLib.DBConnection
+    Private dbConn As CalriTro.CDBConnection = Global.NorleRo.Main.GlobalLib.DBConnection
     Private mCisM As CalriTro.ZamPriplOp
     Private mTableM As DataTable
     Private mWhereString As String
@@ -35,7 +35,7 @@ Public Class frmZamestnanciPriplOprava
 #Region " INIT "
     Public Function Init() As Boolean
         Dim Col As Collection
-        Global.Main.Global.JazykovaVerzia(Me)
+        Global.NorleRo.Main.Global.JazykovaVerzia(Me)
         Me.mCaption = Me.Text
 
         mModFormulara = eBrowseDetailMod.modEditacia
@@ -118,7 +118,7 @@ Public Class frmZamestnanciPriplOprava
         ' For every PristPrava other than "4", an empty employee filter empties the loaded table,
         ' so the grid shows no rows until an employee is chosen. The buttons set in this block can
         ' still be switched back on by the blocks below.
-        If Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava <> "4" AndAlso eZam.tbText = "" Then
+        If Global.NorleRo.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava <> "4" AndAlso eZam.tbText = "" Then
             If mTableM IsNot Nothing Then
                 NetBrowseDet1.SuspendBinding()
                 mTableM.Clear()
@@ -134,9 +134,9 @@ Public Class frmZamestnanciPriplOprava
 
         ' Rights "0", "1" and "5" get a read-only screen: new, insert, edit, delete, filter,
         ' buttExport and bulk edit are off, and nothing below runs.
-        If Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Or
-           Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or
-           Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
+        If Global.NorleRo.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Or
+           Global.NorleRo.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or
+           Global.NorleRo.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
             NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
             NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
             NetBrowseDet1.ButtonEnable(eButtons.btnOpravit, False)
@@ -148,9 +148,9 @@ Public Class frmZamestnanciPriplOprava
 
         'osobe vztahujuce sa na eviduje prerusenia
 
-        If (Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Or
-           Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "3" Or
-           Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "6") AndAlso Global.Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
+        If (Global.NorleRo.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Or
+           Global.NorleRo.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "3" Or
+           Global.NorleRo.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "6") AndAlso Global.NorleRo.Main.GlobalLib.Nastavenia.PPVBezEviPrer = "1" Then
 
             ' Rights "2", "3" and "6" get the same read-only state when PPVBezEviPrer is "1".
             NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
@@ -166,9 +166,9 @@ Public Class frmZamestnanciPriplOprava
         ' For right "2", when the filtered employee is the logged-in user (OsCislo), editing stays
         ' off and only filtering is allowed. For any other employee, editing is allowed, but
         ' insert, edit and bulk edit still need at least one loaded row.
-        If Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Then
+        If Global.NorleRo.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Then
             'Osoby, ktorej pri prihlasovani do aplikacie bolo umoznene pristupit k zaznamom prerusenia len pre vybraneho zamestnanca
-            If eZam.tbText = Global.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo Then 'kontrola ci dany zamestnanec  vybrany filtrom je np. tym istym ktorym je prihlaseny uzivatel
+            If eZam.tbText = Global.NorleRo.Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo Then 'kontrola ci dany zamestnanec  vybrany filtrom je np. tym istym ktorym je prihlaseny uzivatel
                 'ak je
                 NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
                 NetBrowseDet1.ButtonEnable(eButtons.btnVlozit, False)
@@ -267,35 +267,35 @@ Public Class frmZamestnanciPriplOprava
         ' This is column index 2, the one mIndexCol names for automatic width on the first paint.
         oneColumn = New CDataGridAColumn
         oneColumn.MappingName = "PriezviskoMeno"
-        oneColumn.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Priezvisko, meno, titul")
+        oneColumn.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Priezvisko, meno, titul")
         oneColumn.Width = 120
         oneColumn.NullText = ""
         colstyles.Add(oneColumn)
 
         oneColumn = New CDataGridAColumn
         oneColumn.MappingName = "KodPrerus"
-        oneColumn.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Kód")
+        oneColumn.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Kód")
         oneColumn.Width = 35
         oneColumn.NullText = ""
         colstyles.Add(oneColumn)
 
         oneColumn = New CDataGridAColumn
         oneColumn.MappingName = "SkratkaPrerus"
-        oneColumn.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("")
+        oneColumn.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("")
         oneColumn.Width = 40
         oneColumn.NullText = ""
         colstyles.Add(oneColumn)
 
         oneColumn = New CDataGridAColumn
         oneColumn.MappingName = "NazovPrerus"
-        oneColumn.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Názov prerušenia")
+        oneColumn.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Názov prerušenia")
         oneColumn.Width = 170
         oneColumn.NullText = ""
         colstyles.Add(oneColumn)
 
         oneColumn = New CDataGridAColumn
         oneColumn.MappingName = "DatZamPriplOd"
-        oneColumn.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Platnosť od")
+        oneColumn.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Platnosť od")
         oneColumn.Width = 65
         oneColumn.Format = "dd.MM.yyyy"
         oneColumn.NullText = ""
@@ -304,7 +304,7 @@ Public Class frmZamestnanciPriplOprava
 
         oneColumn = New CDataGridAColumn
         oneColumn.MappingName = "DatZamPriplDo"
-        oneColumn.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Platnosť do")
+        oneColumn.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Platnosť do")
         oneColumn.Format = "dd.MM.yyyy"
         oneColumn.NullText = ""
         oneColumn.Width = 65
@@ -312,7 +312,7 @@ Public Class frmZamestnanciPriplOprava
 
         oneColumn = New CDataGridAColumn
         oneColumn.MappingName = "ZamPriplOd"
-        oneColumn.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Od")
+        oneColumn.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Od")
         oneColumn.Format = "HH:mm"
         oneColumn.NullText = ""
         oneColumn.Width = 40
@@ -320,7 +320,7 @@ Public Class frmZamestnanciPriplOprava
 
         oneColumn = New CDataGridAColumn
         oneColumn.MappingName = "ZamPriplDo"
-        oneColumn.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Do")
+        oneColumn.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Do")
         oneColumn.Format = "HH:mm"
         oneColumn.NullText = ""
         oneColumn.Width = 40
@@ -328,7 +328,7 @@ Public Class frmZamestnanciPriplOprava
 
         oneColumn = New CDataGridAColumn
         oneColumn.MappingName = "ZamPriplMin"
-        oneColumn.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Min.")
+        oneColumn.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Min.")
         oneColumn.Format = "HH:mm"
         oneColumn.NullText = ""
         oneColumn.Width = 40
@@ -336,7 +336,7 @@ Public Class frmZamestnanciPriplOprava
 
         oneColumn = New CDataGridAColumn
         oneColumn.MappingName = "ZamPriplMax"
-        oneColumn.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Max.")
+        oneColumn.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Max.")
         oneColumn.Format = "HH:mm"
         oneColumn.NullText = ""
         oneColumn.Width = 40
@@ -344,7 +344,7 @@ Public Class frmZamestnanciPriplOprava
 
         oneColumn = New CDataGridAColumn
         oneColumn.MappingName = "ZamPriplPerc"
-        oneColumn.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Perc.")
+        oneColumn.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Perc.")
         oneColumn.Format = "#0.00"
         oneColumn.NullText = ""
         oneColumn.Width = 40
@@ -352,7 +352,7 @@ Public Class frmZamestnanciPriplOprava
 
         oneColumn = New CDataGridAColumn
         oneColumn.MappingName = "ZamPriplTyp"
-        oneColumn.HeaderText = Global.Main.GlobalLib.PrelozTextSlovnik("Dni")
+        oneColumn.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Dni")
         oneColumn.NullText = ""
         oneColumn.Width = 50
         colstyles.Add(oneColumn)
@@ -424,7 +424,7 @@ Public Class frmZamestnanciPriplOprava
 
         'cast pre pracovnikov ..................
 
-        Dim sOt4 As String = Global.Main.GlobalLib.WherePrePristupKZamestnancom("z")
+        Dim sOt4 As String = Global.NorleRo.Main.GlobalLib.WherePrePristupKZamestnancom("z")
         ' The access filter and the ORDER BY below both use the table alias z, so the query in
         ' mCisM.SQLZamop has to define it. Each filter part that is present is joined with AND.
         ' With no part at all, the base query runs without a WHERE.
@@ -657,7 +657,7 @@ Public Class frmZamestnanciPriplOprava
     End Sub
 
     Private Sub ZobrazPomoc()
-        Help.ShowHelp(Me, Global.Main.Global.AppHelpPath, HelpNavigator.Topic, "/pg/frmZamestnanciPriplOprava.htm")
+        Help.ShowHelp(Me, Global.NorleRo.Main.Global.AppHelpPath, HelpNavigator.Topic, "/pg/frmZamestnanciPriplOprava.htm")
     End Sub
 
     Private Sub frmZamestnanciPriplOprava_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
@@ -693,33 +693,33 @@ Public Class frmZamestnanciPriplOprava
     Private Function NazovStlpca(ByRef OldS As String, ByRef NewS As String) As String
         Select Case OldS.ToUpper
             Case "OSCISLO"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Osobné číslo")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Osobné číslo")
             Case "KODPRERUS"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Kód príplatku")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Kód príplatku")
             Case "DATZAMPRIPLOD"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Platnosť od")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Platnosť od")
             Case "DATZAMPRIPLDO"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Platnosť do")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Platnosť do")
             Case "ZAMPRIPLOD"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Interval od")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Interval od")
             Case "ZAMPRIPLDO"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Interval do")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Interval do")
             Case "ZAMPRIPLMIN"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Minimálna dĺžka")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Minimálna dĺžka")
             Case "ZAMPRIPLMAX"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Maximálna dĺžka")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Maximálna dĺžka")
             Case "ZAMPRIPLVYHDEN"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Pri nočnej dobe")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Pri nočnej dobe")
             Case "ZAMPRIPLTYP"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Vyhodnocované dni")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Vyhodnocované dni")
             Case "ZAMPRIPLPERC"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Trvanie z odpr. doby (%)")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Trvanie z odpr. doby (%)")
             Case "NAZOVPRERUS"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Názov prerušenia")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Názov prerušenia")
             Case "SKRATKAPRERUS"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Skratka")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Skratka")
             Case "PRIEZVISKOMENO"
-                NewS = Global.Main.GlobalLib.PrelozTextSlovnik("Titul, priezvisko, meno")
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Titul, priezvisko, meno")
             Case Else
                 ' Columns not listed keep their database name as the header.
                 NewS = OldS

@@ -57,14 +57,14 @@ Public Class frmZamestnanciTerm
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
-        If dbConn.GetStateConn = eODBCState.DISCONNECTED Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
 
         ' Set before loading so that closing the window without edits asks nothing.
         mUlozeny = True
-        If dbConn.GetStateConn = eODBCState.CONNECTED Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 mCisTerm = New SnimacOp()
                 mCisTerm.Init(dbConn, False, "", "NazovSnimac ASC", False)

@@ -59,13 +59,13 @@ Public Class frmZamestnanciUFImportNovy
 
     Private Function KontrolaPoloziek() As Boolean
         If Trim(ePriezvisko.Text) = "" Then
-            Call CMsgText.MessageSYTERIA("100", lblPriezvisko.Text, "", "")
+            Call CMsgText.MessageWDS("100", lblPriezvisko.Text, "", "")
             Call ePriezvisko.TextBoxFocus()
             Return False
         End If
 
         If Trim(eMeno.Text) = "" Then
-            Call CMsgText.MessageSYTERIA("100", lblMeno.Text, "", "")
+            Call CMsgText.MessageWDS("100", lblMeno.Text, "", "")
             Call eMeno.TextBoxFocus()
             Return False
         End If
@@ -73,7 +73,7 @@ Public Class frmZamestnanciUFImportNovy
         ' Nothing here is the default Date value, which the designer also sets, so a start date
         ' left untouched is rejected.
         If eDatNastup.DateValue = Nothing Then
-            Call CMsgText.MessageSYTERIA("100", lblDatNastup.Text, "", "")
+            Call CMsgText.MessageWDS("100", lblDatNastup.Text, "", "")
             Call eDatNastup.Focus()
             Return False
         End If
@@ -82,7 +82,7 @@ Public Class frmZamestnanciUFImportNovy
         ' other check applies to all records.
         If Not eOsCislo.tbText = "XXXXXX" Then
             If (Trim(eKodOrg.Text)) = "" Then
-                Call CMsgText.MessageSYTERIA("100", lblKodOrg.Text, "", "")
+                Call CMsgText.MessageWDS("100", lblKodOrg.Text, "", "")
                 Call eKodOrg.TextBoxFocus()
                 Return False
             End If
