@@ -499,7 +499,7 @@ Public Class CGlobalFrm
                     Try
                         dCredat = System.IO.File.GetLastWriteTime(Main.GlobalLib.Nastavenia.LogSprFile)
                         dCredat = CDate(dCredat.ToString)
-                        If (Not (Year(dCredat) = Year(Today) And Month(dCredat) = Month(Today) And Day(dCredat) = Day(Today))) Then
+                        If (Not (Year(dCredat) = Year(Today) And Month(dCredat) = Month(Today) And DateAndTime.Day(dCredat) = DateAndTime.Day(Today))) Then
                             System.IO.File.Delete(Main.GlobalLib.Nastavenia.LogSprFile)
                         End If
                     Catch

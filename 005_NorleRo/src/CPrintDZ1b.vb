@@ -423,7 +423,7 @@ Public Class CPrintDZ1b
         ' A non-empty Tlac1ZoznPrer parameter is a pipe-separated list of absence codes. It first
         ' hides every absence column and then shows only the listed ones. Column order still
         ' follows the table, and codes with no matching column are ignored.
-        ReadDBParam("Tlac1ZoznPrer", vZoznPrerus, False, False)
+        Main.GlobalLib.ReadDBParam("Tlac1ZoznPrer", vZoznPrerus, False, False)
         If vZoznPrerus <> "" Then
             Dim arrPrerus() As String = Split(vZoznPrerus, "|")
 

@@ -378,11 +378,11 @@ Public Class CPrintDZ2
 
         If TlacStranky Then
 
-            PrintOwner2(e.Graphics, PrintDocument1, xNazovOrg)
+            CPrint.PrintOwner2(e.Graphics, PrintDocument1, xNazovOrg)
 
-            PrintPageNumber2(e.Graphics, PrintDocument1, mCisloStrany)
+            CPrint.PrintPageNumber2(e.Graphics, PrintDocument1, mCisloStrany)
 
-            PrintPata2(e.Graphics, PrintDocument1)
+            CPrint.PrintPata2(e.Graphics, PrintDocument1)
 
         End If
 
@@ -396,7 +396,7 @@ Public Class CPrintDZ2
 
                 PrintNadpis1(e.Graphics)
                 PrintNadpis2(e.Graphics)
-                PrintDateTime2(e.Graphics, PrintDocument1)
+                CPrint.PrintDateTime2(e.Graphics, PrintDocument1)
 
                 PrintVerziaApv2(e.Graphics, PrintDocument1)
 
@@ -491,8 +491,8 @@ Public Class CPrintDZ2
                     End If
 
                     If TlacStranky Then
-                        PrintOwner2(e.Graphics, PrintDocument1, xNazovOrg)
-                        PrintPageNumber2(e.Graphics, PrintDocument1, mCisloStrany)
+                        CPrint.PrintOwner2(e.Graphics, PrintDocument1, xNazovOrg)
+                        CPrint.PrintPageNumber2(e.Graphics, PrintDocument1, mCisloStrany)
                     End If
 
                     mY = PrintDocument1.DefaultPageSettings.Margins.Top + 25
@@ -655,9 +655,9 @@ Public Class CPrintDZ2
 
         ' i is still 0 here, so this sets up the name column. Its left edge is the left margin, so
         ' mXpalc shares the margin units.
-        SumaSirok = VratPalce100(mWcm(i))
+        SumaSirok = CPrint.VratPalce100(mWcm(i))
         mXpalc(0) = PrintDocument1.DefaultPageSettings.Margins.Left
-        mWpalc(i) = VratPalce100(mWcm(i))
+        mWpalc(i) = CPrint.VratPalce100(mWcm(i))
 
         Dim Nastavene As Boolean
         Dim Zaznam() As String
@@ -729,7 +729,7 @@ Public Class CPrintDZ2
             ' position.
             mXpalc(i) = mXpalc(i - 1) + mWpalc(i - 1)
 
-            mWpalc(i) = VratPalce100(mWcm(i))
+            mWpalc(i) = CPrint.VratPalce100(mWcm(i))
 
             ' For reports 29 and 30 the last column is stretched to the right margin, and the
             ' stretched width counts toward SumaSirok.

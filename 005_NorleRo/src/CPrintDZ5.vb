@@ -237,9 +237,9 @@ Public Class CPrintDZ5
     End If
 
     If vTlac Then
-      PrintOwner2(e.Graphics, PrintDocument1, xNazovOrg)
-      PrintPageNumber2(e.Graphics, PrintDocument1, mCisloStrany)
-      PrintPata2(e.Graphics, PrintDocument1)
+      CPrint.PrintOwner2(e.Graphics, PrintDocument1, xNazovOrg)
+      CPrint.PrintPageNumber2(e.Graphics, PrintDocument1, mCisloStrany)
+      CPrint.PrintPata2(e.Graphics, PrintDocument1)
     End If
 
     ' Every page starts 25 units below the top margin, and page 1 adds 40 more for the titles.
@@ -250,7 +250,7 @@ Public Class CPrintDZ5
         PrintNadpis2(e.Graphics)
       End If
       If vTlac Then
-        PrintDateTime2(e.Graphics, PrintDocument1)
+        CPrint.PrintDateTime2(e.Graphics, PrintDocument1)
       End If
       mY += 40
     End If
@@ -332,8 +332,8 @@ Public Class CPrintDZ5
               Exit Sub
             End If
             If vTlac Then
-              PrintOwner2(e.Graphics, PrintDocument1, xNazovOrg)
-              PrintPageNumber2(e.Graphics, PrintDocument1, mCisloStrany)
+              CPrint.PrintOwner2(e.Graphics, PrintDocument1, xNazovOrg)
+              CPrint.PrintPageNumber2(e.Graphics, PrintDocument1, mCisloStrany)
             End If
             mY = PrintDocument1.DefaultPageSettings.Margins.Top + 25
             If vTlac Then
@@ -420,43 +420,43 @@ Public Class CPrintDZ5
     mPalce = 0
     Dim Idx As Integer = 0
     NastavSirkuStlpcaCm(Idx, 1.7)
-    mWpalc(Idx) = VratPalce100(mWcm(Idx))
+    mWpalc(Idx) = CPrint.VratPalce100(mWcm(Idx))
     Dim Suma1 As Integer = mPalce + mWpalc(Idx)
     mXpalc(Idx) = PrintDocument1.DefaultPageSettings.Margins.Left
 
     Idx = 1
     NastavSirkuStlpcaCm(Idx, 1.6)
-    mWpalc(Idx) = VratPalce100(mWcm(Idx))
+    mWpalc(Idx) = CPrint.VratPalce100(mWcm(Idx))
     Dim Suma2 As Integer = Suma1 + mWpalc(Idx)
     mXpalc(Idx) = mXpalc(Idx - 1) + mWpalc(Idx - 1)
 
     Idx = 2
     NastavSirkuStlpcaCm(Idx, 4)
-    mWpalc(Idx) = VratPalce100(mWcm(Idx))
+    mWpalc(Idx) = CPrint.VratPalce100(mWcm(Idx))
     Dim Suma3 As Integer = Suma2 + mWpalc(Idx)
     mXpalc(Idx) = mXpalc(Idx - 1) + mWpalc(Idx - 1)
 
     Idx = 3
     NastavSirkuStlpcaCm(Idx, 1.2)
-    mWpalc(Idx) = VratPalce100(mWcm(Idx))
+    mWpalc(Idx) = CPrint.VratPalce100(mWcm(Idx))
     Dim Suma4 As Integer = Suma3 + mWpalc(Idx)
     mXpalc(Idx) = mXpalc(Idx - 1) + mWpalc(Idx - 1)
 
     Idx = 4
     NastavSirkuStlpcaCm(Idx, 1.3)
-    mWpalc(Idx) = VratPalce100(mWcm(Idx))
+    mWpalc(Idx) = CPrint.VratPalce100(mWcm(Idx))
     Dim Suma5 As Integer = Suma4 + mWpalc(Idx)
     mXpalc(Idx) = mXpalc(Idx - 1) + mWpalc(Idx - 1)
 
     Idx = 5
     NastavSirkuStlpcaCm(Idx, 1.3)
-    mWpalc(Idx) = VratPalce100(mWcm(Idx))
+    mWpalc(Idx) = CPrint.VratPalce100(mWcm(Idx))
     Dim Suma6 As Integer = Suma5 + mWpalc(Idx)
     mXpalc(Idx) = mXpalc(Idx - 1) + mWpalc(Idx - 1)
 
     Idx = 6
     NastavSirkuStlpcaCm(Idx, 7)
-    mWpalc(Idx) = VratPalce100(mWcm(Idx))
+    mWpalc(Idx) = CPrint.VratPalce100(mWcm(Idx))
     Dim Suma7 As Integer = Suma6 + mWpalc(Idx)
     mXpalc(Idx) = mXpalc(Idx - 1) + mWpalc(Idx - 1)
 

@@ -318,7 +318,7 @@ Public Class CPrintUzavDZ4
 
         ' An optional pipe-separated list of column names limits which absence columns are shown.
         ' Matching ignores case, and names with no matching column are ignored.
-        ReadDBParam("Tlac1ZoznPrer", T1StartItem, False, False)
+        Main.GlobalLib.ReadDBParam("Tlac1ZoznPrer", T1StartItem, False, False)
         If T1StartItem <> "" Then
             Dim Split() As String
             Split = Microsoft.VisualBasic.Split(T1StartItem, "|")

@@ -381,7 +381,7 @@ Public Class CPrintUzavDZ5
 
                     If uvnTlacPattern Then
                         e.Graphics.DrawString(xHlavLabel.xlblFondL, mFontHlavUdajov, Brushes.Black, CiaraStart, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("FondUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("FondUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec1, yHlav)
 
                         If uvnTlacPattern Then
@@ -402,7 +402,7 @@ Public Class CPrintUzavDZ5
 
                     If uvnTlacPattern Then
                         e.Graphics.DrawString(xHlavLabel.xlblNadcasMinMesiacL, mFontHlavUdajov, Brushes.Black, CiaraStart, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasMinMesiac") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasMinMesiac") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec1, yHlav)
 
                         e.Graphics.DrawString(xHlavLabel.xlblROdpracovaneL, mFontHlavUdajov, Brushes.Black, CiaraKoniec3, yHlav)
@@ -413,14 +413,14 @@ Public Class CPrintUzavDZ5
                     yHlav = yHlav + 1 * VyskaRiadku
                     If uvnTlacPattern Then
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracovaneL, mFontHlavUdajov, Brushes.Black, CiaraStart, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("OdpracUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("OdpracUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec1, yHlav)
 
                         e.Graphics.DrawString(xHlavLabel.xlblPracDniL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PracDniUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PracDniUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec3, yHlav)
 
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("Pol3Uzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("Pol3Uzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec4, yHlav)
 
                     End If
@@ -428,56 +428,56 @@ Public Class CPrintUzavDZ5
                     yHlav = yHlav + 1 * VyskaRiadku
                     If uvnTlacPattern Then
                         e.Graphics.DrawString(xHlavLabel.xlblNahradaL, mFontHlavUdajov, Brushes.Black, CiaraStart, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NahradaSumUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NahradaSumUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec1, yHlav)
 
                         e.Graphics.DrawString(xHlavLabel.xlblSvPripL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("SvUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("SvUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec3, yHlav)
 
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasSvUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasSvUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec4, yHlav)
 
                     End If
                     yHlav = yHlav + 1 * VyskaRiadku
                     If uvnTlacPattern Then
                         e.Graphics.DrawString(xHlavLabel.xlblNeodpracSoZapocL, mFontHlavUdajov, Brushes.Black, CiaraStart, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NeodSoZapFondSumUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NeodSoZapFondSumUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec1, yHlav)
 
                         e.Graphics.DrawString(xHlavLabel.xlblPpPripL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PpUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PpUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec3, yHlav)
 
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPpUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPpUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec4, yHlav)
                     End If
 
                     yHlav = yHlav + 1 * VyskaRiadku
                     If uvnTlacPattern Then
                         e.Graphics.DrawString(xHlavLabel.xlblNeodpracSvL, mFontHlavUdajov, Brushes.Black, CiaraStart, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NahrSvSumUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NahrSvSumUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec1, yHlav)
 
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracSobotaL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("OdpracSoUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("OdpracSoUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec3, yHlav)
 
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("Pol4Uzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("Pol4Uzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec4, yHlav)
 
                     End If
                     yHlav = yHlav + 1 * VyskaRiadku
                     If uvnTlacPattern Then
                         e.Graphics.DrawString(xHlavLabel.xlblRozdielL, mFontHlavUdajov, Brushes.Black, CiaraStart, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("RozdielUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("RozdielUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec1, yHlav)
 
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracNedelaL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("OdpracNeUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("OdpracNeUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec3, yHlav)
 
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasNeUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasNeUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec4, yHlav)
 
                     End If
@@ -486,10 +486,10 @@ Public Class CPrintUzavDZ5
                     If uvnTlacPattern Then
 
                         e.Graphics.DrawString(xHlavLabel.xlblSvPpPripL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("SvPpUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("SvPpUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec3, yHlav)
 
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasSvPpUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasSvPpUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec4, yHlav)
 
                     End If
@@ -498,10 +498,10 @@ Public Class CPrintUzavDZ5
                     If uvnTlacPattern Then
 
                         e.Graphics.DrawString(xHlavLabel.xlblSvPpPripAleboL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("Pol2Uzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("Pol2Uzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec3, yHlav)
 
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("Pol5Uzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("Pol5Uzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec4, yHlav)
 
                     End If
@@ -513,7 +513,7 @@ Public Class CPrintUzavDZ5
 
                     If uvnTlacPattern Then
                         e.Graphics.DrawString(xHlavLabel.xlblNadcasL, mFontHlavUdajov, Brushes.Black, CiaraStart, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec1, yHlav)
 
                     End If
@@ -522,11 +522,11 @@ Public Class CPrintUzavDZ5
 
                     If uvnTlacPattern Then
                         e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPreplatL, mFontHlavUdajov, Brushes.Black, CiaraStart, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPreplatUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPreplatUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec1, yHlav)
                         If Main.GlobalLib.Nastavenia.ZobrazSumPoPripl = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblPopolPripL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2, yHlav)
-                            Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PrPopUzav") & ""), uvnPriznakCasu))
+                            Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PrPopUzav") & ""), uvnPriznakCasu))
                             e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec3, yHlav)
                         End If
 
@@ -535,11 +535,11 @@ Public Class CPrintUzavDZ5
                     yHlav = yHlav + 1 * VyskaRiadku
                     If uvnTlacPattern Then
                         e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPrenosL, mFontHlavUdajov, Brushes.Black, CiaraStart, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPrenosUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPrenosUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec1, yHlav)
 
                         e.Graphics.DrawString(xHlavLabel.xlblNocnyPripL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2, yHlav)
-                        Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PrNocUzav") & ""), uvnPriznakCasu))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PrNocUzav") & ""), uvnPriznakCasu))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec3, yHlav)
                     End If
 
@@ -551,15 +551,15 @@ Public Class CPrintUzavDZ5
                             e.Graphics.DrawString("Mzdové zvýhodnenia:", mFontHlavUdajov, Brushes.Black, CiaraKoniec2, yHlav)
                             If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblMzPpL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2 + 150, yHlav)
-                                Text = VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzPpUzav") & ""), uvnPriznakCasu)
+                                Text = HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzPpUzav") & ""), uvnPriznakCasu)
                                 e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec4, yHlav)
                             Else
                                 e.Graphics.DrawString(xHlavLabel.xlblMzSoL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2 + 150, yHlav)
-                                Text = VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzSoUzav") & ""), uvnPriznakCasu)
+                                Text = HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzSoUzav") & ""), uvnPriznakCasu)
                                 e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec2 + 210, yHlav)
 
                                 e.Graphics.DrawString(xHlavLabel.xlblMzNeL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2 + 270, yHlav)
-                                Text = VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzNeUzav") & ""), uvnPriznakCasu)
+                                Text = HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzNeUzav") & ""), uvnPriznakCasu)
                                 e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec2 + 360, yHlav)
                             End If
                         End If
@@ -568,7 +568,7 @@ Public Class CPrintUzavDZ5
                     If uvnTlacPattern Then
                         If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblMzSvL, mFontHlavUdajov, Brushes.Black, CiaraKoniec2 + 150, yHlav)
-                            Text = Vystup(VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzSvUzav") & ""), uvnPriznakCasu))
+                            Text = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzSvUzav") & ""), uvnPriznakCasu))
                             e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, CiaraKoniec2 + 210, yHlav)
                         End If
 

@@ -55,7 +55,7 @@ Partial Public Class frmDochZamExp
         ' names, so every day of the period has to lie within them.
         For i = 0 To 30
             dDatum = DateAdd(DateInterval.Day, i, ObdobieOd)
-            sCol = "DEN" & Day(dDatum) & "_" & Month(dDatum)
+            sCol = "DEN" & DateAndTime.Day(dDatum) & "_" & Month(dDatum)
             TableUdaje.Columns.Add(sCol, GetType(String))
         Next
         TableUdaje.Columns.Add("POD", GetType(String))
@@ -145,7 +145,7 @@ Partial Public Class frmDochZamExp
                     aFiltre = mTableZoznamCD.Select(sFilter)
 
                     dDatum = DateAdd(DateInterval.Day, i, ObdobieOd)
-                    sCol = "DEN" & Day(dDatum) & "_" & Month(dDatum)
+                    sCol = "DEN" & DateAndTime.Day(dDatum) & "_" & Month(dDatum)
 
                     ' A whole-day absence (Trvanie=1) overrides the holiday and shift marks, and
                     ' only the first matching record is shown. Worked time on that day still
@@ -373,7 +373,7 @@ Partial Public Class frmDochZamExp
         TableUdaje.Columns.Add("OsCislo", GetType(String))
         For i = 0 To 30
             dDatum = DateAdd(DateInterval.Day, i, ObdobieOd)
-            sCol = "DEN" & Day(dDatum) & "_" & Month(dDatum)
+            sCol = "DEN" & DateAndTime.Day(dDatum) & "_" & Month(dDatum)
             TableUdaje.Columns.Add(sCol, GetType(String))
         Next
         TableUdaje.Columns.Add("POCETDNI", GetType(String))
@@ -460,7 +460,7 @@ Partial Public Class frmDochZamExp
                     aFiltre = mTableZoznamCD.Select(sFilter)
 
                     dDatum = DateAdd(DateInterval.Day, i, ObdobieOd)
-                    sCol = "DEN" & Day(dDatum) & "_" & Month(dDatum)
+                    sCol = "DEN" & DateAndTime.Day(dDatum) & "_" & Month(dDatum)
 
                     ' A whole-day absence counts toward POCETDNI even without worked time, and
                     ' toward POCETODPRACDNI only when time was worked.

@@ -1471,7 +1471,7 @@ Public Class frmVstupPrerusenia
                             FrmTransCommit()
                             NetBrowseDet1.UnSelectAll()
                             MyCisAndControlRefresh("")
-                            NetBrowseDet1.FindRow(0, ReturnID, 0)
+                            NetBrowseDet1.FindRow(0, CStr(ReturnID), 0)
                         Else
                             FrmTransRollBack()
                             NetBrowseDet1.GridFocus()

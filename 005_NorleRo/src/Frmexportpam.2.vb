@@ -385,7 +385,7 @@ Partial Public Class frmExportPAM
                 ' With PAMBezPotvrd "0" only confirmed closures (state '2') are exported,
                 ' otherwise created ones ('1') too. The OR stays inside the parentheses so it is
                 ' still limited to the chosen year and month.
-                If (nastavenia.NastaveniaPAM.PAMBezPotvrd = "0") Then
+                If (Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMBezPotvrd = "0") Then
                     vWhere = vWhere & " AND (dsUzav.PriznOpravaUzav='2'" & pridajString & ")"
                 Else
                     vWhere = vWhere & " AND (dsUzav.PriznOpravaUzav='2'  OR dsUzav.PriznOpravaUzav='1'" & pridajString & ")"
@@ -436,7 +436,7 @@ Partial Public Class frmExportPAM
                 .LoadData(vSelect & " WHERE " & vWhere & " ORDER BY dsZamestnanec.Priezvisko")
                 mTableUzavPreExport = .cisDataTable
                 If (mTableUzavPreExport.Rows.Count = 0) Then
-                    If (nastavenia.NastaveniaPAM.PAMBezPotvrd = "0") Then
+                    If (Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMBezPotvrd = "0") Then
                         MsgBox("Podľa zadaných podmienok neexistujú žiadne potvrdené uzávierky (stav '2').", MsgBoxStyle.Information)
                     Else
                         MsgBox("Podľa zadaných podmienok neexistujú žiadne potvrdené alebo vytvorené uzávierky (stavy '1' a '2').", MsgBoxStyle.Information)

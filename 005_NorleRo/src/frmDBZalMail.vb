@@ -5,7 +5,7 @@ Imports System.IO
 Imports CalriTro
 Imports ICSharpCode.SharpZipLib.Core
 Imports ICSharpCode.SharpZipLib.Zip
-Imports ICSharpCode.SharpZipLib.Checksums
+Imports ICSharpCode.SharpZipLib.Checksum
 
 
 ''' <summary>
@@ -294,7 +294,7 @@ Public Class frmDBZalMail
   End Sub
 
   Public Function Zaloha(ByVal TempLocalDir As String, ByRef Chyba As String, ByRef VyslSubor As String) As Boolean
-    If Right(TempLocalDir, 1) <> "\" Then
+    If Strings.Right(TempLocalDir, 1) <> "\" Then
       TempLocalDir = TempLocalDir & "\"
     End If
 

@@ -14,7 +14,7 @@ Imports CalriTro.GlobalFillCombo
 Imports SvydoCalc.GlobalCalc
 Imports SvydoCalc.GlobalDotG
 Imports System.Data.SqlClient
-Imports ICSharpCode.SharpZipLib.Checksums
+Imports ICSharpCode.SharpZipLib.Checksum
 Imports ICSharpCode.SharpZipLib.Zip
 Imports Main.GlobalLib
 Imports Main.Global

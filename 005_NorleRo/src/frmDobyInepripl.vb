@@ -61,7 +61,7 @@ Public Class frmDobyInepripl
             If InyPripl.PriplZaok = "A" Then chkZaokKal.Checked = True
         End If
 
-        If modFrm = CGlobalFrm.eModFormulara.Prezeranie Then
+        If modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
             cmdPotvrd.Enabled = False
             cmdZrus.Enabled = False
 
@@ -177,7 +177,7 @@ Public Class frmDobyInepripl
 
         Dim zobrazitHodXX As Boolean
         Dim strWhere As String
-        If modFrm = CGlobalFrm.eModFormulara.Prezeranie Then
+        If modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
             zobrazitHodXX = True
         Else
             zobrazitHodXX = False

@@ -48,7 +48,7 @@ Public Class frmDobyObm
 
         ' In display mode both buttons and all editors are disabled. Escape in KeyDown still
         ' closes the form.
-        If modFrm = CGlobalFrm.eModFormulara.modZobraz Then
+        If modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
             cmdPotvrd.Enabled = False
             cmdZrus.Enabled = False
             ePrerus.EnableEdit = False
@@ -223,7 +223,7 @@ Public Class frmDobyObm
         End If
 
         ' casVypocet is True only in display mode.
-        If modFrm = CGlobalFrm.eModFormulara.modZobraz Then
+        If modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
             casVypocet = True
         Else
             casVypocet = False

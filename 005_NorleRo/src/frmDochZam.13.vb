@@ -87,7 +87,7 @@ Partial Public Class frmDochZam
                         ' dsPrerusenieA is taken inside this transaction.
                         If FrmTransBegin() Then
                             Try
-                                If FrmLockRecord("dsPrerusenieA") Then
+                                If FrmLockRecord("dsPrerusenieA", "") Then
                                     Dim Prerusenie As New PrerusenieOp
                                     Prerusenie.Init(Main.GlobalLib.DBConnection)
                                     Prerusenie.LoadData()
@@ -208,7 +208,7 @@ Partial Public Class frmDochZam
                         ' Neprepisat and PrepisatVsetky both go on to rebuild the closing, and
                         ' PrepisatVsetky also suppresses this prompt in later calls. Preskocit
                         ' ends the call for this employee only. Any other result also sets Zrusit.
-                        If result <> frmUzavMsg.eTypPrepis.Neprepisat Then
+                        If result <> frmUzavMsg.eTypPrepis.Prepisat Then
                             If result = frmUzavMsg.eTypPrepis.PrepisatVsetky Then
                                 PrepisatVsetky = True
                             Else

@@ -35,8 +35,8 @@ Partial Public Class frmDochZam
     ''' InitializeComponent runs.
     ''' </summary>
     Private frmPriebeh As New frmDochZamPriebeh
-    Dim ModZobrazFrm As eModFrm = eModFrm.online
-    Dim SpracujRozsirenePrerus As Boolean = True
+    Friend ModZobrazFrm As eModFrm = eModFrm.online
+    Friend SpracujRozsirenePrerus As Boolean = True
     ''' <summary>
     ''' Holds whatever connection the global returned at construction; reassigning the global
     ''' connection later does not update this field.

@@ -4,7 +4,7 @@ Option Explicit On
 
 Imports System.Data.SqlClient
 Imports CalriTro
-Imports NorleRo.ControlLib
+Imports ControlLib
 Imports CalriTro.HMTime
 Imports CalriTro.CColorMessage
 Imports CalriTro.CGlobalLibrary
@@ -382,7 +382,7 @@ Partial Public Class frmDochZam
 		mInePriplZam.Init(Main.GlobalLib.DBConnection, False, "", "", False)
 
 		mDochZam.InitA()
-		mTableProtokol = mDochZam.TableProtokol()
+		mTableProtokol = mDochZam.TableProtokol
 
 
 		' If InitB fails, the cursor is reset and no tables are taken over or grids built.
@@ -394,22 +394,22 @@ Partial Public Class frmDochZam
 			memTKorekciaOdpr = mDochZam.memTKorekciaOdpr
 			memTKorekciaPripl = mDochZam.memTKorekciaPripl
 
-			mTableSumarDoch = mDochZam.TableSumarDoch()
-			mTableSumarPrer = mDochZam.TableSumarPrer()
-			mTableSumarPrerUzav = mDochZam.TableSumarPrerUzav()
-			mTableDennyPrehlad = mDochZam.TableDennyPrehlad()
-			mTableTelepraca = mDochZam.TableTelepraca()
-			mTableSumarCD = mDochZam.TableSumarCD()
+			mTableSumarDoch = mDochZam.TableSumarDoch
+			mTableSumarPrer = mDochZam.TableSumarPrer
+			mTableSumarPrerUzav = mDochZam.TableSumarPrerUzav
+			mTableDennyPrehlad = mDochZam.TableDennyPrehlad
+			mTableTelepraca = mDochZam.TableTelepraca
+			mTableSumarCD = mDochZam.TableSumarCD
 			mTableZoznamCD = mDochZam.TableZoznamCD		'Tu pre kontrolne ucely mame vsetky zaznamy
-			mTableTyzdDoch = mDochZam.TableTyzdDoch()
+			mTableTyzdDoch = mDochZam.TableTyzdDoch
 			mTableNadcasNV = mDochZam.TableNadcasNV
-			mTableSumarPripl = mDochZam.TableSumarPripl()
+			mTableSumarPripl = mDochZam.TableSumarPripl
 			mTableSumHZM = mDochZam.TableSumHZM
 			mTableSumZak2 = mDochZam.TableSumZak2
 			mTableZoznamKorekcii = mDochZam.TableZoznamKorekcii
 
-			mTableRozpisNeod = mDochZam.TableRozpisNeod()
-			mTableIntervalNadcas = mDochZam.TableIntervalNadcas()
+			mTableRozpisNeod = mDochZam.TableRozpisNeod
+			mTableIntervalNadcas = mDochZam.TableIntervalNadcas
 
 		Else
 			Cursor.Current = Cursors.Default

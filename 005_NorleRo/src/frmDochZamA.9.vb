@@ -94,7 +94,7 @@ Partial Public Class frmDochZamA
             '-------------------------------------------------------------------------
             Dim objDochZamOAx As New DochZamOAx
             objDochZamOAx.Nastavenia = Main.GlobalLib.Nastavenia
-            objDochZamOAx.DBConn = Main.GlobalLib.DBConnection()
+            objDochZamOAx.DBConn = Main.GlobalLib.DBConnection
             objDochZamOAx.GlobalLibX = Main.GlobalLib
 
             ' denny prehlad

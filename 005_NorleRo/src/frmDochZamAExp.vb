@@ -487,7 +487,7 @@ Public Class frmDochZamAExp
                                 Next
                             Next
 
-                            DRow2("PocetDni") = CGlobalLibrary.zaokruhlenie2(PocetDniF)
+                            DRow2("PocetDni") = CGlobalLibrary.zaokruhlenie2(PocetDniF, CGlobalLibrary.eSposobZaokruhlovania.matematicky, 2)
                             DRow2("ZoznamDni") = ZoznamDniS
 
                             UzavObdOp = Nothing
@@ -725,7 +725,7 @@ Public Class frmDochZamAExp
                     TS1 = ""
                     ' Vsetci adds no filter, Org filters on KodOrg, and any other choice filters
                     ' on KodSkup; ZoznamOrgSkup holds the chosen codes.
-                    If VolbaZam = frmObdUzavExpA.eVolbaZam.Vsetci Then
+                    If VolbaZam = frmObdUzavExpA.eVolbaZam.VsetciZam Then
                         TS1 = ""
                     ElseIf VolbaZam = frmObdUzavExpA.eVolbaZam.Org Then
                         TS1 = " AND z.KodOrg IN (" & CGlobalLibrary.VratZoznamPreIn(ZoznamOrgSkup) & ")"
@@ -853,7 +853,7 @@ Public Class frmDochZamAExp
                     ' Employees are chosen by three conditions in turn: active and displayed in
                     ' the period, then organization or group, then KodPracCinn with quotes
                     ' doubled.
-                    If VolbaZam = frmObdUzavExpA.eVolbaZam.Vsetci Then
+                    If VolbaZam = frmObdUzavExpA.eVolbaZam.VsetciZam Then
                         zWhere = ""
                     ElseIf VolbaZam = frmObdUzavExpA.eVolbaZam.Org Then
                         zWhere = " dsZamestnanec.KodOrg IN (" & CGlobalLibrary.VratZoznamPreIn(ZoznamOrgSkup) & ")"
@@ -1147,7 +1147,7 @@ Public Class frmDochZamAExp
 
                     '-volba zamestnancov
                     Dim zWhere As String = ""
-                    If VolbaZam = frmObdUzavExpA.eVolbaZam.Vsetci Then
+                    If VolbaZam = frmObdUzavExpA.eVolbaZam.VsetciZam Then
                         zWhere = ""
                     ElseIf VolbaZam = frmObdUzavExpA.eVolbaZam.Org Then
                         zWhere = " dsZamestnanec.KodOrg IN (" & CGlobalLibrary.VratZoznamPreIn(ZoznamOrgSkup) & ")"

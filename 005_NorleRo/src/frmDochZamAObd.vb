@@ -38,7 +38,7 @@ Public Class frmDochZamAObd
         cbMesiace = New ArrayList
         For mesiacA = 1 To 12
             ' Pads to two digits: 3 gives "03", while 12 gives "012" cut to "12".
-            cbItem = New CStringInt(Right("0" & mesiacA, 2), mesiacA)
+            cbItem = New CStringInt(Strings.Right("0" & mesiacA, 2), mesiacA)
             cbMesiace.Add(cbItem)
         Next
 

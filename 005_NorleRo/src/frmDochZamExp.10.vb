@@ -104,7 +104,7 @@ Partial Public Class frmDochZamExp
                             ' Rows whose Datum is not a date are skipped, so they never count as
                             ' absence days.
                             If IsDate(datum) Then
-                                den = Day(CDate(datum))
+                                den = DateAndTime.Day(CDate(datum))
                                 ' A day counts when the value in that code's column is above zero.
                                 ' The list gets the day number with a trailing comma, for example
                                 ' "D: 3,15,".

@@ -106,7 +106,7 @@ Partial Public Class frmDochZamExp
                         rows = Me.mTableDennyPrehlad.Select(strw)
                         ' There must be a mTableDennyPrehlad row for every selected employee and
                         ' every day of the period, because rows(0) is read without a length check.
-                        desFPD = StringToDesCislo(rows(0).Item(mDochZam.KodStlpcaOdprac) & "", pocetRiadokUdajov)
+                        desFPD = HMTime.StringToDesCislo(rows(0).Item(mDochZam.KodStlpcaOdprac) & "", pocetRiadokUdajov)
                         rUdaj.Item(sStlpDMY) = desFPD
                     End If
 
@@ -208,7 +208,7 @@ Partial Public Class frmDochZamExp
 
                     strw = "OsCislo='" & rSum.Item("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, i, Me.ObdobieOd) & "'"
                     rows = Me.mTableDennyPrehlad.Select(strw)
-                    desFPD = StringToDesCislo(rows(0).Item(mDochZam.KodStlpcaOdprac) & "", pocetRiadokUdajov)
+                    desFPD = HMTime.StringToDesCislo(rows(0).Item(mDochZam.KodStlpcaOdprac) & "", pocetRiadokUdajov)
                     ' KodKal is taken once, from the first daily row where it is not empty. Later
                     ' days never overwrite it.
                     If rUdaj.Item("KodKal") & "" = "" Then rUdaj.Item("KodKal") = rows(0).Item("KodKal") & ""

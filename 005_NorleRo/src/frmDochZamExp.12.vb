@@ -25,7 +25,7 @@ Partial Public Class frmDochZamExp
                 If IsDate(sDat) Then
                     ' The target column must already exist in the export table, and it carries no
                     ' year. For 5 March it is DEN5_3, the same name Export_5270 creates.
-                    sstlpec = "DEN" & Day(sDat) & "_" & Month(sDat)
+                    sstlpec = "DEN" & DateAndTime.Day(sDat) & "_" & Month(sDat)
                     c = HMTime.StringToDesCislo(drDenPrehlad(mDochZam.KodStlpcaOdprac) & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
                     drExport(sstlpec) = c
                     HodDobySpolu = HodDobySpolu + c
@@ -88,7 +88,7 @@ Partial Public Class frmDochZamExp
         ' and month makes Columns.Add fail on the duplicate name.
         For j = 0 To DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
             dDat = DateAdd(DateInterval.Day, j, ObdobieOd)
-            sstlpec = "DEN" & Day(dDat) & "_" & Month(dDat)
+            sstlpec = "DEN" & DateAndTime.Day(dDat) & "_" & Month(dDat)
             TableUdaje.Columns.Add(sstlpec, GetType(String))
         Next
         TableUdaje.Columns.Add("HodSum", GetType(Decimal))
@@ -134,7 +134,7 @@ Partial Public Class frmDochZamExp
                     For Each drDPData In drDenPrehlad
                         dDat = drDPData("Datum")
                         If IsDate(dDat) Then
-                            sstlpec = "DEN" & Day(dDat) & "_" & Month(dDat)
+                            sstlpec = "DEN" & DateAndTime.Day(dDat) & "_" & Month(dDat)
                             drExportData(sstlpec) = drDPData("Prichod") & ""
                             drExportData2(sstlpec) = drDPData("Odchod") & ""
                             HoursWorked = HMTime.StringToDesCislo(drDPData(mDochZam.KodStlpcaOdprac) & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)

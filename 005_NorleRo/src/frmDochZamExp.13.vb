@@ -32,7 +32,7 @@ Partial Public Class frmDochZamExp
         ' Columns.Add fails. A period of 1 to 31 January gives 31 columns.
         For i As Integer = 0 To DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
             Dim datum_den As Date = DateAdd(DateInterval.Day, i, ObdobieOd)
-            Dim celname As String = "DEN" & Day(datum_den) & "_" & Month(datum_den)
+            Dim celname As String = "DEN" & DateAndTime.Day(datum_den) & "_" & Month(datum_den)
             TableUdaje.Columns.Add(celname, GetType(String))
         Next
         TableUdaje.Columns.Add("Fondd", GetType(Decimal))
@@ -130,7 +130,7 @@ Partial Public Class frmDochZamExp
                 For i As Integer = 0 To dni_obdobia
                     NemocnicaZam = False
                     Dim datumDen As Date = DateAdd(DateInterval.Day, i, ObdobieOd)
-                    Dim nazov_stlpca As String = "DEN" & Day(datumDen) & "_" & Month(datumDen)
+                    Dim nazov_stlpca As String = "DEN" & DateAndTime.Day(datumDen) & "_" & Month(datumDen)
                     Dim podmienka As String = "OsCislo='" & riadok("OsCislo") & "' AND " &
                             "Datum='" & DateAdd(DateInterval.Day, i, ObdobieOd) & "'"
                     Dim dennyVyr() As DataRow
@@ -165,7 +165,7 @@ Partial Public Class frmDochZamExp
 
                                 For dniPredchadzajuceDoNemoc = i - 1 To 0 Step -1
                                     Dim datumPredchadzajuceDoNemoc As Date = DateAdd(DateInterval.Day, dniPredchadzajuceDoNemoc, ObdobieOd)
-                                    Dim nazov_stlpcaPredchadzajuce As String = "DEN" & Day(datumPredchadzajuceDoNemoc) &
+                                    Dim nazov_stlpcaPredchadzajuce As String = "DEN" & DateAndTime.Day(datumPredchadzajuceDoNemoc) &
                                         "_" & Month(datumPredchadzajuceDoNemoc)
 
                                     ' Only a "/" day can take the absence. Days are filled in date
@@ -196,7 +196,7 @@ Partial Public Class frmDochZamExp
                                 If i < dni_obdobia Then
                                     For dniBudbuceDoNemoc As Integer = i + 1 To dni_obdobia
                                         Dim datumBudbuceDoNemoc As Date = DateAdd(DateInterval.Day, dniBudbuceDoNemoc, ObdobieOd)
-                                        Dim nazov_stlpcaBudbuce As String = "DEN" & Day(datumBudbuceDoNemoc) &
+                                        Dim nazov_stlpcaBudbuce As String = "DEN" & DateAndTime.Day(datumBudbuceDoNemoc) &
                                             "_" & Month(datumBudbuceDoNemoc)
 
                                         podmienka = "OsCislo='" & riadok("OsCislo") & "' AND " &

@@ -45,7 +45,7 @@ Partial Public Class frmDochZamExp
         ' not exceed a year, or Columns.Add meets a duplicate name.
         For PocetDni = 0 To DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
             Dim mDat As Date = DateAdd(DateInterval.Day, PocetDni, ObdobieOd)
-            NazovStlpca = "DEN" & Day(mDat) & "_" & Month(mDat)
+            NazovStlpca = "DEN" & DateAndTime.Day(mDat) & "_" & Month(mDat)
             TableUdaje.Columns.Add(NazovStlpca, GetType(String))
         Next
 
@@ -103,7 +103,7 @@ Partial Public Class frmDochZamExp
                     PodmienkaCD = "OsCislo='" & RowSumar("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, PocetDni, ObdobieOd) & "' AND " & "(Trvanie=1 or Trvanie=0.5)"
                     Dim RowCD() As DataRow = mTableZoznamCD.Select(PodmienkaCD)
                     Dim CurrDatum As Date = DateAdd(DateInterval.Day, PocetDni, ObdobieOd)
-                    NazovStlpca = "DEN" & Day(CurrDatum) & "_" & Month(CurrDatum)
+                    NazovStlpca = "DEN" & DateAndTime.Day(CurrDatum) & "_" & Month(CurrDatum)
                     If RowCD.Length > 0 Then
                         If RowCD(0)("Trvanie") = 1 Then
                             RowUdaje(NazovStlpca) = RowCD(0)("Prerusenie")
@@ -183,7 +183,7 @@ Partial Public Class frmDochZamExp
         TableUdaje.Columns.Add("PriezMeno", GetType(String))
         For end_tmp = 0 To DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
             Dim mDat As Date = DateAdd(DateInterval.Day, end_tmp, ObdobieOd)
-            NazovStlpca = "DEN" & Day(mDat) & "_" & Month(mDat)
+            NazovStlpca = "DEN" & DateAndTime.Day(mDat) & "_" & Month(mDat)
             TableUdaje.Columns.Add(NazovStlpca, GetType(String))
         Next
 
@@ -237,7 +237,7 @@ Partial Public Class frmDochZamExp
                     PodmienkaCD = "OsCislo='" & RowSumar("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, end_tmp, ObdobieOd) & "' AND " & "(Trvanie=1 or Trvanie=0.5)"
                     Dim RowCD() As DataRow = mTableZoznamCD.Select(PodmienkaCD)
                     Dim CurrDatum As Date = DateAdd(DateInterval.Day, end_tmp, ObdobieOd)
-                    NazovStlpca = "DEN" & Day(CurrDatum) & "_" & Month(CurrDatum)
+                    NazovStlpca = "DEN" & DateAndTime.Day(CurrDatum) & "_" & Month(CurrDatum)
                     If RowCD.Length > 0 Then
                         If RowCD(0)("Trvanie") = 1 Then
                             RowUdaje(NazovStlpca) = RowCD(0)("Prerusenie")

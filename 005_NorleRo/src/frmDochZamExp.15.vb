@@ -75,7 +75,7 @@ Partial Public Class frmDochZamExp
             oDatum = DateAdd(DateInterval.Day, CDbl(iRow), Me.ObdobieOd)
             ' Day columns are keyed by day and month only. A period that repeats a day and month
             ' would add a duplicate column and throw.
-            sColName = "DEN" & CStr(Day(oDatum)) & "_" & CStr(Month(oDatum))
+            sColName = "DEN" & CStr(DateAndTime.Day(oDatum)) & "_" & CStr(Month(oDatum))
 
             TableUdaje.Columns.Add(sColName, GetType(String))
 
@@ -125,7 +125,7 @@ Partial Public Class frmDochZamExp
                     sTime = ""
                     sTimePrer2 = ""
                     oDatum = DateAdd(DateInterval.Day, CDbl(iRow), Me.ObdobieOd)
-                    sColName = "DEN" & CStr(Day(oDatum)) & "_" & CStr(Month(oDatum))
+                    sColName = "DEN" & CStr(DateAndTime.Day(oDatum)) & "_" & CStr(Month(oDatum))
                     sQuery = "OsCislo='" & oRow("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(iRow), Me.ObdobieOd) & "'"
                     oRowsDennyPrehlad = mTableDennyPrehlad.Select(sQuery)
 

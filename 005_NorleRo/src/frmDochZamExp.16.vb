@@ -50,7 +50,7 @@ Partial Public Class frmDochZamExp
         For l As Integer = 0 To 30
             Dim sColumnName As String
             Dim dt As Date = DateAdd(DateInterval.Day, l, ObdobieOd)
-            sColumnName = "DEN" & Day(dt) & "_" & Month(dt)
+            sColumnName = "DEN" & DateAndTime.Day(dt) & "_" & Month(dt)
             TableUdaje.Columns.Add(sColumnName, GetType(String))
         Next
         TableUdaje.Columns.Add("Fond", GetType(Decimal))
@@ -255,7 +255,7 @@ Partial Public Class frmDochZamExp
                     Dim _rowArray() As DataRow
                     _rowArray = mTableZoznamCD.Select(s)
                     Dim dump As Date = DateAdd(DateInterval.Day, l, ObdobieOd)
-                    Dim sColumnName As String = "DEN" & Day(dump) & "_" & Month(dump)
+                    Dim sColumnName As String = "DEN" & DateAndTime.Day(dump) & "_" & Month(dump)
                     If _rowArray.Length > 0 Then
                         If _rowArray(0)("Trvanie") = 1 Then
                             row(sColumnName) = _rowArray(0)("Prerusenie")

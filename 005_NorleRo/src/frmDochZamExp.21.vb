@@ -86,7 +86,7 @@ Partial Public Class frmDochZamExp
         den = 0
         Do While den <= len
             denAktPoz = DateAdd(DateInterval.Day, den, ObdobieOd)
-            StlpecDenny = "DEN" & CStr(Day(denAktPoz)) & "_" & CStr(Month(denAktPoz))
+            StlpecDenny = "DEN" & CStr(DateAndTime.Day(denAktPoz)) & "_" & CStr(Month(denAktPoz))
             TableUdaje.Columns.Add(StlpecDenny, GetType(String))
             den = den + 1
         Loop
@@ -202,7 +202,7 @@ Partial Public Class frmDochZamExp
                 den = 0
                 Do While den <= len
                     denAktPoz = DateAdd(DateInterval.Day, den, ObdobieOd)
-                    StlpecDenny = "DEN" & CStr(Day(denAktPoz)) & "_" & CStr(Month(denAktPoz))
+                    StlpecDenny = "DEN" & CStr(DateAndTime.Day(denAktPoz)) & "_" & CStr(Month(denAktPoz))
                     denXNnadcas = False
                     JeXN = False
                     IstaZmena = 0

@@ -75,7 +75,7 @@ Partial Public Class frmDochZamExp
             ' Names carry no year, so the period must not repeat a day and month. A repeated name
             ' makes Columns.Add throw. March 1 to 31 gives ObdDni 30 and 31 columns, DEN1_3 to
             ' DEN31_3.
-            ColumnMena = "DEN" & Day(dDatum) & "_" & Month(dDatum)
+            ColumnMena = "DEN" & DateAndTime.Day(dDatum) & "_" & Month(dDatum)
             TableUdaje.Columns.Add(ColumnMena, GetType(String))
             mm = mm + 1
         Loop
@@ -148,7 +148,7 @@ Partial Public Class frmDochZamExp
                 mm = 0
                 Do While mm <= ObdDni
                     dDatum = DateAdd(DateInterval.Day, mm, ObdobieOd)
-                    ColumnMena = "DEN" & Day(dDatum) & "_" & Month(dDatum)
+                    ColumnMena = "DEN" & DateAndTime.Day(dDatum) & "_" & Month(dDatum)
 
                     den = DateAdd(DateInterval.Day, mm, ObdobieOd)
                     mTextFilter = "OsCislo='" & row("OsCislo") & "' AND " & _
@@ -237,7 +237,7 @@ Partial Public Class frmDochZamExp
                 Call CGlobalFrm.NacitanieZCiselnika(Nothing, "CalriTro.KalendarOp", "dsKalendar", WhereStr, CisKalendara)
                 WhereStr = "KodDoba='" & Replace(kodDoba, "'", "''") & "'"
                 Call CGlobalFrm.NacitanieZCiselnika(Nothing, "CalriTro.DobaOp", "dsDoba", WhereStr, CisDoba)
-                DlzkaCelodenne = HMTime.TimeToHodinyDesCislo(GlobalLib.VratDlzkuCelodenne(CisKalendara, CisDoba, KodPrerus))
+                DlzkaCelodenne = HMTime.TimeToHodinyDesCislo(GlobalLib.VratDlzkuCelodenne(CisKalendara, CisDoba, KodPrerus, Nothing, Nothing))
 
                 ' Turns hours into a fraction of a full day from the calendar and working time.
                 ' For example, pov 1.5, novyCas 4:00 and an 8-hour full day give 1.5 + 0.5 = 2.0.

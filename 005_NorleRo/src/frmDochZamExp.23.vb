@@ -249,7 +249,7 @@ Partial Public Class frmDochZamExp
                 rowCalc("GRWT") = GRWT_Value
                 ' If the period has no working days, DenFondy stays 0 and this Decimal division
                 ' throws. For example, a stored fund of 84 over a period fund of 168 gives 0.5.
-                PTF_Hodnota = CGlobalLibrary.zaokruhlenie2(GRWT_Value / DenFondy, , iPocetDesMiest)
+                PTF_Hodnota = CGlobalLibrary.zaokruhlenie2(GRWT_Value / DenFondy, CGlobalLibrary.eSposobZaokruhlovania.matematicky, iPocetDesMiest)
                 rowCalc("PTF") = PTF_Hodnota
 
                 Main.GlobalLib.VratKalendarKuDnu(CStr(rowData("OsCislo")), ObdobieOd, mKalData)
@@ -257,7 +257,7 @@ Partial Public Class frmDochZamExp
                     Dlzka_H_Celodenne = HMTime.TimeToHodinyDesCislo(mKalData.DlzkaCelodenne) 'celodenna dlzka v hod.
                     ' NRWT is the stored fund less one twelfth of the yearly leave entitlement, in
                     ' full-day hours. For example, 168 - (25 / 12) * 8 = 151.33.
-                    NRWT_Hodnota = CGlobalLibrary.zaokruhlenie2(GRWT_Value - (za.DovolenkaNarok / 12) * Dlzka_H_Celodenne, , iPocetDesMiest)
+                    NRWT_Hodnota = CGlobalLibrary.zaokruhlenie2(GRWT_Value - (za.DovolenkaNarok / 12) * Dlzka_H_Celodenne, CGlobalLibrary.eSposobZaokruhlovania.matematicky, iPocetDesMiest)
                     rowCalc("NRWT") = NRWT_Hodnota
                 Else
                     ' -1 marks an employee with no calendar on ObdobieOd.

@@ -63,8 +63,8 @@ Partial Public Class frmDochZamExp
                         ' Names go only on an employee's first day row. The later rows leave them
                         ' empty.
                         If i = 0 Then
-                            row("Priezvisko") = ZhodenieDiak(Zam.Priezvisko, False)
-                            row("Meno") = ZhodenieDiak(Zam.Meno, False)
+                            row("Priezvisko") = CGlobalLibrary.ZhodenieDiak(Zam.Priezvisko, False)
+                            row("Meno") = CGlobalLibrary.ZhodenieDiak(Zam.Meno, False)
                         End If
                         row("Datum") = row0("Datum")
                         row("Prichod") = row0("Prichod")
@@ -92,9 +92,9 @@ Partial Public Class frmDochZamExp
                         row("Rozdiel") = row0("PM")
                         ' A day counts as worked only when its worked time in seconds is positive.
                         ' Of those days, ones shorter than the day's Fond are counted separately.
-                        If StringToSek(row0(mDochZam.KodStlpcaOdprac) & "") > 0 Then
+                        If HMTime.StringToSek(row0(mDochZam.KodStlpcaOdprac) & "") > 0 Then
                             PracovneDni += 1
-                            If StringToSek(row0(mDochZam.KodStlpcaOdprac) & "") < StringToSek(row0("Fond")) & "" Then
+                            If HMTime.StringToSek(row0(mDochZam.KodStlpcaOdprac) & "") < HMTime.StringToSek(row0("Fond")) & "" Then
                                 PrerPracovneDni += 1
                             End If
                         End If

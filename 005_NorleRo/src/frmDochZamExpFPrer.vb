@@ -197,7 +197,7 @@ Public Class frmDochZamExpFPrer
 
     Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
         frmP = New frmPrerusenia
-        frmP.ModFormulara = eModFormulara.Pridavanie
+        frmP.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
         ' With multi-select, OnVybranyZaznam fires once for each picked record.
         frmP.MultiVyber = True
 

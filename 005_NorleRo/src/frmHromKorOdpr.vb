@@ -412,7 +412,7 @@ Public Class frmHromKorOdpr
             'ak nedoplnim doby nasledujuceho roka, tak ak patrim na noveho kalendna, tak by mi chyboval prvy den mesiaca Januar.
             'pri vykazovani nesmiem hladat zmenu zamestnanca v minulom kalendari, ale v aktualnom. Inak mi zamestnanec chybi na celom prvom dni mesiaca Januar
 
-            Filtr = " (DatVRoku >='" & MakeSQLDateFormat(DatVonOd) & "'  AND DatVRoku <='" & MakeSQLDateFormat(DatVonDo) & "')"
+            Filtr = " (DatVRoku >='" & CGlobalLibrary.MakeSQLDateFormat(DatVonOd) & "'  AND DatVRoku <='" & CGlobalLibrary.MakeSQLDateFormat(DatVonDo) & "')"
             mCisDobyKal.WhereString = Filtr
             If Not memTDobyKal Is Nothing Then
                 memTDobyKal.Clear()
@@ -444,7 +444,7 @@ Public Class frmHromKorOdpr
             mCisKorekciaDoba.Init(dbConn, False, "", "", False)
 
             ' Per-day time overrides are likewise limited to the chosen range.
-            Filtr = " (DatKorekciaDoba >='" & MakeSQLDateFormat(DatVonOd) & "'  AND DatKorekciaDoba <='" & MakeSQLDateFormat(DatVonDo) & "')"
+            Filtr = " (DatKorekciaDoba >='" & CGlobalLibrary.MakeSQLDateFormat(DatVonOd) & "'  AND DatKorekciaDoba <='" & CGlobalLibrary.MakeSQLDateFormat(DatVonDo) & "')"
             mCisKorekciaDoba.WhereString = Filtr
             mCisKorekciaDoba.LoadData()
             memTKorekciaDoba = mCisKorekciaDoba.cisDataTable()
@@ -551,7 +551,7 @@ Public Class frmHromKorOdpr
                         mCisVstupy.cisDataTable.Clear()
                     End If
 
-                    mCisVstupy.WhereString = "OsCislo='" & osCislo & "' AND VstupDat ='" & MakeSQLDateFormat(DatVRoku) & "' AND KodSposobSnim <>'D' AND KodSposobSnim <>'P'"
+                    mCisVstupy.WhereString = "OsCislo='" & osCislo & "' AND VstupDat ='" & CGlobalLibrary.MakeSQLDateFormat(DatVRoku) & "' AND KodSposobSnim <>'D' AND KodSposobSnim <>'P'"
                     mCisVstupy.LoadData()
                     If mCisVstupy.cisDataTable.Rows.Count > 0 Then
                         DovodNeplatny = True
@@ -561,7 +561,7 @@ Public Class frmHromKorOdpr
                         If Not mCisKorOdpr.cisDataTable Is Nothing Then
                             mCisKorOdpr.cisDataTable.Clear()
                         End If
-                        mCisKorOdpr.WhereString = "OsCislo='" & osCislo & "' AND DatKorekcia ='" & MakeSQLDateFormat(DatVRoku) & "'"
+                        mCisKorOdpr.WhereString = "OsCislo='" & osCislo & "' AND DatKorekcia ='" & CGlobalLibrary.MakeSQLDateFormat(DatVRoku) & "'"
                         mCisKorOdpr.LoadData()
                         If mCisKorOdpr.cisDataTable.Rows.Count > 0 Then
                             DovodNeplatny = True
@@ -573,7 +573,7 @@ Public Class frmHromKorOdpr
                             mCisKorPrer.cisDataTable.Clear()
                         End If
 
-                        mCisKorPrer.WhereString = "OsCislo='" & osCislo & "' AND DatKorekciaPrer ='" & MakeSQLDateFormat(DatVRoku) & "'"
+                        mCisKorPrer.WhereString = "OsCislo='" & osCislo & "' AND DatKorekciaPrer ='" & CGlobalLibrary.MakeSQLDateFormat(DatVRoku) & "'"
                         mCisKorPrer.LoadData()
                         If mCisKorPrer.cisDataTable.Rows.Count > 0 Then
                             DovodNeplatny = True
@@ -826,14 +826,14 @@ Public Class frmHromKorOdpr
         Dim mCisKorOdprLak As KorekciaOdprOp = New KorekciaOdprOp
         mCisKorOdprLak = New KorekciaOdprOp
         mCisKorOdprLak.Init(dbConn, False, "", "", False)
-        mCisKorOdprLak.WhereString = "OsCislo='" & osCislo & "' AND DatKorekcia >='" & MakeSQLDateFormat(DatOd) & "' AND DatKorekcia <='" & MakeSQLDateFormat(DatDo) & "'"
+        mCisKorOdprLak.WhereString = "OsCislo='" & osCislo & "' AND DatKorekcia >='" & CGlobalLibrary.MakeSQLDateFormat(DatOd) & "' AND DatKorekcia <='" & CGlobalLibrary.MakeSQLDateFormat(DatDo) & "'"
         mCisKorOdprLak.LoadData()
 
         If mCisKorOdprLak.cisDataTable.Rows.Count > 0 Then
             If Not mCisVstupy.cisDataTable Is Nothing Then
                 mCisVstupy.cisDataTable.Clear()
             End If
-            mCisVstupy.WhereString = "OsCislo='" & osCislo & "' AND VstupDat >='" & MakeSQLDateFormat(DatOd) & "' AND VstupDat <='" & MakeSQLDateFormat(DatDo) & "' AND Prerusenie='O09'"
+            mCisVstupy.WhereString = "OsCislo='" & osCislo & "' AND VstupDat >='" & CGlobalLibrary.MakeSQLDateFormat(DatOd) & "' AND VstupDat <='" & CGlobalLibrary.MakeSQLDateFormat(DatDo) & "' AND Prerusenie='O09'"
             mCisVstupy.LoadData()
             If mCisVstupy.cisDataTable.Rows.Count > 0 Then
                 mCisKorOdprLak.DeleteRecordPodlaOsCisla(osCislo, DatOd)

@@ -54,7 +54,7 @@ Public Class frmInePriplHrom
         alMesiacOd.Add(New CStringInt("", 0))
         For r = 1 To 12
             ' Converting back to Integer drops the leading zero again, so d equals r.
-            d = CType(Right("0" & CStr(r), 2), Integer)
+            d = CType(Strings.Right("0" & CStr(r), 2), Integer)
             alMesiacOd.Add(New CStringInt(d, r))
         Next
         Me.cboMesiacOd.DataSource = alMesiacOd
@@ -64,7 +64,7 @@ Public Class frmInePriplHrom
         Dim alMesiacDo As New ArrayList
         alMesiacDo.Add(New CStringInt("", 0))
         For r = 1 To 12
-            d = CType(Right("0" & CStr(r), 2), Integer)
+            d = CType(Strings.Right("0" & CStr(r), 2), Integer)
             alMesiacDo.Add(New CStringInt(d, r))
         Next
         Me.cboMesiacDo.DataSource = alMesiacDo

@@ -892,11 +892,11 @@ Public Class frmKorekcieOdpr
         ' -999 marks that ChangedObject threw. The edit is refused and the lock is rolled back.
         If vysledok <> -999 Then
             Select Case vysledok
-                Case eChangeCode.zaznamJeOprav
+                Case 0
                     pokracuj = True
                 ' The record was removed by someone else. The list is reloaded, but pokracuj stays
                 ' True and the transaction stays open.
-                Case eChangeCode.zaznamNeexistuje
+                Case -1
                     MessageWDS("111", "", "", "")
                     MyCisAndControlRefresh()
 
@@ -911,7 +911,7 @@ Public Class frmKorekcieOdpr
                 ' The record was changed by someone else. The list is reloaded at the same grid
                 ' position, and the edit is cancelled and rolled back, so the user edits the fresh
                 ' values.
-                Case eChangeCode.zaznamJeZmeneny
+                Case -2
                     MessageWDS("112", "", "", "")
                     Dim low As Integer = Me.netBrowseDetail1.GetGridPosition
 
@@ -1337,25 +1337,25 @@ Public Class frmKorekcieOdpr
         Dim sWhere As String = ""
 
         If Me.eObdobieOd.DateValue <> Date.MinValue Then
-            VytvorWhere(sWhere, "DatKorekcia", ">='", MakeSQLDateFormat(Me.eObdobieOd.DateValue), "'", False, "AND")
+            CGlobalLibrary.VytvorWhere(sWhere, "DatKorekcia", ">='", CGlobalLibrary.MakeSQLDateFormat(Me.eObdobieOd.DateValue), "'", False, "AND")
         End If
 
         If Me.eObdobieDo.DateValue <> Date.MinValue Then
-            VytvorWhere(sWhere, "DatKorekcia", "<='", MakeSQLDateFormat(Me.eObdobieDo.DateValue), "'", False, "AND")
+            CGlobalLibrary.VytvorWhere(sWhere, "DatKorekcia", "<='", CGlobalLibrary.MakeSQLDateFormat(Me.eObdobieDo.DateValue), "'", False, "AND")
         End If
 
         If Me.opZam.rbChecked And Me.eZamF.tbText <> "" Then
-            VytvorWhere(sWhere, "dsKorekciaOdpr.OsCislo", "='", Replace(Me.eZamF.tbText, "'", "''"), "'", False, "AND")
+            CGlobalLibrary.VytvorWhere(sWhere, "dsKorekciaOdpr.OsCislo", "='", Replace(Me.eZamF.tbText, "'", "''"), "'", False, "AND")
         End If
         If Me.opOrg.rbChecked And Me.eOrg.tbText <> "" Then
             ' Sub-units are matched by code prefix, so "A1" also selects "A10" and "A1B". The
             ' checkbox counts only while it is enabled.
             If Me.chkOrgPod.EnableEdit And Me.chkOrgPod.cbChecked Then
                 'vyber aj z podriadeneho
-                VytvorWhere(sWhere, "z.KodOrg", " like '", Replace(Me.eOrg.tbText, "'", "''"), "%'", False, "AND")
+                CGlobalLibrary.VytvorWhere(sWhere, "z.KodOrg", " like '", Replace(Me.eOrg.tbText, "'", "''"), "%'", False, "AND")
             Else
                 'vyber iba z organizacneho utvaru
-                VytvorWhere(sWhere, "z.KodOrg", "='", Replace(Me.eOrg.tbText, "'", "''"), "'", False, "AND")
+                CGlobalLibrary.VytvorWhere(sWhere, "z.KodOrg", "='", Replace(Me.eOrg.tbText, "'", "''"), "'", False, "AND")
             End If
         End If
 

@@ -63,7 +63,7 @@ Public Class frmKorekciePrerDetail
                 eDatum.DateValue = KorekciaPrer.DatKorekciaPrer
 
                 ePrerus.tbText = KorekciaPrer.KodPrerus
-                Call CGlobalFrm.NacitanieZCiselnika(ePrerus, "CalriTro.PrerusenieOp", "dsPrerusenie", "KodPrerus='" & Replace(KorekciaPrer.KodPrerus, "'", "''") & "'", Nothing, NameOf(PrerusenieOp.KodPrerus), NameOf(PrerusenieOp.NazovPrerus), "", "", "", False, "")
+                Call CGlobalFrm.NacitanieZCiselnika(ePrerus, "CalriTro.PrerusenieOp", "dsPrerusenie", "KodPrerus='" & Replace(KorekciaPrer.KodPrerus, "'", "''") & "'", Nothing, NameOf(Prerusenie.KodPrerus), NameOf(Prerusenie.NazovPrerus), "", "", "", False, "")
 
                 ' An ID above zero means an existing correction. Only then is its duration loaded
                 ' into eCas.

@@ -316,7 +316,7 @@ Public Class frmMzda
         ' After commit the list is reloaded and the grid moves to the saved row by its IDMzda.
         MyCisAndControlRefresh()
         If Not objMzda Is Nothing Then
-            netBrowseDetail1.FindRow(0, objMzda.IDMzda, 0)
+            netBrowseDetail1.FindRow(0, CStr(objMzda.IDMzda), 0)
         Else
             netBrowseDetail1.SetGridPosition(0)
         End If

@@ -459,7 +459,7 @@ Public Class frmOSObjednavky
             aIDObj = gridMennyPrehlad.CurrentObject.Row.item("IDObj")
         End If
         MyCisAndControlRefresh()
-        gridMennyPrehlad.FindRow(0, aIDObj)
+        gridMennyPrehlad.FindRow(0, CStr(aIDObj))
         Cursor.Current = Cursors.Default
         NastavButtonExport()
 

@@ -95,7 +95,7 @@ Public Class frmOrgStruktTree
             ' Fills tmpcolstyles through ByRef. It has no value before this call.
             NastavGridZam(tmpcolstyles)
             netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.modZobraz, mTableD, tmpcolstyles)
-            NetTreeDetail1.Init(ControlLib.eTreeDetailMod.TreeOnly, mTableM)
+            NetTreeDetail1.Init(ControlLib.eTreeDetailMod.modZobraz, mTableM)
             ' Needs mTableM loaded and the control initialised. ExpandAll follows once the nodes
             ' exist.
             ZobrazStrom()

@@ -63,7 +63,7 @@ Public Class frmPSAutomodPasmo
 
     ' View mode also disables confirm and cancel, so the form can only be closed with Escape or
     ' the window controls.
-    If modFrm = CGlobalFrm.eModFormulara.modZobraz Then
+    If modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
       cmdPotvrd.Enabled = False
       cmdZrus.Enabled = False
       cboPristup.Enabled = False

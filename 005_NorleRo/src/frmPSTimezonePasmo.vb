@@ -59,7 +59,7 @@ Public Class frmPSTimezonePasmo
                 chkPi.Checked = True
                 chkSo.Checked = True
                 chkNe.Checked = True
-            Case CGlobalFrm.eModFormulara.modZobraz
+            Case CGlobalFrm.eModFormulara.modZobrazenie
                 cmdPotvrd.Enabled = False
                 cmdZrus.Enabled = False
                 cboPristup.Enabled = False

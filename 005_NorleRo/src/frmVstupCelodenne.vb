@@ -755,7 +755,7 @@ Public Class frmVstupCelodenne
                         ' Any other choice, or a failed Init of the question form, skips this
                         ' employee without an error.
                         Select Case vypytajPrerusVstupy.VolbaEvidencie
-                            Case frmVstupPrerusVolby.eVolbyCD.eDoplnit
+                            Case frmVstupPrerusVolby.eVolbyCD.ePrepisat
                                 exist = True
                             Case frmVstupPrerusVolby.eVolbyCD.ePonechat
                                 exist = False

@@ -1305,7 +1305,7 @@ Public Class frmVstupPreruseniaSZ
 
                             ' cislo is the IDVstup of the row that was current before editing. It
                             ' is used to select that row again after the reload.
-                            NetBrowseDet1.FindRow(0, cislo, 0)
+                            NetBrowseDet1.FindRow(0, CStr(cislo), 0)
                         Else
                             FrmTransRollBack()
                             Dim pomOpr As Boolean = frm.Chyba

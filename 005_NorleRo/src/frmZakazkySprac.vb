@@ -258,7 +258,7 @@ Public Class frmZakazkySprac
                     If Not ZoznamOrg Is Nothing Then
                         Dim pomWhereOrg As String
                         lOprOK = True
-                        pomWhereOrg = CGlobalLibrary.VratWhereOrg(ZoznamOrg)
+                        pomWhereOrg = CGlobalLibrary.VratWhereOrg(ZoznamOrg, "dsZamestnanec")
                         Where = GlobalLib.WherePrePristupKZamestnancom("dsZamestnanec")
                         If Where <> "" Then
                             If pomWhereOrg <> "" Then
@@ -273,7 +273,7 @@ Public Class frmZakazkySprac
                     If Not ZoznamSkup Is Nothing Then
                         Dim pomWhereSkup As String
                         lOprOK = True
-                        pomWhereSkup = CGlobalLibrary.VratWhereSkup(ZoznamSkup)
+                        pomWhereSkup = CGlobalLibrary.VratWhereSkup(ZoznamSkup, "dsZamestnanec")
                         Where = GlobalLib.WherePrePristupKZamestnancom("dsZamestnanec")
                         If Where <> "" Then
                             If pomWhereSkup <> "" Then

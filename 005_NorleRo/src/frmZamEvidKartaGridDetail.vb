@@ -108,7 +108,7 @@ Public Class frmZamEvidKartaGridDetail
             cboPolozka.DataSource = CGlobalLibrary.AddEmptyRow0(mtabgri.cisDataTable)
         End If
 
-        Me.eObdobie.Init()
+        Me.eObdobie.Init(ControlLib.netObdobie.eTypObdobia.eRokMesiac)
 
         'ak presne vime ktorý zamestnanec sa upravuje
         'Ak nastavujeme init na urcitu polozku tak je potrebne ubezpecit user ze toto je existujuci zaznam

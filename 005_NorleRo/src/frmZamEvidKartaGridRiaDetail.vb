@@ -28,7 +28,7 @@ Public Class frmZamEvidKartaGridRiaDetail
             Dim typObdobia As String = d.cisDataTable.Rows(0).Item("ZamIneZalTypObd") & ""
             eObdobie.Init(typObdobia)
         Else
-            eObdobie.Init(ControlLib.netObdobie.eTypObdobia.Mesiační)
+            eObdobie.Init(ControlLib.netObdobie.eTypObdobia.eRokMesiac)
         End If
 
 

@@ -547,7 +547,7 @@ Public Class frmZamInePolCis
 
 				mTablePol = mCisCis.cisDataTable
 				gridCis.SetDataBinding(mTablePol)
-				gridCis.FindRow("ZamInePolCisHodID", i + 1, 0)
+				gridCis.FindRow("ZamInePolCisHodID", CStr(i + 1), 0)
 
 				Call NastavTlacidlaGridCisEDIT()
 				gridCis.GridFocus()

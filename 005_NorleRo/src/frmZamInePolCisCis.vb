@@ -40,7 +40,7 @@ Public Class frmZamInePolCisCis
         End If
 
         Select Case modFrm
-            Case (CGlobalFrm.eModFormulara.modDohlad)
+            Case (CGlobalFrm.eModFormulara.modZobrazenie)
 
                 cmdPotvrd.Enabled = False
                 eKod.Enabled = False

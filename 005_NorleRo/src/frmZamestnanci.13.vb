@@ -168,7 +168,7 @@ Partial Public Class frmZamestnanci
             Zamestnanec = New Zamestnanec()
             If FrmCreateCisObj(row, Zamestnanec, mCisM) Then
                 If Len(Zamestnanec.OsCislo) <= 4 Then
-                    Zamestnanec.CisloKartyZam = Right("000000" & Zamestnanec.OsCislo, 6)
+                    Zamestnanec.CisloKartyZam = Strings.Right("000000" & Zamestnanec.OsCislo, 6)
                     mCisM.UpdateRecord(CType(Zamestnanec, Object))
 
                     mNovyAleboZmenaZam = True

@@ -437,7 +437,7 @@ Partial Public Class frmZamestnanci
                 mTableZamPripl = mCisZamPripl.cisDataTable
                 gridZamPripl.SetDataBinding(mTableZamPripl)
 
-                gridZamPripl.FindRow("IDZamPripl", MaxId + 1, 0)
+                gridZamPripl.FindRow("IDZamPripl", CStr(MaxId + 1), 0)
                 Me.NastavTlacidlaGridZamPriplEDIT()
                 Me.gridZamPripl.GridFocus()
 

@@ -27,11 +27,11 @@ Partial Public Class frmZamestnanci
     ''' Main.GlobalLib.DBConnection once, when the form is created; a later reassignment of that
     ''' value is not picked up here.
     ''' </summary>
-    Dim dbConn As SqlConnection = Main.GlobalLib.DBConnection
+    Dim dbConn As CDBConnection = Main.GlobalLib.DBConnection
 
 
     Private ZobrazVsetkyZalozky As Boolean = False
-    Dim WhereString As String = ""
+    Public WhereString As String = ""
     Private mPaintPrvyKrat As Boolean = True
     Private mEditaciaDetailu As Boolean = False
 

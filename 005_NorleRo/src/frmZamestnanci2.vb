@@ -157,7 +157,7 @@ Partial Public Class frmZamestnanci
             ' Apostrophes are doubled so the personal number stays a valid SQL literal. A lock
             ' count of zero or less means the record could not be locked, and the merge is
             ' abandoned.
-            If FrmLockRecordCount("dsZamestnanec", "OsCislo='" & Replace(zam.OsCislo, "'", "''") & "'") <= 0 Then fail = True
+            If FrmLockRecordCount("dsZamestnanec", "OsCislo='" & Strings.Replace(zam.OsCislo, "'", "''") & "'") <= 0 Then fail = True
         Else
             fail = True
         End If

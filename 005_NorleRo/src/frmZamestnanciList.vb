@@ -26,7 +26,7 @@ Public Class frmZamestnanciList
 
         ' modNovy leaves everything editable.
         Select Case modFrm
-            Case CGlobalFrm.eModFormulara.modVyber
+            Case CGlobalFrm.eModFormulara.modZobrazenie
                 cmdPotvrd.Enabled = False
                 cmdZrus.Enabled = False
                 eZam.EnableEdit = False

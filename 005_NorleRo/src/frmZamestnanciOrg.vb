@@ -32,7 +32,7 @@ Public Class frmZamestnanciOrg
 
         ' In view mode both buttons are off, so the dialog can only be left with Escape or the
         ' window close.
-        If modFrm = CGlobalFrm.eModFormulara.modZobraz Then
+        If modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
             Me.cmdPotvrd.Enabled = False
             Me.cmdZrus.Enabled = False
             Me.eKodOrg.EnableEdit = False
@@ -106,7 +106,7 @@ Public Class frmZamestnanciOrg
         ' Skip the lookup when focus went to the cancel button, so cancelling does not trigger
         ' validation.
         If Not cmdZrus.Focused Then
-            If Me.modFrm = CGlobalFrm.eModFormulara.modZobraz Then
+            If Me.modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
                 fiber = True
             Else
                 fiber = False

@@ -45,7 +45,7 @@ Public Class frmZamestnanciPlan
         End If
 
         ' Both buttons are disabled in view mode, so Escape is the only way to close.
-        If modFrm = CGlobalFrm.eModFormulara.modProhliadka Then
+        If modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
             Me.cmdPotvrd.Enabled = False
             Me.cmdZrus.Enabled = False
             eRok.EnableEdit = False

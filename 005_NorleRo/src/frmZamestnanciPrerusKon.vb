@@ -34,7 +34,7 @@ Public Class frmZamestnanciPrerusKon
 
         End If
 
-        If modFrm = CGlobalFrm.eModFormulara.FrmRead Then
+        If modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
 
             ' Both buttons are off in read-only mode; Escape in KeyDown still closes the form.
             cmdPotvrd.Enabled = False ' Vypnutie potvrdzovacieho tlacidla
@@ -123,7 +123,7 @@ Public Class frmZamestnanciPrerusKon
         End If
 
         'jdu zapisat, konrola pomocou select boxu
-        If modFrm = CGlobalFrm.eModFormulara.FrmRead Then
+        If modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
 
             orderB = True
 

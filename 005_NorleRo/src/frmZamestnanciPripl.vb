@@ -130,7 +130,7 @@ Public Class frmZamestnanciPripl
         End If
 
         ' Display mode turns off editing and both buttons. Escape still closes the form.
-        If Me.modFrm = CGlobalFrm.eModFormulara.modZobraz Then
+        If Me.modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
             Me.cmdPotvrd.Enabled = False
             Me.cmdZrus.Enabled = False
             Me.ePrerus.EnableEdit = False
@@ -370,7 +370,7 @@ Public Class frmZamestnanciPripl
         If Not Me.cmdZrus.Focused Then
             Dim modal As Boolean
             ' The lookup opens modally only in display mode.
-            If Me.modFrm = CGlobalFrm.eModFormulara.modZobraz Then
+            If Me.modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
                 modal = True
             Else
                 modal = False

@@ -473,7 +473,7 @@ Public Class frmZamestnanciPriplOprava
             MyCisAndControlRefresh = False
         Finally
             If ID > 0 Then
-                NetBrowseDet1.FindRow(0, ID)
+                NetBrowseDet1.FindRow(0, CStr(ID))
             Else
                 NetBrowseDet1.SetGridPosition(0)
             End If
@@ -593,7 +593,7 @@ Public Class frmZamestnanciPriplOprava
                     MyCisAndControlRefresh()
                     ' SelItemID was taken from the current row before editing, so the cursor
                     ' returns to that record after the reload.
-                    NetBrowseDet1.FindRow(0, (SelItemID))
+                    NetBrowseDet1.FindRow(0, CStr(SelItemID))
                 Else
                     FrmTransRollBack()
                     Dim ChybovaHlaska As String = zamPo.Chyba

@@ -371,7 +371,7 @@ Public Class xCPrintDZ6
         ' names, and only the listed absence columns are shown. Names are compared
         ' case-insensitively. A name that matches no column is ignored, and a repeated name
         ' sets the same width again.
-        ReadDBParam("Tlac1ZoznPrer", lText)
+        Main.GlobalLib.ReadDBParam("Tlac1ZoznPrer", lText)
         If lText <> "" Then
             lArStr = Split(lText, "|")
             For i = cIndexStlpecPrerus To mPocetStlpcovDP - 1
