@@ -905,7 +905,7 @@ Public Class netBrowseDet
             cmdPotvrd.Enabled = False
             cmdZrus.Enabled = False
 
-            If (mMod And eBrowseDetailMod.ModVlozitLenORRM) = eBrowseDetailMod.ModVlozitLenORRM Then
+            If (mMod And eBrowseDetailMod.modEditacia) = eBrowseDetailMod.modEditacia Then
                 cmdVlozit.Enabled = True
                 cmdOpravit.Enabled = True
                 cmdOdstranit.Enabled = True
@@ -918,12 +918,12 @@ Public Class netBrowseDet
                 cmdButton7.Enabled = True
             End If
 
-            If (mMod And eBrowseDetailMod.ModVybrat) = eBrowseDetailMod.ModVybrat Then
+            If (mMod And eBrowseDetailMod.modVyber) = eBrowseDetailMod.modVyber Then
                 cmdVybrat.Enabled = True
                 cmdVybrat.Visible = True
             End If
 
-            If (mMod And eBrowseDetailMod.ModFilter) = eBrowseDetailMod.ModFilter Then
+            If (mMod And eBrowseDetailMod.modFilterEnabled) = eBrowseDetailMod.modFilterEnabled Then
 
                 If mZapnutyFilter Then
                     cmdFilterOn.Enabled = True
@@ -944,7 +944,7 @@ Public Class netBrowseDet
             End If
 
             'ak nie je ziadny zaznam a je len moznost prezerat, disabluju sa Oprava a Odstranenie
-            If (mMod And eBrowseDetailMod.ModVlozitLenORRM) = eBrowseDetailMod.ModVlozitLenORRM Then
+            If (mMod And eBrowseDetailMod.modEditacia) = eBrowseDetailMod.modEditacia Then
                 ' ShowControls in read mode reads mCurrencyManager.Count, so a data binding must
                 ' exist before Init or RefreshControl runs with mode flags set.
                 If (mCurrencyManager.Count <= 0) Then
@@ -960,7 +960,7 @@ Public Class netBrowseDet
                 End If
             End If
 
-            If (mMod And eBrowseDetailMod.ModVybrat) = eBrowseDetailMod.ModVybrat Then
+            If (mMod And eBrowseDetailMod.modVyber) = eBrowseDetailMod.modVyber Then
                 If (mCurrencyManager.Count <= 0) Then
                     cmdVybrat.Enabled = False
                     cmdVybrat.Visible = False
@@ -1398,13 +1398,13 @@ Public Class netBrowseDet
         ElseIf e.KeyCode = Keys.Insert Then
             ' Insert and Delete follow the button state, so they do nothing in edit mode or when
             ' the host has disabled the button.
-            If (mMod And eBrowseDetailMod.ModVlozitLenORRM) = eBrowseDetailMod.ModVlozitLenORRM Then
+            If (mMod And eBrowseDetailMod.modEditacia) = eBrowseDetailMod.modEditacia Then
                 If cmdVlozit.Enabled Then
                     VlozitClick()
                 End If
             End If
         ElseIf e.KeyCode = Keys.Delete Then
-            If (mMod And eBrowseDetailMod.ModVlozitLenORRM) = eBrowseDetailMod.ModVlozitLenORRM Then
+            If (mMod And eBrowseDetailMod.modEditacia) = eBrowseDetailMod.modEditacia Then
                 If cmdOdstranit.Enabled Then
                     OdstranitClick()
                 End If
@@ -1615,11 +1615,11 @@ Public Class netBrowseDet
     Private Sub RowDoubleClick()
         ' In select mode, double-click and Enter select instead of editing, even when editing is
         ' allowed.
-        If (mMod And eBrowseDetailMod.ModVybrat) = eBrowseDetailMod.ModVybrat Then
+        If (mMod And eBrowseDetailMod.modVyber) = eBrowseDetailMod.modVyber Then
             If cmdVybrat.Enabled Then
                 VybratClick()
             End If
-        ElseIf (mMod And eBrowseDetailMod.ModVlozitLenORRM) = eBrowseDetailMod.ModVlozitLenORRM Then
+        ElseIf (mMod And eBrowseDetailMod.modEditacia) = eBrowseDetailMod.modEditacia Then
             If cmdOpravit.Enabled Then
                 OpravitClick()
             End If
@@ -1864,7 +1864,7 @@ Public Class netBrowseDet
             End If
             Return True
         ElseIf keyData = (Keys.Control Or Keys.Insert) Then
-            If (mMod And eBrowseDetailMod.ModVlozitLenORRM) = eBrowseDetailMod.ModVlozitLenORRM Then
+            If (mMod And eBrowseDetailMod.modEditacia) = eBrowseDetailMod.modEditacia Then
                 If cmdVlozit.Enabled Then
                     VlozitKopiouClick()
                 End If

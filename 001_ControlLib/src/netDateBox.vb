@@ -61,7 +61,7 @@ Public Class netDateBox
         Set(ByVal Value As Date)
             ' Values at or before the zero date show as "..". Day and month are not zero-padded.
             If Value <> CDate("0:0:0") And Value > CDate("0:0:0") Then
-                TextBox1.Text = Day(Value) & "." & Month(Value) & "." & Year(Value)
+                TextBox1.Text = DateAndTime.Day(Value) & "." & Month(Value) & "." & Year(Value)
             Else
                 TextBox1.Text = ".."
             End If

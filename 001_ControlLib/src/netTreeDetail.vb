@@ -530,15 +530,15 @@ Public Class netTreeDetail
             cmdPotvrd.Enabled = False
             cmdZrus.Enabled = False
 
-            If (mMod And eTreeDetailMod.modInsert) = eTreeDetailMod.modInsert Then
+            If (mMod And eTreeDetailMod.modEditacia) = eTreeDetailMod.modEditacia Then
                 cmdVlozit.Enabled = True
                 cmdOpravit.Enabled = True
                 cmdOdstranit.Enabled = True
             End If
-            If (mMod And eTreeDetailMod.modSelect) = eTreeDetailMod.modSelect Then
+            If (mMod And eTreeDetailMod.modVyber) = eTreeDetailMod.modVyber Then
                 cmdVybrat.Enabled = True
             End If
-            If (mMod And eTreeDetailMod.modFind) = eTreeDetailMod.modFind Then
+            If (mMod And eTreeDetailMod.modFilterEnabled) = eTreeDetailMod.modFilterEnabled Then
                 ' FindOff is usable only while find is on; FindOn stays usable in both states.
                 If mZapnutyFind Then
                     cmdFindOn.Enabled = True
@@ -551,13 +551,13 @@ Public Class netTreeDetail
             End If
             ' This must stay after the flag checks above, which turn these buttons on. With no
             ' nodes there is nothing to edit, delete or pick.
-            If (mMod And eTreeDetailMod.modInsert) = eTreeDetailMod.modInsert Then
+            If (mMod And eTreeDetailMod.modEditacia) = eTreeDetailMod.modEditacia Then
                 If Tree.Nodes.Count <= 0 Then
                     cmdOpravit.Enabled = False
                     cmdOdstranit.Enabled = False
                 End If
             End If
-            If (mMod And eTreeDetailMod.modSelect) = eTreeDetailMod.modSelect Then
+            If (mMod And eTreeDetailMod.modVyber) = eTreeDetailMod.modVyber Then
                 If Tree.Nodes.Count <= 0 Then
                     cmdVybrat.Enabled = False
                 End If
@@ -919,7 +919,7 @@ Public Class netTreeDetail
             Exit Sub
         End If
         If e.KeyCode = Keys.Insert Then
-            If (mMod And eTreeDetailMod.modInsert) = eTreeDetailMod.modInsert Then
+            If (mMod And eTreeDetailMod.modEditacia) = eTreeDetailMod.modEditacia Then
                 If cmdVlozit.Enabled Then
                     VlozitClick()
                 End If
@@ -927,7 +927,7 @@ Public Class netTreeDetail
             Exit Sub
         End If
         If e.KeyCode = Keys.Delete Then
-            If (mMod And eTreeDetailMod.modInsert) = eTreeDetailMod.modInsert Then
+            If (mMod And eTreeDetailMod.modEditacia) = eTreeDetailMod.modEditacia Then
                 If cmdOdstranit.Enabled Then
                     OdstranitClick()
                 End If
@@ -935,7 +935,7 @@ Public Class netTreeDetail
             Exit Sub
         End If
         If e.Control = True And e.KeyCode = Keys.K Then
-            If (mMod And eTreeDetailMod.modInsert) = eTreeDetailMod.modInsert Then
+            If (mMod And eTreeDetailMod.modEditacia) = eTreeDetailMod.modEditacia Then
                 If cmdVlozit.Enabled Then
                     VlozitKopiouClick()
                 End If
@@ -1000,11 +1000,11 @@ Public Class netTreeDetail
     ''' is disabled.
     ''' </summary>
     Private Sub TreeNodeDoubleClick()
-        If (mMod And eTreeDetailMod.modSelect) = eTreeDetailMod.modSelect Then
+        If (mMod And eTreeDetailMod.modVyber) = eTreeDetailMod.modVyber Then
             If cmdVybrat.Enabled Then
                 VybratClick()
             End If
-        ElseIf (mMod And eTreeDetailMod.modInsert) = eTreeDetailMod.modInsert Then
+        ElseIf (mMod And eTreeDetailMod.modEditacia) = eTreeDetailMod.modEditacia Then
             If cmdOpravit.Enabled Then
                 OpravitClick()
             End If

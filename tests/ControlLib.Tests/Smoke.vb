@@ -1,6 +1,0 @@
-Public Class Smoke
-    <Fact>
-    Public Sub Runs()
-        Assert.Equal(2, 1 + 1)
-    End Sub
-End Class
