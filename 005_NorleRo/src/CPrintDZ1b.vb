@@ -821,7 +821,7 @@ Public Class CPrintDZ1b
 
                         e.Graphics.DrawString("", mFontHlavUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(0), y)
 
-                        VytlacHlavStlpca(1, VratTextDatumDen(), e.Graphics, mFontHlavUdajovDennyPrehlad, y)
+                        VytlacHlavStlpca(1, CPrint.VratTextDatumDen(), e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "1" Then
                             VytlacHlavStlpca(2, "Prac.doba", e.Graphics, mFontHlavUdajovDennyPrehlad, y)
                         End If

@@ -398,7 +398,7 @@ Public Class CPrintDZ2
                 PrintNadpis2(e.Graphics)
                 CPrint.PrintDateTime2(e.Graphics, PrintDocument1)
 
-                PrintVerziaApv2(e.Graphics, PrintDocument1)
+                CPrint.PrintVerziaApv2(e.Graphics, PrintDocument1)
 
             End If
 

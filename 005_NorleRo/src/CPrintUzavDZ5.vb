@@ -931,7 +931,7 @@ Public Class CPrintUzavDZ5
                     If Mid(Cas, 1, 1) = "*" Then
                         Cas = Mid(Cas, 2) 'Vymaž hviezdičku
                     End If
-                    Cas = HMTimeToString(StringToHMTime(Cas))
+                    Cas = HMTime.HMTimeToString(HMTime.StringToHMTime(Cas))
                 Case 5 'Do 9999:99
 
             End Select
@@ -979,7 +979,7 @@ Public Class CPrintUzavDZ5
             Case 6 'Vykaz pracovníkov
                 uvnVystup = FormatujHMTimePreTlac(h)
             Case 7 'PL
-                uvnVystup = StringToDesCisloStr(h, 2, False, False)
+                uvnVystup = HMTime.StringToDesCisloStr(h, 2, False, False)
         End Select
 
         Return uvnVystup

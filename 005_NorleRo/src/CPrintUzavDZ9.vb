@@ -1033,7 +1033,7 @@ Public Class CPrintUzavDZ9
             If Not org Is Nothing Then
                 OrgUtvarNazov = org.NazovOrg
             End If
-            Return CeleMenoZamZENROLIAZostava(zam)
+            Return Main.GlobalLib.CeleMenoZamZENROLIAZostava(zam)
         Else
             zam = Nothing
         End If

@@ -395,7 +395,7 @@ Partial Public Class frmExportPAM
                 If WhereZam <> "" Then
                     vWhere = vWhere & " AND " & WhereZam
                 Else
-                    Dim vWherePristupKZ As String = WherePrePristupKZamestnancom("dsZamestnanec")
+                    Dim vWherePristupKZ As String = Main.GlobalLib.WherePrePristupKZamestnancom("dsZamestnanec")
                     If (vWherePristupKZ <> "") Then
                         vWhere = vWhere & " AND " & vWherePristupKZ
                     End If

@@ -99,7 +99,7 @@ Partial Public Class frmDochZamExp
                     If rows.Length > 0 Then
                         rUdaj.Item(sStlpDMY) = rows(0).Item("Prerusenie")
                     Else
-                        strPreruseni = VratTrvaniaPreruseni(datDen, frmZPre.TableZoznam, Nothing, rSum.Item("OsCislo"))
+                        strPreruseni = VratTrvaniaPreruseni(datDen, frmZPre.TableZoznam, Nothing, rSum.Item("OsCislo"), -1D, -1D, -1D)
                         PridajPoznamku(sStlpDMY, rSum.Item("OsCislo"), strPreruseni)
 
                         strw = "OsCislo='" & rSum.Item("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, i, Me.ObdobieOd) & "'"
@@ -199,7 +199,7 @@ Partial Public Class frmDochZamExp
                         strPreruseni = rows(0).Item("Prerusenie")
                         PridajPoznamku(sStlpDMY, rSum.Item("OsCislo"), strPreruseni)
                     Else
-                        strPreruseni = VratTrvaniaPreruseni(datDen, frmZPre.TableZoznam, Nothing, rSum.Item("OsCislo"))
+                        strPreruseni = VratTrvaniaPreruseni(datDen, frmZPre.TableZoznam, Nothing, rSum.Item("OsCislo"), -1D, -1D, -1D)
                         ' An empty result adds no note.
                         If strPreruseni <> "" Then
                             PridajPoznamku(sStlpDMY, rSum.Item("OsCislo"), strPreruseni)

@@ -286,7 +286,7 @@ Partial Public Class frmDochZamExp
                 iRiadkov = iRiadkov + 1
 
                 ' Zam supplies the UA, function and organisation code written into the row below.
-                NacitajZam(drZamSum("OsCislo"), Zam)
+                Main.GlobalLib.NacitajZam(drZamSum("OsCislo"), Zam)
 
                 drDenPrehlad = mTableDennyPrehlad.Select("OsCislo = '" & drZamSum("OsCislo") & "'")
                 If drDenPrehlad.Length > 0 Then

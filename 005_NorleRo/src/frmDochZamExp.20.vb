@@ -414,7 +414,7 @@ Partial Public Class frmDochZamExp
                         End If
                     End If
                     iVstup = Nothing
-                    poznamka = VratTrvaniaPreruseni(sDatum, frmDochZamExpZozPrer.TableZoznam, iVstup, CStr(mRow("OsCislo")))
+                    poznamka = VratTrvaniaPreruseni(sDatum, frmDochZamExpZozPrer.TableZoznam, iVstup, CStr(mRow("OsCislo")), -1D, -1D, -1D)
                     'pzamka do dennych ukonov
                     PridajPoznamku(sCol, CStr(mRow("OsCislo")), poznamka)
 

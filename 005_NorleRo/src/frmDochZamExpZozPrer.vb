@@ -294,7 +294,7 @@ Public Class frmDochZamExpZozPrer
 
         netBrowseDetail1.ButtonOdstranit.Top = 70
 
-        netBrowseDetail1.SetAutoColWidth(2) = False
+        netBrowseDetail1.SetAutoColWidth(2, False)
     End Function
 
     ''' <summary>

@@ -107,7 +107,7 @@ Public Class frmDochZamIP5
         oDochZam.ObdobieOd = ObdobieOd
         oDochZam.ObdobieDo = ObdobieDo
         oDochZam.Zam = OsCislo
-        oDochZam.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.spPoOsCislu
+        oDochZam.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eJedenZam
         oDochZam.InitA()
         ' Returning False here or below leaves this half of the screen without a table.
         If Not oDochZam.InitB() Then Return False

@@ -241,7 +241,7 @@ Public Class frmImportTrvaniaPrerus
 			ObjektNovekPrer.KodPrerus = Trim(Riadok(ExcelNazvyStlpcov(1)) & "")
 			ObjektNovekPrer.ZmenaKorekciaPrer = GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
 			ObjektNovekPrer.DatKorekciaPrer = CDate(Trim(Riadok(ExcelNazvyStlpcov(2)) & ""))
-			ObjektNovekPrer.TrvaniePrer = StringToTime2(Trim(Riadok(ExcelNazvyStlpcov(3)) & ""))
+			ObjektNovekPrer.TrvaniePrer = HMTime.StringToTime2(Trim(Riadok(ExcelNazvyStlpcov(3)) & ""))
 
 			Try
 

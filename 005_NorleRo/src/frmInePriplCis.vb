@@ -998,7 +998,7 @@ Public Class frmInePriplCis
         vybor = False
         If Not validate Then
             Dim o As New CalriTro.OrgStrukt
-            vybor = CGlobalFrm.VyberZCiselnika(Me, True, Edit, "CalriTro.OrgStruktOp", "WDSForm.frmOrgStrukt", "dsOrgStrukt", , "KodOrg", , , , , , , , , blokHodn, o)
+            vybor = CGlobalFrm.VyberZCiselnika(Me, True, Edit, "CalriTro.OrgStruktOp", "WDSForm.frmOrgStrukt", "dsOrgStrukt", "", "KodOrg", "", "", "", , , , , , blokHodn, o)
 
             If blokHodn Then
                 Exit Sub

@@ -157,7 +157,7 @@ Public Class frmInePriplZam
             If mNovyZaznam = True Then
                 ' Only new records are inserted. For an existing record nothing is saved and the
                 ' form still closes.
-                mCisZazn.InsertRecord(newrow, pr)
+                mCisZazn.InsertRecord(newrow)
             End If
 
         Catch ex As CalriTro.CDSException

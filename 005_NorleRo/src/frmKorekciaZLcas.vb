@@ -34,19 +34,19 @@ Public Class frmKorekciaZLcas
     Private Sub frmKorekciaZLcas_OnPotvrdClick(ByRef pokracuj As Boolean) Handles MyBase.OnPotvrdClick
         'kontrola ci je vyplneny datuma od - do
         If eDatum.DateValue = Date.MinValue Then
-            CalriTro.CMsgText.MessageWDS("100", lblDatum.Text, "", "")
+            CMsgText.MessageWDS("100", lblDatum.Text, "", "")
             pokracuj = False
             eDatum.Focus()
             Exit Sub
         End If
         If eCasOd.TimeValue = Date.MinValue Then
-            CalriTro.CMsgText.MessageWDS("100", lblCas.Text & " " + lblCasOd.Text, "", "")
+            CMsgText.MessageWDS("100", lblCas.Text & " " + lblCasOd.Text, "", "")
             pokracuj = False
             eCasOd.Focus()
             Exit Sub
         End If
         If eCasDo.TimeValue = Date.MinValue Then
-            CalriTro.CMsgText.MessageWDS("100", lblCas.Text & " " + lblCasDo.Text, "", "")
+            CMsgText.MessageWDS("100", lblCas.Text & " " + lblCasDo.Text, "", "")
             pokracuj = False
             eCasDo.Focus()
             Exit Sub
@@ -58,7 +58,7 @@ Public Class frmKorekciaZLcas
             End If
         End If
         Dim chyba As Boolean
-        If CalriTro.CMsgText.MessageWDS("261", "", "", "") = MsgBoxResult.No Then
+        If CMsgText.MessageWDS("261", "", "", "") = MsgBoxResult.No Then
             Exit Sub
         End If
         Dim p_rb As Boolean
@@ -84,7 +84,7 @@ Public Class frmKorekciaZLcas
             CGlobalFrm.WriteDBParamOznam("KORZLT", GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo & Date.Today.ToShortDateString)
 
             FrmTransCommit()
-            CalriTro.CMsgText.MessageWDS("260", "", "", "")
+            CMsgText.MessageWDS("260", "", "", "")
             DialogResult = DialogResult.OK
 
         Catch ex As CalriTro.CDSException

@@ -995,7 +995,7 @@ Partial Public Class frmNastavenia
         'ulozenie Applikacnych parametrov do XML Settings.config
         Dim resultAPP As Boolean = Main.[Global].WriteXMLSettingsAPP(True)
         'ulozenie Databazovych parametrov do XML Settings.config
-        resultOK = WriteXMLSettingsDB(xuser, xpop, xpoz1, xpoz2)
+        resultOK = Main.GlobalLib.WriteXMLSettingsDB(xuser, xpop, xpoz1, xpoz2)
         ' WriteXMLSettingsAPP has already run by this point, and both config writes happen
         ' whatever the other returned. On a DB-settings failure the four values it filled are
         ' shown as the message code and its parameters. A failure of the APP write produces no
@@ -1012,7 +1012,7 @@ Partial Public Class frmNastavenia
             mCisNahradPAM.DeleteInsert(mTableNahradPAM)
             mCisElZiadPozn.DeleteInsert(mTableElZiadPozn)
             'ulozenie Nastaveni do DB
-            resultDB = UlozNastaveniaDoDB()
+            resultDB = Main.GlobalLib.UlozNastaveniaDoDB()
         Else
             resultDB = True
         End If

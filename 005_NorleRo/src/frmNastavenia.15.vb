@@ -14,7 +14,7 @@ Imports CalriTro.Enumy.OpravaSpecialBonusu
 Imports CalriTro.Enumy.SposobVypNemoci.PreddavkaNeDoch
 
 
-Imports ControlLib.eBrowseDetailMod
+Imports ControlLib
 Imports ControlLib.Classes
 Imports ControlLib.eData
 Imports ControlLib.eDataGrid

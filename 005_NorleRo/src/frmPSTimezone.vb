@@ -1367,7 +1367,7 @@ Public Class frmPSTimezone
                 nonrelacneuvazovanie = True
             End If
 
-            VyberZCiselnika(Me, Not validate, eIDMaster, "CalriTro.psMasterOp", "WDSForm.frmPSMaster", "psMaster", where, "IDMaster", "NazovMaster", , , "IDMaster", text, , True, False, nonrelacneuvazovanie, , , True, False)
+            VyberZCiselnika(Me, Not validate, eIDMaster, "CalriTro.psMasterOp", "WDSForm.frmPSMaster", "psMaster", where, "IDMaster", "NazovMaster", "", "", "IDMaster", text, , True, False, nonrelacneuvazovanie, , , True, False)
             ' Caption and text are read back from the control, so the caller sees what the lookup
             ' put there.
             popis = eIDMaster.Caption

@@ -1567,7 +1567,7 @@ Public Class frmZakazkySprac
 
         End If
 
-        CGlobalFrm.VyberZCiselnika(sender, True, Nothing, "CalriTro.ZamestnanecOp", "NorleRo.frmZamestnanci", "dsZamestnanec", , , , , , "OsCislo", cboZam.SelectedValue, "", False, False, False, ozam, Where)
+        CGlobalFrm.VyberZCiselnika(sender, True, Nothing, "CalriTro.ZamestnanecOp", "NorleRo.frmZamestnanci", "dsZamestnanec", "", "", "", "", "", "OsCislo", cboZam.SelectedValue, "", False, False, False, ozam, Where)
         If Not ozam Is Nothing Then
             ' The chosen employee is applied through the combo, which raises SelectedIndexChanged
             ' when the index changes.
@@ -1744,7 +1744,7 @@ Public Class frmZakazkySprac
 
         oZak = New Zakazka
 
-        CGlobalFrm.VyberZCiselnika(Me, Not validate, eZak, "CalriTro.ZakazkaOp", "WDSForm.frmZakazka", "dsZakazka", Where, "KodZakazka", "NazovZakazka", , , "KodZakazka", text, , True, False, False, oZak, , True)
+        CGlobalFrm.VyberZCiselnika(Me, Not validate, eZak, "CalriTro.ZakazkaOp", "WDSForm.frmZakazka", "dsZakazka", Where, "KodZakazka", "NazovZakazka", "", "", "KodZakazka", text, , True, False, False, oZak, , True)
         ' If nothing is picked, the typed code stays. Its description is cleared only when the
         ' code is empty.
         If Not oZak Is Nothing Then

@@ -328,7 +328,7 @@ Partial Public Class frmZamestnanci
                    Dim HesloOrig As String
                    For Each Row In TableOrig.Rows
 
-                       HesloOrig = CodeDecodePwdZam(False, Row.Item("Heslo") & "")
+                       HesloOrig = CGlobalLibrary.CodeDecodePwdZam(False, Row.Item("Heslo") & "")
 
                        ' BH keeps rows with an empty decoded password. OC keeps rows whose
                        ' password contains the OsCislo. CK keeps rows whose password contains the

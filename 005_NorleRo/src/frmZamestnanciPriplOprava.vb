@@ -939,7 +939,7 @@ Public Class frmZamestnanciPriplOprava
                             kodPrip = oneRec.KodPrerus
                         Else
                             If kodPrip.ToUpper <> oneRec.KodPrerus Then
-                                Global.CalriTro.CMsgText.MessageWDS("289", "", "", "")
+                                CMsgText.MessageWDS("289", "", "", "")
                                 pokracuj = False
                                 Cursor.Current = Cursors.Default
                                 Exit Sub
