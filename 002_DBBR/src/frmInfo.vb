@@ -1,5 +1,5 @@
 ' frmInfo: okno, ktoré počas automatickej zálohy (DBBR.EXE /AUTO) oznamuje, že záloha prebieha.
-' Vo first commit chýbalo; napísané podľa volania v Main (New, Init, Show).
+' V pôvodných súboroch chýbalo; napísané podľa volania v Main (New, Init, Show).
 Public Class frmInfo
     Inherits System.Windows.Forms.Form
 
