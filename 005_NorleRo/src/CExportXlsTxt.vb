@@ -1838,6 +1838,56 @@ Public Class CExportXlsTxt
     ''' replaces any existing file. It writes a header line first, then one line per row, with
     ''' visible columns only.
     ''' </summary>
+    ''' <summary>
+    ''' Fills an Excel form template, as CExportDocTxt.ToDOCForm does for Word: the workbook is saved
+    ''' under FileName first, every [[Kod]] of ZoznamPol becomes its value, each column of table
+    ''' fills the cells below its [[Column]] mark, one row per table row, and Obr is placed at the
+    ''' [[OBR]] mark. Excel stays open with the filled form.
+    ''' </summary>
+    Public Shared Sub ToXLSForm(ByVal FileSablona As String, ByVal FileName As String, ByVal ZoznamPol As ArrayList, ByVal table As Data.DataTable, ByRef Obr As Image)
+        Dim oExcel As Object = CreateExcelObject()
+        If oExcel Is Nothing Then Throw New Exception("Nie je možný export do formátu MS Excel. Aplikácia MS Excel nie je nainštalovaná.")
+        Try
+            oExcel.DisplayAlerts = False
+            Dim oWork As Object = oExcel.Workbooks.Open(FileSablona)
+            oWork.SaveAs(FileName)
+            Dim oSht As Object = oWork.ActiveSheet
+            If ZoznamPol IsNot Nothing Then
+                For Each ep As ExportPol In ZoznamPol
+                    oSht.UsedRange.Replace("[[" & ep.Kod & "]]", ep.Value, 2)
+                Next
+            End If
+            If table IsNot Nothing Then
+                For Each col As Data.DataColumn In table.Columns
+                    Dim bunka As Object = oSht.UsedRange.Find("[[" & col.ColumnName & "]]", , -4163, 1)
+                    If bunka Is Nothing Then Continue For
+                    Dim riadok As Integer = bunka.Row, stlpec As Integer = bunka.Column
+                    bunka.Value = ""
+                    For i As Integer = 0 To table.Rows.Count - 1
+                        oSht.Cells(riadok + i, stlpec).Value = table.Rows(i)(col) & ""
+                    Next
+                Next
+            End If
+            If Obr IsNot Nothing Then
+                Dim bunka As Object = oSht.UsedRange.Find("[[OBR]]", , -4163, 1)
+                If bunka IsNot Nothing Then
+                    bunka.Value = ""
+                    Dim subor As String = IO.Path.Combine(IO.Path.GetTempPath(), "SvydoObr.png")
+                    Obr.Save(subor, Imaging.ImageFormat.Png)
+                    oSht.Shapes.AddPicture(subor, False, True, bunka.Left, bunka.Top, Obr.Width * 0.75, Obr.Height * 0.75)
+                End If
+            End If
+            oWork.Save()
+            oExcel.Visible = True
+        Catch ex As Exception
+            ' Excel is closed only on failure; on success it stays open with the form.
+            oExcel.Quit()
+            oExcel = Nothing
+            GC.Collect()
+            Throw
+        End Try
+    End Sub
+
     Public Shared Sub ToCSV(ByVal t As Data.DataTable, ByVal filename As String, Optional ByVal OffsetX As Integer = 0, Optional ByVal OffsetY As Integer = 0, _
            Optional ByVal ColVisFormatter As ColVisibleDelegate = Nothing, _
            Optional ByVal ColNameFormatter As ColNameDelegate = Nothing, _

@@ -181,6 +181,14 @@ Module Main
     ''' <summary>
     ''' Windows Forms dialogs require a single-threaded apartment.
     ''' </summary>
+    ''' <summary>
+    ''' The program's entry: the start the code sets out is lw.
+    ''' </summary>
+    <STAThread()> _
+    Sub Main()
+        lw()
+    End Sub
+
     <STAThread()> _
     Sub lw()
 
@@ -198,7 +206,7 @@ Module Main
         Dim nolw As String = ""     '     spracovanie je spustane programom 
         Dim domain As System.AppDomain = System.AppDomain.CurrentDomain
 
-        Parameters = Main.GetCommandLineArgs
+        Parameters = NorleRo.Main.GetCommandLineArgs
         Dim cemail As String = ""
 
         If Parameters.Length > 0 Then

@@ -380,7 +380,7 @@ Partial Public Class frmDochZam
                 End If
             End If
         ElseIf GlobalLib.Nastavenia.OknoNadcasNV = "1" Then
-            Dim frmNadcasNV As New frmDochZamNadcasNV
+            Dim frmNadcasNV As New frmDochZamNadcasNVrozs
             frmNadcasNV.ZaciatokObd = ObdobieOd
             frmNadcasNV.NadcasCelkovy = Me.lblNadcas.Text
             frmNadcasNV.NadcasMinMesiac = Me.lblNadcasMinMesiac.Text

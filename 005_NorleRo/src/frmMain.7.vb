@@ -89,7 +89,7 @@ Partial Public Class frmMain
         vFrm = Nothing
     End Sub
     Private Sub mnuEmulator_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEmulator.Click
-        Dim vFrm As New frmEmulatorWebCam()
+        Dim vFrm As New frmEmulator()
 
         If vFrm.Init Then
             vFrm.ShowDialog(Me)

@@ -709,7 +709,7 @@ Partial Public Class frmNastavenia
     Private Sub eZmenyCDDalsiDen_OnSelectClick() Handles eZmenyCDDalsiDen.OnSelectClick
 
         Dim form As New frmPrerusenia
-        form.ModFormulara = eBrowseDetailMod.modZobraz
+        form.ModFormulara = eBrowseDetailMod.modVyber
         form.WhereString = "PrichodAN = 0 AND CelodenneAN = 1 AND (TypPrerus ='1' OR TypPrerus ='2')"
         ' The picker is shown only when Init succeeds, and it opens in browse mode with the filter
         ' already applied.
