@@ -375,12 +375,15 @@ Public Class netDateBox
         Dim cLeft As Object
         Dim posW As New RECT
 
-        GetWindowRect(TextBox1.Handle.ToInt32, posW)
+        ' The box's screen rectangle, as user32's GetWindowRect gave it, which Mono does not have.
+        Dim r As Rectangle = Me.RectangleToScreen(TextBox1.Bounds)
+        posW.Left = r.Left
+        posW.Top = r.Top
         Dim mScreenSize As Rectangle = Screen.GetWorkingArea(Me)
 
         cLeft = posW.Left
 
-        ' GetWindowRect gives screen coordinates. The popup opens below the box if the working
+        ' The rectangle is in screen coordinates. The popup opens below the box if the working
         ' area has room, else above it. Example: area height 768, top 700, box 20, calendar 160:
         ' 768 - 700 - 20 = 48 is too little, so top = 700 - 160 + 4 = 544.
         If mScreenSize.Height - posW.Top - TextBox1.Height >= dlgCalendar.ClientSize.Height Then

@@ -39,6 +39,7 @@ Partial Class netEditBox
         '
         'cmdSelectBox
         '
+        Me.cmdSelectBox.Font = New System.Drawing.Font("Microsoft Sans Serif", 6.75!)
         Me.cmdSelectBox.Location = New System.Drawing.Point(81, 0)
         Me.cmdSelectBox.Name = "cmdSelectBox"
         Me.cmdSelectBox.Size = New System.Drawing.Size(22, 20)
