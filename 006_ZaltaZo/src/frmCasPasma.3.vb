@@ -147,7 +147,7 @@ Partial Public Class frmCasPasma
     Private Function DateToStr(ByVal Datum As Date) As String
 
 
-        Return Format(Day(Datum), "00") & "/" & Format(Month(Datum), "00") & "/" & Format(Year(Datum), "0000")
+        Return Format(DateAndTime.Day(Datum), "00") & "/" & Format(Month(Datum), "00") & "/" & Format(Year(Datum), "0000")
 
 
     End Function

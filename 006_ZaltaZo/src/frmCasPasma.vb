@@ -50,11 +50,11 @@ Partial Public Class frmCasPasma
     Friend WithEvents NE01 As System.Windows.Forms.CheckBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents cboTerminal As System.Windows.Forms.ComboBox
-    Friend WithEvents gridPasma As ZaltaZo.netBrowseDet
-    Friend WithEvents eCasod As ZaltaZo.netTimeBox
-    Friend WithEvents eDatod As ZaltaZo.netDateBox
-    Friend WithEvents eCasdo As ZaltaZo.netTimeBox
-    Friend WithEvents eDatdo As ZaltaZo.netDateBox
+    Friend WithEvents gridPasma As ControlLib.netBrowseDet
+    Friend WithEvents eCasod As ControlLib.netTimeBox
+    Friend WithEvents eDatod As ControlLib.netDateBox
+    Friend WithEvents eCasdo As ControlLib.netTimeBox
+    Friend WithEvents eDatdo As ControlLib.netDateBox
     Friend WithEvents cboPrerus As System.Windows.Forms.ComboBox
     Friend WithEvents Label3 As System.Windows.Forms.Label
     Friend WithEvents Label4 As System.Windows.Forms.Label

@@ -18,8 +18,8 @@ Partial Class frmExportPrer
     Friend WithEvents cmdZrusit As System.Windows.Forms.Button
     Friend WithEvents cmdPotvrdit As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents eDatOd As ZaltaZo.netDateBox
-    Friend WithEvents eDatDo As ZaltaZo.netDateBox
+    Friend WithEvents eDatOd As ControlLib.netDateBox
+    Friend WithEvents eDatDo As ControlLib.netDateBox
     Friend WithEvents Label1 As System.Windows.Forms.Label
     Friend WithEvents Label2 As System.Windows.Forms.Label
     Friend WithEvents eCasHOd As System.Windows.Forms.NumericUpDown
@@ -59,8 +59,8 @@ Partial Class frmExportPrer
         Me.eCasHOd = New System.Windows.Forms.NumericUpDown
         Me.Label2 = New System.Windows.Forms.Label
         Me.Label1 = New System.Windows.Forms.Label
-        Me.eDatDo = New ZaltaZo.netDateBox
-        Me.eDatOd = New ZaltaZo.netDateBox
+        Me.eDatDo = New ControlLib.netDateBox
+        Me.eDatOd = New ControlLib.netDateBox
         Me.GroupBox2 = New System.Windows.Forms.GroupBox
         Me.opPRI = New System.Windows.Forms.RadioButton
         Me.opSEC = New System.Windows.Forms.RadioButton

@@ -15,7 +15,7 @@ Partial Public Class frmMain
     ''' writes none. Empty lines are dropped. Returns True also when no backup file is configured or
     ''' SuborREP does not exist. Returns False only on a logged exception.
     ''' </summary>
-    Private Function ZalohaPreruseni(ByVal TypTerminalu As Main.eTypTerminalu, SuborREP As String, Oddelovac As Integer, Optional TextOdd As String = "") As Boolean
+    Private Function ZalohaPreruseni(ByVal TypTerminalu As eTypTerminalu, SuborREP As String, Oddelovac As Integer, Optional TextOdd As String = "") As Boolean
         Dim fSR As System.IO.StreamReader
         Dim fS As System.IO.StreamWriter
         Dim stmp As String

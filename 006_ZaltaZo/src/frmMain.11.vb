@@ -12,8 +12,8 @@ Partial Public Class frmMain
     ' **********************************************************************************
     ' zapis do DB
     ' **********************************************************************************
-    Private Function ZapisDoDB(ByVal typTerminalu As Main.eTypTerminaluTMN, riadok As String, zaznam As CZaznam, ByRef PriezMeno As String, ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection, PlanCDpovolPRI As Boolean, PlanCDpovolSEC As Boolean,
-                            ZoznamPlanPrichodPrerusPRI As String, ZoznamPlanPrichodPrerusSEC As String, CezSMS As Boolean, ZoznamKoniecZakPRI As String, ZoznamKoniecZakSEC As String) As Integer
+    Private Function ZapisDoDB(ByVal typTerminalu As eTypTerminaluTMN, riadok As String, zaznam As CZaznam, ByRef PriezMeno As String, ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection, PlanCDpovolPRI As Boolean, PlanCDpovolSEC As Boolean,
+                            ZoznamPlanPrichodPrerusPRI As String, ZoznamPlanPrichodPrerusSEC As String, CezSMS As Boolean, ZoznamKoniecZakPRI As String, ZoznamKoniecZakSEC As String) As Integer Implements IZapisVstupov.ZapisDoDB
 
         Dim SqlString As String
         Dim HladanaHodnota As String
@@ -30,7 +30,7 @@ Partial Public Class frmMain
             ' searches by card number. Appending "" turns Nothing into an empty string, so the
             ' parameter always has a value.
             If Not (CezSMS) Then
-                If (typTerminalu = Main.eTypTerminaluTMN.ePF) Then
+                If (typTerminalu = eTypTerminaluTMN.ePF) Then
                     SqlString = "SELECT dsZamestnanec.*, '' as DBCONN FROM dsZamestnanec WHERE OsCislo = @Hodnota"
                     HladanaHodnota = zaznam.OsCislo & ""
                 Else
@@ -103,9 +103,9 @@ Partial Public Class frmMain
                 ' file for invalid cards or invalid SMS.
                 Vysledok = ZapisDBNeplatnyVstup(zaznam, DBConnPRI, DBConnSEC)
                 If Not (CezSMS) Then
-                    Main.ZapisDoBackupNeplKarta(riadok)
+                    ZapisDoBackupNeplKarta(riadok)
                 Else
-                    Main.ZapisDoBackupNeplatnaSMS(riadok)
+                    ZapisDoBackupNeplatnaSMS(riadok)
                 End If
 
                 PriezMeno = "Nepl.karta"
@@ -127,7 +127,7 @@ Partial Public Class frmMain
                 ' "Jana", Priezvisko "Nová" gives "J.Nová".
                 PriezMeno = Strings.Left(CStr(dr("Meno")), 1) & "." & dr("Priezvisko")
 
-                If (typTerminalu = Main.eTypTerminaluTMN.eMaster) Then
+                If (typTerminalu = eTypTerminaluTMN.eMaster) Then
                     If (Main.gParamXMLConfig.EvidDochMaster = "0") Then
                         ' The write always goes to the database whose row matched, with that
                         ' database's plan flag and lists.
@@ -393,7 +393,7 @@ Partial Public Class frmMain
                 cmd.CommandText = SqlString
                 cmd.Parameters.Add("@OsCisloF", zaznam.OsCisloF)
                 cmd.Parameters.Add("@VstupDatF", zaznam.DatumF)
-                cmd.Parameters.Add("@VstupCasF", Main.OnlyTimeDB(zaznam.CasF))
+                cmd.Parameters.Add("@VstupCasF", OnlyTimeDB(zaznam.CasF))
                 cmd.Parameters.Add("@KartaZamF", zaznam.KartaZamF)
                 cmd.Parameters.Add("@PrerusenieF", zaznam.PrerusenieF)
                 cmd.Parameters.Add("@SuborF", zaznam.SuborF)
@@ -464,7 +464,7 @@ Partial Public Class frmMain
         End If
 
         cmd.Parameters.Add("@VstupDat", zaznamPS.Datum)
-        cmd.Parameters.Add("@VstupCas", Main.OnlyTimeDB(zaznamPS.Cas))
+        cmd.Parameters.Add("@VstupCas", OnlyTimeDB(zaznamPS.Cas))
 
         ' "= Nothing" compares against the type's default value, not a null reference. An empty
         ' string, or zero for a numeric type, is therefore also stored as NULL.

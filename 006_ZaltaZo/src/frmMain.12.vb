@@ -486,7 +486,7 @@ Partial Public Class frmMain
     ''' for PRI terminals, ErrorMaster.txt otherwise) and dsVstupChyba through the primary
     ''' connection. Returns True only when the database insert succeeds.
     ''' </summary>
-    Private Function ZapisChybnyFormatVstupu(ByVal TypTerm As eTypTerminalu, ByVal text As String, ByRef DBConnPRI As SqlClient.SqlConnection, ByRef DBConnSEC As SqlClient.SqlConnection) As Boolean
+    Private Function ZapisChybnyFormatVstupu(ByVal TypTerm As eTypTerminalu, ByVal text As String, ByRef DBConnPRI As SqlClient.SqlConnection, ByRef DBConnSEC As SqlClient.SqlConnection) As Boolean Implements IZapisVstupov.ZapisChybnyFormatVstupu
         Dim Sql, ErrMsg As String
         Dim IsDBError As Boolean
 
@@ -543,7 +543,7 @@ Partial Public Class frmMain
     ''' Appends the text to ErrorDB.txt for PRI terminals, otherwise to ErrorMasterDB.txt. A failed
     ''' write goes to the protocol log instead of raising.
     ''' </summary>
-    Private Function ZapisChybnyVstupZapisuDoDB(ByVal TypTerm As eTypTerminalu, ByVal text As String) As Boolean
+    Private Function ZapisChybnyVstupZapisuDoDB(ByVal TypTerm As eTypTerminalu, ByVal text As String) As Boolean Implements IZapisVstupov.ZapisChybnyVstupZapisuDoDB
         Dim sw As IO.TextWriter
         Try
             If TypTerm = eTypTerminalu.PRI Then

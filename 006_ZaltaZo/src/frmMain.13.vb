@@ -490,22 +490,6 @@ Partial Public Class frmMain
 #End Region
 
 #Region "Posun datumu"
-    ''' <summary>
-    ''' Years before 1900 return an empty string. Otherwise the result is four-digit year, two-digit
-    ''' month and two-digit day with no separators, so month 3 becomes "03".
-    ''' </summary>
-    Private Function MakeSQLDateFormat(ByVal d As DateTime) As String
-        If Year(d) < 1900 Then
-            MakeSQLDateFormat = ""
-            Exit Function
-        End If
-        MakeSQLDateFormat = Format(Year(d), "0000") + Format(Month(d), "00") + Format(Microsoft.VisualBasic.Day(d), "00")
-    End Function
-    Private Function MakeSQLTimeFormat(ByVal cas As DateTime) As String
-        'pre SQL sa datum zveri na datum mimo filtra SQL a cas sa rata len podla tohto datumu.
-        '(8.30 - 9.30, fitrujeme paznamy medzi casmi 8.30 a 9.30 aj vo vseobecne v dalsi den.
-        MakeSQLTimeFormat = "18991230 " + Format(cas, "HH:mm:ss")
-    End Function
 
 #End Region
 

@@ -87,7 +87,7 @@ Partial Class frmMain
         Me.lblPnl1PocetPokusov = New System.Windows.Forms.Label()
         Me.Label4 = New System.Windows.Forms.Label()
         Me.lblTimerIne = New System.Windows.Forms.Label()
-        Me.gridInfo = New ZaltaZo.netBrowseDet()
+        Me.gridInfo = New ControlLib.netBrowseDet()
         Me.Label11 = New System.Windows.Forms.Label()
         Me.Label6 = New System.Windows.Forms.Label()
         Me.Label23 = New System.Windows.Forms.Label()

@@ -495,7 +495,7 @@ Partial Public Class frmMain
         pnl1ChybaConn.Visible = False
     End Sub
 
-    Private Sub ZobrazPanelChybaConn(pocetPokusov As Integer, err As String)
+    Private Sub ZobrazPanelChybaConn(pocetPokusov As Integer, Optional err As String = "")
         ' Zero attempts hides the panel. Otherwise the labels are refreshed at once so the text
         ' appears even while the UI thread is busy.
         If pocetPokusov = 0 Then

@@ -138,7 +138,7 @@ Partial Public Class frmMain
                         zaznamF = Nothing
 
                         ' Prenos do archivu
-                        strAdresarMesiac = Main.VratAdresarLomitko(CamPhotoDirArch)
+                        strAdresarMesiac = VratAdresarLomitko(CamPhotoDirArch)
                         ' The daily archive folder is named 20YY_MM_DD from the file name, not
                         ' from the run date.
                         strAdresarMesiac = strAdresarMesiac & fotoMesiacR & "_" & fotoMesiacM & "_" & fotoMesiacD
@@ -150,16 +150,16 @@ Partial Public Class frmMain
                         ' copy leaves the source in place. The archive name always ends in ".jpg",
                         ' whatever the original extension was. If ZapisDoDBFoto throws, neither
                         ' step runs and the file is picked up again on the next run.
-                        System.IO.File.Copy(subor, Main.VratAdresarLomitko(strAdresarMesiac) & suborBez & ".jpg", True)
+                        System.IO.File.Copy(subor, VratAdresarLomitko(strAdresarMesiac) & suborBez & ".jpg", True)
                         System.IO.File.Delete(subor)
                     Else
                         ' Prenos do archivu - chybny subor
-                        System.IO.File.Copy(subor, Main.VratAdresarLomitko(CamPhotoDirArchErr) & suborBez & ".jpg", True)
+                        System.IO.File.Copy(subor, VratAdresarLomitko(CamPhotoDirArchErr) & suborBez & ".jpg", True)
                         System.IO.File.Delete(subor)
                     End If
                 Else
                     ' Prenos do archivu - chybny subor
-                    System.IO.File.Copy(subor, Main.VratAdresarLomitko(CamPhotoDirArchErr) & suborBez & ".jpg", True)
+                    System.IO.File.Copy(subor, VratAdresarLomitko(CamPhotoDirArchErr) & suborBez & ".jpg", True)
                     System.IO.File.Delete(subor)
                 End If
             Catch ex As Exception
@@ -341,7 +341,7 @@ Partial Public Class frmMain
     ''' copies the image to the daily archive. The purge below runs on every call, so once per
     ''' record.
     ''' </summary>
-    Private Sub PrenosObrazZaznamovIPkamera(ByRef DBConnPRI As SqlClient.SqlConnection, ByRef zaznam As CZaznam, ByVal typTerminalu As Main.eTypTerminaluTMN, ByVal riadok As String)
+    Private Sub PrenosObrazZaznamovIPkamera(ByRef DBConnPRI As SqlClient.SqlConnection, ByRef zaznam As CZaznam, ByVal typTerminalu As eTypTerminaluTMN, ByVal riadok As String) Implements IZapisVstupov.PrenosObrazZaznamovIPkamera
         Dim tr As DataRow() = Nothing
         Dim suborFTP, subor As String
 

@@ -567,7 +567,7 @@ Partial Public Class frmMain
     ''' enabled. All outputs are reset first, so a missing row or a missing secondary connection
     ''' gives False and "".
     ''' </summary>
-    Private Sub ZistiPovolPlanCD(ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection, ByRef PlanCDpovolPRI As Boolean, ByRef PlanCDpovolSEC As Boolean, ByRef ZoznamPrichodPrerusPRI As String, ByRef ZoznamPrichodPrerusSEC As String)
+    Private Sub ZistiPovolPlanCD(ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection, ByRef PlanCDpovolPRI As Boolean, ByRef PlanCDpovolSEC As Boolean, ByRef ZoznamPrichodPrerusPRI As String, ByRef ZoznamPrichodPrerusSEC As String) Implements IZapisVstupov.ZistiPovolPlanCD
         Dim vCmdText As String
         Dim sdaDataParam As SqlDataAdapter
         Dim dsDataParam As DataTable

@@ -264,7 +264,7 @@ Partial Public Class frmMain
                                     ' -3 stops reading, which skips the summary mail and keeps the
                                     ' file for the next run. -2 only logs the line and reading
                                     ' continues.
-                                    Select Case ZapisDoDB(eTypTerminaluTMN.eMaster, riadok, zaznam, celyText, DBConnPRI, DBConnSEC, PovolPlanCDKM1, PovolPlanCDKM2, PlanCDIdSaZCisloKM1, PlanCDIdSaZCisloKM2)
+                                    Select Case ZapisDoDB(eTypTerminaluTMN.eMaster, riadok, zaznam, celyText, DBConnPRI, DBConnSEC, PovolPlanCDKM1, PovolPlanCDKM2, PlanCDIdSaZCisloKM1, PlanCDIdSaZCisloKM2, False, "", "")
                                         Case -3
                                             nkrat = -3 'existuje :-) neprepis
                                             Exit Do

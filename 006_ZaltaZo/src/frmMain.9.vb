@@ -10,14 +10,9 @@ Imports WinSCP
 
 Partial Public Class frmMain
     Inherits System.Windows.Forms.Form
-    ''' <summary>
-    ''' This is the maximum number of trans.cmd runs in DownloadBackup2_1X before falling back to
-    ''' the merged lines.
-    ''' </summary>
-    Private Const cPocetOpak As Int32 = 30
 #Region "Download 1X"
 
-    Private Function DownloadBackup1X(ByVal TypTerminalu As Main.eTypTerminalu, ByVal ClockCmd As String, ByVal Manualny As Boolean) As Main.eVysledok
+    Private Function DownloadBackup1X(ByVal TypTerminalu As eTypTerminalu, ByVal ClockCmd As String, ByVal Manualny As Boolean) As eVysledok
         Dim AkoSpusteny As Integer
         Dim IdProcess As Integer
         ' With an empty clock command, nothing is touched on disk.
@@ -101,11 +96,11 @@ Partial Public Class frmMain
             If rowApom.Length = 1 Then
                 Dim vClock As String = rowApom(0).Item("Clock")
                 If TransRepChangeClock(SuborREP, vClock, ClockCmd) <> 0 Then
-                    Return Main.eVysledok.chybaIna
+                    Return eVysledok.chybaIna
                 End If
             Else
                 Main.ZapisDoProtokolSuboru("#err(db1x)# Viac terminalov s int. clock " & ClockCmd, "", False)
-                Return Main.eVysledok.chybaIna
+                Return eVysledok.chybaIna
             End If
         End If
         If navrat = eVysledok.chybaSpusteniaExe Then
@@ -124,7 +119,7 @@ Partial Public Class frmMain
 #End Region
 #Region "DOWNLOAD 2.1X"
 
-    Private Function DownloadBackup2_1X(ByVal TypTerminalu As Main.eTypTerminalu, ByVal ClockCmd As String, ByVal Manualny As Boolean, ByRef PocetRiadkovREPsuboru As Integer) As Main.eVysledok
+    Private Function DownloadBackup2_1X(ByVal TypTerminalu As eTypTerminalu, ByVal ClockCmd As String, ByVal Manualny As Boolean, ByRef PocetRiadkovREPsuboru As Integer) As eVysledok
         Dim bSuborZmazany As Boolean = False
         Dim cmd As String
         Dim MarkCmd As String = ""
@@ -183,7 +178,7 @@ Partial Public Class frmMain
             End If
         End If
 
-        Dim navrat As Main.eVysledok = eVysledok.vPoriadku
+        Dim navrat As eVysledok = eVysledok.vPoriadku
         'DOWNLOAD mame rozbehnuty  - takze teraz sa to opakuje AZ PREKROCI NAM COUNT CYKLOV pocitane od 0 netreba si pamatat kolko cyklov 
         Dim lCitanie As Boolean = False
         Dim lOpakuj As Integer = 0 ' !! counter na opakovanie ak by neslo rep
@@ -365,7 +360,7 @@ Partial Public Class frmMain
     ''' even, and the halves match as checked below. A missing file returns True.
     ''' pocetRiadkovREPsuboruCelkom is only incremented, so the caller must reset it.
     ''' </summary>
-    Private Function KontrolaRepSuboru(ByVal TypTerminalu As Main.eTypTerminalu, ByVal SuborREP As String, ByRef PocetRiadkovREPsuboru As Integer, ByRef pocetRiadkovREPsuboruCelkom As Integer) As Boolean
+    Private Function KontrolaRepSuboru(ByVal TypTerminalu As eTypTerminalu, ByVal SuborREP As String, ByRef PocetRiadkovREPsuboru As Integer, ByRef pocetRiadkovREPsuboruCelkom As Integer) As Boolean
         'Pri kontrole sa zaroven zisti pocet vstupov a odchodov v REP suboru
         Dim File_Reader As StreamReader = Nothing
         Dim ChybnySubor As Boolean = False
@@ -496,7 +491,7 @@ Partial Public Class frmMain
     Private Function TransRepChangeClock(ByVal transrep As String, ByVal clock As String, ByVal intclock As String) As Integer
         ' A missing REP file counts as success, so nothing is rewritten and no backup is made.
         If Not File.Exists(transrep) Then
-            Return Main.eVysledok.vPoriadku
+            Return eVysledok.vPoriadku
         End If
         Dim SW As StreamWriter
         Dim sr As StreamReader

@@ -1,7 +1,7 @@
 Partial Class frmMain
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents gridInfo As ZaltaZo.netBrowseDet
+    Friend WithEvents gridInfo As ControlLib.netBrowseDet
     Friend WithEvents pnlInit As System.Windows.Forms.Panel
     Friend WithEvents lblInit1 As System.Windows.Forms.Label
     Friend WithEvents lblInit2 As System.Windows.Forms.Label

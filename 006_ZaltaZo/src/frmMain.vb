@@ -8,6 +8,7 @@ Imports System.Net.Mail
 Partial Public Class frmMain
 
     Inherits System.Windows.Forms.Form
+    Implements IZapisVstupov
 
     ''' <summary>
     ''' This timer's callback runs on a thread-pool thread, not the UI thread, so any control it

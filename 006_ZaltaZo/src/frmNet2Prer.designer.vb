@@ -12,8 +12,8 @@ Partial Class frmNet2Prer
 	<System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
 		Me.components = New System.ComponentModel.Container
 		Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmNet2Prer))
-		Me.NetBrowseDet1 = New ZaltaZo.netBrowseDet
-		Me.gridPrer = New ZaltaZo.netBrowseDet
+		Me.NetBrowseDet1 = New ControlLib.netBrowseDet
+		Me.gridPrer = New ControlLib.netBrowseDet
 		Me.Label3 = New System.Windows.Forms.Label
 		Me.cmdAdd = New System.Windows.Forms.Button
 		Me.cmdDel = New System.Windows.Forms.Button
@@ -160,7 +160,7 @@ Partial Class frmNet2Prer
 	'Required by the Windows Form Designer
 	Private components As System.ComponentModel.IContainer
 
-	Friend WithEvents NetBrowseDet1 As ZaltaZo.netBrowseDet
+	Friend WithEvents NetBrowseDet1 As ControlLib.netBrowseDet
 	Friend WithEvents Label3 As System.Windows.Forms.Label
 	Friend WithEvents cmdAdd As System.Windows.Forms.Button
 	Friend WithEvents cmdDel As System.Windows.Forms.Button
@@ -169,7 +169,7 @@ Partial Class frmNet2Prer
 	Friend WithEvents Label4 As System.Windows.Forms.Label
 	Friend WithEvents cmdZrus As System.Windows.Forms.Button
 	Friend WithEvents mnuDel As System.Windows.Forms.ContextMenu
-	Friend WithEvents gridPrer As ZaltaZo.netBrowseDet
+	Friend WithEvents gridPrer As ControlLib.netBrowseDet
 	Friend WithEvents cmdPridat As System.Windows.Forms.Button
 	Friend WithEvents cmdOdobrat As System.Windows.Forms.Button
 #End Region

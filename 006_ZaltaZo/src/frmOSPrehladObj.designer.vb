@@ -22,11 +22,11 @@ Partial Class frmOSPrehladObj
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.cmdZatvorit = New ZaltaZo.CABlikButton2()
-        Me.cmdMinus = New ZaltaZo.CABlikButton2()
-        Me.cmdPlus = New ZaltaZo.CABlikButton2()
-        Me.gridHistoria = New ZaltaZo.netBrowseDet()
-        Me.cmdAkt = New ZaltaZo.CABlikButton2()
+        Me.cmdZatvorit = New ControlLib.CABlikButton2()
+        Me.cmdMinus = New ControlLib.CABlikButton2()
+        Me.cmdPlus = New ControlLib.CABlikButton2()
+        Me.gridHistoria = New ControlLib.netBrowseDet()
+        Me.cmdAkt = New ControlLib.CABlikButton2()
         Me.lblObd = New System.Windows.Forms.Label()
         Me.SuspendLayout()
         '
@@ -134,10 +134,10 @@ Partial Class frmOSPrehladObj
 
     End Sub
 
-    Friend WithEvents cmdZatvorit As ZaltaZo.CABlikButton2
+    Friend WithEvents cmdZatvorit As ControlLib.CABlikButton2
     Friend WithEvents gridHistoria As netBrowseDet
-    Friend WithEvents cmdMinus As ZaltaZo.CABlikButton2
-    Friend WithEvents cmdPlus As ZaltaZo.CABlikButton2
-    Friend WithEvents cmdAkt As ZaltaZo.CABlikButton2
+    Friend WithEvents cmdMinus As ControlLib.CABlikButton2
+    Friend WithEvents cmdPlus As ControlLib.CABlikButton2
+    Friend WithEvents cmdAkt As ControlLib.CABlikButton2
     Friend WithEvents lblObd As System.Windows.Forms.Label
 End Class

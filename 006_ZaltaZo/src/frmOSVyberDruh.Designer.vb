@@ -22,9 +22,9 @@ Partial Class frmOSVyberDruh
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.cmdZatvorit = New ZaltaZo.CABlikButton2()
+        Me.cmdZatvorit = New ControlLib.CABlikButton2()
         Me.pnlArea = New System.Windows.Forms.Panel()
-        Me.cmdPrehladObj = New ZaltaZo.CABlikButton2()
+        Me.cmdPrehladObj = New ControlLib.CABlikButton2()
         Me.SuspendLayout()
         '
         'cmdZatvorit

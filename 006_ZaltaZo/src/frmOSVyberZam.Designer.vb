@@ -25,8 +25,8 @@ Partial Class frmOSVyberZam
         Me.pnlMain = New System.Windows.Forms.Panel()
         Me.pnlZam = New System.Windows.Forms.Panel()
         Me.lblInput = New System.Windows.Forms.Label()
-        Me.UcKlavesnica1 = New ZaltaZo.ucKlavesnica()
-        Me.cmdZatvorit = New ZaltaZo.CABlikButton2()
+        Me.UcKlavesnica1 = New ControlLib.ucKlavesnica()
+        Me.cmdZatvorit = New ControlLib.CABlikButton2()
         Me.pnlMain.SuspendLayout()
         Me.SuspendLayout()
         '

@@ -55,6 +55,7 @@ Partial Class frmParamDF
     Friend WithEvents SubTabImportRep As System.Windows.Forms.TabPage
     Friend WithEvents SubTabEmailPrer As System.Windows.Forms.TabPage
     Friend WithEvents SubTabImportQUAVILORHR As System.Windows.Forms.TabPage
+    Friend WithEvents SubTabImportSAMSUNGHR As System.Windows.Forms.TabPage
     Friend WithEvents eImport2LastFile As System.Windows.Forms.TextBox
     Friend WithEvents eImport2Time As netTimeBox
     Friend WithEvents Label26 As System.Windows.Forms.Label

@@ -63,7 +63,7 @@ Partial Class frmParamDF
     Friend WithEvents Label57 As System.Windows.Forms.Label
     Friend WithEvents eExportVPFilename As System.Windows.Forms.TextBox
     Friend WithEvents Label58 As System.Windows.Forms.Label
-    Friend WithEvents eExportVPTime As ZaltaZo.netTimeBox
+    Friend WithEvents eExportVPTime As ControlLib.netTimeBox
     Friend WithEvents cmdVillaProTest As System.Windows.Forms.Button
     Friend WithEvents eExportVPPort As System.Windows.Forms.TextBox
     Friend WithEvents Label56 As System.Windows.Forms.Label

@@ -27,10 +27,10 @@ Partial Class frmParamTerm2
     Friend WithEvents imgAktivny As System.Windows.Forms.ImageList
     Friend WithEvents mnuHromPEP As System.Windows.Forms.MenuItem
     Friend WithEvents MenuItem3 As System.Windows.Forms.MenuItem
-    Friend WithEvents gridKonfM As ZaltaZo.netBrowseDet
+    Friend WithEvents gridKonfM As ControlLib.netBrowseDet
     Friend WithEvents mnuNacitKonfT As System.Windows.Forms.MenuItem
     Friend WithEvents mnuNacitKonfM As System.Windows.Forms.MenuItem
-    Friend WithEvents gridKonfT As ZaltaZo.netBrowseDet
+    Friend WithEvents gridKonfT As ControlLib.netBrowseDet
     Friend WithEvents lblTPRX As System.Windows.Forms.Label
     Friend WithEvents imgIne As System.Windows.Forms.ImageList
     Friend WithEvents lblUpozPS1 As System.Windows.Forms.Label
@@ -41,7 +41,7 @@ Partial Class frmParamTerm2
         Me.components = New System.ComponentModel.Container
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmParamTerm2))
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.gridKonfM = New ZaltaZo.netBrowseDet
+        Me.gridKonfM = New ControlLib.netBrowseDet
         Me.cmdZrusit = New System.Windows.Forms.Button
         Me.cmdPotvrdit = New System.Windows.Forms.Button
         Me.MainMenu1 = New System.Windows.Forms.MainMenu(Me.components)
@@ -53,7 +53,7 @@ Partial Class frmParamTerm2
         Me.mnuHromPocetKariet = New System.Windows.Forms.MenuItem
         Me.mnuHromPEP = New System.Windows.Forms.MenuItem
         Me.imgAktivny = New System.Windows.Forms.ImageList(Me.components)
-        Me.gridKonfT = New ZaltaZo.netBrowseDet
+        Me.gridKonfT = New ControlLib.netBrowseDet
         Me.lblTPRX = New System.Windows.Forms.Label
         Me.lblMSTR = New System.Windows.Forms.Label
         Me.imgIne = New System.Windows.Forms.ImageList(Me.components)

@@ -28,7 +28,7 @@ Partial Class frmParamTermM2ZozAdr
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmParamTermM2ZozAdr))
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.gridADR = New ZaltaZo.netBrowseDet()
+        Me.gridADR = New ControlLib.netBrowseDet()
         Me.cmdZrusit = New System.Windows.Forms.Button()
         Me.cmdPotvrdit = New System.Windows.Forms.Button()
         Me.Label1 = New System.Windows.Forms.Label()
@@ -103,5 +103,5 @@ Partial Class frmParamTermM2ZozAdr
         Me.ResumeLayout(False)
 
     End Sub
-    Friend WithEvents gridADR As ZaltaZo.netBrowseDet
+    Friend WithEvents gridADR As ControlLib.netBrowseDet
 End Class

@@ -22,7 +22,7 @@ Partial Class frmParamTermT2ZozPep
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
     Friend WithEvents cmdZrusit As System.Windows.Forms.Button
     Friend WithEvents cmdPotvrdit As System.Windows.Forms.Button
-    Friend WithEvents gridPep As ZaltaZo.netBrowseDet
+    Friend WithEvents gridPep As ControlLib.netBrowseDet
     Friend WithEvents opNajdene As System.Windows.Forms.RadioButton
     Friend WithEvents opVyberPep As System.Windows.Forms.RadioButton
     Friend WithEvents ePEP As System.Windows.Forms.TextBox
@@ -32,7 +32,7 @@ Partial Class frmParamTermT2ZozPep
     Me.components = New System.ComponentModel.Container()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmParamTermT2ZozPep))
     Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.gridPep = New ZaltaZo.netBrowseDet()
+        Me.gridPep = New ControlLib.netBrowseDet()
     Me.cmdZrusit = New System.Windows.Forms.Button()
     Me.cmdPotvrdit = New System.Windows.Forms.Button()
         Me.opNajdene = New System.Windows.Forms.RadioButton()

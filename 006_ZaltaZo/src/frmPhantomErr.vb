@@ -9,7 +9,7 @@ Public Class frmPhantomErr
     ''' <summary>
     ''' Call before showing; fills the message and the log file contents.
     ''' </summary>
-    Public Sub Init(ByVal TypTerminalu As Main.eTypTerminalu, ByVal TextChyby As String)
+    Public Sub Init(ByVal TypTerminalu As eTypTerminalu, ByVal TextChyby As String)
 
         Dim MyDirFile As String
         Dim rw As StreamReader
@@ -18,7 +18,7 @@ Public Class frmPhantomErr
         Label1.Text = TextChyby
 
         'Uprava cesty parametra log Phantom chyba
-        MyDirFile = Main.VratErrDirFile(TypTerminalu)
+        MyDirFile = VratErrDirFile(TypTerminalu)
         ' Shows the configured file name, while reading uses the path from VratErrDirFile.
         Label2.Text = "Obsah súboru ' " & gParamXMLConfig.PhantomErrFile & " '"
 

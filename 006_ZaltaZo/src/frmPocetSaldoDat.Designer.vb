@@ -11,7 +11,7 @@ Partial Class frmPocetSaldoDat
         MyBase.Dispose(disposing)
     End Sub
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
-    Friend WithEvents gridKonf As ZaltaZo.netBrowseDet
+    Friend WithEvents gridKonf As ControlLib.netBrowseDet
     Friend WithEvents cmdZrusit As System.Windows.Forms.Button
 
     'Required by the Windows Form Designer
@@ -26,7 +26,7 @@ Partial Class frmPocetSaldoDat
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmPocetSaldoDat))
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
-        Me.gridKonf = New ZaltaZo.netBrowseDet()
+        Me.gridKonf = New ControlLib.netBrowseDet()
         Me.cmdZrusit = New System.Windows.Forms.Button()
         Me.Button1 = New System.Windows.Forms.Button()
         Me.SuspendLayout()

@@ -11,7 +11,7 @@ Partial Class frmTimeproxPrer
         End If
         MyBase.Dispose(disposing)
     End Sub
-    Friend WithEvents NetBrowseDet1 As ZaltaZo.netBrowseDet
+    Friend WithEvents NetBrowseDet1 As ControlLib.netBrowseDet
     Friend WithEvents cmdUlozit As System.Windows.Forms.Button
 
     'Required by the Windows Form Designer
@@ -26,7 +26,7 @@ Partial Class frmTimeproxPrer
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Me.components = New System.ComponentModel.Container()
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmTimeproxPrer))
-        Me.NetBrowseDet1 = New ZaltaZo.netBrowseDet()
+        Me.NetBrowseDet1 = New ControlLib.netBrowseDet()
         Me.cmdUlozit = New System.Windows.Forms.Button()
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
         Me.Label4 = New System.Windows.Forms.Label()

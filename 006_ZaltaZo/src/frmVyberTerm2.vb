@@ -1,7 +1,7 @@
 Public Class frmVyberTerm2
     Public zoznamTerm As ArrayList
     Public ClockTerminalu As String
-    Public TypTerminalu As Main.eTypTerminalu
+    Public TypTerminalu As eTypTerminalu
 
     ''' <summary>
     ''' zoznamTerm must be assigned before calling this, because it becomes the combo's data source.
@@ -26,7 +26,7 @@ Public Class frmVyberTerm2
             ' An empty ClockTerminalu means all terminals. Otherwise the clock comes from Kod2 of
             ' the selected item and the type from Kod3.
             ClockTerminalu = ""
-            TypTerminalu = Main.eTypTerminalu.eTimeproxMaster
+            TypTerminalu = eTypTerminalu.eTimeproxMaster
         Else
             Dim mCSSS As CSSS
             mCSSS = cboTerm.SelectedItem

@@ -17,7 +17,7 @@ Partial Class ucVyberDruh
     'Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.cmdOK = New ZaltaZo.BorderlessButton()
+        Me.cmdOK = New ControlLib.BorderlessButton()
         Me.SuspendLayout()
         '
         'cmdOK

@@ -43,6 +43,9 @@ Public Class CParam
 
     Private mTerminalMaster As Boolean
     Private mTerminalTimeprox As Boolean
+    Private mTerminalPF As Boolean 'paprikova zasuvka
+    Private mFileBackupPF As String
+    Private mDirImportSAPpri As String
     Private mTerminalMasterKonf As Boolean
     Private mTerminalTimeproxKonf As Boolean
 
@@ -626,6 +629,30 @@ Public Class CParam
         End Get
         Set(ByVal Value As Boolean)
             mTerminalTimeprox = Value
+        End Set
+    End Property
+    Public Property TerminalPF() As Boolean
+        Get
+            Return mTerminalPF
+        End Get
+        Set(ByVal Value As Boolean)
+            mTerminalPF = Value
+        End Set
+    End Property
+    Public Property FileBackupPF() As String
+        Get
+            Return mFileBackupPF
+        End Get
+        Set(ByVal Value As String)
+            mFileBackupPF = Value
+        End Set
+    End Property
+    Public Property DirImportSAPpri() As String
+        Get
+            Return mDirImportSAPpri
+        End Get
+        Set(ByVal Value As String)
+            mDirImportSAPpri = Value
         End Set
     End Property
     Public Property TerminalMasterKonf() As Boolean
@@ -1752,6 +1779,7 @@ Public Class CParam
                 gParamXMLConfig.DirImport2 = f.GetSetting("trans", "DirImport2", "") 'PBxx
                 gParamXMLConfig.Import2LastFile = f.GetSetting("trans", "Import2LastFile", "") 'PDxx
                 gParamXMLConfig.DirImportSAP = f.GetSetting("trans", "DirImportSAP", "")
+                gParamXMLConfig.DirImportSAPpri = f.GetSetting("trans", "DirImportSAPpri", "")
 
                 gParamXMLConfig.StrExportMail = f.GetSetting("strsys", "StrExportMail", "")
                 gParamXMLConfig.StrExportPlan = f.GetSetting("strsys", "StrExportPlan", "")
@@ -1959,6 +1987,7 @@ Public Class CParam
                 gParamXMLConfig.FileBackup = f.GetSetting("trans", "FileBackup", "")
                 gParamXMLConfig.FileBackupMaster = f.GetSetting("trans", "FileBackupMaster", "")
                 gParamXMLConfig.DirBackupDay = f.GetSetting("trans", "DirBackupDay", "")
+                gParamXMLConfig.FileBackupPF = f.GetSetting("trans", "FileBackupPF", "")
                 gParamXMLConfig.Sec = f.GetSetting("trans", "Sec", "")
                 gParamXMLConfig.SecDelete = f.GetSetting("trans", "SecDelete", "")
                 gParamXMLConfig.Interval = Int(Val(f.GetSetting("trans", "Interval", "1")))

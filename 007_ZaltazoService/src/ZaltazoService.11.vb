@@ -72,7 +72,7 @@ Partial Public Class ZaltazoService
     ''' caught and logged, and none is passed on.
     ''' </summary>
     Private Sub PrenosObrazZaznamovIPkamera(ByRef DBConnPRI As SqlConnection, ByRef zaznam As CZaznam,
-                                            typTerminalu As eTypTerminaluTMN, riadok As String) 'ako premenna terminalu sa berie ClockFunction
+                                            typTerminalu As eTypTerminaluTMN, riadok As String) Implements IZapisVstupov.PrenosObrazZaznamovIPkamera 'ako premenna terminalu sa berie ClockFunction
         Dim dbRow As DataRow() = Nothing
         Try
             If gParamXMLConfig.CamFTPdir = "" Then

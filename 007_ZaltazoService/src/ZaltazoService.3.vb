@@ -335,7 +335,7 @@ Partial Public Class ZaltazoService
     ''' Logs the line to the event log, appends it to Error.txt for eInterny or ErrorMaster.txt
     ''' otherwise, and inserts it into dsVstupChyba on PRI only. Returns False if the insert fails.
     ''' </summary>
-    Private Function ZapisChybnyFormatVstupu(ByVal TypTerm As eTypTerminalu, ByVal text As String, ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection) As Boolean
+    Private Function ZapisChybnyFormatVstupu(ByVal TypTerm As eTypTerminalu, ByVal text As String, ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection) As Boolean Implements IZapisVstupov.ZapisChybnyFormatVstupu
         Dim ErrorFile As TextWriter
         ZapisLogFile("CHYBA - chybne zaznamenané prerušenie v termináli - " & text, False, EventLogEntryType.Error, "")
         Try
@@ -395,7 +395,7 @@ Partial Public Class ZaltazoService
     ''' Appends a line whose database write failed to ErrorDB.txt for eInterny or ErrorMasterDB.txt
     ''' otherwise. A file error is logged and not raised.
     ''' </summary>
-    Private Function ZapisChybnyVstupZapisuDoDB(ByVal TypTerm As eTypTerminalu, ByVal text As String) As Boolean
+    Private Function ZapisChybnyVstupZapisuDoDB(ByVal TypTerm As eTypTerminalu, ByVal text As String) As Boolean Implements IZapisVstupov.ZapisChybnyVstupZapisuDoDB
         Dim ErrorFile As TextWriter
         Try
             If TypTerm = eTypTerminalu.eInterny Then
@@ -419,7 +419,7 @@ Partial Public Class ZaltazoService
     ''' </summary>
     Private Function ZapisDoDB(ByVal typTerminalu As eTypTerminaluTMN, ByVal riadok As String, ByVal zaznam As CZaznam, ByRef PriezMeno As String, ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection,
                                ByVal PlanCDpovolPRI As Boolean, ByVal PlanCDpovolSEC As Boolean, ByVal ZoznamPlanPrichodPrerusPRI As String, ByVal ZoznamPlanPrichodPrerusSEC As String,
-                               ByVal CezSMS As Boolean, ByVal ZoznamKoniecZakPRI As String, ByVal ZoznamKoniecZakSEC As String) As Integer
+                               ByVal CezSMS As Boolean, ByVal ZoznamKoniecZakPRI As String, ByVal ZoznamKoniecZakSEC As String) As Integer Implements IZapisVstupov.ZapisDoDB
 
         'PlanCDpovol - znamena ze zamestnanec ma povolene zapisy cez PlanQ 
         'ZoznamPlanPrichodPrerusPRI - zoznam zapisov cez PlanCD na priemysle

@@ -445,36 +445,6 @@ Partial Public Class ZaltazoService
         RunXFantom = eRes
     End Function
 
-    Private Function VratDirFile(ByVal TypTerminalu As eTypTerminalu, ByVal NazovSuborBezAdr As String, Optional ByVal ClockTerminalu As String = "", Optional ByVal ExtDirectory As String = "", Optional ByRef SuborSIndexom As String = "", Optional ByRef AdresarSuboru As String = "") As String
-        Dim suboriZoznamTmp() As String
-        If ClockTerminalu <> "" Then
-            suboriZoznamTmp = Split(NazovSuborBezAdr, ".")
-            ' The clock id goes before the extension only when the name has exactly one dot:
-            ' "saldo.cmd" with clock "500" gives "saldo500.cmd". Names with no dot or several dots
-            ' are used unchanged.
-            If suboriZoznamTmp.Length = 2 Then
-                NazovSuborBezAdr = suboriZoznamTmp(0) & ClockTerminalu & "." & suboriZoznamTmp(1)
-            End If
-        End If
-        ' pridam index (nechavam velky/maly)
-        SuborSIndexom = NazovSuborBezAdr
-
-        ' Without an external directory, files are looked up under Phantom\ or PhantomMaster\ next
-        ' to the service executable. The directory is also returned through AdresarSuboru.
-        If ExtDirectory = "" Then
-            If TypTerminalu = eTypTerminalu.eTimeprox Then
-                AdresarSuboru = VratAdresarLomitko(AppDomain.CurrentDomain.BaseDirectory) & "Phantom\"
-                Return VratAdresarLomitko(AppDomain.CurrentDomain.BaseDirectory) & "Phantom\" & NazovSuborBezAdr
-            Else
-                AdresarSuboru = VratAdresarLomitko(AppDomain.CurrentDomain.BaseDirectory) & "PhantomMaster\"
-                Return VratAdresarLomitko(AppDomain.CurrentDomain.BaseDirectory) & "PhantomMaster\" & NazovSuborBezAdr
-            End If
-
-        Else
-            AdresarSuboru = VratAdresarLomitko(ExtDirectory)
-            Return VratAdresarLomitko(ExtDirectory) & NazovSuborBezAdr
-        End If
-    End Function
 
     Private Function RunXFantomCmd(ByVal TypTerminalu As eTypTerminaluTM, ByVal WindowStyle As ProcessWindowStyle, ByVal CmdSuborSAdresarom As String, ByVal sClock As String) As eVysledok
         ' CmdSuborSIndexom len so subor.cmd - spolocny pre vsetky terminaly

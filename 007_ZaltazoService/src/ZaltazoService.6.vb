@@ -13,6 +13,7 @@ Partial Public Class ZaltazoService
     ''' </summary>
     Private Function Init(ByRef chyba As String) As Boolean
         chyba = ""
+        gZapisVstupov = Me
         gSuborXML = gDirZaltaZo & "\" & "ZaltaZo.xml"
 
         If Not File.Exists(gSuborXML) Then
@@ -186,27 +187,6 @@ Partial Public Class ZaltazoService
 
     End Function
 
-    ''' <summary>
-    ''' Appends one line to the error backup file. An empty path disables it, and write errors are
-    ''' ignored.
-    ''' </summary>
-    Public  Sub ZapisDoBackupNeplatnaSMS(riadok As String)
-        Dim objWrFile As TextWriter
-
-        If gParamXMLConfig.USB3GFileBackupChyby = "" Then
-            Exit Sub
-        End If
-
-        Try
-            objWrFile = IO.File.AppendText(gParamXMLConfig.USB3GFileBackupChyby)
-            objWrFile.WriteLine(riadok)
-            objWrFile.Close()
-        Catch ex As Exception
-        Finally
-            If objWrFile Is Nothing = False Then objWrFile.Close()
-        End Try
-
-    End Sub
 
     ''' <summary>
     ''' Runs one download for a terminal type, with optional internal-clock rewriting and a backup

@@ -240,25 +240,6 @@ Partial Public Class ZaltazoService
 
     End Function
 
-    ''' <summary>
-    ''' Opens and closes the day file for every single line. Errors are only logged, so a failing
-    ''' day file never stops the main backup.
-    ''' </summary>
-    Private Sub ZalohaDenna(ByVal subor As String, ByVal myInputString As String)
-        Dim SW As StreamWriter
-        Try
-            SW = File.AppendText(subor)
-            SW.WriteLine(myInputString)
-        Catch E As Exception
-            Dim SText As String = "Pri dennej zálohe do súboru '" & subor & "' došlo k chybe. [" & E.Message & "]"
-            ZapisLogFile("#err(dz)# " & SText, False, EventLogEntryType.Error, "")
-        Finally
-            If Not SW Is Nothing Then
-                SW.Flush()
-                SW.Close()
-            End If
-        End Try
-    End Sub
 
     ''' <summary>
     ''' Starts the card upload when AUTUPLOAD is "1" and the current time lies outside every

@@ -136,18 +136,6 @@ Partial Public Class ZaltazoService
 
     End Function
 
-    Public Function DBRead2Datatable(ByRef sDBConn As SqlClient.SqlConnection, ByVal sql As String, ByRef t As DataTable) As Integer
-        Dim vys As Integer = -1
-        ' Exceptions from Fill pass to the caller after t has already been replaced. Fill opens a
-        ' closed connection and closes it again.
-        Dim DA As New SqlClient.SqlDataAdapter(sql, sDBConn)
-        t = New DataTable
-        DA.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
-        DA.Fill(t)
-        vys = t.Rows.Count
-        DA.Dispose()
-        Return vys
-    End Function
 
     ''' <summary>
     ''' Builds a row with fixed field values and all 32 zone slots set to "1". The card field is
@@ -581,114 +569,6 @@ Partial Public Class ZaltazoService
 
     End Function
 
-    Public Function NacitajZoznamPrerMaster() As Boolean
-        Dim vys As Boolean
-        Dim SR As StreamReader = Nothing
-        Dim sFile As String
-
-        ' The table is rebuilt on every call. A missing file leaves it empty and still returns
-        ' True.
-        If Not (gTablePrerusMaster Is Nothing) Then
-            gTablePrerusMaster.Clear()
-            gTablePrerusMaster = Nothing
-        End If
-
-        gTablePrerusMaster = New DataTable
-        gTablePrerusMaster.Columns.Add("EI", GetType(String))
-        gTablePrerusMaster.Columns.Add("Master", GetType(String))
-        gTablePrerusMaster.Columns.Add("Access", GetType(String))
-        gTablePrerusMaster.Columns.Add("Head", GetType(String))
-        gTablePrerusMaster.Columns.Add("KodPrerus", GetType(String))
-        gTablePrerusMaster.Columns.Add("KodPrerus2", GetType(String))
-        gTablePrerusMaster.Columns.Add("IntCisloMaster", GetType(String))
-
-        sFile = gDirZaltaZo & "\master.dat"
-        Try
-            If System.IO.File.Exists(sFile) Then
-                'citame riadok po riadku
-
-                SR = System.IO.File.OpenText(sFile)
-                Dim t As String = SR.ReadLine
-                Do Until t Is Nothing
-
-                    If Trim(t) <> "" Then
-                        If Mid(t, 1, 1) <> "#" Then
-                            Dim Arr() As String
-                            ' Fields are split on single spaces, so doubled spaces create empty
-                            ' fields and change the count. Lines with fewer than 4 or more than 7
-                            ' fields are skipped.
-                            Arr = Split(t, " ")
-
-                            Dim dr As DataRow
-                            ' Four-field lines have no EI column and get "DS". For example, "M1 01
-                            ' H 12" gives Master M1, Access 01, Head H and KodPrerus 12.
-                            If Arr.Length = 4 Then
-                                dr = gTablePrerusMaster.NewRow
-                                dr("EI") = "DS"
-                                dr("Master") = Arr(0)
-                                dr("Access") = Arr(1)
-                                dr("Head") = Arr(2)
-                                dr("KodPrerus") = Arr(3)
-                                dr("KodPrerus2") = ""
-                                dr("IntCisloMaster") = ""
-                                gTablePrerusMaster.Rows.Add(dr)
-                            ElseIf Arr.Length = 5 Then
-                                dr = gTablePrerusMaster.NewRow
-                                dr("EI") = Arr(0)
-                                dr("Master") = Arr(1)
-                                dr("Access") = Arr(2)
-                                dr("Head") = Arr(3)
-                                dr("KodPrerus") = Arr(4)
-                                dr("KodPrerus2") = ""
-                                dr("IntCisloMaster") = ""
-                                gTablePrerusMaster.Rows.Add(dr)
-                            ElseIf Arr.Length = 6 Then
-
-                                dr = gTablePrerusMaster.NewRow
-                                dr("EI") = Arr(0)
-                                dr("Master") = Arr(1)
-                                dr("Access") = Arr(2)
-                                dr("Head") = Arr(3)
-                                dr("KodPrerus") = Arr(4)
-                                dr("KodPrerus2") = Arr(5)
-                                dr("IntCisloMaster") = ""
-                                gTablePrerusMaster.Rows.Add(dr)
-
-                            ElseIf Arr.Length = 7 Then
-
-                                dr = gTablePrerusMaster.NewRow
-                                dr("EI") = Arr(0)
-                                dr("Master") = Arr(1)
-                                dr("Access") = Arr(2)
-                                dr("Head") = Arr(3)
-                                dr("KodPrerus") = Arr(4)
-                                dr("KodPrerus2") = Arr(5)
-                                dr("IntCisloMaster") = Arr(6)
-                                gTablePrerusMaster.Rows.Add(dr)
-
-                            End If
-                        End If
-                    End If
-
-                    t = SR.ReadLine
-                Loop
-
-            End If
-        Catch ex As Exception
-            ' On an error the table keeps the rows read so far and False is returned.
-            MsgBox("Pri načítaní zoznamu prerušení definovaných pre jednotlivé terminály ACCESS došlo k chybe!" & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Exclamation)
-            vys = False
-            Return vys
-        Finally
-            If SR IsNot Nothing Then
-                SR.Close()
-            End If
-        End Try
-
-        vys = True
-
-        Return vys
-    End Function
 
     Private Sub DoplnenieCD2X()
         Dim gloLib As CalriTro.CGlobalLibrary = New CalriTro.CGlobalLibrary

@@ -9,6 +9,7 @@ Imports System.ServiceProcess
 
 Partial Public Class ZaltazoService
     Inherits System.ServiceProcess.ServiceBase
+    Implements IZapisVstupov
 #Region " Component Designer generated code "
 
     Private components As System.ComponentModel.IContainer
