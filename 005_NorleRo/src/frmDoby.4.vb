@@ -191,14 +191,14 @@ Partial Public Class frmDoby
         End If
     End Sub
 
-    Private Sub netBrowseDetail1_OnVlozit()
+    Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
         ' New records start as the fixed type.
         opPevna.rbChecked = True
         eKodDoba.TextBoxFocus()
         Windows.Forms.Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub netBrowseDetail1_OnVlozitKopiou()
+    Private Sub netBrowseDetail1_OnVlozitKopiou() Handles netBrowseDetail1.OnVlozitKopiou
         eKodDoba.TextBoxFocus()
         Windows.Forms.Cursor.Current = Cursors.Default
     End Sub

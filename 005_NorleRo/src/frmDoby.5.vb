@@ -283,7 +283,7 @@ Partial Public Class frmDoby
     ''' uses the code, the rows are listed and nothing is deleted. The transaction starts only after
     ''' both checks pass.
     ''' </summary>
-    Private Sub netBrowseDetail1_OnOdstranit()
+    Private Sub netBrowseDetail1_OnOdstranit() Handles netBrowseDetail1.OnOdstranit
         Dim newObj As Object
         Dim mGridPos As Integer = netBrowseDetail1.GetGridPosition
 
@@ -522,7 +522,7 @@ Partial Public Class frmDoby
         End If
     End Sub
 
-    Private Sub netBrowseDetail1_OnOpravit()
+    Private Sub netBrowseDetail1_OnOpravit() Handles netBrowseDetail1.OnOpravit
         eNazovDoba.TextBoxFocus()
     End Sub
 

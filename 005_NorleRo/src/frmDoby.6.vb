@@ -147,7 +147,7 @@ Partial Public Class frmDoby
             mCisM.TableName, mTableM)
     End Sub
 
-    Private Sub gridObmedz_OnButton1()
+    Private Sub gridObmedz_OnButton1() Handles gridObmedz.OnButton1
         Dim frm As New frmDobyObm
         Dim ObmedzDoby As Obmedzenie
         ' On an empty table ObmedzDoby stays Nothing and the next check leaves without opening the
@@ -187,7 +187,7 @@ Partial Public Class frmDoby
         End If
     End Sub
 
-    Private Sub gridObmedz_OnVlozit()
+    Private Sub gridObmedz_OnVlozit() Handles gridObmedz.OnVlozit
         Dim frm As New frmDobyObm
 
         ' A schedule that is not yet saved has no code, so its restrictions stay in mTableObmedz
@@ -262,7 +262,7 @@ Partial Public Class frmDoby
             gridObmedz.SetGridPosition(0)
         End If
     End Sub
-    Private Sub gridObmedz_OnOdstranit()
+    Private Sub gridObmedz_OnOdstranit() Handles gridObmedz.OnOdstranit
         Dim delObmedzDoby As Obmedzenie
         ' The position is taken before deleting so the cursor can go back near the same place
         ' afterwards.
@@ -310,7 +310,7 @@ Partial Public Class frmDoby
         End If
     End Sub
 
-    Private Sub gridObmedz_OnOpravit()
+    Private Sub gridObmedz_OnOpravit() Handles gridObmedz.OnOpravit
         Dim ObmedzDoby As Obmedzenie
         Dim frm As New frmDobyObm
 

@@ -516,7 +516,7 @@ Partial Public Class frmDoby
 
 #Region "Pauzy"
 
-    Private Sub gridPauzy_OnOdstranit()
+    Private Sub gridPauzy_OnOdstranit() Handles gridPauzy.OnOdstranit
         Dim GridPosition As Integer = Me.gridPauzy.GetGridPosition
         Dim Povinna_pauza As DobaPauza = Nothing
         If mTablePauzy.Rows.Count > 0 Then
@@ -555,7 +555,7 @@ Partial Public Class frmDoby
             End If
         End If
     End Sub
-    Private Sub gridPauzy_OnVlozit()
+    Private Sub gridPauzy_OnVlozit() Handles gridPauzy.OnVlozit
         ' A type holds at most three breaks; a fourth is refused with a message before the dialog
         ' opens.
         If mTablePauzy.Rows.Count = 3 Then
@@ -590,7 +590,7 @@ Partial Public Class frmDoby
         frmDobyPauza = Nothing
 
     End Sub
-    Private Sub gridPauzy_OnOpravit()
+    Private Sub gridPauzy_OnOpravit() Handles gridPauzy.OnOpravit
         Dim frmDobyPauza As New frmDobyPauza
         Dim dobaPauza As New DobaPauza
         Dim GridPosition As Integer = Me.gridPauzy.GetGridPosition
@@ -670,7 +670,7 @@ Partial Public Class frmDoby
             Me.gridInePripl.ButtonEnable(eButtons.btnOdstranit, False)
         End If
     End Sub
-    Private Sub gridInePripl_OnVlozit()
+    Private Sub gridInePripl_OnVlozit() Handles gridInePripl.OnVlozit
         Dim frmDobyInePripl As New frmDobyInepripl
         Dim dobaInePripl As New DobaInepripl
         frmDobyInePripl.InyPripl = dobaInePripl
@@ -697,7 +697,7 @@ Partial Public Class frmDoby
         End If
         frmDobyInePripl = Nothing
     End Sub
-    Private Sub gridInePripl_OnOpravit()
+    Private Sub gridInePripl_OnOpravit() Handles gridInePripl.OnOpravit
         Dim frmDobyInePripl As New frmDobyInepripl
         Dim dobaInePripl As New DobaInepripl
         Dim GridPosition As Integer = Me.gridInePripl.GetGridPosition
@@ -725,7 +725,7 @@ Partial Public Class frmDoby
         End If
     End Sub
 
-    Private Sub gridInePripl_OnOdstranit()
+    Private Sub gridInePripl_OnOdstranit() Handles gridInePripl.OnOdstranit
         Dim GridPosition As Integer = Me.gridInePripl.GetGridPosition
         Dim inyPripl As DobaInepripl = Nothing
         If mTableInePripl.Rows.Count > 0 Then

@@ -424,7 +424,7 @@ Partial Public Class frmKalendare
     End Sub
 
 
-    Private Sub netBrowseDetail1_OnVlozit()
+    Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
         eKodKal.TextBoxFocus()
         Cursor.Current = Cursors.Default
     End Sub

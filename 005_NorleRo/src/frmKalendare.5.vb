@@ -517,7 +517,7 @@ Partial Public Class frmKalendare
   '************************************************************************************
   ' netBrowseDetail1_OnOdstranit
   '************************************************************************************
-  Private Sub netBrowseDetail1_OnOdstranit()
+  Private Sub netBrowseDetail1_OnOdstranit() Handles netBrowseDetail1.OnOdstranit
 
     Dim akt As Integer
     Dim cisTypedObj As Object
@@ -754,7 +754,7 @@ Partial Public Class frmKalendare
   '************************************************************************************
   ' netBrowseDetail1_OnOpravit
   '************************************************************************************
-  Private Sub netBrowseDetail1_OnOpravit()
+  Private Sub netBrowseDetail1_OnOpravit() Handles netBrowseDetail1.OnOpravit
     eNazovKal.TextBoxFocus()
   End Sub
 

@@ -224,7 +224,7 @@ Partial Public Class frmNastavenia
         End If
     End Sub
 
-    Private Sub gridPamNahrad_OnVlozit()
+    Private Sub gridPamNahrad_OnVlozit() Handles gridPamNahrad.OnVlozit
         Dim frm As New frmNastaveniaNahradPAM
         Dim r As System.Data.DataRow
 
@@ -245,7 +245,7 @@ Partial Public Class frmNastavenia
         NastavTlacidlaBrowsePamNahradPAM()
     End Sub
 
-    Private Sub gridPamNahrad_OnOpravit()
+    Private Sub gridPamNahrad_OnOpravit() Handles gridPamNahrad.OnOpravit
         Dim frm As New frmNastaveniaNahradPAM
         Dim r As System.Data.DataRow
 
@@ -271,7 +271,7 @@ Partial Public Class frmNastavenia
         End If
     End Sub
 
-    Private Sub gridPamNahrad_OnOdstranit()
+    Private Sub gridPamNahrad_OnOdstranit() Handles gridPamNahrad.OnOdstranit
         If Not gridPamNahrad.CurrentObject Is Nothing Then
             mTableNahradPAM.Rows.Remove(gridPamNahrad.CurrentObject.row)
 
@@ -295,7 +295,7 @@ Partial Public Class frmNastavenia
         End If
     End Sub
 
-    Private Sub gridElZiadPozn_OnVlozit()
+    Private Sub gridElZiadPozn_OnVlozit() Handles gridElZiadPozn.OnVlozit
         Dim frm As New frmNastaveniaElZiadPozn
         Dim r As System.Data.DataRow
 
@@ -314,7 +314,7 @@ Partial Public Class frmNastavenia
         NastavTlacidlaBrowseElZiadPozn()
     End Sub
 
-    Private Sub gridElZiadPozn_OnOpravit()
+    Private Sub gridElZiadPozn_OnOpravit() Handles gridElZiadPozn.OnOpravit
         Dim frm As New frmNastaveniaElZiadPozn
         Dim r As System.Data.DataRow
 
@@ -338,7 +338,7 @@ Partial Public Class frmNastavenia
         End If
     End Sub
 
-    Private Sub gridElZiadPozn_OnOdstranit()
+    Private Sub gridElZiadPozn_OnOdstranit() Handles gridElZiadPozn.OnOdstranit
         If Not gridElZiadPozn.CurrentObject Is Nothing Then
             mTableElZiadPozn.Rows.Remove(gridElZiadPozn.CurrentObject.row)
 

@@ -195,7 +195,7 @@ Partial Public Class frmZamestnanci
     ''' Deletion guards run in order: deletion is blocked entirely when DelZamDeakt is "1", blocked
     ''' when several rows are selected, and blocked for the logged-in employee.
     ''' </summary>
-    Private Sub netBrowseDetail1_OnOdstranit()
+    Private Sub netBrowseDetail1_OnOdstranit() Handles netBrowseDetail1.OnOdstranit
         If Main.GlobalLib.Nastavenia.DelZamDeakt = "1" Then
             CMsgText.MessageWDS("342", "", "", "") 'Ukoncenie pracovneho vztahu na JEDNOM PC a navraty na ostatkych PC. 
             Exit Sub

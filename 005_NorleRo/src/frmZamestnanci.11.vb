@@ -279,7 +279,7 @@ Partial Public Class frmZamestnanci
 
        End Sub
 
-       Private Sub netBrowseDetail1_OnOpravit()
+       Private Sub netBrowseDetail1_OnOpravit() Handles netBrowseDetail1.OnOpravit
 
            ' When the user edits their own record, all access-rights controls are locked, so
            ' nobody can change their own rights.

@@ -400,7 +400,7 @@ Partial Public Class frmZamestnanci
     ''' A saved employee's assignment is deleted in the database and reloaded. A new employee's
     ''' assignment is only removed from the in-memory table.
     ''' </summary>
-    Private Sub gridZamKal_OnOdstranit()
+    Private Sub gridZamKal_OnOdstranit() Handles gridZamKal.OnOdstranit
         Dim o As ZamKal
         Dim pos As Integer
         pos = Me.gridZamKal.GetGridPosition()
@@ -445,7 +445,7 @@ Partial Public Class frmZamestnanci
     ''' For a new employee the edited assignment is copied back into the current grid row, because
     ''' nothing has been stored yet.
     ''' </summary>
-    Private Sub gridZamKal_OnOpravit()
+    Private Sub gridZamKal_OnOpravit() Handles gridZamKal.OnOpravit
         Dim o As ZamKal
 
         Dim f As New frmZamestnanciKal

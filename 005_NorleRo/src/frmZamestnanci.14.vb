@@ -6,7 +6,7 @@ Partial Public Class frmZamestnanci
     Inherits System.Windows.Forms.Form
 
 #Region "Zariadenie pre zamestnancov"
-    Private Sub gridPrSkup_OnOdstranit()
+    Private Sub gridPrSkup_OnOdstranit() Handles gridPrSkup.OnOdstranit
         Dim aCisObj As ZamSkup
         Dim newDeletedPos As Integer
 
@@ -65,7 +65,7 @@ Partial Public Class frmZamestnanci
         End If
     End Sub
 
-    Private Sub gridPrSkup_OnOpravit()
+    Private Sub gridPrSkup_OnOpravit() Handles gridPrSkup.OnOpravit
         Dim aCisObj As ZamSkup
         Dim myFrm As New frmZamestnanciSkup
         Dim naviaze As Integer
@@ -149,7 +149,7 @@ Partial Public Class frmZamestnanci
         myFrm = Nothing
     End Sub
 
-    Private Sub gridPrOrg_OnOdstranit()
+    Private Sub gridPrOrg_OnOdstranit() Handles gridPrOrg.OnOdstranit
         Dim aCisObj As ZamOrg
         Dim newDeletedPos As Integer
 
@@ -188,7 +188,7 @@ Partial Public Class frmZamestnanci
         End If
     End Sub
 
-    Private Sub gridPrOrg_OnOpravit()
+    Private Sub gridPrOrg_OnOpravit() Handles gridPrOrg.OnOpravit
         Dim aCisObj As zamOrg
         Dim myFrm As New FrmZamestnanciOrg
         Dim naviaze As Integer
@@ -254,7 +254,7 @@ Partial Public Class frmZamestnanci
         myFrm = Nothing
     End Sub
 
-    Private Sub gridPrZam_OnOdstranit()
+    Private Sub gridPrZam_OnOdstranit() Handles gridPrZam.OnOdstranit
         Dim aCisObj As ZamList
         Dim newDeletedPos As Integer
 

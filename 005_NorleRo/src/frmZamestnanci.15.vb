@@ -565,7 +565,7 @@ Partial Public Class frmZamestnanci
 
     End Sub
 
-    Private Sub gridInePriplPreddef_OnVlozit()
+    Private Sub gridInePriplPreddef_OnVlozit() Handles gridInePriplPreddef.OnVlozit
 
         Dim frm As New frmZamestnanciPriplPreddef
         If Me.netBrowseDetail1.NovyZaznam Then
@@ -614,7 +614,7 @@ Partial Public Class frmZamestnanci
 
     End Sub
 
-    Private Sub gridInePriplPreddef_OnOpravit()
+    Private Sub gridInePriplPreddef_OnOpravit() Handles gridInePriplPreddef.OnOpravit
 
         Dim InePriplPreddef As InePriplZamPreddef
         Dim frm As New frmZamestnanciPriplPreddef
@@ -666,7 +666,7 @@ Partial Public Class frmZamestnanci
 
     End Sub
 
-    Private Sub gridInePriplPreddef_OnOdstranit()
+    Private Sub gridInePriplPreddef_OnOdstranit() Handles gridInePriplPreddef.OnOdstranit
 
         Dim InePriplPreddef As InePriplZamPreddef
         Dim tCurPos As Integer

@@ -350,7 +350,7 @@ Partial Public Class frmZamestnanci
     ''' Deletes the selected absence-end row after confirmation. An empty table or a failed
     ''' FrmCreateCisObj leaves everything unchanged.
     ''' </summary>
-    Private Sub gridZamPrerusKon_OnOdstranit()
+    Private Sub gridZamPrerusKon_OnOdstranit() Handles gridZamPrerusKon.OnOdstranit
         ' The position before deletion is kept so the cursor can be put back near the removed row
         ' afterwards.
         Dim Pozicia As Integer = gridZamPrerusKon.GetGridPosition

@@ -241,7 +241,7 @@ Partial Public Class frmZamestnanci
     End Sub
 
 
-    Private Sub gridZamPlan_OnOdstranit()
+    Private Sub gridZamPlan_OnOdstranit() Handles gridZamPlan.OnOdstranit
         Dim mZamPlan As CalriTro.ZamPlan
         ' The position is saved before the delete so the grid can return near the same place
         ' afterwards.
@@ -291,7 +291,7 @@ Partial Public Class frmZamestnanci
     End Sub
 
 
-    Private Sub gridZamPlan_OnOpravit()
+    Private Sub gridZamPlan_OnOpravit() Handles gridZamPlan.OnOpravit
         Dim frmZamestnanciZamPlanOprava As New frmZamestnanciPlan
         Dim mZamPlan As CalriTro.ZamPlan
 
