@@ -1,0 +1,90 @@
+Imports System.IO
+Imports System.Reflection
+Imports System.Windows.Forms
+Imports ZaltaZo
+Imports ZaltazoService
+
+''' <summary>
+''' ZaltaZo's start (settings, terminal lists, main window with its schedule timer) and the record
+''' check of trans.rep. The main window opens under Xvfb; the database is the stand-in's SVYDO.
+''' </summary>
+Public Class ZaltaZoTests
+
+    Private Shared Function Pole(Of T)(o As Object, meno As String) As T
+        Dim b As BindingFlags = BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public
+        Dim p As PropertyInfo = o.GetType().GetProperty(meno, b)
+        ' controls declared WithEvents are properties
+        If p IsNot Nothing Then Return CType(p.GetValue(o), T)
+        Return CType(o.GetType().GetField(meno, b).GetValue(o), T)
+    End Function
+
+    Private Shared Function KontrolaRiadku(f As frmMain, ByRef riadok As String) As Boolean
+        Dim args() As Object = {riadok, ""}
+        Dim ok As Boolean = CBool(GetType(frmMain).GetMethod("KontrolaRiadku", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, args))
+        riadok = CStr(args(0))
+        Return ok
+    End Function
+
+    ''' <summary>As Sub Main: settings and terminal lists from a ZaltaZo folder, then the main window.</summary>
+    Private Shared Function Spusti(uploadTime As String) As frmMain
+        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-ui-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(d, "Phantom"))
+        File.WriteAllLines(Path.Combine(d, "ZoznamTermT.dat"), {"#CLOCK|PEP", "01|1|IP|9600|3001|127.0.0.1|100|CNB|1|Vratnica|001|1|1||"})
+        Dim x As New CXMLINI(Path.Combine(d, "ZaltaZo.xml"))
+        x.SaveSetting("conn", "Server", "127.0.0.1")
+        x.SaveSetting("conn", "Database", "SVYDO")
+        x.SaveSetting("trans", "UploadTime", uploadTime)
+        Module1.gDirZaltaZo = d
+        Main.gSuborXML = Path.Combine(d, "ZaltaZo.xml")
+        Main.gSuborLOG = Path.Combine(d, "ZaltaZo.log")
+        Module1.gLogFile = Main.gSuborLOG
+        Assert.Equal("0", CParam.ReadParam(Main.gSuborXML, d))
+        Module1.ReadKonfTIMEPROX(Nothing, Module1.gTableConfigT)
+        Module1.ReadKonfMASTER(Nothing, Module1.gTableConfigM)
+        Main.gParamXMLConfig.TerminalTimeprox = True
+        Main.gParamXMLConfig.TerminalTimeproxKonf = Module1.gTableConfigT.Rows.Count > 0
+        Dim f As New frmMain
+        f.Show()
+        Application.DoEvents()
+        Return f
+    End Function
+
+    <Fact>
+    Public Sub Start_HlavneOknoSpustiCasovacPlanovanychCinnosti()
+        Dim f As frmMain = Spusti("23:00")
+        Try
+            Assert.Contains("Spustený", Pole(Of Label)(f, "lblTimerIne").Text)
+            Dim info As DataTable = Pole(Of DataTable)(f, "mTableInfo")
+            Assert.Contains(info.Rows.Cast(Of DataRow), Function(r) CStr(r("Hodnota") & "").Contains("127.0.0.1"))
+            Assert.Equal("01", Module1.gTableConfigT.Rows(0)("CLOCK"))
+        Finally
+            f.Dispose()
+        End Try
+        ' without a scheduled job the timer stays stopped
+        f = Spusti("")
+        Try
+            Assert.Contains("Zastavený", Pole(Of Label)(f, "lblTimerIne").Text)
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub KontrolaRiadku_ZaznamTransRep()
+        Dim f As New frmMain
+        Try
+            Dim r As String = "01 00001234 08:30 15/12/26 X"
+            Assert.True(KontrolaRiadku(f, r))
+            Assert.Equal("01 00001234 08:30 15/12/26 OT", r)
+            r = "01 00001234 08:30 15/12/26 O12" : Assert.True(KontrolaRiadku(f, r))
+            r = "--- CLOCK 01 ---" : Assert.True(KontrolaRiadku(f, r))
+            r = "01 000000 08:30 15/12/26 IN" : Assert.False(KontrolaRiadku(f, r))
+            r = "01 00001234 08:30 15/12/26 OXY" : Assert.False(KontrolaRiadku(f, r))
+            r = "01 00001234  08:30 15/12/26 IN" : Assert.False(KontrolaRiadku(f, r))
+            r = "01 00001234 8:3x 15/12/26 IN" : Assert.False(KontrolaRiadku(f, r))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
+End Class
