@@ -89,6 +89,11 @@ Public Class CDataGridAColumn
         Dim colorFormat As Boolean = False
 
 
+        ' Mono's grid may still paint a row that a filter or a delete has just taken from the list.
+        If rowNum >= source.Count Then
+            g.FillRectangle(backBrush, bounds)
+            Return
+        End If
         value = Me.GetColumnValueAtRow(source, rowNum)
         celyObjekt = source.List.Item(rowNum)
         If value IsNot Nothing Then

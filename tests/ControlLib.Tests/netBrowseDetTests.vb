@@ -75,4 +75,31 @@ Public Class netBrowseDetTests
         Assert.True(b.ButtonOpravit.Enabled)
         mForm.Close()
     End Sub
+
+    <Fact>
+    Public Sub ZuzenieZoznamuFiltromSaPrekresliBezChyby()
+        Dim t As New DataTable("dsTest")
+        t.Columns.Add("Kod")
+        For i As Integer = 1 To 4
+            t.Rows.Add(CStr(i))
+        Next
+        Dim v As New DataView(t)
+        Dim stlpce As New Collection
+        stlpce.Add(New CDataGridAColumn("Kod", "Kód", 50))
+        Dim chyba As Exception = Nothing
+        Dim h As New Threading.ThreadExceptionEventHandler(Sub(s, e) chyba = e.Exception)
+        AddHandler Application.ThreadException, h
+        Dim b As New netBrowseDet
+        mForm = New Form
+        mForm.Controls.Add(b)
+        mForm.Show()
+        b.Init(eBrowseDetailMod.modZobraz, v, stlpce)
+        Application.DoEvents()
+        v.RowFilter = "Kod < '3'"
+        mForm.Refresh()
+        Application.DoEvents()
+        mForm.Close()
+        RemoveHandler Application.ThreadException, h
+        Assert.Null(chyba)
+    End Sub
 End Class

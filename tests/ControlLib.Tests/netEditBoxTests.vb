@@ -2,6 +2,9 @@ Imports System.Globalization
 Imports System.Windows.Forms
 Imports ControlLib
 
+' WinForms and libgdiplus under Mono are not safe to drive from several test threads at once.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 Public Class netEditBoxTests
     ' PovolenyZnak is the rule TextBox1_KeyPress applies to every typed character.
     Private Class Box
