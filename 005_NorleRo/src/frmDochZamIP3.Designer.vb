@@ -1,4 +1,4 @@
-Partial Class frmDochZamIP3
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class frmDochZamIP3
     Inherits System.Windows.Forms.Form
 
     'Form overrides dispose to clean up the component list.

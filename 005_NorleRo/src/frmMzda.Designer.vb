@@ -1,6 +1,6 @@
 Imports ControlLib
 
-Partial Class frmMzda
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class frmMzda
     Inherits System.Windows.Forms.Form
 
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -1,4 +1,4 @@
-Partial Class frmPSMasterZmenaKodu
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class frmPSMasterZmenaKodu
 
 #Region " Windows Form Designer generated code "
 

@@ -1,4 +1,4 @@
-Partial Public Class frmSnimaceZaradenie
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Public Class frmSnimaceZaradenie
     Inherits System.Windows.Forms.Form
 
 #Region " Windows Form Designer generated code "

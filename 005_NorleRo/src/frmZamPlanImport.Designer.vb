@@ -1,4 +1,4 @@
-Partial Class frmZamPlanImport
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> Partial Class frmZamPlanImport
     Inherits AfrmOkZrusit
 
     'Form overrides dispose to clean up the component list.
