@@ -5,8 +5,10 @@ Imports ZaltazoService
 ''' <summary>
 ''' The service's jobs and the rules they rest on: ZaltaZo.xml through CParam.ReadParam, the terminal
 ''' list, the record formats of trans.rep, and the download of punches into the SVYDO database of
-''' the stand-in (stubs/start-db starts it before the tests).
+''' the stand-in (stubs/start-db starts it before the tests). Both test classes share the module's
+''' globals, so they run one after the other (collection Module1).
 ''' </summary>
+<Collection("Module1")>
 Public Class PrenosTests
 
     Private Shared Function Adresar() As String

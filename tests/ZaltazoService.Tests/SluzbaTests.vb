@@ -1,0 +1,54 @@
+Imports System.IO
+Imports ZaltazoService
+
+''' <summary>
+''' The service as the service manager runs it: OnStart with its settings, a timer pass that writes
+''' the presence overview from the database, OnStop.
+''' </summary>
+<Collection("Module1")>
+Public Class SluzbaTests
+
+    Private Class SluzbaNaSkusku
+        Inherits Global.ZaltazoService.ZaltazoService
+        Public Sub Spusti()
+            OnStart(New String() {})
+        End Sub
+        Public Sub Zastav()
+            OnStop()
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub Sluzba_StartPrechodCasovacaPrehladPritomnostiStop()
+        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-sluzba-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(d, "Phantom"))
+        Dim x As New CXMLINI(Path.Combine(d, "ZaltaZo.xml"))
+        x.SaveSetting("conn", "Server", "127.0.0.1")
+        x.SaveSetting("conn", "Database", "SVYDO")
+        x.SaveSetting("conn", "User", "sa")
+        x.SaveSetting("conn", "Pwd", New Crypto("YOUR_CRYPTO_KEY_").StringEncrypt("svydo"))
+        x.SaveSetting("ZaltazoService", "TSInterval", "1")
+        x.SaveSetting("ZaltazoService", "TSDirPrit", d)
+        Dim log As String = Path.Combine(d, "sluzba.log")
+        File.WriteAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ZaltazoService.xml"),
+                          "<cfg><ZaltaZoDirectory>" & d & "</ZaltaZoDirectory><ServiceLogFile>" & log & "</ServiceLogFile></cfg>")
+        Dim csv As String = Path.Combine(d, "PrehladPrit.csv")
+
+        Dim s As New SluzbaNaSkusku
+        s.Spusti()
+        Dim koniec As Date = Now.AddSeconds(30)
+        Do While Not File.Exists(csv) AndAlso Now < koniec
+            Threading.Thread.Sleep(200)
+        Loop
+        Threading.Thread.Sleep(500)
+        s.Zastav()
+
+        Dim riadky() As String = File.ReadAllLines(csv)
+        Assert.Equal("Os. číslo;Zamestnanec;Príchod;Odchod;PNP;Stav", riadky(1))
+        Dim protokol As String = File.ReadAllText(log)
+        Assert.Contains("Načítanie parametrov z adresara ZaltaZo", protokol)
+        Assert.Contains("Ukončenie služby", protokol)
+        Assert.True(File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Phantom", "ZaltaZoTest.tst")))
+    End Sub
+
+End Class
