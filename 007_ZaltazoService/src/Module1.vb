@@ -115,7 +115,8 @@ Public Module Module1
 #Region "protokol"
     ''' <summary>
     ''' Zapise riadok s casom do protokolu sluzby; s EventLog aj do protokolu udalosti. Ak je zadany
-    ''' subor chyby komunikacneho programu, jeho obsah sa pripise a subor sa odstrani.
+    ''' subor chyby komunikacneho programu, pripise sa jeho obsah (subor ostava; komunikacny program
+    ''' ho pri dalsom spusteni nahradi).
     ''' </summary>
     Public Sub ZapisLogFile(ByVal Text As String, ByVal EventLog As Boolean, ByVal Typ As EventLogEntryType, ByVal SuborChyby As String)
         Dim subor As String = gLogFile
@@ -125,7 +126,6 @@ Public Module Module1
                 sw.WriteLine(Format(Now, "dd.MM.yyyy HH:mm:ss") & " " & Text)
                 If SuborChyby <> "" AndAlso File.Exists(SuborChyby) Then
                     sw.WriteLine(File.ReadAllText(SuborChyby, System.Text.Encoding.Default))
-                    File.Delete(SuborChyby)
                 End If
             End Using
         Catch ex As Exception
@@ -249,15 +249,15 @@ Public Module Module1
 
 #Region "komunikacny program"
     ''' <summary>
-    ''' Podla ComApp nastavi subory komunikacneho programu: "P" Phantom32.exe, "F" fantom.exe, inak
+    ''' Podla ComApp nastavi subory komunikacneho programu: "P" Phant32.exe, "F" Fantom.exe, inak
     ''' kniznica Fantom.dll (CommDll). Chybu hlasi subor fantom.err, protokol je fantom.log.
     ''' </summary>
     Public Sub NastavComApp()
         Select Case gParamXMLConfig.ComApp
             Case "P"
-                gParamXMLConfig.PhantomFile = "Phantom32.exe"
+                gParamXMLConfig.PhantomFile = "Phant32.exe"
             Case "F"
-                gParamXMLConfig.PhantomFile = "fantom.exe"
+                gParamXMLConfig.PhantomFile = "Fantom.exe"
             Case Else
                 gParamXMLConfig.PhantomFile = "Fantom.dll"
         End Select

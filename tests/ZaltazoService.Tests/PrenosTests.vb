@@ -62,7 +62,7 @@ Public Class PrenosTests
         Assert.Equal(30, Module1.gParamXMLConfig.TSInterval)
         ' a key not in the file gives ReadParam's default
         Assert.Equal("P", Module1.gParamXMLConfig.ComApp)
-        Assert.Equal("Phantom32.exe", Module1.gParamXMLConfig.PhantomFile)
+        Assert.Equal("Phant32.exe", Module1.gParamXMLConfig.PhantomFile)
     End Sub
 
     <Fact>
