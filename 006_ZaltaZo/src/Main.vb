@@ -61,7 +61,7 @@ Public Module Main
 #Region "start"
     ''' <summary>
     ''' Nacita ZaltaZo.xml (pri chybe z jeho zalohy), terminaly, master.dat a Net2.dat a otvori
-    ''' hlavne okno. Prepinace prikazoveho riadku cita frmMain pri nacitani.
+    ''' hlavne okno, s prepinacom /OS vydaj stravy. Ostatne prepinace cita frmMain pri nacitani.
     ''' </summary>
     Public Sub Main()
         Application.EnableVisualStyles()
@@ -98,7 +98,12 @@ Public Module Main
             gTableMasterInfo.Columns.Add(s, GetType(String))
         Next
 
-        Application.Run(New frmMain)
+        ' /OS: vydaj stravy (jedalen) namiesto hlavneho okna
+        If Array.Exists(Environment.GetCommandLineArgs, Function(a) UCase(a) = "/OS") Then
+            Application.Run(New frmOSVyberDruh)
+        Else
+            Application.Run(New frmMain)
+        End If
     End Sub
 #End Region
 
