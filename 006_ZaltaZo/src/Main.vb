@@ -91,6 +91,8 @@ Public Module Main
         NacitajZoznamPrerMaster()
         gParamXMLConfig.TerminalPF = Directory.Exists(dir & "ZberPF")
         gParamXMLConfig.N2On = If(Directory.Exists(dir & "Net2"), "1", "0")
+        ' citacka kariet vydaja stravy: "0" terminal, "1" USB citacka, "1E" USB citacka s Enter
+        gParamXMLConfig.StrSysUSB = New CXMLINI(gSuborXML).GetSetting("strsys", "StrSysUSB", "0")
         NacitajZoznamPrerNet2()
 
         gTableMasterInfo = New DataTable
