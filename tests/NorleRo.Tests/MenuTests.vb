@@ -1,0 +1,76 @@
+Imports NorleRo
+Imports System.Windows.Forms
+
+''' <summary>
+''' The main window behind the licence check: the seeded administrator logged in as frmLogin does it
+''' (NastavParamPrihlasZam), the licence values the check hands on once it has passed, then frmMain
+''' and each of its menu items. Every form an item opens is closed again as soon as it shows.
+''' Needs a screen (xvfb-run) and the database stand-in.
+''' </summary>
+Public Class MenuTests
+
+    <Fact(Skip:="waits for ControlLib (netBrowseDet over an empty table throws from Mono's DataGrid.Edit when it gets focus; SetGridPosition before the form shows) and CalriTro's embedded message dictionary SlovnikMsg.xml")>
+    Public Sub MenuFrmMain_KazdaPolozkaOtvoriFormularBezVynimky()
+        ' the date and time formats the program asks for at its start (d.M.yyyy, H:mm:ss)
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sk-SK")
+        Dim asm = GetType(CGlobalFrm).Assembly
+        Dim gl As New CalriTro.CGlobalLibrary
+        asm.GetType("NorleRo.Main").GetField("GlobalLib").SetValue(Nothing, gl)
+        asm.GetType("NorleRo.Main").GetField("Global").SetValue(Nothing, New CGlobalFrm)
+        gl.NacitajSlovnikMsg()
+        Dim t1 As String = "", t2 As String = "", t3 As String = ""
+        Assert.True(gl.NacitajXMLNastavenia(True, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SvydoDB.xml"), t1, t2, t3), t1)
+        Dim chyba As String = ""
+        Assert.True(gl.OpenDBConnection(chyba, "20060511", False), chyba)
+        gl.NacitajDBNastavenia()
+        Dim zamOp As New CalriTro.ZamestnanecOp
+        zamOp.Init(gl.DBConnection, False, "Login='Admin'", "", False)
+        zamOp.LoadData()
+        Dim err As String = ""
+        Assert.True(gl.NastavParamPrihlasZam(zamOp.CreateCisObj(zamOp.cisDataTable.Rows(0)), err), err)
+        ' behind the licence check
+        gl.Nastavenia.NastaveniaLicenc.PocetZam = 9999
+        gl.Nastavenia.NastaveniaLicenc.Verzia = "1"
+        gl.Nastavenia.NastaveniaLicenc.PAM = "1"
+
+        Dim chyby As New List(Of String)
+        Dim otvorene As New List(Of String)
+        AddHandler Application.ThreadException, Sub(s, e) chyby.Add(e.Exception.ToString)
+        Dim zatvor As New Timer With {.Interval = 300}
+        AddHandler zatvor.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If TypeOf f Is frmMain OrElse Not f.Visible Then Continue For
+                                        otvorene.Add(f.GetType.Name)
+                                        f.Close()
+                                    Next
+                                End Sub
+        zatvor.Start()
+        Dim fMain As New frmMain
+        Assert.True(fMain.Init)
+        fMain.Show()
+        Application.DoEvents()
+        Dim polozky As New List(Of MenuItem)
+        Dim zber As Action(Of Menu.MenuItemCollection) = Nothing
+        zber = Sub(c)
+                   For Each m As MenuItem In c
+                       If m.MenuItems.Count > 0 Then zber(m.MenuItems) Else If m.Enabled AndAlso m.Visible Then polozky.Add(m)
+                   Next
+               End Sub
+        zber(fMain.Menu.MenuItems)
+        For Each m In polozky
+            If m.Text.StartsWith("Koniec") Then Continue For
+            Try
+                m.PerformClick()
+                Application.DoEvents()
+            Catch ex As Exception
+                chyby.Add(m.Text & ": " & ex.ToString)
+            End Try
+        Next
+        zatvor.Stop()
+        fMain.Close()
+        gl.CloseDBConnection()
+        IO.File.WriteAllText(IO.Path.Combine(IO.Path.GetTempPath(), "norlero-menu.txt"), String.Join(vbLf, otvorene) & vbLf & "----" & vbLf & String.Join(vbLf & vbLf, chyby))
+        Assert.Empty(chyby)
+    End Sub
+
+End Class
