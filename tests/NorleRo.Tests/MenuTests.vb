@@ -58,7 +58,8 @@ Public Class MenuTests
                End Sub
         zber(fMain.Menu.MenuItems)
         For Each m In polozky
-            If m.Text.StartsWith("Koniec") Then Continue For
+            ' Koniec ends the program; the Jazyk items switch the language and write it to SvydoApp.xml
+            If m.Text.StartsWith("Koniec") OrElse (m.Parent IsNot Nothing AndAlso TypeOf m.Parent Is MenuItem AndAlso CType(m.Parent, MenuItem).Text = "Jazyk") Then Continue For
             Try
                 m.PerformClick()
                 Application.DoEvents()

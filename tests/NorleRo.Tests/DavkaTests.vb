@@ -1,0 +1,59 @@
+Imports System.Data.SqlClient
+
+''' <summary>
+''' A batch job of the program itself (Main.lw with a mode, no window): /EXPORTZAM1 writes the
+''' employees who hold a card and are employed today to DirExport\zozzamest.txt, for the
+''' terminals. The program runs from a copy of its folder whose SvydoDB.xml names the administrator
+''' that batch modes log in with (AdmLogin) and whose SvydoApp.xml names DirExport.
+''' </summary>
+Public Class DavkaTests
+
+    Private Shared Sub Sql(gl As CalriTro.CGlobalLibrary, prikaz As String, ParamArray hodnoty() As Object)
+        Using cmd As New SqlCommand(prikaz, gl.DBConnection.DBConnMSS)
+            For i = 0 To hodnoty.Length - 1
+                cmd.Parameters.AddWithValue("@p" & i, hodnoty(i))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ExportZam1_ZamestnanciSKartouDoSuboru()
+        Dim bin As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim d As String = IO.Path.Combine(IO.Path.GetTempPath(), "norlero-davka-" & Guid.NewGuid.ToString("N"))
+        IO.Directory.CreateDirectory(d)
+        For Each f In IO.Directory.GetFiles(bin)
+            IO.File.Copy(f, IO.Path.Combine(d, IO.Path.GetFileName(f)))
+        Next
+        IO.File.WriteAllText(IO.Path.Combine(d, "SvydoDB.xml"), "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf & "<cfg>" & vbLf &
+            "  <Server>127.0.0.1</Server><Database>SVYDO</Database><User>svydo</User><Pwd></Pwd><Autentif>SQL</Autentif>" & vbLf &
+            "  <AdmLogin>Admin</AdmLogin><AdmPwd></AdmPwd>" & vbLf & "</cfg>" & vbLf)
+        IO.File.WriteAllText(IO.Path.Combine(d, "SvydoApp.xml"), "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf & "<cfg>" & vbLf & "  <DirExport>" & d & "</DirExport>" & vbLf & "</cfg>" & vbLf)
+
+        Dim gl As New CalriTro.CGlobalLibrary
+        Dim t1 As String = "", t2 As String = "", t3 As String = ""
+        Assert.True(gl.NacitajXMLNastavenia(False, IO.Path.Combine(d, "SvydoDB.xml"), t1, t2, t3), t1)
+        Dim chyba As String = ""
+        Assert.True(gl.OpenDBConnection(chyba, "20060511", False), chyba)
+        Sql(gl, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam, DatNastup) VALUES (@p0, @p1, @p2, @p3, @p4)", "TEST01", "Jana", "Nova", "0099", New Date(2020, 1, 1))
+        Sql(gl, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam, DatNastup, DatVystup) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)", "TEST02", "Eva", "Stara", "0098", New Date(2020, 1, 1), New Date(2021, 1, 1))
+        Dim riadky() As String
+        Try
+            Dim psi As New ProcessStartInfo("mono", """" & IO.Path.Combine(d, "NorleRo.exe") & """ /EXPORTZAM1") With {.UseShellExecute = False, .WorkingDirectory = d, .RedirectStandardError = True, .RedirectStandardOutput = True}
+            psi.EnvironmentVariables("MONO_IOMAP") = "all"
+            psi.EnvironmentVariables("LANG") = "sk_SK.UTF-8"
+            Using p = Process.Start(psi)
+                Dim vystup As String = p.StandardOutput.ReadToEnd() & p.StandardError.ReadToEnd()
+                Assert.True(p.WaitForExit(120000))
+                Assert.True(p.ExitCode = 0, vystup)
+            End Using
+            riadky = IO.File.ReadAllLines(IO.Path.Combine(d, "zozzamest.txt"))
+        Finally
+            Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo IN (@p0, @p1)", "TEST01", "TEST02")
+            gl.CloseDBConnection()
+            IO.Directory.Delete(d, True)
+        End Try
+        Assert.Equal(New String() {"TEST01;Jana;Nova;0099;"}, riadky)
+    End Sub
+
+End Class
