@@ -53,7 +53,9 @@ Public Class DavkaTests
             gl.CloseDBConnection()
             IO.Directory.Delete(d, True)
         End Try
-        Assert.Equal(New String() {"TEST01;Jana;Nova;0099;"}, riadky)
+        ' other rows of the shared database may stand beside them
+        Assert.Contains("TEST01;Jana;Nova;0099;", riadky)
+        Assert.DoesNotContain(riadky, Function(r) r.StartsWith("TEST02;"))
     End Sub
 
 End Class
