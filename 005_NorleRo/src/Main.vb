@@ -205,6 +205,8 @@ Module Main
         Dim cposl As String
         Dim nolw As String = ""     '     spracovanie je spustane programom 
         Dim domain As System.AppDomain = System.AppDomain.CurrentDomain
+        AddHandler domain.UnhandledException, AddressOf OnDomainException
+        AddHandler Application.ThreadException, AddressOf OnThreadException
 
         Parameters = NorleRo.Main.GetCommandLineArgs
         Dim cemail As String = ""
