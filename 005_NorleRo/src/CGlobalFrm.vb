@@ -1725,7 +1725,7 @@ Public Class CGlobalFrm
         End If
         frmDoch.ObdobieDo = ObdobieDo
         frmDoch.ObdobieOd = ObdobieOd
-        frmDoch.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eOrg
+        frmDoch.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eZoznamOrg
         frmDoch.ModZobrazFrm = frmDochZam.eModFrm.bilancia
         frmDoch.Init()
 

@@ -291,7 +291,7 @@ Partial Public Class frmDochZam
         Dim VyberZam As Boolean
 
         Select Case SpracovaniePodla
-            Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
+            Case CGlobalLibrary.eSpracovaniePodla.eVsetciZam
                 VyberZam = True
 
                 'PRISTUP K PODRIADENYM ZAMESTNANCOM
@@ -321,12 +321,12 @@ Partial Public Class frmDochZam
                 ' units.
                 WhereSQ = "dsZamestnanec.KodOrg like '" & Replace(OrgUtvar, "'", "''") & "'"
                 VyberZam = True
-            Case CGlobalLibrary.eSpracovaniePodla.eOrg
+            Case CGlobalLibrary.eSpracovaniePodla.eZoznamOrg
                 If Not ZoznamOrg Is Nothing Then
                     WhereSQ = CalriTro.CGlobalLibrary.VratWhereOrg(ZoznamOrg, "dsZamestnanec")
                     VyberZam = True
                 End If
-            Case CGlobalLibrary.eSpracovaniePodla.eSkup
+            Case CGlobalLibrary.eSpracovaniePodla.eZoznamSkup
                 If Not ZoznamSkup Is Nothing Then
                     WhereSQ = CalriTro.CGlobalLibrary.VratWhereSkup(ZoznamSkup, "dsZamestnanec")
                     VyberZam = True

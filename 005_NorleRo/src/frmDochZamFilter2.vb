@@ -405,7 +405,7 @@ Partial Public Class frmDochZamFilter2
             Else
                 If Main.GlobalLib.Nastavenia.PPVedOS = "0" Then
                     'Zoznam org. stuktúr alebo skupin 
-                    Frm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eSkup
+                    Frm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZoznamSkup
                     ' Only codes of rows marked "1" are passed on. An empty list stops without
                     ' opening the processing window.
                     Dim ZoznamSkup As New ArrayList
@@ -422,7 +422,7 @@ Partial Public Class frmDochZamFilter2
                     Frm.ZoznamSkup = ZoznamSkup
                 Else
                     'Organizačné štruktúry
-                    Frm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eOrg
+                    Frm.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZoznamOrg
                     Dim ZoznamOrg As New ArrayList
                     For Each row As DataRow In TableZoznamOrg.Rows
                         If row.Item("Spracovat") = "1" Then

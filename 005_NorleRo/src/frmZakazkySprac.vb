@@ -212,7 +212,7 @@ Public Class frmZakazkySprac
             aZam = New ArrayList
 
             Select Case SpracovaniePodla
-                Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
+                Case CGlobalLibrary.eSpracovaniePodla.eVsetciZam
                     lOprOK = True
                     Select Case GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava
                         ' Rights "0" and "Z" get no list at all, and rights "1" to "3" are
@@ -372,7 +372,7 @@ Public Class frmZakazkySprac
                 End With
             Else
                 Select Case SpracovaniePodla
-                    Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
+                    Case CGlobalLibrary.eSpracovaniePodla.eVsetciZam
                         'V tabuľke Zamestnanec sa nenašiel žiadny spracovávaný zamestnanec
                         CMsgText.MessageWDS("152")
                     Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
@@ -1529,7 +1529,7 @@ Public Class frmZakazkySprac
         ' Here OrgUtvar goes into LIKE, so a trailing "%" acts as a wildcard rather than meaning
         ' subordinate units.
         Select Case SpracovaniePodla
-            Case CGlobalLibrary.eSpracovaniePodla.eJedenZam
+            Case CGlobalLibrary.eSpracovaniePodla.eVsetciZam
                 lOprOK = True
                 Select Case GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava
                     Case "0", "Z"
