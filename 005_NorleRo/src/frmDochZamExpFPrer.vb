@@ -95,7 +95,7 @@ Public Class frmDochZamExpFPrer
 
         Dim colstyles1 As Collection
         NastavGrid(colstyles1)
-        netBrowseDetail1.Init(eBrowseDetailMod.modZobraz, TableZoznam, colstyles1)
+        netBrowseDetail1.Init(eBrowseDetailMod.modEditacia, TableZoznam, colstyles1)
         netBrowseDetail1.SetLastColWidth()
         netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
         netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnOdstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))

@@ -260,7 +260,7 @@ Public Class frmDochZamExpZozPrer
 
         NastavGrid(gridColumns)
 
-        ModFormulara = eBrowseDetailMod.modZobraz
+        ModFormulara = eBrowseDetailMod.modEditacia
         netBrowseDetail1.Init(ModFormulara, TableZoznam, gridColumns)
         netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
         netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))

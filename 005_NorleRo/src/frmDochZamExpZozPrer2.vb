@@ -127,7 +127,7 @@ Public Class frmDochZamExpZozPrer2
         Dim colstyles As Collection
         NastavGrid(colstyles)
 
-        ModFormulara = ControlLib.eBrowseDetailMod.modZobraz
+        ModFormulara = ControlLib.eBrowseDetailMod.modEditacia
         netBrowseDetail1.Init(ModFormulara, Me.TableZoznam, colstyles)
         ' Column index 2 is NazovPrerus, the only column sized to fill the remaining width.
         netBrowseDetail1.SetAutoColWidth(2, False)

@@ -112,7 +112,7 @@ Public Class frmDochZamExpZozPrer46
         NastavGrid(arrZoznam)
         NastavGrid(arrZoznamO)
 
-        gridKD.Init(eBrowseDetailMod.modZobraz, TableZoznamPrerKD, arrZoznamKD)
+        gridKD.Init(eBrowseDetailMod.modEditacia, TableZoznamPrerKD, arrZoznamKD)
         gridKD.SetLastColWidth()
 
         gridKD.ButtonText(netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
@@ -120,7 +120,7 @@ Public Class frmDochZamExpZozPrer46
         gridKD.ButtonOdstranit.Top = 70
         gridKD.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
-        gridO.Init(eBrowseDetailMod.modZobraz, TableZoznamIneOdprac, arrZoznamO)
+        gridO.Init(eBrowseDetailMod.modEditacia, TableZoznamIneOdprac, arrZoznamO)
         gridO.SetLastColWidth()
 
         gridO.ButtonText(netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
@@ -235,7 +235,7 @@ Public Class frmDochZamExpZozPrer46
     Private Sub gridKD_OnVlozit() Handles gridKD.OnVlozit
 
         frmPKD = New frmPrerusenia
-        frmPKD.ModFormulara = eBrowseDetailMod.modEditacia
+        frmPKD.ModFormulara = eBrowseDetailMod.modVyber
         frmPKD.WhereString = "PrichodAN = 0 "
         frmPKD.MultiVyber = True
         If frmPKD.Init("", "") Then
@@ -250,7 +250,7 @@ Public Class frmDochZamExpZozPrer46
     Private Sub gridO_OnVlozit() Handles gridO.OnVlozit
 
         frmPO = New frmPrerusenia
-        frmPO.ModFormulara = eBrowseDetailMod.modEditacia
+        frmPO.ModFormulara = eBrowseDetailMod.modVyber
         ' Same filter as the first list, further limited to TypPrerus 1 or 2.
         frmPO.WhereString = "PrichodAN = 0 AND (TypPrerus ='1' OR TypPrerus ='2')"
         frmPO.MultiVyber = True

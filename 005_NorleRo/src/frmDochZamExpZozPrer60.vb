@@ -109,7 +109,7 @@ Public Class frmDochZamExpZozPrer60
         Dim colstyles1 As Collection
         NastavGrid(colstyles1)
 
-        gridKD.Init(ControlLib.eBrowseDetailMod.modZobraz, TableZoznam2, colstyles)
+        gridKD.Init(ControlLib.eBrowseDetailMod.modEditacia, TableZoznam2, colstyles)
         gridKD.SetLastColWidth()
 
         gridKD.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
@@ -118,7 +118,7 @@ Public Class frmDochZamExpZozPrer60
         gridKD.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
         gridKD.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
-        gridO.Init(ControlLib.eBrowseDetailMod.modZobraz, TableZoznam1, colstyles1)
+        gridO.Init(ControlLib.eBrowseDetailMod.modEditacia, TableZoznam1, colstyles1)
         gridO.SetLastColWidth()
 
         gridO.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))

@@ -773,7 +773,7 @@ Public Class frmDochZamFilter
     ''' </summary>
     Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
         frmO = New frmOrgStrukt
-        frmO.ModFormulara = eBrowseDetailMod.modZobraz
+        frmO.ModFormulara = eBrowseDetailMod.modVyber
         frmO.MultiVyber = True
         frmO.WhereString = GlobalLib.WherePrePristupNaOrgUtvar()
         If frmO.Init() Then frmO.ShowDialog(Me)

@@ -97,7 +97,7 @@ Public Class frmDochZamTlacZozPrer1
 
         Dim gStyles As Collection
         Call NastavGrid(gStyles)
-        ModFormulara = ControlLib.eBrowseDetailMod.modZobraz
+        ModFormulara = ControlLib.eBrowseDetailMod.modEditacia
         netBrowseDetail1.Init(ModFormulara, TableZoznam, gStyles)
         netBrowseDetail1.SetAutoColWidth(2, False)
 

@@ -132,7 +132,7 @@ Public Class frmDochZamTlacZozPrer2
         Dim colstyles As Collection = Nothing
         NastavGrid(colstyles)
 
-        ModFormulara = ControlLib.eBrowseDetailMod.modVyber
+        ModFormulara = ControlLib.eBrowseDetailMod.modEditacia
 
         netBrowseDetail1.Init(ModFormulara, TableZoznam, colstyles)
         netBrowseDetail1.SetAutoColWidth(2, False)

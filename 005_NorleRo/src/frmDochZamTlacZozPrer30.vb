@@ -141,14 +141,14 @@ Public Class frmDochZamTlacZozPrer30
         Me.NastavGrid1(polozkaZoznamCol)
         Me.NastavGrid2(polozkaZoznamCol2)
 
-        Me.gridPrerus.Init(eBrowseDetailMod.modZobraz, Me.TableZoznamPrerus, polozkaZoznamCol)
+        Me.gridPrerus.Init(eBrowseDetailMod.modEditacia, Me.TableZoznamPrerus, polozkaZoznamCol)
         Me.gridPrerus.SetLastColWidth()
         Me.gridPrerus.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
         Me.gridPrerus.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         Me.gridPrerus.ButtonOdstranit.Top = 70
         Me.gridPrerus.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
 
-        Me.gridPripl.Init(eBrowseDetailMod.modZobraz, Me.TableZoznamSumPripl, polozkaZoznamCol2)
+        Me.gridPripl.Init(eBrowseDetailMod.modEditacia, Me.TableZoznamSumPripl, polozkaZoznamCol2)
         Me.gridPripl.SetLastColWidth()
         Me.gridPripl.ButtonText(netBrowseDet.eButtons.btnVlozit, GlobalLib.PrelozTextSlovnik("Pridať", ""))
         Me.gridPripl.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))

@@ -934,7 +934,7 @@ Public Class frmHromKorOdpr
     ''' </summary>
     Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
         frmO = New frmSkupiny
-        frmO.ModFormulara = ControlLib.eBrowseDetailMod.modEditacia
+        frmO.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
         frmO.WhereString = Main.GlobalLib.WherePrePristupNaSkup()
         If frmO.Init("", "", True) Then
             frmO.ShowDialog(Me)

@@ -31,7 +31,7 @@ Partial Public Class frmNastavenia
 		' Assigning the WithEvents field hooks up frmPrerTlac1_OnVybranyZaznam, so picks made in
 		' the dialog reach this form. A local variable would not raise the handler.
 		frmPrerTlac1 = New NorleRo.frmPrerusenia
-		frmPrerTlac1.ModFormulara = ControlLib.eBrowseDetailMod.modZobraz
+		frmPrerTlac1.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
 		' Only records matching this filter are offered: PrichodAN = 0 and TypPrerus of '1' or
 		' '2'. The second print list uses the same filter.
 		frmPrerTlac1.WhereString = "PrichodAN = 0 AND (TypPrerus ='1' OR TypPrerus ='2')"
@@ -77,7 +77,7 @@ Partial Public Class frmNastavenia
 		' Same flow as the first print list. The WithEvents field routes picks to
 		' frmPrerTlac2_OnVybranyZaznam.
 		frmPrerTlac2 = New NorleRo.frmPrerusenia
-		frmPrerTlac2.ModFormulara = ControlLib.eBrowseDetailMod.modZobraz
+		frmPrerTlac2.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
 		frmPrerTlac2.WhereString = "PrichodAN = 0 AND (TypPrerus ='1' OR TypPrerus ='2')"
 		frmPrerTlac2.MultiVyber = True
 		If frmPrerTlac2.Init("", "") Then

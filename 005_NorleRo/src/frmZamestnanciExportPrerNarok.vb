@@ -54,7 +54,7 @@ Partial Public Class frmZamestnanciExportPrerNarok
 
         NastavGrid(colstyles)
 
-        ModFormulara = eBrowseDetailMod.modZobraz
+        ModFormulara = eBrowseDetailMod.modEditacia
         'inicializujeme browse
         netBrowseDetail1.Init(ModFormulara, TableZoznam, colstyles)
 
@@ -173,7 +173,7 @@ Partial Public Class frmZamestnanciExportPrerNarok
 
     Private Sub netBrowseDetail1_OnVlozit() Handles netBrowseDetail1.OnVlozit
         frmP = New frmPrerusenia
-        frmP.ModFormulara = eBrowseDetailMod.modEditacia
+        frmP.ModFormulara = eBrowseDetailMod.modVyber
         frmP.MultiVyber = True
         If frmP.Init("", "") Then
             frmP.ShowDialog(Me)

@@ -192,7 +192,7 @@ Public Class frmZoznamZam
 		' frmZ is held WithEvents so that selections raised while the dialog is open reach
 		' frmZ_OnVybranyZaznam. Clearing it afterwards ends that handling.
 		frmZ = New frmZamestnanci()
-		frmZ.ModFormulara = eBrowseDetailMod.modEditacia
+		frmZ.ModFormulara = eBrowseDetailMod.modVyber
 		frmZ.WhereString = WhereZam
 		If frmZ.Init("", "") Then
 			frmZ.ShowDialog(Me)
