@@ -83,7 +83,7 @@ Public Class frmVstupPrerusenia
 
         mCaption = Text
 
-        mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
+        mModFormulara = ControlLib.eBrowseDetailMod.modEditacia
 
         mInit = True
         mToolTipGrid.ReshowDelay = 0

@@ -99,7 +99,7 @@ Public Class frmHromKorOdpr
 
         Dim colstyles As Collection
         NastavGrid(colstyles)
-        netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.modVyber, TableZoznam, colstyles)
+        netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.modEditacia, TableZoznam, colstyles)
         netBrowseDetail1.SetLastColWidth()
         netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
         netBrowseDetail1.ButtonText(ControlLib.netBrowseDet.eButtons.btnOdstranit, Main.GlobalLib.PrelozTextSlovnik("Odobrať", ""))

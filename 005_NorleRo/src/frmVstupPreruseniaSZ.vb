@@ -63,7 +63,7 @@ Public Class frmVstupPreruseniaSZ
         Main.[Global].JazykovaVerzia(Me)
 
         mCaption = Me.Text
-        mModFormulara = ControlLib.eBrowseDetailMod.modZobraz
+        mModFormulara = ControlLib.eBrowseDetailMod.modEditacia
         ' While mInit is True, the change handlers do not start the OK-button blink caused by
         ' filling the filter boxes here. It is cleared only after a successful load.
         mInit = True

@@ -47,7 +47,7 @@ Public Class frmZoznamZam
 			ZoznamZamOp.VytvorTable(TableZoznam)
 		End If
 
-		ModFormulara = eBrowseDetailMod.modZobraz
+		ModFormulara = eBrowseDetailMod.modEditacia
 		netBrowseDetail1.Init(ModFormulara, TableZoznam, colstyles)
 
 		netBrowseDetail1.ButtonText(netBrowseDet.eButtons.btnVlozit, Main.GlobalLib.PrelozTextSlovnik("Pridať", ""))
