@@ -73,6 +73,35 @@ Public Class CADataGrid
 
     End Function
 
+    ''' <summary>
+    ''' Mono's grid sets no current cell before its handle exists, and over a list with no row it
+    ''' asks for the bounds of a row it does not hold (both threw): under Mono the handle is made
+    ''' first, and a list with no row has no position to set.
+    ''' </summary>
+    Public Shadows Property CurrentRowIndex() As Integer
+        Get
+            Return MyBase.CurrentRowIndex
+        End Get
+        Set(ByVal value As Integer)
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then
+                If ListManager IsNot Nothing AndAlso ListManager.Count = 0 Then Return
+                If Not IsHandleCreated Then CreateHandle()
+            End If
+            MyBase.CurrentRowIndex = value
+        End Set
+    End Property
+
+    ''' <summary>
+    ''' Mono's grid opens the current cell on focus even in a read-only grid with no row, and fails
+    ''' for want of that row; there is nothing to open then.
+    ''' </summary>
+    Protected Overrides Sub OnEnter(ByVal e As EventArgs)
+        Try
+            MyBase.OnEnter(e)
+        Catch ex As IndexOutOfRangeException When ListManager IsNot Nothing AndAlso ListManager.Count = 0
+        End Try
+    End Sub
+
     Public Sub ScrollToRow(ByVal row As Integer)
         If Me.DataSource Is Nothing = False Then
             ' This raises a LargeIncrement scroll with row as the new position. Without a

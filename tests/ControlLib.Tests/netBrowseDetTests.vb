@@ -102,4 +102,41 @@ Public Class netBrowseDetTests
         RemoveHandler Application.ThreadException, h
         Assert.Null(chyba)
     End Sub
+
+    ' a code list as NorleRo's forms build it: Init, then the row is set before the form shows
+    Private Function ZoznamPredZobrazenim(ByVal riadkov As Integer) As netBrowseDet
+        Dim t As New DataTable("dsTest")
+        t.Columns.Add("Kod")
+        For i As Integer = 1 To riadkov
+            t.Rows.Add(CStr(i))
+        Next
+        Dim stlpce As New Collection
+        stlpce.Add(New CDataGridAColumn("Kod", "Kód", 50))
+        Dim b As New netBrowseDet
+        mForm = New Form
+        mForm.Controls.Add(b)
+        b.Init(eBrowseDetailMod.modEditacia, t, stlpce)
+        Return b
+    End Function
+
+    <Fact>
+    Public Sub PrazdnyZoznamSaOtvoriAPrevezmeFokusBezChyby()
+        ' a code list of a new database: no row to set or to open when the grid gets the focus
+        Dim b As netBrowseDet = ZoznamPredZobrazenim(0)
+        b.SetGridPosition(0)
+        mForm.Show()
+        b.GridFocus()
+        Application.DoEvents()
+        Assert.Null(b.CurrentObject)
+        mForm.Close()
+    End Sub
+
+    <Fact>
+    Public Sub HladanyRiadokSaNastaviAjPredZobrazenim()
+        Dim b As netBrowseDet = ZoznamPredZobrazenim(3)
+        Assert.True(b.FindRow("Kod", "3"))
+        Assert.Equal(2L, b.GetPosition())
+        mForm.Show()
+        mForm.Close()
+    End Sub
 End Class
