@@ -479,8 +479,7 @@ Partial Public Class CGlobalLibrary
                 InyOrig = Replace(InyOrig, "'", "''")
                 filter = "TSK like '" & InyOrig & "'"
             Else
-                orig = Replace(orig, "'", "''")
-                filter = "TSK like '" & orig & "'"
+                filter = "TSK like '" & Replace(orig, "'", "''") & "'"
             End If
             rows = dsSlovnik.Tables(0).Select(filter)
             If rows.Length > 0 Then
