@@ -35,6 +35,7 @@ Public Class DavkaTests
         Assert.True(gl.NacitajXMLNastavenia(False, IO.Path.Combine(d, "SvydoDB.xml"), t1, t2, t3), t1)
         Dim chyba As String = ""
         Assert.True(gl.OpenDBConnection(chyba, "20060511", False), chyba)
+        Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo IN (@p0, @p1)", "TEST01", "TEST02")
         Sql(gl, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam, DatNastup) VALUES (@p0, @p1, @p2, @p3, @p4)", "TEST01", "Jana", "Nova", "0099", New Date(2020, 1, 1))
         Sql(gl, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam, DatNastup, DatVystup) VALUES (@p0, @p1, @p2, @p3, @p4, @p5)", "TEST02", "Eva", "Stara", "0098", New Date(2020, 1, 1), New Date(2021, 1, 1))
         Dim riadky() As String
@@ -42,10 +43,13 @@ Public Class DavkaTests
             Dim psi As New ProcessStartInfo("mono", """" & IO.Path.Combine(d, "NorleRo.exe") & """ /EXPORTZAM1") With {.UseShellExecute = False, .WorkingDirectory = d, .RedirectStandardError = True, .RedirectStandardOutput = True}
             psi.EnvironmentVariables("MONO_IOMAP") = "all"
             psi.EnvironmentVariables("LANG") = "sk_SK.UTF-8"
+            ' SvydoApp.xml in LocalApplicationData\SVYDO would come before the program folder's
+            psi.EnvironmentVariables("XDG_DATA_HOME") = d
             Using p = Process.Start(psi)
-                Dim vystup As String = p.StandardOutput.ReadToEnd() & p.StandardError.ReadToEnd()
-                Assert.True(p.WaitForExit(120000))
-                Assert.True(p.ExitCode = 0, vystup)
+                Dim vystup = p.StandardOutput.ReadToEndAsync()
+                Dim chyby = p.StandardError.ReadToEndAsync()
+                If Not p.WaitForExit(120000) Then p.Kill() : Assert.Fail("a window waits for an answer")
+                Assert.True(p.ExitCode = 0, vystup.Result & chyby.Result)
             End Using
             riadky = IO.File.ReadAllLines(IO.Path.Combine(d, "zozzamest.txt"))
         Finally
