@@ -1,45 +1,77 @@
 Option Compare Text
 
-Imports ControlLib
-
 ''' <summary>
-''' List of the errors found while attendance was processed (TableChyby of frmDochZam: employee,
-''' day, error). OK or a double click returns the chosen employee's number in OsCislo.
+''' List of the errors that the attendance processing found (frmDochZam's mTableChyby: employee,
+''' day, error code and description). OK hands back the personal number of the chosen row, and
+''' frmDochZam then shows that employee's attendance.
 ''' </summary>
 Public Class frmDochZamChyba
-    Inherits AfrmOkZrusit
+    Inherits NorleRo.AfrmOkZrusit
 
+    ''' <summary>
+    ''' The caller fills this before Init: OsCislo, PriezMeno, Den, Sviatok, Datum, Chyba, Popis.
+    ''' </summary>
     Public TableChyby As DataTable
+    ''' <summary>
+    ''' The personal number of the chosen row after OK; empty when the list was empty.
+    ''' </summary>
     Public OsCislo As String = ""
-    Private WithEvents gridChyby As New netBrowseDet With {.Dock = DockStyle.Fill, .GridOnly = True}
+
+    Public Sub New()
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
+    End Sub
 
     Public Function Init() As Boolean
-        Me.Text = Main.GlobalLib.PrelozTextSlovnik("Chyby spracovania dochádzky")
-        Me.ClientSize = New Size(760, 440)
-        Me.StartPosition = FormStartPosition.CenterParent
-        ResizeControls()
-        Dim pnl As New Panel With {.Left = 8, .Top = 8, .Width = cmdPotvrd.Left - 24, .Height = Me.ClientSize.Height - 16, .Anchor = AnchorStyles.Top Or AnchorStyles.Left Or AnchorStyles.Bottom Or AnchorStyles.Right}
-        pnl.Controls.Add(gridChyby)
-        Me.Controls.Add(pnl)
-        Dim colstyles As New Collection
-        For Each c In New String()() {New String() {"OsCislo", "Os. číslo", "70"}, New String() {"PriezMeno", "Meno", "160"}, New String() {"Datum", "Dátum", "80"},
-                                      New String() {"Den", "Deň", "40"}, New String() {"Chyba", "Chyba", "60"}, New String() {"Popis", "Popis", "2"}}
-            Dim oCol As New CDataGridAColumn With {.MappingName = c(0), .HeaderText = Main.GlobalLib.PrelozTextSlovnik(c(1)), .Width = CInt(c(2)), .NullText = ""}
-            colstyles.Add(oCol)
-        Next
-        gridChyby.Init(eBrowseDetailMod.modZobraz, TableChyby, colstyles)
-        gridChyby.SetLastColWidth()
+        Dim colstyles As Collection
+
+        Main.Global.JazykovaVerzia(Me)
+
+        NastavGrid(colstyles)
+        netBrowseDetail1.Init(ControlLib.eBrowseDetailMod.modVyber, TableChyby, colstyles)
+        netBrowseDetail1.SetLastColWidth()
+
         Return True
     End Function
 
-    Private Sub frmDochZamChyba_OnPotvrdClick(ByRef pokracuj As Boolean) Handles Me.OnPotvrdClick
-        If gridChyby.CurrentObject IsNot Nothing Then OsCislo = gridChyby.CurrentObject.Row("OsCislo") & ""
+    Private Sub NastavGrid(ByRef colstyles As Collection)
+        colstyles = New Collection
+        Dim oCol As ControlLib.CDataGridAColumn
+        Dim stlpce(,) As String = {{"OsCislo", "Os. číslo", "70"}, {"PriezMeno", "Priezvisko a meno", "150"},
+                                    {"Datum", "Dátum", "70"}, {"Den", "Deň", "30"}, {"Sviatok", "Sviatok", "50"},
+                                    {"Chyba", "Chyba", "40"}, {"Popis", "Popis", "2"}}
+
+        For i As Integer = 0 To stlpce.GetUpperBound(0)
+            oCol = New ControlLib.CDataGridAColumn
+            oCol.MappingName = stlpce(i, 0)
+            oCol.HeaderText = Main.GlobalLib.PrelozTextSlovnik(stlpce(i, 1))
+            oCol.Width = CInt(stlpce(i, 2))
+            oCol.NullText = ""
+            If stlpce(i, 0) = "Datum" Then oCol.Format = "d"
+            colstyles.Add(oCol)
+        Next
+    End Sub
+
+    Private Sub VyberZamestnanca()
+        If TableChyby Is Nothing OrElse TableChyby.Rows.Count = 0 OrElse netBrowseDetail1.CurrentObject Is Nothing Then Exit Sub
+        OsCislo = netBrowseDetail1.CurrentObject.Row.Item("OsCislo") & ""
+    End Sub
+
+    Private Sub netBrowseDetail1_OnVybrat() Handles netBrowseDetail1.OnVybrat
+        VyberZamestnanca()
         Me.DialogResult = DialogResult.OK
     End Sub
 
-    Private Sub gridChyby_OnRowDoubleClick(ByVal row As Integer, ByVal col As Integer) Handles gridChyby.OnRowDoubleClick
-        Dim pokracuj As Boolean = True
-        frmDochZamChyba_OnPotvrdClick(pokracuj)
+    Private Sub frmDochZamChyba_OnPotvrdClick(ByRef pokracuj As Boolean) Handles MyBase.OnPotvrdClick
+        VyberZamestnanca()
+        Me.DialogResult = DialogResult.OK
+    End Sub
+
+    Private Sub frmDochZamChyba_OnZrusClick() Handles MyBase.OnZrusClick
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
 End Class

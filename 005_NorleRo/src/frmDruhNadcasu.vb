@@ -1,19 +1,15 @@
-Option Compare Text
-
 ''' <summary>
-''' Overtime kinds: the payroll (PAM) overtime codes kept in dsParam, Evidencia > Druhy nadčasov.
+''' Overtime types for the payroll (PAM) export: the list of frmMzdoveFormy over the dsParam rows
+''' "PamNF&lt;code&gt;". Also the picker of frmZamestnanci and frmZamestnanciOprava.
 ''' </summary>
 Public Class frmDruhNadcasu
-    Inherits frmCiselnik
+    Inherits frmMzdoveFormy
 
     Public Sub New()
+        MyBase.New()
+        mPrefix = "PamNF"
+        Me.Name = "frmDruhNadcasu"
         Me.Text = "Druhy nadčasov"
-        TriedaOp = "CalriTro.ParamOp"
-        TabulkaDB = "dsParam"
-        KlucStlpec = "KodParam"
-        WhereString = "KodParam LIKE 'PAMNadc%'"
-        Stlpec("KodParam", "Kód", 160)
-        Stlpec("HodnotaParam", "Hodnota", 2)
     End Sub
 
 End Class

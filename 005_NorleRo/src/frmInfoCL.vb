@@ -1,35 +1,35 @@
-Option Compare Text
-
 ''' <summary>
-''' Modeless wait window with one message, shown over long work (backups, exports, batch modes).
-''' Init(text, centred on the owner, always on top, in the taskbar when it has no owner).
+''' Modeless "please wait" window shown while a long job runs (backup, exports, balance, the
+''' continuation of full-day absences in batch mode). The caller shows it after Init and hides it
+''' when the job ends.
 ''' </summary>
 Public Class frmInfoCL
-    Inherits System.Windows.Forms.Form
-
-    Private lblText As New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleCenter, .Font = New Font("Arial", 10, FontStyle.Bold)}
 
     Public Sub New()
-        Me.FormBorderStyle = FormBorderStyle.FixedDialog
-        Me.ControlBox = False
-        Me.ClientSize = New Size(460, 110)
-        Me.Text = "SVYDO"
-        Me.Controls.Add(lblText)
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
     End Sub
 
-    Public Function Init(ByVal text As String, Optional ByVal NaStredVlastnika As Boolean = False, Optional ByVal NaVrchu As Boolean = False, Optional ByVal VPaneliUloh As Boolean = False) As Boolean
-        lblText.Text = Main.GlobalLib.PrelozTextSlovnik(text)
-        Me.StartPosition = If(NaStredVlastnika AndAlso Me.Owner IsNot Nothing, FormStartPosition.CenterParent, FormStartPosition.CenterScreen)
-        If NaStredVlastnika AndAlso Me.Owner IsNot Nothing Then
-            Me.Location = New Point(Owner.Left + (Owner.Width - Me.Width) \ 2, Owner.Top + (Owner.Height - Me.Height) \ 2)
-            Me.StartPosition = FormStartPosition.Manual
-        End If
-        Me.TopMost = NaVrchu
-        Me.ShowInTaskbar = VPaneliUloh
-        Return True
-    End Function
+    ''' <summary>
+    ''' Text is the message. ZobrazPriebeh shows a running progress bar; NavrchuOkien keeps the
+    ''' window above others and ZobrazVPaneli shows it in the taskbar, as batch modes have no main
+    ''' window to own it.
+    ''' </summary>
+    Public Sub Init(ByVal Text As String,
+                    Optional ByVal ZobrazPriebeh As Boolean = False,
+                    Optional ByVal NavrchuOkien As Boolean = False,
+                    Optional ByVal ZobrazVPaneli As Boolean = False)
+        lblText.Text = Text
+        pbPriebeh.Visible = ZobrazPriebeh
+        Me.TopMost = NavrchuOkien
+        Me.ShowInTaskbar = ZobrazVPaneli
+    End Sub
 
-    Private Sub frmInfoCL_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub frmInfoCL_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
+        ' The callers run their job on the UI thread right after Show, so the window paints now.
         Me.Refresh()
     End Sub
 

@@ -1,95 +1,151 @@
-Option Compare Text
-
 Imports CalriTro
 
 ''' <summary>
-''' Information panel (/INFOPANEL … /INFOPANEL4): a full-screen kiosk that waits for a card read
-''' (the reader types the card number and Enter) and shows that employee's attendance in the panel
-''' chosen by Init: 1 frmDochZamIP2, 2 frmDochZamIP3, 3 frmDochZamIP4, 4 frmDochZamIP5. Escape
-''' closes it.
+''' Info-panel kiosk of the modes /INFOPANEL to /INFOPANEL4 (frmInfoPanelB serves /INFOPANEL5 and
+''' 5E): a full-screen clock that waits for a card. The reader types the card number and Enter; the
+''' employee holding that card (dsZamestnanec.CisloKartyZam) then sees the attendance of the current
+''' month in the window of the panel type: 1 frmDochZam in info-panel mode, 2 frmDochZamIP2,
+''' 3 frmDochZamIP3, 4 frmDochZamIP4 (frmInfoPanelB: frmDochZamIP5).
 ''' </summary>
 Public Class frmInfoPanel
-    Inherits System.Windows.Forms.Form
 
     Protected mTyp As Integer
-    Protected mModEnter As Boolean
-    Private mTableZam As DataTable
-    Private lblCas As New Label With {.Dock = DockStyle.Top, .Height = 60, .TextAlign = ContentAlignment.MiddleCenter, .Font = New Font("Arial", 26, FontStyle.Bold)}
-    Private lblText As New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleCenter, .Font = New Font("Arial", 20, FontStyle.Bold)}
-    Private eKarta As New TextBox With {.Left = -500, .Width = 10}
-    Private WithEvents TimerCas As New Timer With {.Interval = 1000}
+    ''' <summary>
+    ''' Characters typed by the card reader since the last card.
+    ''' </summary>
+    Protected mPamat As String = ""
 
     Public Sub New()
-        Me.FormBorderStyle = FormBorderStyle.None
-        Me.WindowState = FormWindowState.Maximized
-        Me.KeyPreview = True
-        Me.Controls.Add(eKarta)
-        Me.Controls.Add(lblText)
-        Me.Controls.Add(lblCas)
-    End Sub
+        MyBase.New()
 
-    Public Function Init(ByVal Typ As Integer) As Boolean
-        mTyp = Typ
-        Try
-            Dim zam As New ZamestnanecOp
-            zam.Init(Main.GlobalLib.DBConnection, False, "", "", False)
-            zam.LoadData()
-            mTableZam = zam.cisDataTable
-        Catch ex As CDSException
-            CGlobalFrm.MessageException(ex)
-            Return False
-        End Try
-        Me.BackColor = Color.FromArgb(Main.GlobalLib.Nastavenia.FarbaIPpoz)
-        lblCas.ForeColor = Color.FromArgb(Main.GlobalLib.Nastavenia.FarbaIPpis)
-        lblText.ForeColor = lblCas.ForeColor
-        lblText.Text = Main.GlobalLib.PrelozTextSlovnik("Priložte kartu k snímaciemu zariadeniu")
-        TimerCas.Start()
-        Return True
-    End Function
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
 
-    Private Sub TimerCas_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerCas.Tick
-        lblCas.Text = Date.Now.ToLongTimeString & "    " & Date.Today.ToShortDateString & "   " & Main.GlobalLib.Den(Date.Today, False)
-        eKarta.Focus()
-    End Sub
-
-    Private Sub frmInfoPanel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
-        If e.KeyCode = Keys.Escape Then
-            Me.Close()
-        ElseIf e.KeyCode = Keys.Enter Then
-            Dim karta As String = eKarta.Text.Trim
-            eKarta.Text = ""
-            e.SuppressKeyPress = True
-            If karta <> "" Then ZobrazZamestnanca(karta)
-        End If
     End Sub
 
     ''' <summary>
-    ''' The card number is looked up among the loaded employees; an unknown card only says so.
+    ''' Typ is the panel type 1 to 4. Returns False, after message 110, without an open connection.
     ''' </summary>
-    Private Sub ZobrazZamestnanca(ByVal karta As String)
-        Dim r() As DataRow = mTableZam.Select("CisloKartyZam='" & karta.Replace("'", "''") & "'")
-        If r.Length = 0 Then
-            lblText.Text = Main.GlobalLib.PrelozTextSlovnik("Neznáma karta") & " " & karta
+    Public Function Init(ByVal Typ As Integer) As Boolean
+        Main.Global.JazykovaVerzia(Me)
+        If Main.GlobalLib.DBConnection Is Nothing OrElse Main.GlobalLib.DBConnection.GetStateConn() = ConnectionState.Closed Then
+            CMsgText.MessageWDS("110")
+            Return False
+        End If
+        mTyp = Typ
+        Return True
+    End Function
+
+    Private Sub frmInfoPanel_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Dim W As Rectangle = Screen.AllScreens(0).WorkingArea
+        Me.Bounds = W
+        Me.BackColor = Color.FromArgb(Main.GlobalLib.Nastavenia.FarbaIPpoz)
+        lblCas.ForeColor = Color.FromArgb(Main.GlobalLib.Nastavenia.FarbaIPpis)
+        lblVyzva.ForeColor = lblCas.ForeColor
+        lblStav.ForeColor = lblCas.ForeColor
+        lblCas.Width = W.Width
+        lblVyzva.Width = W.Width
+        lblStav.Width = W.Width
+        lblVyzva.Top = (W.Height - lblVyzva.Height) \ 2
+        lblStav.Top = lblVyzva.Top + lblVyzva.Height + 20
+        cmdClose.Left = W.Width - cmdClose.Width
+        TimerCas_Tick(Nothing, Nothing)
+        TimerCas.Start()
+    End Sub
+
+    Private Sub TimerCas_Tick(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerCas.Tick
+        lblCas.Text = Date.Now.ToLongTimeString & "    " & Date.Today.ToShortDateString & "   " & Main.GlobalLib.Den(Date.Today, False)
+    End Sub
+
+    Private Sub frmInfoPanel_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles MyBase.KeyPress
+        If e.KeyChar = Chr(13) Then
+            Dim Karta As String = mPamat
+            mPamat = ""
+            If Karta <> "" Then ZobrazDochadzku(Karta)
+        ElseIf Not Char.IsControl(e.KeyChar) Then
+            mPamat &= e.KeyChar
+            PoZnaku()
+        End If
+        e.Handled = True
+    End Sub
+
+    ''' <summary>
+    ''' Called after each typed character; frmInfoPanelB reads cards without Enter here.
+    ''' </summary>
+    Protected Overridable Sub PoZnaku()
+    End Sub
+
+    ''' <summary>
+    ''' The personal number of the employee holding the card, or "" when nobody does.
+    ''' </summary>
+    Public Shared Function OsCisloKarty(ByVal db As CDBConnection, ByVal Karta As String) As String
+        Dim cmd As New SqlClient.SqlCommand("SELECT OsCislo FROM dsZamestnanec WHERE CisloKartyZam = @Karta", db.DBConnMSS)
+        cmd.Parameters.AddWithValue("@Karta", Karta)
+        If db.DBTransMSS IsNot Nothing Then cmd.Transaction = db.DBTransMSS
+        Dim o As Object = cmd.ExecuteScalar()
+        If o Is Nothing OrElse IsDBNull(o) Then Return ""
+        Return CStr(o)
+    End Function
+
+    Protected Sub ZobrazDochadzku(ByVal Karta As String)
+        Dim OsCislo As String
+        Dim Od As Date = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+        Dim Do_ As Date = Od.AddMonths(1).AddDays(-1)
+
+        Try
+            OsCislo = OsCisloKarty(Main.GlobalLib.DBConnection, Karta)
+        Catch ex As Exception
+            lblStav.Text = Main.GlobalLib.PrelozTextSlovnik("Chyba spojenia s databázou")
+            Exit Sub
+        End Try
+        If OsCislo = "" Then
+            lblStav.Text = Main.GlobalLib.PrelozTextSlovnik("Neznáma karta") & " " & Karta
             Exit Sub
         End If
-        TimerCas.Stop()
-        Dim od As Date = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+        lblStav.Text = ""
+
         Select Case mTyp
             Case 1
-                Dim f As New frmDochZamIP2 With {.CisloKartyInfoPanel = karta, .OsCislo = r(0)("OsCislo") & "", .ObdobieOd = od, .ObdobieDo = od.AddMonths(1).AddDays(-1)}
-                If f.Init Then f.ShowDialog(Me)
+                Dim f As New frmDochZam
+                f.ModZobrazFrm = frmDochZam.eModFrm.infopanel
+                f.SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eJedenZam
+                f.Zam = OsCislo
+                f.ObdobieOd = Od
+                f.ObdobieDo = Do_
+                f.CisloKartyInfoPanel = Karta
+                If f.Init() Then f.ShowDialog(Me)
             Case 2
-                Dim f As New frmDochZamIP3 With {.CisloKartyInfoPanel = karta, .OsCislo = r(0)("OsCislo") & ""}
-                If f.Init Then f.ShowDialog(Me)
+                Dim f As New frmDochZamIP2
+                f.ObdobieOd = Od
+                f.ObdobieDo = Do_
+                f.OsCislo = OsCislo
+                f.CisloKartyInfoPanel = Karta
+                If f.Init() Then f.ShowDialog(Me)
             Case 3
-                Dim f As New frmDochZamIP4 With {.CisloKartyInfoPanel = karta, .OsCislo = r(0)("OsCislo") & ""}
-                If f.Init Then f.ShowDialog(Me)
+                Dim f As New frmDochZamIP3
+                f.ObdobieOd = Od
+                f.ObdobieDo = Do_
+                f.OsCislo = OsCislo
+                f.CisloKartyInfoPanel = Karta
+                If f.Init() Then f.ShowDialog(Me)
+            Case 4
+                Dim f As New frmDochZamIP4
+                f.ObdobieOd = Od
+                f.ObdobieDo = Do_
+                f.OsCislo = OsCislo
+                f.CisloKartyInfoPanel = Karta
+                If f.Init() Then f.ShowDialog(Me)
             Case Else
-                Dim f As New frmDochZamIP5 With {.CisloKartyInfoPanel = karta, .OsCislo = r(0)("OsCislo") & "", .ModEnter = mModEnter}
-                If f.Init Then f.ShowDialog(Me)
+                ZobrazDochadzkuB(OsCislo, Karta)
         End Select
-        lblText.Text = Main.GlobalLib.PrelozTextSlovnik("Priložte kartu k snímaciemu zariadeniu")
-        TimerCas.Start()
+        mPamat = ""
+    End Sub
+
+    Protected Overridable Sub ZobrazDochadzkuB(ByVal OsCislo As String, ByVal Karta As String)
+    End Sub
+
+    Private Sub cmdClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdClose.Click
+        Me.DialogResult = DialogResult.Cancel
     End Sub
 
 End Class

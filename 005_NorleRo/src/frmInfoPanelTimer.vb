@@ -1,35 +1,47 @@
-Option Compare Text
-
 ''' <summary>
-''' Small window over an info-panel screen that counts down the seconds left before the screen
-''' closes; Init sets the message, ZobrazCas the remaining time (in red when it runs out).
+''' Small always-on-top countdown panel of the info-panel windows (frmDochZam in info-panel mode,
+''' frmDochZamIP2-4). The owner counts the seconds down and hands each value to ZobrazCas; the
+''' panel only shows the text and the remaining time.
 ''' </summary>
 Public Class frmInfoPanelTimer
-    Inherits System.Windows.Forms.Form
-
-    Private lblText As New Label With {.Dock = DockStyle.Top, .Height = 50, .TextAlign = ContentAlignment.MiddleCenter, .Font = New Font("Arial", 11, FontStyle.Bold)}
-    Private lblCas As New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleCenter, .Font = New Font("Arial", 28, FontStyle.Bold)}
 
     Public Sub New()
-        Me.FormBorderStyle = FormBorderStyle.None
-        Me.StartPosition = FormStartPosition.Manual
-        Me.TopMost = True
-        Me.ShowInTaskbar = False
-        Me.ClientSize = New Size(420, 110)
-        Me.Location = New Point((Screen.PrimaryScreen.WorkingArea.Width - 420) \ 2, Screen.PrimaryScreen.WorkingArea.Height - 130)
-        Me.Controls.Add(lblCas)
-        Me.Controls.Add(lblText)
-        lblText.Text = Main.GlobalLib.PrelozTextSlovnik("Pre ponechanie zobrazenia otvoreného okna priložte kartu k snímaciemu zariadeniu do:")
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
     End Sub
 
-    Public Sub Init(ByVal text As String, ByVal Zobrazit As Boolean)
-        lblText.Text = Main.GlobalLib.PrelozTextSlovnik(text)
-        If Zobrazit Then Me.Show()
+    ''' <summary>
+    ''' Text is the prompt above the time. With ZobrazTlacidlo the panel also shows a close button;
+    ''' the info panels pass False, since only their own countdown closes them.
+    ''' </summary>
+    Public Sub Init(ByVal Text As String, ByVal ZobrazTlacidlo As Boolean)
+        lblText.Text = Text
+        cmdZavriet.Visible = ZobrazTlacidlo
     End Sub
 
-    Public Sub ZobrazCas(ByVal cas As String, ByVal Koniec As Boolean)
-        lblCas.Text = cas
-        lblCas.ForeColor = If(Koniec, Color.Red, Color.Black)
+    ''' <summary>
+    ''' Cas is shown as given ("00:15"). Upozornenie turns it red for the last seconds.
+    ''' </summary>
+    Public Sub ZobrazCas(ByVal Cas As String, ByVal Upozornenie As Boolean)
+        lblCas.Text = Cas
+        If Upozornenie Then
+            lblCas.ForeColor = Color.Red
+        Else
+            lblCas.ForeColor = Color.White
+        End If
+    End Sub
+
+    Private Sub frmInfoPanelTimer_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Bottom right corner of the screen, above the info panel.
+        Dim r As Rectangle = Screen.PrimaryScreen.WorkingArea
+        Me.Location = New Point(r.Right - Me.Width, r.Bottom - Me.Height)
+    End Sub
+
+    Private Sub cmdZavriet_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdZavriet.Click
+        Me.Close()
     End Sub
 
 End Class

@@ -1,24 +1,19 @@
-Option Compare Text
-
 ''' <summary>
-''' Splash window shown by lw while the program starts without a mode; Zobraz sets the text.
+''' Splash window of the start without a mode (Main.lw). Zobraz shows the current step of the
+''' start-up; Main hides it before the login.
 ''' </summary>
 Public Class frmInit
-    Inherits System.Windows.Forms.Form
-
-    Private lblText As New Label With {.Dock = DockStyle.Fill, .TextAlign = ContentAlignment.MiddleCenter, .Font = New Font("Arial", 12, FontStyle.Bold)}
 
     Public Sub New()
-        Me.FormBorderStyle = FormBorderStyle.FixedSingle
-        Me.ControlBox = False
-        Me.StartPosition = FormStartPosition.CenterScreen
-        Me.ClientSize = New Size(420, 120)
-        Me.Text = "SVYDO"
-        Me.Controls.Add(lblText)
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
     End Sub
 
-    Public Sub Zobraz(ByVal text As String)
-        lblText.Text = text
+    Public Sub Zobraz(ByVal Text As String)
+        lblText.Text = Text
         lblText.Refresh()
     End Sub
 

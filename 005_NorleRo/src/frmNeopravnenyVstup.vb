@@ -1,21 +1,419 @@
 Option Compare Text
 
+Imports CalriTro
+
 ''' <summary>
-''' Reads of cards that no employee holds (dsNeopravnenyVstup): Evidencia > Neoprávnené vstupy.
+''' Unauthorised entries (dsNeopravnenyVstup): cards that a terminal read but that belong to no
+''' employee. The list shows, deletes and exports them.
 ''' </summary>
 Public Class frmNeopravnenyVstup
-    Inherits frmCiselnik
+    Inherits System.Windows.Forms.Form
+
+    Private dbConn As CDBConnection = Global.NorleRo.Main.GlobalLib.DBConnection
+
+    Private mCisM As NeopravnenyVstupOp
+    Private mTableM As DataTable
+
+    Private mWhereString As String
+    Private mPaintPrvyKrat As Boolean = True
+
+    Private mColSearchName As String
+    Private mSearchValue As String
+
+#Region " Transakcie "
+
+    Private mTransNumber As Integer = -1
+    Private mSavePoint As String = "frmNeopravnenyVstup"
+    Private mExistujeSavePoint As Boolean
+
+#End Region ' Transakcie
+
+    Public ModFormulara As ControlLib.eBrowseDetailMod
+
+    Public VybranyObjekt As Object
+
+    Public WhereString As String
+    Public OrderString As String
+    Event OnVybranyZaznam()
 
     Public Sub New()
-        Me.Text = "Neoprávnené vstupy"
-        TriedaOp = "CalriTro.NeopravnenyVstupOp"
-        TabulkaDB = "dsNeopravnenyVstup"
-        KlucStlpec = "IDNVstup"
-        KlucAutomaticky = True
-        Stlpec("CisloSnimac", "Snímač", 80)
-        Stlpec("CisloNeevidKarty", "Číslo karty", 120)
-        Stlpec("DatNeevidKarty", "Dátum", 90)
-        Stlpec("CasNeevidKarty", "Čas", 2)
+        MyBase.New()
+
+        'This call is required by the Windows Form Designer.
+        InitializeComponent()
+
     End Sub
 
+    Public Overloads Function Init(Optional ByVal ColSearchName As String = "", Optional ByVal SearchValue As String = "") As Boolean
+        Dim colStyles As Collection
+
+        Init = False
+
+        Global.NorleRo.Main.Global.JazykovaVerzia(Me)
+
+        If ColSearchName <> "" Then
+            mColSearchName = ColSearchName
+            mSearchValue = SearchValue
+        End If
+
+        If dbConn Is Nothing OrElse dbConn.GetStateConn() = ConnectionState.Closed Then
+            CMsgText.MessageWDS("110")
+            Exit Function
+        End If
+
+        Application.DoEvents()
+        Cursor.Current = Cursors.WaitCursor
+
+        mCisM = New NeopravnenyVstupOp
+        mCisM.TableName = "dsNeopravnenyVstup"
+        mWhereString = WhereString
+
+        mCisM.Init(dbConn, False, mWhereString, "DatNeevidKarty DESC, CasNeevidKarty DESC", False)
+
+        Try
+            mCisM.LoadData()
+            mTableM = mCisM.cisDataTable
+        Catch ex As CDSException
+            CGlobalFrm.MessageException(ex)
+            Cursor.Current = Cursors.Default
+            Exit Function
+        Catch ex As Exception
+            CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-Init"))
+            Cursor.Current = Cursors.Default
+            Exit Function
+        End Try
+
+        NastavGrid(colStyles)
+        Me.netBrowseDetail1.EnableMultiSelection = False
+        Me.netBrowseDetail1.Init(Me.ModFormulara, mTableM, colStyles)
+
+        ' The terminals write these records; the list shows and deletes them.
+        Me.netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
+        Me.netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
+
+        Init = True
+    End Function
+
+    Private Sub netBrowseDetail1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles netBrowseDetail1.Load
+        netBrowseDetail1.SetLastColWidth()
+        CGlobalFrm.NastavGridNaRiadok(netBrowseDetail1, mColSearchName, mSearchValue)
+        Cursor.Current = Cursors.Default
+    End Sub
+
+    Private Sub NastavGrid(ByRef colstyles As Collection)
+        colstyles = New Collection
+        Dim oCol As ControlLib.CDataGridAColumn
+
+        oCol = New ControlLib.CDataGridAColumn
+        oCol.MappingName = "DatNeevidKarty"
+        oCol.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Dátum")
+        oCol.Format = "d"
+        oCol.Width = 80
+        oCol.NullText = ""
+        colstyles.Add(oCol)
+
+        oCol = New ControlLib.CDataGridAColumn
+        oCol.MappingName = "CasNeevidKarty"
+        oCol.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Čas")
+        oCol.Format = "HH:mm:ss"
+        oCol.Width = 60
+        oCol.NullText = ""
+        colstyles.Add(oCol)
+
+        oCol = New ControlLib.CDataGridAColumn
+        oCol.MappingName = "CisloSnimac"
+        oCol.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Snímač")
+        oCol.Width = 80
+        oCol.NullText = ""
+        colstyles.Add(oCol)
+
+        oCol = New ControlLib.CDataGridAColumn
+        oCol.MappingName = "CisloNeevidKarty"
+        oCol.HeaderText = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Číslo karty")
+        oCol.Width = 2
+        oCol.NullText = ""
+        colstyles.Add(oCol)
+    End Sub
+
+    Private Sub netBrowseDetail1_OnShowDetail(ByVal current As Object) Handles netBrowseDetail1.OnShowDetail
+        Dim cRow As NeopravnenyVstup
+        If current Is Nothing OrElse mCisM.cisDataTable.Rows.Count = 0 Then
+            ClearDetail()
+            Exit Sub
+        End If
+        If FrmCreateCisObj(current.row, cRow, mCisM) Then VyplnDetail(cRow)
+    End Sub
+
+    Private Sub VyplnDetail(ByVal o As NeopravnenyVstup)
+        eID.tbText = o.IDNVstup & ""
+        eDatum.DateValue = o.DatNeevidKarty
+        eCas.tbText = Format(o.CasNeevidKarty, "HH:mm:ss") & ""
+        eSnimac.tbText = o.CisloSnimac & ""
+        eKarta.tbText = o.CisloNeevidKarty & ""
+    End Sub
+
+    Private Sub ClearDetail()
+        eID.tbText = ""
+        eDatum.DateValue = Date.Today
+        eCas.tbText = ""
+        eSnimac.tbText = ""
+        eKarta.tbText = ""
+    End Sub
+
+    Private Sub netBrowseDetail1_OnOdstranit() Handles netBrowseDetail1.OnOdstranit
+        Dim cRow As NeopravnenyVstup
+        Dim Err As Boolean = False
+        Dim Pozicia As Integer = netBrowseDetail1.GetGridPosition()
+
+        If mCisM.cisDataTable.Rows.Count = 0 Then Exit Sub
+        If Not FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, cRow, mCisM) Then Exit Sub
+        If CMsgText.MessageWDS("101") <> MsgBoxResult.Yes Then
+            netBrowseDetail1.GridFocus()
+            Exit Sub
+        End If
+
+        Cursor.Current = Cursors.WaitCursor
+        If Not FrmTransBegin() Then
+            Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
+        FrmMakeTransSavePoint()
+        Try
+            If FrmLockRecordCount(mCisM.TableName, "IDNVstup=" & CStr(cRow.IDNVstup)) > 0 Then
+                mCisM.DeleteRecord(cRow)
+            Else
+                Err = True
+            End If
+        Catch ex As CDSException
+            CGlobalFrm.MessageException(ex)
+            Err = True
+        Catch ex As Exception
+            CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-netBrowseDetail1_OnOdstranit"))
+            Err = True
+        End Try
+
+        If Err Then
+            FrmTransRollBackToSave()
+            FrmTransRollBack()
+        Else
+            FrmTransCommit()
+        End If
+
+        MyCisAndControlRefresh()
+        netBrowseDetail1.SetGridPosition(Pozicia)
+        netBrowseDetail1.GridFocus()
+        Cursor.Current = Cursors.Default
+    End Sub
+
+    Private Sub netBrowseDetail1_OnVybrat() Handles netBrowseDetail1.OnVybrat
+        Dim cRow As Object
+        If mCisM.cisDataTable.Rows.Count > 0 Then
+            If Not FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, cRow, mCisM) Then Exit Sub
+        End If
+        ' VybranyObjekt is set before Close, so the caller reads it after the dialog ends.
+        VybranyObjekt = cRow
+        Me.Close()
+        RaiseEvent OnVybranyZaznam()
+    End Sub
+
+    Private Sub netBrowseDetail1_OnObnovit() Handles netBrowseDetail1.OnObnovit
+        OnObnovitNetBrowseDetail()
+    End Sub
+
+    Private Sub OnObnovitNetBrowseDetail()
+        Dim cRow As Object
+        Cursor.Current = Cursors.WaitCursor
+        If mCisM.cisDataTable.Rows.Count > 0 Then
+            If Not FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, cRow, mCisM) Then
+                Cursor.Current = Cursors.Default
+                Exit Sub
+            End If
+        End If
+        MyCisAndControlRefresh()
+        If cRow Is Nothing Then
+            netBrowseDetail1.SetGridPosition(0)
+        Else
+            netBrowseDetail1.FindRow("IDNVstup", Trim(CStr(cRow.IDNVstup)))
+        End If
+        Cursor.Current = Cursors.Default
+    End Sub
+
+    Private Sub frmNeopravnenyVstup_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+        If e.KeyCode = Keys.Escape Then
+            If Not netBrowseDetail1.EnableEdit Then Me.Close()
+        ElseIf e.KeyCode = Keys.F5 Then
+            OnObnovitNetBrowseDetail()
+        ElseIf e.KeyCode = Keys.F1 Then
+            Help.ShowHelp(Me, Global.NorleRo.Main.Global.AppHelpPath, HelpNavigator.Topic, "/pg/frmNeopravnenyVstup.htm")
+        End If
+    End Sub
+
+    Private Sub frmNeopravnenyVstup_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        If netBrowseDetail1.EnableEdit Then
+            If CMsgText.MessageWDS("102") = MsgBoxResult.No Then
+                e.Cancel = True
+                Exit Sub
+            End If
+        End If
+        FrmTransRollBack()
+    End Sub
+
+    Private Sub frmNeopravnenyVstup_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+        If mPaintPrvyKrat Then
+            netBrowseDetail1.GridFocus()
+            mPaintPrvyKrat = False
+        End If
+    End Sub
+
+    Private Function MyCisAndControlRefresh() As Boolean
+        netBrowseDetail1.SuspendBinding()
+        Try
+            mCisM.Refresh()
+            netBrowseDetail1.SetLastColWidth()
+            MyCisAndControlRefresh = True
+        Catch ex As CDSException
+            CGlobalFrm.MessageException(ex)
+        Catch ex As Exception
+            CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-MyCisAndControlRefresh"))
+        Finally
+            netBrowseDetail1.ResumeBinding()
+            Cursor.Current = Cursors.Default
+        End Try
+    End Function
+
+    Private Function FrmCreateCisObj(ByVal o As Object, ByRef NewObj As Object, ByVal CisOp As Object) As Boolean
+        Try
+            NewObj = CisOp.CreateCisObj(o)
+        Catch ex As CDSException
+            CGlobalFrm.MessageException(ex)
+            Return False
+        Catch ex As Exception
+            CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-FrmCreateCisObj"))
+            Return False
+        End Try
+        Return True
+    End Function
+
+#Region " Transactions "
+
+    Private Function FrmTransBegin() As Boolean
+        Try
+            mTransNumber = dbConn.TransBegin()
+            FrmTransBegin = True
+        Catch ex As CDSException
+            CGlobalFrm.MessageException(ex)
+        Catch ex As Exception
+            CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-FrmTransBegin"))
+        End Try
+    End Function
+
+    Private Function FrmTransCommit() As Boolean
+        If mTransNumber = -1 Then Return True
+        Try
+            dbConn.TransCommit(mTransNumber)
+            mTransNumber = -1
+            FrmTransCommit = True
+        Catch ex As CDSException
+            CGlobalFrm.MessageException(ex)
+        Catch ex As Exception
+            CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-FrmTransCommit"))
+        End Try
+    End Function
+
+    ' -1 marks that no transaction is open, so a second rollback (Closing after Cancel) does nothing.
+    Private Function FrmTransRollBack() As Boolean
+        If mTransNumber = -1 Then Return True
+        Try
+            dbConn.TransRollBack(mTransNumber)
+            mTransNumber = -1
+            FrmTransRollBack = True
+        Catch ex As CDSException
+            CGlobalFrm.MessageException(ex)
+        Catch ex As Exception
+            CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-FrmTransRollBack"))
+        End Try
+    End Function
+
+    Private Function FrmMakeTransSavePoint() As Boolean
+        Try
+            mExistujeSavePoint = dbConn.TransSave(mSavePoint)
+            FrmMakeTransSavePoint = True
+        Catch ex As CDSException
+            CGlobalFrm.MessageException(ex)
+        Catch ex As Exception
+            CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-FrmMakeTransSavePoint"))
+        End Try
+    End Function
+
+    Private Function FrmTransRollBackToSave() As Boolean
+        If Not mExistujeSavePoint Then Return True
+        Try
+            dbConn.TransRollBackToSave(mSavePoint)
+            FrmTransRollBackToSave = True
+        Catch ex As CDSException
+            CGlobalFrm.MessageException(ex)
+        Catch ex As Exception
+            CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-FrmTransRollBackToSave"))
+        End Try
+    End Function
+
+    Private Function FrmLockRecord(ByVal TableName As String, ByVal where As String) As Boolean
+        Try
+            dbConn.LockRecord(TableName, where)
+            FrmLockRecord = True
+        Catch ex As CDSException
+            CGlobalFrm.MessageException(ex)
+        Catch ex As Exception
+            CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-FLR"))
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The locked row count: 0 after message 115 (the row is gone), -1 when the call threw.
+    ''' </summary>
+    Private Function FrmLockRecordCount(ByVal TableName As String, ByVal where As String) As Long
+        Try
+            FrmLockRecordCount = dbConn.LockRecordCount(TableName, where)
+            If FrmLockRecordCount = 0 Then CMsgText.MessageWDS("115")
+        Catch ex As CDSException
+            CGlobalFrm.MessageException(ex)
+            FrmLockRecordCount = -1
+        Catch ex As Exception
+            CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-FLRC"))
+            FrmLockRecordCount = -1
+        End Try
+    End Function
+
+#End Region ' Transactions
+
+#Region " Toolbar & Menu "
+
+    Private Sub mnuObnovit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuObnovit.Click
+        OnObnovitNetBrowseDetail()
+    End Sub
+
+    Private Sub mnuExpExcel_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuExpExcel.Click
+        ' NazovStlpca hands the translated labels to the exported headers.
+        CGlobalFrm.ExportTableToXLS(Me, "NeopravneneVstupy", mTableM, , , , AddressOf NazovStlpca)
+    End Sub
+
+    Private Function NazovStlpca(ByRef OldS As String, ByRef NewS As String) As String
+        Select Case OldS
+            Case "IDNVstup"
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("ID")
+            Case "DatNeevidKarty"
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Dátum")
+            Case "CasNeevidKarty"
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Čas")
+            Case "CisloSnimac"
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Snímač")
+            Case "CisloNeevidKarty"
+                NewS = Global.NorleRo.Main.GlobalLib.PrelozTextSlovnik("Číslo karty")
+            Case Else
+                NewS = OldS
+        End Select
+        Return NewS
+    End Function
+
+#End Region ' Toolbar & Menu
 End Class

@@ -1,21 +1,15 @@
-Option Compare Text
-
 ''' <summary>
-''' Developer's trial window behind the hidden button of frmLogin: shows the database connection
-''' and the settings files the program runs on.
+''' The developer's trial window that the hidden "frmPokus" button of frmLogin opens (the button sits
+''' off the form and is not visible). The trials it held are not known, so it is an empty window.
 ''' </summary>
 Public Class frmPokus
     Inherits System.Windows.Forms.Form
 
     Public Sub New()
+        MyBase.New()
+        Me.Name = "frmPokus"
         Me.Text = "frmPokus"
-        Me.ClientSize = New Size(480, 160)
-        Dim t As New TextBox With {.Dock = DockStyle.Fill, .Multiline = True, .ReadOnly = True}
-        Dim n = Main.GlobalLib.Nastavenia.NastaveniaConn
-        t.Text = "Server: " & n.Server & vbCrLf & "Databáza: " & n.Databaza & vbCrLf & "Užívateľ: " & n.DBUser & vbCrLf &
-            "Spojenie: " & If(Main.GlobalLib.DBConnection Is Nothing, "-", Main.GlobalLib.DBConnection.GetStateConn().ToString) & vbCrLf &
-            "Adresár programu: " & Application.StartupPath
-        Me.Controls.Add(t)
+        Me.StartPosition = FormStartPosition.CenterScreen
     End Sub
 
 End Class

@@ -1,0 +1,74 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmZamestnanciKontrDuplKariet
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    Friend WithEvents MainMenu1 As System.Windows.Forms.MainMenu
+    Friend WithEvents mnuUdaje As CAMenuItem
+    Friend WithEvents mnuExpExcel As CAMenuItem
+    Friend WithEvents netBrowseDetail1 As ControlLib.netBrowseDet
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.MainMenu1 = New System.Windows.Forms.MainMenu()
+        Me.mnuUdaje = New CAMenuItem()
+        Me.mnuExpExcel = New CAMenuItem()
+        Me.netBrowseDetail1 = New ControlLib.netBrowseDet()
+        Me.SuspendLayout()
+        '
+        'MainMenu1
+        '
+        Me.MainMenu1.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuUdaje})
+        '
+        'mnuUdaje
+        '
+        Me.mnuUdaje.Index = 0
+        Me.mnuUdaje.MenuItems.AddRange(New System.Windows.Forms.MenuItem() {Me.mnuExpExcel})
+        Me.mnuUdaje.NameM = "mnuUdaje"
+        Me.mnuUdaje.Text = "Údaje"
+        '
+        'mnuExpExcel
+        '
+        Me.mnuExpExcel.Index = 0
+        Me.mnuExpExcel.NameM = "mnuExpExcel"
+        Me.mnuExpExcel.Text = "Export do MS Excel"
+        '
+        'netBrowseDetail1
+        '
+        Me.netBrowseDetail1.AllowGridSorting = True
+        Me.netBrowseDetail1.GridHeight = 340
+        Me.netBrowseDetail1.GridOnly = True
+        Me.netBrowseDetail1.Location = New System.Drawing.Point(5, 5)
+        Me.netBrowseDetail1.Name = "netBrowseDetail1"
+        Me.netBrowseDetail1.Size = New System.Drawing.Size(500, 345)
+        Me.netBrowseDetail1.TabIndex = 0
+        '
+        'frmZamestnanciKontrDuplKariet
+        '
+        Me.AutoScaleBaseSize = New System.Drawing.Size(5, 13)
+        Me.ClientSize = New System.Drawing.Size(510, 355)
+        Me.Controls.Add(Me.netBrowseDetail1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedSingle
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
+        Me.Menu = Me.MainMenu1
+        Me.MinimizeBox = False
+        Me.Name = "frmZamestnanciKontrDuplKariet"
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Kontrola duplicitného priradenia prístupových kariet"
+        Me.ResumeLayout(False)
+
+    End Sub
+
+End Class
