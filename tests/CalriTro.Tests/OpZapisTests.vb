@@ -1,0 +1,54 @@
+Imports CalriTro
+
+''' <summary>
+''' The saves of 005's code-list forms through their Op classes, reached as CBaseClass's methods,
+''' against the SQL Server stand-in (stubs/start-db).
+''' </summary>
+Public Class OpZapisTests
+
+    ' frmZamIneZalCis: insert, edit and delete of a personnel-card tab, each in the form's transaction
+    <Fact>
+    Public Sub ZamIneZalCisOp_VlozZmenZmaz()
+        Dim gl As New CGlobalLibrary
+        gl.Nastavenia = New CNastavenia
+        With gl.Nastavenia.NastaveniaConn
+            .Server = "127.0.0.1" : .Databaza = "SVYDO" : .DBUser = "sa" : .DBPassword = "svydo" : .WinAut = False
+        End With
+        Dim chyba As String = ""
+        gl.OpenDBConnection(chyba, "20060511", True)
+        Assert.Equal("", chyba)
+        Dim db = gl.DBConnection
+        Dim op As CBaseClass = New ZamIneZalCisOp
+        op.Init(db, False, "ZamIneZalKod = 'T-ZAL'", "ZamIneZalPor ASC", False)
+        Dim t = db.TransBegin()
+        Try
+            Dim o As New ZamIneZalCis With {.ZamIneZalKod = "T-ZAL", .ZamIneZalText = "Školenia", .ZamIneZalPor = "3",
+                                            .ZamIneZalTypObd = "", .ZamIneSkupKodZoznam = "", .ZamIneZalUtaj = "", .ZamIneZalRiadok = True}
+            Assert.True(op.InsertRecord(o))
+            op.LoadData()
+            Assert.Equal(1, op.cisDataTable.Rows.Count)
+            ' an empty group list is NULL, so frmZamEvidKarta shows the tab to every group
+            Assert.Equal(DBNull.Value, op.cisDataTable.Rows(0)("ZamIneSkupKodZoznam"))
+            Dim n = CType(op.CreateCisObj(op.cisDataTable.Rows(0)), ZamIneZalCis)
+            Assert.Equal("Školenia", n.ZamIneZalText)
+            Assert.True(n.ZamIneZalRiadok)
+            Assert.False(n.ZamIneZalSubor)
+
+            n.ZamIneZalText = "Kurzy" : n.ZamIneSkupKodZoznam = "01,02" : n.ZamIneZalRiadok = False
+            Assert.True(op.UpdateRecord(n))
+            op.Refresh()
+            n = CType(op.CreateCisObj(op.cisDataTable.Rows(0)), ZamIneZalCis)
+            Assert.Equal("Kurzy", n.ZamIneZalText)
+            Assert.Equal("01,02", n.ZamIneSkupKodZoznam)
+            Assert.False(n.ZamIneZalRiadok)
+
+            Assert.True(op.DeleteRecord(n))
+            op.Refresh()
+            Assert.Equal(0, op.cisDataTable.Rows.Count)
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
+End Class
