@@ -32,6 +32,9 @@ Public Class CPaM
         Somi2 = 23
         Ecosun = 24
         SofCom = 25
+        ' The export list (frmExportPAM.lstSW) offers no entry at this value yet; the extended
+        ' closure export leaves out organisations excluded whole for it.
+        AccessDB_reghosp_SOPS = 26
     End Enum
 
     ''' <summary>

@@ -400,7 +400,7 @@ Partial Public Class frmExportPAM
                         vWhere = vWhere & " AND " & vWherePristupKZ
                     End If
                 End If
-                If (vTypeOut = CalriTro.CPaM.TypPAM.Ecosun) Then
+                If (vTypeOut = CalriTro.CPaM.TypPAM.AccessDB_reghosp_SOPS) Then
                     ''kontrola ze sa moze poslat dany mesiac
                     Dim vNeexportPAM2 As New PrerusenieNeexportPAMOp
                     vNeexportPAM2.Init(Main.GlobalLib.DBConnection, False, "", "", False)

@@ -239,7 +239,7 @@ Partial Public Class frmExportPAM
                     ' whether it closes here.
                     If SumarPrerusenia <> "" Then
                         'Preruseny Koniec
-                        If Index = CalriTro.CPaM.TypPAM.Somi Then
+                        If Index = CalriTro.CPaM.TypPAM.Ecosun Then
                             ' For this type each day with a value becomes its own row.
                             JedinecnyIntervalPrerusenia = True
                         End If
@@ -257,7 +257,7 @@ Partial Public Class frmExportPAM
 
                             ' A run of more than one full day is written with an empty Sumar for
                             ' this type.
-                            If Index = CalriTro.CPaM.TypPAM.Athos AndAlso PocetDniPrerus > 1 Then
+                            If Index = CalriTro.CPaM.TypPAM.Fenix AndAlso PocetDniPrerus > 1 Then
                                 SumarPrerusenia = ""
                             End If
 
@@ -269,7 +269,7 @@ Partial Public Class frmExportPAM
                             PrerusenieDoNasl = CalriTro.HMTime.VratCasBezKorekcie(rows(g + 1).Item(tablePrerus.Rows(f)("KodPrerus")) & "")
 
                             'Pocet Prerusenych dni (Dni Neodpracovane)
-                            If Index = CalriTro.CPaM.TypPAM.Fenix Then
+                            If Index = CalriTro.CPaM.TypPAM.SAPces Then
                                 ' The run goes on only while each day is absent for its whole fund
                                 ' and the next day has the same length; a partial day closes its
                                 ' run at once.
@@ -288,7 +288,7 @@ Partial Public Class frmExportPAM
                                 JedinecnyIntervalPrerusenia = True
 
 
-                            ElseIf Index = CalriTro.CPaM.TypPAM.SofCom Then
+                            ElseIf Index = CalriTro.CPaM.TypPAM.SAPmssr1 Then
                                 If CalriTro.HMTime.StringToSek(PrerusenieDoNasl) <> CalriTro.HMTime.StringToSek(PrerusenieDo) Or CalriTro.HMTime.StringToSek(PrerusenieDo) <> CalriTro.HMTime.StringToSek(rows(g)("Fond") & "") Then
                                     JedinecnyIntervalPrerusenia = True
                                     ' A run that ends on a full-fund day is written with an empty
@@ -303,7 +303,7 @@ Partial Public Class frmExportPAM
                                 ' compared case-insensitively under Option Compare Text. An empty
                                 ' next day also closes it.
                                 JedinecnyIntervalPrerusenia = True
-                                If Index = CalriTro.CPaM.TypPAM.Athos AndAlso PocetDniPrerus > 1 Then
+                                If Index = CalriTro.CPaM.TypPAM.Fenix AndAlso PocetDniPrerus > 1 Then
                                     SumarPrerusenia = ""
                                 End If
                             End If

@@ -53,7 +53,7 @@ Partial Public Class frmExportPAM
 #Region "Nastavenie filtra pre save-dialog"
 
         Select Case Index
-            Case CPaM.TypPAM.SoftipPacket
+            Case CPaM.TypPAM.SoftipProfit
                 ' Each format picks a default file name from the month and year. Format(eMes,
                 ' "00") pads month 3 to "03", and Format(eRok, "0000") always gives four digits.
                 ExportPamFile = Format(eMes, "00") & "_" & Format(eRok, "0000") & "ExportPaM" & ".txt"
@@ -67,13 +67,13 @@ Partial Public Class frmExportPAM
                 d.Filter = "XML súbory (*.xml)|*.xml|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.MRP
+            Case CPaM.TypPAM.SoftipPacket
                 ExportPamFile = Format(eMes, "00") & "_" & Format(eRok, "0000") & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.DatalockW
+            Case CPaM.TypPAM.MRP
                 ExportPamFile = "ds" & Format(eMes, "00") & Format(eRok, "0000") & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
@@ -91,7 +91,7 @@ Partial Public Class frmExportPAM
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.Ecosun
+            Case CPaM.TypPAM.HeliosTxt
                 ExportPamFile = "exp" & Format(eMes, "00") & Format(eRok, "0000") & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
@@ -109,7 +109,7 @@ Partial Public Class frmExportPAM
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.HeliosTxt
+            Case CPaM.TypPAM.DatalockW
                 ' ZMIMP and ZMIMPRESOW1 both use this fixed name, so each export of either format
                 ' targets the same default file.
                 ExportPamFile = "MZDZMIMP.TXT"
@@ -130,7 +130,7 @@ Partial Public Class frmExportPAM
                 d.Filter = "DBF súbory (*.dbf)|*.dbf|" & _
 "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.Amulet
+            Case CPaM.TypPAM.KrosOlymp
                 ExportPamFile = Format(eMes, "00") & "_" & Format(eRok, "0000") & ".dat"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.dat)|*.dat|" & _
@@ -148,7 +148,7 @@ Partial Public Class frmExportPAM
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.Wecko
+            Case CPaM.TypPAM.Amulet
                 ExportPamFile = "mz" & Format(eRok, "0000") & Format(eMes, "00") & ".csv"
                 d.DefaultExt = "csv"
                 d.Filter = "CSV súbory (*.csv)|*.csv|" & _
@@ -160,7 +160,7 @@ Partial Public Class frmExportPAM
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                                "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.HeliosTxt
+            Case CPaM.TypPAM.Wecko
                 ExportPamFile = "MZDZMIMP.TXT"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
@@ -192,13 +192,13 @@ Partial Public Class frmExportPAM
                 d.Filter = "CSV súbory (*.csv)|*.csv|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.SoftipProfit
+            Case CPaM.TypPAM.Softip3
                 ExportPamFile = Format(eMes, "00") & "_" & Format(eRok, "0000") & "ExportSoftip" & ".txt"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
                     "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.SAPmssr1
+            Case CPaM.TypPAM.SAPces
                 ExportPamFile = "IMP_" & Format(eRok, "0000") & Format(eMes, "00") & "_IT2001.csv"
                 d.DefaultExt = "txt"
                 d.Filter = "Textové súbory (*.txt)|*.txt|" & _
@@ -210,7 +210,7 @@ Partial Public Class frmExportPAM
                 d.Filter = "CSV súbory (*.csv)|*.csv|" & _
                             "Všetky súbory (*.*)|*.*"
 
-            Case CPaM.TypPAM.Somi2
+            Case CPaM.TypPAM.Ecosun
                 ExportPamFile = "ZALTAZO" & Format(eRok, "0000") & Format(eMes, "00") & ".csv"
                 d.DefaultExt = "csv"
                 d.Filter = "CSV súbory (*.csv)|*.csv|" & _
@@ -218,7 +218,7 @@ Partial Public Class frmExportPAM
 
             ' No file name is set here, so ExportPamFile stays empty and the folder dialog below
             ' is shown instead of the save dialog.
-            Case CPaM.TypPAM.KrosOlymp
+            Case CPaM.TypPAM.SofCom
                 'Nemá súbor
 
         End Select
@@ -268,7 +268,7 @@ Partial Public Class frmExportPAM
 
         ' The calendar export writes MM_YYYY.dat with the regular lines and KMM_YYYY.dat with the
         ' day records, both in the chosen folder.
-        If Index = CPaM.TypPAM.KrosOlymp Then
+        If Index = CPaM.TypPAM.SofCom Then
             ExportPamFile = cestaAtributy & Format(eMes, "00") & "_" & Format(eRok, "0000") & ".dat"
             cestaKalendar = cestaAtributy & "K" & Format(eMes, "00") & "_" & Format(eRok, "0000") & ".dat"
         End If
@@ -277,7 +277,7 @@ Partial Public Class frmExportPAM
 
             ' For these two formats an existing file is kept and new lines are added to it.
             ' Answering No cancels the export.
-            Case CPaM.TypPAM.Ecosun, CPaM.TypPAM.SAPtxt
+            Case CPaM.TypPAM.HeliosTxt, CPaM.TypPAM.SAPtxt
                 If System.IO.File.Exists(ExportPamFile) Then
                     If MsgBox("Zadaný súbor už existuje - doplniť do daného súboru ďalšie údaje?", MsgBoxStyle.Question Or MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                         Return False
@@ -303,7 +303,7 @@ Partial Public Class frmExportPAM
 
                 ' The calendar's second file is confirmed and deleted on its own, with the same
                 ' question.
-                If Index = CPaM.TypPAM.KrosOlymp Then
+                If Index = CPaM.TypPAM.SofCom Then
                     If cestaKalendar <> "" AndAlso System.IO.File.Exists(cestaKalendar) Then
                         If CMsgText.MessageWDS("185", "", "", "") = MsgBoxResult.No Then
                             Return False
@@ -1223,7 +1223,7 @@ Partial Public Class frmExportPAM
                         ' SOFTIP adds one line per breakdown row carrying the daily-fund code,
                         ' using DatumOd as both start and end so that each line covers a single
                         ' day.
-                        If Index = CPaM.TypPAM.SoftipProfit AndAlso GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen <> "" Then
+                        If Index = CPaM.TypPAM.Softip3 AndAlso GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen <> "" Then
                             For Each drFond As DataRow In TablePrerusRozpis.Select("OsCislo='" & myID & "' AND KodPAM ='" & GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen & "'")
                                 novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, CStr(drFond("KodPAM")), CStr(drFond("Sumar")), eRok, eMes, _
                                                                tTableNeexport, tTableNahradKod, drFond("DatumOd"), drFond("DatumOd"), podpis, vsetko, 0D, tNazov, "", "")
@@ -1264,7 +1264,7 @@ Partial Public Class frmExportPAM
 
                 ' Calendar records go to the K file, one fixed-width line per day row of the
                 ' employee.
-                If Index = CPaM.TypPAM.KrosOlymp Then
+                If Index = CPaM.TypPAM.SofCom Then
                     daRow = TableRozpisKalendar.Select("OsCislo='" & myID & "'")
                     For Each drPrerus In daRow
                         ' Each field is padded with spaces and then cut to length, so short values

@@ -1,0 +1,49 @@
+Imports NorleRo
+
+''' <summary>
+''' The payroll export's split of period absences into intervals (frmExportPAM's
+''' SpracujIntervalyPreruseniStd), which picks its rule by the chosen CPaM.TypPAM. It needs no
+''' screen and no database: the form is not constructed, only its rule is called.
+''' </summary>
+Public Class PamTests
+
+    ' SAP MS SR 1 exports empty values: a run of full-fund days goes without hours, a partial day
+    ' is its own row with its hours.
+    <Fact>
+    Public Sub IntervalyPrerusenia_SAPmssr1_PlneDniBezHodin_CiastocnyDenSHodinami()
+        Dim gl As New CalriTro.CGlobalLibrary
+        GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main").GetField("GlobalLib").SetValue(Nothing, gl)
+        gl.Nastavenia.NastaveniaPAM.PAMKodObd = "#"
+
+        Dim prerusenia As New DataTable
+        prerusenia.Columns.Add("KodPrerus", GetType(String))
+        prerusenia.Columns.Add("KodPAM", GetType(String))
+        prerusenia.Rows.Add("D", "#D01")
+        Dim dni As New DataTable
+        dni.Columns.Add("OsCislo", GetType(String))
+        dni.Columns.Add("Datum", GetType(DateTime))
+        dni.Columns.Add("Fond", GetType(String))
+        dni.Columns.Add("D", GetType(String))
+        dni.Rows.Add("7", #3/2/2026#, "08:00", "08:00")
+        dni.Rows.Add("7", #3/3/2026#, "08:00", "08:00")
+        dni.Rows.Add("7", #3/4/2026#, "08:00", "04:00")
+
+        Dim f As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmExportPAM))
+        Dim argumenty() As Object = {CalriTro.CPaM.TypPAM.SAPmssr1, "7", prerusenia, dni, Nothing}
+        Dim vytvor = GetType(frmExportPAM).GetMethod("VytvorTableCielPrerusRozpis", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim ciel() As Object = {Nothing}
+        vytvor.Invoke(f, ciel)
+        argumenty(4) = ciel(0)
+        GetType(frmExportPAM).GetMethod("SpracujIntervalyPreruseniStd", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, argumenty)
+
+        Dim rozpis As DataTable = CType(argumenty(4), DataTable)
+        Assert.Equal(2, rozpis.Rows.Count)
+        Assert.Equal(#3/2/2026#, CDate(rozpis.Rows(0)("DatumOd")))
+        Assert.Equal(#3/3/2026#, CDate(rozpis.Rows(0)("DatumDo")))
+        Assert.Equal("", rozpis.Rows(0)("Sumar"))
+        Assert.Equal(2D, rozpis.Rows(0)("SumarDni"))
+        Assert.Equal(#3/4/2026#, CDate(rozpis.Rows(1)("DatumOd")))
+        Assert.Equal(4 * 3600, CalriTro.HMTime.StringToSek(rozpis.Rows(1)("Sumar")))
+    End Sub
+
+End Class
