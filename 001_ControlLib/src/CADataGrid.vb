@@ -73,33 +73,63 @@ Public Class CADataGrid
 
     End Function
 
+    Private Shared ReadOnly mMono As Boolean = Type.GetType("Mono.Runtime") IsNot Nothing
+
     ''' <summary>
-    ''' Mono's grid sets no current cell before its handle exists, and over a list with no row it
-    ''' asks for the bounds of a row it does not hold (both threw): under Mono the handle is made
-    ''' first, and a list with no row has no position to set.
+    ''' Over a list with no row Mono's grid asks for the bounds of a row it does not hold (it threw):
+    ''' a list with no row has no position to set.
     ''' </summary>
     Public Shadows Property CurrentRowIndex() As Integer
         Get
             Return MyBase.CurrentRowIndex
         End Get
         Set(ByVal value As Integer)
-            If Type.GetType("Mono.Runtime") IsNot Nothing Then
+            If mMono Then
                 If ListManager IsNot Nothing AndAlso ListManager.Count = 0 Then Return
-                If Not IsHandleCreated Then CreateHandle()
+                DoplnRiadky()
             End If
             MyBase.CurrentRowIndex = value
         End Set
     End Property
 
     ''' <summary>
-    ''' Mono's grid opens the current cell on focus even in a read-only grid with no row, and fails
-    ''' for want of that row; there is nothing to open then.
+    ''' Mono's grid moves to the first row that its list gets before it makes the row; in a read-only
+    ''' grid that move fails (the DataView swallows the error) and the grid shows no row: the rows
+    ''' that Mono's grid would have made then are made here.
+    ''' </summary>
+    Private Sub DoplnRiadky()
+        Const f As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim riadky As Array = Nothing
+        If mMono AndAlso ListManager IsNot Nothing Then riadky = GetType(DataGrid).GetField("rows", f).GetValue(Me)
+        If riadky IsNot Nothing AndAlso riadky.Length < ListManager.Count Then GetType(DataGrid).GetMethod("RecreateDataGridRows", f).Invoke(Me, New Object() {True})
+    End Sub
+
+    ''' <summary>
+    ''' Mono's grid opens the current cell on focus, also in a read-only grid with no row, and then
+    ''' asks for the bounds of a row it does not hold (it threw). A grid with no row opens nothing:
+    ''' under Mono it only takes HasFocus, as netBrowseDet's Enter handler gives it.
     ''' </summary>
     Protected Overrides Sub OnEnter(ByVal e As EventArgs)
-        Try
+        DoplnRiadky()
+        If mMono AndAlso ListManager IsNot Nothing AndAlso ListManager.Count = 0 Then
+            HasFocus = True
+        Else
             MyBase.OnEnter(e)
-        Catch ex As IndexOutOfRangeException When ListManager IsNot Nothing AndAlso ListManager.Count = 0
-        End Try
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Mono's grid sets no current cell before its handle exists (it threw when a form set the row,
+    ''' or its list moved, before the form showed): under Mono the handle is made with the list.
+    ''' </summary>
+    Protected Overrides Sub OnDataSourceChanged(ByVal e As EventArgs)
+        If mMono AndAlso Not IsHandleCreated Then CreateHandle()
+        MyBase.OnDataSourceChanged(e)
+    End Sub
+
+    Protected Overrides Sub OnPaint(ByVal pe As PaintEventArgs)
+        DoplnRiadky()
+        MyBase.OnPaint(pe)
     End Sub
 
     Public Sub ScrollToRow(ByVal row As Integer)

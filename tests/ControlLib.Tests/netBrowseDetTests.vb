@@ -132,6 +132,18 @@ Public Class netBrowseDetTests
     End Sub
 
     <Fact>
+    Public Sub PrvyRiadokNacitanyPredZobrazenimSaUkaze()
+        ' the attendance overview fills its table after Init, before its form shows
+        Dim b As netBrowseDet = ZoznamPredZobrazenim(0)
+        b.DataTable.Rows.Add("1")
+        mForm.Show()
+        b.GridFocus()
+        Application.DoEvents()
+        Assert.Equal(1, b.DataGrid.VisibleRowCount)
+        mForm.Close()
+    End Sub
+
+    <Fact>
     Public Sub HladanyRiadokSaNastaviAjPredZobrazenim()
         Dim b As netBrowseDet = ZoznamPredZobrazenim(3)
         Assert.True(b.FindRow("Kod", "3"))
