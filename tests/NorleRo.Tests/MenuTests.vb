@@ -9,7 +9,7 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class MenuTests
 
-    <Fact(Skip:="waits for ControlLib (netBrowseDet over an empty table throws from Mono's DataGrid.Edit when it gets focus; SetGridPosition before the form shows) and CalriTro's embedded message dictionary SlovnikMsg.xml")>
+    <Fact>
     Public Sub MenuFrmMain_KazdaPolozkaOtvoriFormularBezVynimky()
         ' the date and time formats the program asks for at its start (d.M.yyyy, H:mm:ss)
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sk-SK")
