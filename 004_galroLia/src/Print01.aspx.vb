@@ -45,7 +45,7 @@ Public Class Print01
             Sirka = sirkaCm.ToString & "cm"
         End If
 
-        style = "text-align:left; background-color:White;"
+        style = "background-color:White;"
 
         If Bold = True Then
             style &= "font-weight: bold;"
@@ -55,15 +55,12 @@ Public Class Print01
             style &= "width:" & Sirka & ";"
         End If
 
-        ' The alignment rule comes after the base "text-align:left", so it wins in CSS.
+        ' One text-align rule a cell (a style holding the property twice is refused under Mono).
         ' Right-aligned cells also get 4px of padding so numbers do not touch the border.
         If HorizAlign = Print01.eHorizAlign.right Then
-            style &= "padding-right:4px; text-align:" & HorizAlign.ToString & ";"
-
-        ElseIf HorizAlign = Print01.eHorizAlign.center Then
-            style &= "text-align:" & HorizAlign.ToString & ";"
-
+            style &= "padding-right:4px; "
         End If
+        style &= "text-align:" & HorizAlign.ToString & ";"
 
         If style <> "" Then
             tCell.Attributes("style") = style

@@ -23,16 +23,16 @@
     <asp:Label ID="lblDatum" runat="server" />
     <asp:TextBox ID="eDatum" runat="server" />
     <ajaxToolkit:CalendarExtender ID="eDatum_CalendarExtender" runat="server" TargetControlID="eDatum" Format="dd.MM.yyyy" />
-    <asp:Label ID="lblDatumDo" runat="server" />
+    <asp:Label ID="lblDatumDo" runat="server" Text="do" />
     <asp:TextBox ID="eDatumDo" runat="server" />
     <ajaxToolkit:CalendarExtender ID="eDatumDo_Calendarextender" runat="server" TargetControlID="eDatumDo" Format="dd.MM.yyyy" />
     <asp:CheckBox ID="chkSoNe" runat="server" />
-    <asp:Label ID="lblSoNe" runat="server" />
+    <asp:Label ID="lblSoNe" runat="server" Text="Aj soboty a nedele" />
     <asp:CheckBox ID="chkSvia" runat="server" />
-    <asp:Label ID="lblSvia" runat="server" />
+    <asp:Label ID="lblSvia" runat="server" Text="Aj sviatky" />
     <asp:Label ID="Label1" runat="server" />
     <asp:CheckBox ID="chkFondNula" runat="server" />
-    <asp:Label ID="lblFondNula" runat="server" />
+    <asp:Label ID="lblFondNula" runat="server" Text="Aj dni s nulovým fondom" />
     <asp:Label ID="lblCas" runat="server" />
     <asp:TextBox ID="eCas" runat="server" />
     <ajaxToolkit:MaskedEditExtender ID="MaskedEditExtender2" runat="server" TargetControlID="eCas" Mask="99:99" MaskType="Time" />

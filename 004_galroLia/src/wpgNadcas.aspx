@@ -8,10 +8,10 @@
     <asp:Label ID="lblInfoText" runat="server" />
   </div>
   <asp:UpdatePanel ID="UpdatePanel1" runat="server"><ContentTemplate>
-    <asp:Label ID="lblObdobieOd" runat="server" />
+    <asp:Label ID="lblObdobieOd" runat="server" Text="Obdobie od" />
     <asp:TextBox ID="txtDatumOd" runat="server" />
     <ajaxToolkit:CalendarExtender ID="txtDatumOd_CalendarExtender" runat="server" TargetControlID="txtDatumOd" Format="dd.MM.yyyy" />
-    <asp:Label ID="lblObdobieDo" runat="server" />
+    <asp:Label ID="lblObdobieDo" runat="server" Text="do" />
     <asp:TextBox ID="txtDatumDo" runat="server" />
     <ajaxToolkit:CalendarExtender ID="txtDatumDo_CalendarExtender" runat="server" TargetControlID="txtDatumDo" Format="dd.MM.yyyy" />
     <asp:ImageButton ID="cmdPredMes" runat="server" ImageUrl="~/images/predmes.png" AlternateText="Predchádzajúci mesiac" ToolTip="Predchádzajúci mesiac" />
@@ -25,7 +25,7 @@
   <asp:Label ID="lblSku" runat="server" />
   <asp:DropDownList ID="cboSku" runat="server" />
   <br />
-  <asp:Label ID="lblTrv" runat="server" />
+  <asp:Label ID="lblTrv" runat="server" Text="Nadčas dlhší ako" />
   <asp:TextBox ID="eCas" runat="server" />
   <ajaxToolkit:MaskedEditExtender ID="MaskedEditExtender2" runat="server" TargetControlID="eCas" Mask="99:99" MaskType="Time" />
   <asp:LinkButton ID="cmdFilter" runat="server" Text="Zobraziť výber" />

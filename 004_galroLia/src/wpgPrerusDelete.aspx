@@ -19,7 +19,7 @@
   </div>
   <div id="divDetail" runat="server">
     <div id="divUdaje" runat="server">
-      <asp:Label ID="lblPrerusenie" runat="server" />
+      <asp:Label ID="lblPrerusenie" runat="server" Text="Prerušenie" />
       <asp:TextBox ID="ePrerusenie" runat="server" />
       <br />
       <asp:Label ID="lblPoznamka" runat="server" />

@@ -13,10 +13,10 @@
   <asp:Label ID="lblDo" runat="server" />
   <asp:TextBox ID="eDatumDo" runat="server" />
   <ajaxToolkit:CalendarExtender ID="eDatumDo_CalendarExtender" runat="server" TargetControlID="eDatumDo" Format="dd.MM.yyyy" />
-  <asp:Label ID="lblOrg" runat="server" />
+  <asp:Label ID="lblOrg" runat="server" Text="Organizačný útvar" />
   <asp:DropDownList ID="cboOrg" runat="server" />
   <br />
-  <asp:Label ID="lblZam" runat="server" />
+  <asp:Label ID="lblZam" runat="server" Text="Zamestnanec" />
   <asp:DropDownList ID="cboZam" runat="server" />
   <asp:LinkButton ID="cmdFilter" runat="server" Text="Zobraziť výber" />
   <asp:GridView ID="gridPrehlad" runat="server" AutoGenerateColumns="false" OnRowDataBound="gridPrehlad_RowDataBound" />

@@ -11,10 +11,10 @@
   <asp:Label ID="GroupLabel" runat="server" />
   <asp:DropDownList ID="GroupDropDown" runat="server" />
   <br />
-  <asp:Label ID="lblPracCinn" runat="server" />
+  <asp:Label ID="lblPracCinn" runat="server" Text="Pracovná činnosť" />
   <asp:DropDownList ID="cboPracCinn" runat="server" />
   <br />
-  <asp:Label ID="YearLabel" runat="server" />
+  <asp:Label ID="YearLabel" runat="server" Text="Rok" />
   <asp:DropDownList ID="YearDropDown" runat="server" />
   <asp:LinkButton ID="cmdFilter" runat="server" Text="Zobraziť výber" />
   <asp:GridView ID="GridView1" runat="server" AutoGenerateColumns="false" OnRowDataBound="GridView_RowDataBound" />

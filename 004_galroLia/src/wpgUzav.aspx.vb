@@ -18,7 +18,7 @@ Public Class wpgUzav
         If GlobalObj.Globallib Is Nothing Then
             Response.Redirect("~/logout.aspx")
         End If
-        lblObdobie.Text = Format(Session("datum_od"), "dd.MM.yyyy") & " - " & Format(Session("datum_do"), "dd.MM.yyyy")
+        lblObdobie.Text = Session("datum_od") & " - " & Session("datum_do")
         lblFilter.Text = Server.HtmlEncode(Session("uzavfilter") & "")
     End Sub
 
