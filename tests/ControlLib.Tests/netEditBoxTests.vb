@@ -77,4 +77,13 @@ Public Class netEditBoxTests
         Assert.Equal("007", b.tbText)
         Assert.Equal("Bond", b.Caption)
     End Sub
+
+    <Fact>
+    Public Sub TextBoxWidthNulaVyplniSirkuBezTlacidla()
+        ' As FrmSC.Designer.vb sets it: no caption, no select button, TextBoxWidth 0.
+        Dim b As New netEditBox With {.Size = New Drawing.Size(240, 20), .TextBoxWidth = 0, .VisibleCaption = False, .VisibleSelectBox = False}
+        Assert.Equal(240, b.TextBox.Width)
+        b.VisibleSelectBox = True
+        Assert.True(b.TextBox.Width > 180 AndAlso b.TextBox.Width < 240)
+    End Sub
 End Class
