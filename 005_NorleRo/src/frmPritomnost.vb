@@ -181,7 +181,7 @@ Partial Public Class frmPritomnost
 
         Dim Err As String
 
-        If Not Main.SendMail(Main.GlobalLib.Nastavenia.MailSMTP, Main.GlobalLib.Nastavenia.MailOdos, _
+        If Not MailOdoslanie.SendMail(Main.GlobalLib.Nastavenia.MailSMTP, Main.GlobalLib.Nastavenia.MailOdos, _
                              Main.GlobalLib.Nastavenia.MailPrehPrit, "Prehľad prítomnosti " & DatumCasStr, "", attach, Err, _
                              Main.GlobalLib.Nastavenia.MailOver, Main.GlobalLib.Nastavenia.MailOverKonto, Main.GlobalLib.Nastavenia.MailOverPwd, _
                              Main.GlobalLib.Nastavenia.MailPort, Main.GlobalLib.Nastavenia.MailUseSSL, "2") Then

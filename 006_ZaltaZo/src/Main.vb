@@ -353,7 +353,7 @@ Public Module Main
         ZapisDoProtokolSuboru("Oznam MASTER: " & text)
         If Pravidlo("EMAIL") & "" <> "" Then
             Dim chyba As String = ""
-            SendMail(gParamXMLConfig.MailSMTPServer, gParamXMLConfig.MailAccount, Pravidlo("EMAIL") & "", "ZaltaZo - prerušenie " & Pravidlo("NazovPrerus"), text, chyba,
+            SendMail2(gParamXMLConfig.MailSMTPServer, gParamXMLConfig.MailAccount, Pravidlo("EMAIL") & "", "ZaltaZo - prerušenie " & Pravidlo("NazovPrerus"), text, Nothing, chyba,
                      gParamXMLConfig.MailOver, gParamXMLConfig.MailOverKonto, gParamXMLConfig.MailOverPwd, gParamXMLConfig.MailPort, gParamXMLConfig.MailUseSSL)
         End If
     End Sub
@@ -403,34 +403,6 @@ Public Module Main
                 End Using
             End Using
         Catch ex As Exception
-            Return False
-        End Try
-    End Function
-
-    ''' <summary>
-    ''' Posle e-mail cez SMTP server; Over "1" prihlasi kontom OverKonto. Chyba nesie dovod zlyhania.
-    ''' </summary>
-    Public Function SendMail(ByVal MailServer As String, ByVal MailOdos As String, ByVal MailPrij As String, ByVal Predmet As String, ByVal Text As String, ByRef Chyba As String,
-                             ByVal Over As String, ByVal OverKonto As String, ByVal OverHeslo As String, ByVal Port As String, ByVal UseSSL As String,
-                             Optional ByVal Prilohy As ArrayList = Nothing) As Boolean
-        Try
-            Using sprava As New MailMessage(Trim(MailOdos), Trim(MailPrij).Replace(";", ","), Predmet, Text)
-                If Prilohy IsNot Nothing Then
-                    For Each p As String In Prilohy
-                        sprava.Attachments.Add(New Attachment(p))
-                    Next
-                End If
-                Using smtp As New SmtpClient(MailServer)
-                    If IsNumeric(Port) Then smtp.Port = CInt(Port)
-                    smtp.EnableSsl = (UseSSL = "1")
-                    If Over = "1" Then smtp.Credentials = New System.Net.NetworkCredential(OverKonto, OverHeslo)
-                    smtp.Send(sprava)
-                End Using
-            End Using
-            Return True
-        Catch ex As Exception
-            Chyba = ex.Message
-            ZapisDoProtokolSuboru("#err(mail)# " & ex.Message)
             Return False
         End Try
     End Function

@@ -157,11 +157,10 @@ Partial Public Class frmMain
 
                         ' No mail is sent when none of the expected files exist.
                         If alAttach.Count > 0 Then
-                            If SendMail(gParamXMLConfig.MailSMTPServer, gParamXMLConfig.MailAccount, gParamXMLConfig.MailBackup,
-                                   "ZaltaZo - denná záloha prerušení", "",
+                            If SendMail2(gParamXMLConfig.MailSMTPServer, gParamXMLConfig.MailAccount, Strings.Replace(gParamXMLConfig.MailBackup, ";", ","),
+                                   "ZaltaZo - denná záloha prerušení", "", alAttach,
                                 "", gParamXMLConfig.MailOver, gParamXMLConfig.MailOverKonto,
-                                gParamXMLConfig.MailOverPwd, gParamXMLConfig.MailPort, gParamXMLConfig.MailUseSSL,
-                                alAttach) Then
+                                gParamXMLConfig.MailOverPwd, gParamXMLConfig.MailPort, gParamXMLConfig.MailUseSSL) Then
                                 ZapisDoProtokolSuboru("Denná záloha prerušení poslaná na e-mail", "", False)
                             End If
                         End If
@@ -337,18 +336,16 @@ Partial Public Class frmMain
 
             ' If the order mail fails, a notice with the same attachment goes to MailChyby
             ' instead.
-            If SendMail(gParamXMLConfig.MailSMTPServer, gParamXMLConfig.MailAccount, gParamXMLConfig.StrExportMail,
+            If SendMail2(gParamXMLConfig.MailSMTPServer, gParamXMLConfig.MailAccount, gParamXMLConfig.StrExportMail,
                        "Objednávka stravy    " & Date.Now.ToShortDateString & " - " & Date.Now.ToShortTimeString,
-                       mailText,
+                       mailText, alAttach,
                     "", gParamXMLConfig.MailOver, gParamXMLConfig.MailOverKonto,
-                    gParamXMLConfig.MailOverPwd, gParamXMLConfig.MailPort, gParamXMLConfig.MailUseSSL,
-                        alAttach) = False Then
-                SendMail(gParamXMLConfig.MailSMTPServer, gParamXMLConfig.MailAccount, gParamXMLConfig.MailChyby,
+                    gParamXMLConfig.MailOverPwd, gParamXMLConfig.MailPort, gParamXMLConfig.MailUseSSL) = False Then
+                SendMail2(gParamXMLConfig.MailSMTPServer, gParamXMLConfig.MailAccount, Strings.Replace(gParamXMLConfig.MailChyby, ";", ","),
                            "Objednávka stravy - chyba odoslania e-mailu",
-                           Date.Now.ToShortDateString & " " & Date.Now.ToShortTimeString,
+                           Date.Now.ToShortDateString & " " & Date.Now.ToShortTimeString, alAttach,
                            "", gParamXMLConfig.MailOver, gParamXMLConfig.MailOverKonto,
-                           gParamXMLConfig.MailOverPwd, gParamXMLConfig.MailPort, gParamXMLConfig.MailUseSSL,
-                           alAttach)
+                           gParamXMLConfig.MailOverPwd, gParamXMLConfig.MailPort, gParamXMLConfig.MailUseSSL)
             End If
 
             dt = Nothing

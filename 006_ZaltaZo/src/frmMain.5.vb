@@ -374,7 +374,7 @@ Partial Public Class frmMain
                     Dim mSubject As String = "Ukončenie aplikácie ZaltaZo " & Date.Now.ToShortDateString & " " & Date.Now.ToShortTimeString
                     Dim mStatusSendMail As String
                     mStatusSendMail = ""
-                    Main.SendMail(mServer, mUser, mUserPwd, mSender, mSubject, mStatusSendMail, Main.gParamXMLConfig.MailOver, Main.gParamXMLConfig.MailOverKonto, Main.gParamXMLConfig.MailOverPwd, Main.gParamXMLConfig.MailPort, Main.gParamXMLConfig.MailUseSSL)
+                    CalriTro.MailOdoslanie.SendMail2(mServer, mUser, Replace(mUserPwd, ";", ","), mSender, mSubject, Nothing, mStatusSendMail, Main.gParamXMLConfig.MailOver, Main.gParamXMLConfig.MailOverKonto, Main.gParamXMLConfig.MailOverPwd, Main.gParamXMLConfig.MailPort, Main.gParamXMLConfig.MailUseSSL)
                 End If
             End If
         End If
@@ -670,7 +670,7 @@ Partial Public Class frmMain
                 StandardnePristupneTlacidla()
                 ClearDisplayDown()
             End If
-            Main.SendMail(Main.gParamXMLConfig.MailSMTPServer, Main.gParamXMLConfig.MailAccount, Main.gParamXMLConfig.MailChyby, "ZaltaZo", mText, mStatusSendMail3, Main.gParamXMLConfig.MailOver, Main.gParamXMLConfig.MailOverKonto, Main.gParamXMLConfig.MailOverPwd, Main.gParamXMLConfig.MailPort, Main.gParamXMLConfig.MailUseSSL)
+            CalriTro.MailOdoslanie.SendMail2(Main.gParamXMLConfig.MailSMTPServer, Main.gParamXMLConfig.MailAccount, Replace(Main.gParamXMLConfig.MailChyby, ";", ","), "ZaltaZo", mText, Nothing, mStatusSendMail3, Main.gParamXMLConfig.MailOver, Main.gParamXMLConfig.MailOverKonto, Main.gParamXMLConfig.MailOverPwd, Main.gParamXMLConfig.MailPort, Main.gParamXMLConfig.MailUseSSL)
             mPokusConn = 0
             If Main.gParamXMLConfig.NoStopErrConn = "1" Then
                 StartCountDown()

@@ -359,7 +359,7 @@ Partial Public Class frmMain
                     ' The mail is sent only after the whole file was read without -3 or an
                     ' exception.
                     If nkrat = 0 AndAlso Not ZExtSuboru AndAlso gParamXMLConfig.PrerMailMail <> "" AndAlso Trim(textPoslalMail) <> "" Then
-                        SendMail(gParamXMLConfig.MailSMTPServer, gParamXMLConfig.MailAccount, gParamXMLConfig.PrerMailMail, "ZaltaZo", textPoslalMail, chybaOdoslania, gParamXMLConfig.MailOver, gParamXMLConfig.MailOverKonto, gParamXMLConfig.MailOverPwd, gParamXMLConfig.MailPort, gParamXMLConfig.MailUseSSL)
+                        SendMail2(gParamXMLConfig.MailSMTPServer, gParamXMLConfig.MailAccount, Replace(gParamXMLConfig.PrerMailMail, ";", ","), "ZaltaZo", textPoslalMail, Nothing, chybaOdoslania, gParamXMLConfig.MailOver, gParamXMLConfig.MailOverKonto, gParamXMLConfig.MailOverPwd, gParamXMLConfig.MailPort, gParamXMLConfig.MailUseSSL)
                     End If
 
                 Catch ex As Exception

@@ -1070,18 +1070,18 @@ Public Class frmOSVydaj
             ZobrazInfoOznam(mChybovehlaska)
 
 
-            SendMail(gParamXMLConfig.MailSMTPServer,
+            SendMail2(gParamXMLConfig.MailSMTPServer,
                      gParamXMLConfig.MailAccount,
-                     gParamXMLConfig.MailChyby,
+                     Replace(gParamXMLConfig.MailChyby, ";", ","),
                      "ZaltaZo STRAVOVACI SYSTEM",
                      mChybovehlaska,
+                     Nothing,
                      Nothing,
                      gParamXMLConfig.MailOver,
                      gParamXMLConfig.MailOverKonto,
                      gParamXMLConfig.MailOverPwd,
                      gParamXMLConfig.MailPort,
-                     gParamXMLConfig.MailUseSSL,
-                     Nothing)
+                     gParamXMLConfig.MailUseSSL)
 
 
             mPokusConn = 0

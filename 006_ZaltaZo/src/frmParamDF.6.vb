@@ -424,7 +424,7 @@ Partial Public Class frmParamDF
             ' Any answer other than No sends the mail.
             If MsgBox("Chcete odoslať skúšobný e-mail na adresu '" & eMailChyby.Text & "' ?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) <> MsgBoxResult.No Then
                 OverovatKonto = ""
-                ' SendMail takes the authentication and SSL flags as the strings "1" or "".
+                ' SendMail2 takes the authentication and SSL flags as the strings "1" or "".
                 If chkMailOver.Checked Then
                     OverovatKonto = "1"
                 End If
@@ -433,7 +433,7 @@ Partial Public Class frmParamDF
                 If chkMailUseSSL.Checked Then
                     SSL = "1"
                 End If
-                If SendMail(eSMTP.Text, eMailAccount.Text, eMailChyby.Text, "ZaltaZo", "Test", ErrMsg, OverovatKonto, eMailOverKonto.Text, eMailOverPwd.Text, eMailPort.Text, SSL, Nothing) Then
+                If SendMail2(eSMTP.Text, eMailAccount.Text, Replace(eMailChyby.Text, ";", ","), "ZaltaZo", "Test", Nothing, ErrMsg, OverovatKonto, eMailOverKonto.Text, eMailOverPwd.Text, eMailPort.Text, SSL) Then
                     MsgBox("E-mail bol odoslaný.", MsgBoxStyle.Information)
                 Else
                     MsgBox("Pri odoslaní e-mailu došlo k chybe." & vbCrLf & vbCrLf & ErrMsg, MsgBoxStyle.Information)
