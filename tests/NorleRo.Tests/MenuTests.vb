@@ -20,6 +20,10 @@ Public Class MenuTests
         gl.NacitajSlovnikMsg()
         Dim t1 As String = "", t2 As String = "", t3 As String = ""
         Assert.True(gl.NacitajXMLNastavenia(True, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SvydoDB.xml"), t1, t2, t3), t1)
+        ' the user's SvydoApp.xml as after a first start (without it the program makes one and says so
+        ' in a message box, which would wait here for an answer)
+        gl.Nastavenia.SuborConfigXMLApp = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(gl.Nastavenia.SuborConfigXMLApp, "<cfg />")
         Dim chyba As String = ""
         Assert.True(gl.OpenDBConnection(chyba, "20060511", False), chyba)
         gl.NacitajDBNastavenia()
@@ -70,6 +74,7 @@ Public Class MenuTests
         zatvor.Stop()
         fMain.Close()
         gl.CloseDBConnection()
+        IO.File.Delete(gl.Nastavenia.SuborConfigXMLApp)
         IO.File.WriteAllText(IO.Path.Combine(IO.Path.GetTempPath(), "norlero-menu.txt"), String.Join(vbLf, otvorene) & vbLf & "----" & vbLf & String.Join(vbLf & vbLf, chyby))
         Assert.Empty(chyby)
     End Sub
