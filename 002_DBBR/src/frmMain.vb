@@ -236,9 +236,9 @@ Partial Public Class frmMain
                 dlgSave.FileName = NazovSuboruZalohy(NazovDB)
                 If dlgSave.ShowDialog(Me) = DialogResult.OK Then
                     ' An empty temp directory makes the server write straight to the chosen file.
-                    Call ZalohaDB(False, dlgSave.FileName, "", NazovDB, "0", True, "0")
+                    Dim Vytvorena As Boolean = ZalohaDB(False, dlgSave.FileName, "", NazovDB, "0", True, "0")
                     Call PotvrditEnabled()
-                    MsgBox("Záloha databázy '" + NazovDB + "' bola vytvorená v súbore " + dlgSave.FileName, MsgBoxStyle.Information)
+                    If Vytvorena Then MsgBox("Záloha databázy '" + NazovDB + "' bola vytvorená v súbore " + dlgSave.FileName, MsgBoxStyle.Information)
                 End If
             End If
 
@@ -565,10 +565,10 @@ Partial Public Class frmMain
         End If
 
         If AutoModZalohy = False Then
-            ' AdresarSuborDest must contain a backslash here. With none, InStrRev returns 0, the
-            ' length becomes -1 and Mid$ throws. Example: D:\Zal\Db.bak gives D:\Zal before
+            ' AdresarSuborDest must contain a backslash or a slash here. With none, InStrRev returns 0,
+            ' the length becomes -1 and Mid$ throws. Example: D:\Zal\Db.bak gives D:\Zal before
             ' DoplnLomitko.
-            gDir = Mid$(AdresarSuborDest, 1, InStrRev(AdresarSuborDest, "\") - 1)
+            gDir = Mid$(AdresarSuborDest, 1, Math.Max(InStrRev(AdresarSuborDest, "\"), InStrRev(AdresarSuborDest, "/")) - 1)
             gDir = DoplnLomitko(gDir)
             Dim temp As String = gPwd
             Dim cPwd As New Crypto(ck1 & ck2)
@@ -978,17 +978,17 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' Examples: C:\a\b.bak gives C:\a\ and b.bak; C:\a\ gives C:\a\ and ""; b.bak with no
-    ''' backslash gives "" and b.bak. The function always returns True.
+    ''' Examples: C:\a\b.bak gives C:\a\ and b.bak; /a/b.bak gives /a/ and b.bak; C:\a\ gives C:\a\
+    ''' and ""; b.bak with no backslash or slash gives "" and b.bak. The function always returns True.
     ''' </summary>
     Private Function RozdelPath(ByVal Cesta As String, ByRef Adresar As String, ByRef Subor As String) As Boolean
         Cesta = Trim(Cesta)
         If Cesta = "" Then
             Adresar = "" : Subor = "" : RozdelPath = True : Exit Function
-        ElseIf Microsoft.VisualBasic.Right(Cesta, 1) = "\" Then
+        ElseIf Microsoft.VisualBasic.Right(Cesta, 1) = "\" OrElse Microsoft.VisualBasic.Right(Cesta, 1) = "/" Then
             Adresar = Cesta : Subor = "" : RozdelPath = True : Exit Function
         End If
-        Dim InStrRevX As Integer = InStrRev(Cesta, "\")
+        Dim InStrRevX As Integer = Math.Max(InStrRev(Cesta, "\"), InStrRev(Cesta, "/"))
         Adresar = Mid$(Cesta, 1, InStrRevX)
         Subor = Mid$(Cesta, InStrRevX + 1)
         RozdelPath = True
