@@ -270,7 +270,7 @@ Partial Public Class frmZamestnanci
     Dim outfile, templatefile As String
 
 
-    outfile = [CObj].Priezvisko & "_" & [CObj].Meno & "_" & [CObj].OsCislo & "_" & Format(Now, "yyyyMMddmmHHss") & ".xls"
+    outfile = [CObj].Priezvisko & "_" & [CObj].Meno & "_" & [CObj].OsCislo & "_" & Format(Now, "yyyyMMddmmHHss") & ".doc"
     ' SprDirSablonyExcel is joined to the file name directly, so it must end with a path
     ' separator.
     If GlobalLib.Nastavenia.SprDirSablonyExcel <> "" Then
