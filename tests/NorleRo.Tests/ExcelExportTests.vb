@@ -1,0 +1,56 @@
+Imports NorleRo
+Imports System.Windows.Forms
+
+''' <summary>
+''' A grid's "Export do MS Excel" through CGlobalFrm.ExportTableToXLS, without the save dialog as
+''' /PRITMAIL calls it. CreateObject("Excel.Application") finds the Excel stand-in (stubs/Office),
+''' whose workbook is read back here with ClosedXML. Needs a screen (xvfb-run).
+''' </summary>
+Public Class ExcelExportTests
+
+    <Fact>
+    Public Sub ExportTableToXLS_ZositDrziRiadkyANazvyStlpcov()
+        GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main").GetField("GlobalLib").SetValue(Nothing, New CalriTro.CGlobalLibrary)
+        Dim t As New DataTable
+        t.Columns.Add("KodHospodStred", GetType(String))
+        t.Columns.Add("Pol1HospodStred", GetType(String))
+        t.Columns.Add("NazovHospodStred", GetType(String))
+        t.Rows.Add("HS1", "ks", "Výroba")
+        t.Rows.Add("HS2", "kg", DBNull.Value)
+        Dim subor As String = IO.Path.Combine(IO.Path.GetTempPath(), "norlero-export-" & Guid.NewGuid.ToString("N") & ".xls")
+        ' a failed export shows its message box: closed here, it fails the test instead of hanging it
+        Dim okna As New List(Of String)
+        Dim zatvor As New Timer With {.Interval = 1000}
+        AddHandler zatvor.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If f.Visible Then okna.Add(f.Text) : f.Close()
+                                    Next
+                                End Sub
+        zatvor.Start()
+        Using frm As New Form
+            CGlobalFrm.ExportTableToXLS(frm, subor, t,
+                ColVisFormatter:=Function(ByRef col As String, ByRef zobrazit As Boolean) As String
+                                     zobrazit = col <> "Pol1HospodStred"
+                                     Return ""
+                                 End Function,
+                ColNameFormatter:=Function(ByRef OldS As String, ByRef NewS As String) As String
+                                      NewS = If(OldS = "KodHospodStred", "Kód", "Názov")
+                                      Return ""
+                                  End Function,
+                ShowSaveFileDialog:=False, ShowExcel:=False)
+        End Using
+        zatvor.Stop()
+        Assert.Empty(okna)
+        Dim bunky As New List(Of String)
+        Using kniha As New ClosedXML.Excel.XLWorkbook(New IO.MemoryStream(IO.File.ReadAllBytes(subor)))
+            For r As Integer = 1 To 3
+                For s As Integer = 1 To 3
+                    bunky.Add(kniha.Worksheet(1).Cell(r, s).GetString())
+                Next
+            Next
+        End Using
+        IO.File.Delete(subor)
+        Assert.Equal(New String() {"Kód", "Názov", "", "HS1", "Výroba", "", "HS2", "", ""}, bunky)
+    End Sub
+
+End Class
