@@ -311,27 +311,39 @@ Public Module Main
     End Sub
 
     ''' <summary>
-    ''' Prenos zaznamov, ktore zberac PF alebo Net2 ulozil v tvare zaznamov TIMEPROX (subory
-    ''' trans*.dat, resp. *.rep) do adresara; spracovany subor sa odstrani.
+    ''' Prenos zaznamov, ktore zberac PF ulozil v tvare zaznamov TIMEPROX (transx.dat); spracovany
+    ''' subor sa odstrani.
     ''' </summary>
-    Public Function NacitanieRepPF(ByVal Adresar As String, ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection, ByVal Prepisat As Boolean) As Integer
-        Return NacitanieRepAdresar(Adresar, "trans*.dat", DBConnPRI, DBConnSEC)
+    Public Function NacitanieRepPF(ByVal SuborDAT As String, ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection, ByVal Prepisat As Boolean) As Integer
+        Return NacitanieRepTimeprox(SuborDAT, False, DBConnPRI, DBConnSEC)
     End Function
 
-    Public Function NacitanieRepNet2(ByVal Adresar As String, ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection) As Integer
-        Return NacitanieRepAdresar(Adresar, "*.rep", DBConnPRI, DBConnSEC)
-    End Function
-
-    Private Function NacitanieRepAdresar(ByVal Adresar As String, ByVal Maska As String, ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection) As Integer
-        Dim spolu As Integer = 0
-        If Not Directory.Exists(Adresar) Then Return 0
-        For Each subor As String In Directory.GetFiles(Adresar, Maska)
-            Dim n As Integer = NacitanieRepTimeprox(subor, True, DBConnPRI, DBConnSEC)
-            If n < 0 Then Return n
-            spolu += n
-            If File.Exists(subor) Then File.Delete(subor)
+    ''' <summary>
+    ''' Prenos prechodov, ktore Net2Comm.exe zapisal do Net2Comm.rep ("yyyy-MM-dd HH:mm:ss karta
+    ''' adresa podadresa"): zariadenie (adresa, podadresa) dostane kod prerusenia z Net2.dat a riadok
+    ''' sa spracuje ako zaznam TIMEPROX "adresa karta cas datum kod". Povodne riadky idu do zalohy
+    ''' N2Backup, spracovany subor sa odstrani.
+    ''' </summary>
+    Public Function NacitanieRepNet2(ByVal SuborREP As String, ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection) As Integer
+        If Not File.Exists(SuborREP) Then Return 0
+        Dim riadky() As String = File.ReadAllLines(SuborREP)
+        Dim zaznamy As New List(Of String)
+        For Each r As String In riadky
+            Dim p() As String = Split(Trim(r), " ")
+            If p.Length = 5 Then
+                Dim kod() As DataRow = gTablePrerusNet2.Select("Address='" & Replace(p(3), "'", "''") & "' AND Subaddress='" & Replace(p(4), "'", "''") & "'")
+                zaznamy.Add(p(3) & " " & p(2) & " " & p(1) & " " & p(0) & " " & If(kod.Length > 0, kod(0)("KodPrerus") & "", ""))
+            Else
+                zaznamy.Add(r)  ' nespravny riadok zapise citanie TIMEPROX medzi chybne
+            End If
         Next
-        Return spolu
+        Try
+            File.AppendAllLines(gParamXMLConfig.N2Backup, riadky)
+        Catch ex As Exception
+            ZapisDoProtokolSuboru("#err(n2b)# " & ex.Message)
+        End Try
+        File.WriteAllLines(SuborREP, zaznamy)
+        Return NacitanieRepTimeprox(SuborREP, False, DBConnPRI, DBConnSEC)
     End Function
 
     ''' <summary>

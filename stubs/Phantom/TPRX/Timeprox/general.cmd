@@ -1,0 +1,5 @@
+BAUD = 9600
+PORT = 1
+CLOCK = 01
+SendConfiguration timeprox.cfg
+ExitPhantom

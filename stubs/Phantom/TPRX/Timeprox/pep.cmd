@@ -1,0 +1,7 @@
+BAUD = 9600
+PORT = 1
+CLOCK = 01
+ReadTransactions trans.rep
+ResetTerminal
+SENDPEP 1
+ExitPhantom
