@@ -620,7 +620,7 @@ Partial Public Class frmMain
         PFVratTransXDat = Application.StartupPath & "\ZberPF\transx.dat"
     End Function
     Private Function Net2VratNet2CommExe() As String
-        Net2VratNet2CommExe = Application.StartupPath & "\Net2\Net2Comm.exe"
+        Net2VratNet2CommExe = IO.Path.Combine(Application.StartupPath, "Net2", "Net2Comm.exe")
     End Function
     Private Function Net2VratNet2CommErr() As String
         Net2VratNet2CommErr = Application.StartupPath & "\Net2\Net2Comm.err"
@@ -629,7 +629,7 @@ Partial Public Class frmMain
         Net2VratNet2CommRep = Application.StartupPath & "\Net2\Net2Comm.rep"
     End Function
     Private Function Net2VratNet2CommDir() As String
-        Net2VratNet2CommDir = Application.StartupPath & "\Net2\"
+        Net2VratNet2CommDir = IO.Path.Combine(Application.StartupPath, "Net2") & IO.Path.DirectorySeparatorChar
     End Function
     Private Function Net2VratNet2CommUsers() As String
         Net2VratNet2CommUsers = Application.StartupPath & "\Net2\Users.txt"

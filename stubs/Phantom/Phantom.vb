@@ -124,7 +124,7 @@ End Class
 ''' <summary>
 ''' A stand-in terminal's memory, a text file of sections: "[NAME]" and its lines (SALDO, PRERUS,
 ''' TTABLE, CARDS, CONFIG, TIMEZONE, ACCES&lt;n&gt;, TIMEDATE, PEP, KARTY ...). The passes, section
-''' TRANS, are written last, and lines before the first section are passes too, so a pass appended
+''' TRANS, always come last, and lines before the first section are passes too, so a pass appended
 ''' to the file, or a file of passes alone, is read as the terminal's.
 ''' </summary>
 Public Class PamatTerminalu
@@ -143,7 +143,7 @@ Public Class PamatTerminalu
             If r.StartsWith("[") AndAlso r.EndsWith("]") Then
                 aktualna = Sekcia(r.Substring(1, r.Length - 2))
             ElseIf r <> "" Then
-                aktualna.Add(r)
+                aktualna.Add(riadok)
             End If
         Next
     End Sub
@@ -171,7 +171,7 @@ Public Class PamatTerminalu
     Public Sub Uloz()
         Dim riadky As New List(Of String)
         For Each nazov As String In mPoradie.Where(Function(n) n <> Prechody).Concat({Prechody})
-            If mSekcie(nazov).Count = 0 Then Continue For
+            If mSekcie(nazov).Count = 0 AndAlso nazov <> Prechody Then Continue For
             riadky.Add("[" & nazov & "]")
             riadky.AddRange(mSekcie(nazov))
         Next
