@@ -34,22 +34,27 @@ Public Module Module1
         Sub PrenosObrazZaznamovIPkamera(ByRef DBConnPRI As SqlConnection, ByRef zaznam As CZaznam, ByVal typTerminalu As eTypTerminaluTMN, ByVal riadok As String)
     End Interface
 
+    ''' <summary>
+    ''' Typ terminalu. TimeproxKonf a MasterKonf (subory zoznamu kariet sluzby) a mena, ktorymi ich
+    ''' vola ZaltaZo, su terminaly TIMEPROX a MASTER: VratDirFile ich subory hlada v Phantom\ a
+    ''' PhantomMaster\, kde ich citaju prikazove subory saldo*.cmd a card*.cmd.
+    ''' </summary>
     Public Enum eTypTerminalu
         eTimeprox = 0
         eMaster = 1
         eInterny = 2
-        TimeproxKonf = 3
-        MasterKonf = 4
         eTimeproxMaster = 5
         eSamosluzba = 6
         eZmes = 7
+        TimeproxKonf = eTimeprox
+        MasterKonf = eMaster
         ' mena, pod ktorymi ZaltaZo vola tie iste hodnoty
         eTimeproxFile = eTimeprox
         PRI = eInterny
-        Timepro = TimeproxKonf
-        Timeprox = TimeproxKonf
-        Master = MasterKonf
-        MasterError = MasterKonf
+        Timepro = eTimeprox
+        Timeprox = eTimeprox
+        Master = eMaster
+        MasterError = eMaster
     End Enum
 
     Public Enum eTypTerminaluTM
@@ -57,14 +62,18 @@ Public Module Module1
         eMaster = 1
     End Enum
 
+    ''' <summary>
+    ''' Typ zaznamu pre ZapisDoDB. Zaznamy terminalu TIMEPROX (eTimeprox) su bezne zaznamy
+    ''' snimaca: pre ne hladaju fotografiu IP kamery sluzba (CL_TR_PRICLOCK) aj ZaltaZo (Bezny).
+    ''' </summary>
     Public Enum eTypTerminaluTMN
         eTimeprox = 0
         eMaster = 1
-        CL_TR_PRICLOCK = 2
         T_SMS = 3
         ePF = 4
+        CL_TR_PRICLOCK = eTimeprox
         ' mena, pod ktorymi ZaltaZo vola tie iste hodnoty
-        Bezny = CL_TR_PRICLOCK
+        Bezny = eTimeprox
         teSMS = T_SMS
     End Enum
 
