@@ -343,7 +343,11 @@ Partial Public Class frmMain
         Shutdown(True)
     End Sub
 
+    ''' <summary>Set once Shutdown goes ahead; Application.Exit raises frmMain_Closing, which calls Shutdown again.</summary>
+    Private mShutdown As Boolean
+
     Protected Sub Shutdown(ByVal ZobrazUpoz As Boolean, Optional ByVal LogText As String = "", Optional ByRef BezUkoncenia As Boolean = False)
+        If mShutdown Then Exit Sub
         If ZobrazUpoz Then
             If mStartNOGUI = False Then
                 If Main.gParamXMLConfig.ExitNoDial = "0" Then
@@ -358,6 +362,7 @@ Partial Public Class frmMain
             End If
         End If
 
+        mShutdown = True
         ' The END entry is written before the mail and settings steps, so it is logged even if
         ' they fail.
         ZapisDoProtokolSuboru("*** END " & LogText & " ***")
