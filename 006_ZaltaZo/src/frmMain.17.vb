@@ -71,8 +71,8 @@ Partial Public Class frmMain
     End Sub
 
     ''' <summary>
-    ''' PriamoPreVsetky = True suppresses the status text and the final message. The confirmation
-    ''' question is still asked.
+    ''' PriamoPreVsetky = True (start switch DT) sets all terminals without the question, the
+    ''' terminal choice and the final message.
     ''' </summary>
     Private Sub NastavAktCasTimeprox2(ByVal PriamoPreVsetky As Boolean)
 
@@ -86,7 +86,7 @@ Partial Public Class frmMain
 
         Dim y, m As String
 
-        If MsgBox("Skutočne chcete nastaviť dátum a čas v termináli TIMEPROX?", _
+        If Not PriamoPreVsetky AndAlso MsgBox("Skutočne chcete nastaviť dátum a čas v termináli TIMEPROX?", _
             vbQuestion + vbYesNo) = vbNo Then Exit Sub
 
         ' Pending window messages are processed so the form repaints after the question closes,
@@ -150,7 +150,8 @@ Partial Public Class frmMain
         Dim sTimeStamp As String
         Dim fFileExamplerName As String
 
-        If MsgBox("Skutočne chcete aktualizovať prerušenia v termináli podľa dochádzkového systému SVYDO?", _
+        ' The start switch PRERUS sends to every terminal without asking.
+        If Not mStartVykonajPrenosPrerusTPRXASkonci AndAlso MsgBox("Skutočne chcete aktualizovať prerušenia v termináli podľa dochádzkového systému SVYDO?", _
                 vbQuestion + vbYesNo) = vbNo Then
             ' This exit happens before the timer is stopped or the buttons are disabled, so there
             ' is nothing to restore.
@@ -237,7 +238,7 @@ Partial Public Class frmMain
         Cursor.Current = Cursors.WaitCursor
         Application.DoEvents()
 
-        Text = "Prenos prerušení do terminálu"
+        Text = If(mStartVykonajPrenosPrerusTPRXASkonci, "", "Prenos prerušení do terminálu")
 
         ResRun = RunXFantom(eTypTerminaluTM.eTimeprox, _
                 ProcessWindowStyle.Normal, _
@@ -252,7 +253,7 @@ Partial Public Class frmMain
         ' The button colour is reset only when RunXFantom returns 0; after a failed run it keeps
         ' its current colour.
         If ResRun = 0 Then
-            MsgBox("Prenos prerušení do terminálu ukončený.", MsgBoxStyle.Information)
+            If Not mStartVykonajPrenosPrerusTPRXASkonci Then MsgBox("Prenos prerušení do terminálu ukončený.", MsgBoxStyle.Information)
             cmdTimeproxPrer.BackColor = SystemColors.Control
         End If
 
