@@ -98,11 +98,12 @@ Partial Public Class frmMain
         For i = 0 To arrSubor.Length - 1
             Try
                 subor = arrSubor(i)
-                ' Strips the extension and then the folder. A full path with no "." gives Mid a
-                ' negative length, which throws; the catch below logs it and the file stays in
-                ' CamPhotoDir for the next run.
+                ' Strips the extension and then the folder (GetFileName: the listing joins folder
+                ' and name with the system's separator, "/" under Mono). A full path with no "."
+                ' gives Mid a negative length, which throws; the catch below logs it and the file
+                ' stays in CamPhotoDir for the next run.
                 suborBez = Mid(subor, 1, InStrRev(subor, ".") - 1)
-                suborBez = Mid(suborBez, InStrRev(suborBez, "\") + 1)
+                suborBez = System.IO.Path.GetFileName(suborBez)
 
                 ' Expected name is YYMMDD_HHMMSS_card_code. Any other count of "_" parts sends the
                 ' file to the error archive.
