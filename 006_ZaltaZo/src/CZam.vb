@@ -8,5 +8,5 @@ Public Class CZam
     Public OsCislo As String
     Public KodOrg As String
     Public NazovOrg As String
-    Public DatumOd As Date
+    Public DatumOd As String
 End Class
