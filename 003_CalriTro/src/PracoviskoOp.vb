@@ -20,8 +20,7 @@ Public Class PracoviskoOp
             ' Appending "" turns a DBNull into an empty string. IDPrac and KodPrac get no such
             ' guard.
             p.NazovPrac = r.Item("NazovPrac") & ""
-            ' KodNazov exists only in rows from the SQLop query. A row read with SELECT * lacks
-            ' it, and Item throws.
+            ' KodNazov comes from the SQLop query, through which the workplace lists load.
             p.KodNazov = r.Item("KodNazov") & ""
         Catch ex As SqlClient.SqlException
             Throw New CDSException(ex.Message, ex, CN & "-CreateCisObj")

@@ -61,9 +61,9 @@ Public Class SkupinaOp
     End Function
 
     ''' <summary>
-    ''' Returns 0 when nothing changed, -1 when the name or note differs, and -2 when the row no
-    ''' longer exists. The note is compared in its raw stored form ("colour|note") against
-    ''' obj.PoznamkaSkup as it stands.
+    ''' Returns 0 when nothing changed, -1 when the row no longer exists, and -2 when the name,
+    ''' colour or note differs. The stored row is split as CreateCisObj splits it, the form's
+    ''' object having come from CreateCisObj too.
     ''' </summary>
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
         Dim sql As String
@@ -80,10 +80,12 @@ Public Class SkupinaOp
         Try
             rd = cmd.ExecuteReader
             If rd.Read Then
-                If rd("NazovSkup") & "" <> obj.NazovSkup Then Res = -1
-                If rd("PoznamkaSkup") & "" <> obj.PoznamkaSkup Then Res = -1
+                Dim ulozena As Skupina = CreateCisObj(rd)
+                If ulozena.NazovSkup <> obj.NazovSkup Then Res = -2
+                If ulozena.FarbaSkup <> obj.FarbaSkup Then Res = -2
+                If ulozena.PoznamkaSkup <> obj.PoznamkaSkup Then Res = -2
             Else
-                Res = -2
+                Res = -1
             End If
             rd.Close
             cmd = Nothing

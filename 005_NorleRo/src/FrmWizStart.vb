@@ -27,7 +27,7 @@ Public Class frmWizStart
     Private Sub lblOrg_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblOrg.LinkClicked
         chkOrg.cbChecked = True
         Dim frm As New frmOrgStrukt
-        frm.ModFormulara = eBrowseDetailMod.modZobraz
+        frm.ModFormulara = (eBrowseDetailMod.modEditacia Or eBrowseDetailMod.modFilterEnabled)
         If frm.Init("", "") Then
             ' Modal with this form as owner, so the wizard waits until the step's dialog closes.
             frm.ShowDialog(Me)
@@ -37,7 +37,7 @@ Public Class frmWizStart
     Private Sub lblSviatky_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblSviatky.LinkClicked
         chkSviatky.cbChecked = True
         Dim frm As New frmSviatky
-        frm.ModFormulara = eBrowseDetailMod.modZobraz
+        frm.ModFormulara = (eBrowseDetailMod.modEditacia Or eBrowseDetailMod.modFilterEnabled)
         If frm.Init("", "") Then
             frm.ShowDialog(Me)
         End If
@@ -58,7 +58,7 @@ Public Class frmWizStart
     Private Sub lblSnimac_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblSnimac.LinkClicked
         chkSnimac.cbChecked = True
         Dim frm As New frmSnimace
-        frm.ModFormulara = eBrowseDetailMod.modZobraz
+        frm.ModFormulara = (eBrowseDetailMod.modEditacia Or eBrowseDetailMod.modFilterEnabled)
         If frm.Init("", "") Then
             frm.ShowDialog(Me)
         End If
@@ -67,7 +67,7 @@ Public Class frmWizStart
     Private Sub lblPrer_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblPrer.LinkClicked
         chkPrer.cbChecked = True
         Dim frm As New frmPrerusenia
-        frm.ModFormulara = eBrowseDetailMod.modZobraz
+        frm.ModFormulara = (eBrowseDetailMod.modEditacia Or eBrowseDetailMod.modFilterEnabled)
         If frm.Init("", "") Then
             frm.ShowDialog(Me)
         End If
@@ -76,7 +76,7 @@ Public Class frmWizStart
     Private Sub lblDoby_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblDoby.LinkClicked
         chkDoby.cbChecked = True
         Dim frm As New frmDoby
-        frm.ModFormulara = eBrowseDetailMod.modZobraz
+        frm.ModFormulara = (eBrowseDetailMod.modEditacia Or eBrowseDetailMod.modFilterEnabled)
         If frm.Init("", "") Then
             frm.ShowDialog(Me)
         End If
@@ -85,7 +85,7 @@ Public Class frmWizStart
     Private Sub lblKal_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblKal.LinkClicked
         chkKal.cbChecked = True
         Dim frm As New frmKalendare
-        frm.ModFormulara = eBrowseDetailMod.modZobraz
+        frm.ModFormulara = (eBrowseDetailMod.modEditacia Or eBrowseDetailMod.modFilterEnabled)
         If frm.Init("", "") Then
             frm.ShowDialog(Me)
         End If
@@ -102,7 +102,7 @@ Public Class frmWizStart
     Private Sub lblZam_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles lblZam.LinkClicked
         chkZam.cbChecked = True
         Dim frm As New frmZamestnanci
-        frm.ModFormulara = eBrowseDetailMod.modZobraz
+        frm.ModFormulara = (eBrowseDetailMod.modEditacia Or eBrowseDetailMod.modFilterEnabled)
         If frm.Init("", "") Then
             frm.ShowDialog(Me)
         End If

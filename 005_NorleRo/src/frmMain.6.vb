@@ -532,7 +532,7 @@ Partial Public Class frmMain
 
     Private Sub mnuZamestnanci_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuZamestnanci.Click
         Dim frm As New frmZamestnanci
-        frm.ModFormulara = eBrowseDetailMod.modZobraz
+        frm.ModFormulara = (eBrowseDetailMod.modEditacia Or eBrowseDetailMod.modFilterEnabled)
         ' The employee list is filtered by the signed-in user's access for the dataset
         ' dsZamestnanec.
         frm.WhereString = Main.GlobalLib.WherePrePristupKZamestnancom("dsZamestnanec")
@@ -547,14 +547,14 @@ Partial Public Class frmMain
 
     Private Sub mnuSnimace_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuSnimace.Click
         Dim frm As New frmSnimace
-        frm.ModFormulara = eBrowseDetailMod.modZobraz
+        frm.ModFormulara = (eBrowseDetailMod.modEditacia Or eBrowseDetailMod.modFilterEnabled)
         If frm.Init("", "") Then frm.ShowDialog(Me)
         frm = Nothing
     End Sub
 
     Private Sub frmSkupiny_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles frmSkupiny.Click
         Dim frm As New frmSkupiny
-        frm.ModFormulara = eBrowseDetailMod.modZobraz
+        frm.ModFormulara = (eBrowseDetailMod.modEditacia Or eBrowseDetailMod.modFilterEnabled)
         ' This Init takes a third argument, passed as False here.
         If frm.Init("", "", False) Then frm.ShowDialog(Me)
         frm = Nothing
@@ -562,14 +562,14 @@ Partial Public Class frmMain
 
     Private Sub mnuNeplatneKarty_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuNeplatneKarty.Click
         Dim frm As New frmNeplatneKarty
-        frm.ModFormulara = eBrowseDetailMod.modZobraz
+        frm.ModFormulara = (eBrowseDetailMod.modEditacia Or eBrowseDetailMod.modFilterEnabled)
         If frm.Init("", "") Then frm.ShowDialog(Me)
         frm = Nothing
     End Sub
 
     Private Sub mnuDoby_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDoby.Click
         Dim frm As New frmDoby
-        frm.ModFormulara = eBrowseDetailMod.modZobraz
+        frm.ModFormulara = (eBrowseDetailMod.modEditacia Or eBrowseDetailMod.modFilterEnabled)
         If frm.Init("", "") Then frm.ShowDialog(Me)
         frm = Nothing
     End Sub

@@ -95,7 +95,7 @@ Public Class frmPracoviska
 
         If dbConn.GetStateConn = 1 Then
             Try
-                mCisM.LoadData()
+                mCisM.LoadData(SQLZoznam())
                 mTableM = mCisM.cisDataTable
             Catch exdb As CDSException
                 CGlobalFrm.MessageException(exdb)
@@ -692,13 +692,23 @@ Public Class frmPracoviska
     End Sub
 
     ''' <summary>
+    ''' The list's statement: PracoviskoOp.SQLop adds KodNazov, which its CreateCisObj reads, with
+    ''' the form's filter and order by KodPrac.
+    ''' </summary>
+    Private Function SQLZoznam() As String
+        Dim sql As String = mCisM.SQLop
+        If mWhereString <> "" Then sql = sql & " WHERE " & mWhereString
+        Return sql & " ORDER BY KodPrac ASC"
+    End Function
+
+    ''' <summary>
     ''' Binding is suspended so the grid does not react to a half-reloaded table. Finally resumes it
     ''' even on error and resets the cursor, so callers lose any wait cursor set before the call.
     ''' </summary>
     Private Function MyCisAndControlRefresh() As Boolean
         netBrowseDetail1.SuspendBinding()
         Try
-            mCisM.Refresh("")
+            mCisM.Refresh(SQLZoznam())
             netBrowseDetail1.SetLastColWidth()
             Return True
         Catch exdb As CDSException

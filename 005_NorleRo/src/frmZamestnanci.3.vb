@@ -354,8 +354,8 @@ Partial Public Class frmZamestnanci
 
             netBrowseDetail1.EnableMultiSelection = True
             ' cmdFilter is always added to the form mode, so the filter button is requested even
-            ' in browse mode.
-            netBrowseDetail1.Init(ModFormulara + eBrowseDetailMod.modFilterEnabled, mTableM, lColSearch)
+            ' in browse mode (a flag, so a mode that has it already stays as it is).
+            netBrowseDetail1.Init(ModFormulara Or eBrowseDetailMod.modFilterEnabled, mTableM, lColSearch)
             ' This check runs after the level-4 menu enabling and overrides it for browse-only or
             ' edit-only modes.
             If ModFormulara = eBrowseDetailMod.modZobraz Or ModFormulara = eBrowseDetailMod.modEditacia Then
