@@ -412,8 +412,10 @@ Partial Public Class frmMain
                     Dim aProcess As New Process
 
                     With aProcess.StartInfo
-                        .WorkingDirectory = GlobalLib.Nastavenia.ZaltaZo & "\Phantom\"
-                        .FileName = GlobalLib.Nastavenia.ZaltaZo & "\zaltazo.exe"
+                        ' GetFullPath gives the paths in this system's form: Mono starts no process in
+                        ' a folder, nor a program from a path, written with backslashes.
+                        .WorkingDirectory = System.IO.Path.GetFullPath(GlobalLib.Nastavenia.ZaltaZo & "\Phantom\")
+                        .FileName = System.IO.Path.GetFullPath(GlobalLib.Nastavenia.ZaltaZo & "\zaltazo.exe")
                         ' Param is passed verbatim as the command line of zaltazo.exe. Each
                         ' transfer menu item differs only in this string.
                         .Arguments = Param
@@ -435,8 +437,8 @@ Partial Public Class frmMain
 
                 End Try
                 ' The exit code is never read. A transfer error is reported only through the
-                ' existence of phantom.err, and this check also runs after a failed start.
-                If System.IO.File.Exists(System.Windows.Forms.Application.StartupPath & "\Phantom\phantom.err") Then
+                ' existence of ZaltaZo's Phantom.err, and this check also runs after a failed start.
+                If System.IO.File.Exists(GlobalLib.Nastavenia.ZaltaZo & "\Phantom\Phantom.err") Then
                     MsgBox("Pri komunikácii s terminálom pravdepodobne došlo k chybe." & vbNewLine & vbNewLine & "V súbore '" & GlobalLib.Nastavenia.ZaltaZo & "\Phantom\Phantom.err" & "' je uvedený popis chyby.", MsgBoxStyle.Critical)
                 End If
 
