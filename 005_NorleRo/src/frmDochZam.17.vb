@@ -478,6 +478,16 @@ Partial Public Class frmDochZam
         ZobrazNazovFrm()
     End Sub
 
+    ' The clicked cell is what the working-time menu (mnuKPD) acts on; a right click on the
+    ' working-time column opens that menu where the mouse went down.
+    Private Sub gridDennyPrehlad_OnRowClick(ByVal row As Integer, ByVal col As Integer) Handles gridDennyPrehlad.OnRowClick
+        mGDProw = row
+        mGDPcol = col
+        If col = cIndColDoba And mMouseRightB Then
+            mnuKPD.Show(gridDennyPrehlad.DataGrid, New Point(mMouseX, mMouseY))
+        End If
+    End Sub
+
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
         Dim c As System.IO.StreamWriter = New IO.StreamWriter("db.txt")
 
