@@ -461,7 +461,7 @@ Public Class frmDochZamIP5
 
         Dim zam As New CalriTro.Zamestnanec
         Dim r As Object = Nothing
-        NacitajZam(r, OsCislo, zam)
+        CGlobalFrm.NacitajZam(r, OsCislo, zam)
         If Not zam Is Nothing Then
             mCMZ = Main.GlobalLib.CeleMenoZam(zam)
         End If
