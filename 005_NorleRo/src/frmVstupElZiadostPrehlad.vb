@@ -67,6 +67,8 @@ Public Class frmVstupElZiadostPrehlad
             mCisZiad = New CalriTro.VstupEZiadostOp
             mCisZiad.Nastavenia = GlobalLib.Nastavenia
             mCisZiad.Init(dbConn, False, "", "", False)
+            mCisVstup = New CalriTro.VstupOp
+            mCisVstup.Init(dbConn, False, "", "", False)
         End If
 
         ' Data is loaded only when the connection state is 1. State 0 has already returned False
