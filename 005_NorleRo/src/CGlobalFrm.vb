@@ -635,6 +635,7 @@ Public Class CGlobalFrm
                 uloha = System.Reflection.Assembly.GetAssembly(GetType(CalriTro.SerioveCisloOp)).CreateInstance(TriedaOp, True)
                 table = New DataTable
                 uloha.TableName = DBTabNazov
+                uloha.Nastavenia = Main.GlobalLib.Nastavenia
                 If MySQL = "" Then
                     If WherePreFrm <> "" Then
                         Where = Where + " AND " + WherePreFrm
