@@ -292,20 +292,42 @@ Public Class frmInePriplHrom
         End If
         Dim PocetZapisanych As Integer = 0
 
+        ' The employees of the chosen scope, as frmVstupHrom takes them.
+        Dim whereZam As String = ""
+        If opZam.rbChecked Then
+            whereZam = "OsCislo='" & Replace(eZam.tbText, "'", "''") & "'"
+        ElseIf opOrg.rbChecked Then
+            whereZam = GlobalLib.WherePrePristupKZamestnancomNaUtvarePreOpravu(eOrg.tbText, chkOrgPod.cbChecked, "")
+        ElseIf opSkup.rbChecked Then
+            whereZam = "KodSkup like '" & Replace(eSkup.tbText, "'", "''") & "'"
+            If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Then
+                whereZam &= " AND OsCislo<>'" & Replace(GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo, "'", "''") & "'"
+            End If
+        ElseIf Not opVybrZam.rbChecked Then
+            Select Case GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava
+                Case "1", "2", "3"
+                    whereZam = GlobalLib.WherePrePristupKZamestnancomPreOpravu("dsZamestnanec")
+                Case "0", "Z"
+                    Exit Sub
+            End Select
+        End If
+
         Try
             ' If the transaction cannot be started, nothing is written and the count reported
             ' below stays 0.
             If FrmTransBegin() = True Then
-                Dim ZamOp As CBaseClass = New ZamestnanecOp
-                ZamOp.Init(dbConn, False, "", "", False)
-                ZamOp.LoadData()
-                Dim TabZam As DataTable = ZamOp.cisDataTable
+                Dim TabZam As DataTable = mTablePreDoplnenie
+                If Not opVybrZam.rbChecked Then
+                    Dim ZamOp As CBaseClass = New ZamestnanecOp
+                    ZamOp.Init(dbConn, False, whereZam, "", False)
+                    ZamOp.LoadData()
+                    TabZam = ZamOp.cisDataTable
+                End If
 
                 Dim InePriplZamPreddefOp As InePriplZamPreddefOp
                 Dim InePriplZamOp As New InePriplZamOp
                 InePriplZamOp.Init(dbConn, False, "", "", False)
-                ' Every row that ZamOp loaded is visited here. ZamOp was initialised with an empty
-                ' filter, and the scope options checked in Kontrola are not applied in this loop.
+                ' Every employee of the chosen scope is visited here.
                 For Each dr As DataRow In TabZam.Rows
                     ' A fresh lookup object is built for each employee, so no WhereString or
                     ' loaded rows carry over from the previous employee.

@@ -1,0 +1,101 @@
+Imports NorleRo
+Imports System.Reflection
+Imports System.Windows.Forms
+
+''' <summary>
+''' Dochádzka > Hromadná evidencia sumárnych príplatkov (frmInePriplHrom) behind the licence check,
+''' the administrator logged in as frmLogin does it: the allowance reaches only the employees of the
+''' chosen scope. Needs a screen (xvfb-run) and the database stand-in.
+''' </summary>
+Public Class InePriplHromTests
+
+    Private Const Skryte As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
+
+    Private Shared Sub Sql(ByVal gl As CalriTro.CGlobalLibrary, ByVal prikaz As String, ParamArray hodnoty() As Object)
+        Dim cmd As New SqlClient.SqlCommand(prikaz, gl.DBConnection.DBConnMSS)
+        For i As Integer = 0 To hodnoty.Length - 1
+            cmd.Parameters.AddWithValue("@p" & i, hodnoty(i))
+        Next
+        cmd.ExecuteNonQuery()
+    End Sub
+
+    ' the designer's WithEvents controls are properties
+    Private Shared Function Pole(ByVal f As Object, ByVal meno As String) As Object
+        Return GetType(frmInePriplHrom).GetProperty(meno, Skryte).GetValue(f)
+    End Function
+
+    Private Shared Function Zapisane(ByVal gl As CalriTro.CGlobalLibrary) As String
+        Dim op As New CalriTro.InePriplZamOp
+        op.Init(gl.DBConnection, False, "InePriplKod = 'T-HRP'", "OsCislo, InePriplMesiac", False)
+        op.LoadData()
+        Return String.Join(" ", op.cisDataTable.Rows.Cast(Of DataRow).Select(Function(r) r("OsCislo") & "/" & r("InePriplMesiac") & "=" & r("InePriplHodn")))
+    End Function
+
+    <Fact>
+    Public Sub HromadnePriplatky_LenZvolenemuZamestnancoviAUtvaru()
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sk-SK")
+        Dim asm = GetType(CGlobalFrm).Assembly
+        Dim gl As New CalriTro.CGlobalLibrary
+        asm.GetType("NorleRo.Main").GetField("GlobalLib").SetValue(Nothing, gl)
+        asm.GetType("NorleRo.Main").GetField("Global").SetValue(Nothing, New CGlobalFrm)
+        gl.NacitajSlovnikMsg()
+        Dim t1 As String = "", t2 As String = "", t3 As String = ""
+        Assert.True(gl.NacitajXMLNastavenia(True, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SvydoDB.xml"), t1, t2, t3), t1)
+        Dim chyba As String = ""
+        Assert.True(gl.OpenDBConnection(chyba, "20060511", False), chyba)
+        gl.NacitajDBNastavenia()
+        Dim zamOp As New CalriTro.ZamestnanecOp
+        zamOp.Init(gl.DBConnection, False, "Login='Admin'", "", False)
+        zamOp.LoadData()
+        Dim err As String = ""
+        Assert.True(gl.NastavParamPrihlasZam(zamOp.CreateCisObj(zamOp.cisDataTable.Rows(0)), err), err)
+
+        Const Zam As String = "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, KodOrg, DatNastup, SledNadcasAN, DovolenkaNarok, DovolenkaNarokMinRok, AktivnyAN) VALUES (@p0, 'Test', @p1, @p2, '2020-01-01', 0, 0, 0, 1)"
+        Dim upratat = Sub()
+                          Sql(gl, "DELETE FROM dsInePriplZam WHERE InePriplKod = 'T-HRP'")
+                          Sql(gl, "DELETE FROM dsInePriplZamPreddef WHERE InePriplKod = 'T-HRP'")
+                          Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo IN ('T-HR1', 'T-HR2', 'T-HR3')")
+                      End Sub
+        upratat()
+        Sql(gl, Zam, "T-HR1", "Prvý", "T-HRO1")
+        Sql(gl, Zam, "T-HR2", "Druhý", "T-HRO2")
+        Sql(gl, Zam, "T-HR3", "Tretí", "T-HRO1")
+        For Each oc In {"T-HR1", "T-HR2", "T-HR3"}
+            Sql(gl, "INSERT INTO dsInePriplZamPreddef (InePriplKod, OsCislo, InePriplHodn) VALUES ('T-HRP', @p0, '12')", oc)
+        Next
+
+        ' the message with the count waits for an answer: it is closed as soon as it shows
+        Dim zatvor As New Timer With {.Interval = 200}
+        AddHandler zatvor.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If f.Visible AndAlso f.GetType.Name.Contains("MessageBox") Then f.Close()
+                                    Next
+                                End Sub
+        Dim frm As New frmInePriplHrom
+        Try
+            Assert.True(frm.Init())
+            CType(Pole(frm, "cboRok"), ComboBox).SelectedIndex = 2
+            CType(Pole(frm, "cboMesiacOd"), ComboBox).SelectedIndex = 3
+            CType(Pole(frm, "cboMesiacDo"), ComboBox).SelectedIndex = 3
+            CType(Pole(frm, "ePrerus"), ControlLib.netEditBox).tbText = "T-HRP"
+            Dim potvrd = GetType(frmInePriplHrom).GetMethod("frmInePriplHrom_OnPotvrdClick", Skryte)
+            zatvor.Start()
+
+            CType(Pole(frm, "opZam"), ControlLib.CARadioButton).rbChecked = True
+            CType(Pole(frm, "eZam"), ControlLib.netEditBox).tbText = "T-HR1"
+            potvrd.Invoke(frm, New Object() {False})
+            Assert.Equal("T-HR1/3=12", Zapisane(gl))
+
+            CType(Pole(frm, "opOrg"), ControlLib.CARadioButton).rbChecked = True
+            CType(Pole(frm, "eOrg"), ControlLib.netEditBox).tbText = "T-HRO2"
+            potvrd.Invoke(frm, New Object() {False})
+            Assert.Equal("T-HR1/3=12 T-HR2/3=12", Zapisane(gl))
+        Finally
+            zatvor.Stop()
+            frm.Dispose()
+            upratat()
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
+End Class
