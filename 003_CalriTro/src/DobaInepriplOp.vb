@@ -192,6 +192,8 @@ Public Class DobaInepriplOp
             r.Item("PC") = o.PC
             r.Item("PriplOd") = o.PriplOd
             r.Item("PriplDo") = o.PriplDo
+            r.Item("PriplMin") = o.PriplMin
+            r.Item("PriplMax") = o.PriplMax
             r.Item("PriplVyhDen") = o.PriplVyhDen
             r.Item("PriplTyp") = o.PriplTyp
             r.Item("PriplZaok") = o.PriplZaok

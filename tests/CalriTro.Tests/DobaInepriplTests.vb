@@ -1,0 +1,48 @@
+Imports CalriTro
+
+''' <summary>
+''' A working time's other allowances (frmDoby, gridInePripl) as the form keeps them: a row made by
+''' DobaInepriplOp.CreateTableRow, saved to dsParam by UpdateInePripl and read back by
+''' NacitajInePripl, against the SQL Server stand-in (stubs/start-db).
+''' </summary>
+Public Class DobaInepriplTests
+
+    <Fact>
+    Public Sub InyPriplatok_MinimumAMaximumOstanu()
+        Dim gl As New CGlobalLibrary
+        gl.Nastavenia = New CNastavenia
+        With gl.Nastavenia.NastaveniaConn
+            .Server = "127.0.0.1" : .Databaza = "SVYDO" : .DBUser = "sa" : .DBPassword = "svydo" : .WinAut = False
+        End With
+        Dim chyba As String = ""
+        gl.OpenDBConnection(chyba, "20060511", True)
+        Assert.Equal("", chyba)
+        Dim db = gl.DBConnection
+        Dim op As New DobaInepriplOp
+        op.Init(db, False, "", "", False)
+        Dim t = db.TransBegin()
+        Try
+            Dim tabulka As DataTable = Nothing
+            DobaInepriplOp.VytvorTablePreInePripl(tabulka)
+            Dim r = tabulka.NewRow
+            op.CreateTableRow(New DobaInepripl With {.KodPrerus = "ZMEN", .PriplOd = #6:00:00 AM#, .PriplDo = #10:00:00 PM#,
+                                                     .PriplMin = #12:30:00 AM#, .PriplMax = #2:00:00 AM#, .PriplVyhDen = "C",
+                                                     .PriplTyp = "12345xx", .PriplZaok = "", .PriplPovPrest = ""}, r)
+            tabulka.Rows.Add(r)
+            Assert.True(op.UpdateInePripl("T-DOBA", tabulka))
+
+            Dim nacitana As DataTable = Nothing
+            op.NacitajInePripl("T-DOBA", nacitana)
+            Assert.Equal(1, nacitana.Rows.Count)
+            Dim p = CType(op.CreateCisObj(nacitana.Rows(0)), DobaInepripl)
+            Assert.Equal("00:30", HMTime.FormatHHMM2(p.PriplMin))
+            Assert.Equal("02:00", HMTime.FormatHHMM2(p.PriplMax))
+            Assert.Equal("06:00", HMTime.FormatHHMM2(p.PriplOd))
+            Assert.Equal("12345xx", p.PriplTyp)
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
+End Class
