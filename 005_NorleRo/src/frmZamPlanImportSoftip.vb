@@ -57,7 +57,7 @@ Public Class frmZamPlanImportSoftip
         Dim cis As New ZamestnanecOp
         cis.Init(GlobalLib.DBConnection, False, "", "", False)
 
-        Dim reader As New StreamReader(dlgOpen.FileName)
+        Dim reader As New StreamReader(nazovSuboru)
 
         Try
 
@@ -165,7 +165,7 @@ Public Class frmZamPlanImportSoftip
 
         Try
             ' otvor súbor
-            reader = New StreamReader(dlgOpen.FileName)
+            reader = New StreamReader(nazovSuboru)
 
             Dim riadok As Integer = 1
             Dim sRiadok As String = reader.ReadLine()
