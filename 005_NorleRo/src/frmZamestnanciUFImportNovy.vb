@@ -16,6 +16,7 @@ Public Class frmZamestnanciUFImportNovy
 
         If Not zam Is Nothing Then
             eOsCislo.tbText = zam.OsCislo
+            eTitul_P.tbText = zam.Titul_p
             eMeno.tbText = zam.Meno
             ePriezvisko.tbText = zam.Priezvisko
             eCisloKartyZam.tbText = zam.CisloKartyZam
