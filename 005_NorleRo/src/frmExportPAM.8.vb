@@ -1332,8 +1332,9 @@ Partial Public Class frmExportPAM
 #Region "Kontrola vygenerovaneho suboru"
             ' Checks the ATHOS file against the closings prepared for export. Each closing's
             ' personal number is counted on the file lines whose zero-based index is a multiple of
-            ' 4.
+            ' 4. An export from the processed attendance has no closings to check.
             Case CPaM.TypPAM.Athos
+                If mTableUzavPreExport Is Nothing Then Exit Select
 
                 Dim RowsDeleteCount As Integer = 0
                 Dim RowsCount As Integer = 0
