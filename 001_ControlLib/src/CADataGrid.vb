@@ -102,6 +102,23 @@ Public Class CADataGrid
         Dim riadky As Array = Nothing
         If mMono AndAlso ListManager IsNot Nothing Then riadky = GetType(DataGrid).GetField("rows", f).GetValue(Me)
         If riadky IsNot Nothing AndAlso riadky.Length < ListManager.Count Then GetType(DataGrid).GetMethod("RecreateDataGridRows", f).Invoke(Me, New Object() {True})
+        If mMono AndAlso ListManager IsNot Nothing Then UvolniZmenuBunky()
+    End Sub
+
+    ''' <summary>
+    ''' Mono's grid keeps a flag against a nested change of its current cell, and that failed move
+    ''' left it set: the grid then took no other row (FindRow, SetGridPosition, a click) and followed
+    ''' no move of its list, whose position stayed where the move found it (-1 after a reload).
+    ''' Outside a change of the current cell the flag is cleared and the list put on the grid's row.
+    ''' </summary>
+    Private Sub UvolniZmenuBunky()
+        Dim priznak As Reflection.FieldInfo = GetType(DataGrid).GetField("setting_current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        If Not CBool(priznak.GetValue(Me)) Then Return
+        For Each ram As StackFrame In New StackTrace().GetFrames()
+            If ram.GetMethod().DeclaringType Is GetType(DataGrid) AndAlso ram.GetMethod().Name = "set_CurrentCell" Then Return
+        Next
+        priznak.SetValue(Me, False)
+        If ListManager.Count > 0 AndAlso ListManager.Position <> MyBase.CurrentRowIndex Then ListManager.Position = MyBase.CurrentRowIndex
     End Sub
 
     ''' <summary>
@@ -125,6 +142,16 @@ Public Class CADataGrid
     Protected Overrides Sub OnDataSourceChanged(ByVal e As EventArgs)
         If mMono AndAlso Not IsHandleCreated Then CreateHandle()
         MyBase.OnDataSourceChanged(e)
+    End Sub
+
+    ''' <summary>
+    ''' Mono's grid repaints only the row headers when its current row changes, and the columns
+    ''' (CDataGridAColumn) paint the list's current row in its own colour: under Mono the rows are
+    ''' repainted too.
+    ''' </summary>
+    Protected Overrides Sub OnCurrentCellChanged(ByVal e As EventArgs)
+        If mMono Then Invalidate()
+        MyBase.OnCurrentCellChanged(e)
     End Sub
 
     Protected Overrides Sub OnPaint(ByVal pe As PaintEventArgs)

@@ -684,6 +684,8 @@ Public Class netBrowseDet
                 myst.GridColumnStyles.Add(mycolst)
             Next
 
+            ' A second Init on the same grid replaces the style of the list's name.
+            If Grid.TableStyles.Contains(myst.MappingName) Then Grid.TableStyles.Remove(Grid.TableStyles(myst.MappingName))
             Grid.TableStyles.Add(myst)
         End If
         mNewRecord = False
@@ -733,6 +735,8 @@ Public Class netBrowseDet
                 mycolst.owner = Grid
                 myst.GridColumnStyles.Add(mycolst)
             Next
+            ' A second Init on the same grid replaces the style of the list's name.
+            If Grid.TableStyles.Contains(myst.MappingName) Then Grid.TableStyles.Remove(Grid.TableStyles(myst.MappingName))
             Grid.TableStyles.Add(myst)
         End If
         mNewRecord = False
@@ -779,6 +783,8 @@ Public Class netBrowseDet
                 mycolst.owner = Grid
                 myst.GridColumnStyles.Add(mycolst)
             Next
+            ' A second Init on the same grid replaces the style of the list's name.
+            If Grid.TableStyles.Contains(myst.MappingName) Then Grid.TableStyles.Remove(Grid.TableStyles(myst.MappingName))
             Grid.TableStyles.Add(myst)
         End If
         mNewRecord = False
