@@ -259,7 +259,8 @@ Public Module Module1
 #Region "komunikacny program"
     ''' <summary>
     ''' Podla ComApp nastavi subory komunikacneho programu: "P" Phant32.exe, "F" Fantom.exe, inak
-    ''' kniznica Fantom.dll (CommDll). Chybu hlasi subor fantom.err, protokol je fantom.log.
+    ''' kniznica Fantom.dll (CommDll). Chybu hlasi subor Phantom.err (ten hlada aj SVYDO), protokol
+    ''' je fantom.log.
     ''' </summary>
     Public Sub NastavComApp()
         Select Case gParamXMLConfig.ComApp
@@ -270,7 +271,7 @@ Public Module Module1
             Case Else
                 gParamXMLConfig.PhantomFile = "Fantom.dll"
         End Select
-        gParamXMLConfig.PhantomErrFile = "fantom.err"
+        gParamXMLConfig.PhantomErrFile = "Phantom.err"
         gParamXMLConfig.PhantomLogFile = "fantom.log"
     End Sub
 

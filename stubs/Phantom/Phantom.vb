@@ -14,7 +14,7 @@
 '   TableDownLoad <file>[, ...]  loads a table (saldo.dat, prerus.dat, ttable.tab) by its file name
 '   SendPermittedCARDS <file>, SendConfiguration <file>, SendTimeZone <file>,
 '   SendTerminalConfiguration <file>   the Master's card list, configuration, time zones, accesses
-' A missing script or data file, or an unknown command, gives the error file fantom.err, as the
+' A missing script or data file, or an unknown command, gives the error file Phantom.err, as the
 ' real library does on failure. fantom.log is the log.
 
 Imports System.Text.RegularExpressions
@@ -26,10 +26,10 @@ Public Class Phantom
         Return "stand-in 1.0"
     End Function
 
-    ''' <summary>Returns 0 when the script ran, 1 when it could not (fantom.err then exists).</summary>
+    ''' <summary>Returns 0 when the script ran, 1 when it could not (Phantom.err then exists).</summary>
     Public Shared Function ExecCmd(ByVal CmdSubor As String, ByVal Parametre As String) As Integer
         Dim dir As String = Path.GetDirectoryName(Path.GetFullPath(CmdSubor))
-        Dim errSubor As String = Path.Combine(dir, "fantom.err")
+        Dim errSubor As String = Path.Combine(dir, "Phantom.err")
         If File.Exists(errSubor) Then File.Delete(errSubor)
         If Not File.Exists(CmdSubor) Then Return Chyba(dir, "Script not found: " & CmdSubor)
 
@@ -111,7 +111,7 @@ Public Class Phantom
     End Function
 
     Private Shared Function Chyba(ByVal Dir As String, ByVal Text As String) As Integer
-        File.WriteAllText(Path.Combine(Dir, "fantom.err"), Text & vbCrLf)
+        File.WriteAllText(Path.Combine(Dir, "Phantom.err"), Text & vbCrLf)
         Log(Dir, "ERR " & Text)
         Return 1
     End Function
