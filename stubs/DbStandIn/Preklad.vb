@@ -366,11 +366,13 @@ Public Class Preklad
             If t.JeSym("(") Then hlbka += 1
         Next
         Spolocne(v, aliasy)
-        ' '' porovnane so stlpcom datetime je v SQL Serveri 1900-01-01
+        ' DELETE t WHERE ...: v T-SQL je FROM nepovinne
+        If v.Count > 1 AndAlso v(0).Je("DELETE") AndAlso Not v.Any(Function(t) t.Hlbka = 0 AndAlso t.Je("FROM")) Then v(0).Vystup = "DELETE FROM"
+        ' '' alebo samotny cas porovnane so stlpcom datetime alebo don zapisane je v SQL Serveri 1900-01-01
         If jeDatum IsNot Nothing Then
             Dim porovnanie = {"=", "<>", "<", ">", "<=", ">=", "!="}
             For i = 0 To v.Count - 1
-                If v(i).Vystup <> "''" Then Continue For
+                If Datum1900(v(i).Vystup) Is Nothing Then Continue For
                 Dim st As Token = Nothing
                 If i >= 2 AndAlso v(i - 1).Typ = TypTokenu.Symbol AndAlso porovnanie.Contains(v(i - 1).Text) Then
                     st = v(i - 2)
@@ -378,7 +380,7 @@ Public Class Preklad
                     st = v(i + 2)
                     If i + 4 < v.Count AndAlso v(i + 3).JeSym(".") Then st = v(i + 4)
                 End If
-                If st IsNot Nothing AndAlso (st.Typ = TypTokenu.Slovo OrElse st.Typ = TypTokenu.QSlovo) AndAlso jeDatum(st.Meno()) Then v(i).Vystup = "'19000101'"
+                If st IsNot Nothing AndAlso (st.Typ = TypTokenu.Slovo OrElse st.Typ = TypTokenu.QSlovo) AndAlso jeDatum(st.Meno()) Then v(i).Vystup = Datum1900(v(i).Vystup)
             Next
             ' INSERT INTO t (stlpce) VALUES (hodnoty): podla poradia
             Dim iStl = v.FindIndex(Function(t) t.JeSym("("))
@@ -390,7 +392,7 @@ Public Class Preklad
                     If v(j).JeSym("(") Then h += 1
                     If v(j).JeSym(")") Then h -= 1
                     If h < 0 OrElse (h = 0 AndAlso v(j).JeSym(",")) Then
-                        If j - zac = 1 AndAlso v(zac).Vystup = "''" AndAlso k < stlpce.Count AndAlso jeDatum(stlpce(k).Meno()) Then v(zac).Vystup = "'19000101'"
+                        If j - zac = 1 AndAlso Datum1900(v(zac).Vystup) IsNot Nothing AndAlso k < stlpce.Count AndAlso jeDatum(stlpce(k).Meno()) Then v(zac).Vystup = Datum1900(v(zac).Vystup)
                         k += 1 : zac = j + 1
                     End If
                 Next
@@ -472,6 +474,13 @@ Public Class Preklad
             s = "DELETE FROM " & md.Groups(2).Value & " " & a & " WHERE " & a & ".ctid IN (SELECT " & a & ".ctid FROM " & md.Groups(2).Value & " " & a & " " & md.Groups(4).Value & ")"
         End If
         Return s
+    End Function
+
+    ''' <summary>A literal that SQL Server takes into datetime as a time on 1900-01-01 ('' or a time alone, '6:55', '06:55:00.000'); else Nothing.</summary>
+    Public Shared Function Datum1900(literal As String) As String
+        If literal = "''" Then Return "'19000101'"
+        Dim m = Regex.Match(literal, "^'(\d{1,2}:\d{2}(:\d{2}(\.\d{1,3})?)?)'$")
+        Return If(m.Success, "'1900-01-01 " & m.Groups(1).Value & "'", Nothing)
     End Function
 
     ''' <summary>Translates CREATE TABLE / ALTER TABLE / CREATE INDEX; stlpce gets the column names as written.</summary>
