@@ -524,8 +524,8 @@ CREATE TABLE dbo.dsSamHRdoch (
     SHRdCasIn datetime NULL,
     SHRdDatOt datetime NULL,
     SHRdCasOt datetime NULL,
-    SHRdNadcas datetime NULL,
-    SHRdNocPrip nvarchar(255) NULL,
+    SHRdNadcas decimal(18,4) NULL,
+    SHRdNocPrip decimal(18,4) NULL,
     SHRStavKod nvarchar(50) NULL
 )
 GO
@@ -1147,6 +1147,7 @@ CREATE TABLE dbo.osVolneJedlo (
 GO
 
 CREATE TABLE dbo.osVstup (
+    IDVstup int IDENTITY(1,1) NOT NULL,
     Snimac nvarchar(50) NULL,
     OsCislo nvarchar(50) NULL,
     KartaZam nvarchar(50) NULL,
@@ -1154,7 +1155,8 @@ CREATE TABLE dbo.osVstup (
     VstupCas datetime NULL,
     Prerusenie nvarchar(255) NULL,
     KodSposobSnim nvarchar(50) NULL,
-    ZmenaVstup nvarchar(255) NULL
+    ZmenaVstup nvarchar(255) NULL,
+    CONSTRAINT PK_osVstup PRIMARY KEY (IDVstup)
 )
 GO
 
@@ -1251,7 +1253,7 @@ GO
 
 CREATE TABLE dbo.psTimezone (
     IDTZ int IDENTITY(1,1) NOT NULL,
-    IDMaster nvarchar(50) NULL,
+    IDMaster int NULL,
     PCZona int NULL,
     NazovTZ nvarchar(400) NULL,
     PoznamkaTZ nvarchar(max) NULL,
@@ -1319,8 +1321,10 @@ GO
 -- The first administrator: OsCislo XXXXXX (CKonstLib.cOsCisloAdmin, left out of the employee
 -- count), Login Admin (CKonst.cDefUP), rights 4. Heslo holds "Admin" the way the program stores a
 -- password, CGlobalLibrary.CodeDecodePwdZam(True, "Admin"); with the key CalriTro holds now that
--- is the empty string.
-INSERT INTO dbo.dsZamestnanec (OsCislo, Meno, Priezvisko, DatNastup, Login, Heslo, PristupPrava, SledNadcasAN, Tolerancia,
-    DovolenkaNarok, DovolenkaNarokMinRok, AktivnyAN)
-VALUES ('XXXXXX', '', 'Admin', '20000101', 'Admin', '', '4', 0, 0, 0, 0, 1)
+-- is the empty string. AutDoplnanie, SledNadcasAN, Tolerancia and the leave entitlements as
+-- NorleRo's employee form saves a new employee; not active (AktivnyAN 0), so the employee lists
+-- and processing that take active employees leave it out.
+INSERT INTO dbo.dsZamestnanec (OsCislo, Meno, Priezvisko, DatNastup, Login, Heslo, PristupPrava, AutDoplnanie,
+    SledNadcasAN, Tolerancia, DovolenkaNarok, DovolenkaNarokMinRok, AktivnyAN)
+VALUES ('XXXXXX', '', 'Admin', '20000101', 'Admin', '', '4', '0', 0, 0, 0, 0, 0)
 GO
