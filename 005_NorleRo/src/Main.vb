@@ -865,7 +865,7 @@ Module Main
                         Dim actdatum As Date = Date.Now
                         ' The archive for the period is created once, before any employee is
                         ' processed.
-                        GlobalLib.VytvorArchivPrerus(irok, imes, akt_dir)
+                        GlobalLib.VytvorArchivPrerus(imes, irok, akt_dir)
                         Dim table1, table2, table3 As DataTable
                         Dim ctextinfo As String
                         Dim NastavenieUzav As New CalriTro.UzavVolby

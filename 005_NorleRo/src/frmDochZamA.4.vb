@@ -72,11 +72,13 @@ Partial Public Class frmDochZamA
         pnlUpozNemaUzav.Visible = True
         Exit Sub
       End If
-    Else
+    ElseIf cboZam.Items.Count > 0 Then
       ' Musime zabranit zobrazeniu chyby pri custom develop (zobrazuju preklepy)
       cboZam.Refresh()
       cboZam.SelectedIndex = 0
       ZobrazUzavierkuZam()
+    Else
+      pnlUpozNemaUzav.Visible = True
     End If
 
   End Sub
