@@ -381,11 +381,11 @@ Public Class ZamIneGriOp
         Try
             If Not (mDbConn.DBTransMSS Is Nothing) Then cmd.Transaction = mDbConn.DBTransMSS
 
-            ' Deletes the code for all employees and periods, not one row. The late-bound
-            ' o.ZamIneGriKod needs Option Strict Off.
-            SQLstring = "DELETE FROM " & mTableName & " WHERE ZamIneGriKod = @ZamIneGriKod"
+            ' Deletes the one row of the card (frmZamEvidKarta's deleted grid row). The late-bound
+            ' o.ZamIneGriID needs Option Strict Off.
+            SQLstring = "DELETE FROM " & mTableName & " WHERE ZamIneGriID = @ZamIneGriID"
             cmd.CommandText = SQLstring
-            cmd.Parameters.AddWithValue("@ZamIneGriKod", o.ZamIneGriKod & "")
+            cmd.Parameters.AddWithValue("@ZamIneGriID", o.ZamIneGriID)
             cmd.ExecuteNonQuery()
 
             ret = True
