@@ -7,7 +7,7 @@ Imports CalriTro
 Public Class DatabaseTests
 
     ' the connection settings as the login form fills them (Pwd in SvydoDB.xml needs the real key), then OpenDBConnection
-    Private Shared Function Pripoj(Optional heslo As String = "svydo") As CGlobalLibrary
+    Friend Shared Function Pripoj(Optional heslo As String = "svydo") As CGlobalLibrary
         Dim gl As New CGlobalLibrary
         gl.Nastavenia = New CNastavenia
         gl.Nastavenia.NastaveniaConn.Server = "127.0.0.1"
@@ -104,7 +104,7 @@ Public Class DatabaseTests
     End Sub
 
     ' a row of the test's own, its values as parameters, inside the connection's transaction
-    Private Shared Sub Vloz(db As CDBConnection, tabulka As String, ParamArray stlpceHodnoty() As Object)
+    Friend Shared Sub Vloz(db As CDBConnection, tabulka As String, ParamArray stlpceHodnoty() As Object)
         Dim stlpce As New List(Of String)
         Dim cmd As New SqlClient.SqlCommand("", db.DBConnMSS, db.DBTransMSS)
         For i = 0 To stlpceHodnoty.Length - 1 Step 2
