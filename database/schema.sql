@@ -1318,9 +1318,8 @@ INSERT INTO dbo.dsParam (KodParam, HodnotaParam) VALUES ('VerDB', '1')
 GO
 -- The first administrator: OsCislo XXXXXX (CKonstLib.cOsCisloAdmin, left out of the employee
 -- count), Login Admin (CKonst.cDefUP), rights 4. Heslo holds "Admin" the way the program stores a
--- password, CGlobalLibrary.CodeDecodePwdZam(True, "Admin"); with the key CalriTro holds now that
--- is the empty string.
+-- password, CGlobalLibrary.CodeDecodePwdZam(True, "Admin"), so the program asks to change it.
 INSERT INTO dbo.dsZamestnanec (OsCislo, Meno, Priezvisko, DatNastup, Login, Heslo, PristupPrava, SledNadcasAN, Tolerancia,
     DovolenkaNarok, DovolenkaNarokMinRok, AktivnyAN)
-VALUES ('XXXXXX', '', 'Admin', '20000101', 'Admin', '', '4', 0, 0, 0, 0, 1)
+VALUES ('XXXXXX', '', 'Admin', '20000101', 'Admin', 'DDEFC66264A835E9', '4', 0, 0, 0, 0, 1)
 GO

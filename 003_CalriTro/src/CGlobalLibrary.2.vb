@@ -29,7 +29,7 @@ Partial Public Class CGlobalLibrary
             If ConfigXML.LoadXMLDoc(SuborXML) Then
                 ' This key must match the one in WriteXMLSettingsDB, or a saved password will not
                 ' decrypt here.
-                Dim Krypt As New Crypto("CRYPTO_KEY_PLACEHOLDER")
+                Dim Krypt As New Crypto("ya+fyHZPvB@1$L5S")
                 Nastavenia.NastaveniaConn.Server = ConfigXML.ReadValue("Server")
                 Nastavenia.NastaveniaConn.Databaza = ConfigXML.ReadValue("Database")
                 Nastavenia.NastaveniaConn.DBUser = ConfigXML.ReadValue("User")
@@ -65,7 +65,7 @@ Partial Public Class CGlobalLibrary
                 If Not PomStr = "" Then If Not Right(PomStr, 1) = "\" Then PomStr = PomStr & "\"
                 Nastavenia.DirUpdate = PomStr
 
-                Dim Krypt2 As New Crypto("CRYPTO_KEY2_PLACEHOLDER")
+                Dim Krypt2 As New Crypto("5&D1eWuE!6vlofNz")
                 Nastavenia.NastaveniaConn.AdminLogin = ConfigXML.ReadValue("AdmLogin")
                 ' The AdmPwd encoding must stay paired with CodeDecodePwdZam(True, ...) in
                 ' WriteXMLSettingsDB.
@@ -370,7 +370,7 @@ Partial Public Class CGlobalLibrary
         vystupXML = New XMLConf
         vystupXML.LoadXMLDoc(SuborXML)
 
-        Dim Krypt As New Crypto("CRYPTO_KEY_PLACEHOLDER")
+        Dim Krypt As New Crypto("ya+fyHZPvB@1$L5S")
 
         vystupXML.WriteValue("User", Nastavenia.NastaveniaConn.DBUser, Nothing)
         vystupXML.WriteValue("Pwd", Krypt.StringEncrypt(Nastavenia.NastaveniaConn.DBPassword), Nothing)

@@ -26,8 +26,8 @@ Partial Public Class CGlobalLibrary
     Const cKY1b As String = "<KEY_PART_B>"
     Const cKY1a As String = "<KEY_PART_A>"
     Const cKY1c As String = "<KEY_PART_C>"
-    Const cKYP As String = "<EMPLOYEE_PASSWORD_KEY>"
-    Const cKYEM As String = "<MAIL_PASSWORD_KEY>"
+    Const cKYP As String = "#akA*Ba-vbnS!1He"
+    Const cKYEM As String = "tjHFo5vP#s@Qt2q7"
     'Const cKYEL As String = "<EL_PASSWORD_KEY>"   'deklarovane v CGlobalLibrary.10.vb
     Public gBrushPritomny As Brush
     Public gBrushNepritomny

@@ -6,7 +6,7 @@ Imports CalriTro
 ''' </summary>
 Public Class DatabaseTests
 
-    ' the connection settings as the login form fills them (Pwd in SvydoDB.xml needs the real key), then OpenDBConnection
+    ' the connection settings as the login form fills them, then OpenDBConnection
     Private Shared Function Pripoj(Optional heslo As String = "svydo") As CGlobalLibrary
         Dim gl As New CGlobalLibrary
         gl.Nastavenia = New CNastavenia

@@ -4,7 +4,8 @@ Imports System.Data.SqlClient
 ''' A batch job of the program itself (Main.lw with a mode, no window): /EXPORTZAM1 writes the
 ''' employees who hold a card and are employed today to DirExport\zozzamest.txt, for the
 ''' terminals. The program runs from a copy of its folder whose SvydoDB.xml names the administrator
-''' that batch modes log in with (AdmLogin) and whose SvydoApp.xml names DirExport.
+''' that batch modes log in with (AdmLogin, and AdmPwd: the seeded password Admin as the program
+''' stores it) and whose SvydoApp.xml names DirExport.
 ''' </summary>
 Public Class DavkaTests
 
@@ -26,8 +27,8 @@ Public Class DavkaTests
             IO.File.Copy(f, IO.Path.Combine(d, IO.Path.GetFileName(f)))
         Next
         IO.File.WriteAllText(IO.Path.Combine(d, "SvydoDB.xml"), "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf & "<cfg>" & vbLf &
-            "  <Server>127.0.0.1</Server><Database>SVYDO</Database><User>svydo</User><Pwd></Pwd><Autentif>SQL</Autentif>" & vbLf &
-            "  <AdmLogin>Admin</AdmLogin><AdmPwd></AdmPwd>" & vbLf & "</cfg>" & vbLf)
+            "  <Server>127.0.0.1</Server><Database>SVYDO</Database><User>sa</User><Pwd>7C8DF569B4F644FE</Pwd><Autentif>SQL</Autentif>" & vbLf &
+            "  <AdmLogin>Admin</AdmLogin><AdmPwd>" & CalriTro.CGlobalLibrary.CodeDecodePwdZam(True, "Admin") & "</AdmPwd>" & vbLf & "</cfg>" & vbLf)
         IO.File.WriteAllText(IO.Path.Combine(d, "SvydoApp.xml"), "<?xml version=""1.0"" encoding=""utf-8""?>" & vbLf & "<cfg>" & vbLf & "  <DirExport>" & d & "</DirExport>" & vbLf & "</cfg>" & vbLf)
 
         Dim gl As New CalriTro.CGlobalLibrary
