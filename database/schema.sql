@@ -1320,11 +1320,11 @@ INSERT INTO dbo.dsParam (KodParam, HodnotaParam) VALUES ('VerDB', '1')
 GO
 -- The first administrator: OsCislo XXXXXX (CKonstLib.cOsCisloAdmin, left out of the employee
 -- count), Login Admin (CKonst.cDefUP), rights 4. Heslo holds "Admin" the way the program stores a
--- password, CGlobalLibrary.CodeDecodePwdZam(True, "Admin"); with the key CalriTro holds now that
--- is the empty string. AutDoplnanie, SledNadcasAN, Tolerancia and the leave entitlements as
--- NorleRo's employee form saves a new employee; not active (AktivnyAN 0), so the employee lists
--- and processing that take active employees leave it out.
+-- password, CGlobalLibrary.CodeDecodePwdZam(True, "Admin"), so the program asks to change it.
+-- AutDoplnanie, SledNadcasAN, Tolerancia and the leave entitlements as NorleRo's employee form saves
+-- a new employee; not active (AktivnyAN 0), so the employee lists and processing that take active
+-- employees leave it out.
 INSERT INTO dbo.dsZamestnanec (OsCislo, Meno, Priezvisko, DatNastup, Login, Heslo, PristupPrava, AutDoplnanie,
     SledNadcasAN, Tolerancia, DovolenkaNarok, DovolenkaNarokMinRok, AktivnyAN)
-VALUES ('XXXXXX', '', 'Admin', '20000101', 'Admin', '', '4', '0', 0, 0, 0, 0, 0)
+VALUES ('XXXXXX', '', 'Admin', '20000101', 'Admin', 'DDEFC66264A835E9', '4', '0', 0, 0, 0, 0, 0)
 GO
