@@ -36,6 +36,8 @@ Partial Public Class frmNastavenia
         Dim pocetFontov As Integer = 0
         Dim exideFont As Integer = 0
 
+        [Global].JazykovaVerzia(Me)
+
         ' Items are added in the same order as FontFamily.Families, so the running counter equals
         ' each name's combo index. The match ignores case. When the stored name is not installed,
         ' exideFont stays 0 and the first family is selected.
