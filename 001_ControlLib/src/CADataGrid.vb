@@ -102,6 +102,14 @@ Public Class CADataGrid
         Dim riadky As Array = Nothing
         If mMono AndAlso ListManager IsNot Nothing Then riadky = GetType(DataGrid).GetField("rows", f).GetValue(Me)
         If riadky IsNot Nothing AndAlso riadky.Length < ListManager.Count Then GetType(DataGrid).GetMethod("RecreateDataGridRows", f).Invoke(Me, New Object() {True})
+        ' A list that got shorter (a delete, a filter) left Mono's grid scrolled past its end and its
+        ' current cell there (no row painted, the next move threw): back to the top and the list's row.
+        If riadky IsNot Nothing AndAlso CInt(GetType(DataGrid).GetField("first_visible_row", f).GetValue(Me)) >= Math.Max(1, ListManager.Count) Then
+            GetType(DataGrid).GetField("first_visible_row", f).SetValue(Me, 0)
+            VertScrollBar.Value = 0
+            GetType(DataGrid).GetMethod("CalcAreasAndInvalidate", f).Invoke(Me, Nothing)
+        End If
+        If riadky IsNot Nothing AndAlso ListManager.Count > 0 AndAlso CurrentCell.RowNumber >= ListManager.Count Then GetType(DataGrid).GetField("current_cell", f).SetValue(Me, New DataGridCell(Math.Max(0, ListManager.Position), CurrentCell.ColumnNumber))
         If mMono AndAlso ListManager IsNot Nothing Then UvolniZmenuBunky()
     End Sub
 
@@ -154,6 +162,16 @@ Public Class CADataGrid
         MyBase.OnCurrentCellChanged(e)
     End Sub
 
+    ''' <summary>
+    ''' The grid's cells never open for editing (CDataGridAColumn), so under Mono Escape is left to
+    ''' the form (its KeyPreview closes it): Mono's grid took it and opened the cell again, which
+    ''' threw in a list with no row.
+    ''' </summary>
+    Protected Overrides Function ProcessDialogKey(ByVal keyData As Keys) As Boolean
+        If mMono AndAlso keyData = Keys.Escape Then Return False
+        Return MyBase.ProcessDialogKey(keyData)
+    End Function
+
     Protected Overrides Sub OnPaint(ByVal pe As PaintEventArgs)
         DoplnRiadky()
         MyBase.OnPaint(pe)
@@ -161,9 +179,13 @@ Public Class CADataGrid
 
     Public Sub ScrollToRow(ByVal row As Integer)
         If Me.DataSource Is Nothing = False Then
+            ' Mono's grid scrolls as far as it is told, past its last page too (the rows above were
+            ' hidden, with no scroll bar to bring them back): under Mono no further than its scroll bar.
+            If mMono Then row = Math.Min(row, If(VertScrollBar.Visible, VertScrollBar.Maximum - VertScrollBar.LargeChange + 1, 0))
             ' This raises a LargeIncrement scroll with row as the new position. Without a
             ' DataSource it does nothing.
             GridVScrolled(Me, New System.Windows.Forms.ScrollEventArgs(System.Windows.Forms.ScrollEventType.LargeIncrement, row))
+            If mMono Then VertScrollBar.Value = row
         End If
     End Sub
 

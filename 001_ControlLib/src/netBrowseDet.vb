@@ -1276,7 +1276,9 @@ Public Class netBrowseDet
     End Sub
 #End Region
 #Region " Handling Resize "
-    Private Sub netBrowseDet_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize
+    ' Also on Layout: Mono scales the grid and the button panel after the control's own size, so
+    ' the panel stood past the control's edge until the next resize.
+    Private Sub netBrowseDet_Resize(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Resize, MyBase.Layout
         ResizeControls(True)
     End Sub
 #End Region
