@@ -80,7 +80,7 @@ Partial Class frmUzav
         '
         Me.netBrowseDetail1.AllowGridSorting = True
         Me.netBrowseDetail1.GridHeight = 440
-        Me.netBrowseDetail1.GridOnly = True
+        Me.netBrowseDetail1.GridOnly = False
         Me.netBrowseDetail1.Location = New System.Drawing.Point(5, 5)
         Me.netBrowseDetail1.Name = "netBrowseDetail1"
         Me.netBrowseDetail1.Size = New System.Drawing.Size(870, 445)

@@ -83,6 +83,8 @@ Public Class frmUzav
         netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
         netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
         netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOdstranit, False)
+        netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButtonOK, False)
+        netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnButtonZrusit, False)
 
         Return True
     End Function
