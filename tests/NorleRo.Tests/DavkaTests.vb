@@ -9,15 +9,6 @@ Imports System.Data.SqlClient
 ''' </summary>
 Public Class DavkaTests
 
-    Private Shared Sub Sql(gl As CalriTro.CGlobalLibrary, prikaz As String, ParamArray hodnoty() As Object)
-        Using cmd As New SqlCommand(prikaz, gl.DBConnection.DBConnMSS)
-            For i = 0 To hodnoty.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, hodnoty(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
     <Fact>
     Public Sub ExportZam1_ZamestnanciSKartouDoSuboru()
         Dim bin As String = AppDomain.CurrentDomain.BaseDirectory

@@ -8,43 +8,6 @@ Imports System.Reflection
 ''' </summary>
 Public Class FormsJobsTests
 
-    Private Const Skryte As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
-
-    ' as lw does: Main.GlobalLib and Main.Global with SvydoDB.xml from beside the program, then the
-    ' connection of frmLogin
-    Private Shared Function Start() As CalriTro.CGlobalLibrary
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sk-SK")
-        Dim gl As New CalriTro.CGlobalLibrary
-        Dim typMain = GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main")
-        typMain.GetField("GlobalLib").SetValue(Nothing, gl)
-        typMain.GetField("Global").SetValue(Nothing, New CGlobalFrm)
-        Dim t1 As String = "", t2 As String = "", t3 As String = ""
-        Assert.True(gl.NacitajXMLNastavenia(True, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SvydoDB.xml"), t1, t2, t3), t1)
-        Dim chyba As String = ""
-        Assert.True(gl.OpenDBConnection(chyba, "20060511", False), chyba)
-        Return gl
-    End Function
-
-    Private Shared Function Pole(ByVal f As Object, ByVal meno As String) As Object
-        Dim t As Type = f.GetType()
-        Do
-            Dim fi = t.GetField(meno, Skryte Or BindingFlags.DeclaredOnly)
-            If fi IsNot Nothing Then Return fi.GetValue(f)
-            Dim pi = t.GetProperty(meno, Skryte Or BindingFlags.DeclaredOnly)
-            If pi IsNot Nothing Then Return pi.GetValue(f)
-            t = t.BaseType
-        Loop While t IsNot Nothing
-        Throw New MissingMemberException(meno)
-    End Function
-
-    Private Shared Sub Sql(ByVal gl As CalriTro.CGlobalLibrary, ByVal prikaz As String, ParamArray hodnoty() As Object)
-        Dim cmd As New SqlClient.SqlCommand(prikaz, gl.DBConnection.DBConnMSS)
-        For i As Integer = 0 To hodnoty.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, hodnoty(i))
-        Next
-        cmd.ExecuteNonQuery()
-    End Sub
-
     ' Evidencia > Sviatky: a holiday moved to another date in the detail leaves no row on the old date
     ' (SviatokOp updates by the former date).
     <Fact>

@@ -12,31 +12,17 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class HesloTests
 
-    Private Const Skryte As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
     Private Const OsCislo As String = "TESTHESLO"
     Private Const Login As String = "testheslo"
-
-    Private Shared Function Pole(f As Object, meno As String) As Object
-        Return f.GetType().GetProperty(meno, Skryte).GetValue(f)
-    End Function
 
     ' as lw does: Main.GlobalLib and Main.Global with the shipped SvydoDB.xml (a copy, which the sign-in
     ' rewrites) and a SvydoApp.xml of the user's; an employee whose stored password is "Prve1"
     Private Shared Function Start() As CalriTro.CGlobalLibrary
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sk-SK")
-        Dim gl As New CalriTro.CGlobalLibrary
-        Dim typMain = GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main")
-        typMain.GetField("GlobalLib").SetValue(Nothing, gl)
-        typMain.GetField("Global").SetValue(Nothing, New CGlobalFrm)
-        gl.NacitajSlovnikMsg()
         Dim db = IO.Path.GetTempFileName()
         IO.File.Copy(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SvydoDB.xml"), db, True)
-        Dim t1 As String = "", t2 As String = "", t3 As String = ""
-        Assert.True(gl.NacitajXMLNastavenia(True, db, t1, t2, t3), t1)
+        Dim gl = Spustenie.Start(db)
         gl.Nastavenia.SuborConfigXMLApp = IO.Path.GetTempFileName()
         IO.File.WriteAllText(gl.Nastavenia.SuborConfigXMLApp, "<cfg />")
-        Dim chyba As String = ""
-        Assert.True(gl.OpenDBConnection(chyba, "20060511", False), chyba)
         Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = @p0", OsCislo)
         Sql(gl, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, DatNastup, Login, Heslo, PristupPrava, SledNadcasAN, Tolerancia, " &
             "DovolenkaNarok, DovolenkaNarokMinRok, AktivnyAN) VALUES (@p0, @p1, @p2, @p3, @p4, @p5, @p6, 0, 0, 0, 0, 1)",
@@ -50,15 +36,6 @@ Public Class HesloTests
         gl.CloseDBConnection()
         IO.File.Delete(gl.Nastavenia.SuborConfigXMLDB)
         IO.File.Delete(gl.Nastavenia.SuborConfigXMLApp)
-    End Sub
-
-    Private Shared Sub Sql(gl As CalriTro.CGlobalLibrary, prikaz As String, ParamArray hodnoty() As Object)
-        Using cmd As New SqlClient.SqlCommand(prikaz, gl.DBConnection.DBConnMSS)
-            For i = 0 To hodnoty.Length - 1
-                cmd.Parameters.AddWithValue("@p" & i, hodnoty(i))
-            Next
-            cmd.ExecuteNonQuery()
-        End Using
     End Sub
 
     ' the form made and shown on a thread of its own; the job runs once it shows, and every other

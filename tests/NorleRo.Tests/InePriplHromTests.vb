@@ -9,21 +9,6 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class InePriplHromTests
 
-    Private Const Skryte As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
-
-    Private Shared Sub Sql(ByVal gl As CalriTro.CGlobalLibrary, ByVal prikaz As String, ParamArray hodnoty() As Object)
-        Dim cmd As New SqlClient.SqlCommand(prikaz, gl.DBConnection.DBConnMSS)
-        For i As Integer = 0 To hodnoty.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, hodnoty(i))
-        Next
-        cmd.ExecuteNonQuery()
-    End Sub
-
-    ' the designer's WithEvents controls are properties
-    Private Shared Function Pole(ByVal f As Object, ByVal meno As String) As Object
-        Return GetType(frmInePriplHrom).GetProperty(meno, Skryte).GetValue(f)
-    End Function
-
     Private Shared Function Zapisane(ByVal gl As CalriTro.CGlobalLibrary) As String
         Dim op As New CalriTro.InePriplZamOp
         op.Init(gl.DBConnection, False, "InePriplKod = 'T-HRP'", "OsCislo, InePriplMesiac", False)
@@ -33,22 +18,8 @@ Public Class InePriplHromTests
 
     <Fact>
     Public Sub HromadnePriplatky_LenZvolenemuZamestnancoviAUtvaru()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sk-SK")
-        Dim asm = GetType(CGlobalFrm).Assembly
-        Dim gl As New CalriTro.CGlobalLibrary
-        asm.GetType("NorleRo.Main").GetField("GlobalLib").SetValue(Nothing, gl)
-        asm.GetType("NorleRo.Main").GetField("Global").SetValue(Nothing, New CGlobalFrm)
-        gl.NacitajSlovnikMsg()
-        Dim t1 As String = "", t2 As String = "", t3 As String = ""
-        Assert.True(gl.NacitajXMLNastavenia(True, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SvydoDB.xml"), t1, t2, t3), t1)
-        Dim chyba As String = ""
-        Assert.True(gl.OpenDBConnection(chyba, "20060511", False), chyba)
-        gl.NacitajDBNastavenia()
-        Dim zamOp As New CalriTro.ZamestnanecOp
-        zamOp.Init(gl.DBConnection, False, "Login='Admin'", "", False)
-        zamOp.LoadData()
-        Dim err As String = ""
-        Assert.True(gl.NastavParamPrihlasZam(zamOp.CreateCisObj(zamOp.cisDataTable.Rows(0)), err), err)
+        Dim gl = Start()
+        PrihlasAdmin(gl)
 
         Const Zam As String = "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, KodOrg, DatNastup, SledNadcasAN, DovolenkaNarok, DovolenkaNarokMinRok, AktivnyAN) VALUES (@p0, 'Test', @p1, @p2, '2020-01-01', 0, 0, 0, 1)"
         Dim upratat = Sub()

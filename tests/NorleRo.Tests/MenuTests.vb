@@ -11,27 +11,13 @@ Public Class MenuTests
 
     <Fact>
     Public Sub MenuFrmMain_KazdaPolozkaOtvoriFormularBezVynimky()
-        ' the date and time formats the program asks for at its start (d.M.yyyy, H:mm:ss)
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sk-SK")
-        Dim asm = GetType(CGlobalFrm).Assembly
-        Dim gl As New CalriTro.CGlobalLibrary
-        asm.GetType("NorleRo.Main").GetField("GlobalLib").SetValue(Nothing, gl)
-        asm.GetType("NorleRo.Main").GetField("Global").SetValue(Nothing, New CGlobalFrm)
-        gl.NacitajSlovnikMsg()
-        Dim t1 As String = "", t2 As String = "", t3 As String = ""
-        Assert.True(gl.NacitajXMLNastavenia(True, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SvydoDB.xml"), t1, t2, t3), t1)
+        ' the date and time formats the program asks for at its start (d.M.yyyy, H:mm:ss) are set by Start
+        Dim gl = Start()
         ' the user's SvydoApp.xml as after a first start (without it the program makes one and says so
         ' in a message box, which would wait here for an answer)
         gl.Nastavenia.SuborConfigXMLApp = IO.Path.GetTempFileName()
         IO.File.WriteAllText(gl.Nastavenia.SuborConfigXMLApp, "<cfg />")
-        Dim chyba As String = ""
-        Assert.True(gl.OpenDBConnection(chyba, "20060511", False), chyba)
-        gl.NacitajDBNastavenia()
-        Dim zamOp As New CalriTro.ZamestnanecOp
-        zamOp.Init(gl.DBConnection, False, "Login='Admin'", "", False)
-        zamOp.LoadData()
-        Dim err As String = ""
-        Assert.True(gl.NastavParamPrihlasZam(zamOp.CreateCisObj(zamOp.cisDataTable.Rows(0)), err), err)
+        PrihlasAdmin(gl)
         ' behind the licence check
         gl.Nastavenia.NastaveniaLicenc.PocetZam = 9999
         gl.Nastavenia.NastaveniaLicenc.Verzia = "1"

@@ -10,7 +10,6 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class SkupinyPracoviskaTests
 
-    Private Const Skryte As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance
     Private Const Mod_ As ControlLib.eBrowseDetailMod = ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled
 
     Private ReadOnly mGl As CalriTro.CGlobalLibrary
@@ -19,36 +18,13 @@ Public Class SkupinyPracoviskaTests
 
     ' as lw does, then the connection of frmLogin; a timer closes every message box and notes its text
     Public Sub New()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sk-SK")
-        mGl = New CalriTro.CGlobalLibrary
-        Dim typMain = GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main")
-        typMain.GetField("GlobalLib").SetValue(Nothing, mGl)
-        typMain.GetField("Global").SetValue(Nothing, New CGlobalFrm)
-        mGl.NacitajSlovnikMsg()
-        Dim t1 As String = "", t2 As String = "", t3 As String = ""
-        Assert.True(mGl.NacitajXMLNastavenia(True, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SvydoDB.xml"), t1, t2, t3), t1)
-        Dim chyba As String = ""
-        Assert.True(mGl.OpenDBConnection(chyba, "20060511", False), chyba)
+        mGl = Start()
         AddHandler mZatvor.Tick, Sub()
                                      For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
                                          If f.Visible AndAlso f.Modal Then mSpravy.Add(f.GetType.Name & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text))) : f.Close()
                                      Next
                                  End Sub
         mZatvor.Start()
-    End Sub
-
-    Private Shared Function Pole(ByVal f As Object, ByVal meno As String) As Object
-        ' a WithEvents control is a property over a field of another name
-        Dim fi = f.GetType().GetField(meno, Skryte)
-        Return If(fi IsNot Nothing, fi.GetValue(f), f.GetType().GetProperty(meno, Skryte).GetValue(f))
-    End Function
-
-    Private Sub Sql(ByVal prikaz As String, ParamArray hodnoty() As Object)
-        Dim cmd As New SqlClient.SqlCommand(prikaz, mGl.DBConnection.DBConnMSS)
-        For i As Integer = 0 To hodnoty.Length - 1
-            cmd.Parameters.AddWithValue("@p" & i, hodnoty(i))
-        Next
-        cmd.ExecuteNonQuery()
     End Sub
 
     Private Function Hodnota(ByVal prikaz As String, ByVal ParamArray hodnoty() As Object) As Object
@@ -68,8 +44,8 @@ Public Class SkupinyPracoviskaTests
     ' (-1, message 111).
     <Fact>
     Public Sub Skupiny_OpravaNezmenenejSkupinyAZmenenaAZmazana()
-        Sql("DELETE FROM dsSkupina WHERE KodSkup = 'T18G'")
-        Sql("INSERT INTO dsSkupina (KodSkup, NazovSkup, PoznamkaSkup) VALUES ('T18G', 'Ranná', '-256|prvá zmena')")
+        Sql(mGl, "DELETE FROM dsSkupina WHERE KodSkup = 'T18G'")
+        Sql(mGl, "INSERT INTO dsSkupina (KodSkup, NazovSkup, PoznamkaSkup) VALUES ('T18G', 'Ranná', '-256|prvá zmena')")
         Dim f As New frmSkupiny With {.ModFormulara = Mod_, .WhereString = "KodSkup = 'T18G'"}
         Try
             Assert.True(f.Init("", "", False))
@@ -86,14 +62,14 @@ Public Class SkupinyPracoviskaTests
             Assert.Equal("-256|prvá zmena", Hodnota("SELECT PoznamkaSkup FROM dsSkupina WHERE KodSkup = 'T18G'"))
 
             Dim skup = op.CreateCisObj(op.cisDataTable.Rows(0))
-            Sql("UPDATE dsSkupina SET PoznamkaSkup = '-256|iná' WHERE KodSkup = 'T18G'")
+            Sql(mGl, "UPDATE dsSkupina SET PoznamkaSkup = '-256|iná' WHERE KodSkup = 'T18G'")
             Assert.Equal(-2, op.ChangedObject(skup))
-            Sql("DELETE FROM dsSkupina WHERE KodSkup = 'T18G'")
+            Sql(mGl, "DELETE FROM dsSkupina WHERE KodSkup = 'T18G'")
             Assert.Equal(-1, op.ChangedObject(skup))
         Finally
             mZatvor.Stop()
             f.Dispose()
-            Sql("DELETE FROM dsSkupina WHERE KodSkup = 'T18G'")
+            Sql(mGl, "DELETE FROM dsSkupina WHERE KodSkup = 'T18G'")
             mGl.CloseDBConnection()
         End Try
     End Sub
@@ -102,8 +78,8 @@ Public Class SkupinyPracoviskaTests
     ' KodNazov (PracoviskoOp.SQLop).
     <Fact>
     Public Sub Pracoviska_ZoznamSRiadkamiAPoUlozeni()
-        Sql("DELETE FROM dsPracovisko WHERE KodPrac LIKE 'T18%'")
-        Sql("INSERT INTO dsPracovisko (KodPrac, NazovPrac) VALUES ('T18A', 'Hala')")
+        Sql(mGl, "DELETE FROM dsPracovisko WHERE KodPrac LIKE 'T18%'")
+        Sql(mGl, "INSERT INTO dsPracovisko (KodPrac, NazovPrac) VALUES ('T18A', 'Hala')")
         Dim f As New frmPracoviska With {.ModFormulara = Mod_, .WhereString = "KodPrac LIKE 'T18%'"}
         Try
             Assert.True(f.Init("", ""))
@@ -121,7 +97,7 @@ Public Class SkupinyPracoviskaTests
         Finally
             mZatvor.Stop()
             f.Dispose()
-            Sql("DELETE FROM dsPracovisko WHERE KodPrac LIKE 'T18%'")
+            Sql(mGl, "DELETE FROM dsPracovisko WHERE KodPrac LIKE 'T18%'")
             mGl.CloseDBConnection()
         End Try
     End Sub

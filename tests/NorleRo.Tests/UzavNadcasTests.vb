@@ -10,33 +10,15 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class UzavNadcasTests
 
-    Private Shared Function Pole(ByVal f As Object, ByVal meno As String) As Object
-        ' a WithEvents control is a property over a field of another name
-        Dim fi = f.GetType().GetField(meno, BindingFlags.NonPublic Or BindingFlags.Instance)
-        Return If(fi IsNot Nothing, fi.GetValue(f), f.GetType().GetProperty(meno, BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(f))
-    End Function
-
     <Fact>
     Public Sub FilterNaMesiac_SpracovatOtvoriNadcasyVybranejUzavierky()
-        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("sk-SK")
-        Dim gl As New CalriTro.CGlobalLibrary
-        Dim typMain = GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main")
-        typMain.GetField("GlobalLib").SetValue(Nothing, gl)
-        typMain.GetField("Global").SetValue(Nothing, New CGlobalFrm)
-        gl.NacitajSlovnikMsg()
-        Dim t1 As String = "", t2 As String = "", t3 As String = ""
-        Assert.True(gl.NacitajXMLNastavenia(True, IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "SvydoDB.xml"), t1, t2, t3), t1)
-        Dim chyba As String = ""
-        Assert.True(gl.OpenDBConnection(chyba, "20060511", False), chyba)
+        Dim gl = Start()
         gl.NacitajDBNastavenia()
-        Dim sql = Sub(prikaz As String)
-                      Call New SqlClient.SqlCommand(prikaz, gl.DBConnection.DBConnMSS).ExecuteNonQuery()
-                  End Sub
-        sql("DELETE FROM dsUzav WHERE OsCislo = 'T-UZN'")
-        sql("DELETE FROM dsZamestnanec WHERE OsCislo = 'T-UZN'")
-        sql("INSERT INTO dsZamestnanec (OsCislo, Priezvisko, Meno, DatNastup, AktivnyAN, SledNadcasAN, Tolerancia, AutDoplnanie, DovolenkaNarok, DovolenkaNarokMinRok) VALUES ('T-UZN', 'Nadčasová', 'Eva', '20200101', 1, 1, 0, '0', 25, 0)")
-        sql("INSERT INTO dsUzav (OsCislo, RokUzav, MesiacUzav, FondUzav, OdpracUzav, NadcasUzav, RozdielUzav, UzavDat, UzavOC) VALUES ('T-UZN', 2029, 11, '168:00', '185:30', '17:30', '17:30', '20291205', 'XXXXXX')")
-        sql("INSERT INTO dsUzav (OsCislo, RokUzav, MesiacUzav, FondUzav, OdpracUzav, NadcasUzav, RozdielUzav, UzavDat, UzavOC) VALUES ('T-UZN', 2029, 12, '184:00', '190:00', '6:00', '6:00', '20300105', 'XXXXXX')")
+        Sql(gl, "DELETE FROM dsUzav WHERE OsCislo = 'T-UZN'")
+        Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-UZN'")
+        Sql(gl, "INSERT INTO dsZamestnanec (OsCislo, Priezvisko, Meno, DatNastup, AktivnyAN, SledNadcasAN, Tolerancia, AutDoplnanie, DovolenkaNarok, DovolenkaNarokMinRok) VALUES ('T-UZN', 'Nadčasová', 'Eva', '20200101', 1, 1, 0, '0', 25, 0)")
+        Sql(gl, "INSERT INTO dsUzav (OsCislo, RokUzav, MesiacUzav, FondUzav, OdpracUzav, NadcasUzav, RozdielUzav, UzavDat, UzavOC) VALUES ('T-UZN', 2029, 11, '168:00', '185:30', '17:30', '17:30', '20291205', 'XXXXXX')")
+        Sql(gl, "INSERT INTO dsUzav (OsCislo, RokUzav, MesiacUzav, FondUzav, OdpracUzav, NadcasUzav, RozdielUzav, UzavDat, UzavOC) VALUES ('T-UZN', 2029, 12, '184:00', '190:00', '6:00', '6:00', '20300105', 'XXXXXX')")
 
         ' the filter dialog is given November 2029 and confirmed; the overtime window is noted and
         ' closed; any other dialog (a message) is noted as a failure and closed
@@ -85,8 +67,8 @@ Public Class UzavNadcasTests
         Finally
             obsluha.Stop()
             f.Close()
-            sql("DELETE FROM dsUzav WHERE OsCislo = 'T-UZN'")
-            sql("DELETE FROM dsZamestnanec WHERE OsCislo = 'T-UZN'")
+            Sql(gl, "DELETE FROM dsUzav WHERE OsCislo = 'T-UZN'")
+            Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-UZN'")
             gl.CloseDBConnection()
         End Try
     End Sub
