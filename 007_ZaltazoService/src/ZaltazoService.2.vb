@@ -63,12 +63,10 @@ Partial Public Class ZaltazoService
             For Each rwTerm In TableConfig.Rows
                 If rwTerm("AKTIVNY") = "1" Then
 
-                    ' IndexZapisu counts every config row, inactive ones too, and floating
-                    ' division equals integer division only for multiples of 20. Example: row 20
-                    ' gives 20/20 = 1.0 and 20\20 = 1, so the clock sync runs; row 21 gives 1.05
-                    ' against 1, so it does not. The sync therefore runs before the 20th, 40th and
-                    ' later rows, and only when that row is active.
-                    If gParamXMLConfig.TSSyncTime = "1" AndAlso IndexZapisu / 20 = IndexZapisu \ 20 Then
+                    ' IndexZapisu counts every config row from 1, inactive ones too. The clock
+                    ' sync runs before the first row of each twenty (rows 1, 21, 41 ...), and only
+                    ' when that row is active.
+                    If gParamXMLConfig.TSSyncTime = "1" AndAlso IndexZapisu Mod 20 = 1 Then
                         ZapisLogFile("Time sync start", False, EventLogEntryType.Error, "")
                         Dim VysledokTC As Integer
                         Dim VysledokTC2 As Integer
