@@ -864,12 +864,15 @@ Public Class CExportXlsTxt
             If Template = "" Then
                 'temp vypnutie messageboxu ci mam nahradit?
                 oExcel.Application.DisplayAlerts = False
-                For intPocet As Integer = 1 To mWork.Worksheets.count
-                    mWork = oExcel.Workbooks.Delete(1)
-                Next
+                If me2 Then
+                    mWork = oExcel.Workbooks.Add
+                Else
+                    mWork = oExcel.Workbooks(1)
+                    mWork.Worksheets.Add(After:=mWork.Worksheets(mWork.Worksheets.count))
+                End If
                 oExcel.Application.DisplayAlerts = True
-                mWork = oExcel.Workbooks.Add
-                ' Without a template, the data goes to the last sheet of the new workbook.
+                ' Without a template, the data goes to the last sheet: that of the new workbook, or
+                ' the one added to the workbook of the Excel instance the caller handed back in.
                 mSheet = mWork.Worksheets(mWork.Worksheets.count)
             Else
                 If Main.GlobalLib.Nastavenia.SprDirSablonyExcel <> "" Then

@@ -406,11 +406,26 @@ Partial Public Class frmZamestnanci
 
   Private Sub mnuEvidKartaExportAktZam_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEvidKartaExportAktZam.Click
     Dim sOSC As String
+    If mCisM.cisDataTable.Rows.Count <= 0 Then Exit Sub
+    Dim [CObj] As Zamestnanec
+    If Not FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, [CObj], mCisM) Then Exit Sub
+    sOSC = "dsZamIneGri.OsCislo='" & Replace([CObj].OsCislo & "", "'", "''")
     ExportKartaZam(sOSC)
   End Sub
 
 
   Private Sub mnuEvidKartaExportVsetciOznZam_Click(sender As System.Object, e As System.EventArgs) Handles mnuEvidKartaExportVsetciOznZam.Click
+    ' The marked employees, or all of them (an empty list) when none is marked.
+    Dim sOSC As String = ""
+    Dim [CObj] As Zamestnanec
+    If Not netBrowseDetail1.SelectedRows Is Nothing Then
+      For Each Item As Object In netBrowseDetail1.SelectedRows
+        If FrmCreateCisObj(Item, [CObj], mCisM) Then
+          sOSC = sOSC & IIf(sOSC = "", "dsZamIneGri.OsCislo='", "' OR dsZamIneGri.OsCislo='") & Replace([CObj].OsCislo & "", "'", "''")
+        End If
+      Next
+    End If
+    ExportKartaZam(sOSC)
   End Sub
 
   Private Sub ExportKartaZam(ZoznamOsCislo As String)

@@ -37,15 +37,22 @@ Namespace Excel
     End Class
 
     Public Class Workbooks
-        Private ReadOnly mOtvorene As New List(Of XLWorkbook)
+        Private ReadOnly mOtvorene As New List(Of Workbook)
 
         ' A new workbook has one sheet, named as in a Slovak Excel.
         Public Function Add() As Workbook
             Dim kniha As New XLWorkbook
             kniha.AddWorksheet("Hárok1")
-            mOtvorene.Add(kniha)
-            Return New Workbook(kniha, "")
+            mOtvorene.Add(New Workbook(kniha, ""))
+            Return mOtvorene.Last()
         End Function
+
+        ' Workbooks(1) is the first workbook opened or added.
+        Default Public ReadOnly Property Item(ByVal Index As Integer) As Workbook
+            Get
+                Return mOtvorene(Index - 1)
+            End Get
+        End Property
 
         Public Function Open(ByVal Filename As String) As Workbook
             ' from a stream: ClosedXML refuses a file name that does not end in .xlsx
@@ -53,13 +60,13 @@ Namespace Excel
             Dim pamat As New TrvalaPamat
             pamat.Write(obsah, 0, obsah.Length)
             Dim kniha As New XLWorkbook(pamat)
-            mOtvorene.Add(kniha)
-            Return New Workbook(kniha, Filename)
+            mOtvorene.Add(New Workbook(kniha, Filename))
+            Return mOtvorene.Last()
         End Function
 
         Friend Sub Zatvor()
             For Each kniha In mOtvorene
-                kniha.Dispose()
+                kniha.mKniha.Dispose()
             Next
             mOtvorene.Clear()
         End Sub
@@ -75,7 +82,7 @@ Namespace Excel
     End Class
 
     Public Class Workbook
-        Private ReadOnly mKniha As XLWorkbook
+        Friend ReadOnly mKniha As XLWorkbook
         Private mSubor As String
 
         Friend Sub New(ByVal kniha As XLWorkbook, ByVal subor As String)

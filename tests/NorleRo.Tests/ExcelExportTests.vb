@@ -53,4 +53,42 @@ Public Class ExcelExportTests
         Assert.Equal(New String() {"Kód", "Názov", "", "HS1", "Výroba", "", "HS2", "", ""}, bunky)
     End Sub
 
+    ' The personnel card's export (frmZamestnanci's ExportKartaZam) as it calls it: the first table
+    ' opens the workbook and saves it under the file name, the next, with the same Excel handed back
+    ' in, gets its own sheet of that workbook, each named by its code.
+    <Fact>
+    Public Sub ExportTableToXLSmulti_KazdaTabulkaVlastnyHarokJednehoZosita()
+        GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main").GetField("GlobalLib").SetValue(Nothing, New CalriTro.CGlobalLibrary)
+        Dim vzd As New DataTable, hod As New DataTable
+        vzd.Columns.Add("OsCislo", GetType(String))
+        vzd.Rows.Add("1001")
+        hod.Columns.Add("OBDOBIE", GetType(String))
+        hod.Rows.Add("2024")
+        Dim subor As String = IO.Path.Combine(IO.Path.GetTempPath(), "norlero-karta-" & Guid.NewGuid.ToString("N") & ".xls")
+        Dim okna As New List(Of String)
+        Dim zatvor As New Timer With {.Interval = 1000}
+        AddHandler zatvor.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If f.Visible Then okna.Add(f.Text) : f.Close()
+                                    Next
+                                End Sub
+        zatvor.Start()
+        Dim excel As Object = Nothing
+        Using frm As New Form
+            CGlobalFrm.ExportTableToXLSmulti(frm, excel, subor, vzd, SheetName:="VZD", ShowSaveFileDialog:=False)
+            CGlobalFrm.ExportTableToXLSmulti(frm, excel, subor, hod, SheetName:="HOD", ShowSaveFileDialog:=False)
+        End Using
+        zatvor.Stop()
+        Assert.Empty(okna)
+        excel.Quit()
+        Dim harky As New List(Of String)
+        Using kniha As New ClosedXML.Excel.XLWorkbook(New IO.MemoryStream(IO.File.ReadAllBytes(subor)))
+            For Each h In kniha.Worksheets
+                harky.Add(h.Name & ":" & h.Cell(1, 1).GetString() & "," & h.Cell(2, 1).GetString())
+            Next
+        End Using
+        IO.File.Delete(subor)
+        Assert.Equal(New String() {"VZD:OsCislo,1001", "HOD:OBDOBIE,2024"}, harky)
+    End Sub
+
 End Class
