@@ -272,18 +272,20 @@ Public Module Main
     End Function
 
     ''' <summary>
-    ''' Pripravi konfiguracne subory terminalu MASTER v PhantomMaster\ADR: ACCES&lt;n&gt;.cfg pre
-    ''' kazdy pristup (eAccess) alebo timezone.cfg (eZLCas) s cislom terminalu a bodkou DOT, ktore
-    ''' posle setup.cmd. Vrati True pri chybe.
+    ''' Pripravi konfiguracne subory terminalu MASTER v PhantomMaster\ADR, ktore posle setup.cmd:
+    ''' master.cfg (cislo terminalu, DOT, pristupy a letny/zimny cas z nastaveni), timezone.cfg a pri
+    ''' eAccess aj ACCES&lt;n&gt;.cfg pre kazdy pristup. Vrati True pri chybe.
     ''' </summary>
     Public Function KonfiguraciaMasterCfg(ByVal Owner As Object, ByVal Clock As String, ByVal Typ As eTypZmenyMasterCfg, ByVal Adr As String, ByVal Access As String, ByVal Dot As String, ByVal IntClock As String) As Boolean
         Try
             Dim dir As String = VratWorkingDir(eTypTerminalu.eMaster) & Trim(Adr) & "\"
             Directory.CreateDirectory(dir)
             Dim obsah As String = "CLOCK=" & Clock & vbCrLf & If(IntClock <> "", "INTCLOCK=" & IntClock & vbCrLf, "") & "DOT=" & Dot & vbCrLf
-            If Typ = eTypZmenyMasterCfg.eZLCas Then
-                File.WriteAllText(dir & "timezone.cfg", obsah)
-            Else
+            File.WriteAllText(dir & "master.cfg", obsah & "ACCESS=" & Access & vbCrLf &
+                "Date of daylight savings begins = " & gParamXMLConfig.WSD & "/" & gParamXMLConfig.WSM & vbCrLf & "Time of daylight savings begins = " & gParamXMLConfig.WST & vbCrLf &
+                "Date of daylight savings ends = " & gParamXMLConfig.SWD & "/" & gParamXMLConfig.SWM & vbCrLf & "Time of daylight savings ends = " & gParamXMLConfig.SWT & vbCrLf)
+            File.WriteAllText(dir & "timezone.cfg", obsah)
+            If Typ = eTypZmenyMasterCfg.eAccess Then
                 For Each a As String In Split(Access, ",")
                     If Trim(a) <> "" Then File.WriteAllText(dir & "ACCES" & Trim(a) & ".cfg", obsah & "ACCESS=" & Trim(a) & vbCrLf)
                 Next

@@ -362,6 +362,10 @@ Partial Public Class frmMain
 
             'Vytvorenie cards.dat pre frmMaster
             If gParamXMLConfig.TerminalMasterKonf Then
+                If Not VytvorSuborMasterCARDS("", TableZam, TblPlatKart, sTRADrM, DBConnPRI) Then
+                    mPrenosUpload = False
+                    Return False
+                End If
                 For Each ROW As DataRow In gTableConfigM.Rows
                     Dim sCLK As String
                     If gParamXMLConfig.UseInternalClock = "1" Then

@@ -63,8 +63,11 @@ Public Class PrepinaceStartuTests
     End Sub
 
     <Fact>
-    Public Sub PrepinacFILETPRXSALDODAT_ZoznamKarietVPhantomVedlaSkriptov()
+    Public Sub PrepinacFILETPRXSALDODAT_ZoznamyKarietVPhantomAPhantomMaster()
         Dim d As String = Instaluj()
+        ' a Master, clock 10: the combined cards.dat (card.cmd sends it) and cards10.dat by the terminal list
+        Directory.CreateDirectory(Path.Combine(d, "PhantomMaster"))
+        File.WriteAllLines(Path.Combine(d, "ZoznamTermM.dat"), {"#CLOCK|ADR", "10|M10|SP|9600|COM3||1,2|1|Master||5,5"})
         Using c As New SqlConnection("Data Source=127.0.0.1;Initial Catalog=SVYDO;User ID=sa;Password=svydo")
             c.Open()
             Dim sql = Sub(t As String)
@@ -73,7 +76,7 @@ Public Class PrepinaceStartuTests
                           End Using
                       End Sub
             sql("DELETE FROM dsZamestnanec WHERE OsCislo = 'T2501'")
-            sql("INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam) VALUES ('T2501', 'Eva', 'Kartova', '25250001')")
+            sql("INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam, Zaradenie) VALUES ('T2501', 'Eva', 'Kartova', '25250001', '01,02|')")
             Try
                 Spusti(d, "FILETPRXSALDODAT")
             Finally
@@ -86,7 +89,9 @@ Public Class PrepinaceStartuTests
             Assert.True(File.Exists(saldo), saldo)
             Assert.Contains("25250001;Kartova Eva", File.ReadAllText(saldo))
         Next
-        Assert.False(Directory.Exists(Path.Combine(d, "PhantomMaster")))
+        Assert.Contains("25250001", File.ReadAllText(Path.Combine(d, "PhantomMaster", "cards.dat")))
+        ' the card's terminal list names only the Timeprox terminals
+        Assert.DoesNotContain("25250001", File.ReadAllText(Path.Combine(d, "PhantomMaster", "cards10.dat")))
     End Sub
 
 End Class
