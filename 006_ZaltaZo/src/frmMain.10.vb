@@ -598,6 +598,29 @@ Partial Public Class frmMain
 
     End Sub
 
+    ' import REP suborov (yyyymmdd.*) z adresara DirImport1 datovanych po Import1LastFile, kazdy ako externy subor TIMEPROX
+    Private Sub ImportRepSuborov()
+        If Not System.IO.Directory.Exists(gParamXMLConfig.DirImport1) Then
+            Call ZapisDoProtokolSuboru("Import1 - Adresár '" & gParamXMLConfig.DirImport1 & "' nebol nájdený.", gSuborLOG, False)
+            Exit Sub
+        End If
+        Dim lastDANI As Date = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+        If IsDate(gParamXMLConfig.Import1LastFile) Then lastDANI = CDate(gParamXMLConfig.Import1LastFile)
+        Dim AktualnyImport As Date = lastDANI
+        For Each subor As String In System.IO.Directory.GetFiles(gParamXMLConfig.DirImport1)
+            Dim sNaTest As String = System.IO.Path.GetFileNameWithoutExtension(subor)
+            Dim FileDate As Date = DateSerial(CInt(Mid(sNaTest, 1, 4)), CInt(Mid(sNaTest, 5, 2)), CInt(Mid(sNaTest, 7, 2)))
+            If FileDate > lastDANI Then
+                Call ZapisDoProtokolSuboru("Import1 - import zo súboru '" & subor & "'", gSuborLOG, False)
+                JednorazovyManualnyDown(subor, eTypTerminalu.eTimeprox, False)
+                If FileDate > AktualnyImport Then AktualnyImport = FileDate
+            End If
+        Next
+        gParamXMLConfig.Import1LastFile = AktualnyImport.ToShortDateString
+        Dim x As New CXMLINI(gSuborXML)
+        x.SaveSetting("trans", "Import1LastFile", gParamXMLConfig.Import1LastFile)
+    End Sub
+
     ''' <summary>
     ''' Runs the attendance application with /CD /NOLOGINWINDOW and waits for it to exit. When
     ''' ContCDSecDB is "1", it runs first against Server/Database, then against

@@ -247,6 +247,9 @@ Partial Public Class frmMain
                 prioritneUlohy = True
             End If
         End If
+        If gParamXMLConfig.N2On = "1" And gParamXMLConfig.N2ImpEmpl <> "" Then '  Import zamestnancov z Net2
+            prioritneUlohy = True
+        End If
         If gParamXMLConfig.MailBackup <> "" Then '  Presun do DF  Zalohovanie nahodnych dni z historie do suboru
             prioritneUlohy = True
         End If

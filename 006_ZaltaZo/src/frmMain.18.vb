@@ -427,6 +427,60 @@ Partial Public Class frmMain
                     End If
                 End If
             End If
+            If gParamXMLConfig.Import1Time <> "" Then
+                If KontrolaCasu(gParamXMLConfig.Import1Time, hodina, minuta) Then
+                    If aktMinuta = minuta And aktHodina = hodina Then
+                        If mBolImport1Vcase = False Then
+                            mBolImport1Vcase = True
+                            mVykonajImport1 = True
+                        End If
+                    Else
+                        mBolImport1Vcase = False
+                    End If
+                End If
+            End If
+            If gParamXMLConfig.Import2Time <> "" Then
+                If KontrolaCasu(gParamXMLConfig.Import2Time, hodina, minuta) Then
+                    If aktMinuta = minuta And aktHodina = hodina Then
+                        If mBolImport2Vcase = False Then
+                            mBolImport2Vcase = True
+                            mVykonajImport2 = True
+                        End If
+                    Else
+                        mBolImport2Vcase = False
+                    End If
+                End If
+            End If
+            If gParamXMLConfig.MSOn = "1" Then
+                ' MSTime entries "cas-od,t1-do_,t2" separated by "|": the entry whose cas is now
+                ' collects its interval "od,t1-do_,t2" for today. mZhranCas is the cas of the entry
+                ' that holds the latch; the latch is released once that minute has passed.
+                For Each zaznam As String In Split(gParamXMLConfig.MSTime, "|")
+                    Dim st() As String = Split(zaznam, "-")
+                    If st.Length = 3 AndAlso KontrolaCasu(st(0), hodina, minuta) AndAlso aktMinuta = minuta AndAlso aktHodina = hodina Then
+                        If mBolZhranMasmanVcase = False Then
+                            mBolZhranMasmanVcase = True
+                            mZhranCas = st(0)
+                            mIntervalZhranMasman = st(1) & "-" & st(2)
+                            mVykonajZhranMasman = True
+                        End If
+                    ElseIf st(0) = mZhranCas Then
+                        mBolZhranMasmanVcase = False
+                    End If
+                Next
+            End If
+            If gParamXMLConfig.N2On = "1" And gParamXMLConfig.N2ImpEmpl <> "" Then
+                If KontrolaCasu(gParamXMLConfig.N2ImpEmpl, hodina, minuta) Then
+                    If aktMinuta = minuta And aktHodina = hodina Then
+                        If mBolNet2ImpZamVcase = False Then
+                            mBolNet2ImpZamVcase = True
+                            mVykonajNet2ImpZam = True
+                        End If
+                    Else
+                        mBolNet2ImpZamVcase = False
+                    End If
+                End If
+            End If
             If gParamXMLConfig.MailBackup <> "" Then
                 ' This is not latched. The flag is set again on every tick until MailBackupLast
                 ' reaches today.
@@ -513,9 +567,9 @@ Partial Public Class frmMain
 
                 For i As Integer = 0 To pole.Length - 1
                     strFile = pole(i)
-                    ' The match is on the full path and ignores case. Only the first matching file
-                    ' is read.
-                    If strFile.ToUpper = UCase(A_Dir & fileInMasman) Then
+                    ' The match is on the file name (Mono's GetFiles joins A_Dir and the name with
+                    ' "/") and ignores case. Only the first matching file is read.
+                    If VratSuborCesty(strFile).ToUpper = UCase(fileInMasman) Then
                         ZhranieUdajovMasmanDoplnTablePrerus(t, eTypTerminalu.eMaster, True, datum, CasOd, casDo, sTableZam, sTablePrerusCis, strFile, "")
                         BolPrenesMasman = True
                         Exit For

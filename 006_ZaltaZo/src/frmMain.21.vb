@@ -32,7 +32,7 @@ Partial Public Class frmMain
 
         If mCinnost2Casovac = False Then
             If mVykonajUpload = True Or mVykonajCD = True Or mVykonajShutdown = True Or mVykonajMailBackup = True _
-            Or mVykonajStrSysMailObjed <> "" Then
+            Or mVykonajStrSysMailObjed <> "" Or mVykonajImport1 Or mVykonajImport2 Or mVykonajZhranMasman Or mVykonajNet2ImpZam Then
                 ' When called from another thread, the whole routine runs again through Invoke, so
                 ' the timer and the form are touched only on the UI thread.
                 If Me.InvokeRequired Then
@@ -102,6 +102,25 @@ Partial Public Class frmMain
                         ZapisDoProtokolSuboru("CD", "", False)
                         DoplnenieCD1X()
                     End If
+
+                    If mVykonajImport1 = True Then
+                        mVykonajImport1 = False
+                        ImportRepSuborov()
+                    End If
+
+                    If mVykonajImport2 = True Then
+                        mVykonajImport2 = False
+                        ImportQuavilorHR()
+                    End If
+
+                    If mVykonajZhranMasman = True Then
+                        ' MASMAN - zhranie intervalu polozky MSTime za dnesok
+                        mVykonajZhranMasman = False
+                        ZhranieUdajovMasman(mIntervalZhranMasman, Date.Today)
+                    End If
+
+                    ' Net2ImportZam clears mVykonajNet2ImpZam itself.
+                    If mVykonajNet2ImpZam = True Then Net2ImportZam(False)
 
                     If mVykonajShutdown = True Then
                         ' Shutdown

@@ -265,6 +265,10 @@ Partial Public Class frmMain
 
     Private mBolImport2Vcase As Boolean
 
+    Private mVykonajImport1 As Boolean
+
+    Private mVykonajImport2 As Boolean
+
 	Private mZhranCas As String
 
     Private mVykonajNet2ImpZam As Boolean

@@ -293,9 +293,9 @@ Public Module Module1
 #End Region
 
 #Region "subory"
-    ''' <summary>Nazov suboru bez adresara: "C:\a\b.cmd" da "b.cmd".</summary>
+    ''' <summary>Nazov suboru bez adresara: "C:\a\b.cmd" aj "/a/b.cmd" (cesty z Directory.GetFiles pod Mono) da "b.cmd".</summary>
     Public Function VratSuborCesty(ByVal Cesta As String) As String
-        Return Mid(Cesta, InStrRev(Cesta, "\") + 1)
+        Return Mid(Cesta, Math.Max(InStrRev(Cesta, "\"), InStrRev(Cesta, "/")) + 1)
     End Function
 
     ''' <summary>Skopiruje adresar so vsetkymi podadresarmi; False pri chybe alebo bez zdroja.</summary>
