@@ -8,6 +8,19 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class ExcelExportTests
 
+    ' a failed export shows its message box: closed here (its title into okna), it fails the test
+    ' instead of hanging it
+    Private Shared Function ZatvaracOkien(ByVal okna As List(Of String)) As Timer
+        Dim zatvor As New Timer With {.Interval = 1000}
+        AddHandler zatvor.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If f.Visible Then okna.Add(f.Text) : f.Close()
+                                    Next
+                                End Sub
+        zatvor.Start()
+        Return zatvor
+    End Function
+
     <Fact>
     Public Sub ExportTableToXLS_ZositDrziRiadkyANazvyStlpcov()
         GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main").GetField("GlobalLib").SetValue(Nothing, New CalriTro.CGlobalLibrary)
@@ -18,15 +31,8 @@ Public Class ExcelExportTests
         t.Rows.Add("HS1", "ks", "Výroba")
         t.Rows.Add("HS2", "kg", DBNull.Value)
         Dim subor As String = IO.Path.Combine(IO.Path.GetTempPath(), "norlero-export-" & Guid.NewGuid.ToString("N") & ".xls")
-        ' a failed export shows its message box: closed here, it fails the test instead of hanging it
         Dim okna As New List(Of String)
-        Dim zatvor As New Timer With {.Interval = 1000}
-        AddHandler zatvor.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                        If f.Visible Then okna.Add(f.Text) : f.Close()
-                                    Next
-                                End Sub
-        zatvor.Start()
+        Dim zatvor As Timer = ZatvaracOkien(okna)
         Using frm As New Form
             CGlobalFrm.ExportTableToXLS(frm, subor, t,
                 ColVisFormatter:=Function(ByRef col As String, ByRef zobrazit As Boolean) As String
@@ -66,13 +72,7 @@ Public Class ExcelExportTests
         hod.Rows.Add("2024")
         Dim subor As String = IO.Path.Combine(IO.Path.GetTempPath(), "norlero-karta-" & Guid.NewGuid.ToString("N") & ".xls")
         Dim okna As New List(Of String)
-        Dim zatvor As New Timer With {.Interval = 1000}
-        AddHandler zatvor.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                        If f.Visible Then okna.Add(f.Text) : f.Close()
-                                    Next
-                                End Sub
-        zatvor.Start()
+        Dim zatvor As Timer = ZatvaracOkien(okna)
         Dim excel As Object = Nothing
         Using frm As New Form
             CGlobalFrm.ExportTableToXLSmulti(frm, excel, subor, vzd, SheetName:="VZD", ShowSaveFileDialog:=False)

@@ -15,18 +15,6 @@ Imports ZaltazoService
 ''' </summary>
 Public Class Net2Tests
 
-    Private Shared Sub Sql(c As SqlConnection, prikaz As String)
-        Using cmd As New SqlCommand(prikaz, c)
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    Private Shared Function Pocet(c As SqlConnection, prikaz As String) As Integer
-        Using cmd As New SqlCommand(prikaz, c)
-            Return CInt(cmd.ExecuteScalar())
-        End Using
-    End Function
-
     <Fact>
     Public Sub Net2Download_UloziZnamuKartuSKodomZariadeniaANeznamuOdmietne()
         ' ZaltaZo keeps Net2's last download as dd-MM-yyyy and reads it back by the Slovak culture

@@ -14,18 +14,6 @@ Imports ZaltazoService
 ''' </summary>
 Public Class PlanovaneCinnostiTests
 
-    Private Shared Sub Sql(c As SqlConnection, prikaz As String)
-        Using cmd As New SqlCommand(prikaz, c)
-            cmd.ExecuteNonQuery()
-        End Using
-    End Sub
-
-    Private Shared Function Pocet(c As SqlConnection, prikaz As String) As Integer
-        Using cmd As New SqlCommand(prikaz, c)
-            Return CInt(cmd.ExecuteScalar())
-        End Using
-    End Function
-
     <Fact>
     Public Sub ImportRep_UloziLenSuborPoPoslednomImporte()
         Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-imp1-" & Guid.NewGuid.ToString("N"))

@@ -18,11 +18,10 @@ Public Class SluzbaTests
         End Sub
     End Class
 
-    <Fact>
-    Public Sub Sluzba_StartPrechodCasovacaPrehladPritomnostiStop()
-        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-sluzba-" & Guid.NewGuid.ToString("N"))
-        Directory.CreateDirectory(Path.Combine(d, "Phantom"))
-        Dim x As New CXMLINI(Path.Combine(d, "ZaltaZo.xml"))
+    ' The service over the ZaltaZo folder d (x its ZaltaZo.xml, more settings of a test's own already
+    ' in it): the database stand-in's SVYDO, a pass every minute, the presence overview into d; started,
+    ' left until its first pass has written the overview, stopped. Returns the service's log.
+    Private Shared Function JedenPrechod(ByVal d As String, ByVal x As CXMLINI) As String
         x.SaveSetting("conn", "Server", "127.0.0.1")
         x.SaveSetting("conn", "Database", "SVYDO")
         x.SaveSetting("conn", "User", "sa")
@@ -32,20 +31,26 @@ Public Class SluzbaTests
         Dim log As String = Path.Combine(d, "sluzba.log")
         File.WriteAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ZaltazoService.xml"),
                           "<cfg><ZaltaZoDirectory>" & d & "</ZaltaZoDirectory><ServiceLogFile>" & log & "</ServiceLogFile></cfg>")
-        Dim csv As String = Path.Combine(d, "PrehladPrit.csv")
 
         Dim s As New SluzbaNaSkusku
         s.Spusti()
         Dim koniec As Date = Now.AddSeconds(30)
-        Do While Not File.Exists(csv) AndAlso Now < koniec
+        Do While Not File.Exists(Path.Combine(d, "PrehladPrit.csv")) AndAlso Now < koniec
             Threading.Thread.Sleep(200)
         Loop
         Threading.Thread.Sleep(500)
         s.Zastav()
+        Return File.ReadAllText(log)
+    End Function
 
-        Dim riadky() As String = File.ReadAllLines(csv)
+    <Fact>
+    Public Sub Sluzba_StartPrechodCasovacaPrehladPritomnostiStop()
+        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-sluzba-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(d, "Phantom"))
+        Dim protokol As String = JedenPrechod(d, New CXMLINI(Path.Combine(d, "ZaltaZo.xml")))
+
+        Dim riadky() As String = File.ReadAllLines(Path.Combine(d, "PrehladPrit.csv"))
         Assert.Equal("Os. číslo;Zamestnanec;Príchod;Odchod;PNP;Stav", riadky(1))
-        Dim protokol As String = File.ReadAllText(log)
         Assert.Contains("Načítanie parametrov z adresara ZaltaZo", protokol)
         Assert.Contains("Ukončenie služby", protokol)
         Assert.True(File.Exists(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Phantom", "ZaltaZoTest.tst")))
@@ -64,28 +69,10 @@ Public Class SluzbaTests
         File.WriteAllLines(Path.Combine(phantom, "trans01.cmd"), {"CLOCK = 01", "ReadTransactions trans.rep", "ExitPhantom"})
         File.WriteAllLines(Path.Combine(phantom, "Terminal01.txt"), {"[TIMEDATE]", "01.01.2026 00:00:00"})
         Dim x As New CXMLINI(Path.Combine(d, "ZaltaZo.xml"))
-        x.SaveSetting("conn", "Server", "127.0.0.1")
-        x.SaveSetting("conn", "Database", "SVYDO")
-        x.SaveSetting("conn", "User", "sa")
-        x.SaveSetting("conn", "Pwd", New Crypto("YOUR_CRYPTO_KEY_").StringEncrypt("svydo"))
         x.SaveSetting("trans", "ComApp", "D")
-        x.SaveSetting("ZaltazoService", "TSInterval", "1")
-        x.SaveSetting("ZaltazoService", "TSDirPrit", d)
         x.SaveSetting("ZaltazoService", "TSSyncTime", "1")
-        Dim log As String = Path.Combine(d, "sluzba.log")
-        File.WriteAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "ZaltazoService.xml"),
-                          "<cfg><ZaltaZoDirectory>" & d & "</ZaltaZoDirectory><ServiceLogFile>" & log & "</ServiceLogFile></cfg>")
+        Dim protokol As String = JedenPrechod(d, x)
 
-        Dim s As New SluzbaNaSkusku
-        s.Spusti()
-        Dim koniec As Date = Now.AddSeconds(30)
-        Do While Not File.Exists(Path.Combine(d, "PrehladPrit.csv")) AndAlso Now < koniec
-            Threading.Thread.Sleep(200)
-        Loop
-        Threading.Thread.Sleep(500)
-        s.Zastav()
-
-        Dim protokol As String = File.ReadAllText(log)
         Assert.Contains("Time sync start", protokol)
         Assert.Contains("Time sync end: 0", protokol)
         Dim pamat() As String = File.ReadAllLines(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Phantom", "Terminal01.txt"))
