@@ -87,6 +87,7 @@ Public Class CDataGridAColumn
         Dim obj As Object
         Dim celyObjekt As Object
         Dim colorFormat As Boolean = False
+        Dim ownBrushes As Boolean = False
 
 
         ' Mono's grid may still paint a row that a filter or a delete has just taken from the list.
@@ -99,11 +100,12 @@ Public Class CDataGridAColumn
         If value IsNot Nothing Then
             Dim rowSel As Boolean = False
             If EnableMultiSelection = True Then
-                ' A repeat paint of the same row reuses the cached result and skips a linear
-                ' search of SelectedRows. SelectedRows must be set whenever
+                ' A repeat paint of the same row searches SelectedRows again, since the
+                ' selection may have changed since the last paint. SelectedRows must be set whenever
                 ' EnableMultiSelection is on.
                 If (Me.m_c_rowID = rowNum) Then
-                    rowSel = Me.m_c_rowSel
+                    rowSel = Me.SelectedRows.Contains(source.List.Item(rowNum))
+                    m_c_rowSel = rowSel
                 Else
                     obj = source.List.Item(rowNum)
                     rowSel = Me.SelectedRows.Contains(obj)
@@ -137,6 +139,7 @@ Public Class CDataGridAColumn
                     colorFormat = True
                 End If
             End If
+            ownBrushes = Not colorFormat
         End If
         ' A cell whose value is Nothing never reaches the colour formatter, since colorFormat
         ' stays False.
@@ -162,6 +165,10 @@ Public Class CDataGridAColumn
                 ' is rounded to even by CInt.
                 ImageList.Draw(g, CInt(bounds.X + (bounds.Width - ImageList.Images.Item(ImageIndex).Width) / 2), bounds.Y, ImageIndex)
             End If
+        End If
+        If ownBrushes Then
+            backBrush.Dispose()
+            foreBrush.Dispose()
         End If
     End Sub
 
