@@ -149,6 +149,7 @@ Public Class CheckboxCalendar
         End Sub
 
         Public Sub SetColor()
+            Dim oldFont As Font = Font
             If AktMesiac Then
                 ForeColor = Color.Black
                 Font = New Font(Font.Name, cButtonFontSize, FontStyle.Bold)
@@ -156,6 +157,7 @@ Public Class CheckboxCalendar
                 ForeColor = Color.LightGray
                 Font = New Font(Font.Name, cButtonFontSize, FontStyle.Regular)
             End If
+            If Not oldFont Is Font Then oldFont.Dispose()
 
             ' A marked day is green whatever its day type; the type colour comes back once it is
             ' unmarked.
@@ -235,7 +237,16 @@ Public Class CheckboxCalendar
 
         ' Every month change rebuilds all buttons; the marked state comes from Datumy, not from
         ' the old buttons.
+        Dim stare(Panel1.Controls.Count - 1) As Control
+        Panel1.Controls.CopyTo(stare, 0)
         Panel1.Controls.Clear()
+        For Each c As Control In stare
+            If TypeOf c Is MyButton Then
+                Dim f As Font = c.Font
+                c.Dispose()
+                f.Dispose()
+            End If
+        Next
 
         ' A value of 0 means the current month or year, so a caller can set another period before
         ' the control is shown.
