@@ -96,7 +96,7 @@ Class CAGridItemComparer
             Case CAGridColStyle.eSortAsType.sortAsInt32
                 ' NumberStyles.Number accepts signs and thousands separators, so "1,234" parses;
                 ' non-numeric text throws.
-                res = Integer.Parse(s1, Globalization.NumberStyles.Number) - Integer.Parse(s2, Globalization.NumberStyles.Number)
+                res = Integer.Parse(s1, Globalization.NumberStyles.Number).CompareTo(Integer.Parse(s2, Globalization.NumberStyles.Number))
             Case CAGridColStyle.eSortAsType.sortAsInt64
                 res = Long.Parse(s1, Globalization.NumberStyles.Number).CompareTo(Long.Parse(s2, Globalization.NumberStyles.Number))
             Case CAGridColStyle.eSortAsType.sortAsDouble
@@ -136,8 +136,10 @@ Class CArrowBitmap
         ' GetHbitmap creates a separate GDI bitmap whose handle must be released with
         ' DeleteObject.
         mAscPtr = bm.GetHbitmap()
+        bm.Dispose()
         bm = GetArrowBitmap(ArrowType.Descending)
         mDescPtr = bm.GetHbitmap()
+        bm.Dispose()
     End Sub
     Private Function GetArrowBitmap(ByVal type As ArrowType) As Bitmap
         Dim bm As New Bitmap(8, 8)
@@ -148,6 +150,7 @@ Class CArrowBitmap
         ' Filling with the control color makes the arrow blend into the column header.
         Dim backBrush As New SolidBrush(SystemPens.Control.Color)
         g.FillRectangle(backBrush, 0, 0, 8, 8)
+        backBrush.Dispose()
         If type = ArrowType.Ascending Then
             ' Up arrow with its base on the bottom row: light edges bottom and right, dark edge
             ' left, for a raised look.
