@@ -638,7 +638,9 @@ Public Class netBrowseDet
         ' Widths are scaled only above 100 DPI, by dpi/100: at 144 DPI a width of 100 becomes 144,
         ' and at 96 DPI it stays 100. The styles in the collection are changed in place, so
         ' passing the same collection to Init again scales them again.
-        dpi = CInt(Me.CreateGraphics().DpiY)
+        Using g As Graphics = Me.CreateGraphics()
+            dpi = CInt(g.DpiY)
+        End Using
         If (dpi > 100) Then
             If Not colstyles Is Nothing Then
                 For i = 1 To colstyles.Count
@@ -703,7 +705,9 @@ Public Class netBrowseDet
             mMod = 0
         End If
         mSelectedRows = New ArrayList()
-        dpi = CInt(Me.CreateGraphics().DpiY)
+        Using g As Graphics = Me.CreateGraphics()
+            dpi = CInt(g.DpiY)
+        End Using
         If (dpi > 100) Then
             If Not colstyles Is Nothing Then
                 For i = 1 To colstyles.Count
@@ -754,7 +758,9 @@ Public Class netBrowseDet
             mMod = 0
         End If
         mSelectedRows = New ArrayList()
-        dpi = CInt(Me.CreateGraphics().DpiY)
+        Using g As Graphics = Me.CreateGraphics()
+            dpi = CInt(g.DpiY)
+        End Using
         If (dpi > 100) Then
             If Not colstyles Is Nothing Then
                 For i = 1 To colstyles.Count
@@ -1548,12 +1554,14 @@ Public Class netBrowseDet
         With Me
 
             For i = 0 To (ColCount - 1) Step 1
+                ColIndex(i) = -1
                 For ci = 0 To mColMappingName.Length - 1
                     If mColMappingName(ci) = UserColNames(i) Then
                         ColIndex(i) = ci
                         Exit For
                     End If
                 Next
+                If ColIndex(i) < 0 Then Return False
             Next
 
             laserval = mShowDetailCounter
@@ -1664,7 +1672,7 @@ Public Class netBrowseDet
             RaiseEvent OnHeaderClick(grd.Column)
         ElseIf grd.Type = DataGrid.HitTestType.Cell Then 'Nastane ak sa kliklo na riadok
             'vytvorenie Multiselektu
-            If (Control.ModifierKeys And (Keys.Modifiers Or Keys.KeyCode)) Then 'Nastane ak sa drzal CTR alebo SHIFT pri clicku
+            If (Control.ModifierKeys And (Keys.Control Or Keys.Shift)) <> 0 Then 'Nastane ak sa drzal CTR alebo SHIFT pri clicku
                 If mEnableMultiSelection Then
                     SelectUnselectRow(mCurrencyManager.Current)
                     Grid.Refresh()
