@@ -71,7 +71,7 @@ Public Class netDateBox
 
 #Region " MyRefreshControls metoda - toto nutne po kazdej zmene vlastnosti "
     Public Sub RefreshControl()
-        UpDown.Visible = True
+        UpDown.Visible = mShowNavig
         ' The spinner, calendar button and tab stop follow EnableEdit.
         UpDown.Enabled = mEnableEdit
         cmdSelectBox.Enabled = mEnableEdit
@@ -95,7 +95,7 @@ Public Class netDateBox
 #End Region
 
 #Region "Navigacia"
-    Private mShowNavig As Boolean
+    Private mShowNavig As Boolean = True
     Public Property ShowNavig() As Boolean
         Get
             Return mShowNavig
@@ -195,7 +195,7 @@ Public Class netDateBox
                 cDvoje = InStr(cPrve + 1, TextBox1.Text, ".")
 
                 'Delete Selected Text
-                If TextBox1.SelectionLength > 1 Then
+                If TextBox1.SelectionLength > 0 Then
                     If InStr(TextBox1.SelectedText, ".") > 0 Then
                         e.Handled = True
 
@@ -384,9 +384,9 @@ Public Class netDateBox
         cLeft = posW.Left
 
         ' The rectangle is in screen coordinates. The popup opens below the box if the working
-        ' area has room, else above it. Example: area height 768, top 700, box 20, calendar 160:
+        ' area has room, else above it. Example: area bottom 768, top 700, box 20, calendar 160:
         ' 768 - 700 - 20 = 48 is too little, so top = 700 - 160 + 4 = 544.
-        If mScreenSize.Height - posW.Top - TextBox1.Height >= dlgCalendar.ClientSize.Height Then
+        If mScreenSize.Bottom - posW.Top - TextBox1.Height >= dlgCalendar.ClientSize.Height Then
             cTop = posW.Top + TextBox1.Height
         Else
             cTop = posW.Top - dlgCalendar.ClientSize.Height + 4
