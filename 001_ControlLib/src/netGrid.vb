@@ -859,7 +859,7 @@ Partial Public Class netGrid
             mFindLastStr = txtFind.Text
 
 
-            If FindRow(mFindColIndex, txtFind.Text + "*", mFindStartPos) Then
+            If FindRow(mFindColIndex, EscapeLikeText(txtFind.Text) + "*", mFindStartPos) Then
                 mFindStartPos = Me.SelectedRow
             End If
             RaiseEvent OnFind(mFindColName, txtFind.Text)
@@ -867,6 +867,21 @@ Partial Public Class netGrid
             mFindStartPos = 0
         End If
     End Sub
+
+    ''' <summary>
+    ''' Wraps each Like pattern character in brackets so the text matches itself literally.
+    ''' </summary>
+    Private Function EscapeLikeText(ByVal s As String) As String
+        Dim sb As New System.Text.StringBuilder
+        For Each c As Char In s
+            If c = "["c OrElse c = "?"c OrElse c = "*"c OrElse c = "#"c Then
+                sb.Append("[").Append(c).Append("]")
+            Else
+                sb.Append(c)
+            End If
+        Next
+        Return sb.ToString()
+    End Function
 
     Private Sub cmdExit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdExit.Click
         ClickExit()
