@@ -272,7 +272,7 @@ Public Class netObdobie
 
             Case eTypObdobia.eDatum
                 DatOd = eDatum1.DateValue
-                DatDo = eDatum2.DateValue
+                DatDo = eDatum1.DateValue
                 Return
 
             Case eTypObdobia.eRok
@@ -287,13 +287,13 @@ Public Class netObdobie
                 Return
 
             Case eTypObdobia.ePolrok
-                ' These bounds match SetObdobieZDatumu, which puts months 1 to 5 in the first
+                ' These bounds match SetObdobieZDatumu, which puts months 1 to 6 in the first
                 ' half-year.
                 If (cbo2.SelectedIndex = 0) Then
                     MesOd = 1
-                    MesDo = 5
+                    MesDo = 6
                 Else
-                    MesOd = 6
+                    MesOd = 7
                     MesDo = 12
                 End If
                 DatOd = DateSerial(eRok.tbText, MesOd, 1)
@@ -426,7 +426,7 @@ Public Class netObdobie
 
             Case eTypObdobia.ePolrok
                 eRok.tbText = datum.Year
-                If datum.Month < 6 Then
+                If datum.Month < 7 Then
                     cbo2.SelectedIndex = 0
                 Else
                     cbo2.SelectedIndex = 1
