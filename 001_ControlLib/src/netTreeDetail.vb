@@ -783,6 +783,7 @@ Public Class netTreeDetail
         If MasterOnly Then
             hTree = Me.Height
             wTree = Me.Width - cmdVybrat.Width - 16 - 10
+            Panel1.Visible = True
             cmdZrus.Visible = False
             cmdPotvrd.Visible = False
             cmdVybrat.Visible = True
@@ -808,6 +809,7 @@ Public Class netTreeDetail
         Else
             hTree = mTreeHeight
             wTree = Me.Width - Panel1.Width - 10
+            Panel1.Visible = True
             cmdZrus.Visible = True
             cmdPotvrd.Visible = True
             cmdVybrat.Visible = True
@@ -961,6 +963,9 @@ Public Class netTreeDetail
         For Each tn In Tree.Nodes
             ScanNode(tn, TagValue)
         Next
+        If Not Tree.SelectedNode Is Nothing Then
+            FindTreeNode = CBool(Tree.SelectedNode.Tag = TagValue)
+        End If
         Tree.Focus()
     End Function
 
