@@ -246,10 +246,12 @@ Public Class ucObjDen
                 End If
 
 
-            ElseIf ObjPondelokVPiatok = "1" And Datum.DayOfWeek = DayOfWeek.Monday And aktDate.DayOfWeek = DayOfWeek.Friday Then
-                ' This applies only when today is Friday. On other days a Monday meal falls to the
-                ' day-before rule below.
-                If aktTime > objTime Then
+            ElseIf ObjPondelokVPiatok = "1" And Datum.DayOfWeek = DayOfWeek.Monday Then
+                ' A Monday meal locks after objTime on the Friday before it, and fully from the
+                ' Saturday before it onward.
+                If aktDate > DateAdd(DateInterval.Day, -3, Datum) Then
+                    ZakazEditaciu(povolZrusenie)
+                ElseIf aktDate = DateAdd(DateInterval.Day, -3, Datum) And aktTime > objTime Then
                     ZakazEditaciu(povolZrusenie)
                 End If
 
