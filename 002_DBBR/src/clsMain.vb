@@ -270,7 +270,11 @@ Module Main
         End If
 
         xml = New XMLConf
-        xml.LoadXMLDoc(XMLfile)
+        If Not xml.LoadXMLDoc(XMLfile) Then
+            ' An unreadable file is started afresh like a missing one, so the settings are still saved.
+            xml = New XMLConf
+            xml.CreateNewConf()
+        End If
 
         xml.WriteValue("DirBackUp", DIR)
         xml.WriteValue("User", USER)
@@ -602,7 +606,7 @@ Public Class XMLConf
         If Not n Is Nothing Then
             Dim xn As System.Xml.XmlNode = n.SelectSingleNode(xpath)
             If Not xn Is Nothing AndAlso Not xn.FirstChild Is Nothing Then
-                out = xn.FirstChild.Value.ToString
+                out = If(xn.FirstChild.Value, "")
             End If
         End If
 
@@ -620,7 +624,7 @@ Public Class XMLConf
                 Dim n As System.Xml.XmlNode = ns.Item(0)
                 ' An empty element has no child and reads as "".
                 If Not n.FirstChild Is Nothing Then
-                    out = n.FirstChild.Value.ToString
+                    out = If(n.FirstChild.Value, "")
                 End If
             End If
         End If
@@ -690,6 +694,7 @@ Public Class XMLConf
             ' Clears children and attributes before detaching the node from its parent.
             n.RemoveAll()
             n.ParentNode.RemoveChild(n)
+            Return True
         End If
 
     End Function
@@ -701,5 +706,6 @@ Public Class XMLConf
     Public Sub CreateNewConf()
         ' Must be called on an empty document, since XmlDocument allows only one root element.
         doc.AppendChild(doc.CreateElement("cfg"))
+        root = doc.DocumentElement
     End Sub
 End Class

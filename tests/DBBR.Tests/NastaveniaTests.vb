@@ -63,6 +63,17 @@ Public Class NastaveniaTests
     End Sub
 
     <Fact>
+    Public Sub WriteXMLSettingsDB_PoskodenySuborSaZapiseNanovo()
+        Dim subor = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(subor, "<cfg><Server>")
+        BezCakania(Sub() WriteXMLSettingsDB(subor, "", "sa", "", "SQL", "", "0", "127.0.0.1", "SVYDO", "0"))
+        Dim xml As New XMLConf
+        Assert.True(xml.LoadXMLDoc(subor))
+        Assert.Equal({"sa", "127.0.0.1", "SVYDO"}, {xml.ReadValue("User"), xml.ReadValue("Server"), xml.ReadValue("Database")})
+        IO.File.Delete(subor)
+    End Sub
+
+    <Fact>
     Public Sub NazovSuboruZalohy_DatabazaADnesnyDatum()
         Assert.Equal("ZalohaDB_SVYDO_" & Date.Today.ToString("yyyyMMdd") & ".bak", NazovSuboruZalohy("SVYDO"))
     End Sub
