@@ -58,7 +58,7 @@ Public Class AbsenciaOp
     Dim err As SqlException
     Dim errMsg As String
 
-    ' SQLOp is set only by the constructor that takes the flag.
+    ' SQLOp is set by both constructors.
     strSQL = SQLOp & "  WHERE IDAbsen=" & obj.IDAbsen()
     cmd = New SqlCommand(strSQL, mDbConn.DBConnMSS)
 
@@ -86,6 +86,8 @@ Public Class AbsenciaOp
     Catch ex As Exception
       errMsg = ex.Message
       Throw New CDSException(errMsg, ex, "AbsenciaOp-ChangedValues")
+    Finally
+      If Not dr Is Nothing AndAlso Not dr.IsClosed Then dr.Close()
     End Try
     Return ret
   End Function
@@ -269,6 +271,8 @@ Public Class AbsenciaOp
     mTableName = "dsAbsencia"
     mWhereString = ""
     mNacitatDoplneneStlpce = False
+
+    SQLOp = ClassSQL()
   End Sub
 
 End Class

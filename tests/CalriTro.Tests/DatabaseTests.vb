@@ -71,6 +71,26 @@ Public Class DatabaseTests
         gl.DBConnection.CloseConnection()
     End Sub
 
+    ' the check before a save, with the parameterless AbsenciaOp as dochzam.vb builds it
+    <Fact>
+    Public Sub AbsenciaOp_KontrolaZmenyBezParametra()
+        Dim gl = Pripoj()
+        Dim db = gl.DBConnection
+        Dim op As New AbsenciaOp
+        op.Init(db)
+        Dim t = db.TransBegin()
+        Try
+            Dim a As New Absencia With {.OsCislo = "T-DB3", .DatumAbsen = #3/8/2024#, .CasAbsen = New DateTime(1899, 12, 30, 8, 0, 0)}
+            Dim id As Integer
+            Assert.True(op.InsertRecord(a, id))
+            a.IDAbsen = id
+            Assert.Equal(0, op.ChangedObject(a))
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
     <Fact>
     Public Sub Transakcia_RollbackASavepointVratiaZmeny()
         Dim gl = Pripoj()
