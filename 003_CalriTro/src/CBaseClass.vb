@@ -247,10 +247,11 @@ Public Class CBaseClass
                     ds.Tables.Add(mCisDataTable)
                     ds.Tables(0).TableName = mTableName
                     ' FileMode.Create overwrites any existing file.
-                    Dim stw As FileStream = New FileStream(XMLFileName, FileMode.Create, FileAccess.Write)
-                    Dim sw As New StreamWriter(stw)
-                    ds.WriteXml(sw)
-                    sw.Close()
+                    Using stw As FileStream = New FileStream(XMLFileName, FileMode.Create, FileAccess.Write)
+                        Using sw As New StreamWriter(stw)
+                            ds.WriteXml(sw)
+                        End Using
+                    End Using
                     result = True
 
                 Catch ex As Exception
@@ -330,11 +331,14 @@ Public Class CBaseClass
                     ' Without MARS a SqlConnection allows only one open reader. The reader
                     ' must be closed before another command runs on the same connection.
                     Dim reader As SqlDataReader = sqlCmd.ExecuteReader
-                    Do While reader.Read
-                        o = CreateCisObj(reader)
-                        Me.Data.Add(o)
-                    Loop
-                    reader.Close()
+                    Try
+                        Do While reader.Read
+                            o = CreateCisObj(reader)
+                            Me.Data.Add(o)
+                        Loop
+                    Finally
+                        reader.Close()
+                    End Try
                 End If
             ElseIf Me.mDataSourceType = eDataSourceType.XML Then
                 If Not Me.mUseArrayList Then
@@ -342,9 +346,12 @@ Public Class CBaseClass
                     ' The XML branch ignores the filter and order strings and loads the whole
                     ' table named mTableName.
                     Dim stm As FileStream = New FileStream(Me.mXMLFileName, FileMode.Open, FileAccess.Read)
-                    Dim sr As New StreamReader(stm)
-                    ds.ReadXml(sr)
-                    stm.Close()
+                    Try
+                        Dim sr As New StreamReader(stm)
+                        ds.ReadXml(sr)
+                    Finally
+                        stm.Close()
+                    End Try
                     ' If the file has no table with that name, the indexer returns Nothing and
                     ' mCisDataTable becomes Nothing.
                     Me.mCisDataTable = ds.Tables(mTableName)
@@ -353,9 +360,12 @@ Public Class CBaseClass
                     Me.Data.Clear()
                     Dim ds As New DataSet
                     Dim stm As FileStream = New FileStream(Me.mXMLFileName, FileMode.Open, FileAccess.Read)
-                    Dim sr As New StreamReader(stm)
-                    ds.ReadXml(sr)
-                    stm.Close()
+                    Try
+                        Dim sr As New StreamReader(stm)
+                        ds.ReadXml(sr)
+                    Finally
+                        stm.Close()
+                    End Try
                     Dim t As DataTable
                     Dim o As Object
                     t = ds.Tables(mTableName)
@@ -422,11 +432,14 @@ Public Class CBaseClass
                             sqlCmd.Transaction = Me.mDbConn.DBTransMSS
                         End If
                         msData = sqlCmd.ExecuteReader
-                        Do While msData.Read
-                            o = CreateCisObj(msData)
-                            Me.Data.Add(o)
-                        Loop
-                        msData.Close()
+                        Try
+                            Do While msData.Read
+                                o = CreateCisObj(msData)
+                                Me.Data.Add(o)
+                            Loop
+                        Finally
+                            msData.Close()
+                        End Try
                     Else
                         Return False
                     End If
@@ -456,6 +469,9 @@ Public Class CBaseClass
         Try
             If Me.mDataSourceType = eDataSourceType.MSSQL Then
                 Using sqlCmd As New SqlCommand(sql, Me.mDbConn.DBConnMSS)
+                    If Me.mDbConn.DBTransMSS IsNot Nothing Then
+                        sqlCmd.Transaction = Me.mDbConn.DBTransMSS
+                    End If
                     Using DataReader As SqlDataReader = sqlCmd.ExecuteReader
                         Do While DataReader.Read
                             nele = DataReader(colFileData)
