@@ -49,6 +49,9 @@ Public Class CDBConnection
         Else
             CloseConnection()
         End If
+        TransLevel = 0
+        TransLevelInfo = TransLevel
+        DBTransMSS = Nothing
         Dim pPooling As String = ""
         ' With NoPooling set, Close really ends the physical connection instead of returning it to
         ' the pool.
@@ -65,6 +68,7 @@ Public Class CDBConnection
             DBConnMSS.ConnectionString = _
                 "Data Source=" & Nastavenia.NastaveniaConn.Server & _
                 ";Initial Catalog=" & Nastavenia.NastaveniaConn.Databaza & _
+                pPooling & _
                 ";Trusted_Connection=yes;"
         End If
 
@@ -111,6 +115,9 @@ Public Class CDBConnection
         Else
             CloseConnection()
         End If
+        TransLevel = 0
+        TransLevelInfo = TransLevel
+        DBTransMSS = Nothing
 
         If (Not WinAut) Then
             DBConnMSS.ConnectionString = _
