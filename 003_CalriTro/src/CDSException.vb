@@ -11,6 +11,7 @@ Public Class CDSException
 
     Public Sub New(ByVal message As String)
         MyBase.New(message)
+        mMessage = message
     End Sub
 
     Public Sub New(ByVal msg As String, ByRef innerEx As Exception, ByRef BaseSource As String)
