@@ -216,15 +216,15 @@ Public Class UzavPrerOp
         ' An empty DlzkaUzavPrer means the record is removed rather than stored. Nothing compares
         ' equal to "" in Visual Basic, so an unset value also deletes.
         If o.DlzkaUzavPrer = "" Then
-            zP.DeleteRecord(o)
+            InsertUpdateDeleteRecord = zP.DeleteRecord(o)
         Else
             ' Quotes are doubled so an apostrophe in OsCislo or KodPrerus stays inside the string
             ' literal. Year and month are Integers and reach the SQL as digits only.
             zP.LoadData("Select top 1 * from dsUzavPrer where OsCislo='" & Replace(o.OsCislo & "", "'", "''") & "' AND KodPrerus='" & Replace(o.KodPrerus & "", "'", "''") & "' AND RokUzav=" & o.RokUzav & " AND MesiacUzav =" & o.MesiacUzav)
             If zP.cisDataTable.Rows.Count = 0 Then
-                zP.InsertRecord(o)
+                InsertUpdateDeleteRecord = zP.InsertRecord(o)
             Else
-                zP.UpdateRecord(o)
+                InsertUpdateDeleteRecord = zP.UpdateRecord(o)
             End If
             zP = Nothing
         End If
