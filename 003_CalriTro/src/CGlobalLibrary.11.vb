@@ -319,6 +319,7 @@ Partial Public Class CGlobalLibrary
                 pomUzav.NadcasPreplatUzav = vypoctenaUzavierka.NadcasPreplatUzav
                 pomUzav.NadcasPrenosUzav = vypoctenaUzavierka.NadcasPrenosUzav
                 pomUzav.Pol6Uzav = vypoctenaUzavierka.Pol6Uzav
+                pomUzav.Pol7Uzav = vypoctenaUzavierka.Pol7Uzav
                 pomUzav.Pol8Uzav = vypoctenaUzavierka.Pol8Uzav
                 If Nastavenia.DB_RozsUzav2 Then
                     pomUzav.NadcasKladnyPrenos = vypoctenaUzavierka.NadcasKladnyPrenos
