@@ -77,7 +77,7 @@ Partial Public Class CGlobalLibrary
                 If volbyUzav.KladnyRozAkoNadcas Then
                     'Pre nadcas je rozdiel Kladny rozdiel, ale zaporna hodnota = 0
                     If HMTime.StringToSek(dataRows(0).Item("RozdielSum") & "") > 0 Then
-                        u.NadcasUzav = dataRows(0).Item("RozdielSum") & ""
+                        u.NadcasUzav = HMTime.ConvertNormCasCasUzav(dataRows(0).Item("RozdielSum") & "")
                     End If
                 ElseIf volbyUzav.RozAkoNadcas Then
                     ' Here any nonzero difference, positive or negative, becomes overtime.
