@@ -553,6 +553,7 @@ Partial Public Class CGlobalLibrary
         ReadDBParam2(ParDT, "PocetZnKarty", xT1, False, False)
         ' PocetZnKarty and PocetZnKartyReader default to 6 when their text is not numeric.
         If IsNumeric(xT1) Then Nastavenia.PocetZnKarty = CInt(xT1) Else Nastavenia.PocetZnKarty = 6
+        xT1 = ""
         ReadDBParam2(ParDT, "PocetZnKartyReader", xT1, False, False)
         If IsNumeric(xT1) Then Nastavenia.PocetZnKartyReader = CInt(xT1) Else Nastavenia.PocetZnKartyReader = 6
 
@@ -916,6 +917,7 @@ Partial Public Class CGlobalLibrary
                 ' first-seen order. For example, "A|B|X,C|D|X,E|F|Y" gives "X,Y". SekEvidZamList
                 ' starts as Nothing, which VB string comparison treats as equal to "". So the
                 ' first code is added without a leading comma.
+                If arr2.Length > 2 Then
                 Dim arrNZ() As String = Split(SekEvidZamList, ",")
                 Dim Existuje As Boolean = False
                 For Each StrNZ As String In arrNZ
@@ -927,6 +929,7 @@ Partial Public Class CGlobalLibrary
                 If Not Existuje Then
                     If SekEvidZamList <> "" Then SekEvidZamList &= ","
                     SekEvidZamList &= arr2(2)
+                End If
                 End If
             Next
         End If
@@ -1753,6 +1756,7 @@ Partial Public Class CGlobalLibrary
             ' Single quotes in OsCislo are doubled so the value stays one SQL string literal. An
             ' empty OsCislo gives the filter OsCislo=''.
             Opp3.WhereString = "OsCislo='" & Replace(Nastavenia.NastaveniaPrihlasZam.OsCislo, "'", "''") & "'"
+            Opp3.LoadData()
             Nastavenia.NastaveniaOS.TablePristup = Opp3.cisDataTable
             Opp3 = Nothing
 
