@@ -533,6 +533,7 @@ Partial Public Class CGlobalLibrary
         ' The card number length defaults to 6 when the stored value is not numeric. This read
         ' reuses x from the previous parameter.
         If IsNumeric(x) Then Nastavenia.PocetZnKarty = CInt(x) Else Nastavenia.PocetZnKarty = 6
+        x = ""
         ReadDBParam("PocetZnKartyReader", x, False, False)
         If IsNumeric(x) Then Nastavenia.PocetZnKartyReader = CInt(x) Else Nastavenia.PocetZnKartyReader = 6
 
@@ -905,9 +906,8 @@ Partial Public Class CGlobalLibrary
                 Dim dd2() As String = Split(dd1(ii), "|", , )
 
                 Dim drx As DataRow = Nastavenia.IntDoPrerusTab.NewRow
-                ' Every entry needs at least three fields, because the third one is read again
-                ' below regardless of this check. An entry with fewer fields still adds a row,
-                ' with all columns left DBNull.
+                ' An entry with fewer than three fields still adds a row, with all columns left
+                ' DBNull, and is skipped when the third fields are collected below.
                 If dd2.Length > 2 Then
                     drx.Item("Prer1") = dd2(0)
                     drx.Item("Prer2") = dd2(1)
@@ -919,14 +919,16 @@ Partial Public Class CGlobalLibrary
                 ' into a comma list. For example, "A|B|X,C|D|Y,E|F|X" gives "X,Y". On the first
                 ' pass the list is Nothing, and Split returns one empty string for it. For that
                 ' reason an empty third field counts as already present and is never added.
-                Dim dd3() As String = Split(zozIntPrerusSek, ",", , )
-                Dim isIn As Boolean = False
-                For Each s1 As String In dd3
-                    If s1 = dd2(2) Then isIn = True : Exit For
-                Next
-                If Not isIn Then
-                    If zozIntPrerusSek <> "" Then zozIntPrerusSek = zozIntPrerusSek & ","
-                    zozIntPrerusSek = zozIntPrerusSek & dd2(2)
+                If dd2.Length > 2 Then
+                    Dim dd3() As String = Split(zozIntPrerusSek, ",", , )
+                    Dim isIn As Boolean = False
+                    For Each s1 As String In dd3
+                        If s1 = dd2(2) Then isIn = True : Exit For
+                    Next
+                    If Not isIn Then
+                        If zozIntPrerusSek <> "" Then zozIntPrerusSek = zozIntPrerusSek & ","
+                        zozIntPrerusSek = zozIntPrerusSek & dd2(2)
+                    End If
                 End If
             Next
         End If
@@ -1862,6 +1864,7 @@ Partial Public Class CGlobalLibrary
             ' Single quotes in the personal number are doubled so the value stays inside the SQL
             ' string literal. For example, A'1 becomes A''1.
             objT1.WhereString = "OsCislo='" & Replace(Nastavenia.NastaveniaPrihlasZam.OsCislo, "'", "''") & "'"
+            objT1.LoadData()
             Nastavenia.NastaveniaOS.TablePristup = objT1.cisDataTable
             ' Only the operation object is released here. The DataTable stays referenced by
             ' TablePristup.
