@@ -109,7 +109,7 @@ Partial Public Class CGlobalLibrary
                         If str <> "" Then
                             str = "(" & str & ") OR "
                         End If
-                        str = str & " OsCislo='" & SqlText(Nastavenia.NastaveniaPrihlasZam.OsCislo) & "'"
+                        str = str & TableName & "OsCislo='" & SqlText(Nastavenia.NastaveniaPrihlasZam.OsCislo) & "'"
                     End If
                 End If
                 ' No allowed unit and no listed employee means no rows.
@@ -177,7 +177,7 @@ Partial Public Class CGlobalLibrary
                         If str <> "" Then
                             str = "(" & str & ") OR "
                         End If
-                        str = str & " OsCislo='" & SqlText(Nastavenia.NastaveniaPrihlasZam.OsCislo) & "'"
+                        str = str & TableName & "OsCislo='" & SqlText(Nastavenia.NastaveniaPrihlasZam.OsCislo) & "'"
                     End If
                 End If
                 If str = "" Then str = "0=1"
@@ -364,6 +364,7 @@ Partial Public Class CGlobalLibrary
                         Next
                         ' This path returns at once, so the own-record clause is not added
                         ' here either.
+                        If ResultWherePre = "" Then ResultWherePre = "0=1"
                         Return ResultWherePre
                     ElseIf Nastavenia.NastaveniaPrihlasZam.TableZoznamList IsNot Nothing AndAlso Nastavenia.NastaveniaPrihlasZam.TableZoznamList.Rows.Count > 0 Then
                         For Each rowZoznamList In Nastavenia.NastaveniaPrihlasZam.TableZoznamList.Rows
