@@ -132,8 +132,8 @@ Partial Public Class CGlobalLibrary
                     End If
                 End If
             Else
-                ' Outside list mode the group filter uses the user's own KodSkup.
-                Where = TableName & "KodSkup like '" & SqlText(Nastavenia.NastaveniaPrihlasZam.KodSkup) & "'"
+                ' Outside list mode the group filter uses the user's own KodSkup as a code prefix.
+                Where = TableName & "KodSkup like '" & SqlText(Nastavenia.NastaveniaPrihlasZam.KodSkup) & "%'"
             End If
         End If
 
@@ -327,11 +327,16 @@ Partial Public Class CGlobalLibrary
                     Where = WhereOS
                 End If
             End If
+            If Where <> "" Then Where = "(" & Where & ")"
         End If
 
         If Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Then
             ' Level 2 may never edit its own record, even when it is in one of the lists.
-            Where = "(" & Where & ") AND OsCislo<>'" & SqlText(Nastavenia.NastaveniaPrihlasZam.OsCislo) & "'"
+            If Where <> "" Then
+                Where = "(" & Where & ") AND " & TableName & "OsCislo<>'" & SqlText(Nastavenia.NastaveniaPrihlasZam.OsCislo) & "'"
+            Else
+                Where = "0=1"
+            End If
         End If
 
         WherePrePristupKZamestnancomPreOpravu = Where
