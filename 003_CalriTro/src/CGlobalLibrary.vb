@@ -110,6 +110,7 @@ Partial Public Class CGlobalLibrary
     End Function
     Public Function ZapisVerziuAPVdoDB(ByVal verExeLong As String) As Boolean
         WriteDBParam("VerziaAPV", verExeLong)
+        ZapisVerziuAPVdoDB = True
     End Function
 
     ''' <summary>
@@ -452,9 +453,9 @@ Partial Public Class CGlobalLibrary
                 End If
                 WhereStr = WhereStr & whereAktZamStr
             Else
-                ' This overwrites any access-rights condition built above, so without a period the
-                ' list is not limited by rights.
-                WhereStr = " 1 = 1 "
+                ' Without a period no validity filter is added. An empty condition becomes 1 = 1 so
+                ' the filters below can start with AND.
+                If WhereStr = "" Then WhereStr = " 1 = 1 "
             End If
         End If
 
