@@ -225,6 +225,8 @@ Public Class CPaM
             If p1 > 0 Then
                 KodFirma = Mid(OsCislo, 1, p1 - 1)
                 VratOsCislo = Mid(OsCislo, p1 + 1)
+            Else
+                VratOsCislo = OsCislo
             End If
         Else
             VratOsCislo = OsCislo
@@ -785,8 +787,7 @@ Public Class CPaM
             'Pridame minusove hodnoty pre protokol zrazok
             If InStr(Hodnota, "-") > 0 Then
                 PridajProtokolZrazok(FormatujKVhodn(KodPAM, Hodnota, DatumOd, DatumDo, txtZaok, OsCislo))
-            End If
-            If n.NastaveniaPAM.PAMSAPInyDov <> "" Then
+            ElseIf n.NastaveniaPAM.PAMSAPInyDov <> "" Then
                 If InStr(KodPAM, n.NastaveniaPAM.PAMSAPInyDov) > 0 Then
                     PridajProtokolZrazok(FormatujKVhodn(KodPAM, Hodnota, DatumOd, DatumDo, txtZaok, OsCislo))
                 End If
