@@ -50,7 +50,7 @@ Public Class ZakazkaFormatyOp
     ''' </summary>
     Public Overrides Function ChangedObject(obj As Object) As Integer
         Dim pkCommand As SqlCommand
-        Dim pkReader As SqlDataReader
+        Dim pkReader As SqlDataReader = Nothing
         Dim pkTextSQL As String
 
         ChangedObject = 0
@@ -70,7 +70,7 @@ Public Class ZakazkaFormatyOp
                 If pkReader.Item("FormatCisloZakazky") <> obj.FormatCisloZakazky Then
                     ChangedObject = -1
                 End If
-                If pkReader.Item("FormatCisloTPRX") <> obj.FormatCisloTPRX Then
+                If pkReader.Item("FormatCisloTPRX") & "" <> obj.FormatCisloTPRX Then
                     ChangedObject = -1
                 End If
             End If
@@ -85,6 +85,8 @@ Public Class ZakazkaFormatyOp
         Catch ex As Exception
             Dim st As String = ex.Message
             Throw New CDSException(st, ex, "ZakazkaOp-ChangedValues")
+        Finally
+            If pkReader IsNot Nothing Then pkReader.Close()
         End Try
 
     End Function
@@ -281,7 +283,7 @@ Public Class ZakazkaOp
     ''' </summary>
     Public Overrides Function ChangedObject(obj As Object) As Integer
         Dim pkCommand As SqlCommand
-        Dim pkReader As SqlDataReader
+        Dim pkReader As SqlDataReader = Nothing
         Dim pkTextSQL As String
 
         ChangedObject = 0
@@ -297,7 +299,7 @@ Public Class ZakazkaOp
                 If pkReader.Item("KodZakazka") <> obj.KodZakazka Then
                     ChangedObject = -1
                 End If
-                If pkReader.Item("NazovZakazka") <> obj.NazovZakazka Then
+                If pkReader.Item("NazovZakazka") & "" <> obj.NazovZakazka Then
                     ChangedObject = -1
                 End If
             End If
@@ -310,6 +312,8 @@ Public Class ZakazkaOp
         Catch ex As Exception
             Dim st As String = ex.Message
             Throw New CDSException(st, ex, "ZakazkaOp-ChangedValues")
+        Finally
+            If pkReader IsNot Nothing Then pkReader.Close()
         End Try
 
     End Function
