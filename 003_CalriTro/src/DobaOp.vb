@@ -189,7 +189,7 @@ Public Class DobaOp
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
         Dim sComm As String
         Dim Cmd As SqlClient.SqlCommand
-        Dim Dr As SqlClient.SqlDataReader
+        Dim Dr As SqlClient.SqlDataReader = Nothing
         Dim iRet As Integer = 0
 
         sComm = "SELECT * FROM dsDoba WHERE KodDoba=@KodDoba"
@@ -213,6 +213,8 @@ Public Class DobaOp
             Throw New CDSException(e.Message, e, CN & "-ChangedValues")
         Catch e As Exception
             Throw New CDSException(e.Message, e, CN & "-ChangedValues")
+        Finally
+            If Dr IsNot Nothing Then Dr.Close()
         End Try
 
         ChangedObject = iRet
