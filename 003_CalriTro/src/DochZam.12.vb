@@ -381,6 +381,7 @@ Partial Public Class DochZam
                         End If
 
                         Dim Nastalo As Integer
+                        Dim NadcasPredIntervalom As String = drDP("NadcasDenny") & ""
 
                         ' The result selects which output pair holds the overlap: 1 the first
                         ' pair, 2 the second, 3 both, and 0 none. Both overtime intervals
@@ -413,9 +414,9 @@ Partial Public Class DochZam
 
                         'prerus- odchod
                         If JeNadcasOdprLenIntervOdpr Then
-                            ' This adds the day's running NadcasDenny total to the departure
-                            ' column, not only the part that came from this interval.
-                            drDP(mPrerOdchod.KodPrerus) = TimeAdd(drDP("NadcasDenny") & "", drDP(mPrerOdchod.KodPrerus) & "")
+                            ' This adds only the part of NadcasDenny that came from this
+                            ' interval to the departure column.
+                            drDP(mPrerOdchod.KodPrerus) = TimeAdd(SekToString(StringToSek(drDP("NadcasDenny") & "") - StringToSek(NadcasPredIntervalom)), drDP(mPrerOdchod.KodPrerus) & "")
                         End If
                     End If
 
@@ -469,8 +470,8 @@ Partial Public Class DochZam
                 Dim Nastalo As Integer
 
                 ' Holiday work is the overlap of the interval with the shift bounds, not with
-                ' the trimmed working window. Only results 1 and 2 are added here; a result of
-                ' 3 adds nothing, unlike the overtime sums.
+                ' the trimmed working window. A result of 3 adds both parts, as in the
+                ' overtime sums.
                 Nastalo = HMTime.VratPrienikCasov(zaciatokSmeny, koniecSmeny, Zaciatok, Koniec, zMinZ, zMinK, zMaxZ, zMaxK)
 
                 tInterval = drDP("OdprCezSv") & ""
@@ -478,6 +479,10 @@ Partial Public Class DochZam
                     tInterval = VypocetIntervalu(zMinZ, zMinK, tInterval)
                 If Nastalo = 2 Then _
                     tInterval = VypocetIntervalu(zMaxZ, zMaxK, tInterval)
+                If Nastalo = 3 Then
+                    tInterval = VypocetIntervalu(zMinZ, zMinK, tInterval)
+                    tInterval = VypocetIntervalu(zMaxZ, zMaxK, tInterval)
+                End If
 
                 drDP("OdprCezSv") = tInterval
             End If
@@ -610,6 +615,9 @@ Partial Public Class DochZam
                                             zPauzaDoby = ""
                                             If drPauzasDoby.Length > 0 Then
                                                 zPauzaDoby = drPauzasDoby(0).Item("OdpracovanePripNOCezPauzu") & ""
+                                            End If
+                                            If bAddTable Then
+                                                zPauzaDoby = drPauzaDen("OdpracovanePripNOCezPauzu") & ""
                                             End If
                                             tInterval = VypocetIntervalu(zMinZ2, zMinK2, zPauzaDoby)
                                             If bAddTable Then
