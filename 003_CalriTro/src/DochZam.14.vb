@@ -422,10 +422,10 @@ Partial Public Class DochZam
         sqlWhere = ""
         sql = "SELECT dsZamPripl.* FROM dsZamPripl "
         sqlWhere = " dsZamPripl.OsCislo ='" & Replace(zam.OsCislo, "'", "''") & "' "
-        ' This matches allowances that are running on sDatOd, allowances lying wholly inside the
+        ' This matches allowances that are running on sDatOd, allowances starting inside the
         ' period, and open-ended ones that start by sDatDo. No day padding is applied here.
         sqlWhere = sqlWhere & " AND ((DatZamPriplOd <='" & MakeSQLDateFormat(sDatOd) & "' AND DatZamPriplDo >='" & MakeSQLDateFormat(sDatOd) & "')" &
-                      " OR (DatZamPriplOd >='" & MakeSQLDateFormat(sDatOd) & "' AND DatZamPriplDo <='" & MakeSQLDateFormat(sDatDo) & "')" &
+                      " OR (DatZamPriplOd >='" & MakeSQLDateFormat(sDatOd) & "' AND DatZamPriplOd <='" & MakeSQLDateFormat(sDatDo) & "')" &
                       " OR (DatZamPriplOd <='" & MakeSQLDateFormat(sDatDo) & "' AND DatZamPriplDo IS NULL))"
 
         sql = sql & " WHERE " & sqlWhere
