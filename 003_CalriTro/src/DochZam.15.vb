@@ -182,7 +182,7 @@ Partial Public Class DochZam
                                 End If
                             End If
 
-                            If kal.XPauzaOdprac = "1" Then
+                            If kal IsNot Nothing AndAlso kal.XPauzaOdprac = "1" Then
                                 'Ak je prerušenie doba mimo dochádzky smerovaná ako doba prerušenia vtedy vloží prerušenie do odpracovanej doby
                                 If doba IsNot Nothing AndAlso prer.KodPrerus = doba.PauzaPrerus Then
                                     prer.PracDoba = "2"
