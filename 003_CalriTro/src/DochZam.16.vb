@@ -68,8 +68,8 @@ Partial Public Class DochZam
 
         ' In DatumZaciatkuTP's year, "0=1" matches no row while the period is still at or before
         ' the start month. Otherwise only closed months after the start month and before the
-        ' period are read. In any other year, every closed month of ObdobieOd's year before its
-        ' month is read.
+        ' period are read. An earlier year also uses "0=1". In a later year, every closed month of
+        ' ObdobieOd's year before its month is read.
         If DatumZaciatkuTP.Year = ObdobieOd.Year Then
             If ObdobieOd.Month <= DatumZaciatkuTP.Month Then
                 strWhere = "0=1"
@@ -83,6 +83,8 @@ Partial Public Class DochZam
                 ' rebuilt below from daily attendance from DatumZaciatkuTP onward.
                 bTelepracovalZamNaUzaver = True
             End If
+        ElseIf ObdobieOd.Year < DatumZaciatkuTP.Year Then
+            strWhere = "0=1"
         Else
             strWhere = "OsCislo ='" & strOsCislo &
                 "' AND " & "RokUzav =" & ObdobieOd.Year &
@@ -111,6 +113,8 @@ Partial Public Class DochZam
                     " AND " & "MesiacUzav>" & DatumZaciatkuTP.Month &
                     " AND " & "MesiacUzav<" & ObdobieOd.Month
             End If
+        ElseIf ObdobieOd.Year < DatumZaciatkuTP.Year Then
+            strWhere = "0=1"
         Else
             strWhere = "OsCislo ='" & strOsCislo &
                 "' AND " & "RokUzav =" & ObdobieOd.Year &
