@@ -272,6 +272,8 @@ Partial Public Class DochZam
 
         If memTDobaInePripl.Rows.Count = 0 Then Return False
 
+        If Doba Is Nothing Then Return False
+
         drX = memTDobaInePripl.Select("KodDoba='" & Doba.KodDoba & "'")
         If drX.Length = 0 Then Return False
 
