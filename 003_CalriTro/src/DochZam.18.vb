@@ -15,8 +15,8 @@ Partial Public Class DochZam
                 ' A supplement value that is a correction is left exactly as entered.
                 If HMTime.JeCasKorekcia(drDP.Item(drSp.Item("Prerus")) & "") Then Continue For
                 If HMTime.StringToSek(drDP.Item(drSp.Item("Prerus")) & "") > HMTime.StringToSek(drDP.Item(KodStlpcaOdprac) & "") Then
-                    drDP.Item(drSp.Item("Prerus")) = HMTime.VratCasBezKorekcie(drDP.Item(KodStlpcaOdprac) & "")
                     RaiseEvent OnPridajProtokol(oscislo, " Úprava trvania špeciálneho príplatku podľa odpr. doby: " & HMTime.FormatHHMM(drDP.Item(drSp.Item("Prerus")) & "") & " -> " & HMTime.FormatHHMM(drDP.Item(KodStlpcaOdprac) & ""))
+                    drDP.Item(drSp.Item("Prerus")) = HMTime.VratCasBezKorekcie(drDP.Item(KodStlpcaOdprac) & "")
                 End If
             End If
         Next
@@ -194,7 +194,7 @@ Partial Public Class DochZam
 
 
                             Dim st1 As String
-                            st1 = HMTime.VypocetIntervalu(Int2Od, Int2Do, stPriplatka)
+                            st1 = HMTime.VypocetIntervalu(Int2Od, Int2Do)
 
                             RaiseEvent OnPridajProtokol(OsCislo, " Interval pre nočný príplatok: " & HMTime.FormatHHMM(Int2Od) & " - " & HMTime.FormatHHMM(Int2Do) & ", trvanie: " & HMTime.FormatHHMM(st1))
 
@@ -250,7 +250,7 @@ Partial Public Class DochZam
 
 
                                 Dim st1 As String
-                                st1 = HMTime.VypocetIntervalu(Int2Od, Int2Do, stPriplatka)
+                                st1 = HMTime.VypocetIntervalu(Int2Od, Int2Do)
 
                                 RaiseEvent OnPridajProtokol(OsCislo, " Interval pre nočný príplatok: " & HMTime.FormatHHMM(Int2Od) & " - " & HMTime.FormatHHMM(Int2Do) & ", trvanie: " & HMTime.FormatHHMM(st1))
 
@@ -417,12 +417,12 @@ Partial Public Class DochZam
             If ZacIntSek < HMTime.TimeToSek(Doba.CasPritOd, False) Then
                 If Not Doba.NocnaAN Then
                     Int1Od = ZacInt
-                    Int1Do = Doba.CasPritOd
+                    Int1Do = If(KonIntSek > 0 AndAlso KonIntSek < HMTime.TimeToSek(Doba.CasPritOd, False), KonInt, Doba.CasPritOd)
                     jeInt1 = True
                 Else
                     If PrvyDenNocnej Then
                         Int1Od = ZacInt
-                        Int1Do = Doba.CasPritOd
+                        Int1Do = If(KonIntSek < HMTime.TimeToSek(Doba.CasPritOd, False), KonInt, Doba.CasPritOd)
                         jeInt1 = True
                     End If
                 End If
