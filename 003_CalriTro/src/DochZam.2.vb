@@ -545,8 +545,8 @@ Partial Public Class DochZam
 						If VystupPrerus Is Nothing Then
 
 						ElseIf VystupPrerus.PracDoba = "0" Then
-							VystupPrerus = mPrerOdchod
 							RaiseEvent OnPridajProtokol(CisZam, " Interval prerušenia '" & VystupPrerus.KodPrerus & "' od " & HMTime.FormatHHMM(sCasInt1) & " do " & HMTime.FormatHHMM(sCasInt2) & " vyhodnotený ako odpracovaná doba")
+							VystupPrerus = mPrerOdchod
 						End If
 					End If
 					If zam.ZaradenieObj.LenGenerPrest = "1" Then
@@ -635,7 +635,7 @@ Partial Public Class DochZam
 						Dim arrPrestPriCD() As String = Split(Nastavenia.PrestPriCD, ",")
 						For PomPosCD As Integer = 0 To arrPrestPriCD.Length - 1
 							If arrPrestPriCD(PomPosCD) = VystupPrerus.KodPrerus Then
-								If Not sDoba.PauzaPrerus = "" Then
+								If Not sDoba Is Nothing AndAlso Not sDoba.PauzaPrerus = "" Then
 									drDP.Item(sDoba.PauzaPrerus) = HMTime.FormatHHMM2(sDoba.PauzaDlzka)
 								End If
 							End If
