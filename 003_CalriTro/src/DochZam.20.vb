@@ -169,8 +169,8 @@ Partial Public Class DochZam
 		TableDennyPrehlad.Columns(mIndexStlpc).Caption = "K|Korekcia v rámci dňa"
 
 		' Index 15 is filled by the first interruption with TypPrerus "0" and PrichodAN False
-		' only. Exit For keeps it to one column. If no row matches, nothing is added here, and the
-		' caption set at index 16 then addresses a column that does not exist.
+		' only. Exit For keeps it to one column. If no row matches, an unnamed hidden column keeps
+		' index 15 taken, so the captions from index 16 on stay aligned.
 		mIndexStlpc = 15
 		mDefaultText = "|Odpracovaná doba"
 		For Each mRow In mTablePrerusenia.Rows
@@ -189,6 +189,10 @@ Partial Public Class DochZam
 				Exit For
 			End If
 		Next
+		If pomKodStlpcaOdprac = "" Then
+			TableDennyPrehlad.Columns.Add("", GetType(String))
+			TableDennyPrehlad.Columns(mIndexStlpc).Caption = "#"
+		End If
 		' mDefaultText is reused per row in the loop below, so it is cleared here.
 		mDefaultText = ""
 
@@ -431,16 +435,16 @@ Partial Public Class DochZam
 				Else
 					TableDennyPrehlad.Columns(mIndexStlpc).Caption = "#"
 					If Nastavenia.PrerusPrechod <> "" Then
-						' InStr tests substring containment in the settings string, not membership
-						' in a list of separate codes.
-						If InStr(Nastavenia.PrerusPrechod, "" & mRow.Item("KodPrerus") & "") > 0 Then
+						' The code must match a whole entry in the settings string, not a part of
+						' a longer code.
+						If CGlobalLibrary.JeVPoli("" & mRow.Item("KodPrerus") & "", Nastavenia.PrerusPrechod, ",") Then
 							TableDennyPrehlad.Columns(mIndexStlpc).Caption = "%" & mRow.Item("KodPrerus") & "" & mDefaultText
 						End If
 					End If
 					' This runs after the PrerusPrechod check, and both write the same caption, so
 					' a code listed in either setting gets the "%" form.
 					If Nastavenia.PrerusStrSys <> "" Then
-						If InStr(Nastavenia.PrerusStrSys, "" & mRow.Item("KodPrerus") & "") > 0 Then
+						If CGlobalLibrary.JeVPoli("" & mRow.Item("KodPrerus") & "", Nastavenia.PrerusStrSys, ",") Then
 							TableDennyPrehlad.Columns(mIndexStlpc).Caption = "%" & mRow.Item("KodPrerus") & "" & mDefaultText
 						End If
 					End If
