@@ -226,7 +226,7 @@ Partial Public Class DochZam
         For Each r As DataRow In TableDennyPrehlad.Rows
             Dim Prv As DataRow() = TableZamestnanec.Select("OsCislo='" & r("OsCislo") & "'")
             ' Employees without an e-mail address are skipped and get no entry in the new list.
-            If Prv(0)("Email") & "" <> "" Then
+            If Prv.Length() > 0 AndAlso Prv(0)("Email") & "" <> "" Then
                 novyitem = ""
 
                 Dim ipov As Integer
