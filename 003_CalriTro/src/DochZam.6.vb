@@ -279,15 +279,10 @@ Partial Public Class DochZam
         If Nastavenia.PrerZPredchDna = "1" AndAlso VstupyZamRow.Length > 0 AndAlso sIDVstupPrerZPredchDna > 0 AndAlso VstupyZamRow(0)("IDVstup") = sIDVstupPrerZPredchDna Then
             Dim PrerZPredchDnaNeplatne As Boolean = False
             If Not DobaAktDen Is Nothing AndAlso HMTime.IsTimeValue(DobaAktDen.CasFiktOd) Then
-                VstupyZamRow(0)("VstupDat") = Datum
-                VstupyZamRow(0)("VstupCas") = DobaAktDen.CasFiktOd
-                ' Marked "A", the moved entry never counts as manual when ManualEvidPrer is
-                ' evaluated further down.
-                VstupyZamRow(0)("KodSposobSnim") = "A"
                 If VstupyZamRow.Length > 1 Then
                     ' Invalid when the shift start is not earlier than the next entry, e.g.
                     ' CasFiktOd 06:00 with a next entry at 05:50.
-                    If HMTime.TimeToSek(CDate(VstupyZamRow(0)("VstupCas")), False) >= HMTime.TimeToSek(CDate(VstupyZamRow(1)("VstupCas")), False) Then
+                    If HMTime.TimeToSek(DobaAktDen.CasFiktOd, False) >= HMTime.TimeToSek(CDate(VstupyZamRow(1)("VstupCas")), False) Then
                         PrerZPredchDnaNeplatne = True
                     ElseIf VstupyZamRow(1)("Prerusenie") <> mPrerPrichod.KodPrerus Then
                         PrerZPredchDnaNeplatne = True
@@ -304,6 +299,11 @@ Partial Public Class DochZam
             If PrerZPredchDnaNeplatne Then
                 VstupyZamRow = CopyArray(VstupyZamRow, 1)
             Else
+                VstupyZamRow(0)("VstupDat") = Datum
+                VstupyZamRow(0)("VstupCas") = DobaAktDen.CasFiktOd
+                ' Marked "A", the moved entry never counts as manual when ManualEvidPrer is
+                ' evaluated further down.
+                VstupyZamRow(0)("KodSposobSnim") = "A"
                 'uziti PIN za ktory sa prerusenie zapocitalo do HM 
                 drDP("GrVyhodnotPri") = "4"
             End If
@@ -1137,12 +1137,12 @@ Partial Public Class DochZam
                         If Nastavenia.ZobrZaokPrOd = "1" Then
                             mPovodnyOUT = CasPrichoduZaokruhlenyNahor
                         End If
-                        ' iZaokr still holds the value left by the arrival loop. It is capped to
-                        ' the last index before it is used as IndexMax.
+                        ' iZaokr still holds the value left by the arrival loop and is capped to
+                        ' the last index. IndexMax is the departure, which is the last entry.
                         If iZaokr > VstupyZamRow.Length - 1 Then
                             iZaokr = VstupyZamRow.Length - 1
                         End If
-                        IndexMax = iZaokr
+                        IndexMax = VstupyZamRow.Length - 1
                     End If
                     PrerZaok = Nothing
                     If IndexMax > -1 Then
@@ -1340,10 +1340,10 @@ Partial Public Class DochZam
                                 VstupyZamRow(iNeplat)("VstupCas") = DateAdd(DateInterval.Minute, DobaAktDen.NeplatKon * -1, CDate(VstupyZamRow(iNeplat)("VstupCas")))
                                 PrerOdchodPoz = New OnPP
                                 PrerOdchodPoz.OsCislo = zam.OsCislo
-                                RaiseEvent OnPridajProtokol(zam.OsCislo, " Neplatený čas na konci pracovnej doby: " & DobaAktDen.NeplatKon & " minút")
+                                PrerOdchodPoz.text = " Neplatený čas na konci pracovnej doby: " & DobaAktDen.NeplatKon & " minút"
                                 pridaneOdchody.Add(PrerOdchodPoz)
                                 ZaokruhliOdchodNaUhradu = iNeplat
-                                CasNeplat = PrerNeplat.VstupCas
+                                CasNeplat = CDate(VstupyZamRow(iNeplat)("VstupCas"))
                                 Exit For
                             End If
                             PrerNeplat = Nothing
@@ -1378,13 +1378,13 @@ Partial Public Class DochZam
                         ' departure code, ArePrerusNaUhrad90 is set and the unpaid time is taken
                         ' from the next day's departure in the night branch.
                         If PrerNeplat.Prerusenie.ToUpper = mPrerOdchod.KodPrerus.ToUpper Then
-                            CasNeplat = PrerNeplat.VstupCas
                             mPovodnyOUT = PrerNeplat.VstupCas
                             VstupyZamRow(VstupyZamRow.Length - 1)("VstupCas") = DateAdd(DateInterval.Minute, DobaAktDen.NeplatKon * -1, CDate(VstupyZamRow(VstupyZamRow.Length - 1)("VstupCas")))
+                            CasNeplat = CDate(VstupyZamRow(VstupyZamRow.Length - 1)("VstupCas"))
                             PrerOdchodPoz = New OnPP
                             PrerOdchodPoz.OsCislo = zam.OsCislo
                             RaiseEvent OnPridajProtokol(zam.OsCislo, " Neplatený čas na konci pracovnej doby: " & DobaAktDen.NeplatKon & " minút")
-                            ZaokruhliOdchodNaUhradu = iNeplat
+                            ZaokruhliOdchodNaUhradu = VstupyZamRow.Length - 1
                         End If
                         PrerNeplat = Nothing
 
@@ -2099,11 +2099,11 @@ Partial Public Class DochZam
                                         ' which changes memTVstupZam.
                                         VstIN.Prerusenie = mPrerPrichod.KodPrerus
                                         VstupyZamRow(0)("Prerusenie") = mPrerPrichod.KodPrerus
-                                        FrmCreateCisObj(VstupyZamRow(0), VstOT, mCisVstupy)
                                     End If
                                 Else
                                     RaiseEvent OnPridajProtokol(zam.OsCislo, " UPOZORNENIE - Nevyhodnotenie prerušenia typu PRÍCHOD - pracovná doba nemá definovaný fiktívny začiatok.")
                                 End If
+                                FrmCreateCisObj(VstupyZamRow(0), VstOT, mCisVstupy)
                             Else
                                 FrmCreateCisObj(VstupyZamRow(0), VstOT, mCisVstupy)
                             End If
