@@ -200,7 +200,7 @@ Partial Public Class DochZam
                             drObmPrer = memTObmedzenie.Select(strWhere)
 
                             For Each dr As DataRow In drObmPrer
-                                If Not FrmCreateCisObj(drObmPrer(0), sObmedzenie, mCisObmedzenie) Then
+                                If Not FrmCreateCisObj(dr, sObmedzenie, mCisObmedzenie) Then
                                     sObmedzenie = Nothing
                                 End If
                                 If Not sObmedzenie Is Nothing Then
@@ -411,7 +411,7 @@ Partial Public Class DochZam
                         ' With DPevNekrat1 on a P schedule whose presence window differs from the
                         ' possible window, worked time above the fund plus DPevNekrat1Cas is not
                         ' cut. When that time is zero, any time above the fund is not cut.
-                        If (GlobalLibX.Nastavenia.DPevNekrat1 = "1" And sDoba.TypDoba = "P") AndAlso (sDoba.CasPritOd <> DateTime.MinValue And sDoba.CasPritOd <> DateTime.MinValue) AndAlso (sDoba.CasPritOd <> sDoba.CasMoznyOd Or sDoba.CasPritDo <> sDoba.CasMoznyDo) Then
+                        If (GlobalLibX.Nastavenia.DPevNekrat1 = "1" And sDoba.TypDoba = "P") AndAlso (sDoba.CasPritOd <> DateTime.MinValue And sDoba.CasPritDo <> DateTime.MinValue) AndAlso (sDoba.CasPritOd <> sDoba.CasMoznyOd Or sDoba.CasPritDo <> sDoba.CasMoznyDo) Then
                             If HMTime.StringToSek(Nastavenia.DPevNekrat1Cas) > 0 Then
                                 If iPom > HMTime.TimeToSek(sDoba.DennyFond) + HMTime.StringToSek(Nastavenia.DPevNekrat1Cas) Then
                                     Nekratit = True
@@ -1108,7 +1108,7 @@ Partial Public Class DochZam
                                     If zam.XXPrikazNadcas IsNot Nothing Then
                                         prikazPred = ""
                                         If zam.XXPrikazNadcas.PrikazPredMinuty > 0 Then
-                                            If HMTime.StringToSek(drDP1("NadcasPrikazPred") & "") > zam.XXPrikazNadcas.PrikazPredMinuty Then
+                                            If HMTime.StringToSek(drDP1("NadcasPrikazPred") & "") > zam.XXPrikazNadcas.PrikazPredMinuty * 60 Then
                                                 drDP1("NadcasPrikazPred") = HMTime.ZaokruhliVyslednyCas(drDP1("NadcasPrikazPred") & "", HMTime.ConvertInt2Zaokr(zam.XXPrikazNadcas.PrikazPredMinuty), ZaokruhlenyCas)
                                                 If HMTime.StringToSek(drDP1("NadcasPrikazPred") & "") = 0 Then
                                                     drDP1("NadcasPrikazPred") = ""
@@ -1117,7 +1117,7 @@ Partial Public Class DochZam
                                                     drDP1("NadcasPrikazPred") = HMTime.ZaokruhliVyslednyCas(NadcasDenny, HMTime.ConvertInt2Zaokr(zam.XXPrikazNadcas.PrikazPredMinuty), ZaokruhlenyCas)
                                                 End If
                                             Else
-                                                prikazPred = CStr(zam.XXPrikazNadcas.PrikazPredMinuty)
+                                                prikazPred = drDP1("NadcasPrikazPred") & ""
                                                 drDP1("NadcasPrikazPred") = ""
                                             End If
                                         End If
@@ -1241,10 +1241,12 @@ Partial Public Class DochZam
         If GlobalLibX.Nastavenia.NahrUpravaPruOdpr = "1" AndAlso Not sDoba Is Nothing AndAlso HMTime.TimeToSek(sDoba.DennyFond) > 0 AndAlso HMTime.TimeToSek(sDoba.PauzaDlzka) > 0 AndAlso sDoba.TypDoba = "R" AndAlso Not HMTime.JeCasKorekcia(odpracovaneTxt) AndAlso HMTime.StringToSek(drDP1(sDoba.PauzaPrerus) & "") < HMTime.TimeToSek(sDoba.PauzaDlzka) AndAlso HMTime.StringToSek(drDP1("OdpracNahrada") & "") + HMTime.StringToSek(drDP1(mPrerOdchod.KodPrerus) & "") > HMTime.TimeToSek(sDoba.DennyFond) Then
             pauzaRozdSek = HMTime.StringToSek(CStr(sDoba.PauzaDlzka)) - HMTime.StringToSek(drDP1(sDoba.PauzaPrerus) & "")
             If HMTime.StringToSek(odpracovaneTxt) > pauzaRozdSek Then
-                drDP1(mPrerOdchod.KodPrerus) = HMTime.TimeDiff(odpracovaneTxt, HMTime.SekToString(pauzaRozdSek))
+                odpracovaneTxt = HMTime.TimeDiff(odpracovaneTxt, HMTime.SekToString(pauzaRozdSek))
+                drDP1(mPrerOdchod.KodPrerus) = odpracovaneTxt
                 RaiseEvent OnPridajProtokol(zam.OsCislo, "Úprava odpracovanej doby o nevyčerpanú časť povinnej prestávky " & HMTime.SekToString(pauzaRozdSek))
             Else
-                drDP1(mPrerOdchod.KodPrerus) = "00:00"
+                odpracovaneTxt = "00:00"
+                drDP1(mPrerOdchod.KodPrerus) = odpracovaneTxt
                 RaiseEvent OnPridajProtokol(zam.OsCislo, "Úprava odpracovanej doby o nevyčerpanú časť povinnej prestávky " & HMTime.SekToString(pauzaRozdSek))
             End If
         End If
@@ -1685,8 +1687,8 @@ Partial Public Class DochZam
                 End If
 
                 ' With StrListkyVzdyPrDen, a normal day with no schedule for the day gets one
-                ' voucher added.
-                If GlobalLibX.Nastavenia.StrListkyVzdyPrDen = "1" AndAlso (drDP1("DobaPreDen") & "" = "" And drDP1("Sviatok") & "" = "0") Then
+                ' voucher when it has none yet.
+                If GlobalLibX.Nastavenia.StrListkyVzdyPrDen = "1" AndAlso (drDP1("DobaPreDen") & "" = "" And drDP1("Sviatok") & "" = "0") AndAlso drDP1("StrListkyDen") & "" = "" Then
                     drSD1("StrListky") = CGlobalLibrary.ConvertNothing2Dec(drSD1("StrListky")) + 1
                     drDP1("StrListkyDen") = "1"
                 End If
@@ -1697,7 +1699,7 @@ Partial Public Class DochZam
                 End If
 
                 ' A holiday without vouchers gets one when StrListkyAutCezSv is on.
-                If GlobalLibX.Nastavenia.StrListkyAutCezSv = "1" AndAlso drDP1("Sviatok") = "2" AndAlso drDP1("StrListkyDen") = "" Then
+                If GlobalLibX.Nastavenia.StrListkyAutCezSv = "1" AndAlso drDP1("Sviatok") = "2" AndAlso (drDP1("StrListkyDen") = "" Or drDP1("StrListkyDen") = "0") Then
                     drDP1("StrListkyDen") = "1"
                     drSD1("StrListky") = CGlobalLibrary.ConvertNothing2Dec(drSD1("StrListky")) + 1
                 End If
