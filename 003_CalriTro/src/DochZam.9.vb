@@ -176,6 +176,7 @@ Partial Public Class DochZam
             End If
 
         End If
+        Return True
     End Function
     ''' <summary>
     ''' Tracks payable overtime when SledNadcasPripl is "1". nRozdiel is the day's difference. Zero
@@ -299,13 +300,13 @@ Partial Public Class DochZam
                         r("Sviatok") = dr("Sviatok")
                         z = HMTime.SekToString(sekDlzkaCDstd)
                         z = HMTime.SekToString(n - sc)
-                        sc = n
                         r("TrvanieNadcas") = z
                         r("TrvanieNadcasUprDen") = z
                         r("TrvanieNadcasUpr") = z
                         r("TypNadcas") = "-"
                         z = PoznNadcas("", "Doplnený rozdiel (kor): -" & HMTime.SekToString(n - sc))
                         r("poznamka") = z
+                        sc = n
                         Me.TableIntervalNadcas.Rows.Add(r)
                         pocet = pocet + 1
 
@@ -419,7 +420,7 @@ Partial Public Class DochZam
                             End If
                         End If
                     Next
-                    ' The deficit could not be covered in full. Rows dated this day are replaced
+                    ' The deficit could not be covered in full. The employee's rows dated this day are replaced
                     ' by one "-" row that keeps the full difference in TrvanieNadcas and
                     ' TrvanieNadcasUprDen, and only the uncovered rest in TrvanieNadcasUpr.
                     If v > 0 Then
@@ -430,7 +431,7 @@ Partial Public Class DochZam
                         Do
                             bola = False
                             For i As Integer = 0 To pocet - 1
-                                If CDate(TableIntervalNadcas.Rows(i)("Datum")) = CDate(dr("Datum")) Then
+                                If CDate(TableIntervalNadcas.Rows(i)("Datum")) = CDate(dr("Datum")) AndAlso TableIntervalNadcas.Rows(i)("OsCislo") = OsCislo Then
                                     TableIntervalNadcas.Rows.Remove(TableIntervalNadcas.Rows(i))
                                     pocet = pocet - 1
                                     bola = True
