@@ -232,8 +232,9 @@ Partial Public Class DochZam
                         FilterStr = "KodDoba='" & DobaKodDoby & "'"
                         pRow = memTDoba.Select(FilterStr)
                         If pRow.Length > 0 Then
-                            FrmCreateCisObj(pRow(0), Doba, mCisDoba)
-                            PovDennyFond = Doba.DennyFond
+                            If FrmCreateCisObj(pRow(0), Doba, mCisDoba) = True AndAlso Not Doba Is Nothing Then
+                                PovDennyFond = Doba.DennyFond
+                            End If
                         End If
                     End If
 
@@ -399,7 +400,7 @@ Partial Public Class DochZam
                         Dim dvPauza As DataRow() = memTDobaPauzy.Select("KodParam='XPA_" & Doba.KodDoba & "'")
                         If dvPauza.Length > 0 Then
                             For i = 0 To dvPauza.Length - 1
-                                Dim ch() As String = Split(dvPauza(0).Item("HodnotaParam"), "|")
+                                Dim ch() As String = Split(dvPauza(i).Item("HodnotaParam"), "|")
                                 If ch.Length > 0 Then
                                     For j = 0 To ch.Length - 1
                                         pc = pc + 1
