@@ -177,10 +177,11 @@ Public Class KalendarOp
         Else : pOrderstring = ""
         End If
 
-        mSQL = mSQL & pWherestring & pOrderstring
+        Dim pSQL As String = mSQL & pWherestring & pOrderstring
 
-        ndbConn.LoadData(mSQL)
+        ndbConn.LoadData(pSQL)
         Me.mCisDataTable = ndbConn.cisDataTable
+        LoadData = True
 
         ndbConn = Nothing
     End Function
@@ -197,8 +198,9 @@ Public Class KalendarOp
         If mDbConn.DBTransMSS IsNot Nothing Then
             cmd.Transaction = mDbConn.DBTransMSS
         End If
+        Dim rs As SqlDataReader = Nothing
         Try
-            Dim rs As SqlDataReader = cmd.ExecuteReader()
+            rs = cmd.ExecuteReader()
             If (Not rs.Read()) Then
                 ChangedObject = -2 'bol vymazany
             Else
@@ -219,6 +221,8 @@ Public Class KalendarOp
             Throw New CDSException(oExc.Message, oExc, CN & "-ChangedValues")
         Catch oExc As Exception
             Throw New CDSException(oExc.Message, oExc, CN & "-ChangedValues")
+        Finally
+            If rs IsNot Nothing Then rs.Close()
         End Try
     End Function
     ''' <summary>
@@ -300,8 +304,8 @@ Public Class KalendarOp
 
         Dim p1 As String = o.PoznamkaKal
         ' The order here must match the indexes read in CreateCisObj; inserting or moving a field
-        ' shifts every later one. The packed value is written back into o.PoznamkaKal, so the
-        ' object holds the packed form after this call.
+        ' shifts every later one. The packed value is held in o.PoznamkaKal only while the
+        ' parameter is built, and the plain note is put back afterwards.
         o.PoznamkaKal = o.XNepretrzitaPrev & "|" & o.XNahrSv & "|" & o.XDenBezDoby & "|" & o.XIntPred & "|" & o.XIntPredPosun & "|" & o.XIntTolZac & "|" & o.XIntTolKon & "|" & o.XZaokPrerus & "|" & o.XIntZa & "|" & o.XIntZaPosun & "|" & o.XIntPredPosunOdZacDoby & "|" & o.XIntZaPosunOdKonDoby & "|" & o.XPauzaOdprac & "|" & o.XAkceptNeodprac & "|" & o.XOdpracAjMimoIntervalu & "|" & p1
 
         If o.PoznamkaKal = "" Then
@@ -312,6 +316,7 @@ Public Class KalendarOp
             If Len(o.PoznamkaKal) > 300 Then o.PoznamkaKal = Mid(o.PoznamkaKal, 1, 300)
             cmd.Parameters.Add("@PoznamkaKal", o.PoznamkaKal)
         End If
+        o.PoznamkaKal = p1
 
         cmd.Parameters.Add("@DatPlatKalOd", o.DatPlatKalOd)
         ' A Date set to Nothing equals Date.MinValue, so MinValue is also stored as NULL.

@@ -51,4 +51,27 @@ Public Class OpZapisTests
         End Try
     End Sub
 
+    ' frmKalendare: a new calendar is saved, checked against the stored row and saved again; the list reloads
+    <Fact>
+    Public Sub KalendarOp_VlozKontrolaZmenyZmenNacitaj()
+        Dim gl = DatabaseTests.Pripoj()
+        Dim db = gl.DBConnection
+        Dim op As New KalendarOp
+        op.Init(db, False, "KodKal = 'T-KAL2'", "KodKal", False)
+        Dim t = db.TransBegin()
+        Try
+            Dim k As New Kalendar With {.KodKal = "T-KAL2", .NazovKal = "Test", .PoznamkaKal = "od marca", .DatPlatKalOd = #1/1/2024#,
+                                        .OrezanieDoba = "0", .KratenieDoba = "0", .DlzkaCelodenne = New DateTime(1899, 12, 30, 8, 0, 0)}
+            Assert.True(op.InsertRecord(k))
+            Assert.Equal(0, op.ChangedObject(k))
+            Assert.True(op.UpdateRecord(k))
+            Assert.True(op.LoadData())
+            Assert.True(op.LoadData())
+            Assert.Equal("od marca", CType(op.CreateCisObj(op.cisDataTable.Rows(0)), Kalendar).PoznamkaKal)
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
 End Class
