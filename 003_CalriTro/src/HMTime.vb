@@ -737,7 +737,7 @@ Public Class HMTime
             sek = TimeToSek(Cas, True)
             If sek / 2 = sek \ 2 Then
                 sek = sek / 2
-            Else : sek = sek / 2 + 1
+            Else : sek = sek \ 2 + 1
             End If
             VratPolCas = SekToDate(sek)
         Else : VratPolCas = Nothing
@@ -1054,15 +1054,15 @@ Public Class HMTime
         If I2OdS_pom = 0 And I2DoS_pom = 0 Then
             I2DoS_pom = I2DoS_pom + Cely_Den
         End If
-        If I1OdS_pom < I2OdS_pom And I1DoS_pom < I2OdS_pom Then ' 1 ide pred 2 (nulovy prienik)
+        If I1OdS_pom < I2OdS_pom And I1DoS_pom <= I2OdS_pom Then ' 1 ide pred 2 (nulovy prienik)
             Trvanie2Bez1_Int1OdS = I2OdS_pom
             Trvanie2Bez1_Int1DoS = I2DoS_pom
             T2_ind = 1
-        ElseIf I1OdS_pom > I2DoS_pom And I1DoS_pom > I2DoS_pom Then
+        ElseIf I1OdS_pom >= I2DoS_pom And I1DoS_pom > I2DoS_pom Then
             Trvanie2Bez1_Int1OdS = I2OdS_pom
             Trvanie2Bez1_Int1DoS = I2DoS_pom
             T2_ind = 1
-        ElseIf I1OdS_pom < I2OdS_pom And I1DoS_pom > I2DoS_pom Then
+        ElseIf I1OdS_pom <= I2OdS_pom And I1DoS_pom >= I2DoS_pom Then
             T2_ind = 0
         ElseIf I1OdS_pom = I2OdS_pom And I1DoS_pom = I2DoS_pom Then
             T2_ind = 0
@@ -1195,6 +1195,10 @@ Public Class HMTime
         End Select
         ' Expects text with a colon. minStr holds the part before the colon (the hours) and hodStr
         ' the part after it.
+        If JeCasKorekcia(Cas) Then
+            casBezKor = True
+            Cas = Mid(Cas, 2)
+        End If
         Dim sCas() As String = Split(Cas, ":")
         minStr = Trim(sCas(0))
         hodStr = Trim(sCas(1))
@@ -1290,13 +1294,14 @@ Public Class HMTime
         Select Case typ
             Case "S05"
                 Cas_cas = StringToTime(Cas)
-                If Cas_cas.Minute >= 0 And Cas_cas.Minute <= 2 Then
+                cas_min = Cas_cas.Minute Mod 10
+                If cas_min >= 0 And cas_min <= 2 Then
                     Nahor = False
-                ElseIf Cas_cas.Minute >= 3 And Cas_cas.Minute <= 4 Then
+                ElseIf cas_min >= 3 And cas_min <= 4 Then
                     Nahor = True
-                ElseIf Cas_cas.Minute >= 5 And Cas_cas.Minute <= 7 Then
+                ElseIf cas_min >= 5 And cas_min <= 7 Then
                     Nahor = False
-                ElseIf Cas_cas.Minute >= 8 And Cas_cas.Minute <= 9 Then
+                ElseIf cas_min >= 8 And cas_min <= 9 Then
                     Nahor = True
                 End If
 
@@ -1424,6 +1429,10 @@ Public Class HMTime
             Case "A", "B", "C", "D", "E" 'K penzion, L prumerni hrubou mzdou,M mzda zo zdr.pois,N podnik.aktv,O zratok
                 Posun = 0
         End Select
+        If JeCasKorekcia(Cas) Then
+            casBezKor = True
+            Cas = Mid(Cas, 2)
+        End If
         Dim sCas() As String = Split(Cas, ":")
         minStr = Trim(sCas(0))
         hodStr = Trim(sCas(1))
@@ -1446,7 +1455,7 @@ Public Class HMTime
                 Else
                     Cas_min = Cas_min + 60 - Posun
                     Cas_hod = Cas_hod - 1
-                    If minStr < 0 Then 'zaporny cas
+                    If Cas_hod < 0 Then 'zaporny cas
                         If Nocna Then
                             Cas_hod = 23
                         Else

@@ -37,6 +37,21 @@ Public Class HMTimeTests
         Assert.Equal(0, HMTime.VratPrienikCasov(#8:00:00 AM#, #12:00:00 PM#, #12:00:00 PM#, #4:00:00 PM#, p1Od, p1Do))
     End Sub
 
+    <Fact>
+    Public Sub VratTrvanie2Bez1Casov_NadvazujuceAKryteIntervaly()
+        Dim i1Od, i1Do, i2Od, i2Do As Date
+        Assert.Equal(1, HMTime.VratTrvanie2Bez1Casov(#6:00:00 AM#, #8:00:00 AM#, #8:00:00 AM#, #12:00:00 PM#, i1Od, i1Do, i2Od, i2Do))
+        Assert.Equal("08:00-12:00", HMTime.FormatHHMM(i1Od) & "-" & HMTime.FormatHHMM(i1Do))
+        Assert.Equal(0, HMTime.VratTrvanie2Bez1Casov(#6:00:00 AM#, #12:00:00 PM#, #8:00:00 AM#, #12:00:00 PM#, i1Od, i1Do, i2Od, i2Do))
+    End Sub
+
+    <Fact>
+    Public Sub Zaokruhli_KorekciaAPolnoc()
+        Dim z As Boolean
+        Assert.Equal("*01:00", HMTime.ZaokruhliVyslednyCas("*01:10", "C", z))
+        Assert.Equal("23:50", HMTime.ZaokruhliXNadol("00:03", "M", z, 5, True))
+    End Sub
+
 End Class
 
 Public Class HMTimeSekTests
@@ -56,5 +71,6 @@ Public Class HMTimeSekTests
     Public Sub SekToString_Zaporne()
         Assert.Equal("-01:01:01", HMTimeSek.SekToString(-3661))
     End Sub
+
 
 End Class
