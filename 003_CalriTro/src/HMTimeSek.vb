@@ -849,7 +849,7 @@ Public Class HMTimeSek
             If TimeSek / 2 = TimeSek \ 2 Then
                 TimeSek = CInt(TimeSek / 2)
             Else
-                TimeSek = CInt((TimeSek / 2) + 1)
+                TimeSek = (TimeSek \ 2) + 1
             End If
             VratPolCas = SekToDate(TimeSek)
         Else
@@ -1229,15 +1229,15 @@ Public Class HMTimeSek
         Dim Typ2Bez1 As Integer
 
         ' The first two branches are the disjoint cases, where all of interval 2 is returned.
-        If sInt1OdS < sInt2OdS And sInt1DoS < sInt2OdS Then
+        If sInt1OdS < sInt2OdS And sInt1DoS <= sInt2OdS Then
             zau2sInt1OdS = sInt2OdS
             zau2sInt1DoS = sInt2DoS
             Typ2Bez1 = 1
-        ElseIf sInt1OdS > sInt2DoS And sInt1DoS > sInt2DoS Then
+        ElseIf sInt1OdS >= sInt2DoS And sInt1DoS > sInt2DoS Then
             zau2sInt1OdS = sInt2OdS
             zau2sInt1DoS = sInt2DoS
             Typ2Bez1 = 1
-        ElseIf sInt1OdS < sInt2OdS And sInt1DoS > sInt2DoS Then
+        ElseIf sInt1OdS <= sInt2OdS And sInt1DoS >= sInt2DoS Then
             Typ2Bez1 = 0
         ElseIf sInt1OdS = sInt2OdS And sInt1DoS = sInt2DoS Then
             Typ2Bez1 = 0
@@ -1393,7 +1393,8 @@ Public Class HMTimeSek
         End Select
 
         Dim orezIntervVar As Integer
-        Dim borez() As String = Split(Cas, ":")
+        bolKorCas = JeCasKorekcia(Cas)
+        Dim borez() As String = Split(If(bolKorCas, Mid(Cas, 2), Cas), ":")
         minStr = Trim(borez(0))
         hormin = Trim(borez(1))
         znamCas = ""
@@ -1644,7 +1645,8 @@ Public Class HMTimeSek
         End Select
         Dim orezIntervVar As Integer
         Dim zapornyCas As Boolean = False
-        Dim borez() As String = Split(Cas, ":")
+        bolKorCas = JeCasKorekcia(Cas)
+        Dim borez() As String = Split(If(bolKorCas, Mid(Cas, 2), Cas), ":")
         minStr = Trim(borez(0))
         hormin = Trim(borez(1))
         znamCas = ""
@@ -1670,7 +1672,7 @@ Public Class HMTimeSek
                     ' "06:50".
                     min = min + 60 - Posun
                     hor = hor - 1
-                    If CDbl(minStr) < 0 Then
+                    If hor < 0 Then
                         If Nocna Then
                             hor = 23
                         Else

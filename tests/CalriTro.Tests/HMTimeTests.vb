@@ -72,5 +72,10 @@ Public Class HMTimeSekTests
         Assert.Equal("-01:01:01", HMTimeSek.SekToString(-3661))
     End Sub
 
+    <Fact>
+    Public Sub VratTrvanie2Bez1Casov_KryteSoSpolocnymKoncom()
+        Dim i1Od, i1Do, i2Od, i2Do As Date
+        Assert.Equal(0, HMTimeSek.VratTrvanie2Bez1Casov(#6:00:00 AM#, #12:00:00 PM#, #8:00:00 AM#, #12:00:00 PM#, i1Od, i1Do, i2Od, i2Do))
+    End Sub
 
 End Class
