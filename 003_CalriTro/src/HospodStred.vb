@@ -170,8 +170,8 @@ Public Class HospodStredOp
         ' A command on a connection with a pending transaction must be enlisted in it, or
         ' SqlClient refuses to execute it.
         If mDbConn.DBTransMSS IsNot Nothing Then cmd.Transaction = mDbConn.DBTransMSS
+        Dim dbRead As SqlClient.SqlDataReader = Nothing
         Try
-            Dim dbRead As SqlClient.SqlDataReader
             dbRead = cmd.ExecuteReader()
             If dbRead.Read() = False Then
                 ChangedStatus = -2
@@ -179,7 +179,7 @@ Public Class HospodStredOp
                 ' The row was found by this code, so a difference here arises only when SQL Server
                 ' matched loosely. For example, trailing spaces are ignored by = but not by VB <>.
                 If dbRead.Item("KodHospodStred") <> obj.KodHospodStred Then ChangedStatus = -1
-                If dbRead.Item("NazovHospodStred") <> obj.NazovHospodStred Then ChangedStatus = -1
+                If dbRead.Item("NazovHospodStred") & "" <> obj.NazovHospodStred Then ChangedStatus = -1
             End If
             dbRead.Close()
             cmd = Nothing
@@ -193,6 +193,8 @@ Public Class HospodStredOp
             Dim msg As String = ex.Message
             Dim CNT As String = "HospodStredOp-ChangedValues"
             Throw New CDSException(msg, ex, CNT)
+        Finally
+            If dbRead IsNot Nothing AndAlso Not dbRead.IsClosed Then dbRead.Close()
         End Try
         Return ChangedStatus
     End Function
