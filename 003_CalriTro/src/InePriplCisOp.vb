@@ -50,22 +50,32 @@ Public Class InePriplCisOp
         End Try
     End Function
     ''' <summary>
-    ''' Only these ten columns are written. InePriplParS1 and InePriplParD1 in r keep whatever they
-    ''' held before.
+    ''' All twelve columns are written. Date.MinValue in InePriplDo and Decimal.MinValue in
+    ''' InePriplParD1 are written as DBNull.
     ''' </summary>
     Public Overloads Function CreateTableRow(ByVal o As InePriplCis, ByRef r As DataRow) As DataRow
         Try
             r("InePriplKod") = o.InePriplKod
             r("InePriplText") = o.InePriplText
             r("InePriplOd") = o.InePriplOd
-            ' Copied as is, so an entry with no end date puts Date.MinValue here, not DBNull.
-            r("InePriplDo") = o.InePriplDo
+            ' An entry with no end date (Date.MinValue) puts DBNull here.
+            If o.InePriplDo = Date.MinValue Then
+                r("InePriplDo") = DBNull.Value
+            Else
+                r("InePriplDo") = o.InePriplDo
+            End If
             r("InePriplTyp") = o.InePriplTyp
             r("InePriplSkr") = o.InePriplSkr
             r("InePriplPozn") = o.InePriplPozn
             r("InePriplKodPAM") = o.InePriplKodPAM
             r("InePriplOrgW") = o.InePriplOrgW
             r("InePriplSkupW") = o.InePriplSkupW
+            r("InePriplParS1") = o.InePriplParS1
+            If (o.InePriplParD1 > Decimal.MinValue) Then
+                r("InePriplParD1") = o.InePriplParD1
+            Else
+                r("InePriplParD1") = DBNull.Value
+            End If
 
             Return r
         Catch ExSql As SqlException
