@@ -62,17 +62,17 @@ Public Class InePriplZamOp
         Dim BB As New InePriplZamOp
         BB.Init(mDbConn, False, "", "", False)
         If o.InePriplHodn = "" Then
-            BB.DeleteRecord(o)
+            InsertUpdateDeleteRecord = BB.DeleteRecord(o)
         Else
             ' Quotes in OsCislo and InePriplKod are doubled, so O'B becomes 'O''B' inside the
             ' literal. Year and month are integers and go in as plain digits.
             BB.LoadData("Select top 1 * from dsInePriplZam where OsCislo='" & Replace(o.OsCislo, "'", "''") & "' AND InePriplKod='" & Replace(o.InePriplKod, "'", "''") & "' AND InePriplRok=" & o.InePriplRok & " AND InePriplMesiac =" & o.InePriplMesiac)
             If BB.cisDataTable.Rows.Count = 0 Then
-                BB.InsertRecord(o)
+                InsertUpdateDeleteRecord = BB.InsertRecord(o)
             Else
                 ' The existing ID is copied onto o so that UpdateRecordID targets that row.
                 o.IDInePripl = BB.cisDataTable.Rows(0)("IDInePripl")
-                BB.UpdateRecordID(o)
+                InsertUpdateDeleteRecord = BB.UpdateRecordID(o)
             End If
             BB = Nothing
         End If
