@@ -68,16 +68,16 @@ Public Class InePriplZamPreddefOp
 
         OsoblaOp.Init(mDbConn)
         If o.InePriplHodn = "" Then
-            OsoblaOp.DeleteRecord(o)
+            result = OsoblaOp.DeleteRecord(o)
         Else
             ' Doubling single quotes keeps codes that contain an apostrophe inside the string
             ' literals.
             OsoblaOp.LoadData("Select top 1 * from dsInePriplZamPreddef where OsCislo='" & Replace(o.OsCislo, "'", "''") & "' AND InePriplKod='" & Replace(o.InePriplKod, "'", "''") & "' ")
             If OsoblaOp.cisDataTable.Rows.Count = 0 Then
-                OsoblaOp.InsertRecord(o)
+                result = OsoblaOp.InsertRecord(o)
 
             Else
-                OsoblaOp.UpdateRecord(o)
+                result = OsoblaOp.UpdateRecord(o)
             End If
             OsoblaOp = Nothing
         End If
