@@ -216,7 +216,11 @@ Public Class InePriplZamUzavOp
         cmd.Parameters.AddWithValue("@InePriplMesiac", o.InePriplMesiac)
 
         'std na zrusenie
-        cmd.Parameters.AddWithValue("@InePriplEvidOsCislo", o.InePriplEvidOsCislo)
+        If o.InePriplEvidOsCislo Is Nothing Then
+            cmd.Parameters.AddWithValue("@InePriplEvidOsCislo", System.DBNull.Value)
+        Else
+            cmd.Parameters.AddWithValue("@InePriplEvidOsCislo", o.InePriplEvidOsCislo)
+        End If
         cmd.Parameters.AddWithValue("@InePriplEvidDC", o.InePriplEvidDC)
 
     End Sub
