@@ -21,6 +21,7 @@ Public Class KalPlanOp
             ' DBNull & "" yields "", so a NULL fond loads as empty. Saving it again writes NULL
             ' back, since empty strings are stored as NULL.
             score.PlanKalFond = r.Item("PlanKalFond") & ""
+            score.PlanKalPozn = r.Item("PlanKalPozn") & ""
 
         Catch ex As SqlClient.SqlException
             Throw New CDSException(ex.Message, ex, "KalPlanOp-CreateCisObj")

@@ -74,4 +74,15 @@ Public Class OpZapisTests
         End Try
     End Sub
 
+    ' frmKalendare: a plan row's note is loaded, so saving the row again keeps it
+    <Fact>
+    Public Sub KalPlanOp_NacitaPoznamku()
+        Dim t As New DataTable
+        For Each c In {"KodKal", "PlanKalRok", "PlanKalMesiac", "PlanKalFond", "PlanKalPozn"}
+            t.Columns.Add(c)
+        Next
+        Dim r = t.Rows.Add("K1", 2026, 3, "160:00", "Inventúra")
+        Assert.Equal("Inventúra", CType(New KalPlanOp().CreateCisObj(r), KalPlan).PlanKalPozn)
+    End Sub
+
 End Class
