@@ -167,12 +167,10 @@ Public Class KartaZaradOp
         cmd.Connection = mDbConn.DBConnMSS
         Try
             If Not mDbConn.DBTransMSS Is Nothing Then cmd.Transaction = mDbConn.DBTransMSS
-            SQLDeleteCommand = "DELETE FROM " & mTableName & " WHERE InePriplRok =@InePriplRok AND InePriplMesiac=@InePriplMesiac AND KodSkup=@KodSkup AND KodOrg=@KodOrg "
+            SQLDeleteCommand = "DELETE FROM " & mTableName & " WHERE KodSkup=@KodSkup AND KodOrg=@KodOrg "
 
             cmd.Parameters.Add("@KodSkup", o.KodSkup)
             cmd.Parameters.Add("@KodOrg", o.KodOrg)
-            cmd.Parameters.Add("@InePriplRok", o.InePriplRok)
-            cmd.Parameters.Add("@InePriplMesiac", o.InePriplMesiac)
 
 
             cmd.CommandText = SQLDeleteCommand
