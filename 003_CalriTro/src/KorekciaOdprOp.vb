@@ -93,6 +93,8 @@ Public Class KorekciaOdprOp
       Throw New CDSException(e.Message, e, "KorekciaOdprOp-ChangedValues")
     Catch e As Exception
       Throw New CDSException(e.Message, e, "KorekciaOdprOp-ChangedValues")
+    Finally
+      If R IsNot Nothing AndAlso Not R.IsClosed Then R.Close()
     End Try
   End Function
 
