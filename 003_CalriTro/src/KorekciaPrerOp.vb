@@ -88,6 +88,8 @@ Public Class KorekciaPrerOp
         Catch e
             s = e.Message
             Throw New CDSException(s, e, "KorekciaPrerOp-ChangedValues")
+        Finally
+            If Not myReader Is Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
         End Try
         Return rv
     End Function
