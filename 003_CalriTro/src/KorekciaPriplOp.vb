@@ -84,7 +84,7 @@ Public Class KorekciaPriplOp
     Dim ChangedValues As Integer = 0
     Dim SQLString As String
     Dim SQLInfo As SqlCommand
-    Dim SQLData As SqlDataReader
+    Dim SQLData As SqlDataReader = Nothing
 
     Dim ex As SqlException
     Const CT As String = "ChangedValues"
@@ -114,6 +114,10 @@ Public Class KorekciaPriplOp
       Throw New CDSException(ex.Message, ex, CN & "-" & CT)
     Catch e As Exception
       Throw New CDSException(e.Message, e, CN & "-" & CT)
+    Finally
+      If Not SQLData Is Nothing AndAlso Not SQLData.IsClosed Then
+        SQLData.Close()
+      End If
     End Try
 
     Return ChangedValues
