@@ -7,6 +7,7 @@ Public Class OSAlergenOp
     Inherits CBaseClass
     Private Const CN As String = "OSAlergenOp"
     Public mSQL As String
+    Private Const cSQL As String = "select * from osAlergen "
 
 
     ''' <summary>
@@ -29,8 +30,8 @@ Public Class OSAlergenOp
         Return ds
     End Function
     ''' <summary>
-    ''' Builds the query from mSQL plus the optional WHERE and ORDER BY clauses. It loads the result
-    ''' into mCisDataTable through a separate CBaseClass that shares this connection.
+    ''' Sets mSQL to the base query plus the optional WHERE and ORDER BY clauses and loads it into
+    ''' mCisDataTable through a separate CBaseClass that shares this connection.
     ''' </summary>
     Public Overrides Function LoadData() As Boolean
         Dim unit As New CBaseClass
@@ -49,7 +50,7 @@ Public Class OSAlergenOp
             orderby = ""
         End If
 
-        mSQL += where & orderby
+        mSQL = cSQL & where & orderby
         unit.LoadData(mSQL)
         mCisDataTable = unit.cisDataTable
         unit = Nothing
@@ -193,6 +194,6 @@ Public Class OSAlergenOp
         Me.mOrderString = "KodAlergen"
         Me.mWhereString = ""
         ' This is the base query; LoadData appends the filter and sort clauses to it.
-        mSQL = "select * from osAlergen "
+        mSQL = cSQL
     End Sub
 End Class
