@@ -106,10 +106,12 @@ Public Class OSParamOp
         'Dim ex As SqlClient.SqlException
         Dim CB As String
 
-        SQLString = "UPDATE " & Me.mTableName & " SET DatVRoku=@DatVRoku,KodKal=@KodKal,KodDoba=@KodDoba" & _
-                    " WHERE IDParam=" & o.IDParam
+        SQLString = "UPDATE " & Me.mTableName & " SET HodnotaParam=@HodnotaParam" & _
+                    " WHERE KodParam=@KodParam"
         uspech = False
         _Command = New SqlClient.SqlCommand(SQLString, mDbConn.DBConnMSS)
+        _Command.Parameters.AddWithValue("@HodnotaParam", o.HodnotaParam)
+        _Command.Parameters.AddWithValue("@KodParam", o.KodParam)
         Try
             If mDbConn.DBTransMSS IsNot Nothing Then
                 _Command.Transaction = mDbConn.DBTransMSS
