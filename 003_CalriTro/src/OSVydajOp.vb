@@ -90,9 +90,9 @@ Public Class OSVydajOp
 
         ObjOp.LoadData("Select top 1 * from osVydaj where IDVyd=" & o.IDVyd)
         If ObjOp.cisDataTable.Rows.Count = 0 Then
-            ObjOp.InsertRecord(o)
+            InsertUpdateRecord = ObjOp.InsertRecord(o)
         Else
-            ObjOp.UpdateRecord(o)
+            InsertUpdateRecord = ObjOp.UpdateRecord(o)
         End If
         ObjOp = Nothing
     End Function
@@ -137,9 +137,8 @@ Public Class OSVydajOp
         Dim CB As String
 
         SQLString = "UPDATE " & Me.mTableName & " SET " & _
-                    "OsCisloPoslZmenaObj=@OsCisloPoslZmenaObj," & _
-                    "MnozstvoObj=@MnozstvoObj,TypZmena=@TypZmena  WHERE IDObj = " _
-                    & o.IDObj
+                    "MnozstvoVyd=@MnozstvoVyd  WHERE IDVyd = " _
+                    & o.IDVyd
         uspech = False
         _Command = New SqlClient.SqlCommand(SQLString, mDbConn.DBConnMSS)
         Me.DoplnenieParametrov(_Command, o, False)
