@@ -18,11 +18,11 @@ Inherits CBaseClass
         Try
             o = New Obmedzenie
             o.IDObm = r("IDObm")
-            o.KodPrerus = r("KodPrerus")
+            o.KodPrerus = r("KodPrerus") & ""
             ' Concatenating with "" turns a DBNull code into an empty string instead of failing
             ' the conversion.
             o.KodDoba = r("KodDoba") & ""
-            o.TextObm = r("TextObm")
+            o.TextObm = r("TextObm") & ""
 
             ' A NULL date becomes Date.MinValue, which equals Nothing for Date, so the writers
             ' below turn it back into NULL.
@@ -122,6 +122,7 @@ Inherits CBaseClass
         Dim textSQL As String
         Dim myCom As SqlClient.SqlCommand
         Dim iChanged As Integer = 0
+        Dim myReader As SqlClient.SqlDataReader = Nothing
 
         textSQL = "SELECT * FROM " & Me.mTableName & "  WHERE IDObm=" & obj.IDObm
         myCom = New SqlClient.SqlCommand(textSQL, Me.mDbConn.DBConnMSS)
@@ -131,7 +132,6 @@ Inherits CBaseClass
             myCom.Transaction = Me.mDbConn.DBTransMSS
         End If
         Try
-            Dim myReader As SqlClient.SqlDataReader
             myReader = myCom.ExecuteReader()
             If (myReader.Read() = False) Then
                 iChanged = -2
@@ -176,6 +176,10 @@ Inherits CBaseClass
             Dim strMsg As String = ex.Message
             Dim strNameSub As String = "ObmedzenieOp-ChangedValues"
             Throw New CDSException(strMsg, ex, strNameSub)
+        Finally
+            If myReader IsNot Nothing AndAlso Not myReader.IsClosed Then
+                myReader.Close()
+            End If
         End Try
 
         Return iChanged
