@@ -49,14 +49,14 @@ Public Class OrgStruktOp
         If Not mDbConn.DBTransMSS Is Nothing Then
             cmd.Transaction = mDbConn.DBTransMSS
         End If
-        Dim myReader As SqlDataReader
+        Dim myReader As SqlDataReader = Nothing
         Try
             myReader = cmd.ExecuteReader()
             If myReader.Read = False Then
                 v = -2
             Else
                 If myReader.Item("KodOrg") <> obj.KodOrg Then v = -1
-                If myReader.Item("NazovOrg") <> obj.NazovOrg Then v = -1
+                If myReader.Item("NazovOrg") & "" <> obj.NazovOrg Then v = -1
             End If
             myReader.Close()
             cmd = Nothing
@@ -65,6 +65,8 @@ Public Class OrgStruktOp
             Throw New CDSException(gv.Message, gv, "OrgStruktOp-ChangedValues")
         Catch ex As Exception
             Throw New CDSException(ex.Message, ex, "OrgStruktOp-ChangedValues")
+        Finally
+            If Not myReader Is Nothing AndAlso Not myReader.IsClosed Then myReader.Close()
         End Try
         Return v
     End Function
