@@ -101,6 +101,8 @@ Public Class PSAccessOp
             Throw New CDSException(Ex.Message, Ex, "PSAccessOp-ChangedValues")
         Catch Ex2 As Exception
             Throw New CDSException(Ex2.Message, Ex2, "PSAccessOp-ChangedValues")
+        Finally
+            If Not r Is Nothing Then r.Close()
         End Try
     End Function
 
