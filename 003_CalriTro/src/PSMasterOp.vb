@@ -29,7 +29,7 @@ Public Class PSMasterOp
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
         Dim selST As String
         Dim Comm As SqlCommand
-        Dim DREader As SqlDataReader
+        Dim DREader As SqlDataReader = Nothing
 
         ' Result codes: 0 means the row matches the object, -1 means the name or note was changed
         ' by someone else, and -2 means the row no longer exists.
@@ -58,6 +58,8 @@ Public Class PSMasterOp
             Throw New CDSException(SQLexc.Message, SQLexc, CN & "-" & "ChangedValues")
         Catch exc As Exception
             Throw New CDSException(exc.Message, exc, CN & "-" & "ChangedValues")
+        Finally
+            If DREader IsNot Nothing AndAlso Not DREader.IsClosed Then DREader.Close()
         End Try
     End Function
 
