@@ -70,7 +70,7 @@ Public Class PSPreddefPasmaOp
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
         Dim strsql As String
         Dim command As SqlCommand
-        Dim reader As SqlDataReader
+        Dim reader As SqlDataReader = Nothing
         Dim changed As Integer = 0
 
         strsql = "SELECT * FROM psPreddefPasma WHERE IDMaster=@IDMaster"
@@ -107,13 +107,17 @@ Public Class PSPreddefPasmaOp
             Throw New CDSException(ex.Message, ex, "PSPreddefPasmaOp-ChangedValues")
         Catch ex As Exception
             Throw New CDSException(ex.Message, ex, "PSPreddefPasmaOp-ChangedValues")
+        Finally
+            If reader IsNot Nothing AndAlso Not reader.IsClosed Then
+                reader.Close()
+            End If
         End Try
 
         Return changed
     End Function
 
     ''' <summary>
-    ''' Returns True whenever no exception occurs, even if no row matched IDTZ and Riadok. Any
+    ''' Returns True whenever no exception occurs, even if no row matched IDDEF, IDMaster and Access. Any
     ''' failure is rethrown as CDSException.
     ''' </summary>
     Public Overrides Function DeleteRecord(ByVal o As Object) As Boolean
@@ -129,9 +133,10 @@ Public Class PSPreddefPasmaOp
             If mDbConn.DBTransMSS IsNot Nothing Then
                 command.Transaction = mDbConn.DBTransMSS
             End If
-            delstr = "DELETE FROM psPreddefPasma WHERE IDTZ = @IDTZ AND Riadok=@Riadok"
-            command.Parameters.Add("@IDTZ", o.IDTZ)
-            command.Parameters.Add("@Riadok", o.riadok)
+            delstr = "DELETE FROM psPreddefPasma WHERE IDDEF = @IDDEF AND IDMaster=@IDMaster AND Access=@Access"
+            command.Parameters.Add("@IDDEF", o.IDDEF)
+            command.Parameters.Add("@IDMaster", o.IDMaster)
+            command.Parameters.Add("@Access", o.ACCESS)
             command.CommandText = delstr
             command.CommandTimeout = mDbConn.Nastavenia.CmdTimeout
             command.ExecuteNonQuery()
