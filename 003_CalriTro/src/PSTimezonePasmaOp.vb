@@ -97,7 +97,7 @@ Public Class PSTimezonePasmaOp
   End Function
 
   ''' <summary>
-  ''' Returns 0 when NazovMaster and PoznamkaMaster both match the stored row, -1 when either
+  ''' Returns 0 when all data fields match the stored row at IDTZ and Riadok, -1 when any
   ''' differs, and -2 when no row is found. Only the first row read is compared.
   ''' </summary>
   Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
@@ -107,9 +107,10 @@ Public Class PSTimezonePasmaOp
     Dim myErrTxt As String
     Dim ret As Integer = 0
 
-    sqlSel = "SELECT * FROM pstimezonepasma WHERE IDMaster=@IDMaster"  'v IDMaster je ulozeny Nazov timezony
+    sqlSel = "SELECT * FROM pstimezonepasma WHERE IDTZ=@IDTZ AND Riadok=@Riadok"
     sqlCmd = New SqlCommand(sqlSel, mDbConn.DBConnMSS)
-    sqlCmd.Parameters.AddWithValue("@IDMaster", CStr(obj.IDMaster & ""))
+    sqlCmd.Parameters.AddWithValue("@IDTZ", obj.IDTZ)
+    sqlCmd.Parameters.AddWithValue("@Riadok", obj.Riadok)
     If (mDbConn.DBTransMSS IsNot Nothing) Then sqlCmd.Transaction = mDbConn.DBTransMSS
 
     Try
@@ -118,9 +119,13 @@ Public Class PSTimezonePasmaOp
       If sqlDR.Read = False Then 'ak nevrati navratovu hodnotu z databazy, takze nenasiel riadok
         ret = -2
       Else
-        ' Either check sets -1 and neither resets it, so a single differing field is enough.
-        If (sqlDR("NazovMaster") & "" <> obj.NazovMaster) Then ret = -1
-        If (sqlDR("PoznamkaMaster") & "" <> obj.PoznamkaMaster) Then ret = -1
+        ' Any check sets -1 and none resets it, so a single differing field is enough.
+        If (sqlDR("CasOd") & "" <> obj.CasOd) Then ret = -1
+        If (sqlDR("CasDo") & "" <> obj.CasDo) Then ret = -1
+        If (sqlDR("PlatnostOd") & "" <> obj.PlatnostOd) Then ret = -1
+        If (sqlDR("PlatnostDo") & "" <> obj.PlatnostDo) Then ret = -1
+        If (sqlDR("Dni") & "" <> obj.Dni) Then ret = -1
+        If (sqlDR("Pristup") & "" <> obj.Pristup) Then ret = -1
       End If
 
       sqlDR.Close()
