@@ -28,14 +28,14 @@ Public Class PSVstupPSOp
   Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
     Dim vrat As Integer = 0
     Dim strSQL As String
-    strSQL = "SELECT * FROM dsVstup WHERE IDVstup=@IDVstup"
+    strSQL = "SELECT * FROM psVstupPS WHERE IDVstupPS=@IDVstupPS"
 
     Dim cmd As New SqlClient.SqlCommand(strSQL, mDbConn.DBConnMSS)
-    cmd.Parameters.AddWithValue("@IDVstup", obj.IDVstup)
+    cmd.Parameters.AddWithValue("@IDVstupPS", obj.IDVstupPS)
     If mDbConn.DBTransMSS IsNot Nothing Then cmd.Transaction = mDbConn.DBTransMSS
 
+    Dim dr As SqlClient.SqlDataReader = Nothing
     Try
-      Dim dr As SqlClient.SqlDataReader
       dr = cmd.ExecuteReader
       If dr.Read = False Then
         vrat = -2
@@ -48,8 +48,6 @@ Public Class PSVstupPSOp
         If ppin.VstupCas <> obj.VstupCas Then vrat = -1
         If ppin.Snimac <> obj.Snimac Then vrat = -1
         If ppin.KartaZam <> obj.KartaZam Then vrat = -1
-        If ppin.Prerusenie <> obj.Prerusenie Then vrat = -1
-        If ppin.KodSposobSnim <> obj.KodSposobSnim Then vrat = -1
 
       End If
       dr.Close()
@@ -59,6 +57,8 @@ Public Class PSVstupPSOp
       Throw New CDSException(SQLExcept.Message, SQLExcept, "PSVstupPSOp-ChangedValues")
     Catch ex As Exception
       Throw New CDSException(ex.Message, ex, "PSVstupPSOp-ChangedValues")
+    Finally
+      If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
     End Try
     Return vrat
   End Function
