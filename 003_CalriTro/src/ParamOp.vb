@@ -36,15 +36,15 @@ Public Class ParamOp
         cmd2.Connection = mDbConn.DBConnMSS
 
 
-        ' The prefix match removes every part left by an earlier, longer value, so no stale tail
-        ' such as kod03 survives a shorter rewrite.
+        ' Matching kod plus any two-digit part number removes every part left by an earlier,
+        ' longer value, so no stale tail such as kod03 survives a shorter rewrite.
         sSql2 = "DELETE FROM " & mTableName & " WHERE KodParam like @KodParam"
         sSql = "INSERT INTO " & mTableName & " (KodParam, HodnotaParam) " & _
             "VALUES(@KodParam, @HodnotaParam)"
 
         bProb = False
         cmd3.CommandText = sSql2
-        cmd3.Parameters.Add("@KodParam", kod & "%")
+        cmd3.Parameters.Add("@KodParam", Replace(Replace(Replace(kod, "[", "[[]"), "%", "[%]"), "_", "[_]") & "[0-9][0-9]")
         Try
             If Not mDbConn.DBTransMSS Is Nothing Then
                 cmd3.Transaction = mDbConn.DBTransMSS
@@ -128,7 +128,7 @@ Public Class ParamOp
 
         bProb = False
         cmd3.CommandText = sSql2
-        cmd3.Parameters.Add("@KodParam", kod & "%")
+        cmd3.Parameters.Add("@KodParam", Replace(Replace(Replace(kod, "[", "[[]"), "%", "[%]"), "_", "[_]") & "[0-9][0-9]")
         Try
             If Not mDbConn.DBTransMSS Is Nothing Then
                 cmd3.Transaction = mDbConn.DBTransMSS
