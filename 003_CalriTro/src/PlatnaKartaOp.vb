@@ -188,8 +188,8 @@ Public Class PlatnaKartaOp
         cmd.Connection = mDbConn.DBConnMSS
         cmd.CommandText = sSql
         cmd.Parameters.Add("@TCisloKart", o.TCisloKart)
-        cmd.Parameters.Add("@TZam", o.TZam)
-        cmd.Parameters.Add("@TSaldo", o.TSaldo)
+        cmd.Parameters.Add("@TZam", o.TZam & "")
+        cmd.Parameters.Add("@TSaldo", o.TSaldo & "")
         Try
             If Not mDbConn.DBTransMSS Is Nothing Then
                 cmd.Transaction = mDbConn.DBTransMSS
