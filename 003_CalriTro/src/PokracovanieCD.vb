@@ -53,6 +53,7 @@ Public Class PokracovanieCD
             If IsDate(mDatLast) Then
                 GlobalLibX.Nastavenia.LastAutCD = CDate(mDatLast)
                 DatLast = mDatLast
+                Return True
             Else
                 GlobalLibX.Nastavenia.LastAutCD = Nothing
             End If
@@ -175,20 +176,22 @@ Public Class PokracovanieCD
         End Try
 
         Dim TransKoniec As Boolean = False
+        Dim bUspech As Boolean = False
 
         ' All deletes and inserts for all employees run in one transaction, committed once at the
         ' end.
-        FrmTransBegin()
+        If Not FrmTransBegin() Then Return False
 
         iPocet = 1
         Dim DatumZam As Date
 
 
         ' The day loop runs 0 To pocetDni inclusive. Example: 1.3 to 3.3 gives pocetDni 2 and
-        ' three days. A negative value only logs the error line, and that line still goes to the
-        ' log file below.
+        ' three days. A negative value ends the empty transaction and logs the error line, and that
+        ' line still goes to the log file below.
         pocetDni = DateDiff(DateInterval.Day, DatumOd, DatumDo)
         If pocetDni < 0 Then
+            FrmTransRollBack()
             sZoznamDoplnenych = " Nedoplnenie pokračovania celodenných prerušení - chybný interval (" & DatumOd.ToShortDateString & " - " & DatumDo.ToShortDateString & ")"
             RaiseEvent Log(sZoznamDoplnenych)
         Else
@@ -201,7 +204,7 @@ Public Class PokracovanieCD
             RaiseEvent Log(" ********************************************************** ")
             RaiseEvent Log(Date.Today.ToShortDateString & "  -  " & Date.Now.ToShortTimeString)
             RaiseEvent Log(" Doplnenie pokračovania celodenných prerušení ")
-            If pocetDni > 1 Then
+            If pocetDni > 0 Then
                 RaiseEvent Log("    pre dni v intervale " & DatumOd.ToShortDateString & " - " & DatumDo.ToShortDateString)
             Else
                 RaiseEvent Log("    pre deň " & DatumOd.ToShortDateString)
@@ -231,6 +234,7 @@ Public Class PokracovanieCD
                     End If
                 Next
 
+                Try
                 For i = 0 To pocetDni
                     DatumZam = DateAdd(DateInterval.Day, i * 1, DatumOd)
                     If Not DoplnCDPreDen(DatumZam, objZam, PoslVstup, sZoznamDoplnenych, iIDPoslednyVstupPriNocnej) Then
@@ -241,6 +245,9 @@ Public Class PokracovanieCD
                         DatumPoslCD = DatumZam
                     End If
                 Next
+                Catch ex As Exception
+                    TransKoniec = True
+                End Try
 
 
                 iPocet = iPocet + 1
@@ -262,6 +269,7 @@ Public Class PokracovanieCD
                 ' LastAutCD is only moved forward and only after a successful commit. With no
                 ' employees, DatumPoslCD stays at Date's default and the parameter is left as is.
                 If FrmTransCommit() Then
+                    bUspech = True
                     If Nastavenia.LastAutCD < DatumPoslCD Then
                         ' Stored as a culture-dependent short date; VratLastPokr reads it back
                         ' with IsDate/CDate, so both sides must run under the same culture.
@@ -327,6 +335,7 @@ Public Class PokracovanieCD
 
 
         End If
+        Return bUspech
     End Function
 
     ''' <summary>
@@ -704,8 +713,12 @@ Public Class PokracovanieCD
             mTransNumber = DBConn.TransBegin()
 
         Catch ex As CDSException
+            mTransNumber = -1
+            RaiseEvent OnMessageException(ex)
             Return False
         Catch ex As Exception
+            mTransNumber = -1
+            RaiseEvent OnMessageException(New CDSException(ex.Message, ex, "PokracovanieCD-TB"))
             Return False
         End Try
 
