@@ -60,7 +60,7 @@ Public Class PoznamkaOp
     Overrides Function ChangedObject(ByVal obj As Object) As Integer
         Dim sSql As String
         Dim dbcomPom As SqlCommand
-        Dim dbdr As SqlDataReader
+        Dim dbdr As SqlDataReader = Nothing
         Dim iRetCode As Integer
         iRetCode = 0
         sSql = Me.ClassSQLPozn & "  WHERE IDPozn=" & obj.IDPozn
@@ -82,6 +82,10 @@ Public Class PoznamkaOp
             Throw New CDSException(ex.Message, ex, "PoznamkaOp-ChangedValues")
         Catch ex As Exception
             Throw New CDSException(ex.Message, ex, "PoznamkaOp-ChangedValues")
+        Finally
+            If Not (dbdr Is Nothing) Then
+                dbdr.Close()
+            End If
         End Try
         Return iRetCode
     End Function
