@@ -34,7 +34,7 @@ Public Class PracCinnOp
     Overrides Function ChangedObject(ByVal obj As Object) As Integer
         Dim sSql As String
         Dim dbcomPom As SqlCommand
-        Dim dbdr As SqlDataReader
+        Dim dbdr As SqlDataReader = Nothing
         Dim iRetCode As Integer
         iRetCode = 0
         sSql = "SELECT * FROM dsPracCinn WHERE KodPracCinn=@KodPracCinn"
@@ -52,7 +52,7 @@ Public Class PracCinnOp
                 ' SQL equality ignores trailing spaces but VB's <> does not. A code found via
                 ' WHERE can still compare unequal here and give -1.
                 If dbdr("KodPracCinn") <> obj.KodPracCinn Then iRetCode = -1
-                If dbdr("NazovPracCinn") <> obj.NazovPracCinn Then iRetCode = -1
+                If dbdr("NazovPracCinn") & "" <> obj.NazovPracCinn Then iRetCode = -1
             End If
             dbdr.Close()
             dbcomPom = Nothing
@@ -60,6 +60,8 @@ Public Class PracCinnOp
             Throw New CDSException(ex.Message, ex, "PracCinnOp-ChangedValues")
         Catch ex As Exception
             Throw New CDSException(ex.Message, ex, "PracCinnOp-ChangedValues")
+        Finally
+            If Not dbdr Is Nothing Then dbdr.Close()
         End Try
         Return iRetCode
     End Function
