@@ -55,7 +55,7 @@ Public Class PracoviskoOp
                 If precitane.Item("KodPrac") <> obj.KodPrac Then
                     vReturn = -1
                 End If
-                If precitane.Item("NazovPrac") <> obj.NazovPrac Then
+                If precitane.Item("NazovPrac") & "" <> obj.NazovPrac Then
                     vReturn = -1
                 End If
             End If
@@ -67,6 +67,8 @@ Public Class PracoviskoOp
             Throw New CDSException(ex.Message, ex, CN & "-ChangedValues")
         Catch ex As Exception
             Throw New CDSException(ex.Message, ex, CN & "-ChangedValues")
+        Finally
+            If Not precitane Is Nothing Then precitane.Close()
         End Try
         Return vReturn
     End Function
