@@ -178,8 +178,8 @@ Public Class PrerusenieNeexportPAMOp
 
         Try
             r("PC") = o.PC
-            r("KodOrg") = o.KodDoba
-            r("KodPrerus") = o.KodPrerus
+            r("KodOrg") = o.KodOrg
+            r("KodyPAM") = o.Prerusenia
         Catch SQLExc
             msgStr = SQLExc.Message
             Throw New CDSException(msgStr, SQLExc, "PrerusenieNeexportPAMOp-CreateTableRow")
