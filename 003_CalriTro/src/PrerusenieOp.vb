@@ -42,20 +42,21 @@ Public Class PrerusenieOp : Inherits CBaseClass
    Public Overloads Function LoadData(ByVal platne As Boolean) As Boolean
       Dim CBC As New CBaseClass
       CBC.Init(Me.mDbConn, False, "", "", False)
+      Dim sWhere As String = mWhereString
       If platne Then
-         ' This changes the member mWhereString, so the filter stays for later calls, and each
-         ' call with platne appends it again. Rows with a NULL PoradCislo fail "<> -99" in SQL and
-         ' are left out too.
-         If mWhereString <> "" Then mWhereString &= " AND "
-         mWhereString &= " PoradCislo <> -99"
+         ' The filter is added to a local copy, so mWhereString is not changed for later calls.
+         ' Rows with a NULL PoradCislo are kept.
+         If sWhere <> "" Then sWhere &= " AND "
+         sWhere &= " (PoradCislo IS NULL OR PoradCislo <> -99)"
       End If
       Dim vyWhere As String
-      If mWhereString <> "" Then vyWhere = " WHERE " & mWhereString Else vyWhere = ""
+      If sWhere <> "" Then vyWhere = " WHERE " & sWhere Else vyWhere = ""
       Dim vyOrder As String
       If mOrderString <> "" Then vyOrder = " ORDER BY " & mOrderString Else vyOrder = ""
       CBC.LoadData("SELECT * FROM dsPrerusenie " & vyWhere & vyOrder)
       Me.mCisDataTable = CBC.cisDataTable
       CBC = Nothing
+      Return True
    End Function
 
    Public Shared Sub CopyObject(ByVal o1 As Object, ByRef o2 As Object)
@@ -94,8 +95,8 @@ Public Class PrerusenieOp : Inherits CBaseClass
       Dim cmd1 As New SqlClient.SqlCommand(sSQL, mDbConn.DBConnMSS)
       cmd1.Parameters.AddWithValue("@KodPrerus", obj.KodPrerus & "")
       If mDbConn.DBTransMSS IsNot Nothing Then cmd1.Transaction = mDbConn.DBTransMSS
+      Dim objReader As SqlClient.SqlDataReader = Nothing
       Try
-         Dim objReader As SqlClient.SqlDataReader
          objReader = cmd1.ExecuteReader()
          If Not objReader.Read() Then
             vysl = iNoData
@@ -121,6 +122,8 @@ Public Class PrerusenieOp : Inherits CBaseClass
          Throw New CDSException(ex1.Message, ex1, CN & "-ChangedValues")
       Catch ex As Exception
          Throw New CDSException(ex.Message, ex, CN & "-ChangedValues")
+      Finally
+         If objReader IsNot Nothing AndAlso Not objReader.IsClosed Then objReader.Close()
       End Try
       Return vysl
    End Function
