@@ -303,8 +303,12 @@ Public Class PrikazNadcasOp
             cmd.Parameters.Add("@PrikazUprava1", o.PrikazUprava1)
         End If
 
-        ' These two values are sent exactly as they are, with no NULL substitution.
-        cmd.Parameters.Add("@PrikazEvidDat", o.PrikazEvidDat)
+        ' Date.MinValue is stored as NULL. The OC value is sent exactly as it is, with no NULL substitution.
+        If o.PrikazEvidDat = Date.MinValue Then
+            cmd.Parameters.Add("@PrikazEvidDat", DBNull.Value)
+        Else
+            cmd.Parameters.Add("@PrikazEvidDat", o.PrikazEvidDat)
+        End If
         cmd.Parameters.Add("@PrikazEvidOC", o.PrikazEvidOC)
 
         ' Only positive minutes are stored. For example, 30 is saved as 30, while 0 or -1 is
