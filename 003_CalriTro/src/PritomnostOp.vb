@@ -66,7 +66,7 @@ Public Class PritomnostOp
     Public Overrides Function CreateCisCollection() As Collection
         Dim c As New Collection
         Dim r As DataRow
-        Dim skup As Skupina
+        Dim skup As Pritomnost
         For Each r In cisDataTable.Rows
             skup = CreateCisObj(r)
             c.Add(skup)
@@ -376,7 +376,11 @@ Public Class PritomnostOp
                         Dim VysObj As Object
                         ' The sum is DBNull when the employee has no orders that day. In that case
                         ' PocetObjJedal stays empty.
-                        VysObj = mTableOS.Compute("SUM(MnozstvoObj)", sSQL)
+                        If mTableOS IsNot Nothing Then
+                            VysObj = mTableOS.Compute("SUM(MnozstvoObj)", sSQL)
+                        Else
+                            VysObj = DBNull.Value
+                        End If
                         If VysObj IsNot DBNull.Value Then
                             mPritShow.PocetObjJedal = VysObj
                         End If
@@ -1176,7 +1180,7 @@ Public Class PritomnostOp
             Podm = Podm & " z.KodPracCinn='" & Replace(KodPracCinn, "'", "''") & "'"
         End If
         If PrvePismenoPriez <> "" Then
-            If Podm <> "" Then
+            If Podm <> "" And (PrvePismenoPriez <> "*" Or WherePristupZam <> "") Then
                 Podm = Podm & " AND "
             End If
             ' "*" puts WherePristupZam in place of the surname letter. Any other value is reduced
