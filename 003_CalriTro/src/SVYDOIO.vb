@@ -58,6 +58,10 @@ Public Class SVYDOIO
             Return -3
         Catch ex As Exception
             Return -4
+        Finally
+            If GLib.DBConnection IsNot Nothing Then
+                GLib.DBConnection.CloseConnection()
+            End If
         End Try
     End Function
 
