@@ -18,7 +18,7 @@ Public Class SnimacOp
             ' "M|Scans|front desk" gives XTyp "M", XVirtDir "Scans" and note "front desk". A note
             ' with no "|" is kept whole with type "T".
             If Not Snimac.PoznamkaSnimac = "" Then
-                v = Split(Snimac.PoznamkaSnimac, "|")
+                v = Split(Snimac.PoznamkaSnimac, "|", 3)
                 If v.Length >= 2 Then
                     ' Any first part other than "M" leaves the default type "T".
                     If v(0) = "M" Then Snimac.XTyp = "M"
@@ -58,8 +58,8 @@ Public Class SnimacOp
                 Ret = -2
             Else        'zaznam existuje, zisti, ci sa nezmenil
                 If (da("NazovSnimac") & "") <> obj.NazovSnimac Then Ret = -1
-                ' This compares the raw stored note, prefix included, with the object's note.
-                If (da("PoznamkaSnimac") & "") <> obj.PoznamkaSnimac Then Ret = -1
+                ' This compares the stored note, with its prefix removed, with the object's note.
+                If PoznamkaBezPredpony(da("PoznamkaSnimac") & "") <> obj.PoznamkaSnimac Then Ret = -1
             End If
             da.Close()
             Comm = Nothing
@@ -154,6 +154,11 @@ Public Class SnimacOp
         End Try
         Comm = Nothing
         Return upd
+    End Function
+    Private Function PoznamkaBezPredpony(ByVal pozn As String) As String
+        Dim v() As String = Split(pozn, "|", 3)
+        If v.Length >= 2 Then Return v(v.Length - 1)
+        Return pozn
     End Function
     ''' <summary>
     ''' Changes the key from povID to newID. Returns True even if no row had povID.
