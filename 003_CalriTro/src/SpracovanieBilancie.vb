@@ -91,10 +91,10 @@ Public Class SpracovanieBilancie
         zoznamZam = New ArrayList
 
         podmZam = " dsZamestnanec.AktivnyAN = 1"
-        ' Departure and hire dates are both compared with the period start. Someone hired after
-        ' the first day of the period is therefore left out.
+        ' The departure date is compared with the period start and the hire date with the period
+        ' end. Someone hired after the last day of the period is therefore left out.
         podmZam = podmZam & " AND (dsZamestnanec.DatVystup IS NULL OR dsZamestnanec.DatVystup >='" & CGlobalLibrary.MakeSQLDateFormat(DatumOd) & "')"
-        podmZam = podmZam & " AND (dsZamestnanec.DatNastup <='" & CGlobalLibrary.MakeSQLDateFormat(DatumOd) & "') "
+        podmZam = podmZam & " AND (dsZamestnanec.DatNastup <='" & CGlobalLibrary.MakeSQLDateFormat(DatumDo) & "') "
         ZamNaSpracovanie = New ZamestnanecOp()
         zotr = "Priezvisko ASC, Meno ASC"
         ZamNaSpracovanie.TableName = "dsZamestnanec"
