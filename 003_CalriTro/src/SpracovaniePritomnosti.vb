@@ -101,7 +101,7 @@ Public Class SpracovaniePritomnosti
         End Try
 
 koniec:
-
+        Return True
     End Function
 
 End Class
