@@ -102,7 +102,7 @@ Public Class SviatokOp
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
         Dim strSQL As String
         Dim newConn As SqlCommand
-        Dim reader As SqlDataReader
+        Dim reader As SqlDataReader = Nothing
         Dim novy As Object
         Dim iRet As Integer = 0
 
@@ -135,6 +135,10 @@ Public Class SviatokOp
         Catch e As Exception
             Dim err As New CDSException(e.Message, e, CN & "-ChangedValues")
             Throw err
+        Finally
+            If Not (reader Is Nothing) AndAlso Not reader.IsClosed Then
+                reader.Close()
+            End If
         End Try
 
         Return iRet
