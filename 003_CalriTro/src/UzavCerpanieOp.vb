@@ -55,7 +55,7 @@ Public Class UzavCerpanieOp : Inherits CBaseClass
     End Function 'ChangedObject
 
     ''' <summary>
-    ''' Deletes one row keyed by closing month and year, OsCislo and KodPrerus. It returns True
+    ''' Deletes one row keyed by closing month and year, OsCislo, MesiacZ, RokZ and TypCerp. It returns True
     ''' on success. Failures throw, so False is never returned.
     ''' </summary>
     Public Overrides Function DeleteRecord(ByVal o As Object) As Boolean
@@ -75,7 +75,9 @@ Public Class UzavCerpanieOp : Inherits CBaseClass
                "MesiacUzav=@MesiacUzav AND " & _
                "RokUzav=@RokUzav AND " & _
                "OsCislo=@OsCislo AND " & _
-               "KodPrerus=@KodPrerus"
+               "MesiacZ=@MesiacZ AND " & _
+               "RokZ=@RokZ AND " & _
+               "TypCerp=@TypCerp"
 
             cmd.CommandText = CmdText
             cmd.Parameters.AddWithValue("@MesiacUzav", o.MesiacUzav)
@@ -83,7 +85,9 @@ Public Class UzavCerpanieOp : Inherits CBaseClass
             ' CStr of Nothing gives Nothing. If() turns that into an empty string, so the
             ' parameter always has a value.
             cmd.Parameters.AddWithValue("@OsCislo", If(CStr(o.OsCislo), ""))
-            cmd.Parameters.AddWithValue("@KodPrerus", If(CStr(o.KodPrerus), ""))
+            cmd.Parameters.AddWithValue("@MesiacZ", o.MesiacZ)
+            cmd.Parameters.AddWithValue("@RokZ", o.RokZ)
+            cmd.Parameters.AddWithValue("@TypCerp", If(CStr(o.TypCerp), ""))
             cmd.ExecuteNonQuery()
 
             ret = True
@@ -269,7 +273,7 @@ Public Class UzavCerpanieOp : Inherits CBaseClass
 
 
     ''' <summary>
-    ''' Updates one row keyed like DeleteRecord. It returns True on success, and failures throw.
+    ''' Updates one row keyed by closing month and year, OsCislo and KodPrerus. It returns True on success, and failures throw.
     ''' </summary>
     Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sSQL As String
