@@ -1110,9 +1110,9 @@ Public Class UzavOp
             rc = False
             Dim cmd As New SqlCommand(StrSql, mDbConn.DBConnMSS)
 
-            ' The NULL check tests the incoming amount o.Pol6Uzav, not the sum. When it is
+            ' The NULL check tests the sum, not the incoming amount o.Pol6Uzav. When it is
             ' nonempty, the sum is converted back with ConvertNormCasCasUzav before it is stored.
-            If o.Pol6Uzav = "" Then
+            If cas = "" Then
                 cmd.Parameters.Add("@Pol6Uzav", DBNull.Value)
             Else
                 cmd.Parameters.Add("@Pol6Uzav", HMTime.ConvertNormCasCasUzav(cas))

@@ -76,4 +76,25 @@ Public Class UzavierkaTests
         End Try
     End Sub
 
+    ' reversing a drawing with no amount (DeleteRecordUzavCerpanie) leaves the month's stored balance
+    <Fact>
+    Public Sub UzavOp_CerpanieInkrementBezSumyNechaZostatok()
+        Dim gl = DatabaseTests.Pripoj()
+        Dim db = gl.DBConnection
+        Dim t = db.TransBegin()
+        Try
+            DatabaseTests.Vloz(db, "dsUzav", "OsCislo", "T-UZ2", "RokUzav", 2024, "MesiacUzav", 3, "Pol6Uzav", "12:30")
+            Dim u As New UzavOp(False)
+            u.Init(db, False, "", "", False)
+            Assert.True(u.UpdateRecordPreCerpanieInkrement(New Uzav With {.OsCislo = "T-UZ2", .RokUzav = 2024, .MesiacUzav = 3, .Pol6Uzav = ""}))
+            Dim uzav As New CBaseClass
+            uzav.Init(db, False)
+            uzav.LoadData("SELECT Pol6Uzav FROM dsUzav WHERE OsCislo = 'T-UZ2'")
+            Assert.Equal("12:30", uzav.cisDataTable.Rows(0)("Pol6Uzav") & "")
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
 End Class
