@@ -453,10 +453,10 @@ Public Class VstupEZiadostOp
           Dim ZamKalOp As New ZamKalOp
 
           ZamKalOp.Init(mDbConn)
-          ' The calendar is looked up for DatumZiadost, while the correction below is written for
-          ' NovyDatum. A NULL DatZamKalDo counts as open-ended. Exactly one matching assignment is
+          ' The calendar is looked up for NovyDatum, the same day the correction below is written
+          ' for. A NULL DatZamKalDo counts as open-ended. Exactly one matching assignment is
           ' required, otherwise no length is found.
-          ZamKalOp.WhereString = "OsCislo='" & Replace(ez.OsCisloZiadost, "'", "''") & "' AND DatZamKalOd <='" & CGlobalLibrary.MakeSQLDateFormat(ez.DatumZiadost) & "' " & " AND (DatZamKalDo >='" & CGlobalLibrary.MakeSQLDateFormat(ez.DatumZiadost) & "' " & " OR DatZamKalDo IS NULL)"
+          ZamKalOp.WhereString = "OsCislo='" & Replace(ez.OsCisloZiadost, "'", "''") & "' AND DatZamKalOd <='" & CGlobalLibrary.MakeSQLDateFormat(ez.NovyDatum) & "' " & " AND (DatZamKalDo >='" & CGlobalLibrary.MakeSQLDateFormat(ez.NovyDatum) & "' " & " OR DatZamKalDo IS NULL)"
           ZamKalOp.LoadData()
           If ZamKalOp.cisDataTable.Rows.Count = 1 Then
 
@@ -477,7 +477,7 @@ Public Class VstupEZiadostOp
                   'kontrola, ci korekcia doby nie je rovnaka ako zaznam v dennom fonde pracovnych dob
                   Dim MzdaOp As New KorekciaDobaOp
                   MzdaOp.Init(mDbConn)
-                  MzdaOp.WhereString = "OsCislo='" & Replace(ez.OsCisloZiadost, "'", "''") & "' AND DatKorekciaDoba='" & CGlobalLibrary.MakeSQLDateFormat(ez.DatumZiadost) & "' "
+                  MzdaOp.WhereString = "OsCislo='" & Replace(ez.OsCisloZiadost, "'", "''") & "' AND DatKorekciaDoba='" & CGlobalLibrary.MakeSQLDateFormat(ez.NovyDatum) & "' "
                   MzdaOp.LoadData()
                   ' A correction row for this date means the work time was fixed by hand, so the
                   ' daily fund is not used and xTLen keeps its earlier value.
@@ -489,7 +489,7 @@ Public Class VstupEZiadostOp
                   If (xVlozit) Then
                     Dim PromDOP As New DobyKalOp
                     PromDOP.Init(mDbConn)
-                    PromDOP.WhereString = "KodKal='" & Replace(ZamKalOp.cisDataTable.Rows(0)("KodKal") & "", "'", "''") & "' AND DatVRoku='" & CGlobalLibrary.MakeSQLDateFormat(ez.DatumZiadost) & "' "
+                    PromDOP.WhereString = "KodKal='" & Replace(ZamKalOp.cisDataTable.Rows(0)("KodKal") & "", "'", "''") & "' AND DatVRoku='" & CGlobalLibrary.MakeSQLDateFormat(ez.NovyDatum) & "' "
                     PromDOP.LoadData()
                     ' The day must name a work-time code. A day row with an empty KodDoba gives no
                     ' length.
