@@ -116,11 +116,11 @@ Public Class VstupFotoOp
             ' value removes it.
             If PonechatPovodne = "1" Then
                 strSQL = "UPDATE " & mTableName & " SET KodSposobSnim=@KodSposobSnim,ZmenaVstup=@ZmenaVstup " _
-                    & " WHERE IDVstup = " & IDVstup
+                    & " WHERE IDVstupF = " & IDVstup
                 cmd.Parameters.Add("@KodSposobSnim", "D")
                 cmd.Parameters.Add("@ZmenaVstup", ZmenaOsCislo)
             Else
-                strSQL = "DELETE FROM dsVstupFoto WHERE IDVstup = " & IDVstup
+                strSQL = "DELETE FROM dsVstupFoto WHERE IDVstupF = " & IDVstup
             End If
             cmd.CommandText = strSQL
             cmd.ExecuteNonQuery()
