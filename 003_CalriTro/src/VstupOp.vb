@@ -117,7 +117,11 @@ Public Class VstupOp
         Dim ChangedValues As Integer = 0
 
 
-        strSQL = "SELECT * FROM dsVstup WHERE IDVstup=" & obj.IDVstup
+        If mNacitatDoplneneStlpce Then
+            strSQL = ClassSQL() & " WHERE d.IDVstup=" & obj.IDVstup
+        Else
+            strSQL = "SELECT * FROM dsVstup WHERE IDVstup=" & obj.IDVstup
+        End If
         cmDB = New SqlCommand(strSQL, mDbConn.DBConnMSS)
         ' ADO.NET throws if a command on a connection with a pending local transaction is not
         ' enlisted in it. Enlisting also lets this read see the transaction's own uncommitted
@@ -126,8 +130,8 @@ Public Class VstupOp
             cmDB.Transaction = mDbConn.DBTransMSS
         End If
 
+        Dim dr As SqlDataReader = Nothing
         Try
-            Dim dr As SqlDataReader
             dr = cmDB.ExecuteReader
 
             If Not dr.Read Then
@@ -158,6 +162,8 @@ Public Class VstupOp
             Dim strErrorMod As String = CN & "-ChangedValues"
             Throw New CDSException(strErrorText, Ex, strErrorMod)
 
+        Finally
+            If dr IsNot Nothing AndAlso Not dr.IsClosed Then dr.Close()
         End Try
 
         Return ChangedValues
