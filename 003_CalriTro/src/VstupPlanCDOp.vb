@@ -66,7 +66,7 @@ Public Class VstupPlanCDOp
 
 
 LabelLoadData:
-        SirkaDni = DateDiff(DateInterval.Day, DatumDo, DatumOd) - 1
+        SirkaDni = DateDiff(DateInterval.Day, DatumOd, DatumDo)
         For i = 0 To SirkaDni
             RowShow = TableShow.NewRow
             RowShow.Item("DatVRoku") = DateAdd(DateInterval.Day, i, DatumOd)
@@ -158,12 +158,13 @@ LabelLoadData:
                 ' This must run after every in-memory table above is filled, since it reads only
                 ' those tables.
                 If Not ZapisPrerusenie(zam, KodPrerus, DatumOd, DatumDo) Then
-                    Chyba = False
+                    Chyba = True
 
                 End If
                 If Not Chyba Then
                     If mTransNumber > -1 Then
                         mDbConn.TransCommit(mTransNumber)
+                        mTransNumber = -1
                     End If
                 Else
                     If mTransNumber > -1 Then
@@ -177,6 +178,7 @@ LabelLoadData:
         Catch ex As System.Exception
             ChybaText = ex.Message
             Chyba = True
+            If mTransNumber > 0 Then FrmTransRollBack()
         End Try
 
         mCisZamKal = Nothing
@@ -297,6 +299,7 @@ SekundyFond:
             ' Cleared so no entry carries over into the next day.
             Vstup = Nothing
         Next ichar
+        Return True
     End Function
     ''' <summary>
     ''' Rolls back only while a transaction number is held, then sets it to -1 so a second call does

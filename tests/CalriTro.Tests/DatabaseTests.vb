@@ -188,4 +188,19 @@ Public Class DatabaseTests
         End Try
     End Sub
 
+    ' frmPlanCD's day table for a planned absence: one row per day, both ends included
+    <Fact>
+    Public Sub VstupPlanCDOp_InitShowTableDenNaRiadok()
+        Dim gl = Pripoj()
+        Try
+            Dim op As New VstupPlanCDOp
+            op.Init(gl.DBConnection, False, "", "", False)
+            Dim tab As DataTable = Nothing
+            Assert.True(op.InitShowTable("T-PL1", #3/4/2024#, #3/8/2024#, tab))
+            Assert.Equal({#3/4/2024#, #3/5/2024#, #3/6/2024#, #3/7/2024#, #3/8/2024#}, tab.Select().Select(Function(r) CDate(r("DatVRoku"))).ToArray())
+        Finally
+            gl.DBConnection.CloseConnection()
+        End Try
+    End Sub
+
 End Class
