@@ -29,10 +29,10 @@ Public Class VstupSZOp
             d.KodZak01 = r("KodZak01") & ""
             d.KodHS01 = r("KodHS01") & ""
             d.PrerusKoniec = r("PrerusKoniec") & ""
-            If r("IDVstup") Is DBNull.Value Then
+            If r("IDVstupDS") Is DBNull.Value Then
                 d.IDVstupDS = 0
             Else
-                d.IDVstupDS = r("IDVstup")
+                d.IDVstupDS = r("IDVstupDS")
             End If
             ' textPrerusZak exists only in the ClassSQL query, so it is read only when the class
             ' was built with NacitatDoplneneStlpce True.
@@ -641,7 +641,7 @@ Public Class VstupSZOp
 
     Public Overloads Overrides Function CreateCisCollection() As Collection
         Dim col As Collection = New Collection
-        Dim tmpSkup As Skupina
+        Dim tmpSkup As VstupSZ
         Dim r As DataRow
         For Each r In cisDataTable.Rows
             tmpSkup = CreateCisObj(r)
