@@ -67,7 +67,7 @@ Public Class XMLConf
         If node.FirstChild Is Nothing Then
             Return val
         End If
-        val = node.FirstChild.Value.ToString
+        val = If(node.FirstChild.Value, "")
 
         Return val
     End Function
@@ -92,7 +92,7 @@ Public Class XMLConf
         If n.FirstChild Is Nothing Then
             Return val
         End If
-        val = n.FirstChild.Value.ToString
+        val = If(n.FirstChild.Value, "")
         Return val
     End Function
 
@@ -165,11 +165,14 @@ Public Class XMLConf
     ''' Removes only the first match, with all its content. When nothing matches, nothing changes.
     ''' </summary>
     Public Function Delete(xpath As String) As Boolean
+        If root Is Nothing Then Return False
         Dim n As XmlNode = root.SelectSingleNode(xpath)
         If n IsNot Nothing Then
             n.RemoveAll()
             n.ParentNode.RemoveChild(n)
+            Return True
         End If
+        Return False
     End Function
 
 End Class
