@@ -62,16 +62,17 @@ Public Class XSamsprerOp
         If mDbConn.DBTransMSS IsNot Nothing Then cmd.Transaction = mDbConn.DBTransMSS
 
         Try
-            Dim dr As SqlDataReader = cmd.ExecuteReader()
+            Using dr As SqlDataReader = cmd.ExecuteReader()
 
             If dr.Read = False Then
                 ch = -2
             Else
                 If dr.Item("SHRprerKod") <> obj.SHRprerKod Then ch = -1
-                If dr.Item("SHRprerText1") <> obj.SHRprerText1 Then ch = -1
+                If dr.Item("SHRprerText1") & "" <> obj.SHRprerText1 Then ch = -1
             End If
 
             dr.Close()
+            End Using
 
             cmd = Nothing
 
