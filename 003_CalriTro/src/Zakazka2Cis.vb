@@ -44,8 +44,8 @@ Public Class Zakazka2CisOp
             cc.KodPrerus = CStr(r("KodPrerus"))
             cc.NazovZak = CStr(r("NazovZak") & "")
             cc.PoznZak = CStr(r("PoznZak") & "")
-            ' A NULL date becomes Nothing. InsertRecord and UpdateRecord map a Nothing ZakDo
-            ' back to NULL.
+            ' A NULL date becomes Nothing. InsertRecord and UpdateRecord map a Nothing ZakOd or
+            ' ZakDo back to NULL.
             If r("ZakOd") Is System.DBNull.Value Then
                 cc.ZakOd = Nothing
             Else
@@ -82,7 +82,7 @@ Public Class Zakazka2CisOp
 
         Try
 
-            Dim sqlDR As SqlDataReader = sqlComm.ExecuteReader
+            Using sqlDR As SqlDataReader = sqlComm.ExecuteReader
 
             If sqlDR.Read = False Then
                 '***** Objekt, s ktorym pracuje TabCtl je uz zmazany
@@ -91,10 +91,11 @@ Public Class Zakazka2CisOp
                 ' Both checks set the same -1, so the result does not tell which column
                 ' differs.
                 If sqlDR("KodZak") <> obj.KodZak Then ch = -1
-                If sqlDR("NazovZak") <> obj.NazovZak Then ch = -1
+                If sqlDR("NazovZak") & "" <> obj.NazovZak Then ch = -1
             End If
 
             sqlDR.Close()
+            End Using
             sqlComm = Nothing
 
         Catch ex As SqlException
@@ -160,8 +161,12 @@ Public Class Zakazka2CisOp
         Else
             myCommand.Parameters.AddWithValue("@PoznZak", o.PoznZak)
         End If
-        ' ZakOd has no Nothing-to-NULL mapping; only ZakDo below has one.
-        myCommand.Parameters.AddWithValue("@ZakOd", o.ZakOd)
+        ' A Nothing ZakOd or ZakDo is stored as NULL.
+        If o.ZakOd = Nothing Then
+            myCommand.Parameters.AddWithValue("@ZakOd", DBNull.Value)
+        Else
+            myCommand.Parameters.AddWithValue("@ZakOd", o.ZakOd)
+        End If
         If o.ZakDo = Nothing Then
             myCommand.Parameters.AddWithValue("@ZakDo", DBNull.Value)
         Else
@@ -207,7 +212,11 @@ Public Class Zakazka2CisOp
         Else
             myCommand.Parameters.AddWithValue("@PoznZak", o.PoznZak)
         End If
-        myCommand.Parameters.AddWithValue("@ZakOd", o.ZakOd)
+        If o.ZakOd = Nothing Then
+            myCommand.Parameters.AddWithValue("@ZakOd", DBNull.Value)
+        Else
+            myCommand.Parameters.AddWithValue("@ZakOd", o.ZakOd)
+        End If
         If o.ZakDo = Nothing Then
             myCommand.Parameters.AddWithValue("@ZakDo", DBNull.Value)
         Else
