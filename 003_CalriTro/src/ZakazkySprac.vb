@@ -367,19 +367,16 @@ Public Class ZakazkySprac
         Dim tmpTabVstupSZ As DataTable = vstupOp.cisDataTable
         ' Only entries of this job on the day itself start intervals. Next-day rows serve only as
         ' ends.
-        Dim rowsDatum() As DataRow = tmpTabVstupSZ.Select("VstupDat='" & Datum & "' AND KodZak01='" & KodZak & "'")
+        Dim rowsDatum() As DataRow = tmpTabVstupSZ.Select("VstupDat='" & Datum & "' AND KodZak01='" & Replace(KodZak, "'", "''") & "'")
         '
-        Dim ds As New DataSet
-        ds.Tables.Add(tmpTabVstupSZ)
-        ds.WriteXml("c:\tablezaden.xml")
 
         For Each RadekIntervaluVSTUP In rowsDatum
             Dim rowsDatumCas() As DataRow
             Dim datCas As DateTime = CDate(RadekIntervaluVSTUP.Item("VstupCas"))
-            ' The end of the interval is the employee's earliest entry with a later time of day,
-            ' searched across both loaded days.
-            sqlString = "OsCislo='" & RadekIntervaluVSTUP.Item("OsCislo") & "' AND " & " VstupCas > #12/30/1899  " & Format(datCas, "HH:mm:ss") & "#"
-            rowsDatumCas = tmpTabVstupSZ.Select(sqlString, "VstupCas ASC")
+            ' The end of the interval is the employee's next entry: a later time of day on the
+            ' same day, or else the earliest entry of the next day.
+            sqlString = "OsCislo='" & RadekIntervaluVSTUP.Item("OsCislo") & "' AND ((VstupDat='" & Datum & "' AND " & " VstupCas > #12/30/1899  " & Format(datCas, "HH:mm:ss") & "#) OR VstupDat='" & Datum2 & "')"
+            rowsDatumCas = tmpTabVstupSZ.Select(sqlString, "VstupDat ASC, VstupCas ASC")
             Dim rowsZam() As DataRow = memTZoznamZam.Select("OsCislo='" & RadekIntervaluVSTUP.Item("OsCislo") & "'")
             Dim zam As Zamestnanec
             ' zam stays Nothing unless exactly one employee row matches.
@@ -387,7 +384,7 @@ Public Class ZakazkySprac
                 zam = Me.mCisZamestnanci.CreateCisObj(rowsZam(0))
             End If
             ' Ak sa našil ïalší vstup zobrazí sa jeho interval èasu práce 
-            If rowsDatumCas.Length > 0 Then
+            If rowsDatumCas.Length > 0 AndAlso zam IsNot Nothing Then
                 FrmCreateCisObj(RadekIntervaluVSTUP, NVstup1, mCisVstupySZ)
                 FrmCreateCisObj(rowsDatumCas(0), NVstup2, mCisVstupySZ)
                 SpracujIntervalZak(Datum, KodZak, NVstup1, NVstup2, zam, PoslPrer, PredposPrer)
@@ -454,7 +451,7 @@ Public Class ZakazkySprac
         Dim vRow() As DataRow
         Dim NazovZak As String = ""
         ' NazovZak stays empty unless exactly one job row matches the code.
-        vRow = Me.memTZakazky.Select("KodZakazka='" & KodZakazka & "'")
+        vRow = Me.memTZakazky.Select("KodZakazka='" & Replace(KodZakazka, "'", "''") & "'")
         If vRow.Length = 1 Then
             NazovZak = vRow(0).Item("NazovZakazka")
         End If
@@ -468,16 +465,16 @@ Public Class ZakazkySprac
         Dim sOld As String = ""
         ' Day overview rows are keyed by employee, date and job. With more than one match neither
         ' branch below runs and the day row is left unchanged.
-        vRow = Me.TableDennyPrehlad.Select("OsCislo='" & zam.OsCislo & "' AND Datum='" & Format(Datum, "dd.MM.yyyy") & "' AND KodZakazka='" & KodZakazka & "'")
+        vRow = Me.TableDennyPrehlad.Select("OsCislo='" & zam.OsCislo & "' AND Datum='" & Format(Datum, "dd.MM.yyyy") & "' AND KodZakazka='" & Replace(KodZakazka, "'", "''") & "'")
         If vRow.Length = 1 Then
             sOld = vRow(0).Item("HodinyZakazka") & ""
         End If
         Dim TimeInterval As String
-        TimeInterval = HMTime.VypocetIntervalu(Zaciatok, Koniec, "")
+        TimeInterval = HMTime.VypocetIntervaluCezPolnoc(Zaciatok, Koniec, "")
         Dim TimeCelkom As String
         ' TimeInterval is this interval alone. TimeCelkom is computed with the day row's current
         ' value, which it then replaces.
-        TimeCelkom = HMTime.VypocetIntervalu(Zaciatok, Koniec, sOld)
+        TimeCelkom = HMTime.VypocetIntervaluCezPolnoc(Zaciatok, Koniec, sOld)
         If vRow.Length = 0 Then
             ' neexistuje zaznam pre den a zamestnanca
             Dim rowDenPr As DataRow
@@ -498,7 +495,7 @@ Public Class ZakazkySprac
         '  kontrola na cas         
         sOld = ""
         ' The summary has one row per employee and job for the whole run, not per day.
-        vRow = Me.TableSumarZakObd.Select("OsCislo='" & zam.OsCislo & "' AND KodZakazka='" & KodZakazka & "'")
+        vRow = Me.TableSumarZakObd.Select("OsCislo='" & zam.OsCislo & "' AND KodZakazka='" & Replace(KodZakazka, "'", "''") & "'")
         If vRow.Length = 1 Then
             sOld = vRow(0).Item("HodinyZakazka") & ""
         End If
