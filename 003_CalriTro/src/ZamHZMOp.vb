@@ -156,7 +156,7 @@ Public Class ZamHZMOp
 
     ''' <summary>
     ''' Shared by insert and update. Empty strings, values at or below zero and a Nothing date are
-    ''' sent as NULL. PoznHZM is sent as it is, so an empty note stays empty rather than NULL.
+    ''' sent as NULL. PoznHZM is never NULL: an empty or unset note is sent as an empty string.
     ''' </summary>
     Private Sub DoplnenieParametrov(ByRef cmd As SqlCommand, ByVal o As ZamHZM, ByVal Insert As Boolean)
 
@@ -188,7 +188,7 @@ Public Class ZamHZMOp
         Else
             cmd.Parameters.Add("@TrvanieHZM", CGlobalLibrary.OnlyTimeDB(o.TrvanieHZM))
         End If
-        cmd.Parameters.Add("@PoznHZM", o.PoznHZM)
+        cmd.Parameters.Add("@PoznHZM", o.PoznHZM & "")
         If o.ZmenaHZM = "" Then
             cmd.Parameters.Add("@ZmenaHZM", System.DBNull.Value)
         Else
