@@ -132,15 +132,15 @@ Public Class ZamIneGriOp
             ' Replaces every row with this employee, code and period by one new row. Without an
             ' open transaction, a failed insert leaves the delete in effect. No file is written
             ' here.
-            SQLstring = "DELETE " & mTableName & "  WHERE OsCislo = @OsCislo AND ZamIneGriKod=@ZamIneGriKod AND ZamIneGriObd=@ZamIneGriObd"
+            SQLstring = "DELETE " & mTableName & "  WHERE OsCislo = @OsCislo AND ZamIneGriKod=@ZamIneGriKod AND (ZamIneGriObd=@ZamIneGriObd OR (@ZamIneGriObd='' AND ZamIneGriObd IS NULL))"
             cmd = New SqlCommand
             cmd.Connection = mDbConn.DBConnMSS
             If Not (mDbConn.DBTransMSS Is Nothing) Then cmd.Transaction = mDbConn.DBTransMSS
             cmd.CommandText = SQLstring
             cmd.Parameters.AddWithValue("@OsCislo", o.OsCislo & "")
             cmd.Parameters.AddWithValue("@ZamIneGriKod", o.ZamIneGriKod & "")
-            ' Empty values are compared as '' with =, so rows stored with a NULL period, as
-            ' DoplnenieParametrov stores an empty one, never match.
+            ' An empty value also matches rows stored with a NULL period, as
+            ' DoplnenieParametrov stores an empty one.
             cmd.Parameters.AddWithValue("@ZamIneGriObd", o.ZamIneGriObd & "")
             cmd.ExecuteNonQuery()
 
@@ -172,7 +172,7 @@ Public Class ZamIneGriOp
         Dim cmd As SqlCommand
         '--------------------------------------------------------------------------------------------
         Try
-            SQLstring = "DELETE " & mTableName & "  WHERE OsCislo = @OsCislo AND ZamIneGriKod=@ZamIneGriKod AND ZamIneGriObd=@ZamIneGriObd"
+            SQLstring = "DELETE " & mTableName & "  WHERE OsCislo = @OsCislo AND ZamIneGriKod=@ZamIneGriKod AND (ZamIneGriObd=@ZamIneGriObd OR (@ZamIneGriObd='' AND ZamIneGriObd IS NULL))"
             cmd = New SqlCommand
             cmd.Connection = mDbConn.DBConnMSS
             If Not (mDbConn.DBTransMSS Is Nothing) Then cmd.Transaction = mDbConn.DBTransMSS
@@ -365,7 +365,11 @@ Public Class ZamIneGriOp
         End If
 
         cmd.Parameters.AddWithValue("@ZamIneGriEvidZam", o.ZamIneGriEvidZam)
-        cmd.Parameters.AddWithValue("@ZamIneGriEvidDC", o.ZamIneGriEvidDC)
+        If o.ZamIneGriEvidDC > Nothing Then
+            cmd.Parameters.AddWithValue("@ZamIneGriEvidDC", o.ZamIneGriEvidDC)
+        Else
+            cmd.Parameters.AddWithValue("@ZamIneGriEvidDC", DBNull.Value)
+        End If
 
 
     End Sub

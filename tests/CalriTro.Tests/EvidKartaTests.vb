@@ -45,4 +45,25 @@ Public Class EvidKartaTests
         End Try
     End Sub
 
+    ' a row of the card's table saved twice with no period (stored NULL) is replaced, not doubled
+    <Fact>
+    Public Sub ZamIneGri_RiadokBezObdobiaSaNahradi()
+        Dim gl = DatabaseTests.Pripoj()
+        Dim db = gl.DBConnection
+        Dim t = db.TransBegin()
+        Try
+            Dim gri As New ZamIneGriOp
+            gri.Init(db, False, "ZamIneGriKod = 'T-KURZ' AND OsCislo = 'T-EK3'")
+            For Each h In {"Zváranie", "BOZP"}
+                Assert.True(gri.DeleteInsertRecordRiadok(New ZamIneGri With {.ZamIneGriKod = "T-KURZ", .OsCislo = "T-EK3", .ZamIneGriHodnota1 = h, .ZamIneGriObd = "",
+                                                                              .ZamIneGriEvidDC = Now, .ZamIneGriDatumPoradie = Now}, 0))
+            Next
+            gri.LoadData()
+            Assert.Equal({"BOZP"}, gri.cisDataTable.Select().Select(Function(r) CStr(r("ZamIneGriHodnota1"))).ToArray())
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
 End Class
