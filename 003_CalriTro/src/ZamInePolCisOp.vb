@@ -290,6 +290,8 @@ Public Class ZamInePolCisOp
 			r("ZamInePolRiadok") = o.ZamInePolRiadok
 			r("ZamInePolStlpec") = o.ZamInePolStlpec
 			r("ZamInePolSirka") = o.ZamInePolSirka
+			If o.ZamInePolVyska < 0 Then r("ZamInePolVyska") = DBNull.Value Else r("ZamInePolVyska") = o.ZamInePolVyska
+			r("ZamInePolCiselnik") = o.ZamInePolCiselnik
 			r("ZamInePolPlatny") = o.ZamInePolPlatny
 			r("ZamIneSkupKodZoznam") = o.ZamIneSkupKodZoznam
 			r("ZamInePolUtaj") = o.ZamInePolUtaj
