@@ -51,7 +51,7 @@ Public Class ZamKategoria1Op : Inherits CBaseClass
         ' transaction, or it will not execute.
         If Not (mDbConn.DBTransMSS Is Nothing) Then Command.Transaction = mDbConn.DBTransMSS
         Try
-            Dim results As SqlDataReader = Command.ExecuteReader
+            Using results As SqlDataReader = Command.ExecuteReader
             Dim nerror As Boolean = False
             If Not results.Read Then
                 ChangeFlag = -2
@@ -61,12 +61,13 @@ Public Class ZamKategoria1Op : Inherits CBaseClass
                 If results("KodKategoria1") <> obj.KodKategoria1 Then
                     ChangeFlag = -1
                 End If
-                If results("NazovKategoria1") <> obj.NazovKategoria1 Then
+                If results("NazovKategoria1") & "" <> obj.NazovKategoria1 Then
                     ChangeFlag = -1
                 End If
 
             End If
             results.Close()
+            End Using
             Command = Nothing
         Catch ex As SqlException
             ' The tag reads ChangedValues, not the method name. Search logs for that text.
