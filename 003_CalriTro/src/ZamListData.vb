@@ -168,14 +168,14 @@ Public Class ZamListOp : Inherits CBaseClass
     Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
 
         Dim SQLstring As String = "UPDATE " & mTableName & " SET " & _
-        "Podriad=@Podriad" & _
-        " WHERE KodSkup = @KodSkup AND " & _
-        "OsCislo=@OsCislo"
+        "OsCisloL=@OsCisloL" & _
+        " WHERE " & _
+        "OsCislo=@OsCislo AND OsCisloL=@OsCisloL"
 
         Dim vysl As Boolean = False
         Dim cmd As SqlCommand
         cmd = New SqlCommand(SQLstring, mDbConn.DBConnMSS)
-        cmd.Parameters.Add("@KodSkup", o.KodSkup & "")
+        cmd.Parameters.Add("@OsCisloL", o.OsCisloL & "")
         cmd.Parameters.Add("@OsCislo", o.osCislo & "")
 
         DoplnenieParametrov(cmd, o, False)
