@@ -178,7 +178,7 @@ Public Class ZamOrgOp
     Private Sub DoplnenieParametrov(ByRef cmd As System.Data.SqlClient.SqlCommand, ByVal o As ZamOrg, ByVal Insert As Boolean)
         If Insert = True Then cmd.Parameters.Add("@OsCislo", o.OsCislo)
         cmd.Parameters.Add("@KodOrg", o.KodOrg)
-        cmd.Parameters.Add("@Podriad", o.Podriad)
+        cmd.Parameters.Add("@Podriad", o.Podriad & "")
     End Sub
     Public Overrides Function CreateCisCollection() As Collection
         Dim collCis As Collection
