@@ -152,16 +152,16 @@ End Function
     End Function
 
     ''' <summary>
-    ''' Empty values become SQL NULL: IDPrac 0, an empty KodPracCinn or ZmenaPrCinn, and a duration
-    ''' equal to Nothing. OsCislo, DatumPrCinn and PoznPrCinn are always sent as they are.
+    ''' Empty values become SQL NULL: IDPrac 0 or -1, an empty KodPracCinn or ZmenaPrCinn, and a duration
+    ''' equal to Nothing. OsCislo and DatumPrCinn are always sent as they are, and PoznPrCinn as a string.
     ''' </summary>
     Private Sub DoplnenieParametrov(ByRef cmd As SqlCommand, ByVal o As ZamPrCinn, ByVal Insert As Boolean)
         cmd.Parameters.Add("@OsCislo", o.OsCislo)
         cmd.Parameters.Add("@DatumPrCinn", o.DatumPrCinn)
-        If o.IDPrac = 0 Then cmd.Parameters.Add("@IDPrac", DBNull.Value) Else cmd.Parameters.Add("@IDPrac", o.IDPrac)
+        If o.IDPrac = 0 OrElse o.IDPrac = -1 Then cmd.Parameters.Add("@IDPrac", DBNull.Value) Else cmd.Parameters.Add("@IDPrac", o.IDPrac)
         If o.KodPracCinn = "" Then cmd.Parameters.Add("@KodPracCinn", DBNull.Value) Else cmd.Parameters.Add("@KodPracCinn", o.KodPracCinn)
         If o.TrvaniePrCinn = Nothing Then cmd.Parameters.Add("@TrvaniePrCinn", DBNull.Value) Else cmd.Parameters.Add("@TrvaniePrCinn", CGlobalLibrary.OnlyTimeDB(o.TrvaniePrCinn))
-        cmd.Parameters.Add("@PoznPrCinn", o.PoznPrCinn)
+        cmd.Parameters.Add("@PoznPrCinn", o.PoznPrCinn & "")
         If o.ZmenaPrCinn = "" Then cmd.Parameters.Add("@ZmenaPrCinn", DBNull.Value) Else cmd.Parameters.Add("@ZmenaPrCinn", o.ZmenaPrCinn)
 
     End Sub
@@ -194,12 +194,12 @@ End Function
 #End Region
 
     Public Overrides Function CreateCisCollection() As Collection
-        Dim cis As Collection, cisRow As DataRow, ss As Skupina
+        Dim cis As Collection, cisRow As DataRow, ss As ZamPrCinn
 
         cis = New Collection
 
         For Each cisRow In cisDataTable.Rows
-            ss = CType(CreateCisObj(cisRow), Skupina)
+            ss = CType(CreateCisObj(cisRow), ZamPrCinn)
             cis.Add(ss)
         Next
 
