@@ -116,7 +116,7 @@ Public Class ZamZaradenie3Op
         If r.Item("KodZaradenie3") <> obj.KodZaradenie3 Then
           RetVal = -1
         End If
-        If r.Item("NazovZaradenie3") <> obj.NazovZaradenie3 Then
+        If r.Item("NazovZaradenie3") & "" <> obj.NazovZaradenie3 Then
           RetVal = -1
         End If
       End If
@@ -129,6 +129,10 @@ Public Class ZamZaradenie3Op
     Catch ex As Exception
       ErrTxt = "ZamZaradenie3Op-ChangedValues"
       Throw New CDSException(ex.Message, ex, ErrTxt)
+    Finally
+      If Not r Is Nothing Then
+        r.Close()
+      End If
     End Try
 
     Return RetVal
