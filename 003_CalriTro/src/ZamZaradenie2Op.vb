@@ -46,7 +46,7 @@ Public Class ZamZaradenie2Op
   Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
     Dim qstring As String
     Dim Cmd As SqlCommand
-    Dim r As SqlDataReader
+    Dim r As SqlDataReader = Nothing
     Dim ErrTxt As String
     Dim RetVal As Integer = 0
 
@@ -67,7 +67,7 @@ Public Class ZamZaradenie2Op
         If r.Item("KodZaradenie2") <> obj.KodZaradenie2 Then
           RetVal = -1
         End If
-        If r.Item("NazovZaradenie2") <> obj.NazovZaradenie2 Then
+        If (r.Item("NazovZaradenie2") & "") <> obj.NazovZaradenie2 Then
           RetVal = -1
         End If
       End If
@@ -80,6 +80,10 @@ Public Class ZamZaradenie2Op
     Catch ex As Exception
       ErrTxt = "ZamZaradenie2Op-ChangedValues"
       Throw New CDSException(ex.Message, ex, ErrTxt)
+    Finally
+      If Not r Is Nothing Then
+        r.Close()
+      End If
     End Try
 
     Return RetVal
