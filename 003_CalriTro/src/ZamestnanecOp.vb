@@ -199,6 +199,8 @@ Public Class ZamestnanecOp
             newMsg = ex.Message
             funcName = "ZamestnanecOp-KontrolaCislaKarty"
             Throw New CDSException(newMsg, ex, funcName)
+        Finally
+            If Not dataReader Is Nothing AndAlso Not dataReader.IsClosed Then dataReader.Close()
         End Try
         Return Result
     End Function
@@ -238,6 +240,8 @@ Public Class ZamestnanecOp
             newMsg = ex.Message
             funcName = "ZamestnanecOp-KontrolaOsCisla"
             Throw New CDSException(newMsg, ex, funcName)
+        Finally
+            If Not dataReader Is Nothing AndAlso Not dataReader.IsClosed Then dataReader.Close()
         End Try
         Return Result
     End Function
@@ -281,6 +285,8 @@ Public Class ZamestnanecOp
             newMsg = ex.Message
             funcName = "ZamestnanecOp-KontrolaLoginu"
             Throw New CDSException(newMsg, ex, funcName)
+        Finally
+            If Not dataReader Is Nothing AndAlso Not dataReader.IsClosed Then dataReader.Close()
         End Try
         Return Result
     End Function
@@ -392,6 +398,8 @@ Public Class ZamestnanecOp
             newMsg = ex.Message
             funcName = "ZamestnanecOp-ChangedValues"
             Throw New CDSException(newMsg, ex, funcName)
+        Finally
+            If Not dataReader Is Nothing AndAlso Not dataReader.IsClosed Then dataReader.Close()
         End Try
         Return Result
     End Function
