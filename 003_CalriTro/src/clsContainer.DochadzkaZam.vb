@@ -644,10 +644,9 @@ Partial Public Class DochZam
                         End If
                         UzavPrerRow("Prekrocene") = ""
                         UzavPrerRow("PrekroceneTyp") = ""
-                        Dim LimitPrerUzavText As String = ""
                         Dim LimitPrerUzavSek As Integer = 0
                         If Not LimitPrerUzav = "" Then
-                            LimitPrerUzavSek = HMTime.StringToSek(LimitPrerUzavText)
+                            LimitPrerUzavSek = HMTime.StringToSek(LimitPrerUzav)
                             If LimitPrerUzavSek > 0 Then
                                 If SekundUzavPrer > LimitPrerUzavSek Then
                                     UzavPrerRow("Prekrocene") = ""
@@ -1367,7 +1366,7 @@ Partial Public Class DochZam
                             Dim nahrandy As String = HMTime.SekToString(HMTime.StringToSek(Nadcas) * -1)
 
                             If HMTime.StringToSek(HMTime.TimeDiff(LimFondNadc, TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("Fond") & "")) > HMTime.StringToSek(nahrandy) Then
-                                TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("OdpracovaneSum") = HMTime.TimeAdd(OdprBezNadcas, nahrandy)
+                                TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("OdpracovaneSum") = HMTime.TimeAdd(his18, nahrandy)
                                 TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("OdpracSDNadcasSum") = "Odpracované bez nadčasu: " & HMTime.FormatHHMM(OdprBezNadcas) & vbCrLf & "Odpracované s nadčasom: " & HMTime.FormatHHMM(LimFondNadc)
                                 Nadcas = "00:00"
                             End If
