@@ -79,7 +79,7 @@ Public Class PSPreddefOp
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
         Dim selST As String
         Dim Comm As SqlCommand
-        Dim DREader As SqlDataReader
+        Dim DREader As SqlDataReader = Nothing
 
         ChangedObject = 0
         selST = "SELECT * FROM PSPredDef" & " WHERE IDDEF=@IDDEF"
@@ -102,6 +102,8 @@ Public Class PSPreddefOp
             Throw New CDSException(SQLexc.Message, SQLexc, CN & "-" & "ChangedValues")
         Catch exc As Exception
             Throw New CDSException(exc.Message, exc, CN & "-" & "ChangedValues")
+        Finally
+            If Not DREader Is Nothing Then DREader.Close()
         End Try
     End Function
 
