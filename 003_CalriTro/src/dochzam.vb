@@ -344,9 +344,13 @@ Partial Public Class DochZam
         FrmCreateCisObj(TmpRow, mPrerPrichod, mCisPrerusenie)
 
         If Nastavenia.RozsPrerusZoznam <> "" AndAlso Nastavenia.RozsPrerusSumar <> "" Then
-            ' No count check runs before this lookup. If RozsPrerusSumar matches no row in
-            ' memTPrerusenie, the Select is empty and (0) throws.
-            TmpRow = memTPrerusenie.Select("KodPrerus='" & Nastavenia.RozsPrerusSumar & "'")(0) 'Pre objektu, ktore su casto volane..docasne zo ciselnika. Tie relevantne sa len nacitaju z DB po potiznuti Sync
+            ' If RozsPrerusSumar matches no row in memTPrerusenie, the Select is empty and InitB
+            ' returns False.
+            Dim RozsSumarArr() As DataRow = memTPrerusenie.Select("KodPrerus='" & Nastavenia.RozsPrerusSumar & "'")
+            If RozsSumarArr.Length = 0 Then
+                Return False
+            End If
+            TmpRow = RozsSumarArr(0) 'Pre objektu, ktore su casto volane..docasne zo ciselnika. Tie relevantne sa len nacitaju z DB po potiznuti Sync
             FrmCreateCisObj(TmpRow, mPrerRozsirenePrerusSumar, mCisPrerusenie)
         End If
 
