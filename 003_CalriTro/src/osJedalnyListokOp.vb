@@ -32,6 +32,7 @@ Inherits CBaseClass
 			jedal.Alergeny = r("Alergeny") & ""
             jedal.ObjedDenJL = r("ObjedDenJL")
 			jedal.ObjedCasJL = r("ObjedCasJL")
+			jedal.MaxPocet = r("MaxPocet")
 		Catch ex As SqlException
             Throw New CDSException(ex.Message, ex, "osJedalnyListokOp-CreateCisObj")
 		Catch ex As Exception
@@ -59,12 +60,12 @@ Inherits CBaseClass
 		Else
 			OrderString = ""
 		End If
-		' The clauses are appended to mSQL itself, so afterwards mSQL holds the full statement
-		' that was sent.
-		mSQL = mSQL & WhereString & OrderString
-		bd.LoadData(mSQL)
+		' The clauses are added to a copy, so mSQL keeps only the base query.
+		Dim FullSQL As String = mSQL & WhereString & OrderString
+		bd.LoadData(FullSQL)
 		mCisDataTable = bd.cisDataTable
         bd = Nothing
+        Return True
 	End Function
 
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
