@@ -45,10 +45,10 @@ Inherits CBaseClass
         Else
             OrderString = ""
         End If
-        mSQL = mSQL & WhereString & OrderString
-        bd.LoadData(mSQL)
+        bd.LoadData(mSQL & WhereString & OrderString)
         mCisDataTable = bd.cisDataTable
         bd = Nothing
+        Return True
     End Function
 
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
@@ -75,6 +75,7 @@ Inherits CBaseClass
             bdOp.UpdateRecord(o)
         End If
         bdOp = Nothing
+        Return True
     End Function
 
     Public Function InsertRecord(ByVal o As OSObjed, ByRef ID As Long) As Boolean
@@ -175,7 +176,7 @@ Inherits CBaseClass
         mWhereString = ""
         ' Orders join the menu on date and meal number only, so one order yields one row per
         ' matching menu item. MnozstvoVyd is NULL when the order has no osVydaj rows.
-        mSQL = "select osObjed.IDObj, osObjed.DatumObj, osObjed.OsCislo, z.Priezvisko + ' ' + z.meno as PriezMeno, z.KodOrg, osJedalnyListok.KodDruhStrava, osObjed.CisloJedlaJL, osJedalnyListok.PopisJL, osObjed.MnozstvoObj, " _
+        mSQL = "select osObjed.IDObj, osObjed.DatumObj, osObjed.OsCislo, z.Priezvisko + ' ' + z.meno as PriezMeno, z.KodOrg, osJedalnyListok.KodDruhStrava, osObjed.CisloJedlaJL, osJedalnyListok.PopisJL, osObjed.MnozstvoObj, osObjed.OsCisloPoslZmenaObj, osObjed.Zostatok, " _
                 & " (select sum(MnozstvoVyd) from osVydaj where osVydaj.IDObj = osObjed.IDObj) as MnozstvoVyd, " _
                 & " osDruhStrava.FarbaRGB  " _
                 & " from osObjed " _
