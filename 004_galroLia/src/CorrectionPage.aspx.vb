@@ -559,6 +559,10 @@ Public Class CorrectionPage
             Next
         Catch ex As Exception
             ZobrazInfo(ex.Message)
+            Try
+                Globallib.CloseDBConnection()
+            Catch
+            End Try
             Exit Sub
         End Try
         Try
