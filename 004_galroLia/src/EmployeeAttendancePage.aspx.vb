@@ -733,6 +733,8 @@ Public Class EmployeeAttendancePage
                 Session("user") = Nothing
             End Try
 
+        Catch ex As System.Threading.ThreadAbortException
+            Throw
         Catch ex As Exception
             Session("chyba") = ex.Message
             Response.Redirect("wpgDochError.aspx")
@@ -806,6 +808,8 @@ Public Class EmployeeAttendancePage
                 ' of mDoch1D are discarded.
                 lblStavAD.Text = mTableSumarDochAD.Rows(0)("rozdielsum") & ""
 
+            Catch ex As System.Threading.ThreadAbortException
+                Throw
             Catch ex As Exception
                 Session("chyba") = ex.Message
                 Response.Redirect("wpgDochError.aspx")
@@ -969,8 +973,8 @@ Public Class EmployeeAttendancePage
             Dim strDatum As String = Convert.ToString(DataBinder.Eval(e.Row.DataItem, "Datum"))
             If IsDate(strDatum) Then
                 ' Sundays are shaded grey across the same cells as errors, but only when Chyba is
-                ' empty.
-                If CDate(strDatum).DayOfWeek = DayOfWeek.Sunday AndAlso cChyba = "" Then
+                ' "0".
+                If CDate(strDatum).DayOfWeek = DayOfWeek.Sunday AndAlso cChyba = "0" Then
                     e.Row.Cells(InxC).BackColor = System.Drawing.Color.FromArgb(230, 230, 230)
 
                     For cnt1 = 0 To mZoznamChyba.Length - 1
@@ -1225,7 +1229,7 @@ Public Class EmployeeAttendancePage
                 cas1 = Mid(cas1, 2)
             End If
             cas1 = HMTimeSek.HMTimeSekToStringSek(HMTimeSek.StringSekToHMTimeSek(cas1)) & kor1
-            e.Row.Cells(dcO.IndexOf(colname) + 1).Text = cas1
+            e.Row.Cells(dcO.IndexOf(colname) + 2).Text = cas1
         End If
 
     End Sub
