@@ -365,8 +365,8 @@ Public Class Site
             newCookie.Values("lastvisit") = DateTime.Now.ToString()
             newCookie.Values("lang") = lang
             newCookie.Expires = DateTime.Now.AddDays(60)
-            ' Clear drops every cookie already queued on this response, not only galrolia.
-            Response.Cookies.Clear()
+            ' Remove drops only a galrolia cookie already queued on this response.
+            Response.Cookies.Remove("galrolia")
             Response.Cookies.Add(newCookie)
 
         Else
