@@ -137,10 +137,10 @@ Public Class wpgDochZamFilter
     End Sub
 
     Private Sub cmdDoVcera_Click(sender As Object, e As ImageClickEventArgs) Handles cmdDoVcera.Click
-        Dim xDatum As Date = DateSerial(Today.Year, Today.Month, 1)
+        Dim xDatum As Date = DateSerial(Today.AddDays(-1).Year, Today.AddDays(-1).Month, 1)
         txtDatumOd.Text = Format(xDatum, "dd.MM.yyyy")
         ' Ends on the day before today, so today 15.03 gives 01.03 to 14.03.
-        txtDatumDo.Text = Format(DateAdd(DateInterval.Day, -1, DateSerial(xDatum.Year, xDatum.Month, Today.Day)), "dd.MM.yyyy")
+        txtDatumDo.Text = Format(DateAdd(DateInterval.Day, -1, Today), "dd.MM.yyyy")
     End Sub
 
 
