@@ -19,8 +19,11 @@ Public Class wpgDownloadExcel
         End If
 
         ' The workbook must be stored in Session("wbexcel") before this page is requested; if it
-        ' is absent, wb is Nothing and SaveAs fails.
+        ' is absent, the user is sent back to the login page.
         Dim wb As XLWorkbook = CType(Session("wbexcel"), XLWorkbook)
+        If wb Is Nothing Then
+            Response.Redirect("~/login.aspx")
+        End If
 
         Response.Clear()
         Response.Buffer = True
