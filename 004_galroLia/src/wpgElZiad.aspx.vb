@@ -511,9 +511,9 @@ Public Class wpgElZiad
             e.Row.Cells(6).Text = Poznamka2(e.Row)
             If (e.Row.Cells(6).Text <> "") Then
                 If (Len(e.Row.Cells(6).Text) > 60) Then
+                    e.Row.Cells(6).ToolTip = e.Row.Cells(6).Text
                     e.Row.Cells(6).Text = Mid(e.Row.Cells(6).Text, 1, 60) & "..."
 
-                    e.Row.Cells(6).ToolTip = e.Row.Cells(6).Text
                 End If
             End If
         End If
@@ -867,7 +867,7 @@ Public Class wpgElZiad
                         dbZam.TableName = "dsZamKal"
 
                         dbZam.Init(GlobalObj.Globallib.DBConnection, False, "", "", False)
-                        WhereZ = "OsCislo='" + Replace(CStr(GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.OsCislo), "'", "''") & "' AND DatZamKalOd <='" + CGlobalLibrary.MakeSQLDateFormat(eDatum.Text) + "' " _
+                        WhereZ = "OsCislo='" + Replace(CStr(ViewState.Item("oscislo")), "'", "''") & "' AND DatZamKalOd <='" + CGlobalLibrary.MakeSQLDateFormat(eDatum.Text) + "' " _
                            & " AND (DatZamKalDo >='" + CGlobalLibrary.MakeSQLDateFormat(eDatumDo.Text) + "' " _
                            & " OR DatZamKalDo IS NULL)"
                         dbZam.WhereString = WhereZ
@@ -973,6 +973,10 @@ Public Class wpgElZiad
             dbZiadost = Nothing
         Catch ex As Exception
             ZobrazInfo(ex.Message)
+            Try
+                GlobalObj.Globallib.CloseDBConnection()
+            Catch ex2 As Exception
+            End Try
             Exit Sub
         End Try
 
