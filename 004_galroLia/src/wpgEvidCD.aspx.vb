@@ -106,7 +106,12 @@ Public Class wpgEvidCD
             ' days already processed are not undone here.
             ZapisPrerusenie(Me.ViewState("oscislo"), datumOd, datumDo)
         Catch ex As Exception
-            ZobrazInfo(ex.Message) : Exit Sub
+            ZobrazInfo(ex.Message)
+            Try
+                GlobalObj.Globallib.CloseDBConnection()
+            Catch
+            End Try
+            Exit Sub
         End Try
 
         Try
@@ -197,14 +202,15 @@ Public Class wpgEvidCD
         oVstupOpZap.Init(GlobalObj.Globallib.DBConnection, False, "", "", False)
         Dim iNoveId As Integer
         Dim DlzkaPrer As DateTime
-        ' DlzkaCeleDen and DlzkaPrer are declared outside the loop and never reset per day, so a
-        ' day whose schedule lookup finds no matching row reuses the previous day's length.
+        ' DlzkaCeleDen and DlzkaPrer are declared outside the loop and cleared at the start of each
+        ' day, so a day whose schedule lookup finds no matching row gets an empty length.
         Dim DlzkaCeleDen As DateTime
         ' Both ends are inclusive: from the 1st to the 5th, DateDiff is 4 and i runs 0 to 4, five
         ' days. If DatDo is earlier than DatOd the loop runs zero times and nothing is written.
         For i As Integer = 0 To DateDiff(DateInterval.Day, DatOd, DatDo)
             Dim xDatum As DateTime = DateAdd(DateInterval.Day, i, DatOd)
             Dim bPrerus As Boolean = True
+            DlzkaCeleDen = Nothing : DlzkaPrer = Nothing
 
             xPrerus = New Vstup
             xPrerus.OsCislo = OsCislo
