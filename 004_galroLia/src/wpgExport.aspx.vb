@@ -224,6 +224,8 @@ Public Class wpgExport
                     End Using
                 End Using
 
+            Else
+                Globallib.CloseDBConnection()
             End If
         End If
     End Sub
