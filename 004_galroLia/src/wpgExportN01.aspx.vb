@@ -31,6 +31,10 @@ Public Class wpgExportN01
                 Dim tableNadcas As DataTable
                 ' The table is prepared elsewhere and handed over through the session.
                 tableNadcas = CType(Session("tableNadcas"), DataTable)
+                If tableNadcas Is Nothing Then
+                    Response.Redirect("~/logout.aspx")
+                    Return
+                End If
 
                 wb.AddWorksheet("ExportPayroll")
 
