@@ -361,6 +361,10 @@ Public Class wpgKorekciaNadcas
             End If
         Catch ex As Exception
             ZobrazInfo(ex.Message)
+            Try
+                Globallib.CloseDBConnection()
+            Catch
+            End Try
             Exit Sub
         End Try
 
