@@ -142,6 +142,7 @@ Public Class wpgNadcas
             End If
             'Pre nastavenia potrebujeme mat zoznam UO pristupnych programu v tabuľke
 
+            Try
             Dim qOper As New CalriTro.OrgStruktOp()
 
             With qOper
@@ -187,11 +188,13 @@ Public Class wpgNadcas
 
                 cboSku.DataBind()
             End With
+            Finally
             ' A failed close is only shown on the page and does not stop it from rendering.
             Try
                 GlobalObj.Globallib.CloseDBConnection()
             Catch ex As Exception
                 ZobrazInfo(ex.Message)
+            End Try
             End Try
         End If
 
@@ -211,10 +214,11 @@ Public Class wpgNadcas
             Dim chyba As String = ""
 
             Dim ArrayL As New ArrayList
-            ' If loading employees fails, the error is only logged, and an empty table is still
-            ' bound and stored.
+            ' If loading employees fails, the error is logged and then reported like any other
+            ' processing error.
             If GlobalObj.Globallib.NacitanieZamestnancov(ArrayL, chyba, "", "", Me.cboOrg.SelectedValue, Me.cboSku.SelectedValue, "", CDate(txtDatumOd.Text), CDate(txtDatumDo.Text), "") = False Then
                 FileLogger.WriteLog(chyba)
+                Throw New Exception(chyba)
             Else
 
                 For Each polozka As Zamestnanec In ArrayL
