@@ -241,6 +241,7 @@ Partial Class wpgPlanCD
             Dim lsErr As String = ""
             If Not oOp.ZapisPlanZaObdobie(oZam, cboPrerusenia.SelectedValue, CDate(eDatumOd.Text), CDate(eDatumDo.Text), lsErr) Then
                 ZobrazInfo(Globallib.PrelozTextSlovnik("Pri zaevidovaní prerušenia došlo k chybe: " & lsErr, ""))
+                Globallib.CloseDBConnection()
                 Exit Sub
             End If
             ZobrazInfo(Globallib.PrelozTextSlovnik("Plánované prerušenie bolo zaevidované", ""), True)
@@ -250,6 +251,10 @@ Partial Class wpgPlanCD
             gridPrehlad.DataBind()
         Catch ex As Exception
             ZobrazInfo(ex.Message)
+            Try
+                Globallib.CloseDBConnection()
+            Catch
+            End Try
             Exit Sub
         End Try
         Try
