@@ -328,7 +328,7 @@ Public Class wpgPrerus
                 Dim script As New Text.StringBuilder()
                 script.Append("<span>")
                 script.Append("&nbsp;&nbsp;")
-                script.Append("</script>")
+                script.Append("</span>")
                 Dim sp As New HtmlGenericControl("span") With {
                     .InnerHtml = script.ToString()
                 }
