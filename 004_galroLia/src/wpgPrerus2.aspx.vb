@@ -52,6 +52,7 @@ Public Class wpgPrerus2
             Response.Redirect("wpgDochError.aspx")
             Exit Sub
         End If
+        Try
 
         Zam = New CalriTro.Zamestnanec
         CalriTro.CGlobalLibrary.NacitajZam(GlobalObj.Globallib.DBConnection, OsCislo, Zam)
@@ -148,12 +149,14 @@ Public Class wpgPrerus2
 
         vstup = Nothing
 
+        Finally
         ' A failure to close the connection is shown in the info panel instead of failing the
         ' page.
         Try
             GlobalObj.Globallib.CloseDBConnection()
         Catch ex As Exception
             ZobrazInfo(ex.Message)
+        End Try
         End Try
 
     End Sub
