@@ -124,6 +124,7 @@ Public Class wpgPrerusDelete
             Dim idVstupCislo As Long
             If Not Long.TryParse(CStr(ViewState("idvstup")), idVstupCislo) Then
                 ZobrazInfo("Chyba pri načítaní parametrov")
+                GlobalObj.Globallib.CloseDBConnection()
                 Exit Sub
             End If
             vstupOp.WhereString = "IDVstup=" & idVstupCislo
@@ -153,6 +154,8 @@ Public Class wpgPrerusDelete
                 End If
             Else
                 ZobrazInfo("Prerušenie sa nepodarilo načítať.")
+                GlobalObj.Globallib.CloseDBConnection()
+                Exit Sub
             End If
             vstupOp = Nothing
 
@@ -160,6 +163,10 @@ Public Class wpgPrerusDelete
             ' On an error the method returns before the close script is registered, so the popup
             ' stays open and shows the message.
             ZobrazInfo(ex.Message)
+            Try
+                GlobalObj.Globallib.CloseDBConnection()
+            Catch
+            End Try
             Exit Sub
         End Try
         Try
