@@ -249,6 +249,10 @@ Public Class wpgPrerusDetail
 
         Catch ex As Exception
             ZobrazInfo(ex.Message)
+            Try
+                Globallib.CloseDBConnection()
+            Catch
+            End Try
             Exit Sub
         End Try
 
