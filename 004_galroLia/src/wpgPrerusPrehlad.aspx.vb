@@ -54,6 +54,7 @@ Public Class wpgPrerusPrehlad
             Exit Sub        ' ak je chybne pripojenie
         End If
 
+        Try
         If Not IsPostBack Then
             ' naplnit cbo pre zobrazenie organizacnej struktury
             Dim opOrgStrukt As New OrgStruktOp
@@ -83,9 +84,9 @@ Public Class wpgPrerusPrehlad
         ' naplnenie zamestnancov
         Dim dtZam As New DataTable
         ' The employee list is rebuilt on every request from the current department and dates, so
-        ' a department change on postback narrows it. Both date boxes must hold dates, or CDate
-        ' raises here.
-        If GlobalObj.Globallib.NacitanieZamestnancovDT(dtZam, sError, "", "", cboOrg.SelectedValue, CDate(eDatumOd.Text), CDate(eDatumDo.Text)) Then
+        ' a department change on postback narrows it. A date box that holds no date counts as
+        ' today here.
+        If GlobalObj.Globallib.NacitanieZamestnancovDT(dtZam, sError, "", "", cboOrg.SelectedValue, If(IsDate(eDatumOd.Text), CDate(eDatumOd.Text), Date.Today), If(IsDate(eDatumDo.Text), CDate(eDatumDo.Text), Date.Today)) Then
             Dim drNew As DataRow
             drNew = dtZam.NewRow()    'novy prazdny prvok
             drNew("OsCislo") = ""
@@ -171,11 +172,13 @@ Public Class wpgPrerusPrehlad
         gridPrehlad.DataBind()
 
         '------------------------------------------------------------------------------------------------------
-        Try
-            ' A failure to close is shown in the info area and does not stop the page.
-            GlobalObj.Globallib.CloseDBConnection()
-        Catch ex As Exception
-            ZobrazInfo(ex.Message)
+        Finally
+            Try
+                ' A failure to close is shown in the info area and does not stop the page.
+                GlobalObj.Globallib.CloseDBConnection()
+            Catch ex As Exception
+                ZobrazInfo(ex.Message)
+            End Try
         End Try
         '----------------------------------------------------------------------------------------------------
 
