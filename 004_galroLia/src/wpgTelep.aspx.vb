@@ -332,7 +332,7 @@ Public Class wpgTelep
                     ' For the current year the loop stops before the current month, which is
                     ' filled after the loop from live processing.
                     If mRok < Date.Today.Year Then
-                        mI2 = 12
+                        mI2 = 13
                     Else
                         mI2 = Date.Today.Month
                     End If
