@@ -90,6 +90,7 @@ Public Class wpgZmenaCislaKarty
             Dim PovolEditCisloKarty As String = ConfigurationManager.AppSettings.Item("PovolEditCisloKarty") & ""
             If PovolEditCisloKarty = "2" Then zamOp.OpravaCisloKarty2(Globallib.Nastavenia.NastaveniaPrihlasZam.OsCislo, eCisloKarty.Text)
             If PovolEditCisloKarty = "1" Then zamOp.OpravaCislaKarty(Globallib.Nastavenia.NastaveniaPrihlasZam.OsCislo, eCisloKarty.Text)
+            If PovolEditCisloKarty <> "1" AndAlso PovolEditCisloKarty <> "2" Then Exit Sub
         Catch ex As CDSException
             Session("chyba") = ex.Message()
             Response.Redirect("wpgDochError.aspx")
