@@ -48,6 +48,7 @@ Public Class wpgZmenaHesla
 
             Dim codedpwd As String = CGlobalLibrary.CodeDecodePwdZam(True, eHeslo1.Text)
             zam.OpravaHesla(GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.OsCislo, codedpwd)
+            GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.Heslo = eHeslo1.Text
         Catch cex As CDSException
             Session("chyba") = cex.Message()
             Response.Redirect("wpgDochError.aspx")

@@ -5,8 +5,9 @@ Imports System.Web.UI.WebControls
 Imports CalriTro
 
 ''' <summary>
-''' Sign-in (login.aspx) against the SVYDO database of the SQL Server stand-in (stubs/start-db
-''' starts it before the tests): the licence check of dsSC runs before any password is looked at.
+''' Sign-in (login.aspx) and the password change (wpgZmenaHesla.aspx) against the SVYDO database
+''' of the SQL Server stand-in (stubs/start-db starts it before the tests): the licence check of
+''' dsSC runs before any password is looked at.
 ''' </summary>
 Public Class PrihlasenieTests
 
@@ -44,6 +45,25 @@ Public Class PrihlasenieTests
         galroLia.GlobalObj.Globallib = gl
     End Sub
 
+    ' wpgZmenaHesla.aspx with the controls its markup declares
+    Private Class HesloStranka
+        Inherits galroLia.wpgZmenaHesla
+        Public Sub New(povodne As String, nove As String)
+            eHesloPov = New TextBox With {.Text = povodne}
+            eHeslo1 = New TextBox With {.Text = nove}
+            eHeslo2 = New TextBox With {.Text = nove}
+            lblHesloPov = New Label : lblHeslo1 = New Label : lblHeslo2 = New Label
+            cmdOK = New Button
+            lblInfo = New UI.HtmlControls.HtmlGenericControl("div")
+            fieldInfo = New UI.HtmlControls.HtmlGenericControl("fieldset")
+            lblInfoText = New Label
+        End Sub
+        Public Function Zmen() As String
+            cmdOK_Click(Nothing, EventArgs.Empty)
+            Return lblInfoText.Text
+        End Function
+    End Class
+
     Private Shared Function Stranka() As LoginStranka
         HttpContext.Current = Nothing
         Return New LoginStranka
@@ -63,6 +83,19 @@ Public Class PrihlasenieTests
         Relacia("zle")
         Assert.False(p.Kontrola())
         Assert.Contains("Login failed", p.Info)
+    End Sub
+
+    ' an employee that is not in SVYDO, so the UPDATE of the password changes no row
+    <Fact>
+    Public Sub ZmenaHesla_DruhaZmenaVTejIstejRelacii_PrijmeNoveHeslo()
+        HttpContext.Current = Nothing
+        Dim p1 As New HesloStranka("stare", "nove")
+        Dim p2 As New HesloStranka("nove", "tretie")
+        Relacia("svydo")
+        galroLia.GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.OsCislo = "nie-je-v-db"
+        galroLia.GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.Heslo = "stare"
+        Assert.Equal("Heslo bolo zmenené.", p1.Zmen())
+        Assert.Equal("Heslo bolo zmenené.", p2.Zmen())
     End Sub
 
 End Class
