@@ -68,11 +68,11 @@ Public Class AfrmOkZrusit
     Private Sub PaintGroupBox(ByRef g As System.Drawing.Graphics)
         Dim p As New Pen(Color.DarkGray, 1)
         'lavy
-        Me.CreateGraphics.DrawLine(p, Me.ClientSize.Width - Me.cmdPotvrd.Width - 17, 4, Me.ClientSize.Width - Me.cmdPotvrd.Width - 17, Me.ClientSize.Height - 4)
-        p = Nothing
+        g.DrawLine(p, Me.ClientSize.Width - Me.cmdPotvrd.Width - 17, 4, Me.ClientSize.Width - Me.cmdPotvrd.Width - 17, Me.ClientSize.Height - 4)
+        p.Dispose()
         p = New Pen(Color.White, 1)
-        Me.CreateGraphics.DrawLine(p, Me.ClientSize.Width - Me.cmdPotvrd.Width - 16, 4, Me.ClientSize.Width - Me.cmdPotvrd.Width - 16, Me.ClientSize.Height - 3)
-        p = Nothing
+        g.DrawLine(p, Me.ClientSize.Width - Me.cmdPotvrd.Width - 16, 4, Me.ClientSize.Width - Me.cmdPotvrd.Width - 16, Me.ClientSize.Height - 3)
+        p.Dispose()
     End Sub
 
     Private Sub frmCParam_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
