@@ -240,12 +240,22 @@ Public Class CPrintDZ1a
         End If
     End Function
 
+    Private Function JeDalsiZam() As Boolean
+        For ii As Integer = mItmZam To mTableSumarDoch.Rows.Count - 1
+            If mPrintTableZam.Select("OsCislo='" & mTableSumarDoch.Rows(ii)("OsCislo") & "'").Length = 1 Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
     Private Sub PrintCiaraPodHlavickou(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim pn As New Pen(Color.Black, 2)
         Dim mYi As Integer
         mYi = mY
         e.Graphics.DrawLine(pn, PrintDocument1.DefaultPageSettings.Margins.Left, mYi _
                             , mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, mYi)
+        pn.Dispose()
     End Sub
 
 
@@ -856,6 +866,7 @@ Public Class CPrintDZ1a
                     pn = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(pn, PrintDocument1.DefaultPageSettings.Margins.Left, YHlav _
                                     , mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, YHlav)
+                    pn.Dispose()
                 End If
                 If GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "1" Then
                     YHlav = YHlav + 3
@@ -1170,6 +1181,8 @@ Public Class CPrintDZ1a
                                 e.Graphics.DrawString(s, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(ii), mY + MedzeraDP)
                             End If
                         Next
+                        If PozadieColor IsNot Brushes.Black Then PozadieColor.Dispose()
+                        If PozadieC AndAlso PozadieFarba IsNot Brushes.White Then PozadieFarba.Dispose()
                     End If
 
                     ' Y keeps the top of the row for the vertical lines drawn below.
@@ -1183,6 +1196,7 @@ Public Class CPrintDZ1a
                             If (CDate(mDrDennyPrehlad(mItmDennyPrehlad)("Datum"))).DayOfWeek = DayOfWeek.Sunday Then
                                 pn = New Pen(Color.Black, 2)
                                 e.Graphics.DrawLine(pn, .Margins.Left, mY, mMaxRight, mY)
+                                pn.Dispose()
                             Else
                                 e.Graphics.DrawLine(Pens.Black, .Margins.Left, mY, mMaxRight, mY)
                             End If
@@ -1231,6 +1245,7 @@ Public Class CPrintDZ1a
                     pn = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(pn, PrintDocument1.DefaultPageSettings.Margins.Left, YHlav _
                                         , mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, YHlav)
+                    pn.Dispose()
                 End If
 
                 Dim mXPrerusSumar As Integer = PrintDocument1.DefaultPageSettings.Margins.Left
@@ -1328,6 +1343,7 @@ Public Class CPrintDZ1a
                                     pn = New Pen(Color.Black, 2)
                                     e.Graphics.DrawLine(pn, PrintDocument1.DefaultPageSettings.Margins.Left, YHlav _
                                                         , mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, YHlav)
+                                    pn.Dispose()
                                 End If
                                 If mPageRestloaded Then
                                     YHlav = YHlav + 5
@@ -1339,10 +1355,8 @@ Public Class CPrintDZ1a
 
                                     With PrintDocument1.DefaultPageSettings
                                         Dim PocetZobrazRiadkov As Integer
-                                        ' The reserved height depends on cPocetRiadkov. That local
-                                        ' starts at 0 on every page, so it counts only when the
-                                        ' absence summary was laid out in this same call.
-                                        If cPocetRiadkov > 0 Then
+                                        ' The reserved height covers one line per supplement row.
+                                        If PocetVypripl > 0 Then
                                             PocetZobrazRiadkov = PocetVypripl * vyskaTextuHlavicky + 5
                                         Else
                                             PocetZobrazRiadkov = 0
@@ -1439,11 +1453,11 @@ Public Class CPrintDZ1a
                 mItmDennyPrehlad = 0
                 mItmSumarPrerus = 0
                 mItmSumarPripl = 0
-                ' With an employee table, the job ends once as many employees were printed as the
-                ' table has rows. With a single personal number it ends after that employee.
+                ' With an employee table, the job ends once no further listed employee remains.
+                ' With a single personal number it ends after that employee.
                 ' Otherwise it ends after the last summary row.
                 If Not mPrintTableZam Is Nothing Then
-                    If mItmZamVytlaceny < mPrintTableZam.Rows.Count Then
+                    If JeDalsiZam() Then
                         'ak neuz boli vytlacene vsetky zaznamy z table
                         e.HasMorePages = True
                         Exit Sub
@@ -1603,7 +1617,7 @@ Public Class CPrintDZ1a
         If VelkostX > mPageWidth Then
             x = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            x = (mPageWidth - VelkostX) / 2
+            x = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - VelkostX) / 2
         End If
         y = PrintDocument1.DefaultPageSettings.Margins.Top + 21
         G.DrawString(mNadpis1Zostavy, mFontNadpis1Zostavy _
