@@ -202,7 +202,7 @@ Public Class CPrintDZ1c
         ' Right edge of the last column, 380 in the example above, equal to the last X entry.
         mMaxRight = mXTabul1palc(mWTabul1palc.GetUpperBound(0)) + mWTabul1palc(mWTabul1palc.GetUpperBound(0))
 
-        Dim myBrush As New SolidBrush(Color.DeepSkyBlue)
+        Dim myBrush As SolidBrush
 
         mCisloStrany += 1
         ' Every page is counted, whether drawn or not, so page numbers in a partial print match
@@ -264,9 +264,11 @@ Public Class CPrintDZ1c
                 End If
             End If
             If xFind = True Then
-                While mItmDen < mPocetDni
-                    mDatum = DateAdd(DateInterval.Day, mItmDen, DatumOd)
-                    mItmDen += 1
+                While mItmDen < mPocetDni OrElse mItmTabul1 > 0
+                    If mItmTabul1 = 0 Then
+                        mDatum = DateAdd(DateInterval.Day, mItmDen, DatumOd)
+                        mItmDen += 1
+                    End If
                     Dim xZamx As New CalriTro.Zamestnanec
                     Dim mc As Object = Nothing
                     CGlobalFrm.NacitajZam(mc, mTableSumarDoch.Rows(mItmZam)("OsCislo"), xZamx)
@@ -393,6 +395,7 @@ Public Class CPrintDZ1c
                         Dim xPenL As Pen
                         xPenL = New System.Drawing.Pen(Color.Black, 2)
                         evt.Graphics.DrawLine(xPenL, PrintDocument1.DefaultPageSettings.Margins.Left, hY, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, hY)
+                        xPenL.Dispose()
                     End If
 
                     If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "1" Then
@@ -438,6 +441,7 @@ Public Class CPrintDZ1c
                             If mDrTabul1(mItmTabul1)("SUMAR") & "" <> "" Then
                                 myBrush = New SolidBrush(Color.DeepSkyBlue)
                                 evt.Graphics.FillRectangle(myBrush, New Rectangle(mXTabul1palc(1), mY + pPlusVrDatum, mWTabul1palc(1), (xDisplay - 1)))
+                                myBrush.Dispose()
                             End If
 
                             xStr = mDrTabul1(mItmTabul1)("PRER") & ""
@@ -463,6 +467,7 @@ Public Class CPrintDZ1c
                                 If mDrTabul1(mItmTabul1)("SUMAR") & "" <> "" Then
                                     myBrush = New SolidBrush(Color.DeepSkyBlue)
                                     evt.Graphics.FillRectangle(myBrush, New Rectangle(mXTabul1palc(iy), mY + pPlusVrDatum, mWTabul1palc(iy), (xDisplay - 1)))
+                                    myBrush.Dispose()
                                 End If
 
                                 xStr = mDrTabul1(mItmTabul1)(mTableShow1.Columns(iy).ColumnName) & ""
@@ -564,11 +569,11 @@ Public Class CPrintDZ1c
                     mItmTabul1 = 0
 
                     ' Every day begins on a new page. With a table of employees, the job ends once
-                    ' as many employees are finished as the table has rows. With no filter, it
+                    ' no further selected employee remains. With no filter, it
                     ' ends once all rows of mTableSumarDoch are passed. With one personal number,
                     ' it ends after that employee's last day.
                     If mPrintTableZam IsNot Nothing Then
-                        If mItmZamVytlaceny < mPrintTableZam.Rows.Count Then
+                        If JeDalsiZam() Then
                             evt.HasMorePages = True
                             Exit Sub
                         End If
@@ -611,6 +616,7 @@ Public Class CPrintDZ1c
             If Fill Then
                 Dim myBrush As New SolidBrush(Color.DeepSkyBlue)
                 g.FillRectangle(myBrush, New Rectangle(mXTabul1palc(index), sy - 1, mWTabul1palc(index), (VyskaRiadku - 2)))
+                myBrush.Dispose()
             End If
             ' The centring is measured with f, but the text is drawn with mFontHlavUdajovTabul1.
             ' The callers pass that same font, so the two agree.
@@ -624,6 +630,7 @@ Public Class CPrintDZ1c
         mPenL = New System.Drawing.Pen(Color.Black, 2)
         y = mY
         e.Graphics.DrawLine(mPenL, PrintDocument1.DefaultPageSettings.Margins.Left, y, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, y)
+        mPenL.Dispose()
     End Sub
     ''' <summary>
     ''' Returns the full name and sets OrgUtvarZam to the organisation unit code. When no employee
@@ -745,11 +752,20 @@ Public Class CPrintDZ1c
         If xSirka > mPageWidth Then
             PosunX = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            PosunX = (mPageWidth - xSirka) / 2
+            PosunX = (mPageWidth - xSirka) / 2 + PrintDocument1.DefaultPageSettings.Margins.Left
         End If
         vyska = PrintDocument1.DefaultPageSettings.Margins.Top + 21
         G.DrawString(mNadpis1Zostavy, xFont, Brushes.Black, PosunX, vyska)
     End Sub
+
+    Private Function JeDalsiZam() As Boolean
+        For ii As Integer = mItmZam To mTableSumarDoch.Rows.Count - 1
+            If mPrintTableZam.Select("OsCislo='" & mTableSumarDoch.Rows(ii)("OsCislo") & "'").Length = 1 Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
 
     Public Sub PrintPata1(ByVal G As Graphics)
         Dim PosunX As Integer
