@@ -279,6 +279,15 @@ Public Class CPrintDZ1d
 
     End Function
 
+    Private Function JeDalsiZam() As Boolean
+        For ii As Integer = mItmZam To mTableSumarDoch.Rows.Count - 1
+            If mPrintTableZam.Select("OsCislo='" & mTableSumarDoch.Rows(ii)("OsCislo") & "'").Length = 1 Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
     Private Sub PrintCiaraPodHlavickou(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
 
         Dim g As Drawing.Graphics = e.Graphics
@@ -287,6 +296,7 @@ Public Class CPrintDZ1d
         Dim mY As Integer = mMY
 
         g.DrawLine(pen, PrintDocument1.DefaultPageSettings.Margins.Left, mY, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, mY)
+        pen.Dispose()
 
     End Sub
 
@@ -658,6 +668,7 @@ Public Class CPrintDZ1d
                 If Tlac Then
                     Dim pen As New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(pen, PrintDocument1.DefaultPageSettings.Margins.Left, mY, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, mY)
+                    pen.Dispose()
                 End If
 
 
@@ -827,6 +838,8 @@ Public Class CPrintDZ1d
 
                         If JeJedenColor Then e.Graphics.FillRectangle(mColorFill, New Rectangle(mXDennyPrehladpalc(1), mMY + 1, mWDennyPrehladpalc(1), VyskaRiadka))
                         e.Graphics.DrawString(Str, mFontUdajovDennyPrehlad, mColor, mXDennyPrehladpalc(1), mMY + mMedzeraRiadka)
+                        If mColor IsNot Brushes.Black Then mColor.Dispose()
+                        If mColorFill IsNot Nothing AndAlso mColorFill IsNot Brushes.White Then mColorFill.Dispose()
 
                         'Write Prac.Doba
                         If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "1" Then
@@ -1004,8 +1017,9 @@ Public Class CPrintDZ1d
                         If Tlac Then
                             ' A thicker line under Sunday separates the weeks.
                             If CDate(mDrDennyPrehlad(mItmDennyPrehlad).Item("Datum")).DayOfWeek = DayOfWeek.Sunday Then
-                                Dim pen As New Pen(Color.Black, 2)
-                                e.Graphics.DrawLine(pen, .Margins.Left + cPosunTabVlavo, mMY, mMaxRight, mMY)
+                                Using pen As New Pen(Color.Black, 2)
+                                    e.Graphics.DrawLine(pen, .Margins.Left + cPosunTabVlavo, mMY, mMaxRight, mMY)
+                                End Using
                             Else
                                 e.Graphics.DrawLine(Pens.Black, .Margins.Left + cPosunTabVlavo, mMY, mMaxRight, mMY)
                             End If
@@ -1050,6 +1064,7 @@ Public Class CPrintDZ1d
                 If Tlac Then
                     Dim pen As New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(pen, PrintDocument1.DefaultPageSettings.Margins.Left, mY, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, mY)
+                    pen.Dispose()
                 End If
 
 
@@ -1225,12 +1240,12 @@ Public Class CPrintDZ1d
                 mItmDennyPrehlad = 0
                 mItmSumarPrerus = 0
 
-                ' With a list of employees, printing stops when as many employees have been
-                ' printed as the list has rows. With no filter, every remaining employee
+                ' With a list of employees, printing stops when no listed employee remains.
+                ' With no filter, every remaining employee
                 ' starts on a new page. With a single OsCislo, the job ends after that
                 ' employee.
                 If Not mPrintTableZam Is Nothing Then
-                    If mItmZamVytlaceny < mPrintTableZam.Rows.Count Then
+                    If JeDalsiZam() Then
                         e.HasMorePages = True
                         Exit Sub
                     End If
@@ -1524,7 +1539,11 @@ Public Class CPrintDZ1d
             ypos = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.Global.gFontHlavUdajovA6B.GetHeight(G) - 1
         End If
 
-        xpos = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - 80
+        If Not PrintDocument1.DefaultPageSettings.Landscape Then
+            xpos = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - 80
+        Else
+            xpos = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Right - 80
+        End If
         'Datum, cas
 
         If Main.GlobalLib.Nastavenia.NastaveniaTLZ2.TlacDatumCas = "1" Then
