@@ -351,6 +351,8 @@ Public Class CPrintDZ2
         e.Graphics.DrawLine(mTlac, PrintDocument1.DefaultPageSettings.Margins.Left,
                             Y, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, Y)
 
+        mTlac.Dispose()
+
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
@@ -469,7 +471,7 @@ Public Class CPrintDZ2
 
                 ' Page break when the row bottom passes 95% of the page bottom. Example:
                 ' mPageHeight 750 and top margin 50 give a limit of 760.
-                If mY > 0.95 * (mPageHeight + .Margins.Top) Then
+                If mY > 0.95 * (mPageHeight + .Margins.Top) AndAlso mItm < mTableShow.Rows.Count Then
 
                     ' A drawn page that is full ends this event. mItm already points at the next
                     ' row, so the next PrintPage call continues there.
@@ -574,7 +576,7 @@ Public Class CPrintDZ2
         If mWidthTxt > mPageWidth Then
             X = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            X = (mPageWidth - mWidthTxt) / 2
+            X = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - mWidthTxt) / 2
         End If
 
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 25
@@ -595,7 +597,7 @@ Public Class CPrintDZ2
         If mWidthTxt > mPageWidth Then
             X = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            X = (mPageWidth - mWidthTxt) / 2
+            X = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - mWidthTxt) / 2
         End If
 
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 45

@@ -7,6 +7,19 @@ Imports System.Drawing.Printing
 ''' </summary>
 Public Class TlacTests
 
+    ' CPrintDZ2: a table whose last row is the one that fills page 1 ends on page 1, with no
+    ' second page of column headers only
+    <Fact>
+    Public Sub DZ2_PoslednyRiadokNaKonciStrany_ZiadnaPrazdnaStrana()
+        Dim typMain = GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main")
+        typMain.GetField("GlobalLib").SetValue(Nothing, New CalriTro.CGlobalLibrary)
+        typMain.GetField("Global").SetValue(Nothing, New CGlobalFrm)
+
+        Dim riadkovNaStrane As Integer = Stranky(200)(0)
+        Assert.InRange(riadkovNaStrane, 2, 199)
+        Assert.Equal({riadkovNaStrane}, Stranky(riadkovNaStrane))
+    End Sub
+
     ' CPrintDZ1c: a day whose table runs onto a second page goes on there under its own date, and
     ' the next day follows on its own page (the seeded administrator XXXXXX, read from the stand-in)
     <Fact>
@@ -58,5 +71,40 @@ Public Class TlacTests
         gl.CloseDBConnection()
         Assert.Equal({den1, den1, den2}, dni)
     End Sub
+
+    ' prints n rows through CPrintDZ2 and returns the row index reached at the end of each page
+    Private Shared Function Stranky(ByVal n As Integer) As List(Of Integer)
+        Dim zostava As New CPrintDZ2
+        zostava.xTableShow = New DataTable
+        zostava.xTableShow.Columns.Add("PriezMeno")
+        zostava.xTableShow.Columns.Add("Odpr")
+        For i As Integer = 1 To n
+            zostava.xTableShow.Rows.Add("Zamestnanec " & i, "08:00")
+        Next
+        zostava.xTableHlav = New DataTable
+        zostava.xTableHlav.Columns.Add("Stlpec")
+        zostava.xTableHlav.Rows.Add("Meno")
+        zostava.xTableHlav.Rows.Add("Odpr.")
+        zostava.Pismo = "ARIAL"
+        zostava.Velkost = 8
+        zostava.TlacNaVysku = True
+        zostava.Init()
+
+        Dim doc As PrintDocument = CType(Pole(zostava, "PrintDocument1"), PrintDocument)
+        Dim t As Type = GetType(CPrintDZ2)
+        With doc.DefaultPageSettings
+            t.GetField("mPageWidth", Skryte).SetValue(zostava, .PaperSize.Width - .Margins.Left - .Margins.Right)
+            t.GetField("mPageHeight", Skryte).SetValue(zostava, .PaperSize.Height - .Margins.Top - .Margins.Bottom)
+        End With
+        t.GetField("mZobrazeniePreview", Skryte).SetValue(zostava, True)
+
+        Dim vysledok As New List(Of Integer)
+        AddHandler doc.PrintPage, Sub(s, e) vysledok.Add(CInt(t.GetField("mItm", Skryte).GetValue(zostava)))
+        Dim nahlad As New PreviewPrintController
+        doc.PrintController = nahlad
+        doc.Print()
+        Assert.Equal(vysledok.Count, nahlad.GetPreviewPageInfo().Length)
+        Return vysledok
+    End Function
 
 End Class
