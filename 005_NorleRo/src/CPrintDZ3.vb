@@ -231,6 +231,7 @@ Public Class CPrintDZ3
 
         Dim xPen As New Pen(Color.Black, 2)
         e.Graphics.DrawLine(xPen, PrintDocument1.DefaultPageSettings.Margins.Left, mY, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, mY)
+        xPen.Dispose()
 
         Dim V1 As Integer
         mY += 10
@@ -559,7 +560,7 @@ Public Class CPrintDZ3
         If SirkaText > mPageWidth Then
             X = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            X = (mPageWidth - SirkaText) / 2
+            X = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - SirkaText) / 2
         End If
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 25
 
@@ -575,7 +576,7 @@ Public Class CPrintDZ3
         If SirkaText > mPageWidth Then
             X = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            X = (mPageWidth - SirkaText) / 2
+            X = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - SirkaText) / 2
         End If
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 45
 
