@@ -163,6 +163,7 @@ Public Class CPrintDZ4
         Next
         Y = mY + cVyskaHlavickyStlpcov
         e.Graphics.DrawLine(Pen1, PrintDocument1.DefaultPageSettings.Margins.Left, Y, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, Y)
+        Pen1.Dispose()
     End Sub
     ''' <summary>
     ''' Each call emits one physical page. Pages outside the requested range are laid out without
@@ -264,6 +265,7 @@ Public Class CPrintDZ4
             With PrintDocument1.DefaultPageSettings
                 ' Adds three extra font heights of space before any row whose OsCislo is not
                 ' empty, which separates the groups.
+                OsCisloForward = If(mItm + 1 < mTableShow.Rows.Count, mTableShow.Rows(mItm + 1).Item("OsCislo") & "", "")
                 If OsCisloForward <> "" Then
                     mY = mY + mFontUdajov.GetHeight(e.Graphics) * 3
                 End If
@@ -293,6 +295,8 @@ Public Class CPrintDZ4
                             CPrint.PrintOwner2(e.Graphics, PrintDocument1, xNazovOrg)
                             'Vypis cisla stranky
                             CPrint.PrintPageNumber2(e.Graphics, PrintDocument1, mCisloStrany)
+                            'Paticka
+                            CPrint.PrintPata2(e.Graphics, PrintDocument1)
                         End If
                         'Nastavenie Y-ovej pozicie
                         mY = PrintDocument1.DefaultPageSettings.Margins.Top + 25
@@ -317,7 +321,7 @@ Public Class CPrintDZ4
         If NadpisWidth > mPageWidth Then
             X = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            X = (mPageWidth - NadpisWidth) / 2
+            X = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - NadpisWidth) / 2
         End If
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 25
         G.DrawString(mNadpis1Zostavy, mFontNadpis1Zostavy, Brushes.Black, X, Y)
@@ -330,7 +334,7 @@ Public Class CPrintDZ4
         If NadpisWidth > mPageWidth Then
             X = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            X = (mPageWidth - NadpisWidth) / 2
+            X = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - NadpisWidth) / 2
         End If
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 45
         G.DrawString(mNadpis2Zostavy, mFontHlavZostavy, Brushes.Black, X, Y)
@@ -347,7 +351,7 @@ Public Class CPrintDZ4
         ' column positions computed during the preview pass.
         If Not mZobrazeniePreview Then
             PrintDialog1.Document = PrintDocument1
-            PrintDialog1.AllowSomePages = False
+            PrintDialog1.AllowSomePages = True
             PrintDialog1.AllowSelection = False
             If PrintDialog1.ShowDialog(owner) = DialogResult.Cancel Then
                 e.Cancel = True
