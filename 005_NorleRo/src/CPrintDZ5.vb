@@ -218,6 +218,7 @@ Public Class CPrintDZ5
 
     H1 = mY + cVyskaHlavickyStlpcov
     e.Graphics.DrawLine(P1, PrintDocument1.DefaultPageSettings.Margins.Left, H1, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, H1)
+    P1.Dispose()
   End Sub
 
   Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
@@ -357,7 +358,7 @@ Public Class CPrintDZ5
     If Vyska > mPageWidth Then
       mPosX = PrintDocument1.DefaultPageSettings.Margins.Left
     Else
-      mPosX = (mPageWidth - Vyska) / 2
+      mPosX = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - Vyska) / 2
     End If
     mPosY = PrintDocument1.DefaultPageSettings.Margins.Top + 25
     G.DrawString(mNadpis1Zostavy, mFontNadpis1Zostavy, Brushes.Black, mPosX, mPosY)
@@ -370,7 +371,7 @@ Public Class CPrintDZ5
     If Vyska > mPageWidth Then
       mPosX = PrintDocument1.DefaultPageSettings.Margins.Left
     Else
-      mPosX = (mPageWidth - Vyska) / 2
+      mPosX = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - Vyska) / 2
     End If
     mPosY = PrintDocument1.DefaultPageSettings.Margins.Top + 45
     G.DrawString(mNadpis2Zostavy, mFontHlavZostavy, Brushes.Black, mPosX, mPosY)
