@@ -218,6 +218,7 @@ Public Class CPrintDZ7
         ' PrintPage reserves for the header.
         mY1 = mY + cVyskaHlavickyStlpcov
         e.Graphics.DrawLine(mPen, PrintDocument1.DefaultPageSettings.Margins.Left, mY1, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, mY1)
+        mPen.Dispose()
     End Sub
     '------------------------------------------------------------------------------------------
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
@@ -404,7 +405,7 @@ Public Class CPrintDZ7
         If mW > mPageWidth Then
             mX = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            mX = (mPageWidth - mW) / 2
+            mX = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - mW) / 2
         End If
         mY = PrintDocument1.DefaultPageSettings.Margins.Top + 25
 
@@ -422,7 +423,7 @@ Public Class CPrintDZ7
         If mW > mPageWidth Then
             mX = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            mX = (mPageWidth - mW) / 2
+            mX = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - mW) / 2
         End If
         mY = PrintDocument1.DefaultPageSettings.Margins.Top + 45
 
