@@ -184,6 +184,7 @@ Public Class CPrintDZ7b
         ' The header text sits 5 below the top rule, and the band is cVyskaHlavickyStlpcov high.
         Yrad = mY + cVyskaHlavickyStlpcov
         e.Graphics.DrawLine(Gpen, PrintDocument1.DefaultPageSettings.Margins.Left, Yrad, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, Yrad)
+        Gpen.Dispose()
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
@@ -332,7 +333,7 @@ Public Class CPrintDZ7b
         If Wt > mPageWidth Then
             Xo = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            Xo = (mPageWidth - Wt) / 2
+            Xo = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - Wt) / 2
         End If
         Yo = PrintDocument1.DefaultPageSettings.Margins.Top + 25
         G.DrawString(mNadpis1Zostavy, mFontNadpis1Zostavy, Brushes.Black, Xo, Yo)
@@ -344,7 +345,7 @@ Public Class CPrintDZ7b
         If Wt > mPageWidth Then
             Xo = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            Xo = (mPageWidth - Wt) / 2
+            Xo = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - Wt) / 2
         End If
         Yo = PrintDocument1.DefaultPageSettings.Margins.Top + 45
         G.DrawString(mNadpis2Zostavy, mFontHlavZostavy, Brushes.Black, Xo, Yo)
