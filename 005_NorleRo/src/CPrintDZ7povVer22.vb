@@ -204,6 +204,7 @@ Public Class CPrintDZ7povVer22
         ' The caller advances mY by the same amount.
         Y1 = mY + cVyskaHlavickyStlpcov
         e.Graphics.DrawLine(PenDole, PrintDocument1.DefaultPageSettings.Margins.Left, Y1, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, Y1)
+        PenDole.Dispose()
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
@@ -335,7 +336,7 @@ Public Class CPrintDZ7povVer22
         If W > mPageWidth Then
             X = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            X = (mPageWidth - W) / 2
+            X = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - W) / 2
         End If
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 25
 
@@ -350,7 +351,7 @@ Public Class CPrintDZ7povVer22
         If W > mPageWidth Then
             X = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            X = (mPageWidth - W) / 2
+            X = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - W) / 2
         End If
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 45
         G.DrawString(mNadpis2Zostavy, mFontHlavZostavy, Brushes.Black, X, Y)
