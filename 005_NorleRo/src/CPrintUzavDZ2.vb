@@ -239,11 +239,21 @@ Public Class CPrintUzavDZ2
         Return pok
     End Function
 
+    Private Function JeDalsiZam() As Boolean
+        For ii As Integer = mItmZam To mTableSumarUzav.Rows.Count - 1
+            If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(ii)("OsCislo") & "'").Length = 1 Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
     Private Sub PrintCiaraPodHlavickou(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim pn As Pen = New Pen(Color.Black, 2)
         Dim py As Integer
         py = mY
         e.Graphics.DrawLine(pn, PrintDocument1.DefaultPageSettings.Margins.Left, py, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, py)
+        pn.Dispose()
     End Sub
 
     ''' <summary>
@@ -571,6 +581,7 @@ Public Class CPrintUzavDZ2
                 If PodmienkaTlace Then
                     pn = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(pn, PrintDocument1.DefaultPageSettings.Margins.Left, py, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, py)
+                    pn.Dispose()
                 End If
                 py = py + 3
 
@@ -657,6 +668,7 @@ Public Class CPrintUzavDZ2
                             If IsDate(p) Then p = Format(CDate(p), "dd.MM.yyyy")
                         End If
                         e.Graphics.DrawString(p, mFontUdajovDennyPrehlad, pb1, mXDennyPrehladpalc(1) + 2, mY + 1)
+                        If pb1 IsNot Brushes.Black Then pb1.Dispose()
                         p = mDrDennyPrehlad(mItmDennyPrehlad).Item("Prichod") & ""
                         e.Graphics.DrawString(p, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(2) + 3, mY + 1)
                         p = mDrDennyPrehlad(mItmDennyPrehlad).Item("Odchod") & ""
@@ -735,6 +747,7 @@ Public Class CPrintUzavDZ2
                             If CDate(mDrDennyPrehlad(mItmDennyPrehlad).Item("Datum")).DayOfWeek = DayOfWeek.Sunday Then
                                 pn = New Pen(Color.Black, 2)
                                 e.Graphics.DrawLine(pn, .Margins.Left, mY, mMaxRight, mY)
+                                pn.Dispose()
                             Else
                                 e.Graphics.DrawLine(Pens.Black, .Margins.Left, mY, mMaxRight, mY)
                             End If
@@ -756,6 +769,9 @@ Public Class CPrintUzavDZ2
                                 Exit Sub
                             End If
                             mCisloStrany = mCisloStrany + 1
+                            ' The next page starts below the employee header of a continuation page.
+                            mY = .Margins.Top + 21 + pOdstup + 2 * VyskaRiadkuFont + 25
+                            If GlobalLib.Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then mY = mY + 3
                             PodmienkaTlace = TestPagePrint(Koniec)
                             If Koniec Then
                                 e.HasMorePages = False
@@ -771,6 +787,7 @@ Public Class CPrintUzavDZ2
                 If PodmienkaTlace Then
                     pn = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(pn, PrintDocument1.DefaultPageSettings.Margins.Left, py, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, py)
+                    pn.Dispose()
                 End If
                 xLeft = PrintDocument1.DefaultPageSettings.Margins.Left
 
@@ -847,6 +864,7 @@ Public Class CPrintUzavDZ2
                     If PodmienkaTlace Then
                         pn = New Pen(Color.Black, 2)
                         e.Graphics.DrawLine(pn, PrintDocument1.DefaultPageSettings.Margins.Left, py, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, py)
+                        pn.Dispose()
                         e.Graphics.DrawString("Sumarizácia prerušení za kalendárny rok", mFontHlavUdajov, Brushes.Black, xLeft, py)
                         py = py + 1 * VyskaRiadkuFont
                     End If
@@ -904,6 +922,7 @@ Public Class CPrintUzavDZ2
                     If PodmienkaTlace Then
                         pn = New Pen(Color.Black, 2)
                         e.Graphics.DrawLine(pn, PrintDocument1.DefaultPageSettings.Margins.Left, py, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, py)
+                        pn.Dispose()
                         e.Graphics.DrawString("Archív salda a chýbajúcich hodin", mFontHlavUdajov, Brushes.Black, xLeft + 450, py)
                         py = py + 1 * VyskaRiadkuFont
                     End If
@@ -992,16 +1011,14 @@ Public Class CPrintUzavDZ2
                 End If
 
                 ' Each printed employee starts on a new page. With a single OsCislo, printing
-                ' stops after the first match. With TableZam, printing stops once as many
-                ' employees have been printed as TableZam has rows.
+                ' stops after the first match. With TableZam, printing stops once no listed
+                ' employee remains.
                 mItmZam = mItmZam + 1
                 mItmZamVytlaceny = mItmZamVytlaceny + 1
                 mItmDennyPrehlad = 0
                 mItmSumarPrerus = 0
-                ' With TableZam, the HasMorePages request is based on the count printed, not on
-                ' the rows left. The next page then skips the unlisted rows in the loop above.
                 If mPrintTableZam IsNot Nothing Then
-                    If mItmZamVytlaceny < mPrintTableZam.Rows.Count Then
+                    If JeDalsiZam() Then
                         e.HasMorePages = True
                         Exit Sub
                     End If
@@ -1128,7 +1145,7 @@ Public Class CPrintUzavDZ2
 
     ''' <summary>
     ''' The title is centred in the printable width. For example, a width of 700 and a title of 300
-    ''' gives x = 200. A title wider than the page starts at the left margin.
+    ''' gives x = left margin + 200. A title wider than the page starts at the left margin.
     ''' </summary>
     Public Sub PrintNadpis1(ByVal G As Graphics)
         Dim mx2, my2, lsirka As Single
@@ -1136,7 +1153,7 @@ Public Class CPrintUzavDZ2
         If lsirka > mPageWidth Then
             mx2 = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            mx2 = (mPageWidth - lsirka) / 2
+            mx2 = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - lsirka) / 2
         End If
         my2 = PrintDocument1.DefaultPageSettings.Margins.Top + 21
         G.DrawString(mNadpis1Zostavy, mFontNadpis1Zostavy, Brushes.Black, mx2, my2)
