@@ -153,6 +153,7 @@ Public Class CPrintUzavDZ3
 
         YY = mY + cVyskaHlavickyStlpcov
         e.Graphics.DrawLine(PenCiara, PrintDocument1.DefaultPageSettings.Margins.Left, YY, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, YY)
+        PenCiara.Dispose()
 
     End Sub
 
@@ -515,7 +516,7 @@ Public Class CPrintUzavDZ3
         If sirkatext > mPageWidth Then
             x = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            x = (mPageWidth - sirkatext) / 2
+            x = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - sirkatext) / 2
         End If
 
         y = PrintDocument1.DefaultPageSettings.Margins.Top + 25
