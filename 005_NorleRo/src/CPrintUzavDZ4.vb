@@ -189,12 +189,22 @@ Public Class CPrintUzavDZ4
         Return Tlacit
     End Function
 
+    Private Function JeDalsiZam() As Boolean
+        For ii As Integer = mItmZam To mTableSumarUzav.Rows.Count - 1
+            If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(ii)("OsCislo") & "'").Length = 1 Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
     Private Sub PrintCiaraPodHlavickou(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         Dim Y As Integer
 
         Dim myPen As Pen = New Pen(Drawing.Color.Black, 2)
         Y = mY
         e.Graphics.DrawLine(myPen, PrintDocument1.DefaultPageSettings.Margins.Left, Y, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, Y)
+        myPen.Dispose()
     End Sub
 
     Private mSizeWDen As SizeF
@@ -673,6 +683,7 @@ Public Class CPrintUzavDZ4
                 If TestTlac Then
                     Dim myPen As Pen = New Pen(Drawing.Color.Black, 2)
                     e.Graphics.DrawLine(myPen, PrintDocument1.DefaultPageSettings.Margins.Left, t, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, t)
+                    myPen.Dispose()
                 End If
 
                 t += 3
@@ -764,6 +775,7 @@ Public Class CPrintUzavDZ4
                         ' of this employee's rows within this call.
                         If maRamcekColor Then
                             e.Graphics.FillRectangle(BrushMedzera, New Rectangle(mXDennyPrehladpalc(0), CInt(mY + 1), CInt(mWDennyPrehladpalc(0)), CInt(VyskaRiadku)))
+                            If BrushMedzera IsNot Brushes.White Then BrushMedzera.Dispose()
                         End If
 
                         e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, BrushMedzer, mXDennyPrehladpalc(0) + 2, mY + YVelMedzeraDP)
@@ -775,6 +787,7 @@ Public Class CPrintUzavDZ4
                             If IsDate(Kun) Then Kun = Format(CDate(Kun), "dd.MM.yyyy")
                         End If
                         e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, BrushMedzer, mXDennyPrehladpalc(1) + 2, mY + YVelMedzeraDP)
+                        If BrushMedzer IsNot Brushes.Black Then BrushMedzer.Dispose()
 
                         Kun = mDrDennyPrehlad(mItmDennyPrehlad)("Prichod") & ""
                         e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(2), mY + YVelMedzeraDP)
@@ -858,6 +871,7 @@ Public Class CPrintUzavDZ4
                             If CDate(mDrDennyPrehlad(mItmDennyPrehlad)("Datum")).DayOfWeek = DayOfWeek.Sunday Then
                                 Dim myPen As Pen = New Pen(Drawing.Color.Black, 2)
                                 e.Graphics.DrawLine(myPen, .Margins.Left, mY, mMaxRight, mY)
+                                myPen.Dispose()
                             Else
                                 e.Graphics.DrawLine(Pens.Black, .Margins.Left, mY, mMaxRight, mY)
                             End If
@@ -895,6 +909,7 @@ Public Class CPrintUzavDZ4
                 If TestTlac Then
                     Dim myPen As Pen = New Pen(Drawing.Color.Black, 2)
                     e.Graphics.DrawLine(myPen, PrintDocument1.DefaultPageSettings.Margins.Left, t, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, t)
+                    myPen.Dispose()
                 End If
                 Dim LeftMarginT As Integer
 
@@ -974,6 +989,7 @@ Public Class CPrintUzavDZ4
                     If TestTlac Then
                         Dim myPen As Pen = New Pen(Drawing.Color.Black, 2)
                         e.Graphics.DrawLine(myPen, PrintDocument1.DefaultPageSettings.Margins.Left, t, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, t)
+                        myPen.Dispose()
                         e.Graphics.DrawString("Prehľad čerpania nadčasov", mFontHlavUdajov, Brushes.Black, LeftMarginT, t)
                         t += 1 * yyInt
                     End If
@@ -1033,6 +1049,7 @@ Public Class CPrintUzavDZ4
                     If TestTlac Then
                         Dim myPen As Pen = New Pen(Drawing.Color.Black, 2)
                         e.Graphics.DrawLine(myPen, PrintDocument1.DefaultPageSettings.Margins.Left, t, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, t)
+                        myPen.Dispose()
                     End If
 
 
@@ -1084,11 +1101,10 @@ Public Class CPrintUzavDZ4
                 mItmZamVytlaceny += 1
                 mItmDennyPrehlad = 0
                 mItmSumarPrerus = 0   'tlacene prerusenia
-                ' More pages are requested only while selected employees remain. For an employee
-                ' table that means counting printed employees against its rows. A single employee
+                ' More pages are requested only while selected employees remain. A single employee
                 ' number always ends the job here.
                 If mPrintTableZam IsNot Nothing Then
-                    If mItmZamVytlaceny < mPrintTableZam.Rows.Count Then
+                    If JeDalsiZam() Then
                         e.HasMorePages = True
                         Exit Sub
                     End If
@@ -1208,7 +1224,7 @@ Public Class CPrintUzavDZ4
         If w > mPageWidth Then
             X = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            X = (mPageWidth - w) / 2
+            X = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - w) / 2
         End If
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 21
         G.DrawString(mNadpis1Zostavy, mFontNadpis1Zostavy, Brushes.Black, X, Y)
