@@ -208,6 +208,15 @@ Public Class CPrintUzavDZ5
         Return uvnTestPagePrint
     End Function
 
+    Private Function JeDalsiZam() As Boolean
+        For ii As Integer = mItmZam To mTableSumarUzav.Rows.Count - 1
+            If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(ii)("OsCislo") & "'").Length = 1 Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
 
     'Ak premenná mTlacStrOd je zadaná, tak sa tlačia len strany v tomto intervale. Inak sa tlačia všetky.
 
@@ -218,6 +227,7 @@ Public Class CPrintUzavDZ5
 
         uvnY = mY
         e.Graphics.DrawLine(Pen1, PrintDocument1.DefaultPageSettings.Margins.Left, uvnY, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, uvnY)
+        Pen1.Dispose()
     End Sub
 
 
@@ -597,6 +607,7 @@ Public Class CPrintUzavDZ5
                     Pen1 = New Pen(Color.Black, 1) 'Farba čiar (neskôr settings)
                     ' Thin separator above the absences, ending 50 units short of the right edge.
                     e.Graphics.DrawLine(Pen1, PrintDocument1.DefaultPageSettings.Margins.Left, yHlav, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left - 50, yHlav)
+                    Pen1.Dispose()
                 End If
 
                 'Tlač sumárneho prerušenia
@@ -639,6 +650,9 @@ Public Class CPrintUzavDZ5
                         ' this employee starts again with its header at the top of the next page.
                         If mY + uvnNovaStrana > ((0.95 * (mPageHeight + .Margins.Top))) Then
                             If uvnTlacPattern Then
+                                ' The closing block is already on this page, so the next page
+                                ' continues with the absences only.
+                                mItmDennyPrehlad = 1
                                 e.HasMorePages = True
                                 Exit Sub
                             Else 'Zisti, či sa má nová strana tlačiť
@@ -692,6 +706,7 @@ Public Class CPrintUzavDZ5
                 If uvnTlacPattern Then
                     Pen1 = New Pen(Color.Black, 2) 'Farba čiar (neskôr settings)
                     e.Graphics.DrawLine(Pen1, PrintDocument1.DefaultPageSettings.Margins.Left, yHlav, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, yHlav)
+                    Pen1.Dispose()
                 End If
                 mY = yHlav
                 ' Moves to the next row and resets the per-employee cursors, so the next employee
@@ -701,10 +716,10 @@ Public Class CPrintUzavDZ5
                 mItmDennyPrehlad = 0
                 mItmSumarPrerus = 0 'nasleduje ďaľší zamestnanec a prerušenie je prvé
                 If Not mPrintTableZam Is Nothing Then
-                    ' With a filter table, printed employees are counted against its row count,
-                    ' because skipped rows in mTableSumarUzav do not count toward the three per
-                    ' page.
-                    If mItmZamVytlaceny < mPrintTableZam.Rows.Count Then
+                    ' With a filter table, the page ends only while a listed employee remains, and
+                    ' the three per page count printed employees, because skipped rows in
+                    ' mTableSumarUzav do not count toward them.
+                    If JeDalsiZam() Then
                         ' n / 3 equals n \ 3 only when n is a multiple of 3. Example: 6 / 3 = 2 =
                         ' 6 \ 3, but 7 / 3 = 2.33 ≠ 2. So the page ends after every third
                         ' employee, and only while more remain.
@@ -851,7 +866,7 @@ Public Class CPrintUzavDZ5
         If NadpisWidth > mPageWidth Then
             NadpisX = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            NadpisX = (mPageWidth - NadpisWidth) / 2
+            NadpisX = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - NadpisWidth) / 2
         End If
         NadpisY = PrintDocument1.DefaultPageSettings.Margins.Top + 21
         G.DrawString(mNadpis1Zostavy, mFontNadpis1Zostavy, Brushes.Black, NadpisX, NadpisY)
