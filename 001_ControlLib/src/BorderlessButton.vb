@@ -12,6 +12,7 @@ Public Class BorderlessButton
         ' looks borderless.
         Dim P As New Pen(Me.BackColor, 5)
         pe.Graphics.DrawRectangle(P, Me.ClientRectangle)
+        P.Dispose()
     End Sub
 
 
