@@ -53,7 +53,7 @@ Public Class XMLConf
 
 			If nod IsNot Nothing Then
 				If nod.FirstChild IsNot Nothing Then
-					ret = nod.FirstChild.Value.ToString
+					ret = If(nod.FirstChild.Value, "")
 				End If
 			End If
 		End If
@@ -77,7 +77,7 @@ Public Class XMLConf
 					Dim n As XmlNode = nodelist.Item(0)
 					If n.FirstChild Is Nothing Then
 					Else
-						ret = n.FirstChild.Value.ToString
+						ret = If(n.FirstChild.Value, "")
 					End If
 				Else
 				End If

@@ -48,7 +48,7 @@ Public Class XMLConf2
         If n IsNot Nothing Then
             Dim nodeXY As XmlNode = n.SelectSingleNode(xpath)
             If (nodeXY IsNot Nothing) AndAlso (nodeXY.FirstChild IsNot Nothing) Then
-                ReadValueXPath = nodeXY.FirstChild.Value.ToString
+                ReadValueXPath = If(nodeXY.FirstChild.Value, "")
             End If
         End If
     End Function
@@ -64,7 +64,7 @@ Public Class XMLConf2
             If (elements IsNot Nothing) AndAlso (elements.Count() > 0) Then
                 Dim element As XmlNode = elements.Item(0)
                 If element.FirstChild IsNot Nothing Then
-                    ReadValue = element.FirstChild.Value.ToString()
+                    ReadValue = If(element.FirstChild.Value, "")
                 End If
             End If
         End If
