@@ -274,6 +274,15 @@ Public Class CPrintDZ1b
         End If
     End Function
 
+    Private Function JeDalsiZam() As Boolean
+        For ii As Integer = mItmZam To mTableSumarDoch.Rows.Count - 1
+            If mPrintTableZam.Select("OsCislo='" & mTableSumarDoch.Rows(ii)("OsCislo") & "'").Length = 1 Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
     ''' <summary>
     ''' Draws a 2-wide line across the printable width at the current mY.
     ''' </summary>
@@ -804,6 +813,7 @@ Public Class CPrintDZ1b
                     If TestPrint Then
                         Dim vPenLine As New Pen(Color.Black, 2)
                         e.Graphics.DrawLine(vPenLine, .Margins.Left, y, mPageWidth + .Margins.Left, y)
+                        vPenLine.Dispose()
                     End If
 
                     ' Landscape keeps only a small gap before the daily table because it has less
@@ -971,6 +981,8 @@ Public Class CPrintDZ1b
                             End If
 
                             e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, farba, mXDennyPrehladpalc(1), mY + vMedzeraDP)
+                            If farba IsNot Brushes.Black Then farba.Dispose()
+                            If vTlacFarbuPozadia AndAlso vFarbaPozadi IsNot Brushes.White Then vFarbaPozadi.Dispose()
                             If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPracDoba = "1" Then
                                 vText = mDrDennyPrehlad(mItmDennyPrehlad)("DobaPreDen") & ""
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(2), mY + vMedzeraDP)
@@ -1189,6 +1201,7 @@ Public Class CPrintDZ1b
                     If TestPrint Then
                         Dim vPen As New Pen(Color.Black, 2)
                         e.Graphics.DrawLine(vPen, PrintDocument1.DefaultPageSettings.Margins.Left, y, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, y)
+                        vPen.Dispose()
                     End If
 
                     Dim vXSum As Int32 = PrintDocument1.DefaultPageSettings.Margins.Left
@@ -1283,6 +1296,7 @@ Public Class CPrintDZ1b
                             If TestPrint Then
                                 Dim vPen As New Pen(Color.Black, 2)
                                 e.Graphics.DrawLine(vPen, PrintDocument1.DefaultPageSettings.Margins.Left, y, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, y)
+                                vPen.Dispose()
                             End If
 
                             mDrSumHZM = xTableSumHZM.Select("OsCislo='" & mTableSumarDoch.Rows(mItmZam)("OsCislo") & "" & "'")
@@ -1356,6 +1370,7 @@ Public Class CPrintDZ1b
                             If TestPrint Then
                                 Dim vPen As New Pen(Color.Black, 2)
                                 e.Graphics.DrawLine(vPen, PrintDocument1.DefaultPageSettings.Margins.Left, y, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, y)
+                                vPen.Dispose()
                             End If
 
                         ElseIf IndexZostavy = 19 Then
@@ -1365,6 +1380,7 @@ Public Class CPrintDZ1b
                             If TestPrint Then
                                 Dim vPen As New Pen(Color.Black, 2)
                                 e.Graphics.DrawLine(vPen, PrintDocument1.DefaultPageSettings.Margins.Left, y, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, y)
+                                vPen.Dispose()
                             End If
 
 
@@ -1429,6 +1445,7 @@ Public Class CPrintDZ1b
                             If TestPrint Then
                                 Dim vPen As New Pen(Color.Black, 2)
                                 e.Graphics.DrawLine(vPen, PrintDocument1.DefaultPageSettings.Margins.Left, y, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, y)
+                                vPen.Dispose()
                             End If
 
                         End If
@@ -1491,11 +1508,11 @@ Public Class CPrintDZ1b
                     mItmDennyPrehlad = 0
                     mItmSumarPrerus = 0
 
-                    ' With a filter table, pages continue until as many employees are printed as
-                    ' it has rows. With a single number, printing stops after that employee. With
-                    ' no filter, it continues while rows remain.
+                    ' With a filter table, pages continue while a listed employee remains. With a
+                    ' single number, printing stops after that employee. With no filter, it
+                    ' continues while rows remain.
                     If Not mPrintTableZam Is Nothing Then
-                        If mItmZamVytlaceny < mPrintTableZam.Rows.Count Then
+                        If JeDalsiZam() Then
                             e.HasMorePages = True
                             Exit Sub
                         End If
@@ -1661,7 +1678,7 @@ Public Class CPrintDZ1b
         If size > mPageWidth Then
             xx = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            xx = (mPageWidth - size) / 2
+            xx = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - size) / 2
         End If
 
         yy = PrintDocument1.DefaultPageSettings.Margins.Top + 21
