@@ -204,6 +204,15 @@ Public Class CPrintUzavDZ6
         End If
     End Function
 
+    Private Function JeDalsiZam() As Boolean
+        For ii As Integer = mItmZam To mTableSumarUzav.Rows.Count - 1
+            If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(ii)("OsCislo") & "'").Length = 1 Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
     Private Sub PrintCiaraPodHlavickou(ByVal e As PrintPageEventArgs)
         Dim Pen As New Pen(Color.Black, 2)
         Dim RY As Integer
@@ -683,6 +692,7 @@ Public Class CPrintUzavDZ6
                 If TlacStrana Then
                     Dim Pen As New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(Pen, PrintDocument1.DefaultPageSettings.Margins.Left, xLine, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, xLine)
+                    Pen.Dispose()
                 End If
                 xLine = xLine + 3
                 ' The grid header is drawn only while daily rows remain. Otherwise 17 units are
@@ -818,6 +828,8 @@ Public Class CPrintUzavDZ6
 
 
                         e.Graphics.DrawString(datum, mFontUdajovDennyPrehlad, mBrush, CInt(mXDennyPrehladpalc(1)) + 2, mY + Ymedzeradok)
+                        If mBrush IsNot Brushes.Black Then mBrush.Dispose()
+                        If oddelovac AndAlso mbrushback IsNot Brushes.White Then mbrushback.Dispose()
 
                         Dim lbt As String
 
@@ -903,6 +915,7 @@ Public Class CPrintUzavDZ6
                             If CDate(mDrDennyPrehlad(mItmDennyPrehlad).Item("Datum")).DayOfWeek = DayOfWeek.Sunday Then 'nedela
                                 Dim Pen As New Pen(Color.Black, 2)
                                 e.Graphics.DrawLine(Pen, .Margins.Left, mY, mMaxRight, mY)
+                                Pen.Dispose()
                             Else
                                 e.Graphics.DrawLine(Pens.Black, .Margins.Left, mY, mMaxRight, mY)
                             End If
@@ -942,6 +955,7 @@ Public Class CPrintUzavDZ6
                 If TlacStrana Then
                     Dim Pen As New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(Pen, PrintDocument1.DefaultPageSettings.Margins.Left, xLine, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, xLine)
+                    Pen.Dispose()
                 End If
 
                 Dim l As Integer = PrintDocument1.DefaultPageSettings.Margins.Left
@@ -1083,6 +1097,7 @@ Public Class CPrintUzavDZ6
                         End If
                         Dim Pen2 As New Pen(Color.Black, 2)
                         e.Graphics.DrawLine(Pen2, PrintDocument1.DefaultPageSettings.Margins.Left, xLine, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, xLine)
+                        Pen2.Dispose()
                     End If
                 End If
 
@@ -1137,9 +1152,9 @@ Public Class CPrintUzavDZ6
                 mItmDennyPrehlad = 0
                 mItmSumarPrerus = 0
                 If Not mPrintTableZam Is Nothing Then
-                    ' With a table filter, the job stops after as many printed employees as
-                    ' mPrintTableZam has rows, without scanning the remaining summary rows.
-                    If mItmZamVytlaceny < mPrintTableZam.Rows.Count Then
+                    ' With a table filter, the job stops once no remaining summary row is listed in
+                    ' mPrintTableZam.
+                    If JeDalsiZam() Then
                         e.HasMorePages = True
                         Exit Sub
                     End If
@@ -1261,7 +1276,7 @@ Public Class CPrintUzavDZ6
         If mSirkaNadpisu > mPageWidth Then
             poziciaX = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            poziciaX = (mPageWidth - mSirkaNadpisu) / 2
+            poziciaX = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - mSirkaNadpisu) / 2
         End If
         poziciaY = PrintDocument1.DefaultPageSettings.Margins.Top + 21
         G.DrawString(mNadpis1Zostavy, mFontNadpis1Zostavy, Brushes.Black, poziciaX, poziciaY)
