@@ -1393,7 +1393,7 @@ Partial Public Class frmPritomnost
         If StrWidth.Width > mPageWidth Then
             X = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            X = (mPageWidth - StrWidth.Width) / 2
+            X = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - StrWidth.Width) / 2
         End If
 
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 25
