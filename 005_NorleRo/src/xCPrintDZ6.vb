@@ -197,6 +197,15 @@ Public Class xCPrintDZ6
         Return lVytlac
     End Function
 
+    Private Function JeDalsiZam() As Boolean
+        For ii As Integer = mItmZam To mTableSumarDoch.Rows.Count - 1
+            If mPrintTableZam.Select("OsCislo='" & mTableSumarDoch.Rows(ii)("OsCislo") & "'").Length = 1 Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
     ''' <summary>
     ''' Thick rule across the full printable width at mY.
     ''' </summary>
@@ -852,6 +861,8 @@ Public Class xCPrintDZ6
                             e.Graphics.FillRectangle(lFarbaZvyraznenie, New Rectangle(mXDennyPrehladpalc(1), mY + 1, mWDennyPrehladpalc(1), lVyskaRiadku))
                         End If
                         e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, lFarbaText, mXDennyPrehladpalc(1), mY + lVyskaSirkaRiadkaDennyPrehlad)
+                        If lFarbaText IsNot Brushes.Black Then lFarbaText.Dispose()
+                        If lFarbaSviatok AndAlso lFarbaZvyraznenie IsNot Brushes.White Then lFarbaZvyraznenie.Dispose()
 
                         lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("Prichod") & ""
                         e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
@@ -971,6 +982,7 @@ Public Class xCPrintDZ6
                             If lDatum.DayOfWeek = DayOfWeek.Sunday Then
                                 lPen = New Pen(Color.Black, 2)
                                 e.Graphics.DrawLine(lPen, .Margins.Left, mY, mMaxRight, mY)
+                                lPen.Dispose()
                             Else
                                 e.Graphics.DrawLine(Pens.Black, .Margins.Left, mY, mMaxRight, mY)
                             End If
@@ -1147,11 +1159,11 @@ Public Class xCPrintDZ6
                 mItmZamVytlaceny = mItmZamVytlaceny + 1
                 mItmDennyPrehlad = 0
                 mItmSumarPrerus = 0
-                ' The job ends when as many employees have been printed as mPrintTableZam has
-                ' rows, when no rows remain, or after the single employee chosen by
+                ' The job ends when no employee listed in mPrintTableZam remains, when no rows
+                ' remain, or after the single employee chosen by
                 ' mPrintOsCislo. Otherwise the next employee starts on a new page.
                 If Not mPrintTableZam Is Nothing Then
-                    If mItmZamVytlaceny < mPrintTableZam.Rows.Count Then
+                    If JeDalsiZam() Then
                         e.HasMorePages = True
                         Exit Sub
                     End If
@@ -1302,8 +1314,8 @@ Public Class xCPrintDZ6
     End Sub
 
     ''' <summary>
-    ''' A title wider than the printable width starts at the left margin. Otherwise x is half
-    ''' the spare width.
+    ''' A title wider than the printable width starts at the left margin. Otherwise x is the left
+    ''' margin plus half the spare width.
     ''' </summary>
     Public Sub PrintNadpis1(ByVal G As Graphics)
         Dim nadpis As String
@@ -1313,7 +1325,7 @@ Public Class xCPrintDZ6
         If nadpisWidth > mPageWidth Then
             x = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
-            x = (mPageWidth - nadpisWidth) / 2
+            x = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - nadpisWidth) / 2
         End If
         y = PrintDocument1.DefaultPageSettings.Margins.Top + 21
         G.DrawString(nadpis, mFontNadpis1Zostavy, Brushes.Black, x, y)
