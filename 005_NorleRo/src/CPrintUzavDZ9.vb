@@ -51,7 +51,7 @@ Public Class CPrintUzavDZ9
     ''' </summary>
     Private mItmZam As Integer
     ''' <summary>
-    ''' Count of finished employees, compared with the row count of mPrintTableZam.
+    ''' Count of finished employees.
     ''' </summary>
     Private mItmZamVytlaceny As Integer
     ''' <summary>
@@ -242,9 +242,19 @@ Public Class CPrintUzavDZ9
         End If
     End Function
 
+    Private Function JeDalsiZam() As Boolean
+        For ii As Integer = mItmZam To mTableSumarUzav.Rows.Count - 1
+            If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(ii)("OsCislo") & "'").Length = 1 Then
+                Return True
+            End If
+        Next
+        Return False
+    End Function
+
     Private Sub PrintCiaraPodHlavickou(ByVal e As System.Drawing.Printing.PrintPageEventArgs, ByVal YLine As Integer)
         Dim myPen As New Pen(Color.Black, 2)
         e.Graphics.DrawLine(myPen, PrintDocument1.DefaultPageSettings.Margins.Left, YLine, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, YLine)
+        myPen.Dispose()
     End Sub
 
     ''' <summary>
@@ -475,6 +485,7 @@ Public Class CPrintUzavDZ9
                 If IsFirstPage Then
                     MyPen = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(MyPen, PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky, mMaxRight, RiadokTabulky)
+                    MyPen.Dispose()
                 End If
 
                 ' The three-band column header is drawn only on drawn pages and only while daily
@@ -550,6 +561,7 @@ Public Class CPrintUzavDZ9
                     RiadokTabulky = RiadokTabulky + 3 * LineHeightHlavicky
                     MyPen = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(MyPen, PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky, mMaxRight, RiadokTabulky)
+                    MyPen.Dispose()
                 Else
                     ' When the header is left out, the table still moves down a fixed 17 units.
                     RiadokTabulky = RiadokTabulky + 17
@@ -628,7 +640,9 @@ Public Class CPrintUzavDZ9
                         End If
                         If bSviatok = True Then
                             e.Graphics.FillRectangle(Sviatok, New Rectangle(mXDennyPrehladpalc(0), RiadokTabulky + 1, mWDennyPrehladpalc(0), LineHeightHlavicky))
+                            If Sviatok IsNot Brushes.White Then Sviatok.Dispose()
                         End If
+                        If LineColor IsNot Brushes.Black Then LineColor.Dispose()
                         TextOutput = mDrDennyPrehlad(mItmDennyPrehlad).Item("Datum") & ""
                         ' A Datum that is not a date is printed as it stands. A date becomes the
                         ' day number followed by a dot, such as "05.".
@@ -734,6 +748,7 @@ Public Class CPrintUzavDZ9
                             If CDate(mDrDennyPrehlad(mItmDennyPrehlad).Item("Datum")).DayOfWeek = 0 Then
                                 MyPen = New Pen(Color.Black, 2)
                                 e.Graphics.DrawLine(MyPen, .Margins.Left, RiadokTabulky, mMaxRight, RiadokTabulky)
+                                MyPen.Dispose()
                             Else
                                 e.Graphics.DrawLine(Pens.Black, .Margins.Left, RiadokTabulky, mMaxRight, RiadokTabulky)
                             End If
@@ -770,6 +785,7 @@ Public Class CPrintUzavDZ9
                 If IsFirstPage Then
                     MyPen = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(MyPen, PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky, mMaxRight, RiadokTabulky)
+                    MyPen.Dispose()
                 End If
 
                 RiadokTabulky = RiadokTabulky + 3
@@ -886,6 +902,7 @@ Public Class CPrintUzavDZ9
                 If IsFirstPage Then
                     MyPen = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(MyPen, PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky)
+                    MyPen.Dispose()
                 End If
 
                 ' Absence codes other than the eight shown as table columns are listed in a grid
@@ -968,6 +985,7 @@ Public Class CPrintUzavDZ9
                 If IsFirstPage Then
                     MyPen = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(MyPen, PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky)
+                    MyPen.Dispose()
                 End If
                 Dim fRozpis As New Font(mFontUdajovDennyPrehlad.Name, mFontUdajovDennyPrehlad.Size, FontStyle.Bold)
 
@@ -992,9 +1010,8 @@ Public Class CPrintUzavDZ9
                 mItmDennyPrehlad = 0
                 mItmSumarPrerus = 0
                 If mPrintTableZam IsNot Nothing Then
-                    ' In list mode, the document ends once the number of printed employees reaches
-                    ' the list's row count.
-                    If mItmZamVytlaceny < mPrintTableZam.Rows.Count Then
+                    ' In list mode, the document ends once no listed employee remains.
+                    If JeDalsiZam() Then
                         e.HasMorePages = True
                         Exit Sub
                     End If
