@@ -40,7 +40,7 @@ Partial Public Class frmDochZam
         If Me.mZobrazDoch = True Then
 
             'Default view pre vsetky gridy
-            Dim lOsCislo As String = "'" & mZamestnanec.OsCislo & "'"
+            Dim lOsCislo As String = "'" & Replace(mZamestnanec.OsCislo, "'", "''") & "'"
 
 
             mTableDennyPrehlad.DefaultView.RowFilter = "OsCislo = " & lOsCislo
@@ -309,7 +309,7 @@ Partial Public Class frmDochZam
             gridTyzdDoch.SetDataBinding(mTableTyzdDoch)
         End If
 
-        If mTableDennyPrehlad.Rows.Count >= lCurrRowIndex Then
+        If lCurrRowIndex >= 0 AndAlso mTableDennyPrehlad.DefaultView.Count > lCurrRowIndex Then
             gridDennyPrehlad.DataGrid.CurrentRowIndex = lCurrRowIndex
         End If
 
@@ -455,8 +455,8 @@ Partial Public Class frmDochZam
             End If
         End If
 
-        ' This runs even when the user cancelled closing above.
-        If ModZobrazFrm = eModFrm.infopanel Then
+        ' This runs only when closing was not cancelled above.
+        If ModZobrazFrm = eModFrm.infopanel AndAlso Not e.Cancel Then
             Timer1.Stop()
             frmInfoPanelTmr.Close()
         End If
