@@ -19,6 +19,7 @@ Partial Public Class frmDochZamExp
 
         ' On Cancel nothing has been added yet to TableUdaje or TableAdresData.
         If frmZozPrer.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
+            frmZozPrer.Dispose()
             Return False
         End If
 
@@ -133,13 +134,13 @@ Partial Public Class frmDochZamExp
                     PocDesOdprac = 0
                     PocDesMZam = 0
 
-                    sFilter = "OsCislo='" & rowData("OsCislo") & "' AND " &
+                    sFilter = "OsCislo='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " &
                          "Datum='" & DateAdd(DateInterval.Day, i, ObdobieOd) & "'"
                     ' mTableDennyPrehlad needs a row for this employee on every day of the period,
                     ' because rowZdrojCD(0) is read below without a length check.
                     rowZdrojCD = mTableDennyPrehlad.Select(sFilter)
 
-                    sFilter = "OsCislo='" & rowData("OsCislo") & "' AND " &
+                    sFilter = "OsCislo='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " &
                          "Datum='" & DateAdd(DateInterval.Day, i, ObdobieOd) & "' AND " &
                          "(Trvanie=1)"
                     aFiltre = mTableZoznamCD.Select(sFilter)
@@ -295,7 +296,7 @@ Partial Public Class frmDochZamExp
                 rowZdrojLiet.Item("SV") = iSvatky
 
                 For Each rowPrerus In TableZozPrer.Rows
-                    rowZdrojSum = mTableSumarPrer.Select("OsCislo ='" & rowData("OsCislo") & "' AND " &
+                    rowZdrojSum = mTableSumarPrer.Select("OsCislo ='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " &
                                                      "KodPrerus='" & rowPrerus("KodPrerus") & "'")
 
                     ' Without a summary row for the type the cell stays unset, while an empty
@@ -317,6 +318,7 @@ Partial Public Class frmDochZamExp
 
         Next
 
+        frmZozPrer.Dispose()
         frmZozPrer = Nothing
 
         Return True
@@ -333,8 +335,11 @@ Partial Public Class frmDochZamExp
         frmZozPrer.Init(frmDochZamExpZozPrer.eModZoznam.Export51, "")
 
         If frmZozPrer.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
+            frmZozPrer.Dispose()
             Return False
         End If
+
+        frmZozPrer.Dispose()
 
         VytvorTablePoznamky()
 
@@ -450,11 +455,11 @@ Partial Public Class frmDochZamExp
                 rowZdrojLiet.Item("OsCislo") = rowData("OsCislo")
 
                 For i = 0 To DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
-                    sFilter = "OsCislo='" & rowData("OsCislo") & "' AND " &
+                    sFilter = "OsCislo='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " &
                          "Datum='" & DateAdd(DateInterval.Day, i, ObdobieOd) & "'"
                     rowZdrojCD = mTableDennyPrehlad.Select(sFilter)
 
-                    sFilter = "OsCislo='" & rowData("OsCislo") & "' AND " &
+                    sFilter = "OsCislo='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " &
                          "Datum='" & DateAdd(DateInterval.Day, i, ObdobieOd) & "' AND " &
                          "(Trvanie=1)"
                     aFiltre = mTableZoznamCD.Select(sFilter)
@@ -507,7 +512,7 @@ Partial Public Class frmDochZamExp
                     ' The day marks above show only the first whole-day record, but here a day
                     ' counts under every chosen code that has one on it.
                     For i = 0 To DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
-                        sFilter = "OsCislo='" & rowData("OsCislo") & "' AND " &
+                        sFilter = "OsCislo='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " &
                              "Datum='" & DateAdd(DateInterval.Day, i, ObdobieOd) & "' AND " &
                              "(Trvanie=1) AND " &
                              "KodPrerus = '" & rowZdrojZoz("KodPrerus") & "'"
