@@ -14,7 +14,7 @@ Partial Public Class frmDochZamExp
     ''' Builds the report chosen by IndexZostavy for the period ObdobieOd to ObdobieDo and saves it
     ''' through CGlobalFrm.ExportTableToXLS. An empty sOsCislo takes all employees; otherwise only
     ''' rows with that personal number are used, matched without regard to case under Option Compare
-    ''' Text. A progress window stays open for the whole run and is hidden on every exit path.
+    ''' Text. A progress window stays open for the whole run and is closed on every exit path.
     ''' </summary>
     Private Sub VyberZostavyAExport(ByVal sOsCislo As String, ByVal IndexZostavy As Integer)
 
@@ -193,10 +193,10 @@ Partial Public Class frmDochZamExp
                     Dim frm6 As New frmDochZamExp6
                     frm6.Init()
                     If frm6.ShowDialog(Me) = DialogResult.Cancel Then
-                        ' A cancelled option dialog hides the progress window before leaving, as
-                        ' the Catch and the end of the method also do.
+                        ' A cancelled option dialog closes the progress window before leaving, as the
+                        ' Catch and the end of the method also do.
                         If infFrm IsNot Nothing Then
-                            infFrm.Hide()
+                            infFrm.Close()
                             infFrm = Nothing
                         End If
                         frm6 = Nothing : Exit Sub
@@ -376,7 +376,7 @@ Partial Public Class frmDochZamExp
                         frmExp9.Init(frmDochZamExpZozPrer.eModZoznam.Export, "")
                         If frmExp9.ShowDialog(Me) = DialogResult.Cancel Then
                             If infFrm IsNot Nothing Then
-                                infFrm.Hide()
+                                infFrm.Close()
                                 infFrm = Nothing
                             End If
                             Exit Sub
@@ -449,7 +449,7 @@ Partial Public Class frmDochZamExp
                                         ' A full-day interruption (Trvanie=1) on that day takes
                                         ' precedence: its code fills the day cell instead of the
                                         ' worked time.
-                                        sRozdiel = "OsCislo='" & drNew("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, w, Me.ObdobieOd) & "' AND " & "Trvanie=1"
+                                        sRozdiel = "OsCislo='" & Replace(drNew("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, w, Me.ObdobieOd) & "' AND " & "Trvanie=1"
                                         FoundRows = mTableZoznamCD.Select(sRozdiel)
                                         dtDatum2 = DateAdd(DateInterval.Day, w, Me.ObdobieOd)
                                         sPomStlpec = "DEN" & Microsoft.VisualBasic.DateAndTime.Day(dtDatum2) & "_" & Microsoft.VisualBasic.DateAndTime.Month(dtDatum2)
@@ -461,7 +461,7 @@ Partial Public Class frmDochZamExp
                                                 ' VratPriznakExistPrer to the worked time.
                                                 sDiff = VratPriznakExistPrer(dtDatum2, frmExp9.TableZoznam, drNew("OsCislo"))
                                             End If
-                                            sRozdiel = "OsCislo='" & drNew("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, w, Me.ObdobieOd) & "'"
+                                            sRozdiel = "OsCislo='" & Replace(drNew("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, w, Me.ObdobieOd) & "'"
                                             FoundRows = mTableDennyPrehlad.Select(sRozdiel)
                                             ' Needs a daily-overview row for this employee and
                                             ' day. Without one, FoundRows(0) raises an exception,
@@ -483,6 +483,7 @@ Partial Public Class frmDochZamExp
                                     drNew2("NadcasPracDni") = drNew("NadcasPracDni")
                                     drNew2("NadcasSv") = drNew("NadcasSv")
                                     drNew2("NadcasPp") = drNew("NadcasPp")
+                                    drNew2("NadcasSvPp") = drNew("NadcasSvPp")
                                     drNew2("MzZvSv") = drNew("MzZvSvSum")
                                     drNew2("MzZvPp") = drNew("MzZvPpSum")
                                     drNew2("MzZvSo") = drNew("MzZvSoSum")
@@ -506,7 +507,7 @@ Partial Public Class frmDochZamExp
                                     drNew2("OsCislo") = drNew("OsCislo")
                                     iPocetDni = DateDiff(DateInterval.Day, Me.ObdobieOd, Me.ObdobieDo)
                                     For w = 0 To iPocetDni
-                                        sRozdiel = "OsCislo='" & drNew("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, w, Me.ObdobieOd) & "' AND " & "Trvanie=1"
+                                        sRozdiel = "OsCislo='" & Replace(drNew("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, w, Me.ObdobieOd) & "' AND " & "Trvanie=1"
                                         FoundRows = mTableZoznamCD.Select(sRozdiel)
                                         dtDatum2 = DateAdd(DateInterval.Day, w, Me.ObdobieOd)
                                         sPomStlpec = "DEN" & Microsoft.VisualBasic.DateAndTime.Day(dtDatum2) & "_" & Microsoft.VisualBasic.DateAndTime.Month(dtDatum2)
@@ -516,7 +517,7 @@ Partial Public Class frmDochZamExp
                                             If IndexZostavy = 11 Or IndexZostavy = 12 Then
                                                 sDiff = VratPriznakExistPrer(dtDatum2, frmExp9.TableZoznam, drNew("OsCislo"))
                                             End If
-                                            sRozdiel = "OsCislo='" & drNew("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, w, Me.ObdobieOd) & "'"
+                                            sRozdiel = "OsCislo='" & Replace(drNew("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, w, Me.ObdobieOd) & "'"
                                             FoundRows = mTableDennyPrehlad.Select(sRozdiel)
                                             dPocty2 = HMTime.StringToDesCislo(FoundRows(0)(mDochZam.KodStlpcaOdprac) & "", lPocDesMiest)
                                             ' A zero worked time leaves only the marker, so a day
@@ -623,7 +624,7 @@ Partial Public Class frmDochZamExp
                     frm9.Init(frmDochZamExpZozPrer.eModZoznam.Export, "")
                     If frm9.ShowDialog(Me) = DialogResult.Cancel Then
                         If infFrm IsNot Nothing Then
-                            infFrm.Hide()
+                            infFrm.Close()
                             infFrm = Nothing
                         End If
                         Exit Sub
@@ -779,11 +780,11 @@ Partial Public Class frmDochZamExp
                     pVstup.Init(Main.GlobalLib.DBConnection, False, "", "", False)
                     Dim frmVstupyExp As New frmDochZamExpFPrer
                     ' The dialog is shown only when Init returns True. Cancelling it ends the
-                    ' export and hides the progress window.
+                    ' export and closes the progress window.
                     If frmVstupyExp.Init(frmDochZamExpFPrer.eModZoznam3.Export16) = True Then
                         If Not frmVstupyExp.ShowDialog(Me) = DialogResult.OK Then
                             If infFrm IsNot Nothing Then
-                                infFrm.Hide()
+                                infFrm.Close()
                                 infFrm = Nothing
                             End If
                             Exit Sub
@@ -843,6 +844,7 @@ Partial Public Class frmDochZamExp
                             drNew("Odchod") = mRow("Odchod") & ""
                             drNew("Odpracovane") = mRow(mDochZam.KodStlpcaOdprac) & ""
                             sDiff = ""
+                            bOtvorPrer = False
                             Dim aFound() As DataRow
                             ' Picks this day's entries from the cached table by comparing VstupDat
                             ' with the text of the day's date.
@@ -1121,7 +1123,7 @@ Partial Public Class frmDochZamExp
                     frmParam.Init()
                     If frmParam.ShowDialog(Me) = DialogResult.Cancel Then
                         If infFrm IsNot Nothing Then
-                            infFrm.Hide()
+                            infFrm.Close()
                             infFrm = Nothing
                         End If
                         Exit Sub
@@ -1165,7 +1167,7 @@ Partial Public Class frmDochZamExp
                             ' literal.
                             dor.WhereString = "KodDoba='" & Replace(sHlasDoba, "'", "''") & "'"
                             dor.LoadData()
-                            Dim dobaZam As Doba
+                            Dim dobaZam As Doba = Nothing
                             ' The schedule object is built only when exactly one DobaOp row
                             ' matches the code.
                             If dor.cisDataTable.Rows.Count = 1 Then
@@ -1370,7 +1372,7 @@ Partial Public Class frmDochZamExp
                     If frmVstupyExp.Init(frmDochZamExpFPrer.eModZoznam3.Export39) = True Then
                         If Not frmVstupyExp.ShowDialog(Me) = DialogResult.OK Then
                             If infFrm IsNot Nothing Then
-                                infFrm.Hide()
+                                infFrm.Close()
                                 infFrm = Nothing
                             End If
                             Exit Sub
@@ -1454,7 +1456,7 @@ Partial Public Class frmDochZamExp
                     If frmVstupyExp.Init(frmDochZamExpFPrer.eModZoznam3.Export40) = True Then
                         If Not frmVstupyExp.ShowDialog(Me) = DialogResult.OK Then
                             If infFrm IsNot Nothing Then
-                                infFrm.Hide()
+                                infFrm.Close()
                                 infFrm = Nothing
                             End If
                             Exit Sub
@@ -1834,19 +1836,19 @@ Partial Public Class frmDochZamExp
                     MsgBox("V tejto verzii neprístupné.", MsgBoxStyle.Information)
             End Select
         Catch ex As Exception
-            ' A failure in any report is shown as a message. The progress window is hidden and
+            ' A failure in any report is shown as a message. The progress window is closed and
             ' nothing further runs.
             MsgBox(ex.Message)
             If infFrm IsNot Nothing Then
-                infFrm.Hide()
+                infFrm.Close()
                 infFrm = Nothing
             End If
             Exit Sub
         End Try
 
-        ' Normal completion: the progress window is hidden once the chosen report has been saved.
+        ' Normal completion: the progress window is closed once the chosen report has been saved.
         If infFrm IsNot Nothing Then
-            infFrm.Hide()
+            infFrm.Close()
             infFrm = Nothing
         End If
     End Sub
