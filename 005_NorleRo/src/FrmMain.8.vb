@@ -218,6 +218,8 @@ Partial Public Class frmMain
             If frmOsVyber.Init() Then
                 If frmOsVyber.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
                 zOS = frmOsVyber.OsCislo
+            Else
+                Exit Sub
             End If
         ElseIf Main.GlobalLib.Nastavenia.NastaveniaOS.VedZmenaObj = "1" Then
             ' Other rights can still pick an employee when the meal settings allow it with
@@ -226,6 +228,8 @@ Partial Public Class frmMain
             If frmOsVyber.Init() Then
                 If frmOsVyber.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then Exit Sub
                 zOS = frmOsVyber.OsCislo
+            Else
+                Exit Sub
             End If
         Else
             ' Any other rights get no meal-order screen and no message.
@@ -353,7 +357,7 @@ Partial Public Class frmMain
 
             Dim intFileLenght As Integer = fInfo.Length
 
-            Dim arrFoto(intFileLenght) As Byte
+            Dim arrFoto(intFileLenght - 1) As Byte
             Dim fsInFile As New System.IO.FileStream(strFilePathIn, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.Read)
             fsInFile.Read(arrFoto, 0, intFileLenght)
             fsInFile.Close()
