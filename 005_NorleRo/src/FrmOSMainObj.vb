@@ -125,6 +125,8 @@ Public Class frmOSMainObj
         Catch ex As Exception
             Me.lblOznam.Text = "Pri načítaní zamestnanca z databázy došlo k chybe, kontaktujte administrátora."
             Me.lblOznam.Visible = True
+            mPosledneZadaneCislo = ""
+            Me.Timer1.Start()
             Me.TimerOznam.Start()
 
             Dim mMess As String
@@ -148,6 +150,7 @@ Public Class frmOSMainObj
                     mCisloKarty = Microsoft.VisualBasic.Right(mPosledneZadaneCislo, GlobalLib.Nastavenia.PocetZnKarty)
 
                     If Len(mPosledneZadaneCislo) >= 6 Then
+                        Try
                         Me.Timer1.Stop()
                         Me.lblCK.Text = mPosledneZadaneCislo
                         Dim objZam As ZamestnanecOp
@@ -198,6 +201,17 @@ Public Class frmOSMainObj
                             Me.Timer1.Start()
                             Me.TimerOznam.Start()
                         End If
+                        Catch ex As Exception
+                            Me.lblOznam.Text = "Pri načítaní zamestnanca z databázy došlo k chybe, kontaktujte administrátora."
+                            Me.lblOznam.Visible = True
+                            mPosledneZadaneCislo = ""
+                            Me.Timer1.Start()
+                            Me.TimerOznam.Start()
+
+                            Dim mMess As String
+
+                            SendMail(GlobalLib.Nastavenia.MailSMTP, GlobalLib.Nastavenia.MailOdos, GlobalLib.Nastavenia.MailOSChyby, "SVYDO - chyba objednávania ", ex.Message, Nothing, mMess, GlobalLib.Nastavenia.MailOver, GlobalLib.Nastavenia.MailOverKonto, GlobalLib.Nastavenia.MailOverPwd, GlobalLib.Nastavenia.MailPort, GlobalLib.Nastavenia.MailUseSSL, "2")
+                        End Try
 
                     Else
                         Me.lblCK.Text = mPosledneZadaneCislo
