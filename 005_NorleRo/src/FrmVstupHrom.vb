@@ -558,8 +558,7 @@ Public Class frmVstupHrom
             Next
             Me.Enabled = True
             Cursor.Current = Cursors.Default
-            If Not prerus Then
-                FrmTransCommit()
+            If Not prerus AndAlso FrmTransCommit() Then
                 ' If nothing was written (no day qualified), the empty transaction is still
                 ' committed and message 210 is shown. Otherwise the message depends on whether one
                 ' employee (147) or several (202) succeeded.
@@ -637,6 +636,11 @@ Public Class frmVstupHrom
             Finally
                 ciselSviatok = Nothing
             End Try
+            If PrerusenieZapis Then
+                System.Windows.Forms.Cursor.Current = Cursors.Default
+                pokracuj = False
+                Return False
+            End If
         End If
 
         Dim pocetDni, indexDatum As Integer
@@ -699,7 +703,7 @@ Public Class frmVstupHrom
                 Dim dr As DataRow()
 
                 'najprv sa hlada korekcia doby pre dany datum
-                query = "OsCislo='" & Zam.OsCislo & "'" _
+                query = "OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "'" _
                         & " AND DatKorekciaDoba ='" & datum & "'"
                 ' A correction for the employee and day takes precedence over the calendar. Only
                 ' the first matching row is looked at. When one exists, the day is written only if
@@ -714,7 +718,7 @@ Public Class frmVstupHrom
                     End If
                 Else
                     'nieje zadana korekcia, by sa mal vyskytovat max. 1 zaznam
-                    query = "OsCislo='" & Zam.OsCislo & "'" _
+                    query = "OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "'" _
                             & " AND DatZamKalOd <='" & datum & "' " _
                             & " AND (DatZamKalDo >='" & datum & "'" _
                             & "  OR " _
@@ -768,6 +772,7 @@ Public Class frmVstupHrom
                     CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-frmVstupHrom_OnPotvrdClick") With {.InfoText = "IDVstup: " & Vstup.IDVstup})
                     PrerusenieZapis = True
                 End Try
+                If PrerusenieZapis Then Exit For
             End If
             Vstup = Nothing
         Next
