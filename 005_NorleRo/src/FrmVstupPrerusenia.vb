@@ -37,6 +37,8 @@ Public Class frmVstupPrerusenia
     Private mMozeZrusitOdstranenie As Boolean
     Private mCisSnimace As CalriTro.SnimacOp
     Private mTableSnimace As DataTable
+    Private mBrushTypD As New SolidBrush(Color.FromArgb(200, 200, 200))
+    Private mBrushTypP As New SolidBrush(Color.FromArgb(150, 150, 150))
 
     Private Const cPosunHlavZprava = 120
     Private Const cVyskaHlavickyStlpcov = 22
@@ -557,9 +559,9 @@ Public Class frmVstupPrerusenia
     Private Function FormatujDeleteColor(ByRef CelyObjekt As Object, ByRef o As Object, ByRef BrushF As Brush, ByRef brushB As Brush, ByVal MappingName As String, ByVal bounds As System.Drawing.Rectangle) As String
         Dim typsn As String = CelyObjekt.ITEM("KodSposobSnim")
         If typsn = "D" Then
-            BrushF = New SolidBrush(Color.FromArgb(200, 200, 200))
+            BrushF = mBrushTypD
         ElseIf typsn = "P" Then
-            BrushF = New SolidBrush(Color.FromArgb(150, 150, 150))
+            BrushF = mBrushTypP
         End If
     End Function
 
@@ -1477,6 +1479,9 @@ Public Class frmVstupPrerusenia
                             NetBrowseDet1.GridFocus()
                         End If
                         Cursor.Current = Cursors.Default
+                    Else
+                        FrmTransRollBack()
+                        Cursor.Current = Cursors.Default
                     End If
                     pokracuj = False
                 End If
@@ -1874,9 +1879,23 @@ Public Class frmVstupPrerusenia
                                     NewIDVstup = cr.IDVstup
                                     cr.IDVstup = CType(crn.IDVstup, Integer)
                                     crn.IDVstup = CType(NewIDVstup, Integer)
-                                    mCisM.UpdateRecord(cr)
-                                    mCisM.UpdateRecord(crn)
-                                    ZmenaDat = True
+                                    If FrmTransBegin() Then
+                                        Try
+                                            mCisM.UpdateRecord(cr)
+                                            mCisM.UpdateRecord(crn)
+                                            If FrmTransCommit() Then
+                                                ZmenaDat = True
+                                            Else
+                                                FrmTransRollBack()
+                                            End If
+                                        Catch err As CalriTro.CDSException
+                                            FrmTransRollBack()
+                                            CGlobalFrm.MessageException(err)
+                                        Catch ex As Exception
+                                            FrmTransRollBack()
+                                            CGlobalFrm.MessageException(New CalriTro.CDSException(ex.Message, ex, Me.Name & "-netBrowseDet1_OnButton6"))
+                                        End Try
+                                    End If
                                 End If
                             End If
                             Exit For
@@ -1948,7 +1967,7 @@ Public Class frmVstupPrerusenia
     End Sub
 
     Private Sub chkTypA_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
-              chkTypA.CheckedChanged, chkTypM.CheckedChanged, chkTypE.CheckedChanged, chkTypD.CheckedChanged, chkTypL.CheckedChanged, chkTypP.CheckedChanged, chkTypC.CheckedChanged
+              chkTypA.CheckedChanged, chkTypM.CheckedChanged, chkTypE.CheckedChanged, chkTypD.CheckedChanged, chkTypL.CheckedChanged, chkTypP.CheckedChanged, chkTypC.CheckedChanged, chkTypS.CheckedChanged
         If mInit = True Then Exit Sub
         cmdPotvrd.StartBlik()
     End Sub
@@ -2173,7 +2192,7 @@ Public Class frmVstupPrerusenia
             With PrintDocument1.DefaultPageSettings
                 If mY > 0.95 * (mPageHeight + .Margins.Top) Then
                     If TiskniStranu Then
-                        e.HasMorePages = True
+                        e.HasMorePages = Not (mTlacStrOd > -1 AndAlso Not mZobrazeniePreview AndAlso mCisloStrany >= mTlacStrDo)
                         Exit Sub
                     Else
                         mCisloStrany = mCisloStrany + 1
