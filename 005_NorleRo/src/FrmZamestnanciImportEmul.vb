@@ -88,7 +88,7 @@ Public Class frmZamestnanciImportEmul
             jeChyba = True
         End Try
 
-        If Chyba Then
+        If jeChyba Then
             Chyba = False
             pokracuj = False
             ZakazPotvrdit(False)
@@ -249,7 +249,7 @@ Public Class frmZamestnanciImportEmul
 
                 ' tu sa vyplnaju parametre do zamestnanec
                 mZamestnanec.OsCislo = Trim(drVzstmKrok.Item(KontrolovaneStlpce(0)))
-                mZamestnanec.ZaradenieObj.Emulator = Trim(drVzstmKrok.Item(KontrolovaneStlpce(1))) & ""
+                mZamestnanec.ZaradenieObj.Emulator = Trim(drVzstmKrok.Item(KontrolovaneStlpce(1)) & "")
 
                 Try
 
@@ -268,6 +268,11 @@ Public Class frmZamestnanciImportEmul
                     jeChyba = True
 
                 End Try
+                If jeChyba Then
+                    ZakazPotvrdit(False)
+                    pokracuj = False
+                    Exit Sub
+                End If
 
             End If
             mZamestnanec = Nothing
