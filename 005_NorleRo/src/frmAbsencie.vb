@@ -48,7 +48,7 @@ Public Class frmAbsencie
     Private mSQL As String
     Private mColSearchName As String
     Private mSearchValue As String
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     ''' <summary>
     ''' Fixed savepoint name used by FrmMakeTransSavePoint and FrmTransRollBackToSave.
     ''' </summary>
@@ -472,6 +472,7 @@ Public Class frmAbsencie
         ' correct the detail and confirm again.
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -863,6 +864,7 @@ Public Class frmAbsencie
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 Return True
             Catch ex As CDSException
                 CGlobalFrm.MessageException(ex)
@@ -895,6 +897,7 @@ Public Class frmAbsencie
     End Function
 
     Private Function FrmMakeTransSavePoint() As Boolean
+        mExistujeSavePoint = False
         Try
             mExistujeSavePoint = dbConn.TransSave(mSavePoint)
             Return True
