@@ -169,6 +169,7 @@ Public Class frmAutCD
         Dim zoznam As New frmAutCDZoznam
         zoznam.Init(enova)
         zoznam.ShowDialog(Me)
+        zoznam.Dispose()
     End Sub
 
     Private Sub frmAutCD_OnZrusClick() Handles Me.OnZrusClick
