@@ -166,7 +166,9 @@ Public Class frmDBZalMail
     Dim s As New ZipOutputStream(File.Create(zipFileName))
     s.SetLevel(6) ' 0-9, 9 being the highest level of compression
 
-    Dim fs As FileStream = File.OpenRead(InFile)
+    Dim fs As FileStream = Nothing
+    Try
+    fs = File.OpenRead(InFile)
     Dim entry As ZipEntry
 
     Dim fi As FileInfo = New FileInfo(InFile)
@@ -187,13 +189,14 @@ Public Class frmDBZalMail
     ' source length is copied. An empty file gives an entry with no data.
     bytesRead = fs.Read(buffer, 0, buffer.Length)
     s.Write(buffer, 0, bytesRead)
-    Try
       While (bytesRead < fs.Length)
         sourceBytes = fs.Read(buffer, 0, buffer.Length)
         s.Write(buffer, 0, sourceBytes)
         bytesRead = bytesRead + sourceBytes
       End While
     Catch ex As Exception
+      If Not (fs Is Nothing) Then fs.Close()
+      s.Close()
       Throw ex
     End Try
     fs.Close()
@@ -204,13 +207,25 @@ Public Class frmDBZalMail
   Private Sub cmdMail_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdMail.Click
     Dim frm As New frmDBZalMailSend
     frm.SuboryMailu = MailFiles
-    If frm.Init = False Then Exit Sub
-    If frm.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+    If frm.Init = False Then frm.Dispose() : Exit Sub
+    Dim res As Windows.Forms.DialogResult = frm.ShowDialog(Me)
+    frm.Dispose()
+    If res <> DialogResult.OK Then Exit Sub
     Me.Close()
   End Sub
 
   Private Sub frmDBZalMail_OnZrusClick() Handles MyBase.OnZrusClick
     DialogResult = Windows.Forms.DialogResult.Cancel
+  End Sub
+
+  Private Sub frmDBZalMail_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles MyBase.FormClosed
+    If Not (server Is Nothing) Then
+      Try
+        server.DisConnect()
+      Catch ex As Exception
+      End Try
+      server = Nothing
+    End If
   End Sub
 
   Private Sub frmDBZalMail_OnPotvrdClick(ByRef pokracuj As Boolean) Handles MyBase.OnPotvrdClick
@@ -265,14 +280,14 @@ Public Class frmDBZalMail
     If Zaloha(TempLocalDir, temp1, temp2) = False Then
 
       If Not (frm Is Nothing) Then
-        frm.Hide() : frm = Nothing
+        frm.Close() : frm = Nothing
       End If
       MsgBox("Pri vytváraní zálohy databázy a jej kontrole došlo k chybe." & vbCrLf & temp1, MsgBoxStyle.Critical)
 
     Else
 
       If Not (frm Is Nothing) Then
-        frm.Hide() : frm = Nothing
+        frm.Close() : frm = Nothing
       End If
       MsgBox("Záloha databázy bola úspešne vytvorená a skontrolovaná" & " (súbor " & temp2 & ").", MsgBoxStyle.Information)
 
@@ -359,9 +374,11 @@ Public Class frmDBZalMail
             restobj.Files = "[" & RestoreBakFile & "]"
             restobj.Action = 0
             restobj.ReplaceDatabase = True
-            ' Only verification and a header read happen here; nothing is restored. The result is
-            ' not checked, so a failed verification does not stop the steps below.
-            TestArchivu(restobj, server, dbname, dbmedianame, dbserver)
+            ' Only verification and a header read happen here; nothing is restored. A failed
+            ' verification stops the steps below.
+            If TestArchivu(restobj, server, dbname, dbmedianame, dbserver) = False Then
+              Throw New Exception("Kontrola súboru so zálohou databázy nebola úspešná.")
+            End If
             restobj = Nothing
           End If
           Dim ZipFileName As String
@@ -391,6 +408,7 @@ Public Class frmDBZalMail
         End If
       End If
     Catch ex As Exception
+      Chyba = ex.Message
       Exit Function
     End Try
 
