@@ -137,9 +137,11 @@ exitf:
 
         Dim crc As New Crc32()
         Dim OS As New ZipOutputStream(System.IO.File.Create(zipFileName))
+        Dim s As FileStream = Nothing
+        Try
         OS.SetLevel(6)
 
-        Dim s As FileStream = File.OpenRead(InFile)
+        s = File.OpenRead(InFile)
 
         InFile = New FileInfo(InFile).Name
         Dim entry As New ZipEntry(InFile)
@@ -162,7 +164,10 @@ exitf:
         End Try
         s.Close()
         OS.Finish()
-        OS.Close()
+        Finally
+            If s IsNot Nothing Then s.Close()
+            OS.Close()
+        End Try
         OS = Nothing
         s = Nothing
 
