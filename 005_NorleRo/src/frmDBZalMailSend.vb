@@ -32,7 +32,7 @@ Public Class frmDBZalMailSend
 
             Me.ePredmet.Text = "Doch. system - " & GlobalLib.Nastavenia.NastaveniaLicenc.Vlastnik
             ZobrazPrilohy()
-            Me.eText.Text = "Prihlasovacie údaje: [" & GlobalLib.Nastavenia.NastaveniaPrihlasZam.Login & "] [" & GlobalLib.Nastavenia.NastaveniaPrihlasZam.Heslo & "] " & vbCrLf & "Verzia: 10.00.04" & vbCrLf & "Vaše kontaktné údaje (meno, priezvisko, telefón): " & _
+            Me.eText.Text = "Prihlasovacie údaje: [" & GlobalLib.Nastavenia.NastaveniaPrihlasZam.Login & "] [*****] " & vbCrLf & "Verzia: 10.00.04" & vbCrLf & "Vaše kontaktné údaje (meno, priezvisko, telefón): " & _
             vbCrLf & vbCrLf & "Popis problému (pri konkrétnych prípadoch vždy uvádzajte meno zamestnanca a deň):"
             Init = True
 
