@@ -255,6 +255,7 @@ Partial Public Class frmDoby
         ePauzaPrerus.Caption = ""
         NastavPauzaFont()
         VyplnDalsiePriplatky("")
+        VyplnDalsiePauzy("")
     End Sub
 
     ''' <summary>
