@@ -143,6 +143,7 @@ Partial Public Class frmDoby
         '-------------------------------------------------------------
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Return
         End If
 
@@ -213,6 +214,8 @@ Partial Public Class frmDoby
         End If
 
         If Not FrmTransCommit() Then
+            FrmTransRollBackToSave()
+            pokracuj = False
             Cursor.Current = Cursors.Default
             Return
         End If
@@ -617,6 +620,7 @@ Partial Public Class frmDoby
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 Return True
             Catch ex As CDSException
                 CGlobalFrm.MessageException(ex)
