@@ -205,7 +205,7 @@ Partial Public Class frmDoby
         If netBrowseDetail1.NovyZaznam Then
             frm.TableObmedz = mTableObmedz
         End If
-        frm.Init()
+        If Not frm.Init Then Exit Sub
         If frm.ShowDialog(Me) = DialogResult.OK Then
             Me.gridObmedz.ButtonVlozit.Enabled = True
             If Not netBrowseDetail1.NovyZaznam Then
