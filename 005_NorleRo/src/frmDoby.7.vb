@@ -176,13 +176,13 @@ Partial Public Class frmDoby
             Me.eCasPritDo.TimeValue = Nothing
 
 
+            ' The check box is cleared before it is hidden so that a night flag from the previous
+            ' type is not kept.
+            Me.chkNocna.cbChecked = False
             Me.lblCasFikt.Visible = False
             Me.lblCasFiktDo.Visible = False
             Me.eCasFiktDo.Visible = False
             Me.eCasFiktDo.TimeValue = Nothing
-            ' The check box is cleared before it is hidden so that a night flag from the previous
-            ' type is not kept.
-            Me.chkNocna.cbChecked = False
             Me.lblNocna.Visible = False
             Me.chkNocna.Visible = False
 
