@@ -63,8 +63,10 @@ Partial Public Class frmDobyImport
         Dim pole_dlzka As Integer()
         Dim chyba_pocet_stlpcov As Boolean
         Dim chyba_importu As Boolean
+        Dim chyba_zapisu As Boolean
 
         chyba_importu = False
+        chyba_zapisu = False
 
         ' Also covers a path typed by hand into eSubor.
         If Not System.IO.File.Exists(eSubor.Text) Then
@@ -110,7 +112,7 @@ Partial Public Class frmDobyImport
         ' ignored.
         For i = 0 To dtImportExcel.Rows.Count - 1
             'ak je riadok prazdny tak ukonci nacitavanie
-            If Trim(dtImportExcel.Rows(i).Item("KOD") & "") = "" Then Exit For
+            If dtImportExcel.Columns.Contains("KOD") AndAlso Trim(dtImportExcel.Rows(i).Item("KOD") & "") = "" Then Exit For
             pocet_zaznamov = pocet_zaznamov + 1
         Next
 
@@ -269,18 +271,18 @@ Partial Public Class frmDobyImport
                 Catch ex As CDSException
                     CGlobalFrm.MessageException(ex)
                     Cursor.Current = Cursors.Default
-                    chyba_importu = True
+                    chyba_zapisu = True
                 Catch ex As Exception
                     CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-OnPotvrditClick4"))
                     Cursor.Current = Cursors.Default
-                    chyba_importu = True
+                    chyba_zapisu = True
                 End Try
                 oDoba = Nothing
             End If
         Next
 
         ' The success message appears only if no update failed.
-        If Not (chyba_importu) Then
+        If Not (chyba_importu Or chyba_zapisu) Then
             CMsgText.MessageWDS("171", "", "", "")
         End If
 
