@@ -138,6 +138,8 @@ Public Class frmDobyObm
             Else
                 CMsgText.MessageWDS("110", "", "", "")
                 Windows.Forms.Cursor.Current = Cursors.Default
+                pokracuj = False
+                Exit Sub
             End If
         End If
         '
