@@ -89,6 +89,7 @@ Partial Public Class frmDobyZmenaKodu
         'sav si savepoint do transakcie
         If Me.FrmMakeTransSavePoint() = False Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
