@@ -44,7 +44,7 @@ Partial Public Class frmDochZam
     Private Function FormatujFondFarba(ByRef CelyObjekt As Object, ByRef o As Object, ByRef BrushF As Brush, ByRef brushB As Brush, ByVal MappingName As String, ByVal bounds As Rectangle) As String
         If MappingName = "Fond" Then
             If Main.GlobalLib.Nastavenia.FondPocetPdSv = "1" Then
-                BrushF = New SolidBrush(Color.DarkGray)
+                BrushF = Brushes.DarkGray
             End If
         End If
     End Function
@@ -102,7 +102,7 @@ Partial Public Class frmDochZam
                 ' Only a positive time turns green. Zero keeps the default brush, and a leading
                 ' "-" marks a negative value.
                 If HMTime.StringToSek(sCas) > 0 Then
-                    BrushF = New SolidBrush(Color.Green)
+                    BrushF = Brushes.Green
                 End If
             End If
         End If
@@ -113,12 +113,12 @@ Partial Public Class frmDochZam
             ' A non-empty Tolerancia takes precedence, so the sign and value of PM are not looked
             ' at.
             If CelyObjekt("Tolerancia") & "" <> "" Then
-                brushB = New SolidBrush(Color.Yellow)
+                brushB = Brushes.Yellow
             ElseIf Mid(CelyObjekt("PM") & "", 1, 1) = "-" Then
                 BrushF = Main.GlobalLib.gBrushBezKalendara
             Else
                 If HMTime.StringToSek(CelyObjekt("PM") & "") > 0 Then
-                    BrushF = New SolidBrush(Color.Green)
+                    BrushF = Brushes.Green
                 End If
             End If
 
@@ -131,7 +131,7 @@ Partial Public Class frmDochZam
                 BrushF = Main.GlobalLib.gBrushBezKalendara
             Else
                 If HMTime.StringToSek(CelyObjekt("RozdielSum") & "") > 0 Then
-                    BrushF = New SolidBrush(Color.Green)
+                    BrushF = Brushes.Green
                 End If
             End If
 
@@ -370,7 +370,7 @@ Partial Public Class frmDochZam
             ' 14 never mark an employee.
             If (mTableChyby.Rows.Count > 0 AndAlso aZam.Count > 1 AndAlso e.Index <> -1) Then
                 vyslKod = "(Chyba<>'0' AND Chyba<>'12' AND Chyba<>'10' AND Chyba<>'13' AND Chyba<>'14')"
-                KodChyby = mTableChyby.Select("OsCislo='" & c.Items(e.Index).OsCislo & "' AND " & vyslKod)
+                KodChyby = mTableChyby.Select("OsCislo='" & Replace(c.Items(e.Index).OsCislo, "'", "''") & "' AND " & vyslKod)
                 If KodChyby.Length > 0 Then
                     ObsahujeChybu = True
                 End If
