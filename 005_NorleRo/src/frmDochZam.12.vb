@@ -270,7 +270,7 @@ Partial Public Class frmDochZam
                         ' Errors 0, 10, 12, 13 and 14 do not count here; any other error for the
                         ' employee asks message 223, and No stops the closing.
                         Dim nepresChybaSelect As String = "(Chyba<>'0' AND Chyba<>'12' AND Chyba<>'10' AND Chyba<>'13' AND Chyba<>'14')"
-                        If mTableChyby.Select("OsCislo='" & zam.OsCislo & "' AND " & nepresChybaSelect).Length > 0 Then
+                        If mTableChyby.Select("OsCislo='" & Replace(zam.OsCislo, "'", "''") & "' AND " & nepresChybaSelect).Length > 0 Then
                             If CMsgText.MessageWDS("223", "", "", "") = MsgBoxResult.No Then Exit Sub
                         End If
                         VytvorUzavierkuDoch(zam, True, False, zrusene, volbyUzav, udajeUzav, protokol, upozornenie, False)
@@ -320,7 +320,7 @@ Partial Public Class frmDochZam
         u.UzavDat = DateTime.Today
         u.UzavOC = GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
 
-        Dim r() As DataRow = mTableSumarDoch.Select("OsCislo = '" & zam.OsCislo & "'")
+        Dim r() As DataRow = mTableSumarDoch.Select("OsCislo = '" & Replace(zam.OsCislo, "'", "''") & "'")
         u.FondUzav = r(0)("Fond") & ""
         u.OdpracUzav = r(0)("OdpracovaneSum") & ""
         If GlobalLib.Nastavenia.SledNadcasPripl = "1" Then
@@ -355,7 +355,7 @@ Partial Public Class frmDochZam
                 If Not zam.SledNadcasAN Then
                     ' This option takes only a positive difference.
                     If volbyUzav.KladnyRozAkoNadcas Then
-                        If HMTime.StringToSek(r(0)("RozdielSum") & "") > 0 Then u.NadcasUzav = r(0)("RozdielSum") & ""
+                        If HMTime.StringToSek(r(0)("RozdielSum") & "") > 0 Then u.NadcasUzav = CStr(HMTime.ConvertNormCasCasUzav(r(0)("RozdielSum") & ""))
                     ElseIf volbyUzav.RozAkoNadcas Then
                         If HMTime.StringToSek(r(0)("RozdielSum") & "") <> 0 Then
                             If HMTime.StringToSek(r(0)("RozdielSum") & "") > 0 Then
