@@ -50,7 +50,7 @@ Partial Public Class frmDochZam
                 ' The carry-over is prefilled only when exactly one summary row exists for the
                 ' employee. Zero or duplicate rows leave NadcasPrenosUzav as VytvorObjektUzavierka
                 ' set it.
-                Dim drNadc() As DataRow = Me.mTableSumarDoch.Select("OsCislo = '" & zam.OsCislo & "'")
+                Dim drNadc() As DataRow = Me.mTableSumarDoch.Select("OsCislo = '" & Replace(zam.OsCislo, "'", "''") & "'")
                 If drNadc.Length = 1 Then
                     uzavUdaje.NadcasPrenosUzav = HMTime.ConvertNormCasCasUzav(drNadc(0)("NadcasMinMesiac") & "")
                 End If
@@ -283,7 +283,7 @@ Partial Public Class frmDochZam
                         Uzavierka.NadcasPreplat4 = uzav2.PreplatNadcasPrenosMinMesiac
                         Uzavierka.NadcasPreplat5 = uzav2.PreplatNadcasOdpracNavyse
                         Uzavierka.NadcasPreplat6 = uzav2.SchvaleneOdpracNavyse
-                    Else
+                    ElseIf UzavierkaOrig IsNot Nothing Then
                         Uzavierka.NadcasPrenosUzav = UzavierkaOrig.NadcasPrenosUzav
                         Uzavierka.NadcasPreplat2 = UzavierkaOrig.NadcasPreplat2
                         Uzavierka.NadcasPreplat3 = UzavierkaOrig.NadcasPreplat3
@@ -360,7 +360,7 @@ Partial Public Class frmDochZam
                 UzavierkaOp.InsertRecord(Uzavierka)
 
                 ' Only absence totals with a non-empty SumarPrerus are stored.
-                Dim drSumPrer() As DataRow = Me.mTableSumarPrer.Select("OsCislo = '" & zam.OsCislo & "' And SumarPrerus <> ''")
+                Dim drSumPrer() As DataRow = Me.mTableSumarPrer.Select("OsCislo = '" & Replace(zam.OsCislo, "'", "''") & "' And SumarPrerus <> ''")
                 If drSumPrer.Length > 0 Then
                     Dim UzavPrer As UzavPrer
                     Dim dr1 As DataRow
@@ -375,7 +375,7 @@ Partial Public Class frmDochZam
                             ' of at least 4.
                             If GlobalLib.Nastavenia.StrLPr1KodPrer = (dr1("KodPrerus") & "") Then
                                 Dim pocetTD As Integer = 0
-                                For Each dr2 As DataRow In mTableDennyPrehlad.Select("OsCislo = '" & zam.OsCislo & "'", "Datum ASC")
+                                For Each dr2 As DataRow In mTableDennyPrehlad.Select("OsCislo = '" & Replace(zam.OsCislo, "'", "''") & "'", "Datum ASC")
                                     If HMTime.StringToHod(dr2("Fond") & "") >= HMTime.StringToHod("06:00") Then
                                         If HMTime.StringToHod(dr2(Me.mDochZam.KodStlpcaOdprac) & "") >= HMTime.StringToHod("04:00") Then
                                             Select Case CStr(dr2("Den") & "").ToUpper
@@ -418,7 +418,7 @@ Partial Public Class frmDochZam
                         UzavPrer.RokUzav = ObdobieOd.Year
                         UzavPrer.MesiacUzav = ObdobieOd.Month
                         UzavPrer.KodPrerus = dr1("KodPrerus") & ""
-                        If GlobalLib.Nastavenia.OknoNadcasUzav = "1" Then
+                        If GlobalLib.Nastavenia.OknoNadcasUzav = "1" AndAlso uzav2 IsNot Nothing Then
                             ' With the overtime dialog, the durations of P3 to P6 come from its
                             ' output instead of the summary.
                             Select Case CStr(dr1("KodPrerus") & "")
@@ -443,7 +443,7 @@ Partial Public Class frmDochZam
 
                 Dim ZapisDennyPrehlad As String = ""
                 If GlobalLib.Nastavenia.DB_RozsUzav Then
-                    drSumPrer = mTableDennyPrehlad.Select("OsCislo = '" & zam.OsCislo & "'", "Datum ASC")
+                    drSumPrer = mTableDennyPrehlad.Select("OsCislo = '" & Replace(zam.OsCislo, "'", "''") & "'", "Datum ASC")
                     If drSumPrer.Length > 0 Then
                         Dim DochZamOA As DochZamOA
                         Dim dr1 As DataRow
@@ -467,7 +467,7 @@ Partial Public Class frmDochZam
 
                 End If
                 If (GlobalLib.Nastavenia.DB_SumPriplatky) Then
-                    drSumPrer = mTableSumarPripl.Select("OsCislo = '" & zam.OsCislo & "'")
+                    drSumPrer = mTableSumarPripl.Select("OsCislo = '" & Replace(zam.OsCislo, "'", "''") & "'")
                     If drSumPrer.Length > 0 Then
                         Dim InePrpZamUzavOp = New InePriplZamUzavOp
                         InePrpZamUzavOp.Init(Main.GlobalLib.DBConnection)
@@ -789,7 +789,7 @@ Partial Public Class frmDochZam
                         End If
 
                         If GlobalLib.Nastavenia.PrerusNV <> "" Then
-                            drSumPrer = mTableSumarPrer.Select("OsCislo='" & zam.OsCislo & "' AND KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "'")
+                            drSumPrer = mTableSumarPrer.Select("OsCislo='" & Replace(zam.OsCislo, "'", "''") & "' AND KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "'")
                             ' NV is settled only when exactly one summary row exists for the
                             ' PrerusNV code. Its SumarPrerus total is drawn from earlier positive
                             ' balances, oldest first.
@@ -1096,7 +1096,7 @@ Partial Public Class frmDochZam
 
                         ' In this branch, NV is settled only when PrerusNVNieUzav is "0".
                         If GlobalLib.Nastavenia.PrerusNV <> "" AndAlso GlobalLib.Nastavenia.PrerusNVNieUzav = "0" Then
-                            drSumPrer = mTableSumarPrer.Select("OsCislo='" & zam.OsCislo & "' AND KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "'")
+                            drSumPrer = mTableSumarPrer.Select("OsCislo='" & Replace(zam.OsCislo, "'", "''") & "' AND KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "'")
                             If drSumPrer.Length = 1 Then
                                 Dim Uzavierka2 As New UzavOp(True)
                                 Uzavierka2.Init(Main.GlobalLib.DBConnection)
@@ -1188,7 +1188,7 @@ Partial Public Class frmDochZam
 
         ' The labels show the totals of mZamestnanec, which need not be zam. Every early Exit Sub
         ' above skips this refresh.
-        Dim drNadcAkt() As DataRow = Me.mTableSumarDoch.Select("OsCislo = '" & mZamestnanec.OsCislo & "'")
+        Dim drNadcAkt() As DataRow = Me.mTableSumarDoch.Select("OsCislo = '" & Replace(mZamestnanec.OsCislo, "'", "''") & "'")
         If drNadcAkt.Length = 1 Then
             lblUzavAktNadcCelk.Text = drNadcAkt(0)("AktUzavNadcCelkSum") & ""
             lblUzavAktNadcPrenos.Text = drNadcAkt(0)("AktUzavNadcPrenosSum") & ""
