@@ -346,6 +346,9 @@ Partial Public Class frmDochZam
                 End If
             End If
         ElseIf col = cIndColHS And mMouseRightB Then
+            If row < 0 Then
+                Exit Sub
+            End If
             Dim zam As New Zamestnanec
 
             Select Case GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava
