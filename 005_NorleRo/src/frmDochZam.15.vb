@@ -458,12 +458,18 @@ Partial Public Class frmDochZam
         Dim DatumText As String
         Dim Abort As Boolean
         Dim msgErr As String
+        Dim KontrolaText As String
 
         UDj = New CalriTro.KorekciaDobaOp
         DatumText = gridDennyPrehlad.DataGrid(mGDProw, 4).ToString
 
         If IsDate(DatumText) Then
             DatumD = CDate(DatumText)
+            KontrolaText = ""
+            If Not GlobalLib.KontrolaOpravyDochadzky(DatumD, Nothing, KontrolaText) Then
+                MessageWDS(KontrolaText, "", "", "")
+                Exit Sub
+            End If
             If Not cboZam.SelectedItem Is Nothing Then
                 ZamD = CType(cboZam.SelectedItem, CalriTro.Zamestnanec)
                 UDj.Init(dbConn, False, "", "", False)
@@ -482,7 +488,7 @@ Partial Public Class frmDochZam
                 If FrmTransBegin() Then
                     Try
                         UDj.DeleteInterval(ZamD.OsCislo, DatumD, DatumD)
-                        If Not UDj.InsertRecord(newUDj, Index) Then Exit Sub
+                        If Not UDj.InsertRecord(newUDj, Index) Then Abort = True
                     Catch ex As CDSException
                         MessageException(ex)
                         Abort = True
