@@ -209,8 +209,9 @@ Partial Public Class frmDochZam
     ''' and data starts in row 2. For example, 3 columns and 10 rows fill A1 to C11.
     ''' </summary>
     Public Sub XportToXcel(ByVal dt As DataTable)
+        Dim App As Object = Nothing
         Try
-            Dim App, Sheet, Cell As Object
+            Dim Sheet, Cell As Object
             Dim iCol As Long
             Dim iRow As Long
             Dim col As DataColumn
@@ -241,6 +242,13 @@ Partial Public Class frmDochZam
             App.Visible = True
             Cell = Nothing
         Catch ex As Exception
+            If App IsNot Nothing AndAlso Not App.Visible Then
+                Try
+                    App.DisplayAlerts = False
+                    App.Quit()
+                Catch
+                End Try
+            End If
             MessageBox.Show("Source [" + ex.Source + "] Description  [" + ex.Message + "]")
         End Try
 
