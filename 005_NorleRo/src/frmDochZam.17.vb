@@ -83,7 +83,7 @@ Partial Public Class frmDochZam
             ' Only an employee with exactly one summary row gets the time columns. With zero or
             ' several rows, the row is still added at the bottom of the loop, but only OsCislo,
             ' PriezMeno and Nadcas are filled.
-            row = mTableSumarDoch.Select("OsCislo='" & Zam.OsCislo & "'")
+            row = mTableSumarDoch.Select("OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "'")
 
             If row.Length = 1 Then
                 rowKontrola("NeodpracSvSum") = row(0)("NeodpracSvSum")
@@ -94,7 +94,7 @@ Partial Public Class frmDochZam
                 ' NahrUpr is the plain OdpracNahradaSum.
                 If bolPAM Then
                     SumarNahradaPrer = ""
-                    Dim rowsPrer() As DataRow = mTableSumarPrer.Select("OsCislo='" & Zam.OsCislo & "'")
+                    Dim rowsPrer() As DataRow = mTableSumarPrer.Select("OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "'")
                     Dim i As Integer
                     Dim KodPrer As String
                     For i = 0 To rowsPrer.Length - 1
@@ -261,7 +261,9 @@ Partial Public Class frmDochZam
         frmKorekcieDoba.DatumDo = ObdobieDo
         Dim DatumPomocny As Date
         If mTableDennyPrehlad.Rows.Count > 0 Then
-            DatumPomocny = CDate(gridDennyPrehlad.CurrentObject.row.item("Datum"))
+            If Not gridDennyPrehlad.CurrentObject Is Nothing Then
+                DatumPomocny = CDate(gridDennyPrehlad.CurrentObject.row.item("Datum"))
+            End If
         End If
         ' An unset Date equals Nothing (the default date), so AktualnyDatum is set only when a
         ' date was actually read from the grid.
@@ -314,7 +316,7 @@ Partial Public Class frmDochZam
                 ' code. It stays Nothing when no code is set or the employee has no such absence.
                 If GlobalLib.Nastavenia.PrerusNV <> "" Then
                     Dim SumarNVPomSel() As DataRow
-                    SumarNVPomSel = mTableSumarPrer.Select("KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "' AND OsCislo='" & Me.mZamestnanec.OsCislo & "'")
+                    SumarNVPomSel = mTableSumarPrer.Select("KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "' AND OsCislo='" & Replace(Me.mZamestnanec.OsCislo, "'", "''") & "'")
                     If SumarNVPomSel.Length > 0 Then CerpanieNVPom = SumarNVPomSel(0)("SumarPrerus")
                 End If
                 frmNadcasNVrozs2.CerpanieNV = CerpanieNVPom
@@ -340,7 +342,7 @@ Partial Public Class frmDochZam
                     Dim CerpanieNVPom As String
                     If GlobalLib.Nastavenia.PrerusNV <> "" Then
                         Dim SumarNVPomSel() As DataRow
-                        SumarNVPomSel = mTableSumarPrer.Select("KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "' AND OsCislo='" & Me.mZamestnanec.OsCislo & "'")
+                        SumarNVPomSel = mTableSumarPrer.Select("KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "' AND OsCislo='" & Replace(Me.mZamestnanec.OsCislo, "'", "''") & "'")
                         If SumarNVPomSel.Length > 0 Then CerpanieNVPom = SumarNVPomSel(0)("SumarPrerus")
                     End If
                     frmNadcasNVrozs.CerpanieNV = CerpanieNVPom
@@ -364,7 +366,7 @@ Partial Public Class frmDochZam
                     Dim CerpanieNVPom As String
                     If GlobalLib.Nastavenia.PrerusNV <> "" Then
                         Dim SumarNVPomSel() As DataRow
-                        SumarNVPomSel = mTableSumarPrer.Select("KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "' AND OsCislo='" & Me.mZamestnanec.OsCislo & "'")
+                        SumarNVPomSel = mTableSumarPrer.Select("KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "' AND OsCislo='" & Replace(Me.mZamestnanec.OsCislo, "'", "''") & "'")
                         If SumarNVPomSel.Length > 0 Then CerpanieNVPom = SumarNVPomSel(0)("SumarPrerus")
                     End If
                     frmNadcasNVrozs.CerpanieNV = CerpanieNVPom
@@ -388,7 +390,7 @@ Partial Public Class frmDochZam
             Dim CerpanieNVPom As String
             If GlobalLib.Nastavenia.PrerusNV <> "" Then
                 Dim SumarNVPomSel() As DataRow
-                SumarNVPomSel = Me.mTableSumarPrer.Select("KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "' AND OsCislo='" & Me.mZamestnanec.OsCislo & "'")
+                SumarNVPomSel = Me.mTableSumarPrer.Select("KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "' AND OsCislo='" & Replace(Me.mZamestnanec.OsCislo, "'", "''") & "'")
                 If SumarNVPomSel.Length > 0 Then CerpanieNVPom = SumarNVPomSel(0)("SumarPrerus")
             End If
             frmNadcasNV.CerpanieNV = CerpanieNVPom
@@ -410,7 +412,7 @@ Partial Public Class frmDochZam
             frmNadcas.Rozdiel = Me.lblRozdiel.Text
             If GlobalLib.Nastavenia.PrerusNV <> "" Then
                 Dim SumarNVPomSel() As DataRow
-                SumarNVPomSel = Me.mTableSumarPrer.Select("KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "' AND OsCislo='" & Me.mZamestnanec.OsCislo & "'")
+                SumarNVPomSel = Me.mTableSumarPrer.Select("KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "' AND OsCislo='" & Replace(Me.mZamestnanec.OsCislo, "'", "''") & "'")
                 If SumarNVPomSel.Length > 0 Then frmNadcas.CerpanieNVAktMesiac = SumarNVPomSel(0)("SumarPrerus")
             End If
             frmNadcas.ZamSledNadcas = Me.mZamestnanec.SledNadcasAN
@@ -445,7 +447,7 @@ Partial Public Class frmDochZam
                 Dim DatumD As Date
                 ' Without a current row, TypDna stays empty and DatumD keeps the default date,
                 ' which still ends up in the title.
-                If Not gridDennyPrehlad.CurrentObject.row Is Nothing Then
+                If Not gridDennyPrehlad.CurrentObject Is Nothing AndAlso Not gridDennyPrehlad.CurrentObject.row Is Nothing Then
                     TypDna = gridDennyPrehlad.CurrentObject.item("Den") & ""
                     DatumD = gridDennyPrehlad.CurrentObject.item("Datum")
                 End If
