@@ -340,6 +340,19 @@ Partial Public Class frmDochZam
 
         Next
 
+        ' A change of manager on the last row starts a new list that the loop does not flush.
+        If zmenaVeduceho Then
+            chybovaHl = ""
+            CGlobalFrm.WriteErrToFile("Neskoré príchody", oldVeduci & " " & oldVeduciMail & vbCrLf & txtMail)
+            If oldVeduciMail <> "" Then
+                If Not SendMail(GlobalLib.Nastavenia.MailSMTP, GlobalLib.Nastavenia.MailOdos, oldVeduciMail, "Neskoré príchody", txtMail, Nothing, chybovaHl, GlobalLib.Nastavenia.MailOver, GlobalLib.Nastavenia.MailOverKonto, GlobalLib.Nastavenia.MailOverPwd, GlobalLib.Nastavenia.MailPort, GlobalLib.Nastavenia.MailUseSSL, "2") Then
+                    CGlobalFrm.WriteTextToFile("Chyba odoslania mailu: " & chybovaHl)
+                End If
+            Else
+                CGlobalFrm.WriteTextToFile("Veduci nema zaevidovany e-mail")
+            End If
+        End If
+
         Return True
     End Function
 
