@@ -123,6 +123,7 @@ Partial Public Class frmDochZam
             Dim frmShow As New frmDochZamOShow With {.OsCislo = mZamestnanec.OsCislo, .ObdobieOd = ObdobieOd, .ObdobieDo = ObdobieDo}
             frmShow.Init()
             frmShow.ShowDialog(Me)
+            frmShow.Dispose()
             Exit Sub
         End If
 
@@ -153,6 +154,7 @@ Partial Public Class frmDochZam
         Dim frmVysledok As New frmDochZamOShow With {.OsCislo = mZamestnanec.OsCislo, .ObdobieOd = ObdobieOd, .ObdobieDo = ObdobieDo}
         frmVysledok.Init()
         frmVysledok.ShowDialog(Me)
+        frmVysledok.Dispose()
     End Sub
 
 #Region "Rozhodnutie o hodnoteni"
@@ -210,6 +212,7 @@ Partial Public Class frmDochZam
             ' shown and the dialog is never opened.
             If Not GlobalLib.KontrolaOpravyDochadzky(gridDennyPrehlad.CurrentObject.row.item("datum"), Date.MinValue, msg) Then
                 CMsgText.MessageWDS(msg, "", "", "")
+                frm.Dispose()
                 Exit Sub
             End If
 
@@ -232,6 +235,7 @@ Partial Public Class frmDochZam
                     RefreshDochadzkuZam(ObdobieOd, ObdobieDo, mZamestnanec)
                 End If
             End If
+            frm.Dispose()
             frm = Nothing
         End If
     End Sub
