@@ -48,7 +48,9 @@ Partial Public Class frmDochZam
 		Icon = CGlobalFrm.IconFrmMain()
 
 		primaryMonitorSize = Screen.AllScreens(0).WorkingArea
-		tmpkreslim = CInt(Me.CreateGraphics.DpiY)
+		Using g As System.Drawing.Graphics = Me.CreateGraphics()
+			tmpkreslim = CInt(g.DpiY)
+		End Using
 		' Below 980 px of working width the designer width stays. Otherwise the window is capped
 		' at 2000, for example 1920 gives 1910 with Left = 5.
 		If primaryMonitorSize.Width >= 980 Then
@@ -75,12 +77,12 @@ Partial Public Class frmDochZam
 		End If
 
 
-		Me.Left = (primaryMonitorSize.Width - Me.Width) \ 2
+		Me.Left = primaryMonitorSize.Left + (primaryMonitorSize.Width - Me.Width) \ 2
 		' A small info-panel screen pins the window near the top instead of centring it.
 		If Me.ModZobrazFrm = eModFrm.infopanel And primaryMonitorSize.Height <= 768 Then
 			Me.Top = 5
 		Else
-			Me.Top = (primaryMonitorSize.Height - Me.Height) \ 2
+			Me.Top = primaryMonitorSize.Top + (primaryMonitorSize.Height - Me.Height) \ 2
 		End If
 
 		resWidth = Me.ClientSize.Width
