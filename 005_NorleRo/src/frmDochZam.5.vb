@@ -167,8 +167,9 @@ Partial Public Class frmDochZam
 
 					aWhereZam = Main.GlobalLib.WherePrePristupKZamestnancomNaUtvare(UtvarNaza, tter, "dsZamestnanec")
 				Case eSpracovaniePodla.eZoznamOrg
-					If ZoznamOrg Is Nothing Then Exit Select
 					LenAktivni = True
+					aWhereZam = Main.GlobalLib.WherePrePristupKZamestnancom("dsZamestnanec")
+					If ZoznamOrg Is Nothing Then Exit Select
 					Dim zozOrg As String
 					zozOrg = Calritro.CGlobalLibrary.VratWhereOrg(ZoznamOrg, "")
 					aWhereZam = Main.GlobalLib.WherePrePristupKZamestnancom("dsZamestnanec")
@@ -179,8 +180,9 @@ Partial Public Class frmDochZam
 					End If
 
 				Case eSpracovaniePodla.eZoznamSkup
-					If ZoznamSkup Is Nothing Then Exit Select
 					LenAktivni = True
+					aWhereZam = Main.GlobalLib.WherePrePristupKZamestnancom("dsZamestnanec")
+					If ZoznamSkup Is Nothing Then Exit Select
 					Dim zozSkup As String
 					zozSkup = Calritro.CGlobalLibrary.VratWhereSkup(ZoznamSkup, "")
 					aWhereZam = Main.GlobalLib.WherePrePristupKZamestnancom("dsZamestnanec")
