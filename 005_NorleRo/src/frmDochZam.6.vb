@@ -171,8 +171,8 @@ Partial Public Class frmDochZam
             lblNadcasSumUzavL.Visible = False
             lblNadcasSumUzav.Visible = False
         Else
-            lblNadcasMinMesiacL.Visible = True
-            lblNadcasMinMesiac.Visible = True
+            lblNadcasMinMesiacL.Visible = GlobalLib.Nastavenia.ZobrazNadcas2 <> "0"
+            lblNadcasMinMesiac.Visible = GlobalLib.Nastavenia.ZobrazNadcas2 <> "0"
             lblNadcasSumUzavL.Visible = True
             lblNadcasSumUzav.Visible = True
         End If
@@ -268,10 +268,10 @@ Partial Public Class frmDochZam
         End If
 
         If mBlokSk Then
-            ' With PPVBezNastNadc = "1", this branch can only disable chkNadcas. It is never set
-            ' to True here, so it keeps its previous state, which may be False from an earlier
-            ' read-only pass.
+            ' With PPVBezNastNadc = "1", chkNadcas is enabled first and then disabled again for
+            ' the restricted rights.
             If GlobalLib.Nastavenia.PPVBezNastNadc = "1" Then
+                chkNadcas.Enabled = True
                 If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "3" Then
                     If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPravaVedCiselniky Then
                         If GlobalLib.Nastavenia.PrPVedCisNastNadc = "0" Then
@@ -290,9 +290,8 @@ Partial Public Class frmDochZam
                 cmdPriplatky.Enabled = True
             End If
 
-            ' This overrides the period check in NastavVzhladFrm, so closing becomes enabled here
-            ' even for a period that is not a month.
-            cmdUzavDoch.Enabled = True
+            ' Closing follows the same period and rights checks as in NastavVzhladFrm.
+            cmdUzavDoch.Enabled = PovolUzavDoch()
             mnuKPDpridaj.Enabled = True
             mnuKPDodstranK.Enabled = True
             mnuKPDodstranPD.Enabled = True
@@ -323,6 +322,17 @@ Partial Public Class frmDochZam
             gridSumarnePriplatky.RefreshControl(ControlLib.eBrowseDetailMod.modZobraz, 0, False)
         End If
     End Sub
+
+    ''' <summary> Zisti, ci je povolene uzavretie dochadzky </summary>
+    Private Function PovolUzavDoch() As Boolean
+        If Not CalriTro.HMTime.JeObdobieMesiac(ObdobieOd, ObdobieDo) Then
+            Return False
+        End If
+        If GlobalLib.Nastavenia.PPVBezVytvUzav = "1" AndAlso (GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "1" Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "2" Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "3") Then
+            Return GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPravaVedCiselniky AndAlso GlobalLib.Nastavenia.PrPVedCisVytvUzav <> "0"
+        End If
+        Return True
+    End Function
 
     ''' <summary> Nastavi grid pre tyzdennu dochadzku </summary>
     ''' <param name="colstylesDP"> Kolekcia pre nastavenie stlpcov gridu </param>
