@@ -474,7 +474,7 @@ Partial Public Class frmDochZam
     Private Function FormatujColorNV(ByRef CelyObjekt As Object, ByRef o As Object, ByRef BrushF As Brush, ByRef brushB As Brush, ByVal MappingName As String, ByVal bounds As Rectangle) As String
         If GlobalLib.Nastavenia.PrerusNV <> "" Then
             If (CelyObjekt.ITEM("KodPrerus") & "") = GlobalLib.Nastavenia.PrerusNV Then
-                BrushF = New SolidBrush(Color.Blue)
+                BrushF = Brushes.Blue
             End If
         End If
     End Function
