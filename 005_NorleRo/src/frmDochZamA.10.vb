@@ -276,10 +276,11 @@ Partial Public Class frmDochZamA
             Else
                 If Not FrmTransCommit() Then
                     FrmTransRollBack()
+                Else
+                    Main.GlobalLib.ZapisDBLog("Odstránenie uzávierky zamestnanca '" & mUzav.OsCislo & "' za obdobie " & _
+                                         mUzav.MesiacUzav & "/" & mUzav.RokUzav, True)
                 End If
             End If
-            Main.GlobalLib.ZapisDBLog("Odstránenie uzávierky zamestnanca '" & mUzav.OsCislo & "' za obdobie " & _
-                                 mUzav.MesiacUzav & "/" & mUzav.RokUzav, True)
 
             ZobrazUzavierkuZam()
         End If
