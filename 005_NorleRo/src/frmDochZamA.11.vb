@@ -99,6 +99,7 @@ Partial Public Class frmDochZamA
 
         cisZamOp = Nothing
         mZobrazDoch = True
+        Return True
     End Function
 
     Private Sub mnuKontrolaUzav_Click(ByVal sender As System.Object,
@@ -342,7 +343,7 @@ Partial Public Class frmDochZamA
                                     uzavOpP.UpdateRecordPreCerpanie(uzavGet)
 
                                 Else    'vypocCerp < 0
-                                    If znizenieLok > vypocCerp Then
+                                    If znizenieLok > Math.Abs(vypocCerp) Then
                                         vypocZost2 = 0D
                                         znizenieLok = znizenieLok + vypocCerp
                                         cerpanie = HMTime.DesCisloToString(vypocCerp)
