@@ -24,8 +24,8 @@ Partial Public Class frmDochZamA
       Me.Width = rec.Width - 10
     End If
     ' Integer division centres the form on the work area of the first entry in AllScreens.
-    Me.Left = (rec.Width - Me.Width) \ 2
-    Me.Top = (rec.Height - Me.Height) \ 2
+    Me.Left = rec.Left + (rec.Width - Me.Width) \ 2
+    Me.Top = rec.Top + (rec.Height - Me.Height) \ 2
     ' skaluj dany objekt na max sirku formy
     Dim iClWidthInner As Integer
     ' The client size is read after the width change, so the child sizes follow the new width.
@@ -160,14 +160,14 @@ Partial Public Class frmDochZamA
       ' Definovanie Tables 
       Dim iMesiac As Integer
       Dim iRok As Integer
-      ' Both Rok and Mesiac must be positive; otherwise the tables are built for the current
-      ' calendar month.
+      ' Both Rok and Mesiac must be positive; otherwise the tables are built for the month of
+      ' ObdobieOd.
       If Rok > 0 And Mesiac > 0 Then
         iMesiac = Mesiac
         iRok = Rok
       Else
-        iMesiac = Date.Today.Month
-        iRok = Date.Today.Year
+        iMesiac = ObdobieOd.Month
+        iRok = ObdobieOd.Year
       End If
       ' Dochadzka za jeden mesiac
       mDochZamAx.VytvorTableDennyPrehlad(iMesiac, iRok, mTableDennyPrehlad, mTablePreruseniaA)
