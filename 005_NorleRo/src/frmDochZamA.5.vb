@@ -242,10 +242,12 @@ Partial Public Class frmDochZamA
 
         'nadcas preplatok
         c = New ControlLib.CDataGridAColumn
-        ' Unlike the first layout, this payout column has no formatters here, so its value is
-        ' shown as stored and not as time text.
+        ' As in the first layout, this payout column uses the overtime formatters, so its value is
+        ' shown as time text.
         c.MappingName = "NadcasPreplatUzav"
         c.HeaderText = GlobalLib.PrelozTextSlovnik("Preplatiť", "")
+        c.DataColorFormatter = New DataColorFormatterDelegate(AddressOf FormatujNadcas)
+        c.DataFormatter = New DataFormatterDelegate(AddressOf FormatujNadcasString)
         c.Width = 60
         c.NullText = ""
         colstyles.Add(c)
