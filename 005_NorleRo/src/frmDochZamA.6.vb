@@ -581,7 +581,6 @@ Partial Public Class frmDochZamA
           .DataColorFormatter = AddressOf FormatujColorChyba
           .DataFormatter = AddressOf FormatujHMTime
           If mTableDennyPrehlad.Columns(.MappingName).Caption = "#" Then .Width = 0 Else .Width = cSirkaStlPrer
-          .Width = cSirkaStlPrer
           .NullText = ""
         End With
         colstylesDP.Add(lCol)
