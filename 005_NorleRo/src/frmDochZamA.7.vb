@@ -256,7 +256,7 @@ Partial Public Class frmDochZamA
         If MappingName = "Fond" Then
             ' When FondPocetPdSv is "1", the Fond text is drawn in dark grey.
             If GlobalLib.Nastavenia.FondPocetPdSv = "1" Then
-                BrushF = New SolidBrush(Color.DarkGray)
+                BrushF = Brushes.DarkGray
             End If
 
 
@@ -280,7 +280,7 @@ Partial Public Class frmDochZamA
             ' A non-empty Tolerancia takes precedence. Only without it does a PM starting with "-"
             ' get the foreground brush.
             If (CelyObjekt.ITEM("Tolerancia") & "") <> "" Then
-                brushB = New SolidBrush(Color.Yellow)
+                brushB = Brushes.Yellow
             ElseIf Mid((CelyObjekt.ITEM("PM") & ""), 1, 1) = "-" Then
                 BrushF = GlobalLib.gBrushBezKalendara
             End If
