@@ -60,7 +60,7 @@ Partial Public Class frmDochZamA
             If (Main.GlobalLib.Nastavenia.RozsNadcasNV = "1") Then
                 Dim lUzavOp As New UzavOp(False)
                 lUzavOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
-                lUzavOp.HistoriaUzavZostatkyNadcas(False, mZamestnanec.OsCislo, DateSerial(ObdobieOd.Year, ObdobieOd.Month, ObdobieOd.Day), Main.GlobalLib.Nastavenia.PrerusNV, True, Main.GlobalLib.Nastavenia.DB_RozsUzav2, mTableNadcasyNV)
+                lUzavOp.HistoriaUzavZostatkyNadcas(False, mZamestnanec.OsCislo, DateSerial(ObdobieOd.Year, ObdobieOd.Month, 1), Main.GlobalLib.Nastavenia.PrerusNV, True, Main.GlobalLib.Nastavenia.DB_RozsUzav2, mTableNadcasyNV)
                 gridNadcasNV.SetDataBinding(mTableNadcasyNV)
                 gridNadcasNV.SetLastColWidth()
 
