@@ -134,7 +134,7 @@ Public Class frmDochZamAExp
 #Region " Funkcie na naplnanie rozpisy rozpisu - setCS "
 
     ''' <summary>
-    ''' Runs the report at IndexZostavy behind a "processing" info window, which is hidden on both
+    ''' Runs the report at IndexZostavy behind a "processing" info window, which is closed on both
     ''' the normal and the error path. sOsCislo is passed on to the export functions.
     ''' </summary>
     Private Sub VyberZostavyAExport(ByVal sOsCislo As String, ByVal IndexZostavy As Integer)
@@ -222,7 +222,7 @@ Public Class frmDochZamAExp
                             "", False, Nothing, "KodPrerus", Nothing, Nothing)
                     End If
                 ' Export_07 needs the telework interruption code. Without it the report is skipped
-                ' before the filter dialog opens, and Exit Select still reaches the hiding of the
+                ' before the filter dialog opens, and Exit Select still reaches the closing of the
                 ' info form below.
                 Case 7
                     '-Export 07: Sumarizacia dvoch prerusenti
@@ -252,18 +252,18 @@ Public Class frmDochZamAExp
             '-chyba
             MsgBox(ex.Message)
 
-            ' Frm is cleared here so the block after Try does not hide it a second time. Errors
+            ' Frm is cleared here so the block after Try does not close it a second time. Errors
             ' caught inside the exports' loading steps are shown there and do not reach this
             ' handler. Errors from the filter dialogs or from ExportTableToXLS do reach it.
             If Frm IsNot Nothing Then
-                Call Frm.Hide()
+                Call Frm.Close()
                 Frm = Nothing
             End If
         End Try
 
         '-info
         If Frm IsNot Nothing Then
-            Call Frm.Hide()
+            Call Frm.Close()
             Frm = Nothing
         End If
     End Sub
@@ -970,7 +970,7 @@ Public Class frmDochZamAExp
                             ' A longer range is split into three parts: the first month (from
                             ' daily records when it is partial), the months in between from closed
                             ' records, and the end month from daily records.
-                            If PocetMes >= 3 Then
+                            If PocetMes >= 2 Then
                                 Dim dt4 As DataTable
                                 Dim dt5 As DataTable
 
@@ -1141,7 +1141,8 @@ Public Class frmDochZamAExp
                     TS1 = CGlobalLibrary.MakeSQLDateFormat(DatumDo)
                     ' Days from DatumOd to DatumDo are included at both ends. The next condition
                     ' keeps only days whose Chyba is not '0'.
-                    WhereS1 = " dsDochZamA.Datum>='" & TS & "' and dsDochZamA.Datum<='" & TS1 & "'"
+                    If WhereS1 <> "" Then WhereS1 &= " AND "
+                    WhereS1 &= " dsDochZamA.Datum>='" & TS & "' and dsDochZamA.Datum<='" & TS1 & "'"
                     '-volba chybneho stavu
                     WhereS1 &= " AND dsDochZamA.Chyba <> '0'"
 
@@ -1425,7 +1426,7 @@ Public Class frmDochZamAExp
             If GlobalLib.DBConnection.GetStateConn = ConnectionState.Open Then
                 Try
                     SQLStr = "select * from dsZamestnanec z WHERE " & _
-                             " z.AktivnyAN = 1 AND " & ZamestnanecOp.WhereAktivnyPreUzavInt(ObdOd.Year, ObdOd.Month, ObdDo.Year, ObdDo.Month, "z") & _
+                             VratWhereZoznamZam(ObdOd, ObdDo, "z") & _
                                 " ORDER BY z.Priezvisko ASC, z.Meno ASC"
                     Call ZamestnanecObj.LoadData(SQLStr)
                     For Each newD In ZamestnanecObj.cisDataTable.Rows
@@ -1540,7 +1541,7 @@ Public Class frmDochZamAExp
                     Dim SQLStr As String     'premenna obsahujuca zostavany SQL prikaz
 
                     SQLStr = "select * from dsZamestnanec z WHERE " & _
-                             " z.AktivnyAN = 1 AND " & ZamestnanecOp.WhereAktivnyPreUzavInt(SpracovanieObdobieOd.Year, SpracovanieObdobieOd.Month, SpracovanieObdobieDo.Year, SpracovanieObdobieDo.Month, "z") & _
+                             VratWhereZoznamZam(SpracovanieObdobieOd, SpracovanieObdobieDo, "z") & _
                                 " ORDER BY z.Priezvisko ASC, z.Meno ASC"
                     Call ZamestnanecObj.LoadData(SQLStr)
                     For Each ItemZam In ZamestnanecObj.cisDataTable.Rows
