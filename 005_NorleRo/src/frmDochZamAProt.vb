@@ -44,11 +44,12 @@ Partial Public Class frmDochZamAProt
                 End Try
             End If
             Try
-                Dim oW As System.IO.TextWriter = IO.File.AppendText(subor)
+                Using oW As System.IO.TextWriter = IO.File.AppendText(subor)
                 For Each riadok In eProtokol.Lines
                     oW.WriteLine(riadok)
                 Next
                 oW.Close()
+                End Using
             Catch exp As Exception
                 MsgBox(exp.Message)
             End Try
