@@ -84,7 +84,7 @@ Public Class frmDochZamAutKorUloz
                 ' before the new correction is inserted in its place.
                 KorekciaDobaOp.DeleteInterval(rw.Item("OsCislo"), rw.Item("Datum"), rw.Item("Datum"))
                 If (Not KorekciaDobaOp.InsertRecord(KorekciaDoba, i)) Then
-                    Return
+                    chyba = True
                 End If
 
             Catch ex As CDSException
@@ -111,7 +111,15 @@ Public Class frmDochZamAutKorUloz
             pokracuj = False 'neda sa zrusit form
             Return
         Else
-            Me.FrmTransCommit()
+            If Not Me.FrmTransCommit() Then
+                KorekciaDobaOp = Nothing
+
+                Me.FrmTransRollBack()
+
+                Cursor.Current = Cursors.Default
+                pokracuj = False 'neda sa zrusit form
+                Return
+            End If
 
             CMsgText.MessageWDS("292", "", "", "")
         End If
