@@ -97,7 +97,7 @@ Partial Public Class frmDochZamExp
                     Else
                         lists = lists & r1("KodPrerus") & ": "
                     End If
-                    Dim j0() As DataRow = mTableDennyPrehlad.Select("OsCislo = '" & r("OsCislo") & "'")
+                    Dim j0() As DataRow = mTableDennyPrehlad.Select("OsCislo = '" & Replace(r("OsCislo") & "", "'", "''") & "'")
                     If j0.Length > 0 Then
                         For Each r2 In j0
                             datum = r2("Datum")
@@ -255,6 +255,7 @@ Partial Public Class frmDochZamExp
             If ok Then
                 ' Days with no DobaPreDen value are not exported.
                 If r0("DobaPreDen") & "" <> "" Then
+                    pM = ""
                     For Each z As CalriTro.Zamestnanec In aZam
                         If z.OsCislo = r0("OsCislo") Then
                             pM = Main.GlobalLib.CeleMenoZam(z)
@@ -274,12 +275,13 @@ Partial Public Class frmDochZamExp
         Next
 
         If DBF Then
+            Dim con As System.Data.OleDb.OleDbConnection = Nothing
             Try
                 ' The Visual FoxPro provider opens the folder that holds the chosen file, and the
                 ' statements below name the table Export21 directly. The file name picked in the
                 ' dialog is not used beyond its folder, so that folder must hold an Export21
                 ' table, which is why the overwrite prompt is off.
-                Dim con As New System.Data.OleDb.OleDbConnection("Provider=VFPOLEDB.1;Data Source=" & CGlobalFrm.VratAdresarSuboru(Subor) & ";")
+                con = New System.Data.OleDb.OleDbConnection("Provider=VFPOLEDB.1;Data Source=" & CGlobalFrm.VratAdresarSuboru(Subor) & ";")
                 Dim s_SQL As String
                 con.Open()
                 ' Previous content is removed before inserting. If an insert fails later, the rows
@@ -316,6 +318,7 @@ Partial Public Class frmDochZamExp
                 con.Close()
             Catch ex As Exception
                 MsgBox("Pri exporte do DBF súboru došlo k chybe." & vbCrLf & vbCrLf & ex.Message, MsgBoxStyle.Exclamation)
+                If con IsNot Nothing Then con.Dispose()
                 Return False
             End Try
         End If
