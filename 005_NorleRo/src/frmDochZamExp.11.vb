@@ -43,7 +43,7 @@ Partial Public Class frmDochZamExp
         frmZPre.TableZoznam = tblZPre
         frmZPre.Init(frmDochZamExpZozPrer.eModZoznam.Export19, "")
         ' On Cancel nothing has been added to TableUdaje yet, and the caller gets False.
-        If (frmZPre.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel) Then Return False
+        If (frmZPre.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel) Then frmZPre.Dispose() : Return False
 
         ' The notes table is prepared before any PridajPoznamku call in the employee loop.
         VytvorTablePoznamky()
@@ -90,7 +90,7 @@ Partial Public Class frmDochZamExp
                 For i = 0 To DateDiff(DateInterval.Day, Me.ObdobieOd, Me.ObdobieDo)
                     ' A row with Trvanie=1 for this employee and date puts its Prerusenie value in
                     ' the day cell. Any other day gets hours from the daily overview.
-                    strw = "OsCislo='" & rSum.Item("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, i, Me.ObdobieOd) & "' AND " & "Trvanie=1"
+                    strw = "OsCislo='" & Replace(rSum.Item("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, i, Me.ObdobieOd) & "' AND " & "Trvanie=1"
                     rows = Me.mTableZoznamCD.Select(strw)
 
                     datDen = DateAdd(DateInterval.Day, i, Me.ObdobieOd)
@@ -102,7 +102,7 @@ Partial Public Class frmDochZamExp
                         strPreruseni = VratTrvaniaPreruseni(datDen, frmZPre.TableZoznam, Nothing, rSum.Item("OsCislo"), -1D, -1D, -1D)
                         PridajPoznamku(sStlpDMY, rSum.Item("OsCislo"), strPreruseni)
 
-                        strw = "OsCislo='" & rSum.Item("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, i, Me.ObdobieOd) & "'"
+                        strw = "OsCislo='" & Replace(rSum.Item("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, i, Me.ObdobieOd) & "'"
                         rows = Me.mTableDennyPrehlad.Select(strw)
                         ' There must be a mTableDennyPrehlad row for every selected employee and
                         ' every day of the period, because rows(0) is read without a length check.
@@ -115,6 +115,7 @@ Partial Public Class frmDochZamExp
 
             End If
         Next
+        frmZPre.Dispose()
         frmZPre = Nothing
         Return True
     End Function
@@ -144,7 +145,7 @@ Partial Public Class frmDochZamExp
         tblZPre.Columns.Add("NazovPrerus", GetType(System.String))
         frmZPre.TableZoznam = tblZPre
         frmZPre.Init(frmDochZamExpZozPrer.eModZoznam.Export19, "")
-        If (frmZPre.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel) Then Return False
+        If (frmZPre.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel) Then frmZPre.Dispose() : Return False
 
 
         VytvorTablePoznamky()
@@ -187,7 +188,7 @@ Partial Public Class frmDochZamExp
                 rUdaj.Item("PH") = HMTime.StringToDesCislo(rSum.Item("OdpracovaneSum") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
 
                 For i = 0 To DateDiff(DateInterval.Day, Me.ObdobieOd, Me.ObdobieDo)
-                    strw = "OsCislo='" & rSum.Item("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, i, Me.ObdobieOd) & "' AND " & "Trvanie=1"
+                    strw = "OsCislo='" & Replace(rSum.Item("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, i, Me.ObdobieOd) & "' AND " & "Trvanie=1"
                     rows = Me.mTableZoznamCD.Select(strw)
 
                     datDen = DateAdd(DateInterval.Day, i, Me.ObdobieOd)
@@ -206,7 +207,7 @@ Partial Public Class frmDochZamExp
                         End If
                     End If
 
-                    strw = "OsCislo='" & rSum.Item("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, i, Me.ObdobieOd) & "'"
+                    strw = "OsCislo='" & Replace(rSum.Item("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, i, Me.ObdobieOd) & "'"
                     rows = Me.mTableDennyPrehlad.Select(strw)
                     desFPD = HMTime.StringToDesCislo(rows(0).Item(mDochZam.KodStlpcaOdprac) & "", pocetRiadokUdajov)
                     ' KodKal is taken once, from the first daily row where it is not empty. Later
@@ -218,6 +219,7 @@ Partial Public Class frmDochZamExp
 
             End If
         Next
+        frmZPre.Dispose()
         frmZPre = Nothing
         Return True
     End Function
@@ -275,9 +277,10 @@ Partial Public Class frmDochZamExp
 
         For Each rSum In Me.mTableSumarDoch.Rows
 
-            ' Both code lists start empty for each employee.
+            ' The code lists start empty for each employee.
             sKodyDoba = ""
             sKodyDniNovy = ""
+            sKodyDoba_1 = ""
 
             'most nacitame riadok so sumarnymi udajmi
             If sOsCislo = "" Then
@@ -290,7 +293,7 @@ Partial Public Class frmDochZamExp
             If bPouzit = True Then
                 iDen = iDen + 1
 
-                rows = Me.mTableDennyPrehlad.Select("OsCislo = '" & rSum.Item("OsCislo") & "'")
+                rows = Me.mTableDennyPrehlad.Select("OsCislo = '" & Replace(rSum.Item("OsCislo") & "", "'", "''") & "'")
 
                 If rows.Length > 0 Then
 
