@@ -20,6 +20,7 @@ Partial Public Class frmDochZamExp
 
         ' Cancel returns before TableUdaje is touched.
         If formPrer.ShowDialog(Me) = DialogResult.Cancel Then
+            formPrer.Dispose()
             Export_23 = False
             Exit Function
         End If
@@ -73,6 +74,7 @@ Partial Public Class frmDochZamExp
             Dim RozdielSum As Decimal = 0
             Dim OdpracovanePremie As Decimal = 0
             Dim NemocnicaZam As Boolean = False
+            pocet_dni = 0
 
             ' An empty sOsCislo exports every employee. Option Compare Text makes the match
             ' case-insensitive.
@@ -102,7 +104,7 @@ Partial Public Class frmDochZamExp
                 riadok_export("NahrSv") = CGlobalLibrary.zaokruhlenie2(NeodpracSvSum / fondH, CGlobalLibrary.eSposobZaokruhlovania.dole, Main.GlobalLib.Nastavenia.ExcelPocDesM)
                 For i As Integer = 0 To dni_obdobia
                     Dim datumDen As Date = DateAdd(DateInterval.Day, i, ObdobieOd)
-                    Dim podmienka As String = "OsCislo='" & riadok("OsCislo") & "' AND " &
+                    Dim podmienka As String = "OsCislo='" & Replace(riadok("OsCislo") & "", "'", "''") & "' AND " &
                             "Datum='" & datumDen & "' AND " &
                             "Trvanie=1"
                     Dim vyr() As DataRow = mTableZoznamCD.Select(podmienka)
@@ -114,6 +116,7 @@ Partial Public Class frmDochZamExp
                         ' remain with no rows.
                         If vyrCiselnik.Length <> 1 Then
                             MsgBox("Chyba pri načítaní prerušenia.", MsgBoxStyle.Exclamation)
+                            formPrer.Dispose()
                             Return False
                         End If
                         If vyrCiselnik(0)("PracDoba") = "1" Or vyrCiselnik(0)("PracDoba") = "2" Then
@@ -131,7 +134,7 @@ Partial Public Class frmDochZamExp
                     NemocnicaZam = False
                     Dim datumDen As Date = DateAdd(DateInterval.Day, i, ObdobieOd)
                     Dim nazov_stlpca As String = "DEN" & DateAndTime.Day(datumDen) & "_" & Month(datumDen)
-                    Dim podmienka As String = "OsCislo='" & riadok("OsCislo") & "' AND " &
+                    Dim podmienka As String = "OsCislo='" & Replace(riadok("OsCislo") & "", "'", "''") & "' AND " &
                             "Datum='" & DateAdd(DateInterval.Day, i, ObdobieOd) & "'"
                     Dim dennyVyr() As DataRow
                     dennyVyr = mTableDennyPrehlad.Select(podmienka)
@@ -147,7 +150,7 @@ Partial Public Class frmDochZamExp
                         riadok_export(nazov_stlpca) = "Sv"
                         NemocnicaZam = True
                     End If
-                    podmienka = "OsCislo='" & riadok("OsCislo") & "' AND " &
+                    podmienka = "OsCislo='" & Replace(riadok("OsCislo") & "", "'", "''") & "' AND " &
                             "Datum='" & datumDen & "' AND " &
                             "Trvanie=1"
                     Dim vyr() As DataRow
@@ -172,9 +175,13 @@ Partial Public Class frmDochZamExp
                                     ' order, so earlier cells are already final.
                                     If riadok_export(nazov_stlpcaPredchadzajuce) & "" = "/" Then
                                         riadok_export(nazov_stlpcaPredchadzajuce) = vyr(0)("Prerusenie")
-                                        riadok_export(nazov_stlpca) = ""
+                                        If NemocnicaZam Then
+                                            riadok_export(nazov_stlpca) = "Sv"
+                                        Else
+                                            riadok_export(nazov_stlpca) = ""
+                                        End If
 
-                                        podmienka = "OsCislo='" & riadok("OsCislo") & "' AND " &
+                                        podmienka = "OsCislo='" & Replace(riadok("OsCislo") & "", "'", "''") & "' AND " &
                                    "Datum='" & datumPredchadzajuceDoNemoc & "'"
                                         Dim cd_denneVyrPredchadzajuce() As DataRow
 
@@ -199,7 +206,7 @@ Partial Public Class frmDochZamExp
                                         Dim nazov_stlpcaBudbuce As String = "DEN" & DateAndTime.Day(datumBudbuceDoNemoc) &
                                             "_" & Month(datumBudbuceDoNemoc)
 
-                                        podmienka = "OsCislo='" & riadok("OsCislo") & "' AND " &
+                                        podmienka = "OsCislo='" & Replace(riadok("OsCislo") & "", "'", "''") & "' AND " &
                                         "Datum='" & datumBudbuceDoNemoc & "'"
                                         Dim cd_denneVyrPredchadzajuce() As DataRow
 
@@ -211,7 +218,7 @@ Partial Public Class frmDochZamExp
                                         ' the filled cell keeps it from getting "/".
                                         If prechadzajucaVypracovane > 0 And cd_denneVyrPredchadzajuce(0)("Sviatok") & "" = "0" AndAlso
                       riadok_export(nazov_stlpcaBudbuce) & "" = "" Then
-                                            podmienka = "OsCislo='" & riadok("OsCislo") & "' AND " &
+                                            podmienka = "OsCislo='" & Replace(riadok("OsCislo") & "", "'", "''") & "' AND " &
                                "Datum='" & datumBudbuceDoNemoc & "' AND " &
                                "Trvanie=1"
                                             Dim vyrBudb() As DataRow
@@ -259,7 +266,7 @@ Partial Public Class frmDochZamExp
 
                 For Each riadokPrer As DataRow In tablePrer.Rows
                     Dim prerSumar() As DataRow
-                    prerSumar = mTableSumarPrer.Select("OsCislo ='" & riadok("OsCislo") & "' AND " &
+                    prerSumar = mTableSumarPrer.Select("OsCislo ='" & Replace(riadok("OsCislo") & "", "'", "''") & "' AND " &
                                                        "KodPrerus='" & riadokPrer("KodPrerus") & "'")
                     ' An employee with no sum for a type leaves that column DBNull.
                     If prerSumar.Length > 0 Then
@@ -275,6 +282,7 @@ Partial Public Class frmDochZamExp
             End If
         Next
 
+        formPrer.Dispose()
         formPrer = Nothing
 
 
