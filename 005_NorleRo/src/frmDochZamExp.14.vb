@@ -24,6 +24,7 @@ Partial Public Class frmDochZamExp
         ' The picked interruption types are read from TableZoznam only after the dialog closes, so
         ' both the PRER_ columns and the day notes depend on that selection.
         If frm.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
+            frm.Dispose()
             Return False
         End If
 
@@ -100,7 +101,7 @@ Partial Public Class frmDochZamExp
                 For PocetDni = 0 To DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
                     ' Only whole-day (1) and half-day (0.5) records fill the cell with a code.
                     ' When several match, the first one is used.
-                    PodmienkaCD = "OsCislo='" & RowSumar("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, PocetDni, ObdobieOd) & "' AND " & "(Trvanie=1 or Trvanie=0.5)"
+                    PodmienkaCD = "OsCislo='" & Replace(RowSumar("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, PocetDni, ObdobieOd) & "' AND " & "(Trvanie=1 or Trvanie=0.5)"
                     Dim RowCD() As DataRow = mTableZoznamCD.Select(PodmienkaCD)
                     Dim CurrDatum As Date = DateAdd(DateInterval.Day, PocetDni, ObdobieOd)
                     NazovStlpca = "DEN" & DateAndTime.Day(CurrDatum) & "_" & Month(CurrDatum)
@@ -123,7 +124,7 @@ Partial Public Class frmDochZamExp
                         ' " +" marks a day that has picked interruptions. It is shown only if
                         ' hours were worked that day.
                         If PocetTrvaniaPrerStr <> "" Then sPoznamkaPlus = " +"
-                        PodmienkaSumar = "OsCislo='" & RowSumar("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, PocetDni, ObdobieOd) & "'"
+                        PodmienkaSumar = "OsCislo='" & Replace(RowSumar("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, PocetDni, ObdobieOd) & "'"
                         Dim RowSumarPrer() As DataRow = mTableDennyPrehlad.Select(PodmienkaSumar)
                         ' Expects the daily overview to hold a row for every employee and day of
                         ' the period. An empty result makes RowSumarPrer(0) throw. Appending ""
@@ -137,7 +138,7 @@ Partial Public Class frmDochZamExp
                 Next
 
                 For Each rowPrer As DataRow In TableZoznam.Rows
-                    Dim RowSumarPrer() As DataRow = mTableSumarPrer.Select("OsCislo ='" & RowSumar("OsCislo") & "' AND " & _
+                    Dim RowSumarPrer() As DataRow = mTableSumarPrer.Select("OsCislo ='" & Replace(RowSumar("OsCislo") & "", "'", "''") & "' AND " & _
                                                                            "KodPrerus='" & rowPrer("KodPrerus") & "'")
                     ' With no sum for an interruption type, that column stays empty for the
                     ' employee.
@@ -150,6 +151,7 @@ Partial Public Class frmDochZamExp
             End If
         Next
 
+        frm.Dispose()
         frm = Nothing
         Return True
     End Function
@@ -168,6 +170,7 @@ Partial Public Class frmDochZamExp
         frm.TableZoznam = TableZoznam
         frm.Init(frmDochZamExpZozPrer.eModZoznam.Export24, "")
         If frm.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
+            frm.Dispose()
             Return False
         End If
 
@@ -234,7 +237,7 @@ Partial Public Class frmDochZamExp
                 RowUdaje("NadcPreplat") = HMTime.StringToDesCislo(RowSumar("AktUzavNadcPreplatSum") & "", PocDesMiest)
 
                 For end_tmp = 0 To DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
-                    PodmienkaCD = "OsCislo='" & RowSumar("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, end_tmp, ObdobieOd) & "' AND " & "(Trvanie=1 or Trvanie=0.5)"
+                    PodmienkaCD = "OsCislo='" & Replace(RowSumar("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, end_tmp, ObdobieOd) & "' AND " & "(Trvanie=1 or Trvanie=0.5)"
                     Dim RowCD() As DataRow = mTableZoznamCD.Select(PodmienkaCD)
                     Dim CurrDatum As Date = DateAdd(DateInterval.Day, end_tmp, ObdobieOd)
                     NazovStlpca = "DEN" & DateAndTime.Day(CurrDatum) & "_" & Month(CurrDatum)
@@ -252,7 +255,7 @@ Partial Public Class frmDochZamExp
                         PridajPoznamku(NazovStlpca, RowSumar("OsCislo"), PocetTrvaniaPrerStr)
                         sPoznamkaPlus = ""
                         If PocetTrvaniaPrerStr <> "" Then sPoznamkaPlus = " +"
-                        PodmienkaSumar = "OsCislo='" & RowSumar("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, end_tmp, ObdobieOd) & "'"
+                        PodmienkaSumar = "OsCislo='" & Replace(RowSumar("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, end_tmp, ObdobieOd) & "'"
                         Dim RowSumarPrer() As DataRow = mTableDennyPrehlad.Select(PodmienkaSumar)
                         If HMTime.StringToDesCislo(RowSumarPrer(0)(mDochZam.KodStlpcaOdprac) & "", PocDesMiest) > 0 Then
                             RowUdaje(NazovStlpca) = "/" & sPoznamkaPlus
@@ -262,7 +265,7 @@ Partial Public Class frmDochZamExp
                 Next
 
                 For Each rowPrer As DataRow In TableZoznam.Rows
-                    Dim RowSumarPrer() As DataRow = mTableSumarPrer.Select("OsCislo ='" & RowSumar("OsCislo") & "' AND " & _
+                    Dim RowSumarPrer() As DataRow = mTableSumarPrer.Select("OsCislo ='" & Replace(RowSumar("OsCislo") & "", "'", "''") & "' AND " & _
                                                                            "KodPrerus='" & rowPrer("KodPrerus") & "'")
                     If RowSumarPrer.Length > 0 Then
                         ' The sum is converted to a number here, whereas Export_24 copies it as
@@ -275,6 +278,7 @@ Partial Public Class frmDochZamExp
             End If
         Next
 
+        frm.Dispose()
         frm = Nothing
         Return True
     End Function
