@@ -37,6 +37,7 @@ Partial Public Class frmDochZamExp
         oModal.TableZoznam = oZoznamPrer
         oModal.Init(frmDochZamExpZozPrer.eModZoznam.Export61, "")
         If (oModal.ShowDialog(Me) = DialogResult.Cancel) Then
+            oModal.Dispose()
             Export_61 = False
             Exit Function
         End If
@@ -113,7 +114,7 @@ Partial Public Class frmDochZamExp
                 For Each oRowPrer In oZoznamPrer.Rows
                     ' Only the first match is used. An absence type with no match leaves its cell
                     ' unset.
-                    oRowsXX = mTableSumarPrer.Select("OsCislo ='" & oRow("OsCislo") & "' AND " & "KodPrerus='" & oRowPrer("KodPrerus") & "'")
+                    oRowsXX = mTableSumarPrer.Select("OsCislo ='" & Replace(oRow("OsCislo") & "", "'", "''") & "' AND " & "KodPrerus='" & oRowPrer("KodPrerus") & "'")
                     If oRowsXX.Length > 0 Then
                         oRowUdaje("PRER_" & oRowPrer("KodPrerus")) = oRowsXX(0)("SumarPrerus") & ""
                     End If
@@ -126,7 +127,7 @@ Partial Public Class frmDochZamExp
                     sTimePrer2 = ""
                     oDatum = DateAdd(DateInterval.Day, CDbl(iRow), Me.ObdobieOd)
                     sColName = "DEN" & CStr(DateAndTime.Day(oDatum)) & "_" & CStr(Month(oDatum))
-                    sQuery = "OsCislo='" & oRow("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(iRow), Me.ObdobieOd) & "'"
+                    sQuery = "OsCislo='" & Replace(oRow("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(iRow), Me.ObdobieOd) & "'"
                     oRowsDennyPrehlad = mTableDennyPrehlad.Select(sQuery)
 
                     ' Every employee must have a row for every day of the period in
@@ -150,6 +151,7 @@ Partial Public Class frmDochZamExp
             End If
         Next
 
+        oModal.Dispose()
         oModal = Nothing
 
         Export_61 = True
