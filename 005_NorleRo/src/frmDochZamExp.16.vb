@@ -17,7 +17,10 @@ Partial Public Class frmDochZamExp
         frm58.TableZoznam = TableZoznam
         frm58.Init(frmDochZamExpZozPrer.eModZoznam.Export58, "Zoznam prerušení s exportom sumarizácie")
         ' Cancelling either dialog returns False before any column is added to TableUdaje.
-        If frm58.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then Return False
+        If frm58.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
+            frm58.Dispose()
+            Return False
+        End If
 
         '------------------- ODPOCET STR LIST KY PRIDU -------------------------------
         Dim frmExpZozPrer As New frmDochZamExpZozPrer
@@ -31,7 +34,12 @@ Partial Public Class frmDochZamExp
         tableZoznamPrerPridu.Columns.Add("NazovPrerus", GetType(String))
         frmExpZozPrer.TableZoznam = tableZoznamPrerPridu
         frmExpZozPrer.Init(frmDochZamExpZozPrer.eModZoznam.Export38, sTextIn)
-        If frmExpZozPrer.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then Return False
+        If frmExpZozPrer.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
+            frmExpZozPrer.Dispose()
+            frm58.Dispose()
+            Return False
+        End If
+        frmExpZozPrer.Dispose()
         ' The notes table must exist before PridajPoznamku is called in the employee loop.
         VytvorTablePoznamky()
 
@@ -187,8 +195,8 @@ Partial Public Class frmDochZamExp
 
         Dim OpSv As New CalriTro.SviatokOp
         OpSv.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+        OpSv.WhereString = "(month(DatumSv)=" & nextMesiac & " AND year(DatumSv)=" & nextRok & ")"
         OpSv.LoadData()
-        OpSv.WhereString = "(month(DatumSv)=" & nextMesiac & " AND year(DatumSv)=" & nextRok
         Dim tableSv As DataTable = OpSv.cisDataTable
 
         ' A weekday counts as working unless tableSv has a row whose DatumSv matches its short
@@ -209,7 +217,7 @@ Partial Public Class frmDochZamExp
 
         Dim opA As New CalriTro.PrerusenieAOp
         opA.Init(dbConn, False, "", "", False)
-        opA.WhereString = "PrerusMesiac=" & ObdobieOd.Month & " AND PrerusRok=" & ObdobieOd.Year
+        opA.WhereString = "PrerusMesiac=" & prevMesiac & " AND PrerusRok=" & prevRok
         opA.LoadData()
         Dim table As DataTable
         table = opA.cisDataTable
@@ -531,6 +539,7 @@ Partial Public Class frmDochZamExp
                 TableUdaje.Rows.Add(row)
             End If
         Next
+        frm58.Dispose()
         frm58 = Nothing
         Return True
     End Function
