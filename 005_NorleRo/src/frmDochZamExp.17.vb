@@ -22,6 +22,7 @@ Partial Public Class frmDochZamExp
 		' Cancelling any of the three dialogs returns False before TableUdaje or TableAdresData is
 		' touched.
 		If frmZoz.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
+			frmZoz.Dispose()
 			Return False
 		End If
 
@@ -34,6 +35,8 @@ Partial Public Class frmDochZamExp
 		Dim Stav As String = "Prerušenia, ktorých trvanie v rozsahu denného fondu alebo dlhšom, znamená odpočítanie stravného lístka. Pri kratšom trvaní musí byť odpracované minimálne 04:00 okrem daného prerušenia, aby vznikol nárok na stravný lístok."
 		frmZozStrav.Init(frmDochZamExpZozPrer.eModZoznam.Export581, Stav)
 		If frmZozStrav.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
+			frmZozStrav.Dispose()
+			frmZoz.Dispose()
 			Return False
 		End If
 
@@ -46,6 +49,9 @@ Partial Public Class frmDochZamExp
 		Dim StavFaktor As String = "Prerušenia pre výpočet faktoru pridelenia."
 		frmZozFaktor.Init(frmDochZamExpZozPrer.eModZoznam.Export582, StavFaktor)
 		If frmZozFaktor.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
+			frmZozFaktor.Dispose()
+			frmZozStrav.Dispose()
+			frmZoz.Dispose()
 			Return False
 		End If
 
@@ -199,7 +205,7 @@ Partial Public Class frmDochZamExp
 
 		' This counts weekdays of the period not flagged as holiday in mTableDennyPrehlad. Each
 		' such weekday must have a row there, or the lookup by index fails.
-		For index = 0 To System.DateTime.DaysInMonth(ObdobieOd.Year, ObdobieDo.Month) - 1
+		For index = 0 To DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
 
 			dateObd = DateAdd(DateInterval.Day, index, ObdobieOd)
 			Dim oDay As System.DayOfWeek = dateObd.DayOfWeek
@@ -304,7 +310,7 @@ Partial Public Class frmDochZamExp
 					Dim iPrerusVDen As Integer = 0
 					' Full-day absences (Trvanie 1) show their code and half-day ones show code +
 					' "/2". Only the first matching record is used.
-					Dim sWhere2 As String = "OsCislo='" & rowTableSumarDoch("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, index, ObdobieOd) & "' AND " & "(Trvanie=1 or Trvanie=0.5)"
+					Dim sWhere2 As String = "OsCislo='" & Replace(rowTableSumarDoch("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, index, ObdobieOd) & "' AND " & "(Trvanie=1 or Trvanie=0.5)"
 					Dim rowSumar As DataRow()
 					rowSumar = mTableZoznamCD.Select(sWhere2)
 
@@ -328,7 +334,7 @@ Partial Public Class frmDochZamExp
 						If sPrer <> "" Then
 							sPoznam = " +"
 						End If
-						sWhere2 = "OsCislo='" & rowTableSumarDoch("OsCislo") & "' AND " & "Datum='" & dateObd & "'"
+						sWhere2 = "OsCislo='" & Replace(rowTableSumarDoch("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & dateObd & "'"
 						rowSumar = mTableDennyPrehlad.Select(sWhere2)
 						' Every employee must have a mTableDennyPrehlad row for each day of the
 						' period, or rowSumar(0) fails.
@@ -340,7 +346,7 @@ Partial Public Class frmDochZamExp
 					End If
 
 
-					sWhere2 = "OsCislo='" & rowTableSumarDoch("OsCislo") & "' AND " & "Datum='" & dateObd & "'"
+					sWhere2 = "OsCislo='" & Replace(rowTableSumarDoch("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & dateObd & "'"
 					rowSumar = mTableDennyPrehlad.Select(sWhere2)
 					Dim dOdprac2 As Decimal = HMTime.StringToDesCislo(rowSumar(0)(mDochZam.KodStlpcaOdprac) & "", iSumarFondStupnik)
 
@@ -422,7 +428,7 @@ Partial Public Class frmDochZamExp
 				'prerusenia s exportom sumarizacie
 				Dim rowSumarPrer As DataRow()
 				For Each drowPrer In TableZoznam.Rows
-					rowSumarPrer = mTableSumarPrer.Select("OsCislo ='" & rowTableSumarDoch("OsCislo") & "' AND " & "KodPrerus='" & drowPrer("KodPrerus") & "'")
+					rowSumarPrer = mTableSumarPrer.Select("OsCislo ='" & Replace(rowTableSumarDoch("OsCislo") & "", "'", "''") & "' AND " & "KodPrerus='" & drowPrer("KodPrerus") & "'")
 					If rowSumarPrer.Length > 0 Then
 						rowUdaje("PRER_" & drowPrer("KodPrerus")) = HMTime.StringToDesCislo(rowSumarPrer(0)("SumarPrerus") & "", iSumarFondStupnik)
 
@@ -438,7 +444,7 @@ Partial Public Class frmDochZamExp
 				' The night-work and leave columns are filled only when their absence code is
 				' configured.
 				If Main.GlobalLib.Nastavenia.PrerusNV <> "" Then
-					rowSumarPrer = mTableSumarPrer.Select("OsCislo ='" & rowTableSumarDoch("OsCislo") & "' AND " & "KodPrerus='" & Main.GlobalLib.Nastavenia.PrerusNV & "'")
+					rowSumarPrer = mTableSumarPrer.Select("OsCislo ='" & Replace(rowTableSumarDoch("OsCislo") & "", "'", "''") & "' AND " & "KodPrerus='" & Main.GlobalLib.Nastavenia.PrerusNV & "'")
 					If rowSumarPrer.Length > 0 Then
 						rowUdaje("SumPrerusNV") = HMTime.StringToDesCislo(rowSumarPrer(0)("SumarPrerus") & "", iSumarFondStupnik)
 					End If
@@ -454,7 +460,7 @@ Partial Public Class frmDochZamExp
 
 				If Main.GlobalLib.Nastavenia.PrerusDOV <> "" Then
 					rowUdaje("DovMesiacDni") = rowTableSumarDoch("DovolDniAktMesiac")
-					rowSumarPrer = mTableSumarPrer.Select("OsCislo ='" & rowTableSumarDoch("OsCislo") & "' AND " & "KodPrerus='" & Main.GlobalLib.Nastavenia.PrerusDOV & "'")
+					rowSumarPrer = mTableSumarPrer.Select("OsCislo ='" & Replace(rowTableSumarDoch("OsCislo") & "", "'", "''") & "' AND " & "KodPrerus='" & Main.GlobalLib.Nastavenia.PrerusDOV & "'")
 					If rowSumarPrer.Length > 0 Then
 						rowUdaje("DovMesiacHod") = HMTime.StringToDesCislo(rowSumarPrer(0)("SumarPrerus") & "", iSumarFondStupnik)
 					End If
@@ -489,7 +495,7 @@ Partial Public Class frmDochZamExp
 				End If
 
 				Dim rowSumarPrerUzav As DataRow()
-				rowSumarPrerUzav = mTableSumarPrerUzav.Select("OsCislo ='" & rowTableSumarDoch("OsCislo") & "'")
+				rowSumarPrerUzav = mTableSumarPrerUzav.Select("OsCislo ='" & Replace(rowTableSumarDoch("OsCislo") & "", "'", "''") & "'")
 
 				Dim rowSumarPrerUzavAkt As DataRow
 
@@ -505,6 +511,9 @@ Partial Public Class frmDochZamExp
 				TableUdaje.Rows.Add(rowUdaje)
 			End If
 		Next
+		frmZozFaktor.Dispose()
+		frmZozStrav.Dispose()
+		frmZoz.Dispose()
 		frmZoz = Nothing
 		Return True
 	End Function
