@@ -32,6 +32,7 @@ Partial Public Class frmDochZamExp
         ' On Cancel, TableUdaje is returned with no columns added, because all columns are added
         ' after this point.
         If (frm1.ShowDialog(Me) = DialogResult.Cancel) Then
+            frm1.Dispose()
             Return False
         End If
 
@@ -88,7 +89,7 @@ Partial Public Class frmDochZamExp
                 ' ObdobieOd, no day is checked and POD stays 0.
                 Dim pocet As Integer = DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
                 For I = 0 To pocet
-                    sPodmienka = "OsCislo='" & Row("OsCislo") & "' AND " _
+                    sPodmienka = "OsCislo='" & Replace(Row("OsCislo") & "", "'", "''") & "' AND " _
                    & "Datum='" & DateAdd(DateInterval.Day, I, ObdobieOd) & "'"
                     pouzitRow = mTableDennyPrehlad.Select(sPodmienka)
                     ' A day is used only when exactly one daily row matches. With none, or with
@@ -121,7 +122,7 @@ Partial Public Class frmDochZamExp
 
                 If frm1.TableZoznamIneOdprac.Rows.Count > 0 Then
                     For Each rowSum In frm1.TableZoznamIneOdprac.Rows
-                        pouzitRow = mTableSumarPrer.Select("OsCislo ='" & Row("OsCislo") & "' AND " &
+                        pouzitRow = mTableSumarPrer.Select("OsCislo ='" & Replace(Row("OsCislo") & "", "'", "''") & "' AND " &
                                                             "KodPrerus='" & rowSum("KodPrerus") & "'")
                         If pouzitRow.Length > 0 Then
                             ' OstatnePrerus starts as DBNull, and & "" turns it into "" for the
@@ -138,6 +139,7 @@ Partial Public Class frmDochZamExp
 
         Next
 
+        frm1.Dispose()
         Return True
     End Function
 
@@ -169,7 +171,7 @@ Partial Public Class frmDochZamExp
         ' Each code gets a _KS column (Int16) and an _EUR column (Decimal). Only the first group
         ' feeds Spolu1.
         Call Main.GlobalLib.ReadDBParam("ZoznamPrerExport60", ZoznamPrerExport60, False, False)
-        Dim mArray() As String
+        Dim mArray() As String = {""}
         If ZoznamPrerExport60 <> "" Then
             mArray = Split(ZoznamPrerExport60, ";")
         End If
@@ -199,7 +201,7 @@ Partial Public Class frmDochZamExp
         Next
         TableUdaje.Columns.Add("Spolu1", GetType(Decimal))
 
-        If ZoznamPrerExport60.Length > 0 Then
+        If mArray.Length > 1 Then
             pomArray = Split(mArray(1), "|")
             For i = 0 To pomArray.Length - 1
                 TableUdaje.Columns.Add(pomArray(i) & "_KS", GetType(Int16))
@@ -218,7 +220,7 @@ Partial Public Class frmDochZamExp
             sumRow(pomArray(i) & "_KS") = 0
             sumRow(pomArray(i) & "_EUR") = 0
         Next
-        pomArray = Split(mArray(1), "|")
+        pomArray = If(mArray.Length > 1, Split(mArray(1), "|"), New String() {})
         For i = 0 To pomArray.Length - 1
             sumRow(pomArray(i) & "_KS") = 0
             sumRow(pomArray(i) & "_EUR") = 0
@@ -255,7 +257,7 @@ Partial Public Class frmDochZamExp
                     ' the code. Otherwise they stay empty. Once a row exists, both cells start at
                     ' 0, so a missing or non-positive InePriplParD1, or a non-numeric
                     ' InePriplHodn, shows as 0.
-                    pouzitPripl = mTableSumarPripl.Select("OsCislo='" & Zam.OsCislo & "' AND InePriplKod='" & pomArray(i) & "'")
+                    pouzitPripl = mTableSumarPripl.Select("OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "' AND InePriplKod='" & pomArray(i) & "'")
                     If pouzitPripl.Length = 1 Then
                         pouzitIneOp = TableIneOp.Select("InePriplKod='" & pomArray(i) & "'")
 
@@ -292,9 +294,9 @@ Partial Public Class frmDochZamExp
                 ' The grand total in Spolu1 grows by each employee's first-group sum.
                 sumRow("Spolu1") = sumRow("Spolu1") + Spolu1
 
-                pomArray = Split(mArray(1), "|")
+                pomArray = If(mArray.Length > 1, Split(mArray(1), "|"), New String() {})
                 For i = 0 To pomArray.Length - 1
-                    pouzitPripl = mTableSumarPripl.Select("OsCislo='" & Zam.OsCislo & "' AND InePriplKod='" & pomArray(i) & "'")
+                    pouzitPripl = mTableSumarPripl.Select("OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "' AND InePriplKod='" & pomArray(i) & "'")
                     If pouzitPripl.Length = 1 Then
                         pouzitIneOp = TableIneOp.Select("InePriplKod='" & pomArray(i) & "'")
 
@@ -357,7 +359,7 @@ Partial Public Class frmDochZamExp
 
         Dim ZoznamPrerExport63 As String
         Call Main.GlobalLib.ReadDBParam("ZoznamPrerExport63", ZoznamPrerExport63, False, False)
-        Dim mArray() As String
+        Dim mArray() As String = {""}
         If ZoznamPrerExport63 <> "" Then
             mArray = Split(ZoznamPrerExport63, ";")
         End If
@@ -389,7 +391,7 @@ Partial Public Class frmDochZamExp
             Next
             TableUdaje.Columns.Add("Spolu1", GetType(Decimal))
         End If
-        If ZoznamPrerExport63.Length > 0 Then
+        If mArray.Length > 1 Then
             pomArray = Split(mArray(1), "|")
             For i = 0 To pomArray.Length - 1
                 TableUdaje.Columns.Add(pomArray(i) & "_KS", GetType(Int16))
@@ -410,7 +412,7 @@ Partial Public Class frmDochZamExp
                 Next
             End If
         End If
-        If mArray(1) <> "" Then
+        If mArray.Length > 1 AndAlso mArray(1) <> "" Then
             pomArray = Split(mArray(1), "|")
             For i = 0 To pomArray.Length - 1
                 sumRow(pomArray(i) & "_KS") = 0
@@ -447,7 +449,7 @@ Partial Public Class frmDochZamExp
                 If index = 63 Then
                     pomArray = Split(mArray(0), "|")
                     For i = 0 To pomArray.Length - 1
-                        pouzitPripl = mTableSumarPripl.Select("OsCislo='" & Zam.OsCislo & "' AND InePriplKod='" & pomArray(i) & "'")
+                        pouzitPripl = mTableSumarPripl.Select("OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "' AND InePriplKod='" & pomArray(i) & "'")
                         If pouzitPripl.Length = 1 Then
                             pouzitIneOp = TableIneOp.Select("InePriplKod='" & pomArray(i) & "'")
 
@@ -482,9 +484,9 @@ Partial Public Class frmDochZamExp
                     sumRow("Spolu1") = sumRow("Spolu1") + Spolu1
                 End If
 
-                pomArray = Split(mArray(1), "|")
+                pomArray = If(mArray.Length > 1, Split(mArray(1), "|"), New String() {})
                 For i = 0 To pomArray.Length - 1
-                    pouzitPripl = mTableSumarPripl.Select("OsCislo='" & Zam.OsCislo & "' AND InePriplKod='" & pomArray(i) & "'")
+                    pouzitPripl = mTableSumarPripl.Select("OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "' AND InePriplKod='" & pomArray(i) & "'")
                     If pouzitPripl.Length = 1 Then
                         pouzitIneOp = TableIneOp.Select("InePriplKod='" & pomArray(i) & "'")
 
