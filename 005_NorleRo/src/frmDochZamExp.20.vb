@@ -123,9 +123,9 @@ Partial Public Class frmDochZamExp
                 pocetDniMesiaca = CInt(DateAndTime.DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo))
 
                 For i = 0 To pocetDniMesiaca
-                    sSQL = "OsCislo='" & mRow("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(i), ObdobieOd) & "'"
+                    sSQL = "OsCislo='" & Replace(mRow("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(i), ObdobieOd) & "'"
                     mRow2Arr = mTableDennyPrehlad.Select(sSQL)
-                    sSQL = "OsCislo='" & mRow("OsCislo") & "' AND Datum='" & DateAdd(DateInterval.Day, CDbl(i), ObdobieOd) & "' AND (Trvanie=1)"
+                    sSQL = "OsCislo='" & Replace(mRow("OsCislo") & "", "'", "''") & "' AND Datum='" & DateAdd(DateInterval.Day, CDbl(i), ObdobieOd) & "' AND (Trvanie=1)"
                     dRow = mTableZoznamCD.Select(sSQL)
 
                     sDatum = DateAdd(DateInterval.Day, CDbl(i), ObdobieOd)
@@ -172,7 +172,7 @@ Partial Public Class frmDochZamExp
                 For Each nRow2 In Table2.Rows
                     pocetDniPrer = 0
                     For i = 0 To CInt(DateAndTime.DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo))
-                        sSQL = "OsCislo='" & mRow("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(i), ObdobieOd) & "' AND " &
+                        sSQL = "OsCislo='" & Replace(mRow("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(i), ObdobieOd) & "' AND " &
                                     "(Trvanie=1) AND " & "KodPrerus = '" & nRow2("KodPrerus") & "'"
                         dRow = mTableZoznamCD.Select(sSQL)
 
@@ -237,6 +237,7 @@ Partial Public Class frmDochZamExp
         ' On cancel, the function returns False before any column is added, so TableUdaje is left
         ' unchanged.
         If frmDochZamExpZozPrer.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then
+            frmDochZamExpZozPrer.Dispose()
             Export_27 = False
             Exit Function
         End If
@@ -298,7 +299,7 @@ Partial Public Class frmDochZamExp
         TableUdaje.Columns.Add("Nadcas", GetType(System.String))
         TableUdaje.Columns.Add("NocPraca", GetType(System.String))
         TableUdaje.Columns.Add("StrListky", GetType(System.String))
-        pocZam = 1
+        pocZam = 0
 
         ' A value of -1 marks the setting as empty and disables that counter. The per-employee
         ' reset below only restores 0 when the counter is not -1.
@@ -373,7 +374,7 @@ Partial Public Class frmDochZamExp
                 For i = 0 To pocetDniMesiaca
                     nPrerSC = False
                     trvDoFlag = False
-                    sSQL = "OsCislo='" & mRow("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(i), ObdobieOd) & "'"
+                    sSQL = "OsCislo='" & Replace(mRow("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(i), ObdobieOd) & "'"
                     mRow2Arr = mTableDennyPrehlad.Select(sSQL)
 
                     'kontrola na trvanie
@@ -382,7 +383,7 @@ Partial Public Class frmDochZamExp
                         pocetDniOdp = pocetDniOdp + 1
                     End If
 
-                    sSQL = "OsCislo='" & mRow("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(i), ObdobieOd) & "' AND " &
+                    sSQL = "OsCislo='" & Replace(mRow("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(i), ObdobieOd) & "' AND " &
                     "(Trvanie=1)"
                     dRow = mTableZoznamCD.Select(sSQL)
 
@@ -425,7 +426,7 @@ Partial Public Class frmDochZamExp
 
 
                     'dopracovane hodiny
-                    sSQL = "OsCislo='" & mRow("OsCislo") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(i), ObdobieOd) & "'"
+                    sSQL = "OsCislo='" & Replace(mRow("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, CDbl(i), ObdobieOd) & "'"
                     mRow2Arr = mTableDennyPrehlad.Select(sSQL)
 
                     dovVyr = StringToDesCislo(CStr(mRow2Arr(0)(mDochZam.KodStlpcaOdprac) & ""), pocetDesM)
@@ -468,7 +469,7 @@ Partial Public Class frmDochZamExp
                     ' Here nPrerSC means "write the summary value". PrerusSC codes have no PRER_
                     ' column, so they must stay False or the write would fail. The PrerusDOV code
                     ' gets the counted vacation days instead of the summary sum.
-                    dRowA = mTableSumarPrer.Select("OsCislo ='" & mRow("OsCislo") & "' AND " & "KodPrerus='" & rData("KodPrerus") & "'")
+                    dRowA = mTableSumarPrer.Select("OsCislo ='" & Replace(mRow("OsCislo") & "", "'", "''") & "' AND " & "KodPrerus='" & rData("KodPrerus") & "'")
                     If dRowA.Length > 0 Then
                         nPrerSC = True
                         If kodDov <> -1 Then
@@ -505,6 +506,7 @@ Partial Public Class frmDochZamExp
                 TableUdaje.Rows.Add(nRow)
             End If
         Next
+        frmDochZamExpZozPrer.Dispose()
         frmDochZamExpZozPrer = Nothing
         Export_27 = True
     End Function
