@@ -59,6 +59,7 @@ Partial Public Class frmDochZamExp
         ' Cancelling returns False before any column has been added to TableUdaje.
         If frmPrer.ShowDialog(Me) = System.Windows.Forms.DialogResult.Cancel Then
             Export_334156 = False
+            frmPrer.Dispose()
             Exit Function
         End If
 
@@ -130,8 +131,8 @@ Partial Public Class frmDochZamExp
         TableUdaje.Columns.Add("NocPraca", GetType(String))
         TableUdaje.Columns.Add("StrListky", GetType(String))
 
-        ' The counter is raised before each use, so the first exported row gets 2.
-        Dim PcRadok As Integer = 1
+        ' The counter is raised before each use, so the first exported row gets 1.
+        Dim PcRadok As Integer = 0
 
         Dim objPrerusenieOp As CBaseClass = New PrerusenieOp
         objPrerusenieOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
@@ -209,7 +210,7 @@ Partial Public Class frmDochZamExp
                     sPocitatDen = ""
 
                     denAktPoz = DateAdd(DateInterval.Day, den, ObdobieOd)
-                    ktdp = "OsCislo='" & rowZam("OsCislo") & "' AND " & "Datum='" & denAktPoz & "'"
+                    ktdp = "OsCislo='" & Replace(rowZam("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & denAktPoz & "'"
                     drDochZam = mTableDennyPrehlad.Select(ktdp)
                     ' Row 0 is read without a check, so mTableDennyPrehlad must hold a row for
                     ' every employee and every day of the period.
@@ -236,7 +237,7 @@ Partial Public Class frmDochZamExp
 
                     For Each NovyRiadok_pre As DataRow In tablePrerus.Rows
                         sPrerusenieCD = 0
-                        ktdp = "OsCislo='" & rowZam("OsCislo") & "' AND " & _
+                        ktdp = "OsCislo='" & Replace(rowZam("OsCislo") & "", "'", "''") & "' AND " & _
                         "Datum='" & denAktPoz & "' AND " & _
                         "KodPrerus='" & NovyRiadok_pre("KodPrerus") & "' AND " & _
                         "(Trvanie>=1)" 'inak je to cele prerusenie
@@ -388,6 +389,7 @@ Partial Public Class frmDochZamExp
             End If
         Next
 
+        frmPrer.Dispose()
         frmPrer = Nothing
         ' The result is True whenever the dialog was confirmed, even when no employee matched
         ' sOsCislo.
