@@ -89,7 +89,7 @@ Partial Public Class frmDochZamExp
         Dim Prerus As String
         Dim doExportu As Boolean
 
-        PC = 1
+        PC = 0
 
         For Each row In Me.mTableSumarDoch.Rows
             ' An empty sOsCislo exports every employee, otherwise only the matching one.
@@ -151,7 +151,7 @@ Partial Public Class frmDochZamExp
                     ColumnMena = "DEN" & DateAndTime.Day(dDatum) & "_" & Month(dDatum)
 
                     den = DateAdd(DateInterval.Day, mm, ObdobieOd)
-                    mTextFilter = "OsCislo='" & row("OsCislo") & "' AND " & _
+                    mTextFilter = "OsCislo='" & Replace(row("OsCislo") & "", "'", "''") & "' AND " & _
                                         "Datum='" & den & "'"
                     Dim rowPre() As DataRow
                     rowPre = Me.mTableDennyPrehlad.Select(mTextFilter)
@@ -167,7 +167,7 @@ Partial Public Class frmDochZamExp
                     ' hours below.
                     For Each RowCiselnik In TableZoznam.Rows
 
-                        mTextFilter = "OsCislo='" & row("OsCislo") & "' AND " & _
+                        mTextFilter = "OsCislo='" & Replace(row("OsCislo") & "", "'", "''") & "' AND " & _
                                         "Datum='" & den & "' AND " & _
                                         "KodPrerus='" & RowCiselnik("KodPrerus") & "' AND " & _
                                         "(Trvanie>=1)"
@@ -300,6 +300,11 @@ Partial Public Class frmDochZamExp
             OrgOp.Init(GlobalLib.DBConnection)
             OrgOp.LoadData()
             OrgTable = OrgOp.cisDataTable
+        Else
+            Dim OrgOp As OrgStruktOp = New OrgStruktOp
+            OrgOp.Init(GlobalLib.DBConnection)
+            OrgOp.LoadData()
+            OrgTable = OrgOp.cisDataTable
         End If
 
         For Each row In OrgTable.Rows
@@ -309,7 +314,11 @@ Partial Public Class frmDochZamExp
             Dim OrgRows() As DataRow
             ' Employees of each unit are listed by surname, and units with no rows in the summary
             ' are skipped.
-            OrgRows = mTableSumarDoch.Select("KodOrg='" & row("KodOrg") & "'", "PriezMeno")
+            Dim OrgFilter As String = "KodOrg='" & row("KodOrg") & "'"
+            If sOsCislo <> "" Then
+                OrgFilter = OrgFilter & " AND OsCislo='" & Replace(sOsCislo, "'", "''") & "'"
+            End If
+            OrgRows = mTableSumarDoch.Select(OrgFilter, "PriezMeno")
             If OrgRows.Length = 0 Then
                 DoExportu = False
             End If
