@@ -55,7 +55,7 @@ Partial Public Class frmDochZamExp
                 ' one calendar record sets the daily length. If none matches, a warning is shown
                 ' and the row is still exported.
                 Dim DenFondy As Decimal = -1
-                Dim foundDenPrehlad() As DataRow = mTableDennyPrehlad.Select("OsCislo='" & rowData("OsCislo") & "'")
+                Dim foundDenPrehlad() As DataRow = mTableDennyPrehlad.Select("OsCislo='" & Replace(rowData("OsCislo") & "", "'", "''") & "'")
                 For Each rowDenPre As DataRow In foundDenPrehlad
                     If rowDenPre("KodKal") <> "" Then
                         Dim KalendarZaznam As New Kalendar
@@ -85,7 +85,7 @@ Partial Public Class frmDochZamExp
                 rowCalc("NoPripl") = HMTime.StringToDesCislo(CStr(rowData("NocnyPrip") & ""), 1)
 
                 Dim prerDOVhod As Decimal = 0
-                foundDenPrehlad = mTableSumarPrer.Select("OsCislo ='" & rowData("OsCislo") & "' AND " & _
+                foundDenPrehlad = mTableSumarPrer.Select("OsCislo ='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " & _
                                                 "KodPrerus='" & Main.GlobalLib.Nastavenia.PrerusDOV & "'")
                 If foundDenPrehlad.Length = 1 Then
                     prerDOVhod = HMTime.StringToDesCislo(CStr(foundDenPrehlad(0).Item("SumarPrerus") & ""), 1)
@@ -96,14 +96,14 @@ Partial Public Class frmDochZamExp
                         ' The day count is read from the mTableSumarCD column named after the
                         ' vacation code. If reading it throws, the vacation hours are divided by
                         ' the daily length instead, so 16 h / 8 gives 2 days.
-                        foundDenPrehlad = mTableSumarCD.Select("OsCislo ='" & rowData("OsCislo") & "'")
+                        foundDenPrehlad = mTableSumarCD.Select("OsCislo ='" & Replace(rowData("OsCislo") & "", "'", "''") & "'")
                         If foundDenPrehlad.Length = 1 Then
                             rowCalc("prerDOVdni") = foundDenPrehlad(0).Item(Main.GlobalLib.Nastavenia.PrerusDOV)
                         End If
                     Catch Exc As Exception
-                        foundDenPrehlad = mTableSumarPrer.Select("OsCislo ='" & rowData("OsCislo") & "' AND " & _
+                        foundDenPrehlad = mTableSumarPrer.Select("OsCislo ='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " & _
                                                 "KodPrerus='" & Main.GlobalLib.Nastavenia.PrerusDOV & "'")
-                        If foundDenPrehlad.Length = 1 Then
+                        If foundDenPrehlad.Length = 1 AndAlso DenFondy > 0 Then
                             rowCalc("prerDOVdni") = (HMTime.StringToDesCislo(CStr(foundDenPrehlad(0).Item("SumarPrerus") & ""), 1)) / DenFondy
                         End If
                     End Try
@@ -112,14 +112,14 @@ Partial Public Class frmDochZamExp
                     ' Sick days default to 0 whether or not a sick-leave row exists. The fallback
                     ' in the Catch works the same way as the vacation one.
                     rowCalc("prerPNSdni") = 0
-                    foundDenPrehlad = mTableSumarCD.Select("OsCislo ='" & rowData("OsCislo") & "'")
+                    foundDenPrehlad = mTableSumarCD.Select("OsCislo ='" & Replace(rowData("OsCislo") & "", "'", "''") & "'")
                     If foundDenPrehlad.Length = 1 Then
                         rowCalc("prerPNSdni") = foundDenPrehlad(0).Item(Main.GlobalLib.Nastavenia.PrerusPNS)
                     End If
                 Catch Exc As Exception
-                    foundDenPrehlad = mTableSumarPrer.Select("OsCislo ='" & rowData("OsCislo") & "' AND " & _
+                    foundDenPrehlad = mTableSumarPrer.Select("OsCislo ='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " & _
                                                 "KodPrerus='" & Main.GlobalLib.Nastavenia.PrerusPNS & "'")
-                    If foundDenPrehlad.Length = 1 Then
+                    If foundDenPrehlad.Length = 1 AndAlso DenFondy > 0 Then
                         rowCalc("prerPNSdni") = (HMTime.StringToDesCislo(CStr(foundDenPrehlad(0).Item("SumarPrerus") & ""), 1)) / DenFondy
                     End If
                 End Try
@@ -157,7 +157,7 @@ Partial Public Class frmDochZamExp
         fObj.TableZoznamIneOdprac = TableZoznamPrerExt
         fObj.Init()
         ' On Cancel, TableUdaje is returned with no columns added.
-        If fObj.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then Return False
+        If fObj.ShowDialog(Me) = Windows.Forms.DialogResult.Cancel Then fObj.Dispose() : Return False
 
         Dim bIsCurrentZam As Boolean
         Dim GRWT_Value As Decimal = 0 'suma fondu
@@ -268,7 +268,7 @@ Partial Public Class frmDochZamExp
                 rowCalc("OT") = OT_Hodnota
 
                 If Main.GlobalLib.Nastavenia.PrerusDOV <> "" Then 'dovolenka
-                    foundDenPrehlad = mTableSumarPrer.Select("OsCislo ='" & rowData("OsCislo") & "' AND " & _
+                    foundDenPrehlad = mTableSumarPrer.Select("OsCislo ='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " & _
                             "KodPrerus='" & Main.GlobalLib.Nastavenia.PrerusDOV & "'")
                     If foundDenPrehlad.Length > 0 Then
                         ' AL is written only when a vacation code is set and found. Otherwise the
@@ -286,7 +286,7 @@ Partial Public Class frmDochZamExp
                 ' NPH is the sum of the hours of the codes picked in the dialog's other-work list.
                 If fObj.TableZoznamIneOdprac.Rows.Count > 0 Then
                     For Each rowPrerus As DataRow In fObj.TableZoznamIneOdprac.Rows
-                        foundRowPomArray = mTableSumarPrer.Select("OsCislo ='" & rowData("OsCislo") & "' AND " & _
+                        foundRowPomArray = mTableSumarPrer.Select("OsCislo ='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " & _
                                 "KodPrerus='" & rowPrerus("KodPrerus") & "'")
                         If foundRowPomArray.Length > 0 Then
                             exportFondPresky += HMTime.StringToDesCislo(CStr(foundRowPomArray(0).Item("SumarPrerus")), iPocetDesMiest)
@@ -310,7 +310,7 @@ Partial Public Class frmDochZamExp
 
                     For Each rowPrerus As DataRow In fObj.TableZoznamPrerKD.Rows
                         bPrerPredch2 = False
-                        foundRowPomArray = mTableSumarPrer.Select("OsCislo ='" & rowData("OsCislo") & "' AND " & _
+                        foundRowPomArray = mTableSumarPrer.Select("OsCislo ='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " & _
                                 "KodPrerus='" & rowPrerus("KodPrerus") & "'")
                         If foundRowPomArray.Length > 0 Then
                             prerValue = HMTime.StringToDesCislo(CStr(foundRowPomArray(0).Item("SumarPrerus")), iPocetDesMiest)
@@ -365,6 +365,7 @@ Partial Public Class frmDochZamExp
             End If
         Next
 
+        fObj.Dispose()
         Return True
     End Function
 #End Region
