@@ -86,7 +86,7 @@ Partial Public Class frmDochZamExp
                     Row.Item("OsCislo") = Zam.OsCislo
                     Row.Item("PriezMeno") = Main.GlobalLib.CeleMenoZam(Zam)
 
-                    Rows = mTableSumarDoch.Select("OsCislo='" + Zam.OsCislo + "'")
+                    Rows = mTableSumarDoch.Select("OsCislo='" + Replace(Zam.OsCislo, "'", "''") + "'")
                     Row.Item("ODPRACOVANE") = 0
                     ' Only a single summary row for the employee is used. With none or several,
                     ' worked time stays 0.
@@ -265,7 +265,7 @@ Partial Public Class frmDochZamExp
                     Row.Item("ODPRACOVANE") = 0
                     Row.Item("ROZDIEL") = 0
 
-                    Rows = mTableSumarDoch.Select("OsCislo='" + Zam.OsCislo + "'")
+                    Rows = mTableSumarDoch.Select("OsCislo='" + Replace(Zam.OsCislo, "'", "''") + "'")
                     If Rows.Length = 1 Then
                         Row.Item("FOND") = Rows(0).Item("Fond") & ""
                         Row.Item("NADCASMINMES") = HMTime.ConvertCasUzavNormCas(Rows(0).Item("NadcasMinMesiac") & "")
@@ -312,7 +312,7 @@ Partial Public Class frmDochZamExp
 
                     'Skutočne čerpanie dovolenky
                     Row.Item("AKTDOVD") = 0
-                    If Rows(0)("DovolDniAktMesiac") IsNot DBNull.Value Then
+                    If Rows.Length = 1 AndAlso Rows(0)("DovolDniAktMesiac") IsNot DBNull.Value Then
                         Row.Item("AKTDOVD") = Rows(0)("DovolDniAktMesiac")
                     End If
 
@@ -369,7 +369,7 @@ Partial Public Class frmDochZamExp
                     Row.Item("PriezMeno") = Main.GlobalLib.CeleMenoZam(Zam)
                     Row.Item("KodOrg") = Zam.KodOrg
 
-                    Rows = mTableSumarDoch.Select("OsCislo='" + Zam.OsCislo + "'")
+                    Rows = mTableSumarDoch.Select("OsCislo='" + Replace(Zam.OsCislo, "'", "''") + "'")
                     Row.Item("ODPRACOVANE") = 0
                     Row.Item("ROZDIEL") = 0
                     If Rows.Length = 1 Then
@@ -413,7 +413,7 @@ Partial Public Class frmDochZamExp
 
                     'Skutočne čerpanie dovolenky
                     Row.Item("AKTDOVD") = 0
-                    If Rows(0)("DovolDniAktMesiac") IsNot DBNull.Value Then
+                    If Rows.Length = 1 AndAlso Rows(0)("DovolDniAktMesiac") IsNot DBNull.Value Then
                         Row.Item("AKTDOVD") = Rows(0)("DovolDniAktMesiac")
                     End If
 
