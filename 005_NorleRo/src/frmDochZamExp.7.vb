@@ -283,9 +283,9 @@ Partial Public Class frmDochZamExp
             Case "ODPRACOVANESUM" : Sirka = 14
             Case "ODPRACBEZNADCAS" : Sirka = 6
             Case "NADCAS" : Sirka = 9
-            Case "ODPRACPPSOSUM" : Sirka = 4
-            Case "ODPRACPPNESUM" : Sirka = 4
-            Case "ODPRACPRACDNISUM" : Sirka = 7
+            Case "NADCASPPSOSUM" : Sirka = 4
+            Case "NADCASPPNESUM" : Sirka = 4
+            Case "NADCASPRACDNISUM" : Sirka = 7
             Case "ODPRACSVSUM" : Sirka = 7
             Case "ODPRACSVPPSUM" : Sirka = 7
             Case "NOPRIPL" : Sirka = 5
