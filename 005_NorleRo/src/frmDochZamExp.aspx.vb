@@ -147,10 +147,10 @@ Partial Public Class frmDochZamExp
                 ' PSL is left empty.
                 If UzavOp.cisDataTable.Rows.Count <> 1 Then
                     sPoznamka = "neexistuje uzávierka za " & MesiacUzav & "/" & RokUzav
-                    PocetNevyplVyd = -1
+                    PocetNevyplVyd = Integer.MinValue
                 ElseIf DochZamOAx.NacitajTableDennyPrehlad(False, RowUdaje("OsCislo"), MesiacUzav, RokUzav, TableSprac) = False Then
                     sPoznamka = "chyba pri načítaní dennej uzávierky za " & MesiacUzav & "/" & RokUzav
-                    PocetNevyplVyd = -1
+                    PocetNevyplVyd = Integer.MinValue
                 Else
 
                     For Each RowSprac In TableSprac.Rows
@@ -197,6 +197,7 @@ Partial Public Class frmDochZamExp
                                                 PocPrac = PocPrac + 1
                                             End If
                                         Else
+                                            Dim bOdpocitany As Boolean = False
                                             For Each RowPrerus In dtTableZoznamSc.Rows
 
                                                 'kontrola prerusenia
@@ -205,7 +206,7 @@ Partial Public Class frmDochZamExp
                                                     ' An interruption as long as the fund or longer
                                                     ' always deducts the day.
                                                     If StringToSek(RowSprac(RowPrerus("KodPrerus")) & "") >= StringToSek(RowSprac("Fond") & "") Then
-                                                        PocPrac = PocPrac + 1
+                                                        If Not bOdpocitany Then PocPrac = PocPrac + 1 : bOdpocitany = True
                                                         If sPoznamka <> "" Then
                                                             sPoznamka &= ", "
                                                         End If
@@ -214,11 +215,11 @@ Partial Public Class frmDochZamExp
                                                         'Nie je odpracovane kolko by malo byt odpracovane ale je odpracovane vramci zmensenia pracovneho casu
                                                         'Výška prerušenia je v rozmedzí fondu. Treba kontrolovať, či je aspoň denný fond.
                                                         If StringToSek(RowSprac("Odprac") & "") - StringToSek(RowSprac(RowPrerus("KodPrerus")) & "") <= TimeToSek(TimeSerial(4, 0, 0), False) Then
-                                                            PocPrac = PocPrac + 1
+                                                            If Not bOdpocitany Then PocPrac = PocPrac + 1 : bOdpocitany = True
                                                             If sPoznamka <> "" Then
                                                                 sPoznamka &= ", "
                                                             End If
-                                                            sPoznamka = sPoznamka & RowPrerus("SkratkaPrerus") & " " & Format(RowSprac("Datum"), "dd.MM.") & " " & FormatHHMM(RowSprac(RowPrerus("KodPrerus")) & " - odpracované menej ako 04:00")
+                                                            sPoznamka = sPoznamka & RowPrerus("SkratkaPrerus") & " " & Format(RowSprac("Datum"), "dd.MM.") & " " & FormatHHMM(RowSprac(RowPrerus("KodPrerus")) & "") & " - odpracované menej ako 04:00"
                                                         End If
                                                     End If
 
@@ -251,9 +252,9 @@ Partial Public Class frmDochZamExp
                 rowCommonFields("Priezvisko") = Zam.Priezvisko
                 rowCommonFields("Meno") = Zam.Meno
                 rowCommonFields("OsCislo") = RowUdaje("OsCislo")
-                ' -1 marks a missing or unreadable closing. PSL then stays DBNull instead of
+                ' Integer.MinValue marks a missing or unreadable closing. PSL then stays DBNull instead of
                 ' holding a count.
-                If PocetNevyplVyd <> -1 Then
+                If PocetNevyplVyd <> Integer.MinValue Then
                     rowCommonFields("PSL") = PocetNevyplVyd
                 End If
                 rowCommonFields("Poznamka") = sPoznamka
