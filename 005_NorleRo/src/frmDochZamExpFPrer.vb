@@ -207,6 +207,7 @@ Public Class frmDochZamExpFPrer
         End If
         ' Clearing the WithEvents field detaches its handlers, so a closed picker raises nothing
         ' here.
+        frmP.Dispose()
         frmP = Nothing
     End Sub
 
