@@ -581,12 +581,11 @@ Public Class frmDochZamExpZozPrer
         frmP.ModFormulara = eBrowseDetailMod.modVyber
         Dim pr As String
         If GlobalLib.Nastavenia.PrerusPrechod <> "" Then
-            ' When PrerusStrSys is also set, the next assignment replaces this clause instead of
-            ' adding to it.
+            ' When PrerusStrSys is also set, the next assignment adds its codes to this clause.
             pr = " OR KodPrerus IN (" & CGlobalLibrary.VratZoznamPreIn(GlobalLib.Nastavenia.PrerusPrechod) & ")"
         End If
         If GlobalLib.Nastavenia.PrerusStrSys <> "" Then
-            pr = " OR KodPrerus IN (" & CGlobalLibrary.VratZoznamPreIn(GlobalLib.Nastavenia.PrerusStrSys) & ")"
+            pr = pr & " OR KodPrerus IN (" & CGlobalLibrary.VratZoznamPreIn(GlobalLib.Nastavenia.PrerusStrSys) & ")"
         End If
         Dim sqlp As String = "PrichodAN = 0 AND (TypPrerus ='1' OR TypPrerus ='2'" & pr & ")"
         ' Export581 further limits the choice to PracDoba 1 or 2.
@@ -601,6 +600,7 @@ Public Class frmDochZamExpZozPrer
         End If
         ' Releasing the reference also detaches the WithEvents handler, so a later picker starts
         ' with clean event wiring.
+        frmP.Dispose()
         frmP = Nothing
     End Sub
 
