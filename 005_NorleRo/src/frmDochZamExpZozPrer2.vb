@@ -330,7 +330,7 @@ Public Class frmDochZamExpZozPrer2
     Private Sub frmP_OnVybranyZaznam() Handles frmP.OnVybranyZaznam
         Dim row As DataRow
         ' A code already in the list is skipped, so each code appears at most once.
-        If Me.TableZoznam.Select("KodPrerus='" & frmP.VybranyObjekt.KodPrerus & "'").Length = 0 Then
+        If Me.TableZoznam.Select("KodPrerus='" & Replace(frmP.VybranyObjekt.KodPrerus, "'", "''") & "'").Length = 0 Then
             row = TableZoznam.NewRow()
             row("KodPrerus") = frmP.VybranyObjekt.KodPrerus
             row("SkratkaPrerus") = frmP.VybranyObjekt.SkratkaPrerus
