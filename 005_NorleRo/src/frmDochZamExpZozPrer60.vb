@@ -227,6 +227,7 @@ Public Class frmDochZamExpZozPrer60
         frmP1 = New frmInePriplCis
         frmP1.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
         If frmP1.Init("", "") Then frmP1.ShowDialog(Me)
+        frmP1.Dispose()
         frmP1 = Nothing
     End Sub
 
@@ -235,6 +236,7 @@ Public Class frmDochZamExpZozPrer60
         frmP2 = New frmInePriplCis
         frmP2.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
         If frmP2.Init("", "") Then frmP2.ShowDialog(Me)
+        frmP2.Dispose()
         frmP2 = Nothing
     End Sub
 
