@@ -62,7 +62,7 @@ Public Class frmDochZamFilter
         ' The saved value is unit codes joined by "|". Each code is matched case-insensitively
         ' against the organisational structure. Codes no longer found are dropped, and a code
         ' repeated in the text is imported again.
-        Retazec = GlobalLib.NacitajAppXMLNastavenie("OrgZak")
+        Retazec = GlobalLib.NacitajAppXMLNastavenie(If(mTypPre = eTypPre.StredZak, "OrgZak", "OrgDoch"))
         If Retazec <> "" Then
             Dim ifor As OrgStruktOp = New OrgStruktOp
             Dim i As Integer
@@ -159,6 +159,8 @@ Public Class frmDochZamFilter
         ' all-employees option.
         Dim prava As String = GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava
         If prava = "0" Or prava = "Z" Then
+            opZam.rbChecked = True
+            Call CGlobalFrm.NacitajZam(eZam, GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo)
             opOrg.EnableEdit = False
             opVsZam.EnableEdit = False
             eZam.EnableEdit = False
@@ -241,6 +243,7 @@ Public Class frmDochZamFilter
             opZoznam.Font = New Font(opZoznam.Font, FontStyle.Regular)
             netBrowseDetail1.Enabled = False
             eSkup.tbText = "" : eSkup.Caption = ""
+            opSkup.Font = New Font(opSkup.Font, FontStyle.Regular)
             eSkup.EnableEdit = False
             chkVeduci.cbChecked = False
             If GlobalLib.Nastavenia.PPVedOS = "0" Then eSkup.EnableEdit = False
@@ -629,7 +632,7 @@ Public Class frmDochZamFilter
     Private Sub NastavCmdTyzdne()
         Dim TyzdneUJednomMesiaci As Boolean
         If eObdobieOd.DateValue > Nothing And eObdobieDo.DateValue > Nothing Then
-            TyzdneUJednomMesiaci = If(eObdobieOd.DateValue.Month = eObdobieDo.DateValue.Month, True, False)
+            TyzdneUJednomMesiaci = If(eObdobieOd.DateValue.Month = eObdobieDo.DateValue.Month And eObdobieOd.DateValue.Year = eObdobieDo.DateValue.Year, True, False)
         ElseIf eObdobieOd.DateValue > Nothing Or eObdobieDo.DateValue > Nothing Then
             TyzdneUJednomMesiaci = True
         Else
@@ -784,7 +787,7 @@ Public Class frmDochZamFilter
     Private Sub frmO_OnVybranyZaznam() Handles frmO.OnVybranyZaznam
         Dim datarow As DataRow
         ' A unit already in the list is not added twice.
-        If TableZoznam.Select("KodOrg='" & frmO.VybranyObjekt.KodOrg & "'").Length = 0 Then
+        If TableZoznam.Select("KodOrg='" & Replace(frmO.VybranyObjekt.KodOrg, "'", "''") & "'").Length = 0 Then
             datarow = TableZoznam.NewRow
             datarow("KodOrg") = frmO.VybranyObjekt.KodOrg
             datarow("NazovOrg") = frmO.VybranyObjekt.NazovOrg
