@@ -352,17 +352,17 @@ Partial Public Class frmDochZamFilter2
                         Exit Function
                     End If
                 End If
+            End If
+        Else
+            If GridZoznamZam.CurrentObject Is Nothing Then
+                MsgBox("Nastavte sa na zamestnanca pre spracovanie.", MsgBoxStyle.Exclamation)
+                Kontrola = False
+                Exit Function
             Else
-                If GridZoznamZam.CurrentObject Is Nothing Then
+                If GridZoznamZam.CurrentObject.row Is Nothing Then
                     MsgBox("Nastavte sa na zamestnanca pre spracovanie.", MsgBoxStyle.Exclamation)
                     Kontrola = False
                     Exit Function
-                Else
-                    If GridZoznamZam.CurrentObject.row Is Nothing Then
-                        MsgBox("Nastavte sa na zamestnanca pre spracovanie.", MsgBoxStyle.Exclamation)
-                        Kontrola = False
-                        Exit Function
-                    End If
                 End If
             End If
         End If
@@ -563,7 +563,7 @@ Partial Public Class frmDochZamFilter2
     Private Sub NastavCmdTyzdne()
         Dim jeMesiacTJ As Boolean
         If (Me.eObdobieOd.DateValue > Date.MinValue And Me.eObdobieDo.DateValue > Date.MinValue) Then
-            If Me.eObdobieOd.DateValue.Month = Me.eObdobieDo.DateValue.Month Then
+            If Me.eObdobieOd.DateValue.Month = Me.eObdobieDo.DateValue.Month And Me.eObdobieOd.DateValue.Year = Me.eObdobieDo.DateValue.Year Then
                 jeMesiacTJ = True
             Else
                 jeMesiacTJ = False
