@@ -48,10 +48,10 @@ Public Class frmDochZamFilterZak
         If Main.GlobalLib.Nastavenia.SledNadcasPripl = "1" Then
             NastavInterval1Vcera()
         Else
-            ' CDate reads this string under the current culture as day.month.year. Example: in
-            ' month 3 of year Y it gives "1.3.Y" and "31.3.Y".
-            DatOd = CDate("1." & Date.Today.Month & "." & Date.Today.Year)
-            DatDo = CDate(CStr(System.DateTime.DaysInMonth(Date.Today.Year, Date.Today.Month)) + "." + CStr(Date.Today.Month) + "." + CStr(Date.Today.Year))
+            ' DateSerial builds the first and last day of the current month. Example: in
+            ' month 3 of year Y it gives 1.3.Y and 31.3.Y.
+            DatOd = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+            DatDo = DateSerial(Date.Today.Year, Date.Today.Month, System.DateTime.DaysInMonth(Date.Today.Year, Date.Today.Month))
             eObdobieOd.DateValue = DatOd
             eObdobieDo.DateValue = DatDo
         End If
@@ -288,6 +288,7 @@ Public Class frmDochZamFilterZak
         End If
         fZakazkySprac.OwnerPrePriebeh = Me
         If fZakazkySprac.Init() Then fZakazkySprac.ShowDialog(Me)
+        fZakazkySprac.Dispose()
         fZakazkySprac = Nothing
         ButtonOK.Enabled = True
         ButtonZrusit.Enabled = True
@@ -390,7 +391,7 @@ Public Class frmDochZamFilterZak
         ' Week buttons stay enabled when both dates share a month or only one date is set. With no
         ' date set, they are all disabled.
         If eObdobieOd.DateValue > Nothing And eObdobieDo.DateValue > Nothing Then
-            If eObdobieOd.DateValue.Month = eObdobieDo.DateValue.Month Then
+            If eObdobieOd.DateValue.Month = eObdobieDo.DateValue.Month And eObdobieOd.DateValue.Year = eObdobieDo.DateValue.Year Then
                 KontrolaMesiaca = True
             Else
                 KontrolaMesiaca = False
