@@ -38,9 +38,9 @@ Public Class frmDochZamIP2
         rect = Screen.AllScreens(0).WorkingArea 'is also the form's startup screen.
 
         'The form is centered on the screen.
-        Me.Left = (rect.Width - Me.Width) \ 2
+        Me.Left = rect.Left + (rect.Width - Me.Width) \ 2
         ' The form is centred in the work area of the first listed screen.
-        Me.Top = (rect.Height - Me.Height) \ 2
+        Me.Top = rect.Top + (rect.Height - Me.Height) \ 2
         'Changes the Cursor accordingly
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         mZobrazDoch = True
@@ -228,6 +228,7 @@ Public Class frmDochZamIP2
                             If iVOT2 > 0 Then
                                 Exit For
                             End If
+                            Exit For
                         End If
                     Next
                 ElseIf iVOT1 >= 0 Then
