@@ -153,7 +153,13 @@ Public Class frmDochZamIP4
         ' the 60-pixel top margin.
         mFormGFX.DrawString(mCMZ, mFontN, Brushes.White, mZistZone, 15)
 
-        mFormGFX.DrawRectangle(New Pen(Color.White), CType((0), Integer), CType((0), Integer), CType((Width - 1), Integer), CType((Height - 2), Integer))
+        Using mPen As New Pen(Color.White)
+            mFormGFX.DrawRectangle(mPen, CType((0), Integer), CType((0), Integer), CType((Width - 1), Integer), CType((Height - 2), Integer))
+        End Using
+
+        mFormGFX.Dispose()
+        mFontHlav.Dispose()
+        mFontN.Dispose()
 
     End Sub
 
@@ -163,8 +169,8 @@ Public Class frmDochZamIP4
         ' Recentred on the first screen's working area after each paint, because ZobrazDoch may
         ' have changed the size.
         Dim mPomR As Rectangle = System.Windows.Forms.Screen.AllScreens(0).WorkingArea
-        Me.Left = (mPomR.Width - Me.Width) \ 2
-        Me.Top = (mPomR.Height - Me.Height) \ 2
+        Me.Left = mPomR.Left + (mPomR.Width - Me.Width) \ 2
+        Me.Top = mPomR.Top + (mPomR.Height - Me.Height) \ 2
     End Sub
 
     Private Sub frmDochZam_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
