@@ -182,6 +182,7 @@ Public Class frmDochZamIP5
                 mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
             End If
             mFormGFX.FillRectangle(bg, stlpce(j).SurX, y, stlpce(j).Sirka, mFontHeight + 2 * mBOkr)
+            If (r.Item("Sviatok") & "") = "3" Then bg.Dispose()
 
             Text = (r.Item("Datum") & " ") & r.Item("Den")
             mFormGFX.DrawString(Text, stlpce(j).Font, stlpce(j).FarbaF, stlpce(j).SurX + mPosunX, y + mBOkr)
@@ -189,7 +190,7 @@ Public Class frmDochZamIP5
             j = 1
             FarbaF = stlpce(j).FarbaF
             ' GrVyhodnotPri "2" marks the arrival in red, and "3" marks the departure.
-            If (r.Item("GrVyhodnotPri") & "") = "2" Then FarbaF = New SolidBrush(Color.Red)
+            If (r.Item("GrVyhodnotPri") & "") = "2" Then FarbaF = Brushes.Red
             If SPAINPP = True Then
                 mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
             End If
@@ -199,7 +200,7 @@ Public Class frmDochZamIP5
             '**************************************************************************************
             j = 2
             FarbaF = stlpce(j).FarbaF
-            If (r.Item("GrVyhodnotPri") & "") = "3" Then FarbaF = New SolidBrush(Color.Red)
+            If (r.Item("GrVyhodnotPri") & "") = "3" Then FarbaF = Brushes.Red
             If SPAINPP = True Then
                 mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
             End If
@@ -249,14 +250,14 @@ Public Class frmDochZamIP5
             FarbaB = stlpce(j).FarbaB
             FarbaF = stlpce(j).FarbaF
             ' The yellow tolerance background appears only when the balance text is not empty.
-            If (r.Item("Tolerancia") & "") <> "" Then FarbaB = New SolidBrush(Color.Yellow)
+            If (r.Item("Tolerancia") & "") <> "" Then FarbaB = Brushes.Yellow
             TextM = r.Item("PM") & ""
             ' The sign comes from the first character. A positive balance is green, and zero or
             ' unparsable text stays black.
             If Mid(TextM, 1, 1) = "-" Then
-                FarbaF = New SolidBrush(Color.Red)
+                FarbaF = Brushes.Red
             ElseIf StringToSek(TextM) > 0 Then
-                FarbaF = New SolidBrush(Color.Green)
+                FarbaF = Brushes.Green
             End If
             Text = FormatHHMM(r.Item("PM") & "")
             If Text = "" Then
@@ -339,9 +340,9 @@ Public Class frmDochZamIP5
         RozdielSum = FormatHHMM(xTableSum.Rows(0).Item("RozdielSum") & "")
 
         If Mid(RozdielSum, 1, 1) = "-" Then
-            FarbaF = New SolidBrush(Color.Red)
+            FarbaF = Brushes.Red
         ElseIf StringToSek(RozdielSum) > 0 Then
-            FarbaF = New SolidBrush(Color.Green)
+            FarbaF = Brushes.Green
         End If
 
         If SPAINPP = True Then
@@ -355,16 +356,16 @@ Public Class frmDochZamIP5
         If Main.GlobalLib.Nastavenia.ZobrazPMKD = "1" Then
             j = 8
         Else
-            j = 7
+            j = 8
         End If
         FarbaB = stlpce(j).FarbaB
         FarbaF = stlpce(j).FarbaF
 
         RozdielSum = FormatHHMM(xTableSum.Rows(0).Item("Nadcas") & "")
         If Mid(RozdielSum, 1, 1) = "-" Then
-            FarbaF = New SolidBrush(Color.Red)
+            FarbaF = Brushes.Red
         ElseIf StringToSek(RozdielSum) > 0 Then
-            FarbaF = New SolidBrush(Color.Green)
+            FarbaF = Brushes.Green
         End If
         If SPAINPP = True Then
             mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
@@ -425,11 +426,13 @@ Public Class frmDochZamIP5
             End If
             If ret <> "" Then ret = "(Nárok / Čerpané):               " & ret
             '****************************************************
-            mFormGFX.FillRectangle(New SolidBrush(Color.LightGray), 20, mScreenHeight - 25, mScreenWidth - 40, 30)
-            rSirka = mFormGFX.MeasureString(ret, New Font(mNazovFontN, 14, FontStyle.Regular))
-            ' The footer text is centred on (mScreenWidth - 20) / 2, the middle of the grey strip.
-            i = ((mScreenWidth - 20) \ 2) - (rSirka.Width \ 1) \ 2
-            mFormGFX.DrawString(ret, New Font(mNazovFontN, 14, FontStyle.Regular), New SolidBrush(Color.Black), i, mScreenHeight - 22)
+            Using fPata As New Font(mNazovFontN, 14, FontStyle.Regular)
+                mFormGFX.FillRectangle(Brushes.LightGray, 20, mScreenHeight - 25, mScreenWidth - 40, 30)
+                rSirka = mFormGFX.MeasureString(ret, fPata)
+                ' The footer text is centred on (mScreenWidth - 20) / 2, the middle of the grey strip.
+                i = ((mScreenWidth - 20) \ 2) - (rSirka.Width \ 1) \ 2
+                mFormGFX.DrawString(ret, fPata, Brushes.Black, i, mScreenHeight - 22)
+            End Using
         End If
 
     End Function
@@ -634,6 +637,7 @@ Public Class frmDochZamIP5
     Private Sub frmDochZamIP5_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' Every repaint draws the whole panel again, reloads both months from the database, and
         ' restarts the countdown from the full interval.
+        If mFontN IsNot Nothing Then mFontN.Dispose()
         mFontN = New Font(mNazovFontN, mVelkostFontN, FontStyle.Bold)
         mFontHeightN = mFontN.Height
 
