@@ -280,7 +280,11 @@ Public Class frmDochZamKorOdpr
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         If exitFor = False Then
             'Ak operacia prebehla OK potvrdime transakciu
-            FrmTransCommit()
+            If Not FrmTransCommit() Then
+                FrmTransRollBack()
+                pokracuj = False
+                Exit Sub
+            End If
             CMsgText.MessageWDS("338", CType(pocetPrebrano, String))
             pokracuj = True
         Else
