@@ -29,7 +29,7 @@ Public Class frmDochZamNadcas
     Dim mPaintPrvyKrat As Boolean = True
     Dim mColSearchName As String
     Dim mSearchValue As String
-    Dim mTransNumber As Integer
+    Dim mTransNumber As Integer = -1
     Dim mSavePoint As String = "frmDochZamNadcas"
     Dim mExistujeSavePoint As Boolean
 
@@ -296,14 +296,14 @@ Public Class frmDochZamNadcas
 
                 Dim ZamestnaniePoTerm As Boolean = False
                 ' Rights "0" and "1" refuse the dialog. Right "Z" allows it only for the user's
-                ' own record and returns before the resizing below. Right "4" and any other value
+                ' own record. Right "4" and any other value
                 ' allow editing.
                 If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then
                     Return False
                 ElseIf Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "Z" Then
                     ' Ak ide o záznam vlastného zamestnanca, tak povoli vloztnadciasUzav
                     If Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo = Me.OsCislo Then
-                        Return True
+                        ZamestnaniePoTerm = True
                     Else
                         Return False
                     End If
@@ -609,6 +609,7 @@ Public Class frmDochZamNadcas
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 Return True
             Catch ErrDS As CDSException
                 CGlobalFrm.MessageException(ErrDS)
@@ -669,8 +670,9 @@ Public Class frmDochZamNadcas
                     NadcObdobie = NadcObdobie * (-1)
                 End If
                 ' Hodnoty musia byť so zápornými znamienkami. 
-                Me.eNadcasUzav.TimeValue = CalriTro.HMTime.SekToString(NadcObdobie + NadcMinMesiac)
-                If NadcObdobie < 0 Then
+                Dim NadcSpolu As Int32 = NadcObdobie + NadcMinMesiac
+                Me.eNadcasUzav.TimeValue = CalriTro.HMTime.SekToString(Math.Abs(NadcSpolu))
+                If NadcSpolu < 0 Then
                     Me.PMNadcasUzav.KladnaHodnota = False
                 Else
                     Me.PMNadcasUzav.KladnaHodnota = True
@@ -806,15 +808,27 @@ Public Class frmDochZamNadcas
 
         ' The table is cleared before reloading because it may still hold rows from an earlier
         ' query. The filter limits it to this employee's closing for the period.
-        mCisM.cisDataTable.Clear()
-        mCisM.WhereString = "RokUzav=" & ZaciatokObd.Year & " AND MesiacUzav=" & ZaciatokObd.Month & " AND OsCislo='" & Replace(Me.OsCislo, "'", "''") & "'"
-        mCisM.LoadData()
-        ' A missing closing is inserted in state "0" inside the same transaction as the update
-        ' below. A failed update therefore rolls back the insert as well.
-        If mCisM.cisDataTable.Rows.Count = 0 Then
-            Uzav.PriznOpravaUzav = "0"
-            mCisM.InsertRecord(Uzav)
-        End If
+        Try
+            mCisM.cisDataTable.Clear()
+            mCisM.WhereString = "RokUzav=" & ZaciatokObd.Year & " AND MesiacUzav=" & ZaciatokObd.Month & " AND OsCislo='" & Replace(Me.OsCislo, "'", "''") & "'"
+            mCisM.LoadData()
+            ' A missing closing is inserted in state "0" inside the same transaction as the update
+            ' below. A failed update therefore rolls back the insert as well.
+            If mCisM.cisDataTable.Rows.Count = 0 Then
+                Uzav.PriznOpravaUzav = "0"
+                mCisM.InsertRecord(Uzav)
+            End If
+        Catch ErrDS As CDSException
+            CGlobalFrm.MessageException(ErrDS)
+            FrmTransRollBack()
+            Cursor.Current = Cursors.Default
+            Exit Sub
+        Catch e1 As Exception
+            CGlobalFrm.MessageException(New CDSException(e1.Message, e1, Me.Name & "-cmdPotvrd_Click"))
+            FrmTransRollBack()
+            Cursor.Current = Cursors.Default
+            Exit Sub
+        End Try
 
         ' Recombines the unsigned time box and the sign button into the signed string stored in
         ' the closing.
