@@ -31,7 +31,7 @@ Public Class frmDochZamNadcasNVrozs
     Private mPaintPrvyKrat As Boolean = True 'Prvykrat prehodi fokus na grid
     Private mColSearchName As String 'pismeno stlacene v grid-u
     Private mSearchValue As String 'Hodnota vyhladavaneho kodu - pocas vkladania
-    Private mTransNumber As Integer 'identifikator cislo transakcie
+    Private mTransNumber As Integer = -1 'identifikator cislo transakcie
     Private mSavePoint As String = "frmDochZamNadcasNV" 'Nazov bodu rozpracovanej transakcie
     Private mExistujeSavePoint As Boolean 'identifikuje ci sa pocas transakcie naskytol SavePoint
     Private mTableShowHistory As DataTable 'obsahuje data z historie
@@ -324,7 +324,7 @@ Public Class frmDochZamNadcasNVrozs
             eNadcasPreplatTentoMesiac.Enabled = False
             eNadcasPreplatTentoMesiac.TimeValue = ""
             eNadcasPrenosTentoMesiac.Enabled = False
-            eNadcasPreplatTentoMesiac.TimeValue = ""
+            eNadcasPrenosTentoMesiac.TimeValue = ""
             eNadcasPrenosTentoMesiac.Enabled = False
             cmdVsetkoPreplatit.Enabled = False
             cmdVsetkoPreniest.Enabled = False
@@ -574,11 +574,12 @@ Public Class frmDochZamNadcasNVrozs
     End Function
 
     Private Function FrmTransCommit() As Boolean
-        ' Commit and rollback act only for a transaction number above -1. Rollback resets the
-        ' number to -1 so a second rollback does nothing.
+        ' Commit and rollback act only for a transaction number above -1. Both reset the number to
+        ' -1 so a later rollback does nothing.
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 Return True
             Catch ex As CDSException
                 CGlobalFrm.MessageException(ex)
