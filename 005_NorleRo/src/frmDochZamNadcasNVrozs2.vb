@@ -42,7 +42,7 @@ Public Class frmDochZamNadcasNVrozs2
     Private mSearchValue As String
 
     ' Pre ovladanie transakcii
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mSavePoint As String = "frmDochZamNadcasNV"
     Private mExistujeSavePoint As Boolean
 
@@ -174,6 +174,7 @@ Public Class frmDochZamNadcasNVrozs2
                 End If
 
                 eNadcasPrenosTentoMesiacKladny.TimeValue = HMTime.VratZapCasUzav(ou.NadcasKladnyPrenos, EnableEdit)
+                PMNadcasPrenosTentoMesiac.KladnaHodnota = EnableEdit
                 eNadcasPrenosTentoMesiacZaporny.TimeValue = HMTime.VratZapCasUzav(ou.NadcasZapornyPrenos, EnableEdit)
 
                 'ak sú povolené možnosti rozšírenia uzávierky 
@@ -690,6 +691,7 @@ Public Class frmDochZamNadcasNVrozs2
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch ECD As CDSException
                 CGlobalFrm.MessageException(ECD)
@@ -852,6 +854,11 @@ Public Class frmDochZamNadcasNVrozs2
         npt1 = eNadcasPrenosTentoMesiacKladny.TimeValueText
         npt2 = eNadcasPrenosTentoMesiacZaporny.TimeValueText
 
+        ' The plus/minus button decides the sign of the carry of this month's maximum.
+        If PMNadcasPrenosTentoMesiac.KladnaHodnota = False AndAlso npt1 <> "" Then
+            npt1 = "-" & Trim(npt1)
+        End If
+
         ' The negative carry is kept as a magnitude, so the minus is added to net it against the
         ' positive carry. Example: 05:00 and -02:00 give a net carry of 03:00.
         If npt2 <> "" Then
@@ -873,6 +880,9 @@ Public Class frmDochZamNadcasNVrozs2
         OpU.Pol8Uzav = eNadcasPreplatTentoMesiac.TimeValueText
 
         OpU.NadcasKladnyPrenos = eNadcasPrenosTentoMesiacKladny.TimeValueText
+        If PMNadcasPrenosTentoMesiac.KladnaHodnota = False AndAlso OpU.NadcasKladnyPrenos <> "" Then
+            OpU.NadcasKladnyPrenos = HMTime.VratKladZapCasUzav(eNadcasPrenosTentoMesiacKladny.TimeValueText, False)
+        End If
         OpU.NadcasZapornyPrenos = HMTime.VratKladZapCasUzav(eNadcasPrenosTentoMesiacZaporny.TimeValueText, False)
 
         ' ak je 00 
