@@ -41,7 +41,7 @@ Public Class frmDochZamNadcasNVrozs3
         'obsahuje nazov stlpca, pre tento obrazok sa najde objekt dao
     Private mSearchValue As String
         'obsahuje hodnotu, ktora sa hlada
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mSavePoint As String = "frmDochZamNadcasNV"
     Private mExistujeSavePoint As Boolean
 
@@ -285,7 +285,7 @@ Public Class frmDochZamNadcasNVrozs3
             ' radek nie je z aktualneho mesiaca
             ' nastave sa tentomesiac=nic preplatim LEBO VZNIKOL AJ CEZ PREPLATENIE
             eNadcasPreplatTentoMesiac.TimeValue = ""
-            eNadcasPreplatTentoMesiac.TimeValue = ""
+            eNadcasPrenosTentoMesiac.TimeValue = ""
             PMNadcasPrenosTentoMesiac.Enabled = True
             cmdVsetkoPreplatit.Enabled = False
             cmdVsetkoPreniest.Enabled = False
@@ -518,6 +518,7 @@ Public Class frmDochZamNadcasNVrozs3
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch e As CDSException
                 CGlobalFrm.MessageException(e)
