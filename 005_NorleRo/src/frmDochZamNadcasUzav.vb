@@ -181,25 +181,25 @@ Public Class frmDochZamNadcasUzav
             Dim RowFilter As DataRow()
             ' Only one matching summary row per code is taken; with none or several the row keeps
             ' empty labels and an empty payout.
-            RowFilter = TableSumarPrer.Select("OsCislo='" & UzavUdajeDoch.OsCislo & "' AND KodPrerus='P5'")
+            RowFilter = TableSumarPrer.Select("OsCislo='" & Replace(UzavUdajeDoch.OsCislo, "'", "''") & "' AND KodPrerus='P5'")
             If RowFilter.Length = 1 Then
                 lblPN1.Text = RowFilter(0)("SumarPrerus") & ""
                 lblPN1V.Text = RowFilter(0)("SumarPrerus") & ""
                 ePN1Preplat.TimeValue = lblPN1.Text
             End If
-            RowFilter = TableSumarPrer.Select("OsCislo='" & UzavUdajeDoch.OsCislo & "' AND KodPrerus='P6'")
+            RowFilter = TableSumarPrer.Select("OsCislo='" & Replace(UzavUdajeDoch.OsCislo, "'", "''") & "' AND KodPrerus='P6'")
             If RowFilter.Length = 1 Then
                 lblPN2.Text = RowFilter(0)("SumarPrerus") & ""
                 lblPN2V.Text = RowFilter(0)("SumarPrerus") & ""
                 ePN2Preplat.TimeValue = lblPN2.Text
             End If
-            RowFilter = TableSumarPrer.Select("OsCislo='" & UzavUdajeDoch.OsCislo & "' AND KodPrerus='P3'")
+            RowFilter = TableSumarPrer.Select("OsCislo='" & Replace(UzavUdajeDoch.OsCislo, "'", "''") & "' AND KodPrerus='P3'")
             If RowFilter.Length = 1 Then
                 lblPA1.Text = RowFilter(0)("SumarPrerus") & ""
                 lblPA1V.Text = RowFilter(0)("SumarPrerus") & ""
                 ePA1Preplat.TimeValue = lblPA1.Text
             End If
-            RowFilter = TableSumarPrer.Select("OsCislo='" & UzavUdajeDoch.OsCislo & "' AND KodPrerus='P4'")
+            RowFilter = TableSumarPrer.Select("OsCislo='" & Replace(UzavUdajeDoch.OsCislo, "'", "''") & "' AND KodPrerus='P4'")
             If RowFilter.Length = 1 Then
                 lblPA2.Text = RowFilter(0)("SumarPrerus") & ""
                 lblPA2V.Text = RowFilter(0)("SumarPrerus") & ""
@@ -225,22 +225,22 @@ Public Class frmDochZamNadcasUzav
 
             If Not mTablePrer Is Nothing Then
                 Dim Rows As DataRow()
-                Rows = mTablePrer.Select("OsCislo='" & UzavUdajeDoch.OsCislo & "' AND KodPrerus='P5'")
+                Rows = mTablePrer.Select("OsCislo='" & Replace(UzavUdajeDoch.OsCislo, "'", "''") & "' AND KodPrerus='P5'")
                 If Rows.Length = 1 Then
                     ePN1Preplat.TimeValue = Rows(0)("DlzkaUzavPrer") & ""
                 End If
 
-                Rows = mTablePrer.Select("OsCislo='" & UzavUdajeDoch.OsCislo & "' AND KodPrerus='P6'")
+                Rows = mTablePrer.Select("OsCislo='" & Replace(UzavUdajeDoch.OsCislo, "'", "''") & "' AND KodPrerus='P6'")
                 If Rows.Length = 1 Then
                     ePN2Preplat.TimeValue = Rows(0)("DlzkaUzavPrer") & ""
                 End If
 
-                Rows = mTablePrer.Select("OsCislo='" & UzavUdajeDoch.OsCislo & "' AND KodPrerus='P3'")
+                Rows = mTablePrer.Select("OsCislo='" & Replace(UzavUdajeDoch.OsCislo, "'", "''") & "' AND KodPrerus='P3'")
                 If Rows.Length = 1 Then
                     ePA1Preplat.TimeValue = Rows(0)("DlzkaUzavPrer") & ""
                 End If
 
-                Rows = mTablePrer.Select("OsCislo='" & UzavUdajeDoch.OsCislo & "' AND KodPrerus='P4'")
+                Rows = mTablePrer.Select("OsCislo='" & Replace(UzavUdajeDoch.OsCislo, "'", "''") & "' AND KodPrerus='P4'")
                 If Rows.Length = 1 Then
                     ePA2Preplat.TimeValue = Rows(0)("DlzkaUzavPrer") & ""
                 End If
