@@ -43,7 +43,7 @@ Public Class frmDochZamNeod
             ' Datum is compared as the text dd.MM.yyyy, so the column must hold dates in that same
             ' form. This filter and sort stay on the table's shared DefaultView, so other readers
             ' of that view see them too.
-            TableIntervalyNeod.DefaultView.RowFilter = "OsCislo = '" & OsCislo & "' AND Datum = '" & Format(Datum, "dd.MM.yyyy") & "'"
+            TableIntervalyNeod.DefaultView.RowFilter = "OsCislo = '" & Replace(OsCislo, "'", "''") & "' AND Datum = '" & Format(Datum, "dd.MM.yyyy") & "'"
             TableIntervalyNeod.DefaultView.Sort = "SkratkaPrerus ASC, CasOd ASC"
             gridNeod.Init(eBrowseDetailMod.modZobraz, TableIntervalyNeod, oColstyles)
 
@@ -54,7 +54,7 @@ Public Class frmDochZamNeod
 
             ' Select uses the same condition but ignores the view's sort, so sum rows follow table
             ' order, one row per distinct SkratkaPrerus.
-            For Each row In TableIntervalyNeod.Select("OsCislo = '" & OsCislo & "' AND Datum = '" & Format(Datum, "dd.MM.yyyy") & "'")
+            For Each row In TableIntervalyNeod.Select("OsCislo = '" & Replace(OsCislo, "'", "''") & "' AND Datum = '" & Format(Datum, "dd.MM.yyyy") & "'")
                 ' A new DataTable compares strings without case, so abbreviations differing only
                 ' in case share one sum row.
                 drr = tableSum.Select("SkratkaPrerus = '" & row("Skratkaprerus") & "'")
@@ -201,8 +201,8 @@ Public Class frmDochZamNeod
 
         ' Uses the primary screen only. The form sits 50 px from the left and is centred
         ' vertically.
-        Dim workingLocation As Rectangle = System.Windows.Forms.Screen.AllScreens(0).WorkingArea
+        Dim workingLocation As Rectangle = System.Windows.Forms.Screen.PrimaryScreen.WorkingArea
         Left = 50
-        Top = (workingLocation.Height - Height) \ 2
+        Top = workingLocation.Top + (workingLocation.Height - Height) \ 2
     End Sub
 End Class
