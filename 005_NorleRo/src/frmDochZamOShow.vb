@@ -165,6 +165,7 @@ Public Class frmDochZamOShow
         ' The DPI read here picks the height below. Above 100 DPI the form is 800 px tall,
         ' otherwise 610 px, and it is never taller than the working area.
         screenXDPI = screenGraphics.DpiY
+        screenGraphics.Dispose()
 
         ' Below 980 px of working width the designer width is kept. Otherwise the width is desktop
         ' minus 10, capped at 1200: 1366 gives 1200 and 1024 gives 1014.
@@ -190,8 +191,8 @@ Public Class frmDochZamOShow
             End If
         End If
 
-        ' Centred using only the primary working area's size.
-        Me.Left = (desktop.Width - Me.Width) \ 2
-        Me.Top = (desktop.Height - Me.Height) \ 2
+        ' Centred within the primary working area.
+        Me.Left = desktop.Left + (desktop.Width - Me.Width) \ 2
+        Me.Top = desktop.Top + (desktop.Height - Me.Height) \ 2
     End Sub
 End Class
