@@ -159,8 +159,8 @@ Public Class frmDochZamRozdiel
         End If
     End Function
     Private Function FormatujOdchylku(ByRef CelyObjekt As Object, ByRef o As Object, ByRef BrushF As System.Drawing.Brush, ByRef brushB As System.Drawing.Brush, ByVal MappingName As String, ByVal bounds As System.Drawing.Rectangle) As String
-        If MappingName = "PM" Then
-            If Mid(CelyObjekt.ITEM("PM") & "", 1, 1) = "-" Then
+        If MappingName = "RozdielSum" Then
+            If Mid(CelyObjekt.ITEM("RozdielSum") & "", 1, 1) = "-" Then
                 BrushF = GlobalLib.gBrushBezKalendara
             End If
         End If
