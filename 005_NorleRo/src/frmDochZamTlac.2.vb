@@ -131,9 +131,10 @@ Partial Public Class frmDochZamTlac
                 picNahlad.Image = imgNahladP.Images(0)
                 txtPopis.Text = _
                     "Podrobné vyhodnotenie dochádzky so sumarizáciou trvaní jednotlivých prerušení podľa príslušných parametrov pracovnej doby a pracovného kalendára a podrobným prehľadom času príchodu, odchodu, rozdielu voči dennému fondu, skutočného trvania prerušení za jednotlivé dni zadaného obdobia a zoznamu prerušení za deň"
-            ' Reached for positions 21 to 23 and for -1 when nothing is selected. Only the
-            ' description is cleared, so the preview keeps the image of the previous selection.
+            ' Reached for positions 21 to 23 and for -1 when nothing is selected. Both the
+            ' preview and the description are cleared.
             Case Else
+                picNahlad.Image = Nothing
                 txtPopis.Text = ""
         End Select
         ' Cleared first so a title from the previously selected layout never remains shown for
