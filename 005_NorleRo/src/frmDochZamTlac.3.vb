@@ -325,7 +325,7 @@ Partial Public Class frmDochZamTlac
                     ' it, a non-empty OsCislo prints only that employee, and an empty OsCislo
                     ' prints everyone.
                     If TableZamPreTlac IsNot Nothing Then
-                        If TableZamPreTlac.Select("OsCislo='" & rSumar("OsCislo") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
+                        If TableZamPreTlac.Select("OsCislo='" & Replace(rSumar("OsCislo") & "", "'", "''") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
                             LenZdrav = True
                         End If
                     Else
@@ -353,7 +353,7 @@ Partial Public Class frmDochZamTlac
                                 Dim Filter As String
                                 Dim arSviatok() As DataRow
 
-                                Filter = "OsCislo='" & rSumar("OsCislo") & "' AND " & _
+                                Filter = "OsCislo='" & Replace(rSumar("OsCislo") & "", "'", "''") & "' AND " & _
                                 "Datum='" & r1("DatumSv") & "' AND " & _
                                 "(DobaPreDen<>'' AND KodKal <>'')"
                                 arSviatok = mTableDennyPrehlad.Select(Filter)
@@ -545,8 +545,9 @@ Partial Public Class frmDochZamTlac
                     p.TlacZostavy()
 
                     p = Nothing
-                    frm = Nothing
                 End If
+                frm.Dispose()
+                frm = Nothing
 
             ' This layout counts days rather than times. It covers only whole-day absence types,
             ' with worked and substitute days derived from the daily rows and the holidays.
@@ -651,11 +652,11 @@ Partial Public Class frmDochZamTlac
 
                     ' This is the number of daily rows for the employee with DobaPreDen filled. It
                     ' is counted before the filter and used only for printed employees.
-                    VratenyCas = mTableDennyPrehlad.Select("OsCislo='" & rSumar("OsCislo") & "' AND " & _
+                    VratenyCas = mTableDennyPrehlad.Select("OsCislo='" & Replace(rSumar("OsCislo") & "", "'", "''") & "' AND " & _
                         "DobaPreDen <> ''").Length
 
                     If TableZamPreTlac IsNot Nothing Then
-                        If TableZamPreTlac.Select("OsCislo='" & rSumar("OsCislo") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
+                        If TableZamPreTlac.Select("OsCislo='" & Replace(rSumar("OsCislo") & "", "'", "''") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
                             LenZdrav = True
                         End If
                     Else
@@ -682,7 +683,7 @@ Partial Public Class frmDochZamTlac
                             Dim Filter As String
                             Dim arSviatok() As DataRow
 
-                            Filter = "OsCislo='" & rSumar("OsCislo") & "' AND " & _
+                            Filter = "OsCislo='" & Replace(rSumar("OsCislo") & "", "'", "''") & "' AND " & _
                             "Datum='" & r1("DatumSv") & "' AND " & _
                             "(DobaPreDen<>'' AND KodKal <>'')"
                             arSviatok = mTableDennyPrehlad.Select(Filter)
@@ -823,7 +824,7 @@ Partial Public Class frmDochZamTlac
                     LenZdrav = False
 
                     If TableZamPreTlac IsNot Nothing Then
-                        If TableZamPreTlac.Select("OsCislo='" & rSumar("OsCislo") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
+                        If TableZamPreTlac.Select("OsCislo='" & Replace(rSumar("OsCislo") & "", "'", "''") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
                             LenZdrav = True
                         End If
                     Else
@@ -855,7 +856,7 @@ Partial Public Class frmDochZamTlac
                         V4H = 0
                         M4H = 0
 
-                        arSumar = mTableDennyPrehlad.Select("OsCislo='" & rSumar("OsCislo") & "'")
+                        arSumar = mTableDennyPrehlad.Select("OsCislo='" & Replace(rSumar("OsCislo") & "", "'", "''") & "'")
 
                         For i As Integer = 0 To arSumar.Length - 1
 
@@ -1001,7 +1002,7 @@ Partial Public Class frmDochZamTlac
                     strCas = ""
 
                     If TableZamPreTlac IsNot Nothing Then
-                        If TableZamPreTlac.Select("OsCislo='" & rSumar("OsCislo") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
+                        If TableZamPreTlac.Select("OsCislo='" & Replace(rSumar("OsCislo") & "", "'", "''") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
                             LenZdrav2 = True
                         End If
                     Else
@@ -1200,7 +1201,7 @@ Partial Public Class frmDochZamTlac
                         LenZdrav = False
 
                         If TableZamPreTlac IsNot Nothing Then
-                            If TableZamPreTlac.Select("OsCislo='" & r("OsCislo") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
+                            If TableZamPreTlac.Select("OsCislo='" & Replace(r("OsCislo") & "", "'", "''") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
                                 LenZdrav = True
                             End If
                         Else
@@ -1231,7 +1232,7 @@ Partial Public Class frmDochZamTlac
                                     ' The Select must return a row for this employee and date. An
                                     ' empty result makes (0) throw, so the daily table has to hold
                                     ' a row for every employee and every day of the period.
-                                    xObsah = HMTime.StringToDesCisloStr(mTableDennyPrehlad.Select("OsCislo='" & r("OsCislo") & "' AND Datum = '" & xDatum & "'")(0)(mStlpecPreOdprac) & "", 1, False, False)
+                                    xObsah = HMTime.StringToDesCisloStr(mTableDennyPrehlad.Select("OsCislo='" & Replace(r("OsCislo") & "", "'", "''") & "' AND Datum = '" & xDatum & "'")(0)(mStlpecPreOdprac) & "", 1, False, False)
 
                                     Dim d As Date
 
@@ -1260,7 +1261,7 @@ Partial Public Class frmDochZamTlac
                                             Dim xDatum As String
                                             Dim xObsah As String
                                             xDatum = DateAdd(DateInterval.Day, i, ObdobieOd)
-                                            xObsah = HMTime.StringToDesCisloStr(mTableDennyPrehlad.Select("OsCislo='" & r("OsCislo") & "' AND Datum = '" & xDatum & "'")(0)(sKodPrerusSkr) & "", 1, False, False)
+                                            xObsah = HMTime.StringToDesCisloStr(mTableDennyPrehlad.Select("OsCislo='" & Replace(r("OsCislo") & "", "'", "''") & "' AND Datum = '" & xDatum & "'")(0)(sKodPrerusSkr) & "", 1, False, False)
                                             If xObsah <> "" Then
                                                 Dim d As Date
 
@@ -1390,7 +1391,7 @@ Partial Public Class frmDochZamTlac
                         LenZdrav = False
 
                         If TableZamPreTlac IsNot Nothing Then
-                            If TableZamPreTlac.Select("OsCislo='" & rChyba("OsCislo") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
+                            If TableZamPreTlac.Select("OsCislo='" & Replace(rChyba("OsCislo") & "", "'", "''") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
                                 LenZdrav = True
                             End If
                         Else
@@ -1449,7 +1450,7 @@ Partial Public Class frmDochZamTlac
                                 ' blank name and date. With no entries, the row is still added
                                 ' with empty absence cells.
                                 ar = d1.cisDataTable.Select("VstupDat = '" & rChyba("Datum") & "' AND " & _
-                                    "OsCislo ='" & prem_DLM & "'")
+                                    "OsCislo ='" & Replace(prem_DLM, "'", "''") & "'")
 
                                 If ar.Length > 0 Then
                                     r("PrerusSkratka") = mDochZam.VratSkratkuPrerusenia(ar(0)("Prerusenie") & "", True)
@@ -1685,7 +1686,7 @@ Partial Public Class frmDochZamTlac
                     pozn = ""
 
                     If TableZamPreTlac IsNot Nothing Then
-                        If TableZamPreTlac.Select("OsCislo='" & rSumar("OsCislo") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
+                        If TableZamPreTlac.Select("OsCislo='" & Replace(rSumar("OsCislo") & "", "'", "''") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
                             LenZdrav = True
                         End If
                     Else
@@ -1861,25 +1862,13 @@ Partial Public Class frmDochZamTlac
                     ar = mTableDennyPrehlad.Select("Datum='" & CStr(dDatum.ToShortDateString) & "'")
 
                     For i1 = 0 To ar.Length - 1
-                        ' xSkp holds the date of the previous row. The date is printed only when
-                        ' it changes, so each date appears once at the top of its group.
-                        If xSkp = "" Then
-                            xSkp = ar(i1)("Datum")
-                        Else
-                            If xSkp <> ar(i1)("Datum") Then
-                                xSkp = ar(i1)("Datum")
-                                xSkupinaPre = False
-                            Else
-                                xSkupinaPre = True
-                            End If
-                        End If
 
 
                         Dim LenZdrav As Boolean
                         LenZdrav = False
 
                         If TableZamPreTlac IsNot Nothing Then
-                            If TableZamPreTlac.Select("OsCislo='" & ar(i1)("OsCislo") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
+                            If TableZamPreTlac.Select("OsCislo='" & Replace(ar(i1)("OsCislo") & "", "'", "''") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
                                 LenZdrav = True
                             End If
                         Else
@@ -1893,6 +1882,18 @@ Partial Public Class frmDochZamTlac
                         End If
 
                         If LenZdrav Then
+                            ' xSkp holds the date of the previous row. The date is printed only when
+                            ' it changes, so each date appears once at the top of its group.
+                            If xSkp = "" Then
+                                xSkp = ar(i1)("Datum")
+                            Else
+                                If xSkp <> ar(i1)("Datum") Then
+                                    xSkp = ar(i1)("Datum")
+                                    xSkupinaPre = False
+                                Else
+                                    xSkupinaPre = True
+                                End If
+                            End If
                             r = t.NewRow
                             If Not xSkupinaPre Then
                                 r("Datum") = dDatum.ToShortDateString
@@ -1909,7 +1910,7 @@ Partial Public Class frmDochZamTlac
                             r("Prichod") = ar(i1)("PRICHOD")
                             r("Odchod") = ar(i1)("ODCHOD")
                             Dim ar1() As DataRow
-                            ar1 = z.cisDataTable.Select("OsCislo='" & ar(i1)("OSCISLO") & "'")
+                            ar1 = z.cisDataTable.Select("OsCislo='" & Replace(ar(i1)("OSCISLO") & "", "'", "''") & "'")
                             If ar1.Length = 1 Then
                                 r("PriezMeno") = GlobalLib.CeleMenoZam(ar1(0))
                             End If
@@ -2132,6 +2133,7 @@ Partial Public Class frmDochZamTlac
                 For i1 = 0 To mTableSumarDoch.Rows.Count - 1
                     xSum = ""
                     xTolSuma = ""
+                    Dim xTlacSumar As Boolean = False
                     For i0 As Integer = 0 To NumDni - 1
                         '' načítanie dní
                         dDatum = DateAdd(DateInterval.Day, i0, p.ObdOd)
@@ -2139,7 +2141,7 @@ Partial Public Class frmDochZamTlac
                         Dim ar() As DataRow
                         ' ar(0) assumes a daily row exists for each employee and day. With none,
                         ' the index throws.
-                        ar = mTableDennyPrehlad.Select("Datum='" & CStr(dDatum.ToShortDateString) & "' AND OsCislo='" & mTableSumarDoch.Rows(i1)("OsCislo") & "'")
+                        ar = mTableDennyPrehlad.Select("Datum='" & CStr(dDatum.ToShortDateString) & "' AND OsCislo='" & Replace(mTableSumarDoch.Rows(i1)("OsCislo") & "", "'", "''") & "'")
 
                         ' The date is blanked only when two consecutive rows share it. Each row
                         ' here is a different day of one employee, so that happens only with a
@@ -2159,7 +2161,7 @@ Partial Public Class frmDochZamTlac
                         LenZdrav = False
 
                         If TableZamPreTlac IsNot Nothing Then
-                            If TableZamPreTlac.Select("OsCislo='" & ar(0)("OsCislo") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
+                            If TableZamPreTlac.Select("OsCislo='" & Replace(ar(0)("OsCislo") & "", "'", "''") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
                                 LenZdrav = True
                             End If
                         Else
@@ -2173,6 +2175,7 @@ Partial Public Class frmDochZamTlac
                         End If
 
                         If LenZdrav Then
+                            xTlacSumar = True
                             rPrehlad = tPrehlad.NewRow
                             rPrehlad("SUMAR") = ""
                             If Not xSkupinaPre Then
@@ -2192,7 +2195,7 @@ Partial Public Class frmDochZamTlac
                             rPrehlad("Odchod") = ar(0)("ODCHOD")
 
                             Dim ar1() As DataRow
-                            ar1 = z.cisDataTable.Select("OsCislo='" & ar(0)("OSCISLO") & "'")
+                            ar1 = z.cisDataTable.Select("OsCislo='" & Replace(ar(0)("OSCISLO") & "", "'", "''") & "'")
                             If ar1.Length = 1 Then
                                 rPrehlad("PriezMeno") = GlobalLib.CeleMenoZam(ar1(0))
                             End If
@@ -2220,17 +2223,19 @@ Partial Public Class frmDochZamTlac
                             tPrehlad.Rows.Add(rPrehlad)
                         End If
                     Next
-                    ' The total row is added outside the employee filter, so every row of
-                    ' mTableSumarDoch gets one. Fond, Odpr and NeodprRozdiel come from the
+                    ' The total row is added only for employees that pass the employee
+                    ' filter. Fond, Odpr and NeodprRozdiel come from the
                     ' summary, while Neodpr and Tol come from the day sums.
-                    rPrehlad = tPrehlad.NewRow
-                    rPrehlad("SUMAR") = "S"
-                    rPrehlad("Fond") = mTableSumarDoch.Rows(i1)("Fond")
-                    rPrehlad("Odpr") = mTableSumarDoch.Rows(i1)("OdpracovaneSum")
-                    rPrehlad("Neodpr") = xSum
-                    rPrehlad("NeodprRozdiel") = mTableSumarDoch.Rows(i1)("RozdielSum")
-                    rPrehlad("Tol") = xTolSuma
-                    tPrehlad.Rows.Add(rPrehlad)
+                    If xTlacSumar Then
+                        rPrehlad = tPrehlad.NewRow
+                        rPrehlad("SUMAR") = "S"
+                        rPrehlad("Fond") = mTableSumarDoch.Rows(i1)("Fond")
+                        rPrehlad("Odpr") = mTableSumarDoch.Rows(i1)("OdpracovaneSum")
+                        rPrehlad("Neodpr") = xSum
+                        rPrehlad("NeodprRozdiel") = mTableSumarDoch.Rows(i1)("RozdielSum")
+                        rPrehlad("Tol") = xTolSuma
+                        tPrehlad.Rows.Add(rPrehlad)
+                    End If
                 Next
                 Dim frm As frmParamPrintDZ2
 
@@ -2389,7 +2394,7 @@ Partial Public Class frmDochZamTlac
                     LenZdrav = False
 
                     If TableZamPreTlac IsNot Nothing Then
-                        If TableZamPreTlac.Select("OsCislo='" & rSumar("OsCislo") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
+                        If TableZamPreTlac.Select("OsCislo='" & Replace(rSumar("OsCislo") & "", "'", "''") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
                             LenZdrav = True
                         End If
                     Else
@@ -2407,7 +2412,7 @@ Partial Public Class frmDochZamTlac
                             '' načítanie dní
                             dDatum = DateAdd(DateInterval.Day, i0, p.ObdOd)
 
-                            ar = mTableDennyPrehlad.Select("Datum='" & CStr(dDatum.ToShortDateString) & "' and OsCislo='" & rSumar("OsCislo") & "'")
+                            ar = mTableDennyPrehlad.Select("Datum='" & CStr(dDatum.ToShortDateString) & "' and OsCislo='" & Replace(rSumar("OsCislo") & "", "'", "''") & "'")
 
                             For i1 = 0 To ar.Length - 1
                                 ' xSkp holds the employee of the previous row. xSkupinaPre becomes
@@ -2430,7 +2435,7 @@ Partial Public Class frmDochZamTlac
                                 If Not xSkupinaPre Then
                                     rPrehlad("OsCislo") = ar(i1)("OSCISLO")
                                     Dim ar1() As DataRow
-                                    ar1 = z.cisDataTable.Select("OsCislo='" & ar(i1)("OSCISLO") & "'")
+                                    ar1 = z.cisDataTable.Select("OsCislo='" & Replace(ar(i1)("OSCISLO") & "", "'", "''") & "'")
                                     If ar1.Length = 1 Then
                                         rPrehlad("PriezMeno") = GlobalLib.CeleMenoZam(ar1(0))
                                     End If
@@ -2471,21 +2476,21 @@ Partial Public Class frmDochZamTlac
 
                             Next
                         Next
+                        ' As in layout 20, the total row is added only for employees that
+                        ' pass the employee filter.
+                        rPrehlad = tPrehlad.NewRow
+
+
+                        rPrehlad("SUMAR") = "S"
+
+
+                        rPrehlad("Fond") = rSumar("Fond")
+                        rPrehlad("Odpr") = rSumar("OdpracovaneSum")
+                        rPrehlad("Tol") = xTolSuma
+                        rPrehlad("Neodpr") = xSumarNeodpr
+                        rPrehlad("NeodprRozdiel") = rSumar("RozdielSum")
+                        tPrehlad.Rows.Add(rPrehlad)
                     End If
-                    ' As in layout 20, the total row is added outside the employee filter, so
-                    ' every row of mTableSumarDoch gets one.
-                    rPrehlad = tPrehlad.NewRow
-
-
-                    rPrehlad("SUMAR") = "S"
-
-
-                    rPrehlad("Fond") = rSumar("Fond")
-                    rPrehlad("Odpr") = rSumar("OdpracovaneSum")
-                    rPrehlad("Tol") = xTolSuma
-                    rPrehlad("Neodpr") = xSumarNeodpr
-                    rPrehlad("NeodprRozdiel") = rSumar("RozdielSum")
-                    tPrehlad.Rows.Add(rPrehlad)
                 Next
 
                 Dim frm As frmParamPrintDZ2
@@ -2676,6 +2681,25 @@ Partial Public Class frmDochZamTlac
                     ar = mTableDennyPrehlad.Select("Datum='" & CStr(dDatum.ToShortDateString) & "'")
 
                     For i1 = 0 To ar.Length - 1
+                        Dim LenZdrav As Boolean
+                        LenZdrav = False
+
+                        If TableZamPreTlac IsNot Nothing Then
+                            If TableZamPreTlac.Select("OsCislo='" & Replace(ar(i1)("OsCislo") & "", "'", "''") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
+                                LenZdrav = True
+                            End If
+                        Else
+                            If OsCislo <> "" Then '' zamestnanec je akurat v prechadzanom radku 
+                                If OsCislo = ar(i1)("OsCislo") Then '' zamestnanec je akurat v prechadzanom radku 
+                                    LenZdrav = True
+                                End If
+                            Else
+                                LenZdrav = True
+                            End If
+                        End If
+
+                        If Not LenZdrav Then Continue For
+
                         If xSkp = "" Then
                             xSkp = ar(i1)("Datum")
                         Else
@@ -2702,7 +2726,7 @@ Partial Public Class frmDochZamTlac
                         rPrehlad("Prichod") = ar(i1)("PRICHOD")
                         rPrehlad("Odchod") = ar(i1)("ODCHOD")
                         Dim ar1() As DataRow
-                        ar1 = z.cisDataTable.Select("OsCislo='" & ar(i1)("OSCISLO") & "'")
+                        ar1 = z.cisDataTable.Select("OsCislo='" & Replace(ar(i1)("OSCISLO") & "", "'", "''") & "'")
                         If ar1.Length = 1 Then
                             rPrehlad("PriezMeno") = GlobalLib.CeleMenoZam(ar1(0))
                         End If
@@ -2911,7 +2935,7 @@ Partial Public Class frmDochZamTlac
                     LenZdrav = False
 
                     If TableZamPreTlac IsNot Nothing Then
-                        If TableZamPreTlac.Select("OsCislo='" & r("OsCislo") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
+                        If TableZamPreTlac.Select("OsCislo='" & Replace(r("OsCislo") & "", "'", "''") & "'").Length = 1 Then '' zamestnanec je v pozadovanej komponente (setri sa cas spracovania)
                             LenZdrav = True
                         End If
                     Else
