@@ -291,7 +291,7 @@ Public Class frmDochZamTlacZozPrer30
     Private Sub frmPRERUS_OnVybranyZaznam() Handles frmPRERUS.OnVybranyZaznam
         ' A code already in the list is not added again, so the stored list holds no duplicates
         ' from picking.
-        Dim dp() As DataRow = Me.TableZoznamPrerus.Select("KodPrerus='" & frmPRERUS.VybranyObjekt.KodPrerus & "'")
+        Dim dp() As DataRow = Me.TableZoznamPrerus.Select("KodPrerus='" & Replace(frmPRERUS.VybranyObjekt.KodPrerus & "", "'", "''") & "'")
         If dp.Length = 0 Then
             Dim dr1 As DataRow = Me.TableZoznamPrerus.NewRow
             dr1("KodPrerus") = frmPRERUS.VybranyObjekt.KodPrerus
@@ -305,7 +305,7 @@ Public Class frmDochZamTlacZozPrer30
     End Sub
 
     Private Sub frmPRIPL_OnVybranyZaznam() Handles frmPRIPL.OnVybranyZaznam
-        Dim dp() As DataRow = Me.TableZoznamSumPripl.Select("InePriplKod='" & frmPRIPL.VybranyObjekt.InePriplKod & "'")
+        Dim dp() As DataRow = Me.TableZoznamSumPripl.Select("InePriplKod='" & Replace(frmPRIPL.VybranyObjekt.InePriplKod & "", "'", "''") & "'")
         If dp.Length = 0 Then
             Dim dr1 As DataRow = Me.TableZoznamSumPripl.NewRow
             dr1("InePriplKod") = frmPRIPL.VybranyObjekt.InePriplKod
