@@ -56,13 +56,14 @@ Public Class frmDochZamUzavProt
                 End If
             End If
             Try
-                Dim writer As System.IO.TextWriter = System.IO.File.AppendText(SubProt)
+                Using writer As System.IO.TextWriter = System.IO.File.AppendText(SubProt)
 
                 Dim line As String
                 For Each line In eProtokol.Lines
                     writer.WriteLine(line)
                 Next
                 writer.Close()
+                End Using
             Catch ex As System.Exception
                 MsgBox(ex.Message)
             End Try
