@@ -315,6 +315,7 @@ KoniecOpakovania:
 
                             rowRozpisCiel("OsCislo") = OsCislo
                             rowRozpisCiel("KodPrerus") = tablePrerus.Rows(f)("KodPrerus")
+                            rowRozpisCiel("KodPAM") = tablePrerus.Rows(f)("KodPAM")
                             rowRozpisCiel("Sumar") = SumarPrerusenia
 
                             rowRozpisCiel("DatumOd") = TeoretPrerusCasOd.ToShortDateString
