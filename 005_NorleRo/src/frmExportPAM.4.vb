@@ -26,7 +26,7 @@ Partial Public Class frmExportPAM
             ' both branches below.
             Dim tableDS As New CalriTro.PrerusenieOp
             tableDS.Init(Main.GlobalLib.DBConnection, False, "", "", False)
-            tableDS.WhereString = "KodPAM IS NOT NULL or KodPAM <> ''"
+            tableDS.WhereString = "KodPAM IS NOT NULL AND KodPAM <> ''"
             tableDS.TableName = "dsPrerusenie"
             tableDS.LoadData()
 
@@ -76,9 +76,9 @@ Partial Public Class frmExportPAM
             ' POZOR zamest. mohli mat par nadcasov v tom mesiaci MUSI sa to premietnut do predosleho a pridat noveho zamestnanca
 
             Dim tableZamPrid As DataTable
-            ' The month's closing rows are loaded only when PAMNadcPrepl is set. Otherwise
+            ' The month's closing rows are loaded only when PAMNadcPrepl or PAMNadcCel is set. Otherwise
             ' tableZamPrid stays Nothing and both overtime columns below stay empty.
-            If Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPrepl <> "" Then
+            If Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPrepl <> "" OrElse Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcCel <> "" Then
                 Dim tableUzav As New CalriTro.UzavOp(False)
                 tableUzav.Init(Main.GlobalLib.DBConnection, False, "", "", False)
                 Dim whereS As String = "RokUzav = " & Rok & " AND MesiacUzav = " & Mesiac
@@ -95,7 +95,7 @@ Partial Public Class frmExportPAM
                 ExistujeZam = False
                 ' An employee is exported only with exactly one matching row in cielTableZam. With
                 ' none or duplicates, the summary row and its absences are skipped.
-                If cielTableZam.Select("OsCislo='" & zoSumrRow("OsCislo") & "'").Length = 1 Then
+                If cielTableZam.Select("OsCislo='" & Replace(zoSumrRow("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                     ExistujeZam = True
                 End If
 
@@ -146,7 +146,7 @@ Partial Public Class frmExportPAM
                     r("PAMNadcasPrepl") = "" ' mohol sa zmenit
                     If Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPrepl <> "" Then
                         If tableZamPrid IsNot Nothing Then
-                            UzavRowsZam = tableZamPrid.Select("OsCislo='" & zoSumrRow("OsCislo") & "'")
+                            UzavRowsZam = tableZamPrid.Select("OsCislo='" & Replace(zoSumrRow("OsCislo") & "", "'", "''") & "'")
                             ' Paid-out overtime is taken only when the closing has exactly one row
                             ' for the employee; otherwise the column stays empty.
                             If UzavRowsZam.Length = 1 Then
@@ -162,7 +162,7 @@ Partial Public Class frmExportPAM
                     r("PAMNadcasUzav") = "" '  mohol sa zmenit
                     If Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcCel <> "" Then
                         If tableZamPrid IsNot Nothing Then
-                            UzavRowsZam = tableZamPrid.Select("OsCislo='" & zoSumrRow("OsCislo") & "'")
+                            UzavRowsZam = tableZamPrid.Select("OsCislo='" & Replace(zoSumrRow("OsCislo") & "", "'", "''") & "'")
                             If UzavRowsZam.Length = 1 Then
                                 r("PAMNadcasUzav") = UzavRowsZam(0)("NadcasUzav")
                             End If
