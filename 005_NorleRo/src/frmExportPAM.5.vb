@@ -40,7 +40,7 @@ Partial Public Class frmExportPAM
          opPrerr.Init(Main.GlobalLib.DBConnection, False, "", "", False)
          ' Only interruptions of the month and year passed in are loaded. This table also decides
          ' which absence codes reach the export.
-         opPrerr.WhereString = "(KodPAM IS NOT NULL or KodPAM <> '')  AND TypPrerus <> '0' AND PrichodAN=0 and PrerusMesiac=" & Mesiac & " AND PrerusRok=" & Rok
+         opPrerr.WhereString = "(KodPAM IS NOT NULL AND KodPAM <> '')  AND TypPrerus <> '0' AND PrichodAN=0 and PrerusMesiac=" & Mesiac & " AND PrerusRok=" & Rok
          opPrerr.TableName = "dsPrerusenieA"
 
          opPrerr.LoadData()
@@ -67,7 +67,7 @@ Partial Public Class frmExportPAM
             For Each aRow As DataRow In zdrojSum.Rows
 
                Dim newRows As DataRow
-               Dim retDenPrehled() As DataRow = zdrojDennyPrehlad.Select("OsCislo='" & aRow.Item("OsCislo") & "'")
+               Dim retDenPrehled() As DataRow = zdrojDennyPrehlad.Select("OsCislo='" & Replace(aRow.Item("OsCislo") & "", "'", "''") & "'")
 
                Dim denLen As Integer = retDenPrehled.Length
 
@@ -83,7 +83,7 @@ Partial Public Class frmExportPAM
                   newRows = retDenPrehled(denLoop)
 
                   ' An assignment with no DatZamKalDo is open-ended and covers every later date.
-                  cond = "OsCislo='" & aRow.Item("OsCislo") & "' AND " &
+                  cond = "OsCislo='" & Replace(aRow.Item("OsCislo") & "", "'", "''") & "' AND " &
                                  "DatZamKalOd <='" & newRows.Item("Datum") & "' " &
                                  " AND (DatZamKalDo >='" & newRows.Item("Datum") & "' " &
                                  " OR DatZamKalDo IS NULL)"
@@ -251,7 +251,7 @@ Partial Public Class frmExportPAM
             Dim opInePriplCis As New CalriTro.InePriplCisOp
             opInePriplCis.Init(Main.GlobalLib.DBConnection, False, "", "", False)
 
-            opInePriplCis.WhereString = "InePriplKodPAM IS NOT NULL or InePriplKodPAM <> ''"
+            opInePriplCis.WhereString = "InePriplKodPAM IS NOT NULL AND InePriplKodPAM <> ''"
             opInePriplCis.TableName = "dsInePriplCis"
 
             opInePriplCis.LoadData()
