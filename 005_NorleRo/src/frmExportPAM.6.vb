@@ -53,7 +53,7 @@ Partial Public Class frmExportPAM
             prerusOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
             ' Only absence types with TypPrerus other than '0' and PrichodAN = 0 are loaded for
             ' the export.
-            prerusOp.WhereString = "(KodPAM IS NOT NULL or KodPAM <> '')  AND TypPrerus <> '0' AND PrichodAN=0"
+            prerusOp.WhereString = "(KodPAM IS NOT NULL AND KodPAM <> '')  AND TypPrerus <> '0' AND PrichodAN=0"
             prerusOp.TableName = "dsPrerusenie"
             prerusOp.LoadData()
 
@@ -61,7 +61,7 @@ Partial Public Class frmExportPAM
                 ' The position pc is treated as the day's order in the month: pc = 0 is the first
                 ' day, and the backward and forward scans below step through neighbours. This
                 ' relies on the rows coming back in date order.
-                Dim radySource() As DataRow = zdrojDennyPrehlad.Select("OsCislo='" & nRowSum.Item("OsCislo") & "'")
+                Dim radySource() As DataRow = zdrojDennyPrehlad.Select("OsCislo='" & Replace(nRowSum.Item("OsCislo") & "", "'", "''") & "'")
 
                 Dim pc As Integer
                 For pc = 0 To radySource.Length - 1
@@ -72,7 +72,7 @@ Partial Public Class frmExportPAM
                     nRowSrcDay = radySource(pc)
                     Dim zaznamPrerOk As Boolean = False
                     Dim radyKal() As DataRow
-                    Dim kalVzor As Kalendar
+                    Dim kalVzor As Kalendar = Nothing
                     Dim kodKal As String = nRowSrcDay.Item("KodKal") & ""
                     If kodKal <> "" Then
                         radyKal = kalOp.cisDataTable.Select("KodKal = '" & kodKal & "'")
@@ -283,7 +283,7 @@ jeA_DOV:
                         nRowPrerDetail.Item("OsCislo") = nRowSrcDay.Item("OsCislo") & ""
                         If pracDoba > 0 Then
                             'prac. den
-                            Dim pamKod As String
+                            Dim pamKod As String = Nothing
                             Dim radyKod() As DataRow = dobaOp.cisDataTable.Select("KodDoba='" & nRowSrcDay.Item("DobaPreDen") & "'")
                             If radyKod.Length > 0 Then
                                 ' This writes into the cached catalog row, so later lookups of the
@@ -365,7 +365,7 @@ jeA_DOV:
                 ' employee's total.
                 For i As Integer = 0 To prerusOp.cisDataTable.Rows.Count - 1
                     If Mid(prerusOp.cisDataTable.Rows(i).Item("KodPAM"), 1, 1) = "+" Then
-                        Dim rady() As DataRow = zdrojSumPrerus.Select("OsCislo='" & nRowSum.Item("OsCislo") & "' AND KodPrerus='" & prerusOp.cisDataTable.Rows(i).Item("KodPrerus") & "'")
+                        Dim rady() As DataRow = zdrojSumPrerus.Select("OsCislo='" & Replace(nRowSum.Item("OsCislo") & "", "'", "''") & "' AND KodPrerus='" & prerusOp.cisDataTable.Rows(i).Item("KodPrerus") & "'")
                         If rady.Length > 0 Then
                             nRowPrerSum = cielPrerSum.NewRow
                             nRowPrerSum.Item("OsCislo") = nRowSum.Item("OsCislo") & ""
