@@ -35,7 +35,7 @@ Partial Public Class frmExportPAM
 
             Dim PrerusenieALib As New PrerusenieAOp
             PrerusenieALib.Init(Main.GlobalLib.DBConnection, False)
-            PrerusenieALib.WhereString = "(KodPAM IS NOT NULL or KodPAM <> '')  AND TypPrerus <> '0' AND PrichodAN=0 and PrerusMesiac=" & Mesiac & " AND PrerusRok=" & Rok
+            PrerusenieALib.WhereString = "(KodPAM IS NOT NULL AND KodPAM <> '')  AND TypPrerus <> '0' AND PrichodAN=0 and PrerusMesiac=" & Mesiac & " AND PrerusRok=" & Rok
             PrerusenieALib.TableName = "dsPrerusenieA"
             PrerusenieALib.LoadData()
 
@@ -52,7 +52,7 @@ Partial Public Class frmExportPAM
 
                 ' These are the employee's daily overview rows. Each absence code has its own
                 ' column holding that day's duration.
-                Dim TableZamZasah As DataRow() = zdrojDennyPrehlad.Select("OsCislo='" & nRow("OsCislo") & "'")
+                Dim TableZamZasah As DataRow() = zdrojDennyPrehlad.Select("OsCislo='" & Replace(nRow("OsCislo") & "", "'", "''") & "'")
                 For iz As Integer = 0 To TableZamZasah.Length - 1
                     nRowZasah = TableZamZasah(iz)
                     For ipre = 0 To PrerusenieALib.cisDataTable.Rows.Count - 1
@@ -92,7 +92,7 @@ Partial Public Class frmExportPAM
                     For ipre = 0 To PrerusenieALib.cisDataTable.Rows.Count - 1
                         ' Only the first matching sum row is used. This assumes at most one row
                         ' per employee and code.
-                        zdrpre = zdrojSumPrerus.Select("OsCislo='" & nRow("OsCislo") & "' AND KodPrerus='" & PrerusenieALib.cisDataTable.Rows(ipre)("KodPrerus") & "'")
+                        zdrpre = zdrojSumPrerus.Select("OsCislo='" & Replace(nRow("OsCislo") & "", "'", "''") & "' AND KodPrerus='" & PrerusenieALib.cisDataTable.Rows(ipre)("KodPrerus") & "'")
 
                         If zdrpre.Length > 0 Then
                             nRowCiel = cielPrerSum.NewRow
@@ -153,7 +153,7 @@ Partial Public Class frmExportPAM
 
             Dim PrerusenieALib As New PrerusenieAOp
             PrerusenieALib.Init(Main.GlobalLib.DBConnection, False)
-            PrerusenieALib.WhereString = "(KodPAM IS NOT NULL or KodPAM <> '')  AND TypPrerus <> '0' AND PrichodAN=0 and PrerusMesiac=" & Mesiac & " AND PrerusRok=" & Rok
+            PrerusenieALib.WhereString = "(KodPAM IS NOT NULL AND KodPAM <> '')  AND TypPrerus <> '0' AND PrichodAN=0 and PrerusMesiac=" & Mesiac & " AND PrerusRok=" & Rok
             PrerusenieALib.TableName = "dsPrerusenieA"
             PrerusenieALib.LoadData()
 
@@ -174,7 +174,7 @@ Partial Public Class frmExportPAM
                 Dim ipre As Integer
                 Dim nRowZasah As DataRow
 
-                Dim TableZamZasah As DataRow() = zdrojDennyPrehlad.Select("OsCislo='" & nRow("OsCislo") & "'")
+                Dim TableZamZasah As DataRow() = zdrojDennyPrehlad.Select("OsCislo='" & Replace(nRow("OsCislo") & "", "'", "''") & "'")
                 Dim pocdennyprehlad As Integer = TableZamZasah.Length
                 ' The loop order is swapped compared with MAGMA: code outside, days inside. This
                 ' lets SumOd total one code across the whole month before its sum row is written.
@@ -230,7 +230,7 @@ Partial Public Class frmExportPAM
                     ' SumOd is worked out either way, but it is only written when per-code sums
                     ' are exported. For "+" codes it stays 0.
                     If ExportSumPreruseni Then
-                        zdrpre = zdrojSumPrerus.Select("OsCislo='" & nRow("OsCislo") & "' AND KodPrerus='" & PrerusenieALib.cisDataTable.Rows(ipre)("KodPrerus") & "'")
+                        zdrpre = zdrojSumPrerus.Select("OsCislo='" & Replace(nRow("OsCislo") & "", "'", "''") & "' AND KodPrerus='" & PrerusenieALib.cisDataTable.Rows(ipre)("KodPrerus") & "'")
 
                         If zdrpre.Length > 0 Then
                             nRowCiel = cielPrerSum.NewRow
