@@ -169,7 +169,7 @@ Partial Public Class frmExportPAM
             Case CPaM.TypPAM.SAPmssr1
                 ExportPamFile = Format(eRok, "0000") & Format(eMes, "00") & "IT2001.csv"
                 d.DefaultExt = "csv"
-                d.Filter = "CSV súbory (*.csv)|*.txt|" & _
+                d.Filter = "CSV súbory (*.csv)|*.csv|" & _
                 "Všetky súbory (*.*)|*.*"
 
             Case CPaM.TypPAM.MoneyS3
@@ -472,12 +472,12 @@ Partial Public Class frmExportPAM
             If Index = CPaM.TypPAM.MoneyS3 Then
                 myMoneyZamestnanec = New MoneyS3.MoneyDataZamestnanec
                 myMoneyZamestnanec.OsobniCislo = myID
-                ' Slot i is filled before the exclusion check. Because i advances only for
-                ' exported employees, an excluded employee's slot is taken over by the next one.
-                myMoney.SeznamZamestnancu(i) = myMoneyZamestnanec
+                ' Slot i is cleared before the exclusion check. Because i advances only for
+                ' exported employees, it is filled only once this employee is exported.
+                myMoney.SeznamZamestnancu(i) = Nothing
             End If
 
-            tRows2 = cielTableZam.Select("OsCislo='" & myID & "'")
+            tRows2 = cielTableZam.Select("OsCislo='" & Replace(myID, "'", "''") & "'")
             ' Name, organisation code and group are read only when exactly one employee row
             ' matches. Otherwise they are blank.
             If tRows2.Length = 1 Then
@@ -491,7 +491,7 @@ Partial Public Class frmExportPAM
             End If
 
             CEP.PridajKontrVypis("-----------------------------------------------------------------------")
-            CEP.PridajKontrVypis(CEP.FormatujKVzam(myID, CStr(tRows2(0)("PriezMeno") & "")))
+            CEP.PridajKontrVypis(CEP.FormatujKVzam(myID, podpis))
 
             If GlobalLib.Nastavenia.NastaveniaPAM.PAMNeexpSkup <> "" Then
                 ' PAMNeexpSkup is a comma-separated list of group codes. An employee whose KodSkup
@@ -506,7 +506,7 @@ Partial Public Class frmExportPAM
                     ' TOTALTOOLS writes one line per breakdown row of the employee, each carrying
                     ' its own DatumOd and DatumDo.
                     Case CPaM.TypPAM.SAPtxt
-                        daRow = TablePrerusRozpis.Select("OsCislo='" & myID & "'")
+                        daRow = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "'")
                         For Each drPrerus In daRow
 
                             myIDIdent = CStr(drPrerus("KodPAM") & "")
@@ -523,7 +523,7 @@ Partial Public Class frmExportPAM
                     ' RF1 and RF2 write the breakdown rows as TOTALTOOLS does, then add the
                     ' worked-time line below.
                     Case CPaM.TypPAM.MagmaHcm, CPaM.TypPAM.MagmaHcm2
-                        daRow = TablePrerusRozpis.Select("OsCislo='" & myID & "'")
+                        daRow = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "'")
                         For Each drPrerus In daRow
 
                             myIDIdent = CStr(drPrerus("KodPAM") & "")
@@ -557,7 +557,7 @@ Partial Public Class frmExportPAM
                             ' interruption. Any other code gets a single monthly total from
                             ' PAMOdpracovane, sent without dates.
                             If CPaM.JeKodPAMObdobie(myIDIdent, GlobalLib.Nastavenia) Then
-                                tRows = TablePrerusRozpis.Select("OsCislo='" & myID & "' AND KodPrerus='" & mKodPrerusOdprac & "'")
+                                tRows = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPrerus='" & mKodPrerusOdprac & "'")
                                 If tRows.Length > 0 Then
                                     For ri = 0 To tRows.Length - 1
                                         myIDBarCode = CStr(tRows(ri)("Sumar") & "")
@@ -585,7 +585,7 @@ Partial Public Class frmExportPAM
                     ' G_SOMI follows the RF1/RF2 steps but also passes day counts,
                     ' PAMOdpracovaneDni for the monthly total.
                     Case CPaM.TypPAM.Somi
-                        daRow = TablePrerusRozpis.Select("OsCislo='" & myID & "'")
+                        daRow = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "'")
                         For Each drPrerus In daRow
                             myIDIdent = CStr(drPrerus("KodPAM") & "")
                             myIDBarCode = CStr(drPrerus("Sumar") & "")
@@ -612,7 +612,7 @@ Partial Public Class frmExportPAM
 
                         If myIDIdent <> "" Then
                             If CPaM.JeKodPAMObdobie(myIDIdent, GlobalLib.Nastavenia) Then
-                                tRows = TablePrerusRozpis.Select("OsCislo='" & myID & "' AND KodPrerus='" & mKodPrerusOdprac & "'")
+                                tRows = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPrerus='" & mKodPrerusOdprac & "'")
                                 If tRows.Length > 0 Then
                                     For ri = 0 To tRows.Length - 1
                                         myIDBarCode = CStr(tRows(ri)("Sumar") & "")
@@ -654,7 +654,7 @@ Partial Public Class frmExportPAM
 
                         If myIDIdent <> "" Then
                             If CPaM.JeKodPAMObdobie(myIDIdent, GlobalLib.Nastavenia) Then
-                                tRows = TablePrerusRozpis.Select("OsCislo='" & myID & "' AND KodPrerus='" & mKodPrerusOdprac & "'")
+                                tRows = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPrerus='" & mKodPrerusOdprac & "'")
                                 If tRows.Length > 0 Then
                                     For ri = 0 To tRows.Length - 1
                                         myIDBarCode = CStr(tRows(ri)("Sumar") & "")
@@ -758,7 +758,7 @@ Partial Public Class frmExportPAM
                     ' When PAM01PlusPrer is set, the duration of that interruption is added to
                     ' this overtime value, but only when exactly one summary row matches.
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAM01PlusPrer <> "" Then
-                        daRow = TableSumPrer.Select("OsCislo='" & myID & "' AND KodPrerus='" & GlobalLib.Nastavenia.NastaveniaPAM.PAM01PlusPrer & "'")
+                        daRow = TableSumPrer.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPrerus='" & GlobalLib.Nastavenia.NastaveniaPAM.PAM01PlusPrer & "'")
                         If daRow.Length = 1 Then
                             myIDBarCode = HMTime.TimeAdd(myIDBarCode, daRow(0)("Trvanie") & "")
                         End If
@@ -779,7 +779,7 @@ Partial Public Class frmExportPAM
                     ' PAM02PlusPrer adds its interruption's duration in the same way, also only on
                     ' exactly one match.
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAM02PlusPrer <> "" Then
-                        daRow = TableSumPrer.Select("OsCislo='" & myID & "' AND KodPrerus='" & GlobalLib.Nastavenia.NastaveniaPAM.PAM02PlusPrer & "'")
+                        daRow = TableSumPrer.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPrerus='" & GlobalLib.Nastavenia.NastaveniaPAM.PAM02PlusPrer & "'")
                         If daRow.Length = 1 Then
                             myIDBarCode = HMTime.TimeAdd(myIDBarCode, daRow(0)("Trvanie") & "")
                         End If
@@ -843,7 +843,7 @@ Partial Public Class frmExportPAM
 
                 ' TypNadcas "0" selects the total and paid-out overtime items. PAMVsetkyPolNadc
                 ' "1" writes them for every employee regardless of type.
-                If tRows2(0)("TypNadcas") = "0" Or GlobalLib.Nastavenia.NastaveniaPAM.PAMVsetkyPolNadc = "1" Then
+                If (tRows2.Length = 1 AndAlso tRows2(0)("TypNadcas") = "0") Or GlobalLib.Nastavenia.NastaveniaPAM.PAMVsetkyPolNadc = "1" Then
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcCel <> "" Then
                         myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcCel
                         myIDBarCode = CStr(dr("PAMNadcasUzav") & "")
@@ -859,9 +859,9 @@ Partial Public Class frmExportPAM
                     ' This line is written when either the configured code or the employee's
                     ' DruhNadcas is set. DruhNadcas takes precedence over the configured code.
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPrepl <> "" Or _
-                        tRows2(0)("DruhNadcas") & "" <> "" Then
+                        (tRows2.Length = 1 AndAlso tRows2(0)("DruhNadcas") & "" <> "") Then
                         myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPrepl
-                        If tRows2(0)("DruhNadcas") & "" <> "" Then
+                        If tRows2.Length = 1 AndAlso tRows2(0)("DruhNadcas") & "" <> "" Then
                             myIDIdent = tMedzera & tRows2(0)("DruhNadcas")
                         End If
                         myIDBarCode = CStr(dr("PAMNadcasPrepl") & "")
@@ -884,7 +884,7 @@ Partial Public Class frmExportPAM
 
                 ' TypNadcas "1" selects the overtime split by day type. PAMVsetkyPolNadc "1" again
                 ' writes these items for everyone.
-                If tRows2(0)("TypNadcas") = "1" Or GlobalLib.Nastavenia.NastaveniaPAM.PAMVsetkyPolNadc = "1" Then
+                If (tRows2.Length = 1 AndAlso tRows2(0)("TypNadcas") = "1") Or GlobalLib.Nastavenia.NastaveniaPAM.PAMVsetkyPolNadc = "1" Then
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcNe <> "" Then
                         myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcNe
                         myIDBarCode = CStr(dr("PAMNadcasNe") & "")
@@ -1073,7 +1073,7 @@ Partial Public Class frmExportPAM
                     Case CPaM.TypPAM.SAPtxt, _
                         CPaM.TypPAM.MagmaHcm, _
                         CPaM.TypPAM.MagmaHcm2
-                        daRow = TableSumPrer.Select("OsCislo='" & myID & "'")
+                        daRow = TableSumPrer.Select("OsCislo='" & Replace(myID, "'", "''") & "'")
                         For il = 0 To daRow.Length - 1
 
                             If daRow(il)("KodPAM") & "" <> "" Then
@@ -1101,7 +1101,7 @@ Partial Public Class frmExportPAM
                     ' G_SOMI handles interruptions the same way but also passes each row's
                     ' PocetDni.
                     Case CPaM.TypPAM.Somi
-                        daRow = TableSumPrer.Select("OsCislo='" & myID & "'")
+                        daRow = TableSumPrer.Select("OsCislo='" & Replace(myID, "'", "''") & "'")
                         For il = 0 To daRow.Length - 1
 
                             If daRow(il)("KodPAM") & "" <> "" Then
@@ -1125,7 +1125,7 @@ Partial Public Class frmExportPAM
                         Next
 
                     Case Else
-                        daRow = TableSumPrer.Select("OsCislo='" & myID & "'")
+                        daRow = TableSumPrer.Select("OsCislo='" & Replace(myID, "'", "''") & "'")
                         ' vsetko is reset for each employee. Once set for CSOB or DSMZ it stays
                         ' True for that employee's remaining lines, including the SOFTIP fund
                         ' step.
@@ -1134,8 +1134,8 @@ Partial Public Class frmExportPAM
                             ' Each summary interruption is mapped to its export code through
                             ' mTPrerusenie, and only an unambiguous match is exported.
                             tRowsPrer = mTPrerusenie.Select("KodPrerus='" & daRow(il)("KodPrerus") & "'")
-                            tNazov = CStr(tRowsPrer(0)("NazovPrerus") & "")
                             If tRowsPrer.Length = 1 Then
+                                tNazov = CStr(tRowsPrer(0)("NazovPrerus") & "")
                                 myIDIdent = CStr(tRowsPrer(0)("KodPAM") & "")
                                 tDenna = False
                                 ' A period-type code produces one line per breakdown interval, but
@@ -1173,7 +1173,7 @@ Partial Public Class frmExportPAM
                                         End If
                                     End If
                                 Else
-                                    tRows = TablePrerusRozpis.Select("OsCislo='" & myID & "' AND KodPrerus='" & daRow(il)("KodPrerus") & "'")
+                                    tRows = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPrerus='" & daRow(il)("KodPrerus") & "'")
                                     If tRows.Length > 0 Then
                                         For ri = 0 To tRows.Length - 1
                                             myIDBarCode = CStr(tRows(ri)("Sumar") & "")
@@ -1224,7 +1224,7 @@ Partial Public Class frmExportPAM
                         ' using DatumOd as both start and end so that each line covers a single
                         ' day.
                         If Index = CPaM.TypPAM.Softip3 AndAlso GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen <> "" Then
-                            For Each drFond As DataRow In TablePrerusRozpis.Select("OsCislo='" & myID & "' AND KodPAM ='" & GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen & "'")
+                            For Each drFond As DataRow In TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPAM ='" & GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen & "'")
                                 novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, CStr(drFond("KodPAM")), CStr(drFond("Sumar")), eRok, eMes, _
                                                                tTableNeexport, tTableNahradKod, drFond("DatumOd"), drFond("DatumOd"), podpis, vsetko, 0D, tNazov, "", "")
 
@@ -1238,7 +1238,7 @@ Partial Public Class frmExportPAM
                         ' and their table was supplied. Allowances whose mapping has no PAM code
                         ' are skipped.
                         If GlobalLib.Nastavenia.DB_SumPriplatky = True AndAlso Not TableSumPripl Is Nothing Then
-                            daRow = TableSumPripl.Select("OsCislo='" & myID & "'")
+                            daRow = TableSumPripl.Select("OsCislo='" & Replace(myID, "'", "''") & "'")
                             For il = 0 To daRow.Length - 1
                                 tRowsPrer = mTSumPripl.Select("InePriplKod='" & daRow(il)("InePriplKod") & "'")
                                 If tRowsPrer.Length = 1 Then
@@ -1265,7 +1265,7 @@ Partial Public Class frmExportPAM
                 ' Calendar records go to the K file, one fixed-width line per day row of the
                 ' employee.
                 If Index = CPaM.TypPAM.SofCom Then
-                    daRow = TableRozpisKalendar.Select("OsCislo='" & myID & "'")
+                    daRow = TableRozpisKalendar.Select("OsCislo='" & Replace(myID, "'", "''") & "'")
                     For Each drPrerus In daRow
                         ' Each field is padded with spaces and then cut to length, so short values
                         ' are filled out and long ones truncated. The person number takes 20
@@ -1310,7 +1310,7 @@ Partial Public Class frmExportPAM
                     i += 1
                 End If
             Else
-                CEP.PridajKontrVypis(CEP.FormatujKVzam(myID, CStr(tRows2(0)("PriezMeno") & "")) & " - neexportovana skupina ")
+                CEP.PridajKontrVypis(CEP.FormatujKVzam(myID, podpis) & " - neexportovana skupina ")
             End If
         Next
 
