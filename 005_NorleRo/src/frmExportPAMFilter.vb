@@ -335,7 +335,8 @@ Public Class frmExportPAMFilter
                         End If
                     End If
                 End If
-            Else
+            End If
+        Else
                 ' The individual tab needs a current row with data, because OnPotvrdClick reads
                 ' OsCislo from it.
                 If GridZoznamZam.CurrentObject Is Nothing Then
@@ -345,7 +346,6 @@ Public Class frmExportPAMFilter
                     MsgBox("Nastavte sa na zamestnanca pre spracovanie.", MsgBoxStyle.Exclamation)
                     Return False
                 End If
-            End If
         End If
         Return True
     End Function
@@ -366,6 +366,7 @@ Public Class frmExportPAMFilter
         Dim vysObdobie As String
         If chkExportAjStav5.Checked Then
             If MsgBox("Skutočne chcete exportovať aj už vyexportované uzávierky?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
+                pokracuj = False
                 Exit Sub
             End If
         End If
@@ -412,6 +413,7 @@ Public Class frmExportPAMFilter
                             End If
                             kodOrg = kodOrg & "'" & Replace(row("KodOrg").ToString(), "'", "''") & "'"
                             vysObdobie = row("KodOrg")
+                            one = one + 1
                         End If
                     Next
                     export.WhereZam = "dsZamestnanec.KodOrg IN (" & kodOrg & ")"
