@@ -33,9 +33,9 @@ Public Class frmHospodStred
 
     ''' <summary>
     ''' A value of -1 or below makes FrmTransCommit and FrmTransRollBack return False without
-    ''' touching the database. Only FrmTransRollBack sets it back to -1.
+    ''' touching the database. FrmTransCommit and FrmTransRollBack set it back to -1.
     ''' </summary>
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mSavePoint As String = "frmHospodStred"
     ''' <summary>
     ''' Set from the result of TransSave. When it is False, FrmTransRollBackToSave does nothing and
@@ -299,6 +299,7 @@ Public Class frmHospodStred
         Cursor.Current = Cursors.WaitCursor
 
         If Not FrmMakeTransSavePoint() Then
+            pokracuj = False
             Cursor.Current = Cursors.Default
             Exit Sub
         End If
@@ -350,6 +351,7 @@ Public Class frmHospodStred
         End If
 
         If Not FrmTransCommit() Then
+            pokracuj = False
             Cursor.Current = Cursors.Default
             Exit Sub
         End If
@@ -729,6 +731,7 @@ Public Class frmHospodStred
         If mTransNumber <= -1 Then Exit Function
         Try
             dbConn.TransCommit(mTransNumber)
+            mTransNumber = -1
             FrmTransCommit = True
         Catch exDS As CDSException
             CGlobalFrm.MessageException(exDS)
