@@ -71,7 +71,7 @@ Partial Public Class frmHospodStredImport
             vPokracuj = True
         End Try
         ' Chyba is set by the cancel button, and any import step returns early while it is set.
-        If Chyba Then
+        If Chyba OrElse vPokracuj Then
             Chyba = False
             pokracuj = False
             Me.ZakazPotvrdit(False)
@@ -83,7 +83,7 @@ Partial Public Class frmHospodStredImport
         For i = 0 To vTabulka.Rows.Count - 1
             ' Counting stops at the first row with an empty KOD, so any rows below a blank code
             ' are never checked or imported, even if they are filled.
-            If Trim(vTabulka.Rows(i).Item("KOD") & "") = "" Then
+            If vTabulka.Columns.Contains("KOD") AndAlso Trim(vTabulka.Rows(i).Item("KOD") & "") = "" Then
                 Exit For
             Else
                 mNumCurRows = mNumCurRows + 1
@@ -222,7 +222,7 @@ Partial Public Class frmHospodStredImport
 
             ' Time unit and measure unit are stored together, e.g. CAS_JEDN "60" and MJ "ks" give
             ' "60|ks".
-            mTarif.Pol1HospodStred = Trim(mCyRow(mNazovy(4))) & "|" & Trim(mCyRow(mNazovy(3)))
+            mTarif.Pol1HospodStred = Trim(mCyRow(mNazovy(4)) & "") & "|" & Trim(mCyRow(mNazovy(3)) & "")
             If (IsNumeric(Trim(mCyRow(mNazovy(5)) & ""))) Then
                 mTarif.Pol5HospodStred = CDec(Trim(mCyRow(mNazovy(5)) & ""))
             Else
