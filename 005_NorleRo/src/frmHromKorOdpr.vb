@@ -242,6 +242,13 @@ Public Class frmHromKorOdpr
                 Kontrola = False
                 Exit Function
             End If
+        ElseIf opZoznamSkup.rbChecked Then
+            If TableZoznam.Rows.Count = 0 Then
+                CMsgText.MessageWDS("100", lblSkup.Text, "", "")
+                netBrowseDetail1.GridFocus()
+                Kontrola = False
+                Exit Function
+            End If
         End If
         ' A start date is required, while the end date is optional.
         If Not IsDate(eDatum.DateValue) Or eDatum.DateValue = Nothing Then
@@ -468,11 +475,13 @@ Public Class frmHromKorOdpr
 
 
             If Not BolaTransRollBack Then
-                FrmTransCommit()
                 ' PocetZamRespons is the number of days written, so zero means nothing was written
                 ' even though the commit ran. The message is chosen by how many employees finished
                 ' without error.
-                If PocetZamRespons > 0 Then
+                If Not FrmTransCommit() Then
+                    FrmTransRollBack()
+                    CMsgText.MessageWDS("203", "", "", "")
+                ElseIf PocetZamRespons > 0 Then
                     If PocetZapisanych = 1 Then
                         CMsgText.MessageWDS("147", "", "", "")
                     ElseIf PocetZapisanych > 1 Then
@@ -538,6 +547,7 @@ Public Class frmHromKorOdpr
             For K1 = 0 To RozdielDatumu
                 DatVRoku = DateAdd(DateInterval.Day, K1, DatOd)
                 exist = True
+                skutKorekciaDoba = Nothing
 
                 ' In keep-existing mode a day is skipped if any entry (other than KodSposobSnim
                 ' 'D' or 'P'), worked-time correction or interruption correction already exists.
@@ -601,7 +611,7 @@ Public Class frmHromKorOdpr
                     ' These filters run on the in-memory tables through DataTable.Select, not on
                     ' the database. A KorekciaDoba row for the day takes precedence over the
                     ' employee's calendar.
-                    Filtr = "OsCislo='" & Zam.OsCislo & "' AND DatKorekciaDoba ='" & DatVRoku & "'"
+                    Filtr = "OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "' AND DatKorekciaDoba ='" & DatVRoku & "'"
                     Dim rsMem() As DataRow = memTKorekciaDoba.Select(Filtr)
                     Dim KodDoba As String
                     If rsMem.Length > 0 Then
@@ -621,7 +631,7 @@ Public Class frmHromKorOdpr
                     Else
                         ' The employee must have exactly one calendar assignment valid on this
                         ' day. None, or an overlap, skips the day.
-                        Filtr = "OsCislo='" & Zam.OsCislo & "' AND DatZamKalOd <='" & DatVRoku & "'  AND (DatZamKalDo >='" & DatVRoku & "'  OR DatZamKalDo IS NULL)"
+                        Filtr = "OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "' AND DatZamKalOd <='" & DatVRoku & "'  AND (DatZamKalDo >='" & DatVRoku & "'  OR DatZamKalDo IS NULL)"
                         rsMem = memTZamKal.Select(Filtr)
                         If rsMem.Length = 1 Then
                             Filtr = "KodKal='" & rsMem(0)("KodKal") & "' AND " & "DatVRoku ='" & DatVRoku & "' "
@@ -787,7 +797,7 @@ Public Class frmHromKorOdpr
         ButtonOK.Enabled = True
     End Sub
 
-    Private Sub eDo_OnDateBoxChanged()
+    Private Sub eDo_OnDateBoxChanged() Handles eDatumDo.OnDateBoxChanged
         ButtonOK.Enabled = True
     End Sub
 
