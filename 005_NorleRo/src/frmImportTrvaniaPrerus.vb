@@ -76,10 +76,17 @@ Public Class frmImportTrvaniaPrerus
 			ChybaBoli = True
 		End Try
 
-		If Chyba Then
+		If ChybaBoli Then
 			Chyba = False
 			pokracuj = False
 			ZakazPotvrdit(False)
+			Exit Sub
+		End If
+
+		If Not ExcelTable.Columns.Contains("OSOBNE_CISLO") Then
+			MessageWDS("168", "OSOBNE_CISLO", "", "")
+			ZakazPotvrdit(False)
+			pokracuj = False
 			Exit Sub
 		End If
 
@@ -197,9 +204,9 @@ Public Class frmImportTrvaniaPrerus
 
 
 			ZaznamJeNovy = True
-			mCisM.WhereString = "KodPrerus ='" & Replace(Riadok(ExcelNazvyStlpcov(1)) & "", "'", "''") & "' AND OsCislo='" & Replace(Riadok(ExcelNazvyStlpcov(0)) & "", "'", "''") & "' AND " & _
-			"DatKorekciaPrer='" & CGlobalLibrary.MakeSQLDateFormat(CDate(Trim(Riadok(ExcelNazvyStlpcov(2)) & ""))) & "'"
 			Try
+				mCisM.WhereString = "KodPrerus ='" & Replace(Riadok(ExcelNazvyStlpcov(1)) & "", "'", "''") & "' AND OsCislo='" & Replace(Riadok(ExcelNazvyStlpcov(0)) & "", "'", "''") & "' AND " & _
+				"DatKorekciaPrer='" & CGlobalLibrary.MakeSQLDateFormat(CDate(Trim(Riadok(ExcelNazvyStlpcov(2)) & ""))) & "'"
 				If mCisM.cisDataTable IsNot Nothing Then
 					mCisM.cisDataTable.Clear()
 				End If
@@ -225,7 +232,11 @@ Public Class frmImportTrvaniaPrerus
 
 			If mTableM.Rows.Count > 0 Then
 				ZaznamJeNovy = False
-				Call FrmCreateCisObj(mTableM.Rows(0), ObjektNovekPrer, mCisM)
+				If Not FrmCreateCisObj(mTableM.Rows(0), ObjektNovekPrer, mCisM) Then
+					ZakazPotvrdit(False)
+					pokracuj = False
+					Exit Sub
+				End If
 
 				JeExistujuciZaznam = True
 
@@ -260,6 +271,12 @@ Public Class frmImportTrvaniaPrerus
 				Cursor.Current = Cursors.Default
 				ChybaBoli = True
 			End Try
+
+			If ChybaBoli Then
+				ZakazPotvrdit(False)
+				pokracuj = False
+				Exit Sub
+			End If
 
 			ObjektNovekPrer = Nothing
 		Next
