@@ -31,7 +31,7 @@ Public Class frmInePriplCis
     Private mPaintPrvyKrat As Boolean = True
     Private mColSearchName As String
     Private mSearchValue As String
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mSavePoint As String = "frmInePriplCis"
     Private mExistujeSavePoint As Boolean
     Private mAktZaznam As CalriTro.InePriplCis
@@ -344,6 +344,7 @@ Public Class frmInePriplCis
         ' transaction.
         If Not FrmMakeTransSavePoint() Then
             System.Windows.Forms.Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -823,6 +824,7 @@ Public Class frmInePriplCis
 
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 Return True
             Catch ex As CalriTro.CDSException
                 CGlobalFrm.MessageException(ex)
@@ -842,7 +844,7 @@ Public Class frmInePriplCis
 
             Try
                 dbConn.TransRollBack(mTransNumber)
-                ' -1 marks that no transaction is open; only a rollback resets it.
+                ' -1 marks that no transaction is open.
                 mTransNumber = -1
                 Return True
             Catch ex As CalriTro.CDSException
