@@ -372,9 +372,11 @@ Public Class frmInePriplHrom
             Application.DoEvents()
             Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         Catch ex As Exception
-            ' The exception is not rethrown. After the rollback, the message below still reports
-            ' PocetZapisanych as it stood when the failure happened.
+            ' The exception is not rethrown. After the rollback, the error is shown and the count
+            ' message below is skipped.
             FrmTransRollBack()
+            CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name + "-OnPotvrdClick"))
+            Exit Sub
         Finally
             Application.DoEvents()
             Cursor.Current = System.Windows.Forms.Cursors.Default
