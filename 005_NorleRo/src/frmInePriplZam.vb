@@ -229,7 +229,7 @@ Public Class frmInePriplZam
         Dim mCiselnikPopObj As New InePriplCis
         Dim mRow() As DataRow
 
-        mRow = mTableCis.Select("InePriplKod='" & cboTyp.SelectedValue.ToString & "'")
+        mRow = mTableCis.Select("InePriplKod='" & CStr(cboTyp.SelectedValue) & "'")
 
         ' Cleared before the lookup so an unmatched code does not keep the previous type.
         mTypPripl = ""
