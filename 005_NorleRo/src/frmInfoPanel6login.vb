@@ -33,6 +33,7 @@ Public Class frmInfoPanel6login
             picLogo.Height = Me.Height - UcKlavesnica1.Height - pnlLogin.Height - 80
             Dim mLogoResized As Image
             mLogoResized = ResizeImage(mLogo, New Size(picLogo.Width, picLogo.Height))
+            mLogo.Dispose()
             picLogo.Width = mLogoResized.Width
             picLogo.Left = (mWorkingArea.Width - mLogoResized.Width) \ 2
 
@@ -62,6 +63,7 @@ Public Class frmInfoPanel6login
         Dim graphicsHandle As Graphics = Graphics.FromImage(newImage)
         graphicsHandle.InterpolationMode = System.Drawing.Drawing2D.InterpolationMode.HighQualityBicubic
         graphicsHandle.DrawImage(image, 0, 0, newWidth, newHeight)
+        graphicsHandle.Dispose()
         Return newImage
     End Function
 
@@ -179,6 +181,7 @@ Public Class frmInfoPanel6login
                         CGlobalFrm.MessageException(exp)
                         mError = True
                     End Try
+                    If mError Then Exit Sub
                     mZamestnanec.Heslo = CalriTro.CGlobalLibrary.CodeDecodePwdZam(False, _
                                                      mZamestnanec.Heslo)
                     If Not (mZamestnanec.Heslo.ToUpper = eHeslo.Text.ToUpper) Then
@@ -211,10 +214,12 @@ Public Class frmInfoPanel6login
                             eHeslo.Text = ""
                             mfrmDochZamIP5.ShowDialog(Me)
                         End If
+                        mfrmDochZamIP5.Dispose()
                         mfrmDochZamIP5 = Nothing
                     Else
                         Dim mfrmVyberZam As New frmInfoPanel6vyberZam
                         mfrmVyberZam.ShowDialog(Me)
+                        mfrmVyberZam.Dispose()
                     End If
 
 
