@@ -32,7 +32,7 @@ Public Class frmInfoPanel6main
         pnlMain.Top = lblPocetStav.Top + lblPocetStav.Height + 10
         pnlMain.Left = cCasChybaDB
         pnlMain.Width = W.Width - 40
-        pnlMain.Height = W.Height - pnlMain.Top + cCasChybaDB
+        pnlMain.Height = W.Height - pnlMain.Top - cCasChybaDB
         pnlZam.Width = pnlMain.Width - 40
 
         pnlChybaConn.Top = 10
@@ -62,6 +62,7 @@ Public Class frmInfoPanel6main
             TimerChybaDB.Stop()
             Me.KeyPreview = True
             pnlChybaConn.Visible = False
+            TimerVstup.Start()
         End If
     End Sub
 
@@ -149,10 +150,10 @@ Public Class frmInfoPanel6main
                 ' Cleared before refilling so that rows do not pile up across ticks.
                 mTableShowPrit.Clear()
 
-                PritomnostOp.SpracujPritomnost(DateTime.Now, Date.Today, "", "", True, "", "", "", "", Nothing, Nothing, True, False, False, "", Nothing, Nothing, Nothing, Nothing, mTableShowPrit, xTable2, "", "", "", Nothing, "-", False, "")
+                PritomnostOp.SpracujPritomnost(xTime, xTime.Date, "", "", True, "", "", "", "", Nothing, Nothing, True, False, False, "", Nothing, Nothing, Nothing, Nothing, mTableShowPrit, xTable2, "", "", "", Nothing, "-", False, "")
 
                 mTableShow.Clear()
-                PritomnostOp.SpracujPritomnost(DateTime.Now, Date.Today, "", "", True, "", "", "", "", Nothing, Nothing, False, False, False, GlobalLib.Nastavenia.PrerusIP6, Nothing, Nothing, Nothing, Nothing, mTableShow, xTable2, "", "", "", Nothing, "-", True, xPrerus)
+                PritomnostOp.SpracujPritomnost(xTime, xTime.Date, "", "", True, "", "", "", "", Nothing, Nothing, False, False, False, GlobalLib.Nastavenia.PrerusIP6, Nothing, Nothing, Nothing, Nothing, mTableShow, xTable2, "", "", "", Nothing, "-", True, xPrerus)
 
                 ' The first figure counts the rows of both tables together and the second counts
                 ' only mTableShow. For example, 40 and 5 rows show "45 / 5".
@@ -190,7 +191,7 @@ Public Class frmInfoPanel6main
                 ' Sizes the list to its rows so that the AutoScroll on pnlMain can scroll when
                 ' there are more rows than fit. For example, 3 rows give 3 * 35 = 105 px.
                 pnlZam.Height = (LabelVyska + LabelMedziera) * PocRiadkov
-                pnlZam.Controls.Clear()
+                UvolniZam()
 
                 xIndex = 0
 
@@ -230,7 +231,7 @@ Public Class frmInfoPanel6main
 
                 ' On any failure the list is emptied and placeholders are shown. The timer still
                 ' restarts below.
-                pnlZam.Controls.Clear()
+                UvolniZam()
                 lblPocetStav.Text = "-/-"
                 lblPocetStav.Refresh()
 
@@ -258,11 +259,26 @@ Public Class frmInfoPanel6main
         xForm = New frmInfoPanel6login
 
         xForm.ShowDialog(Me)
+        xForm.Dispose()
         cmdLogin.Focus()
     End Sub
 
     Private Sub TimerVstup_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles TimerVstup.Disposed
 
+    End Sub
+
+    Private Sub UvolniZam()
+        Dim xCtl As Windows.Forms.Control
+        Dim xFont As Drawing.Font
+        While pnlZam.Controls.Count > 0
+            xCtl = pnlZam.Controls(0)
+            xFont = xCtl.Font
+            pnlZam.Controls.Remove(xCtl)
+            xCtl.Dispose()
+            If xFont IsNot pnlZam.Font Then
+                xFont.Dispose()
+            End If
+        End While
     End Sub
 
 
