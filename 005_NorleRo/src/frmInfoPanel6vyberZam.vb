@@ -98,7 +98,14 @@ Public Class frmInfoPanel6vyberZam
             Dim vFarba As String
             Dim vPoradi As Integer
 
+            Dim lStare(pnlZam.Controls.Count - 1) As Control
+            pnlZam.Controls.CopyTo(lStare, 0)
             pnlZam.Controls.Clear()
+            For Each lCtl As Control In lStare
+                Dim lFont As Font = lCtl.Font
+                lCtl.Dispose()
+                lFont.Dispose()
+            Next
             pnlZam.Height = 10
 
             lWhere = Main.GlobalLib.WherePrePristupKZamestnancom("dsZamestnanec")
@@ -165,6 +172,7 @@ Public Class frmInfoPanel6vyberZam
         If lFrm.Init Then
             lFrm.ShowDialog(Me)
         End If
+        lFrm.Dispose()
         lFrm = Nothing
     End Sub
 
