@@ -104,7 +104,7 @@ Public Class frmKalFondImport
             MessageException(New CDSException(ex.Message, ex, Me.Name & "-OnPotvrditClick1")) : Error1 = True
         End Try
 
-        If Chyba Then Chyba = False : pokracuj = False : ZakazPotvrdit(False) : Exit Sub
+        If Error1 Or Chyba Then Chyba = False : pokracuj = False : ZakazPotvrdit(False) : Exit Sub
         ' *********************************************************************************************************
 
         ' *********************************************************************************************************
@@ -123,6 +123,7 @@ Public Class frmKalFondImport
                 If (KalendarOp.cisDataTable.Select("KodKal='" & Tabulka.Columns(Dc).ColumnName.Replace("'", "''") & "'").Length <> 1) Then
                     MsgBox("Kalendár s kódom " & Tabulka.Columns(Dc).ColumnName & " sa nenachádza v číselníku pracovných kalendárov.", MsgBoxStyle.Exclamation)
                     KalendarOp = Nothing
+                    pokracuj = False : ZakazPotvrdit(False)
 
                     Exit Sub
                 End If
@@ -136,7 +137,7 @@ Public Class frmKalFondImport
             Cursor.Current = Cursors.Default
         End Try
 
-        If Chyba Then Chyba = False : pokracuj = False : ZakazPotvrdit(False) : Exit Sub
+        If Error1 Or Chyba Then Chyba = False : pokracuj = False : ZakazPotvrdit(False) : Exit Sub
 
         ' -----------------------------------------------------
         ' Otazka, ci importovat mesacne norm. hodiny prac. kalendarov
@@ -170,6 +171,8 @@ Public Class frmKalFondImport
                 stlpec = Tabulka.Columns(Dc).ColumnName
 
                 For Dr = 0 To Tabulka.Rows.Count - 1
+
+                    If IsDBNull(Tabulka.Rows(Dr).Item(stlpec)) Then Continue For
 
                     KalFond = New KalFond
 
