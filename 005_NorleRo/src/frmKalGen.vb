@@ -630,11 +630,14 @@ Public Class frmKalGen
                         Exit Do
                     End If
                     ' With BezSoNe, Saturdays and Sundays are skipped without using up a pattern
-                    ' entry. This skip runs after the DatumDo check.
+                    ' entry. The DatumDo check is repeated after this skip.
                     If frm.BezSoNe = True Then
                         While pOd.DayOfWeek() = DayOfWeek.Saturday Or pOd.DayOfWeek() = DayOfWeek.Sunday
                             pOd = Microsoft.VisualBasic.DateAndTime.DateAdd(DateInterval.Day, 1, pOd)
                         End While
+                        If pOd > frm.DatumDo Then
+                            Exit Do
+                        End If
                     End If
                 Next
             Loop
