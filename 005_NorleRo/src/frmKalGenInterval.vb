@@ -102,7 +102,7 @@ Public Class frmKalGenInterval
             ' Vygenerovane obdobie nesmie prejst interval podla obdobia
         ElseIf ePerDo.DateValue > eDatumOd.DateValue Then
             CMsgText.MessageWDS("155", "Dátum 'Vygenerovať pre obdobie od'", "'Podľa obdobia do'", "")
-            eDatumDo.Focus() : Return False
+            eDatumOd.Focus() : Return False
         Else
             Return True
         End If
