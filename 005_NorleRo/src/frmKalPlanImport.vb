@@ -136,6 +136,7 @@ Public Class frmKalPlanImport
         prbPriebeh.Value = lZositColumn
         lMAsk = lTable.Columns(lZositColumn).ColumnName
         For lZamestRow = 0 To lTable.Rows.Count - 1
+          If IsDBNull(lTable.Rows(lZamestRow)(lMAsk)) Then Continue For
           lKalPlan = New KalPlan
           lKalPlan.KodKal = lMAsk
           lKalPlan.PlanKalMesiac = lTable.Rows(lZamestRow)("Mesiac")
