@@ -167,7 +167,9 @@ Partial Public Class frmKalendare
             chkXDoplnOdpr.cbChecked = False
         ElseIf o.XNahrSv = "1" Then
             chkXNahrSv.cbChecked = True
+            chkXDoplnOdpr.cbChecked = False
         ElseIf o.XNahrSv = "2" Then
+            chkXNahrSv.cbChecked = False
             chkXDoplnOdpr.cbChecked = True
         End If
 
