@@ -1,4 +1,4 @@
-Option Compare Text
+Option Compare Binary
 
 Partial Public Class frmKalendare
 	Inherits System.Windows.Forms.Form
@@ -61,8 +61,8 @@ Partial Public Class frmKalendare
                 opZaoRel.rbChecked = True
 
             Case Else
-                ' Option Compare Text at the top of the file makes these Case strings match by
-                ' text comparison rather than binary. Only the first matching Case in a Select
+                ' Option Compare Binary at the top of the file makes these Case strings match by
+                ' binary comparison rather than text. Only the first matching Case in a Select
                 ' runs, and the outer block is tested before this one.
                 Select Case o.KratenieDoba
                     ' a to e mean no arrival rounding, with a departure step of 5, 10, 15, 30 or
