@@ -54,6 +54,7 @@ Partial Public Class frmKalendare
         If Not mTransNumber > -1 Then Exit Function
         Try
             dbConn.TransCommit(mTransNumber)
+            mTransNumber = -1
             FrmTransCommit = True
         Catch ex As CDSException
             MessageException(ex)
@@ -225,6 +226,7 @@ Partial Public Class frmKalendare
         If fm.Init Then
             fm.ShowDialog(Me)
         End If
+        fm.Dispose()
         fm = Nothing
 
         ' Generating days clears the pending flag and the button highlight, even if the dialog did
