@@ -25,8 +25,8 @@ Public Class frmKalendarePlanFondu
     End Sub
 
     ''' <summary>
-    ''' Always returns True. Without RKP the year defaults to today and the month boxes stay empty,
-    ''' because nothing is loaded.
+    ''' Always returns True. Without RKP the year defaults to today and that year's months are
+    ''' loaded.
     ''' </summary>
     Public Function Init() As Boolean
 
@@ -37,6 +37,8 @@ Public Class frmKalendarePlanFondu
         If RKP Is Nothing Then
             eRok.Text = Today.Year
             mRok = Today.Year
+
+            Call ZobrazRok()
         Else
             eRok.Text = RKP.PlanKalRok
             mRok = RKP.PlanKalRok
@@ -56,8 +58,21 @@ Public Class frmKalendarePlanFondu
         XBT.WhereString = "KodKal='" & Replace(Kalendar.KodKal, "'", "''") & "' AND PlanKalRok=" & mRok
         XBT.LoadData()
 
+        eM01.TimeValue = ""
+        eM02.TimeValue = ""
+        eM03.TimeValue = ""
+        eM04.TimeValue = ""
+        eM05.TimeValue = ""
+        eM06.TimeValue = ""
+        eM07.TimeValue = ""
+        eM08.TimeValue = ""
+        eM09.TimeValue = ""
+        eM10.TimeValue = ""
+        eM11.TimeValue = ""
+        eM12.TimeValue = ""
+
         ' A box is filled only when exactly one row matches its month. With zero or several rows
-        ' the box keeps what it showed before, including a value from the previously shown year.
+        ' the box stays empty.
         row = XBT.cisDataTable.Select("PlanKalMesiac=1")
         If row.Length = 1 Then
             eM01.TimeValue = row(0).Item("PlanKalFond") & ""
@@ -128,11 +143,14 @@ Public Class frmKalendarePlanFondu
         XBT.TableName = "dsKalPlan"
         XBT.Init(Main.GlobalLib.DBConnection, False, "", "", False)
         XBT.Nastavenia = Main.GlobalLib.Nastavenia
+        Dim lTrans As Integer = 0
 
         Try
 
-            ' Months are written in order 1 to 12. An exception stops the rest, so the months
-            ' already written stay replaced.
+            ' Months are written in order 1 to 12 after a savepoint in a transaction. An exception
+            ' stops the rest, rolls back to the savepoint and ends the transaction.
+            lTrans = Main.GlobalLib.DBConnection.TransBegin
+            Call FrmMakeTransSavePoint()
             Call Zapis(1, eM01.TimeValueText)
             Call Zapis(2, eM02.TimeValueText)
             Call Zapis(3, eM03.TimeValueText)
@@ -145,17 +163,23 @@ Public Class frmKalendarePlanFondu
             Call Zapis(10, eM10.TimeValueText)
             Call Zapis(11, eM11.TimeValueText)
             Call Zapis(12, eM12.TimeValueText)
+            Main.GlobalLib.DBConnection.TransCommit(lTrans)
+
+            Me.DialogResult = DialogResult.OK
 
         Catch dsExp As CDSException
+            Call FrmTransRollBackToSave()
+            Main.GlobalLib.DBConnection.TransRollBack(lTrans)
+            pokracuj = False
             CGlobalFrm.MessageException(dsExp)
             Windows.Forms.Cursor.Current = Cursors.Default
         Catch Exp As Exception
+            Call FrmTransRollBackToSave()
+            Main.GlobalLib.DBConnection.TransRollBack(lTrans)
+            pokracuj = False
             CGlobalFrm.MessageException(New CDSException(Exp.Message, Exp, Me.Name & "-OnPotvrdClick"))
         End Try
 
-        ' This runs after the Try, so the dialog closes with OK even when a write raised an
-        ' exception.
-        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub frmKalendarePlanFondu_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
