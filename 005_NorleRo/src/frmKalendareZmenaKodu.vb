@@ -57,6 +57,7 @@ Public Class frmKalendareZmenaKodu
         'pri hromadnej oprave cele volanie zapuzdrene v transakcii
         If Not FrmMakeTransSavePoint() Then
             Windows.Forms.Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
         mKalOp = New KalendarOp
