@@ -150,8 +150,10 @@ Public Class frmKartaTlac
                nom.Extension.ToLower = ".png" Then
                 ' The file is read twice: full size for mObr, and again for the scaled display
                 ' copy.
-                mObr = Image.FromFile(filename(0))
-                Me.PictureBox1.Image = resizeImagePreForm(Image.FromFile(filename(0)), New System.Drawing.Size(Me.PictureBox1.Width, Me.PictureBox1.Height))
+                mObr = Image.FromStream(New IO.MemoryStream(IO.File.ReadAllBytes(filename(0))))
+                Using src As Image = Image.FromFile(filename(0))
+                    Me.PictureBox1.Image = resizeImagePreForm(src, New System.Drawing.Size(Me.PictureBox1.Width, Me.PictureBox1.Height))
+                End Using
             End If
         ElseIf ido.GetDataPresent(DataFormats.Bitmap) Or ido.GetDataPresent(DataFormats.Dib) Then
             mObr = ido.GetData("Bitmap", False)
@@ -311,14 +313,20 @@ Public Class frmKartaTlac
 
     Private Sub cmdFileOpen_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFileOpen.Click
 
-        dlgOpen.CheckFileExists = False
+        dlgOpen.CheckFileExists = True
         dlgOpen.Title = "Otvoriť"
         dlgOpen.DefaultExt = "jpg"
         dlgOpen.Filter = "Súbory JPEG (*.jpg)|*.jpg|Všetky súbory (*.*)|*.*"
         If dlgOpen.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-            Me.PictureBox1.Image = resizeImagePreForm(New Bitmap(dlgOpen.FileName), New System.Drawing.Size(Me.PictureBox1.Width, Me.PictureBox1.Height))
-            ' Here mObr receives the scaled image, unlike the clipboard file path.
-            mObr = PictureBox1.Image
+            Try
+                Using src As New Bitmap(dlgOpen.FileName)
+                    Me.PictureBox1.Image = resizeImagePreForm(src, New System.Drawing.Size(Me.PictureBox1.Width, Me.PictureBox1.Height))
+                End Using
+                ' Here mObr receives the scaled image, unlike the clipboard file path.
+                mObr = PictureBox1.Image
+            Catch ex As Exception 'Ostatne chyby
+                CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-cmdFileOpen_Click"))
+            End Try
         End If
 
     End Sub
