@@ -137,10 +137,10 @@ Public Class frmKorekcieDoba
             eDatumOd.DateValue = DatumOd
             eDatumDo.DateValue = DatumDo
         Else
-            ' Built as a string such as "1.4.<year>" and "30.4.<year>" for a 30-day month. The
-            ' conversion uses the current culture, so it relies on a day.month.year date order.
-            Dim DatOd As Date = "1." & Date.Today.Month & "." & Date.Today.Year
-            Dim DatDo As Date = Date.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month & "." & Date.Today.Year
+            ' The first and last day of the current month, such as 1.4.<year> and 30.4.<year> for a
+            ' 30-day month. Built from numbers, so it does not depend on the culture's date order.
+            Dim DatOd As Date = New Date(Date.Today.Year, Date.Today.Month, 1)
+            Dim DatDo As Date = New Date(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
             eDatumOd.DateValue = DatOd
             eDatumDo.DateValue = DatDo
         End If
@@ -366,9 +366,9 @@ Public Class frmKorekcieDoba
             mDr = mTableZamKal.Select(mFiltZamKal)
             If mDr.Length = 1 Then
                 mDrBrowse.Item("KodKal") = mDr(0).Item("KodKal")
-                ' This lookup is by date only. If more than one loaded calendar has a row for that
-                ' day, no time is taken.
-                mDr = mTableDobyKal.Select("DatVRoku='" & DatumDen & "'")
+                ' This lookup is by date and the day's calendar. If that calendar has more than one
+                ' row for that day, no time is taken.
+                mDr = mTableDobyKal.Select("DatVRoku='" & DatumDen & "' AND KodKal='" & Replace(mDrBrowse.Item("KodKal") & "", "'", "''") & "'")
                 If mDr.Length = 1 Then
                     mDrBrowse.Item("KodDobaPov") = mDr(0).Item("KodDoba")
                     ' The correction column starts equal to the calendar time, so uncorrected days
