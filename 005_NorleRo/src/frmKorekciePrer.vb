@@ -341,7 +341,7 @@ Partial Public Class frmKorekciePrer
                 End If
             End If
             VyplnDetail(NewObj)
-            mIDKorekcia = NewObj.IDKorekciaPrer
+            If Not NewObj Is Nothing Then mIDKorekcia = NewObj.IDKorekciaPrer
         Else
             ClearDetail()
         End If
@@ -539,10 +539,12 @@ Partial Public Class frmKorekciePrer
         Catch dbExcept As CDSException
             dbExcept.InfoText = lblOsCislo.Text & ": " & eZam.tbText
             CGlobalFrm.MessageException(dbExcept)
-            transOk = True
+            pokracuj = False
+            Exit Sub
         Catch ex As Exception
             CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-netBrowseDetail1_OnPotvrditKD") With {.InfoText = lblOsCislo.Text & ": " & eZam.tbText})
-            transOk = True
+            pokracuj = False
+            Exit Sub
         End Try
 
         'zmena kurzora na cakanie
@@ -567,6 +569,7 @@ Partial Public Class frmKorekciePrer
         'nastavenie transakcie
         If Not FrmMakeTransSavePoint() Then
             System.Windows.Forms.Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
         transOk = False
@@ -989,10 +992,11 @@ Partial Public Class frmKorekciePrer
 
     Private Function FrmTransCommit() As Boolean
         ' Like the other helpers, returns False also when nothing is done, since no value is
-        ' assigned then. Only the rollback resets mTransNumber to -1.
+        ' assigned then. A commit or rollback resets mTransNumber to -1.
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch dbExcept As CDSException
                 CGlobalFrm.MessageException(dbExcept)
@@ -1021,6 +1025,7 @@ Partial Public Class frmKorekciePrer
     End Function
 
     Private Function FrmMakeTransSavePoint() As Boolean
+        mExistujeSavePoint = False
         Try
             ' Returns True even if TransSave reports no savepoint. That result is kept in
             ' mExistujeSavePoint.
