@@ -84,6 +84,10 @@ Public Class frmKorekciePriplDetail
                     eDatum.DateValue = KorekciaPripl.DatKorekciaPripl
                     eCas.TimeValue = KorekciaPripl.KorekciaPripl
 
+                    Dim vPozn As String = KorekciaPripl.PoznKorekciaPripl & ""
+                    If Main.GlobalLib.Nastavenia.ZapNadcAkoKlad = "1" AndAlso vPozn.StartsWith("Z|") Then vPozn = vPozn.Substring(2)
+                    ePoznamka.Text = vPozn
+
                     ' Only "-" makes the value negative; otherwise the button keeps its designer
                     ' default of positive.
                     If KorekciaPripl.Kladna = "-" Then 'Zaporny priplatok
@@ -217,7 +221,7 @@ Public Class frmKorekciePriplDetail
                 vPoznamka.CasPozn = eCas.TimeValue
                 vPoznamka.OsCislo = oKorekciaPripl.OsCislo
                 vPoznamka.TextPozn = ePoznamka.Text
-                vPoznamka.IDKorekcia = vIDKorekciaPripl
+                vPoznamka.IDKorekcia = If(mNovyZaznam, vIDKorekciaPripl, KorekciaPripl.IDKorekciaPripl)
                 vPoznamka.Typ = oKorekciaPripl.TypKorekciaPripl
                 vPoznamka.ZaevidovalPozn = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez & " (" & Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo & ")"
                 vPoznamka.ZaevidovalPoznDatCas = Date.Now
