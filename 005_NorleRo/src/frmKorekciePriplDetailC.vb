@@ -53,6 +53,7 @@ Public Class frmKorekciePriplDetailC
 
                     ' The stored hour part is shown as the count, e.g. 05:00 shows as 5.
                     ePocet.tbText = CalriTro.HMTime.FormatHH(KorekciaPripl.KorekciaPripl)
+                    ePoznamka.Text = KorekciaPripl.PoznKorekciaPripl & ""
 
                 Else
                     mNovyZaznam = True
@@ -174,8 +175,8 @@ Public Class frmKorekciePriplDetailC
                     pozn.DatumPozn = eDatum.DateValue
                     pozn.OsCislo = ajb.OsCislo
                     pozn.TextPozn = ePoznamka.Text
-                    ' Id is set only by InsertRecord; after an update or delete it stays 0.
-                    pozn.IDKorekcia = Id
+                    ' Id is set only by InsertRecord, so an edited correction links its own ID.
+                    If mNovyZaznam Then pozn.IDKorekcia = Id Else pozn.IDKorekcia = ajb.IDKorekciaPripl
                     pozn.Typ = ajb.TypKorekciaPripl
                     pozn.ZaevidovalPozn = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez & " (" & Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo & ")"
                     pozn.ZaevidovalPoznDatCas = Date.Now
