@@ -21,6 +21,8 @@ Public Class frmKorekciePriplSpolDetail
     Private mPaintPrvyKrat As Boolean = True        'ci sa ma nastavit focus v metode paint
     Private mInd As Integer
     Private m_Location As New Point(10, 20)
+    Private Shared ReadOnly mBrushSmazane As New SolidBrush(Color.FromArgb(200, 200, 200))
+    Private Shared ReadOnly mBrushPrepocitane As New SolidBrush(Color.FromArgb(150, 150, 150))
 
     Public Sub New()
         MyBase.New()
@@ -298,9 +300,9 @@ Public Class frmKorekciePriplSpolDetail
                                         ByVal bounds As Rectangle) As String
         Dim sposob_snim As String = CelyObjekt.ITEM("KodSposobSnim")
         If sposob_snim = "D" Then 'smazane
-            BrushF = New SolidBrush(Color.FromArgb(200, 200, 200))
+            BrushF = mBrushSmazane
         ElseIf sposob_snim = "P" Then 'prepocitane
-            BrushF = New SolidBrush(Color.FromArgb(150, 150, 150))
+            BrushF = mBrushPrepocitane
         End If
     End Function
     ''' <summary>
