@@ -34,6 +34,8 @@ Public Class frmKorekcieSpolDetail
     Private mPaintPrvyKrat As Boolean = True
     Private mInd As Integer
     Private m_Location As New Point(10, 10)
+    Private Shared ReadOnly mBrushZmazane As New SolidBrush(Color.FromArgb(200, 200, 200))
+    Private Shared ReadOnly mBrushPrebrane As New SolidBrush(Color.FromArgb(150, 150, 150))
 
     Public Sub New()
         MyBase.New()
@@ -516,15 +518,25 @@ Public Class frmKorekcieSpolDetail
             where = "d.VstupDat = '" & CGlobalLibrary.MakeSQLDateFormat(CDate(drDP.Item("Datum") & "")) & "'"
         End If
         where = where & " AND d.OsCislo='" & Replace(drDP.Item("OsCislo") & "", "'", "''") & "'"
-        mCisVstupy = New VstupOp(True)
-        mCisVstupy.Init(GlobalLib.DBConnection, False, "", "", False)
-        ' Entries are sorted by date, then time, with IDVstup breaking ties between entries at the
-        ' same minute.
-        Dim sql As String = mCisVstupy.SQLOp & " WHERE " & where
-        sql = sql & " ORDER BY  d.VstupDat ASC, d.VstupCas ASC, IDVstup ASC "
-        mCisVstupy.LoadData(sql)
+        Try
+            mCisVstupy = New VstupOp(True)
+            mCisVstupy.Init(GlobalLib.DBConnection, False, "", "", False)
+            ' Entries are sorted by date, then time, with IDVstup breaking ties between entries at the
+            ' same minute.
+            Dim sql As String = mCisVstupy.SQLOp & " WHERE " & where
+            sql = sql & " ORDER BY  d.VstupDat ASC, d.VstupCas ASC, IDVstup ASC "
+            mCisVstupy.LoadData(sql)
 
-        Me.gridPrerusenia.Init(1, mCisVstupy.cisDataTable, colstyles)
+            Me.gridPrerusenia.Init(1, mCisVstupy.cisDataTable, colstyles)
+        Catch ex As CDSException
+            [Global].MessageException(ex)
+            Cursor.Current = Cursors.Default
+            Return False
+        Catch ex As Exception
+            [Global].MessageException(New CDSException(ex.Message, ex, Me.Name & "-Init"))
+            Cursor.Current = Cursors.Default
+            Return False
+        End Try
 
         mInit = False
         Return True
@@ -636,9 +648,9 @@ Public Class frmKorekcieSpolDetail
         Dim KodSposobSnim As String
         KodSposobSnim = CelyObjekt.Item("KodSposobSnim")
         If KodSposobSnim = "D" Then  'zmazane ingnorovat
-            BrushF = New SolidBrush(Color.FromArgb(200, 200, 200))
+            BrushF = mBrushZmazane
         ElseIf KodSposobSnim = "P" Then    'prebrane Siva
-            BrushF = New SolidBrush(Color.FromArgb(150, 150, 150))
+            BrushF = mBrushPrebrane
         End If
     End Function
 #End Region
