@@ -538,6 +538,7 @@ Partial Public Class frmMain
         frm.WhereString = Main.GlobalLib.WherePrePristupKZamestnancom("dsZamestnanec")
         ' When Init returns False, the dialog is not shown.
         If frm.Init("", "") Then frm.ShowDialog(Me)
+        frm.Dispose()
         frm = Nothing
         Main.GlobalLib.Nastavenia.PocetZamestnancov = Main.GlobalLib.KontrolaPoctuZamestnancov(False)
         ' The employee dialog can change the head count, so it is recounted and the whole menu
