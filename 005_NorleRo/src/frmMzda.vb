@@ -29,7 +29,7 @@ Public Class frmMzda
     Private mPaintPrvyKrat As Boolean = True
     Private mColSearchName As String
     Private mSearchValue As String
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
 
     'data pre riadiace premenne
     Private mSavePoint As String = "frmMzda"
@@ -272,6 +272,7 @@ Public Class frmMzda
         'Nastav Save Point pred prvou Insert/Update operaciou 
         If FrmMakeTransSavePoint() = False Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -475,7 +476,7 @@ Public Class frmMzda
         ' control.
         If e.KeyCode = Keys.Escape AndAlso Not Me.netBrowseDetail1.EnableEdit Then
             Me.Close()
-        ElseIf e.KeyCode = Keys.F5 Then
+        ElseIf e.KeyCode = Keys.F5 AndAlso Not Me.netBrowseDetail1.EnableEdit Then
             Me.OnObnovitNetBrowseDetail()
         ElseIf e.KeyCode = Keys.F1 Then
             ZobrazPomoc()
@@ -695,10 +696,11 @@ Public Class frmMzda
     End Function
 
     Private Function FrmTransCommit() As Boolean
-        ' Commit does not reset mTransNumber; only a successful rollback sets it to -1.
+        ' A successful commit, like a successful rollback, sets mTransNumber to -1.
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch ex As CDSException
                 CGlobalFrm.MessageException(ex)
