@@ -347,6 +347,7 @@ Partial Public Class frmNastavenia
         Else
             chkNeodSvZnizOdpr.Enabled = False
             chkNeodSvZnizNePr.Enabled = False
+            chkNeodSvZnizNahr.Enabled = False
             chkNeodSvKladNadc.Enabled = False
             chkNeodSvPodlaKal.Enabled = False
         End If
@@ -1006,7 +1007,7 @@ Partial Public Class frmNastavenia
         ' report points at the load that failed.
         mCisPAM = New PrerusenieOp
         mCisPAM.Init(GlobalLib.DBConnection, False, "", "", False)
-        mCisPAM.WhereString = "KodPAM IS NOT NULL or KodPAM <> ''"
+        mCisPAM.WhereString = "KodPAM IS NOT NULL AND KodPAM <> ''"
         mCisPAM.TableName = "dsPrerusenie"
         Try
             mCisPAM.LoadData()
