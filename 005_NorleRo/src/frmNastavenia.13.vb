@@ -41,6 +41,7 @@ Partial Public Class frmNastavenia
 		End If
 		' Clearing the WithEvents field detaches the handler, so this dialog instance can no
 		' longer add rows once it is closed.
+		frmPrerTlac1.Dispose()
 		frmPrerTlac1 = Nothing
 	End Sub
 
@@ -84,6 +85,7 @@ Partial Public Class frmNastavenia
 			frmPrerTlac2.ShowDialog(Me)
 		End If
 		' Clearing the field detaches the handler from this dialog instance.
+		frmPrerTlac2.Dispose()
 		frmPrerTlac2 = Nothing
 	End Sub
 
