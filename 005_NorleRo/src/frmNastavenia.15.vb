@@ -114,7 +114,7 @@ Partial Public Class frmNastavenia
             If cislo < 10 _
             Then cislo = 10
             If cislo > 200 _
-            Then cislo = 10
+            Then cislo = 200
         Else
             cislo = 10
         End If
@@ -302,6 +302,7 @@ Partial Public Class frmNastavenia
             frm.ShowDialog(Me)
             OnObnovitPAM()
         End If
+        frm.Dispose()
         frm = Nothing
 
     End Sub
