@@ -112,15 +112,21 @@ Partial Class frmNastavenia
             Exit Sub
         End If
 
-        ' InputBox returns an empty string on Cancel, so cancelling either prompt still goes on to
-        ' Bind with empty values.
+        ' InputBox returns an empty string on Cancel, so cancelling the password prompt or leaving
+        ' it empty stops before Bind.
         Dim userName As String = InputBox("Zadajte prihlasovacie meno do LDAP")
         Dim pswd As String = InputBox("Zadajte heslo do LDAP")
+
+        If pswd = "" Then
+            MsgBox("Nezadané heslo do LDAP", MsgBoxStyle.Exclamation)
+
+            Exit Sub
+        End If
 
         Try
             ' The LdapConnection string constructor takes a server name, optionally with a port as
             ' server:port.
-            Dim ldap As System.DirectoryServices.Protocols.LdapConnection = New System.DirectoryServices.Protocols.LdapConnection(eLDAP.Text)
+            Using ldap As System.DirectoryServices.Protocols.LdapConnection = New System.DirectoryServices.Protocols.LdapConnection(eLDAP.Text)
 
             Dim credentials As Net.NetworkCredential = New System.Net.NetworkCredential(userName, pswd)
             ldap.Credential = credentials
@@ -130,6 +136,7 @@ Partial Class frmNastavenia
             ldap.Bind()
 
             MsgBox("Úspešné prihlásenie do LDAP")
+            End Using
 
         Catch ex As System.DirectoryServices.Protocols.LdapException
             Dim msg As String = ex.Message
