@@ -257,6 +257,7 @@ Public Class frmNeplatneKarty
     ' corrected and confirmed again.
     If Not FrmMakeTransSavePoint() Then
       Cursor.Current = Cursors.Default
+      pokracuj = False
       Exit Sub
     End If
     vErr = False
@@ -619,7 +620,7 @@ Public Class frmNeplatneKarty
   ''' The transaction helpers below show any error themselves and return False. Callers only test
   ''' the result.
   ''' </summary>
-  Dim mTransNumber As Integer
+  Dim mTransNumber As Integer = -1
   Private Function FrmTransBegin() As Boolean
     Try
       mTransNumber = dbConn.TransBegin
@@ -637,6 +638,7 @@ Public Class frmNeplatneKarty
     If mTransNumber > -1 Then
       Try
         dbConn.TransCommit(mTransNumber)
+        mTransNumber = -1
         FrmTransCommit = True
       Catch ex As CDSException
         CGlobalFrm.MessageException(ex)
