@@ -30,6 +30,7 @@ Public Class frmNoc
         Dim graphicsHandle As Graphics = Graphics.FromImage(newImage)
         graphicsHandle.InterpolationMode = Drawing2D.InterpolationMode.HighQualityBicubic
         graphicsHandle.DrawImage(image, 0, 0, newWidth, newHeight)
+        graphicsHandle.Dispose()
         Return newImage
     End Function
 
@@ -60,6 +61,7 @@ Public Class frmNoc
             ' The box is 150 tall by its designer width here; afterwards it is narrowed to the
             ' fitted image.
             Dim img1 As Image = ResizeImage(img, New Size(picLogo.Width, picLogo.Height))
+            img.Dispose()
             picLogo.Width = img1.Width
 
             picLogo.Left = (mainrect.Width - img1.Width) \ 2
@@ -71,13 +73,13 @@ Public Class frmNoc
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Dim maxX As Int32 = Screen.PrimaryScreen.Bounds.Width
-        Dim maxY As Int32 = Screen.PrimaryScreen.Bounds.Height
+        Dim maxX As Int32 = Math.Max(2, Screen.PrimaryScreen.Bounds.Width - picLogo.Width)
+        Dim maxY As Int32 = Math.Max(2, Screen.PrimaryScreen.Bounds.Height - picLogo.Height)
 
         Dim rnd As New Random
 
         ' Random.Next excludes the upper bound, so each coordinate falls in 1 to screen size minus
-        ' 1.
+        ' logo size minus 1.
         picLogo.Location = New Point(rnd.Next(1, maxX), rnd.Next(1, maxY))
         Me.Refresh()
     End Sub
