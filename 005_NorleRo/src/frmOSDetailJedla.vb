@@ -11,6 +11,7 @@ Public Class frmOSDetailJedla
         frm.ObjDBconn = ObjDBconn
         ' Blocks until the description dialog closes, then closes this backdrop as well.
         frm.ShowDialog(Me)
+        frm.Dispose()
         Me.Close()
     End Sub
 End Class
