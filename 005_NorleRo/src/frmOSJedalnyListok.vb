@@ -729,30 +729,36 @@ Public Class frmOSJedalnyListok
 			strData = inputStream.ReadLine
         Next
 
+		Try
         While (strData IsNot Nothing)
 			arrData = Split(strData, ";")
 			' Lines with fewer than eight ';'-separated fields are skipped. Extra fields are
 			' ignored.
 			If arrData.Length >= 8 Then
 				r = dt.NewRow()
-				' CDate parses with the current culture's date format, and this runs outside the
-				' Try below.
+				' CDate parses with the current culture's date format. A line it can't parse stops
+				' the read and is reported.
 				r("DATUM") = CDate(Trim(arrData(0)))
 				r("DRUH") = Trim(arrData(1))
 				r("CISLOJEDLA") = Trim(arrData(2))
 				r("POPIS") = Trim(arrData(3))
 				r("OBJDEN") = Trim(arrData(4))
 				r("OBJCAS") = Trim(arrData(5))
-				' Column 6 of the file is never read. Every CSV row gets -1, which passes the
-				' IsNumeric check below, so CSV-imported dishes always end up with no limit
-				' instead of the meal type's default.
-				r("MAXPOCET") = -1
+				' Column 6 is taken when it is numeric. Otherwise it stays empty, so the meal
+				' type's default is used below.
+				If IsNumeric(Trim(arrData(6))) Then r("MAXPOCET") = CInt(Trim(arrData(6)))
 				r("ALERGENY") = Trim(arrData(7))
 				dt.Rows.Add(r)
 			End If
 			strData = inputStream.ReadLine
 		End While
-		inputStream.Close()
+		Catch ex As Exception
+			CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-mnuImportCSV_Click"))
+			err = True
+		Finally
+			inputStream.Close()
+		End Try
+		If err = True Then Exit Sub
 		err = False
 		Dim op As New OSJedalnyListokOp
 		op.TableName = "osJedalnyListok"
