@@ -180,7 +180,7 @@ Public Class frmOSJedalnyListokDetail
             .KodDruhStrava = eDruh.tbText
             .CisloJedlaJL = eCislo.Text
             .PopisJL = ePopis.Text
-            .Vaha = eVaha.Text
+            .Vaha = eVaha.tbText
             .Alergeny = eAlergeny.tbText
             .ObjedCasJL = eObjCas.TimeValue
             .ObjedDenJL = cboObjDen.SelectedValue
