@@ -191,6 +191,9 @@ Public Class frmOSObjednavanie
     Private Function ZobrazJedalnyListok() As Boolean
         WriteStravaLogFile("ZJL---")
         ' Removes the previous week's labels and cells before adding new ones.
+        For k As Integer = pnlArea.Controls.Count - 1 To 0 Step -1
+            pnlArea.Controls(k).Dispose()
+        Next
         pnlArea.Controls.Clear()
 
         Try
@@ -544,7 +547,7 @@ Public Class frmOSObjednavanie
         ' not 1, the form shows a message and closes.
         If Not mPaint1x Then
             mPaint1x = True
-            If mLocalDBConn.GetStateConn = 1 Then
+            If mLocalDBConn IsNot Nothing AndAlso mLocalDBConn.GetStateConn = 1 Then
                 WriteStravaLogFile("OB Paint2")
                 ZobrazJedalnyListok()
                 cmdZrus.Focus()
@@ -691,7 +694,8 @@ Public Class frmOSObjednavanie
     ''' Disposes only the day cells. Labels are left for the next Controls.Clear.
     ''' </summary>
     Private Sub UvolnControl()
-        For Each con As Control In pnlArea.Controls
+        For i As Integer = pnlArea.Controls.Count - 1 To 0 Step -1
+            Dim con As Control = pnlArea.Controls(i)
             If TypeOf con Is ControlLib.ucObjDen Then
                 con.Dispose()
             End If
@@ -700,7 +704,7 @@ Public Class frmOSObjednavanie
 
     Private Sub frmOSObjednavanie_FormClosing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.FormClosing
         ' Closes the connection used by the cells' detail dialog and by saving.
-        mLocalDBConn.CloseConnection()
+        If mLocalDBConn IsNot Nothing Then mLocalDBConn.CloseConnection()
         UvolnControl()
         MyBase.Dispose()
 
