@@ -426,7 +426,7 @@ Public Class frmOSObjednavky
 
             Return s
         Else
-            Return CelyObjekt.ITEM("OsCisloZmeny") & ""
+            Return ""
         End If
 
     End Function
@@ -1076,6 +1076,7 @@ Public Class frmOSObjednavky
             End If
             frm.Init()
             frm.ShowDialog(Me)
+            frm.Dispose()
             frm = Nothing
             ' Totals are reloaded after the dialog closes so the issued quantities reflect what
             ' was just entered.
@@ -1090,6 +1091,7 @@ Public Class frmOSObjednavky
         frm.IDObj = -1
         frm.Init()
         frm.ShowDialog(Me)
+        frm.Dispose()
         MyCisAndControlRefresh()
     End Sub
 
