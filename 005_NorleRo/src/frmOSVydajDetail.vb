@@ -46,7 +46,13 @@ Public Class frmOSVydajDetail
         ' Lowering is checked only for an existing order, and by at most the amount already handed
         ' out: with 3 handed out, lowering by 5 is refused before anything is saved.
         If IDObj > 0 And Not pmVydaj.KladnaHodnota Then
-            If MnozstvoUzVydane < CInt(eMnozstvo.tbText) Then
+            Dim zadane As Integer = 0
+            Try
+                zadane = CInt(eMnozstvo.tbText)
+            Catch ex As Exception
+                ' An unreadable quantity is reported by the conversion in the save below.
+            End Try
+            If MnozstvoUzVydane < zadane Then
                 MsgBox("Zníženie množstva vydaných jedál môže byť maximálne o " & MnozstvoUzVydane, MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
