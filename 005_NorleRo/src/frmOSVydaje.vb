@@ -439,9 +439,9 @@ Public Class frmOSVydaje
         Dim oid As Integer
         Cursor.Current = Cursors.WaitCursor
         If mCisM.cisDataTable.Rows.Count > 0 Then
-            ' The IDObj of the current row is kept so the grid can be moved back to it after the
+            ' The IDVyd of the current row is kept so the grid can be moved back to it after the
             ' reload. With an empty table oid stays 0.
-            oid = CType(Me.gridMennyPrehlad.CurrentObject.Row.item("IDObj"), System.Int32)
+            oid = CType(Me.gridMennyPrehlad.CurrentObject.Row.item("IDVyd"), System.Int32)
         End If
 
         MyCisAndControlRefresh()
