@@ -75,6 +75,7 @@ Public Class frmObd
 
         ' January steps back to December of the previous year.
         If Mesiac = 1 Then
+            If cboRok.FindStringExact(CStr(Rok - 1)) < 0 Then Exit Sub
             Mesiac = 12
             Rok -= 1
         Else
