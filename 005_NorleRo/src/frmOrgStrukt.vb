@@ -28,7 +28,7 @@ Public Class frmOrgStrukt
     Private mPaintPrvyKrat As Boolean = True
     Private mColSearchName As String
     Private mSearchValue As String
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mSavePoint As String = "frmOrgStrukt"
     Private mExistujeSavePoint As Boolean
 
@@ -301,6 +301,7 @@ Public Class frmOrgStrukt
 
         If Not FrmMakeTransSavePoint() Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -333,6 +334,7 @@ Public Class frmOrgStrukt
             ' If the commit fails, the grid is not refreshed and the edit state is left as it is.
             If Not FrmTransCommit() Then
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                pokracuj = False
                 Exit Sub
             End If
         End If
@@ -699,13 +701,14 @@ Public Class frmOrgStrukt
     End Function
 
     ''' <summary>
-    ''' Returns False without calling the connection when no transaction number is held. Unlike the
-    ''' rollback, a commit does not reset mTransNumber.
+    ''' Returns False without calling the connection when no transaction number is held. Like the
+    ''' rollback, a commit resets mTransNumber to -1.
     ''' </summary>
     Private Function FrmTransCommit() As Boolean
         If mTransNumber <= -1 Then Exit Function
         Try
             dbConn.TransCommit(mTransNumber)
+            mTransNumber = -1
             FrmTransCommit = True
         Catch ex As CDSException
             CGlobalFrm.MessageException(ex)
@@ -832,6 +835,7 @@ Public Class frmOrgStrukt
             netBrowseDetail1.SetGridPosition(0)
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         End If
+        f.Dispose()
     End Sub
 
     Private Sub mnuZmenaKodu_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuZmenaKodu.Click
@@ -860,6 +864,7 @@ Public Class frmOrgStrukt
             If frm.ShowDialog(Me) = DialogResult.OK Then
                 If Not FrmTransCommit() Then
                     FrmTransRollBack()
+                    frm.Dispose()
                     Exit Sub
                 End If
                 ' vymazanie cache objektu
@@ -873,6 +878,7 @@ Public Class frmOrgStrukt
             Else
                 FrmTransRollBack()
             End If
+            frm.Dispose()
             frm = Nothing
         End If
 
@@ -912,6 +918,7 @@ Public Class frmOrgStrukt
         If frm.Init() Then
             frm.ShowDialog(Me)
         End If
+        frm.Dispose()
         frm = Nothing
     End Sub
 
