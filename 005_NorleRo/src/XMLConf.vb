@@ -167,6 +167,7 @@ Public Class XMLConf
 		Else
 			nod.RemoveAll()
 			nod.ParentNode.RemoveChild(nod)
+			Return True
 		End If
 		Return False
 	End Function
@@ -180,6 +181,7 @@ Public Class XMLConf
 	Public Sub CreateNewConf()
 		' Throws if the document already has a root element.
 		doc.AppendChild(doc.CreateElement("cfg"))
+		root = doc.DocumentElement
 	End Sub
 
 End Class
