@@ -244,7 +244,7 @@ Public Class CPrintUzavDZ9
 
     Private Function JeDalsiZam() As Boolean
         For ii As Integer = mItmZam To mTableSumarUzav.Rows.Count - 1
-            If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(ii)("OsCislo") & "'").Length = 1 Then
+            If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(ii)("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                 Return True
             End If
         Next
@@ -280,9 +280,9 @@ Public Class CPrintUzavDZ9
 
     ''' <summary>
     ''' Called once per sheet. State survives between calls in mItmZam, mItmDennyPrehlad,
-    ''' mItmSumarPrerus and mCisloStrany, so each call resumes where the last one stopped. Every
-    ''' selected employee finishes on their own sheet: after the signature block the method sets
-    ''' HasMorePages and returns rather than drawing the next employee below.
+    ''' mItmSumarPrerus, mCisloStrany and the Static column totals, so each call resumes where the
+    ''' last one stopped. Every selected employee finishes on their own sheet: after the signature
+    ''' block the method sets HasMorePages and returns rather than drawing the next employee below.
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim mItmPocetRiadkov As Integer
@@ -298,13 +298,13 @@ Public Class CPrintUzavDZ9
         Dim datumstr As String
         Dim TextOutput As String
         Dim draw As Boolean
-        Dim SumaOdpracUzav As Decimal
-        Dim SumaNadcasNeskor As Decimal
-        Dim SumaNadcas As Decimal
-        Dim SumaP3 As Decimal
-        Dim SumaP4 As Decimal
-        Dim SumaP5 As Decimal
-        Dim SumaP6 As Decimal
+        Static SumaOdpracUzav As Decimal
+        Static SumaNadcasNeskor As Decimal
+        Static SumaNadcas As Decimal
+        Static SumaP3 As Decimal
+        Static SumaP4 As Decimal
+        Static SumaP5 As Decimal
+        Static SumaP6 As Decimal
         Dim sumaCas As Integer
         Dim LineColor As SolidBrush
         Dim Sviatok As SolidBrush
@@ -420,20 +420,22 @@ Public Class CPrintUzavDZ9
 
         While mItmZam < mTableSumarUzav.Rows.Count
             draw = False
-            SumaNadcas = 0
-            SumaNadcasNeskor = 0
-            SumaOdpracUzav = 0
-            SumaP3 = 0
-            SumaP4 = 0
-            SumaP5 = 0
-            SumaP6 = 0
+            If mItmDennyPrehlad = 0 Then
+                SumaNadcas = 0
+                SumaNadcasNeskor = 0
+                SumaOdpracUzav = 0
+                SumaP3 = 0
+                SumaP4 = 0
+                SumaP5 = 0
+                SumaP6 = 0
+            End If
             ' A list in TableZam takes precedence. Otherwise an empty OsCislo prints everyone, and
             ' a given OsCislo prints only the matching employee. Rows that are not selected are
             ' passed over within the same call.
             If mPrintTableZam IsNot Nothing Then
                 ' Exactly one match is required, so an employee listed twice in TableZam is not
                 ' printed.
-                If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "'").Length = 1 Then
+                If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                     draw = True
                 End If
             ElseIf mPrintOsCislo = "" Then
@@ -446,7 +448,7 @@ Public Class CPrintUzavDZ9
                 ' mDrDennyPrehlad across sheets. mItmDennyPrehlad is the position within that
                 ' array.
                 If mItmDennyPrehlad = 0 Then
-                    mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "" & "'")
+                    mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'")
                 End If
 
 
@@ -582,10 +584,12 @@ Public Class CPrintUzavDZ9
                     e.Graphics.DrawString(TextOutput, mFontUdajovDennyPrehlad, Brushes.Black, VratXZarovnanieVpravo(mXDennyPrehladpalc(4), mWDennyPrehladpalc(4), e.Graphics, mFontUdajovDennyPrehlad, TextOutput), RiadokTabulky + LineHeightPodHlavickou)
                     ' bPlus reports the sign of the carried-over balance. When it is False the
                     ' seconds are negated, so a deficit reduces the running accounted total.
-                    If bPlus Then
-                        SumaOdpracUzav = StringToSek(VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasMinMesiac") & "", bPlus))
-                    Else
-                        SumaOdpracUzav = StringToSek(VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasMinMesiac") & "", bPlus)) * -1
+                    If mItmDennyPrehlad = 0 Then
+                        If bPlus Then
+                            SumaOdpracUzav = StringToSek(VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasMinMesiac") & "", bPlus))
+                        Else
+                            SumaOdpracUzav = StringToSek(VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasMinMesiac") & "", bPlus)) * -1
+                        End If
                     End If
                 End If
                 ' Only the date, accounted, worked and right-edge lines are drawn for this row.
@@ -811,7 +815,7 @@ Public Class CPrintUzavDZ9
                 e.Graphics.DrawString(TextOutput, mFontUdajovDennyPrehlad, Brushes.Black, VratXZarovnanieVpravo(mXDennyPrehladpalc(11), mWDennyPrehladpalc(11), e.Graphics, mFontUdajovDennyPrehlad, TextOutput), RiadokTabulky + LineHeightPodHlavickou)
                 ' Only the first matching summary row for each code is shown. A missing code
                 ' leaves the cell blank.
-                sFilter = " OsCislo = '" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "' AND KodPrerus='P7'"
+                sFilter = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "' AND KodPrerus='P7'"
                 mDrSumarPrerus = mTableSumarUzavPrer.Select(sFilter)
                 If mDrSumarPrerus.Length > 0 Then
                     TextOutput = Vystup(mDrSumarPrerus(0)("DlzkaUzavPrer") & "", True)
@@ -826,19 +830,19 @@ Public Class CPrintUzavDZ9
                 TextOutput = Vystup(SekToString(CLng(SumaP6)), True)
                 e.Graphics.DrawString(TextOutput, mFontUdajovDennyPrehlad, Brushes.Black, VratXZarovnanieVpravo(mXDennyPrehladpalc(16), mWDennyPrehladpalc(16), e.Graphics, mFontUdajovDennyPrehlad, TextOutput), RiadokTabulky + LineHeightPodHlavickou)
 
-                sFilter = " OsCislo = '" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "' AND KodPrerus='P1'"
+                sFilter = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "' AND KodPrerus='P1'"
                 mDrSumarPrerus = mTableSumarUzavPrer.Select(sFilter)
                 If mDrSumarPrerus.Length > 0 Then
                     TextOutput = Vystup(mDrSumarPrerus(0)("DlzkaUzavPrer") & "", True)
                     e.Graphics.DrawString(TextOutput, mFontUdajovDennyPrehlad, Brushes.Black, VratXZarovnanieVpravo(mXDennyPrehladpalc(17), mWDennyPrehladpalc(17), e.Graphics, mFontUdajovDennyPrehlad, TextOutput), RiadokTabulky + LineHeightPodHlavickou)
                 End If
-                sFilter = " OsCislo = '" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "' AND KodPrerus='P2'"
+                sFilter = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "' AND KodPrerus='P2'"
                 mDrSumarPrerus = mTableSumarUzavPrer.Select(sFilter)
                 If mDrSumarPrerus.Length > 0 Then
                     TextOutput = Vystup(mDrSumarPrerus(0)("DlzkaUzavPrer") & "", True)
                     e.Graphics.DrawString(TextOutput, mFontUdajovDennyPrehlad, Brushes.Black, VratXZarovnanieVpravo(mXDennyPrehladpalc(18), mWDennyPrehladpalc(18), e.Graphics, mFontUdajovDennyPrehlad, TextOutput), RiadokTabulky + LineHeightPodHlavickou)
                 End If
-                sFilter = " OsCislo = '" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "' AND KodPrerus='O07'"
+                sFilter = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "' AND KodPrerus='O07'"
                 mDrSumarPrerus = mTableSumarUzavPrer.Select(sFilter)
                 If mDrSumarPrerus.Length > 0 Then
                     TextOutput = Vystup(mDrSumarPrerus(0)("DlzkaUzavPrer") & "", True)
@@ -851,25 +855,25 @@ Public Class CPrintUzavDZ9
                 e.Graphics.DrawString(TextOutput, mFontUdajovDennyPrehlad, Brushes.Black, VratXZarovnanieVpravo(mXDennyPrehladpalc(6), mWDennyPrehladpalc(6), e.Graphics, mFontUdajovDennyPrehlad, TextOutput), RiadokTabulky + LineHeightPodHlavickou)
                 TextOutput = Vystup(mTableSumarUzav.Rows(mItmZam).Item("NadcasPreplat3") & "", True)
                 e.Graphics.DrawString(TextOutput, mFontUdajovDennyPrehlad, Brushes.Black, VratXZarovnanieVpravo(mXDennyPrehladpalc(7), mWDennyPrehladpalc(7), e.Graphics, mFontUdajovDennyPrehlad, TextOutput), RiadokTabulky + LineHeightPodHlavickou)
-                sFilter = " OsCislo = '" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "' AND KodPrerus='P3'"
+                sFilter = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "' AND KodPrerus='P3'"
                 mDrSumarPrerus = mTableSumarUzavPrer.Select(sFilter)
                 If mDrSumarPrerus.Length > 0 Then
                     TextOutput = Vystup(mDrSumarPrerus(0)("DlzkaUzavPrer") & "", True)
                     e.Graphics.DrawString(TextOutput, mFontUdajovDennyPrehlad, Brushes.Black, VratXZarovnanieVpravo(mXDennyPrehladpalc(13), mWDennyPrehladpalc(13), e.Graphics, mFontUdajovDennyPrehlad, TextOutput), RiadokTabulky + LineHeightPodHlavickou)
                 End If
-                sFilter = " OsCislo = '" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "' AND KodPrerus='P4'"
+                sFilter = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "' AND KodPrerus='P4'"
                 mDrSumarPrerus = mTableSumarUzavPrer.Select(sFilter)
                 If mDrSumarPrerus.Length > 0 Then
                     TextOutput = Vystup(mDrSumarPrerus(0)("DlzkaUzavPrer") & "", True)
                     e.Graphics.DrawString(TextOutput, mFontUdajovDennyPrehlad, Brushes.Black, VratXZarovnanieVpravo(mXDennyPrehladpalc(14), mWDennyPrehladpalc(14), e.Graphics, mFontUdajovDennyPrehlad, TextOutput), RiadokTabulky + LineHeightPodHlavickou)
                 End If
-                sFilter = " OsCislo = '" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "' AND KodPrerus='P5'"
+                sFilter = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "' AND KodPrerus='P5'"
                 mDrSumarPrerus = mTableSumarUzavPrer.Select(sFilter)
                 If mDrSumarPrerus.Length > 0 Then
                     TextOutput = Vystup(mDrSumarPrerus(0)("DlzkaUzavPrer") & "", True)
                     e.Graphics.DrawString(TextOutput, mFontUdajovDennyPrehlad, Brushes.Black, VratXZarovnanieVpravo(mXDennyPrehladpalc(15), mWDennyPrehladpalc(15), e.Graphics, mFontUdajovDennyPrehlad, TextOutput), RiadokTabulky + LineHeightPodHlavickou)
                 End If
-                sFilter = " OsCislo = '" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "' AND KodPrerus='P6'"
+                sFilter = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "' AND KodPrerus='P6'"
                 mDrSumarPrerus = mTableSumarUzavPrer.Select(sFilter)
                 If mDrSumarPrerus.Length > 0 Then
                     TextOutput = Vystup(mDrSumarPrerus(0)("DlzkaUzavPrer") & "", True)
@@ -910,7 +914,7 @@ Public Class CPrintUzavDZ9
                 ' mItmSumarPrerus stays 0 until this employee's list has been drawn.
                 If mItmSumarPrerus = 0 Then
                     Dim RiadkovPreclip As Integer
-                    sFilter = " OsCislo = '" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "' and KodPrerus NOT IN ('P1','P2','P3','P4','P5','P6','P7','O07')"
+                    sFilter = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "' and KodPrerus NOT IN ('P1','P2','P3','P4','P5','P6','P7','O07')"
                     mDrSumarPrerus = mTableSumarUzavPrer.Select(sFilter, "PoradCislo ASC")
                     mItmPocetRiadkov = mDrSumarPrerus.Length
                     If PrintDocument1.DefaultPageSettings.Landscape Then
@@ -953,10 +957,10 @@ Public Class CPrintUzavDZ9
 
                     If IsFirstPage Then
                         If RiadkovPreclip > 0 Then
-                            ' Splits the printable paper width evenly into cells. Example: width
+                            ' Splits the printable page width evenly into cells. Example: width
                             ' 827 with margins of 50 and 50 in portrait gives 727 \ 2 = 363. Each
                             ' value sits 60 units left of its cell's right edge.
-                            Dim xSirkaPrerus As Integer = (PrintDocument1.DefaultPageSettings.PaperSize.Width - xPageLeftMarginPos - xPageRightMarginPos) \ mPocetPrerusVRiadku
+                            Dim xSirkaPrerus As Integer = mPageWidth \ mPocetPrerusVRiadku
                             RiadokTabulky = RiadokTabulky + 4
                             Dim inx As Integer = 1
                             For i As Integer = 1 To mItmPocetRiadkov
@@ -993,6 +997,7 @@ Public Class CPrintUzavDZ9
                 ' The signature block uses fixed x positions of 200 and 50, not offsets from the
                 ' left margin.
                 e.Graphics.DrawString("Podpisy", fRozpis, Brushes.Black, 200, RiadokTabulky + LineHeightPodHlavickou)
+                fRozpis.Dispose()
 
                 RiadokTabulky = RiadokTabulky + LineHeightHlavicky + LineHeightHlavicky
                 e.Graphics.DrawString("Zamestnanec:", mFontUdajovDennyPrehlad, Brushes.Black, 50, RiadokTabulky + LineHeightPodHlavickou)
@@ -1160,7 +1165,9 @@ Public Class CPrintUzavDZ9
         Top = PrintDocument1.DefaultPageSettings.Margins.Top
         ' Reads the logo from the LOGO folder under the startup path on every drawn page and draws
         ' it at 250 × 53. Image.FromFile throws when the file is missing.
-        G.DrawImage(Image.FromFile(Application.StartupPath & "\LOGO\logo.png"), OdlLeft, Top, 250, 53)
+        Using imgLogo As Image = Image.FromFile(Application.StartupPath & "\LOGO\logo.png")
+            G.DrawImage(imgLogo, OdlLeft, Top, 250, 53)
+        End Using
     End Sub
 
 
