@@ -214,7 +214,7 @@ Public Class frmDochZamTlacZozPrer1
         Dim row As DataRow
 
         ' A code already in the list is skipped, so multi-select cannot add duplicates.
-        If TableZoznam.Select("KodPrerus='" & frmP.VybranyObjekt.KodPrerus & "'").Length = 0 Then
+        If TableZoznam.Select("KodPrerus='" & Replace(frmP.VybranyObjekt.KodPrerus & "", "'", "''") & "'").Length = 0 Then
             row = TableZoznam.NewRow
             row("KodPrerus") = frmP.VybranyObjekt.KodPrerus
             row("SkratkaPrerus") = frmP.VybranyObjekt.SkratkaPrerus
