@@ -278,7 +278,7 @@ Public Class frmDochZamTlacZozPrer2
     Private Sub frmP_OnVybranyZaznam() Handles frmP.OnVybranyZaznam
         Dim noverow As DataRow
 
-        If TableZoznam.Select("KodPrerus='" & frmP.VybranyObjekt.KodPrerus & "'").Length = 0 Then
+        If TableZoznam.Select("KodPrerus='" & Replace(frmP.VybranyObjekt.KodPrerus & "", "'", "''") & "'").Length = 0 Then
             noverow = TableZoznam.NewRow()
 
             noverow("KodPrerus") = frmP.VybranyObjekt.KodPrerus
