@@ -1,5 +1,6 @@
 Imports NorleRo
 Imports System.Drawing.Printing
+Imports System.Windows.Forms
 
 ''' <summary>
 ''' The print reports laid out as the preview does it (PreviewPrintController, no printer and no
@@ -70,6 +71,72 @@ Public Class TlacTests
         doc.Print()
         gl.CloseDBConnection()
         Assert.Equal({den1, den1, den2}, dni)
+    End Sub
+
+    ' Tlač dochádzky, the layouts by day (14, 20, 21, 23) for one employee, T-B, whose colleague
+    ' comes first on each date: only T-B's rows, each date on its first row, and one total row
+    <Fact>
+    Public Sub ZostavyPodlaDni_LenVybranyZamestnanec()
+        Dim gl = Start()
+        gl.NacitajDBNastavenia()
+        gl.Nastavenia.SuborConfigXMLApp = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(gl.Nastavenia.SuborConfigXMLApp, "<cfg />")
+        Dim d1 As New Date(2031, 3, 3), d2 As New Date(2031, 3, 4)
+        Dim f As New frmDochZamTlac With {.ObdobieOd = d1, .ObdobieDo = d2, .OsCislo = "T-B", .mStlpecPreOdprac = "Odprac",
+                                          .mTableDennyPrehlad = New DataTable, .mTableSumarDoch = New DataTable, .mDochZam = New CalriTro.DochZam}
+        ' the worked time is read at position 15
+        For Each c In {"Datum", "OsCislo", "Prichod", "Odchod", "Fond", "Odprac", "NeodpracBezZapoc", "PripocitaneKOdpr", "PM", "S9", "S10", "S11", "S12", "S13", "S14", "S15"}
+            f.mTableDennyPrehlad.Columns.Add(c)
+        Next
+        For Each den In {d1, d2}
+            For Each os In {"T-A", "T-B"}
+                f.mTableDennyPrehlad.Rows.Add(den.ToShortDateString, os, "07:00", "15:00", "08:00", "08:00", "", "", "", "", "", "", "", "", "", "08:00")
+            Next
+        Next
+        f.mDochZam.mIndexColPrerusDennyPrehlad = f.mTableDennyPrehlad.Columns.Count
+        For Each c In {"OsCislo", "Fond", "OdpracovaneSum", "RozdielSum"}
+            f.mTableSumarDoch.Columns.Add(c)
+        Next
+        f.mTableSumarDoch.Rows.Add("T-A", "16:00", "16:00", "")
+        f.mTableSumarDoch.Rows.Add("T-B", "16:00", "16:00", "")
+
+        ' the preview hands over the table of its print class (the document's PrintPage handler); the
+        ' other dialogs are confirmed
+        Dim tabulka As DataTable = Nothing
+        Dim obsluha As New Timer With {.Interval = 200}
+        AddHandler obsluha.Tick, Sub()
+                                     For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                         If Not o.Visible OrElse Not o.Modal Then Continue For
+                                         If TypeOf o Is PrintPreviewDialog Then
+                                             Dim zostava = CType(GetType(PrintDocument).GetField("PrintPage", Skryte).GetValue(CType(o, PrintPreviewDialog).Document), [Delegate]).Target
+                                             tabulka = CType(Pole(zostava, "xTableShow"), DataTable)
+                                             o.Close()
+                                         Else
+                                             o.DialogResult = DialogResult.OK
+                                         End If
+                                     Next
+                                 End Sub
+        Dim tlac = Function(index As Integer) As DataTable
+                       tabulka = Nothing
+                       GetType(frmDochZamTlac).GetMethod("TlacZostavy", Skryte).Invoke(f, New Object() {"T-B", index})
+                       Return tabulka
+                   End Function
+        Try
+            obsluha.Start()
+            For Each index In {14, 23}
+                Dim riadky = tlac(index).Select()
+                Assert.Equal({"T-B", "T-B"}, riadky.Select(Function(r) CStr(r("OsCislo"))).ToArray)
+                Assert.Equal({d1.ToShortDateString, d2.ToShortDateString}, riadky.Select(Function(r) CStr(r("Datum"))).ToArray)
+            Next
+            For Each index In {20, 21}
+                Assert.Equal(1, tlac(index).Select("SUMAR = 'S'").Length)
+            Next
+        Finally
+            obsluha.Stop()
+            f.Dispose()
+            IO.File.Delete(gl.Nastavenia.SuborConfigXMLApp)
+            gl.CloseDBConnection()
+        End Try
     End Sub
 
     ' prints n rows through CPrintDZ2 and returns the row index reached at the end of each page
