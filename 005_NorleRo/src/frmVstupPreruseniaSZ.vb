@@ -1312,6 +1312,9 @@ Public Class frmVstupPreruseniaSZ
                             NetBrowseDet1.GridFocus()
                         End If
                         Cursor.Current = Cursors.Default
+                    Else
+                        FrmTransRollBack()
+                        Cursor.Current = Cursors.Default
                     End If
                 End With
                 ' Always False here, so the standard single-row edit does not also open after the
