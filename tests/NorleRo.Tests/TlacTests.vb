@@ -139,6 +139,55 @@ Public Class TlacTests
         End Try
     End Sub
 
+    ' Prerušenia > Tlač with pages 1 to 2 of a longer list chosen in the printer dialog: the job
+    ' ends after page 2 and no page cancels it (a cancelled page aborts the whole spooled job)
+    <Fact>
+    Public Sub VstupPrerusenia_RozsahStran_KonciBezZrusenia()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        Dim f As New frmVstupPrerusenia
+        Dim t As Type = GetType(frmVstupPrerusenia)
+        Dim zoznam As New DataTable
+        For Each stlpec In {"IDVstup", "OsCislo", "PriezviskoMeno", "KodSposobSnim", "NazovPrerus"}
+            zoznam.Columns.Add(stlpec)
+        Next
+        zoznam.Columns.Add("VstupDat", GetType(Date))
+        zoznam.Columns.Add("VstupCas", GetType(Date))
+        For i As Integer = 1 To 200
+            zoznam.Rows.Add(i, "T-1", "Test", "M", "Príchod", New Date(2026, 3, 2), New Date(1899, 12, 30, 8, 0, 0))
+        Next
+        t.GetField("mTableM", Skryte).SetValue(f, zoznam)
+        Dim g As Object = GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main").GetField("Global").GetValue(Nothing)
+        For Each p In {"mFontUdajov:gFontUdajovA8", "mFontHlavUdajov:gFontHlavUdajovA8B", "mFontHlavZostavy:gFontHlavZostavy",
+                       "mFontNadpis1Zostavy:gFontNadpis1Zostavy", "mFontHlavVlastnik:gFontHlavVlastnik"}
+            t.GetField(p.Split(":"c)(0), Skryte).SetValue(f, Pole(g, p.Split(":"c)(1)))
+        Next
+        t.GetField("mNadpis1Zostavy", Skryte).SetValue(f, "Prehľad prerušení")
+        Dim doc As PrintDocument = CType(Pole(f, "PrintDocument1"), PrintDocument)
+        doc.DefaultPageSettings.Landscape = True
+        With doc.DefaultPageSettings
+            t.GetField("mPageWidth", Skryte).SetValue(f, .PaperSize.Height - .Margins.Left - .Margins.Right)
+            t.GetField("mPageHeight", Skryte).SetValue(f, .PaperSize.Width - .Margins.Top - .Margins.Bottom)
+        End With
+        ' the columns laid out as for the preview, then the range the printer dialog hands on
+        t.GetField("mZobrazeniePreview", Skryte).SetValue(f, True)
+        AddHandler doc.BeginPrint, Sub(s, e)
+                                       t.GetField("mZobrazeniePreview", Skryte).SetValue(f, False)
+                                       t.GetField("mTlacStrOd", Skryte).SetValue(f, 1)
+                                       t.GetField("mTlacStrDo", Skryte).SetValue(f, 2)
+                                   End Sub
+        Dim strany As New List(Of String)
+        AddHandler doc.PrintPage, Sub(s, e) strany.Add(t.GetField("mCisloStrany", Skryte).GetValue(f) & If(e.Cancel, " zrušená", ""))
+        Try
+            doc.PrintController = New PreviewPrintController
+            doc.Print()
+            Assert.Equal({"1", "2"}, strany)
+        Finally
+            f.Dispose()
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
     ' prints n rows through CPrintDZ2 and returns the row index reached at the end of each page
     Private Shared Function Stranky(ByVal n As Integer) As List(Of Integer)
         Dim zostava As New CPrintDZ2
