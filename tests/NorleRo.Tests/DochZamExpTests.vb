@@ -2,11 +2,13 @@ Imports NorleRo
 Imports System.Windows.Forms
 
 ''' <summary>
-''' Dochádzka › Export (frmDochZamExp) behind the licence check: a report picked in the list and
-''' confirmed as the user does, over the tables frmDochZam hands the form (filled here for two
-''' employees, 4 to 6 March 2030), against the SVYDO database of the SQL Server stand-in. The
-''' report's dialogs are answered and its workbook saved through the save dialog, then read back
-''' with ClosedXML. Needs a screen (xvfb-run).
+''' Dochádzka › Export (frmDochZamExp) behind the licence check, against the SVYDO database of the
+''' SQL Server stand-in, over the tables frmDochZam hands the form. Either a report is picked in the
+''' list and confirmed as the user does (two employees, 4 to 6 March 2030; its dialogs answered, its
+''' workbook saved through the save dialog and read back with ClosedXML), or the chosen template's
+''' table is built by the Export_ function that the form's VyberZostavyAExport calls for it (a list
+''' dialog confirmed with the list it loaded, a message box closed as soon as each shows). Needs a
+''' screen (xvfb-run).
 ''' </summary>
 Public Class DochZamExpTests
 
@@ -207,6 +209,275 @@ Public Class DochZamExpTests
             Assert.Equal({"04.03.2030"}, Stlpec(Zostava(f, 28), "Dátum"))
         Finally
             Koniec(f, gl)
+        End Try
+    End Sub
+
+
+    Private Const Prerusenie As String = "INSERT INTO dsPrerusenie (KodPrerus, NazovPrerus, SkratkaPrerus, PrichodAN, PrioritaAN, CelodenneAN, PrerusTerm, DalsiDen, TypPrerus, PracDoba, PoradCislo) VALUES (@p0, @p0, @p0, 0, 0, 0, 0, '0', @p1, '1', 900)"
+    Private Const Zamestnanec As String = "INSERT INTO dsZamestnanec (OsCislo, Priezvisko, Meno, DatNastup, AktivnyAN, SledNadcasAN, Tolerancia, AutDoplnanie, DovolenkaNarok, DovolenkaNarokMinRok) VALUES (@p0, @p1, 'Test', '20200101', 1, 0, 0, '0', 25, 0)"
+
+    ' the evaluation's tables hold times as text and the day as a date
+    Private Shared Function Tabulka(ParamArray stlpce() As String) As DataTable
+        Dim t As New DataTable
+        For Each s In stlpce
+            t.Columns.Add(s, If(s = "Datum", GetType(Date), GetType(String)))
+        Next
+        Return t
+    End Function
+
+    ' the export form with the period as frmDochZam's VyberZostavyAExport hands it over
+    Private Shared Function Formular(gl As CalriTro.CGlobalLibrary, od As Date, do_ As Date, sumar As DataTable) As frmDochZamExp
+        Dim f As New frmDochZamExp With {.ObdobieOd = od, .ObdobieDo = do_, .mTableSumarDoch = sumar, .aZam = New ArrayList, .OrgUtvar = "", .dbConn = gl.DBConnection}
+        f.mDochZam = New CalriTro.DochZam With {.KodStlpcaOdprac = "Odprac"}
+        f.mTableSumarPrer = Tabulka("OsCislo", "KodPrerus", "SumarPrerus")
+        f.mTableSumarPrer.PrimaryKey = {f.mTableSumarPrer.Columns(0), f.mTableSumarPrer.Columns(1)}
+        f.mDochZam.TableSumarPrer = f.mTableSumarPrer
+        f.mTableZoznamCD = Tabulka("OsCislo", "Datum", "Trvanie", "Prerusenie", "KodPrerus")
+        Return f
+    End Function
+
+    Private Shared Function Export(f As frmDochZamExp, meno As String, ParamArray argumenty() As Object) As Boolean
+        Return CBool(GetType(frmDochZamExp).GetMethod(meno, Skryte).Invoke(f, argumenty))
+    End Function
+
+    Private Shared Function Obsluha() As Timer
+        Dim t As New Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                   If Not o.Visible OrElse Not o.Modal Then Continue For
+                                   If TypeOf o Is AfrmOkZrusit Then o.DialogResult = DialogResult.OK Else o.Close()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    Private Shared Function Stlpec(t As DataTable, meno As String) As String()
+        Return t.Rows.Cast(Of DataRow).Select(Function(r) r(meno).ToString).ToArray
+    End Function
+
+    ' Export 30 for the one employee chosen: his row and his unit's sums, no colleague of the unit.
+    <Fact>
+    Public Sub Export30_JedenZamestnanec_JehoRiadokASuctyUtvaru()
+        Dim gl = Start()
+        Sql(gl, "DELETE FROM dsOrgStrukt WHERE KodOrg = 'T-EXO'")
+        Sql(gl, "INSERT INTO dsOrgStrukt (KodOrg, NazovOrg) VALUES ('T-EXO', 'Expedícia')")
+        Dim sumar = Tabulka("OsCislo", "PriezMeno", "KodOrg", "OdpracovaneSum", "RozdielSum", "Nadcas")
+        sumar.Rows.Add("T-EX1", "Prvý Test", "T-EXO", "168:00", "08:00", "02:30")
+        sumar.Rows.Add("T-EX2", "Druhý Test", "T-EXO", "150:00", "-10:00", "00:00")
+        Dim f = Formular(gl, #3/1/2031#, #3/31/2031#, sumar)
+        f.aZam.Add(New CalriTro.Zamestnanec With {.OsCislo = "T-EX1", .PriezMeno = "Prvý Test"})
+        f.aZam.Add(New CalriTro.Zamestnanec With {.OsCislo = "T-EX2", .PriezMeno = "Druhý Test"})
+        Dim dt As New DataTable
+        Try
+            Assert.True(Export(f, "Export_29", "T-EX1", dt))
+            Assert.Equal({"T-EX1", "", " "}, Stlpec(dt, "OsCislo"))
+            Assert.Equal({160D, 160D}, {CDec(dt.Rows(0)("Odpracovane")), CDec(dt.Rows(1)("Odpracovane"))})
+            Assert.Equal(2.5D, CDec(dt.Rows(1)("Nadcas")))
+        Finally
+            f.Dispose()
+            Sql(gl, "DELETE FROM dsOrgStrukt WHERE KodOrg = 'T-EXO'")
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
+    ' Export 61 with ZoznamPrerExport60 naming a single group of allowances (nothing after ";"):
+    ' count and amount of each, the employee's sum and the totals row.
+    <Fact>
+    Public Sub Export61_JednaSkupinaPriplatkov()
+        Dim gl = Start()
+        Dim povodny As String = ""
+        gl.ReadDBParam("ZoznamPrerExport60", povodny)
+        Dim upratat = Sub()
+                          Sql(gl, "DELETE FROM dsParam WHERE KodParam = 'ZoznamPrerExport60'")
+                          Sql(gl, "DELETE FROM dsInePriplCis WHERE InePriplKod = 'T-P60'")
+                          Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-EX1'")
+                      End Sub
+        upratat()
+        Sql(gl, "INSERT INTO dsParam (KodParam, HodnotaParam) VALUES ('ZoznamPrerExport60', 'T-P60')")
+        Sql(gl, "INSERT INTO dsInePriplCis (InePriplKod, InePriplText, InePriplParD1) VALUES ('T-P60', 'Stravné', 10)")
+        Sql(gl, Zamestnanec, "T-EX1", "Prvý")
+        Dim sumar = Tabulka("OsCislo", "PriezMeno")
+        sumar.Rows.Add("T-EX1", "Prvý Test")
+        Dim f = Formular(gl, #3/1/2031#, #3/31/2031#, sumar)
+        f.mTableSumarPripl = Tabulka("OsCislo", "InePriplKod", "InePriplHodn")
+        f.mTableSumarPripl.Rows.Add("T-EX1", "T-P60", "30")
+        Dim dt As New DataTable, adresy As DataTable = Nothing
+        CExportXlsTxt.VytvorTableAdresnychUdajov(adresy)
+        Try
+            Assert.True(Export(f, "Export_60", "", dt, adresy))
+            Assert.Equal({"T-EX1", ""}, Stlpec(dt, "OsCislo"))
+            For Each r As DataRow In dt.Rows
+                Assert.Equal({3D, 30D, 30D}, {CDec(r("T-P60_KS")), CDec(r("T-P60_EUR")), CDec(r("Spolu1"))})
+            Next
+        Finally
+            f.Dispose()
+            upratat()
+            If povodny <> "" Then Sql(gl, "INSERT INTO dsParam (KodParam, HodnotaParam) VALUES ('ZoznamPrerExport60', @p0)", povodny)
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
+    ' Export 45 lists every chosen employee, also one the evaluation gave no summary row.
+    <Fact>
+    Public Sub Export45_ZamestnanecBezSumaru()
+        Dim gl = Start()
+        Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-EX1'")
+        Sql(gl, Zamestnanec, "T-EX1", "Prvý")
+        Dim f = Formular(gl, #3/1/2031#, #3/31/2031#, Tabulka("OsCislo", "Fond", "OdpracovaneSum"))
+        f.aZam.Add(New CalriTro.Zamestnanec With {.OsCislo = "T-EX1"})
+        Dim dt As New DataTable
+        Try
+            Assert.True(Export(f, "Export_44", "", dt, False))
+            Assert.Equal({"T-EX1"}, Stlpec(dt, "OsCislo"))
+            Assert.Equal({"0", "0"}, {dt.Rows(0)("ODPRACOVANE") & "", dt.Rows(0)("AKTDOVD") & ""})
+        Finally
+            f.Dispose()
+            Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-EX1'")
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
+    ' Export 28 numbers the exported employees from 1.
+    <Fact>
+    Public Sub Export28_PoradoveCislaOdJednej()
+        Dim gl = Start()
+        gl.Nastavenia.SuborConfigXMLApp = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(gl.Nastavenia.SuborConfigXMLApp, "<cfg />")
+        Dim sumar = Tabulka("OsCislo", "PriezMeno", "NocnyPrip", "Nadcas", "MzZvSvSum", "OdpracovaneSum")
+        Dim f = Formular(gl, #3/3/2031#, #3/3/2031#, sumar)
+        f.mTableDennyPrehlad = Tabulka("OsCislo", "Datum", "Fond", "Odprac")
+        For Each oc In {"T-EX1", "T-EX2"}
+            sumar.Rows.Add(oc, oc, "", "", "", "08:00")
+            f.mTableDennyPrehlad.Rows.Add(oc, #3/3/2031#, "08:00", "08:00")
+        Next
+        Dim dt As New DataTable
+        Dim obsluhaOkien = Obsluha()
+        Try
+            Assert.True(Export(f, "Export_27", "", dt))
+            Assert.Equal({"1", "2"}, Stlpec(dt, "PC"))
+        Finally
+            obsluhaOkien.Stop()
+            f.Dispose()
+            IO.File.Delete(gl.Nastavenia.SuborConfigXMLApp)
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
+    ' The export's list of absences (frmDochZamExpZozPrer) offers in its picker both the transfer
+    ' and the system absences that the settings name (PrerusPrechod, PrerusStrSys).
+    <Fact>
+    Public Sub ZoznamPreruseni_PonukaPrechodAjStrSys()
+        Dim gl = Start()
+        gl.Nastavenia.SuborConfigXMLApp = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(gl.Nastavenia.SuborConfigXMLApp, "<cfg />")
+        gl.Nastavenia.PrerusPrechod = "T-PP"
+        gl.Nastavenia.PrerusStrSys = "T-SS"
+        Sql(gl, "DELETE FROM dsPrerusenie WHERE KodPrerus IN ('T-PP', 'T-SS')")
+        For Each kod In {"T-PP", "T-SS"}
+            Sql(gl, Prerusenie, kod, "3")
+        Next
+        ' the picker is read and closed as soon as it shows
+        Dim ponuka As New List(Of String)
+        Dim vyber As New Timer With {.Interval = 200}
+        AddHandler vyber.Tick, Sub()
+                                   For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                       If Not o.Visible OrElse Not TypeOf o Is frmPrerusenia Then Continue For
+                                       ponuka.AddRange(Stlpec(CType(Pole(o, "mTableM"), DataTable), "KodPrerus"))
+                                       o.Close()
+                                   Next
+                               End Sub
+        Dim zoznam As New frmDochZamExpZozPrer With {.TableZoznam = Tabulka("KodPrerus", "SkratkaPrerus", "NazovPrerus")}
+        Try
+            zoznam.Init(frmDochZamExpZozPrer.eModZoznam.Export)
+            vyber.Start()
+            GetType(frmDochZamExpZozPrer).GetMethod("netBrowseDetail1_OnVlozit", Skryte).Invoke(zoznam, Nothing)
+            Assert.Contains("T-PP", ponuka)
+            Assert.Contains("T-SS", ponuka)
+        Finally
+            vyber.Stop()
+            zoznam.Dispose()
+            Sql(gl, "DELETE FROM dsPrerusenie WHERE KodPrerus IN ('T-PP', 'T-SS')")
+            IO.File.Delete(gl.Nastavenia.SuborConfigXMLApp)
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
+    ' Export 59 (meal allowance) over a period that ends in the next month counts the working days
+    ' of that period.
+    <Fact>
+    Public Sub Export59_ObdobieCezKoniecMesiacaPracovneDni()
+        Dim gl = Start()
+        gl.Nastavenia.SuborConfigXMLApp = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(gl.Nastavenia.SuborConfigXMLApp, "<cfg />")
+        Dim sumar = Tabulka("OsCislo", "PriezMeno", "KodOrg", "Fond", "OdpracovaneSum", "OdpracNahradaSum",
+                              "NeodpracSvSum", "OdpracPracDniSum", "OdpracPpSoSum", "OdpracPpNeSum", "MzZvSvSum", "NadcasPracDni", "NocnyPrip",
+                              "NadcasMinMesiac", "AktUzavNadcPreplatSum", "AktUzavNadcCelkSum", "AktUzavNadcPrenosSum", "DovolDniAktMesiac", "DovolDniSum", "DovolDniZostSum")
+        sumar.Rows.Add("T-EX1", "Prvý Test")
+        Dim f = Formular(gl, #2/28/2031#, #3/3/2031#, sumar)
+        f.mTableSumarPrerUzav = Tabulka("OsCislo", "KodPrerus")
+        f.mTableDennyPrehlad = Tabulka("OsCislo", "Datum", "Sviatok", "Fond", "Odprac")
+        For Each d In {#2/28/2031#, #3/1/2031#, #3/2/2031#, #3/3/2031#}
+            f.mTableDennyPrehlad.Rows.Add("T-EX1", d, "0", "08:00", "08:00")
+        Next
+        Dim dt As New DataTable, adresy As DataTable = Nothing
+        CExportXlsTxt.VytvorTableAdresnychUdajov(adresy)
+        Dim obsluhaOkien = Obsluha()
+        Try
+            Assert.True(Export(f, "Export_58", "", dt, adresy))
+            Assert.Equal({"2"}, Stlpec(dt, "SOdpocetZal"))
+        Finally
+            obsluhaOkien.Stop()
+            f.Dispose()
+            IO.File.Delete(gl.Nastavenia.SuborConfigXMLApp)
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
+    ' Export 39 (meal vouchers from the previous month's closing): a day with two of the listed
+    ' absences, each leaving under 4:00 worked, takes one voucher, not two.
+    <Fact>
+    Public Sub Export39_DenSDvomaPreruseniamiOdpocitaJedenListok()
+        Dim gl = Start()
+        gl.Nastavenia.SuborConfigXMLApp = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(gl.Nastavenia.SuborConfigXMLApp, "<cfg />")
+        Dim upratat = Sub()
+                          Sql(gl, "DELETE FROM dsParam WHERE KodParam = 'ZoznamPrerExport38'")
+                          Sql(gl, "DELETE FROM dsPrerusenie WHERE KodPrerus IN ('T-SA', 'T-SB')")
+                          Sql(gl, "DELETE FROM dsDochZamA WHERE OsCislo = 'T-EX1'")
+                          Sql(gl, "DELETE FROM dsUzav WHERE OsCislo = 'T-EX1'")
+                          Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-EX1'")
+                      End Sub
+        upratat()
+        Dim povodny As String = ""
+        gl.ReadDBParam("ZoznamPrerExport38", povodny)
+        Sql(gl, "DELETE FROM dsParam WHERE KodParam = 'ZoznamPrerExport38'")
+        Sql(gl, "INSERT INTO dsParam (KodParam, HodnotaParam) VALUES ('ZoznamPrerExport38', 'T-SA|T-SB')")
+        For Each kod In {"T-SA", "T-SB"}
+            Sql(gl, Prerusenie, kod, "1")
+        Next
+        Sql(gl, Zamestnanec, "T-EX1", "Prvý")
+        Sql(gl, "INSERT INTO dsUzav (OsCislo, RokUzav, MesiacUzav, UzavDat, UzavOC) VALUES ('T-EX1', 2031, 2, '20310305', 'XXXXXX')")
+        Sql(gl, "INSERT INTO dsDochZamA (OsCislo, Datum, Sviatok, Fond, DobaPreDen, Odprac, NocnyPrip, ZoznamPrerus) VALUES ('T-EX1', '20310204', '0', '08:00', 'R', '06:00', '', 'T-SA;03:00|T-SB;03:00')")
+
+        Dim sumar = Tabulka("OsCislo", "PriezMeno")
+        sumar.Rows.Add("T-EX1", "Prvý Test")
+        Dim f = Formular(gl, #3/3/2031#, #3/4/2031#, sumar)
+        f.mTableDennyPrehlad = Tabulka("OsCislo", "Datum", "Sviatok")
+        f.mTableDennyPrehlad.Rows.Add("T-EX1", #3/3/2031#, "0")
+        f.mTableDennyPrehlad.Rows.Add("T-EX1", #3/4/2031#, "0")
+        Dim dt As New DataTable
+        Dim obsluhaOkien = Obsluha()
+        Try
+            Assert.True(Export(f, "Export_38", "", dt))
+            Assert.Equal({"1"}, Stlpec(dt, "PSL"))
+        Finally
+            obsluhaOkien.Stop()
+            f.Dispose()
+            upratat()
+            If povodny <> "" Then Sql(gl, "INSERT INTO dsParam (KodParam, HodnotaParam) VALUES ('ZoznamPrerExport38', @p0)", povodny)
+            IO.File.Delete(gl.Nastavenia.SuborConfigXMLApp)
+            gl.CloseDBConnection()
         End Try
     End Sub
 
