@@ -264,7 +264,7 @@ Public Class frmDochZamExpZozPrer46
     Private Sub frmPKD_OnVybranyZaznam() Handles frmPKD.OnVybranyZaznam
 
         ' A code already in the list is skipped, so picking it again does not add a duplicate.
-        If TableZoznamPrerKD.Select("KodPrerus='" & frmPKD.VybranyObjekt.KodPrerus & "'").Length = 0 Then
+        If TableZoznamPrerKD.Select("KodPrerus='" & Replace(frmPKD.VybranyObjekt.KodPrerus & "", "'", "''") & "'").Length = 0 Then
             Dim row As DataRow
             row = TableZoznamPrerKD.NewRow
             row.Item("KodPrerus") = frmPKD.VybranyObjekt.KodPrerus
@@ -281,7 +281,7 @@ Public Class frmDochZamExpZozPrer46
 
     Private Sub frmPO_OnVybranyZaznam() Handles frmPO.OnVybranyZaznam
 
-        If TableZoznamIneOdprac.Select("KodPrerus='" & frmPO.VybranyObjekt.KodPrerus & "'").Length = 0 Then
+        If TableZoznamIneOdprac.Select("KodPrerus='" & Replace(frmPO.VybranyObjekt.KodPrerus & "", "'", "''") & "'").Length = 0 Then
             Dim row As DataRow
             row = TableZoznamIneOdprac.NewRow
             row.Item("KodPrerus") = frmPO.VybranyObjekt.KodPrerus
