@@ -252,7 +252,7 @@ Public Class frmDochZamExpZozPrer59
         Dim row As DataRow
 
         ' A code already in the list is ignored, so picking it again adds no second row.
-        If Me.TableZoznamPrerKD.Select("KodPrerus='" & frmPKD.VybranyObjekt.KodPrerus & "'").Length = 0 Then
+        If Me.TableZoznamPrerKD.Select("KodPrerus='" & Replace(frmPKD.VybranyObjekt.KodPrerus & "", "'", "''") & "'").Length = 0 Then
 
             ' vlozil novu polozku do gridu
             row = Me.TableZoznamPrerKD.NewRow()
@@ -275,7 +275,7 @@ Public Class frmDochZamExpZozPrer59
     Private Sub frmPO_OnVybranyZaznam() Handles frmPO.OnVybranyZaznam
         Dim row As DataRow
 
-        If Me.TableZoznamIneOdprac.Select("KodPrerus='" & frmPO.VybranyObjekt.KodPrerus & "'").Length = 0 Then
+        If Me.TableZoznamIneOdprac.Select("KodPrerus='" & Replace(frmPO.VybranyObjekt.KodPrerus & "", "'", "''") & "'").Length = 0 Then
 
             ' vlozil novu polozku do gridu
             row = Me.TableZoznamIneOdprac.NewRow()
