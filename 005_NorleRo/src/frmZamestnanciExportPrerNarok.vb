@@ -185,7 +185,7 @@ Partial Public Class frmZamestnanciExportPrerNarok
     ''' </summary>
     Private Sub frmP_OnVybranyZaznam() Handles frmP.OnVybranyZaznam
         'ak sa uz take prerusanie v gride nenachadza tak pridam
-        If TableZoznam.Select("KodPrerus='" & frmP.VybranyObjekt.KodPrerus & "'").Length = 0 Then
+        If TableZoznam.Select("KodPrerus='" & Replace(frmP.VybranyObjekt.KodPrerus & "", "'", "''") & "'").Length = 0 Then
             'pridanie radku do gridu
             Dim drNew As DataRow
             drNew = TableZoznam.NewRow
