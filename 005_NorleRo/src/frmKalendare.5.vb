@@ -385,6 +385,7 @@ Partial Public Class frmKalendare
     ' transaction.
     If FrmMakeTransSavePoint() = False Then
       Cursor.Current = Cursors.Default
+      pokracuj = False
       Return
     End If
 
@@ -434,6 +435,8 @@ Partial Public Class frmKalendare
     End If
 
     If FrmTransCommit() = False Then
+      FrmTransRollBackToSave()
+      pokracuj = False
       Cursor.Current = Cursors.Default
       Exit Sub
     End If
