@@ -46,4 +46,37 @@ Public Class PamTests
         Assert.Equal(4 * 3600, CalriTro.HMTime.StringToSek(rozpis.Rows(1)("Sumar")))
     End Sub
 
+    ' Every interval row carries the absence's payroll code, which the interval lines of the export
+    ' write; here under the common rule (a run ends where the next day's value differs).
+    <Fact>
+    Public Sub IntervalyPrerusenia_KazdyIntervalNesieKodPAM()
+        Dim gl As New CalriTro.CGlobalLibrary
+        GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main").GetField("GlobalLib").SetValue(Nothing, gl)
+        gl.Nastavenia.NastaveniaPAM.PAMKodObd = "#"
+
+        Dim prerusenia As New DataTable
+        prerusenia.Columns.Add("KodPrerus", GetType(String))
+        prerusenia.Columns.Add("KodPAM", GetType(String))
+        prerusenia.Rows.Add("D", "#D01")
+        Dim dni As New DataTable
+        dni.Columns.Add("OsCislo", GetType(String))
+        dni.Columns.Add("Datum", GetType(DateTime))
+        dni.Columns.Add("Fond", GetType(String))
+        dni.Columns.Add("D", GetType(String))
+        dni.Rows.Add("7", #3/2/2026#, "08:00", "08:00")
+        dni.Rows.Add("7", #3/3/2026#, "08:00", "04:00")
+
+        Dim f As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmExportPAM))
+        Dim argumenty() As Object = {CalriTro.CPaM.TypPAM.SAPtxt, "7", prerusenia, dni, Nothing}
+        Dim vytvor = GetType(frmExportPAM).GetMethod("VytvorTableCielPrerusRozpis", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+        Dim ciel() As Object = {Nothing}
+        vytvor.Invoke(f, ciel)
+        argumenty(4) = ciel(0)
+        GetType(frmExportPAM).GetMethod("SpracujIntervalyPreruseniStd", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, argumenty)
+
+        Dim rozpis As DataTable = CType(argumenty(4), DataTable)
+        Assert.Equal(2, rozpis.Rows.Count)
+        Assert.Equal({"#D01", "#D01"}, rozpis.Rows.Cast(Of DataRow).Select(Function(r) r("KodPAM") & "").ToArray)
+    End Sub
+
 End Class
