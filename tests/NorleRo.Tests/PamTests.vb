@@ -79,4 +79,35 @@ Public Class PamTests
         Assert.Equal({"#D01", "#D01"}, rozpis.Rows.Cast(Of DataRow).Select(Function(r) r("KodPAM") & "").ToArray)
     End Sub
 
+    ' Hromadný export do PAM, tab of one employee with no employee listed: the confirm asks for an
+    ' employee and the dialog stays open, instead of failing on the missing row.
+    <Fact>
+    Public Sub ExportFilter_JednotlivecBezZamestnancaZiadaZamestnanca()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        Dim spravy As New List(Of String)
+        Dim zatvor As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler zatvor.Tick, Sub()
+                                    For Each o As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                        If o.Visible AndAlso o.Modal Then spravy.Add(o.GetType.Name) : o.Close()
+                                    Next
+                                End Sub
+        Dim f As New frmExportPAMFilter With {.Rok = 2031, .Mesiac = 3}
+        Try
+            zatvor.Start()
+            Assert.True(f.Init())
+            f.Show()
+            CType(Pole(f, "TabControl1"), Windows.Forms.TabControl).SelectedTab = CType(Pole(f, "TabInd"), Windows.Forms.TabPage)
+            CType(Pole(f, "TableZoznamZam"), DataTable).Clear()
+            Dim pokracuj() As Object = {True}
+            GetType(frmExportPAMFilter).GetMethod("frmExportPAMFilter_OnPotvrdClick", Skryte).Invoke(f, pokracuj)
+            Assert.False(CBool(pokracuj(0)))
+            Assert.Single(spravy)
+        Finally
+            zatvor.Stop()
+            f.Dispose()
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
 End Class
