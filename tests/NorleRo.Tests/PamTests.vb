@@ -110,4 +110,54 @@ Public Class PamTests
         End Try
     End Sub
 
+    ' A summary row whose employee is not among the exported employees (e.g. one gone since the
+    ' closing) is exported to the end, the employee listed without a name in the control listing.
+    <Fact>
+    Public Sub ExportPam_SumarBezZamestnancaDobehneDoKonca()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        Dim subor = IO.Path.Combine(IO.Path.GetTempPath(), "T-PAM-" & Guid.NewGuid.ToString("N") & ".txt")
+        ' the save dialog gets the file's path in place of the proposed name and is confirmed
+        Dim ulozit As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler ulozit.Tick, Sub()
+                                    For Each o As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                        If Not o.Visible OrElse Not o.Modal Then Continue For
+                                        Dim prvky As New List(Of Windows.Forms.Control) From {o}
+                                        For i As Integer = 0 To Integer.MaxValue
+                                            If i >= prvky.Count Then Exit For
+                                            prvky.AddRange(prvky(i).Controls.Cast(Of Windows.Forms.Control))
+                                        Next
+                                        For Each meno In prvky.OfType(Of Windows.Forms.ComboBox).Where(Function(c) c.Text = "03_2031ExportPaM.txt")
+                                            meno.Text = subor
+                                        Next
+                                        CType(o.AcceptButton, Windows.Forms.Button).PerformClick()
+                                    Next
+                                End Sub
+        Dim f As New frmExportPAM
+        Dim tabulka = Function(meno As String) As DataTable
+                          Dim a() As Object = {Nothing}
+                          GetType(frmExportPAM).GetMethod(meno, Skryte).Invoke(f, a)
+                          Return CType(a(0), DataTable)
+                      End Function
+        Try
+            ulozit.Start()
+            Dim sumar = tabulka("VytvorTableCielSum")
+            sumar.Rows.Add(sumar.NewRow)
+            sumar.Rows(0)("OsCislo") = "T-NIKTO"
+            Dim zamestnanci() As Object = {Nothing, "OsCislo = 'T-NIKTO'"}
+            GetType(frmExportPAM).GetMethod("VytvorNaplnTableCielTableZam", Skryte).Invoke(f, zamestnanci)
+            Dim argumenty() As Object = {CalriTro.CPaM.TypPAM.SoftipProfit, "", 3, 2031, sumar, tabulka("VytvorTableCielPrerusSum"),
+                                         tabulka("VytvorTableCielPriplSum"), zamestnanci(0),
+                                         tabulka("VytvorTableCielPrerusRozpis"), tabulka("VytvorTableCielRozpisKalendar"), False, "", "", ""}
+            Assert.True(CBool(GetType(frmExportPAM).GetMethod("ExportPam", Skryte).Invoke(f, argumenty)))
+            Assert.Equal(subor, argumenty(12))
+            Assert.Contains("T-NIKTO", CStr(argumenty(11)))
+        Finally
+            ulozit.Stop()
+            f.Dispose()
+            IO.File.Delete(subor)
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
 End Class
