@@ -232,7 +232,7 @@ Public Class frmPritomnostStat
 
     Private Sub frmO_OnVybranyZaznam() Handles frmO.OnVybranyZaznam
         ' A code already in the list is skipped, so repeated selection adds no duplicates.
-        If Me.TableZoznam.Select("KodOrg='" & Me.frmO.VybranyObjekt.KodOrg & "'").Length = 0 Then
+        If Me.TableZoznam.Select("KodOrg='" & Replace(Me.frmO.VybranyObjekt.KodOrg, "'", "''") & "'").Length = 0 Then
             Dim row As System.Data.DataRow
             row = Me.TableZoznam.NewRow()
             row("KodOrg") = Me.frmO.VybranyObjekt.KodOrg
