@@ -73,4 +73,35 @@ Public Class UzavNadcasTests
         End Try
     End Sub
 
+    ' Nadčasy of one employee (frmDochZamNadcas as frmDochZam hands it over): the period's -2:00 with
+    ' the previous month's 5:00 added goes into the closing as +3:00, the sign of the sum.
+    <Fact>
+    Public Sub PreniestDoUzavierky_ZnamienkoSuctuSMinulymMesiacom()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        Sql(gl, "DELETE FROM dsUzav WHERE OsCislo = 'T-UZS'")
+        Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-UZS'")
+        Sql(gl, "INSERT INTO dsZamestnanec (OsCislo, Priezvisko, Meno, DatNastup, AktivnyAN, SledNadcasAN, Tolerancia, AutDoplnanie, DovolenkaNarok, DovolenkaNarokMinRok) VALUES ('T-UZS', 'Súčtová', 'Eva', '20200101', 1, 0, 0, '0', 25, 0)")
+        Dim f As New frmDochZamNadcas With {.OsCislo = "T-UZS", .ZaciatokObd = New Date(2029, 11, 1), .Nadcas = "-2:00", .Rozdiel = "",
+                                            .ZamSledNadcas = False, .NadcasMinMesiac = "5:00", .NadcasPracDni = "", .NadcasPracPokoja = ""}
+        Try
+            Assert.True(f.Init("", ""))
+            f.Show()
+            Application.DoEvents()
+            CType(Pole(f, "cmdPreniestDoUzav"), Button).PerformClick()
+            Assert.Equal(3 * 3600, CalriTro.HMTime.StringToSek(CType(Pole(f, "eNadcasUzav"), ControlLib.netTimeBoxWC).TimeValue))
+            Assert.True(CType(Pole(f, "PMNadcasUzav"), ControlLib.netPMButton).KladnaHodnota)
+
+            CType(Pole(f, "cmdPotvrd"), Button).PerformClick()
+            Using cmd As New SqlClient.SqlCommand("SELECT NadcasUzav FROM dsUzav WHERE OsCislo = 'T-UZS' AND RokUzav = 2029 AND MesiacUzav = 11", gl.DBConnection.DBConnMSS)
+                Assert.Equal("03:00", cmd.ExecuteScalar() & "")
+            End Using
+        Finally
+            f.Close()
+            Sql(gl, "DELETE FROM dsUzav WHERE OsCislo = 'T-UZS'")
+            Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-UZS'")
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
 End Class
