@@ -134,7 +134,7 @@ Public Class CPrintDZ4
         ' -1 means all pages, so no page is filtered.
         If mTlacStrOd > -1 Then
             ' In preview every page is drawn. Only a real print with a range skips pages, and
-            ' Koniec ends the job once the page number passes mTlacStrDo.
+            ' Koniec is set once the page number passes mTlacStrDo.
             If Not mZobrazeniePreview Then
                 If mCisloStrany < mTlacStrOd Or mCisloStrany > mTlacStrDo Then
                     TestPagePrint = False
@@ -184,7 +184,6 @@ Public Class CPrintDZ4
         Vypisat = TestPagePrint(Koniec)
         If Koniec Then
             e.HasMorePages = False
-            ' Cancels the job once past the last requested page, so no blank pages are sent.
             e.Cancel = True
             Exit Sub
         End If
@@ -277,7 +276,7 @@ Public Class CPrintDZ4
                 ' 1000 = 950.
                 If mY > 0.95 * (mPageHeight + .Margins.Top) Then
                     If Vypisat Then
-                        e.HasMorePages = True
+                        e.HasMorePages = Not (mTlacStrOd > -1 AndAlso Not mZobrazeniePreview AndAlso mCisloStrany >= mTlacStrDo)
                         Exit Sub
                     Else
                         ' On a skipped page the next page number is tested here and layout
