@@ -492,8 +492,8 @@ Partial Public Class frmPritomnost
         lblRefreshCas.Left = Me.Width - 79
 
         'Centrovanie formulara 
-        Me.Left = (r.Width - Me.Width) \ 2
-        Me.Top = (r.Height - Me.Height) \ 2
+        Me.Left = r.Left + (r.Width - Me.Width) \ 2
+        Me.Top = r.Top + (r.Height - Me.Height) \ 2
 
         NetBrowseDetail1.SetLastColWidth()
     End Sub
@@ -1081,7 +1081,7 @@ Partial Public Class frmPritomnost
         Koniec = False
 
         ' Page ranges apply only to real printing. mTlacStrOd of -1 means all pages. Past
-        ' mTlacStrDo, Koniec ends the job.
+        ' mTlacStrDo, Koniec is set.
         If mTlacStrOd > -1 AndAlso Not mZobrazeniePreview Then ' Ak chce konkretne rozsah tlacit
             If (mCisloStrany < mTlacStrOd Or mCisloStrany > mTlacStrDo) Then TestPagePrint = False
             If mCisloStrany > mTlacStrDo Then Koniec = True
@@ -1130,7 +1130,6 @@ Partial Public Class frmPritomnost
 
         ' Fukncia ktora nam povie ci sa ma strana tlacit alebo nie
         Tisk = TestPagePrint(Koniec)
-        'Ak sme sa dostali za zadaný posledny list tlače, prerušime tlač.
         If Koniec = True Then
             e.HasMorePages = False
             e.Cancel = True
@@ -1278,7 +1277,6 @@ Partial Public Class frmPritomnost
                         mCisloStrany = mCisloStrany + 1
                         ' Fukncia ktora nam povie ci sa ma strana tlacit alebo nie
                         Tisk = TestPagePrint(Koniec)
-                        'Ak sme sa dostali za zadaný posledny list tlače, prerušime tlač.
                         If Koniec = True Then
                             e.HasMorePages = False
                             e.Cancel = True
@@ -1300,7 +1298,7 @@ Partial Public Class frmPritomnost
 
                     Else
                         'Ak je strana zaplnena, tak sa vyskakuje z cyklu
-                        e.HasMorePages = True
+                        e.HasMorePages = Not (mTlacStrOd > -1 AndAlso Not mZobrazeniePreview AndAlso mCisloStrany >= mTlacStrDo)
                         Return
                     End If
 
