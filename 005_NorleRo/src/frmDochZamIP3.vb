@@ -35,11 +35,11 @@ Public Class frmDochZamIP3
     Private Sub frmDochZam_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Me.Icon = CGlobalFrm.IconFrmMain()
 
-        ' Centers the form within the size of the first screen's working area. StartPosition is
+        ' Centers the form within the first screen's working area. StartPosition is
         ' Manual, so this placement is kept.
         Dim r As Rectangle = Screen.AllScreens(0).WorkingArea
-        Me.Left = (r.Width - Me.Width) \ 2
-        Me.Top = (r.Height - Me.Height) \ 2
+        Me.Left = r.Left + (r.Width - Me.Width) \ 2
+        Me.Top = r.Top + (r.Height - Me.Height) \ 2
         Cursor.Current = Cursors.WaitCursor
         mZobrazDoch = True
     End Sub
