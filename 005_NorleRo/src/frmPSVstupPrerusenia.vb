@@ -87,14 +87,14 @@ Public Class frmPSVstupPrerusenia
         Me.StartPosition = System.Windows.Forms.FormStartPosition.Manual
         Dim pom As Drawing.Rectangle = Windows.Forms.Screen.AllScreens(0).WorkingArea
         ' vycentrovat
-        Me.Left = (pom.Width - Me.Width) \ 2
+        Me.Left = pom.Left + (pom.Width - Me.Width) \ 2
         ' vycentrovat na Y
         If ZOknaPreruseni = True Then
             ' When opened from the interruptions window, the form is placed 10 pixels below the
             ' caller's LocY instead of being centered vertically.
             Me.Top = LocY + 10
         Else
-            Me.Top = (pom.Height - Me.Height) \ 2
+            Me.Top = pom.Top + (pom.Height - Me.Height) \ 2
         End If
 
         ' nastavit jazykovu verziu
