@@ -437,7 +437,7 @@ Public Class frmLogin
         opSQLaut.TabStop = True
         opWINaut.TabStop = True
         Me.Height = eLocXml.Top + eLocXml.Height + 25
-        Me.Top = (Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height - Me.Height) \ 2
+        Me.Top = Windows.Forms.Screen.PrimaryScreen.WorkingArea.Top + (Windows.Forms.Screen.PrimaryScreen.WorkingArea.Height - Me.Height) \ 2
         mNastavenie = True
     End Sub
     Private Sub cmdNastavenie_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNastavenie.Click
