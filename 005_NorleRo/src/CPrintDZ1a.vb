@@ -242,7 +242,7 @@ Public Class CPrintDZ1a
 
     Private Function JeDalsiZam() As Boolean
         For ii As Integer = mItmZam To mTableSumarDoch.Rows.Count - 1
-            If mPrintTableZam.Select("OsCislo='" & mTableSumarDoch.Rows(ii)("OsCislo") & "'").Length = 1 Then
+            If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarDoch.Rows(ii)("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                 Return True
             End If
         Next
@@ -566,7 +566,7 @@ Public Class CPrintDZ1a
             ' is printed from the table only when exactly one of its rows matches. With neither
             ' given, every employee is printed.
             If Not mPrintTableZam Is Nothing Then
-                If mPrintTableZam.Select("OsCislo='" & mTableSumarDoch.Rows(mItmZam)("OsCislo") & "'").Length = 1 Then
+                If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarDoch.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                     DorobitOsobu = True
                 End If
             ElseIf mPrintOsCislo = "" Then
@@ -599,7 +599,7 @@ Public Class CPrintDZ1a
                 ' The employee's days are selected once, when the first day comes up. Continuation
                 ' pages keep this array and resume at mItmDennyPrehlad.
                 If mItmDennyPrehlad = 0 Then
-                    mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & mTableSumarDoch.Rows(mItmZam)("OsCislo") & "'")
+                    mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & Replace(mTableSumarDoch.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'")
                 End If
 
                 YHlav = mY + rozsahY
@@ -1250,7 +1250,7 @@ Public Class CPrintDZ1a
 
                 Dim mXPrerusSumar As Integer = PrintDocument1.DefaultPageSettings.Margins.Left
                 If mItmSumarPrerus = 0 Then
-                    Dim mHladatSumarny As String = " OsCislo = '" & mTableSumarDoch.Rows(mItmZam)("OsCislo") & "'"
+                    Dim mHladatSumarny As String = " OsCislo = '" & Replace(mTableSumarDoch.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'"
                     mDrSumarPrerus = mTableSumarPrer.Select(mHladatSumarny)
                     Dim PocetPrerus As Integer = mDrSumarPrerus.Length
                     If PrintDocument1.DefaultPageSettings.Landscape Then
@@ -1335,7 +1335,7 @@ Public Class CPrintDZ1a
                 If mItmSumarPripl = 0 Then
                     If GlobalLib.Nastavenia.DB_SumPriplatky Then
                         If IndexZostavy = 28 Then
-                            Dim mHladatSumarny As String = " OsCislo = '" & mTableSumarDoch.Rows(mItmZam)("OsCislo") & "'"
+                            Dim mHladatSumarny As String = " OsCislo = '" & Replace(mTableSumarDoch.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'"
                             mDrSumarPripl = mTableSumarPripl.Select(mHladatSumarny)
                             If mDrSumarPripl.Length > 0 Then
                                 If mPageRestloaded Then
