@@ -276,7 +276,7 @@ Public Class CPrintDZ1b
 
     Private Function JeDalsiZam() As Boolean
         For ii As Integer = mItmZam To mTableSumarDoch.Rows.Count - 1
-            If mPrintTableZam.Select("OsCislo='" & mTableSumarDoch.Rows(ii)("OsCislo") & "'").Length = 1 Then
+            If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarDoch.Rows(ii)("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                 Return True
             End If
         Next
@@ -537,7 +537,7 @@ Public Class CPrintDZ1b
                 If Not mPrintTableZam Is Nothing Then
                     ' An employee is printed only when its number occurs exactly once in the
                     ' filter table.
-                    If Me.mPrintTableZam.Select("OsCislo='" & Me.mTableSumarDoch.Rows(mItmZam)("OsCislo") & "'").Length = 1 Then
+                    If Me.mPrintTableZam.Select("OsCislo='" & Replace(Me.mTableSumarDoch.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                         vTlacZamestnanca = True
                     End If
                 Else
@@ -569,7 +569,7 @@ Public Class CPrintDZ1b
                     ' Day rows are selected once per employee and kept across that employee's
                     ' pages. The index into them carries the position.
                     If mItmDennyPrehlad = 0 Then
-                        mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & mTableSumarDoch.Rows(mItmZam)("OsCislo") & "" & "'")
+                        mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & Replace(mTableSumarDoch.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'")
                     End If
 
                     ' The period, department and name lines are repeated on every page of the
@@ -1210,7 +1210,7 @@ Public Class CPrintDZ1b
 
                         Dim Podmienka As String
                         ' Only absences with a non-empty total are listed, sorted by name.
-                        Podmienka = " OsCislo = '" & mTableSumarDoch.Rows(mItmZam)("OsCislo") & "' AND " &
+                        Podmienka = " OsCislo = '" & Replace(mTableSumarDoch.Rows(mItmZam)("OsCislo") & "", "'", "''") & "' AND " &
                                     " SumarPrerus IS NOT NULL AND SumarPrerus <> ''"
 
                         mDrSumarPrerus = mTableSumarPrer.Select(Podmienka, "NazovPrerus ASC")
@@ -1299,7 +1299,7 @@ Public Class CPrintDZ1b
                                 vPen.Dispose()
                             End If
 
-                            mDrSumHZM = xTableSumHZM.Select("OsCislo='" & mTableSumarDoch.Rows(mItmZam)("OsCislo") & "" & "'")
+                            mDrSumHZM = xTableSumHZM.Select("OsCislo='" & Replace(mTableSumarDoch.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'")
 
                             Dim vPocetHZM As Int32 = mDrSumHZM.Length
                             Dim PocetRiadkov As Int32
@@ -1384,7 +1384,7 @@ Public Class CPrintDZ1b
                             End If
 
 
-                            mDrSumHZM = xTableSumHZM.Select("OsCislo='" & mTableSumarDoch.Rows(mItmZam)("OsCislo") & "" & "'")
+                            mDrSumHZM = xTableSumHZM.Select("OsCislo='" & Replace(mTableSumarDoch.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'")
 
                             Dim vPocetHZM As Int32 = mDrSumHZM.Length
                             Dim PocetRiadkov As Int32
