@@ -253,7 +253,7 @@ Public Class CPrintDZ1c
             If mPrintTableZam IsNot Nothing Then
                 ' An employee is printed only when exactly one row of TableZam has that personal
                 ' number.
-                If mPrintTableZam.Select("OsCislo='" & mTableSumarDoch.Rows(mItmZam)("OsCislo") & "'").Length = 1 Then
+                If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarDoch.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                     xFind = True
                 End If
             Else
@@ -278,7 +278,7 @@ Public Class CPrintDZ1c
                         ' Clear removes the previous day's rows and keeps the columns.
                         mTableShow1.Clear()
                         Dim xDrs() As DataRow
-                        xDrs = mTableDennyPrehlad.[Select]("OsCislo='" & xZamx.OsCislo & "' AND Datum = '" & mDatum & "'")
+                        xDrs = mTableDennyPrehlad.[Select]("OsCislo='" & Replace(xZamx.OsCislo, "'", "''") & "' AND Datum = '" & mDatum & "'")
                         ' Arrival and departure rows appear only when the daily overview has
                         ' exactly one row for this employee and day. Otherwise the table holds
                         ' only absences and the sum.
@@ -291,7 +291,7 @@ Public Class CPrintDZ1c
 
                         Dim neods() As DataRow
 
-                        neods = mTableRozpisNeod.Select("Datum='" & mDatum & "' AND OsCislo='" & mTableSumarDoch.Rows(mItmZam)("OsCislo") & "'")
+                        neods = mTableRozpisNeod.Select("Datum='" & mDatum & "' AND OsCislo='" & Replace(mTableSumarDoch.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'")
                         For Each pr As DataRow In neods
                             Dim xRiadok As DataRow = mTableShow1.NewRow()
                             ' Absences whose code has no column (not listed in xTableZoznamPrerus)
@@ -367,7 +367,7 @@ Public Class CPrintDZ1c
                     hY = hY + (1 * HlavUdajovTabul1Vyska) + 2
 
                     Dim druh As DataRow()
-                    druh = mTableDennyPrehlad.[Select]("OsCislo='" & xZamx.OsCislo & "' AND Datum = '" & mDatum & "'")
+                    druh = mTableDennyPrehlad.[Select]("OsCislo='" & Replace(xZamx.OsCislo, "'", "''") & "' AND Datum = '" & mDatum & "'")
 
                     If xVytlacat Then
                         xStr = ""
@@ -760,7 +760,7 @@ Public Class CPrintDZ1c
 
     Private Function JeDalsiZam() As Boolean
         For ii As Integer = mItmZam To mTableSumarDoch.Rows.Count - 1
-            If mPrintTableZam.Select("OsCislo='" & mTableSumarDoch.Rows(ii)("OsCislo") & "'").Length = 1 Then
+            If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarDoch.Rows(ii)("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                 Return True
             End If
         Next
