@@ -281,7 +281,7 @@ Public Class CPrintDZ1d
 
     Private Function JeDalsiZam() As Boolean
         For ii As Integer = mItmZam To mTableSumarDoch.Rows.Count - 1
-            If mPrintTableZam.Select("OsCislo='" & mTableSumarDoch.Rows(ii)("OsCislo") & "'").Length = 1 Then
+            If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarDoch.Rows(ii)("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                 Return True
             End If
         Next
@@ -545,7 +545,7 @@ Public Class CPrintDZ1d
             If Not mPrintTableZam Is Nothing Then
                 ' An employee from TableZam prints only when exactly one row there carries
                 ' that OsCislo.
-                If mPrintTableZam.Select("OsCislo='" & mTableSumarDoch.Rows.Item(mItmZam).Item("OsCislo") & "'").Length = 1 Then TlacZam = True
+                If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarDoch.Rows.Item(mItmZam).Item("OsCislo") & "", "'", "''") & "'").Length = 1 Then TlacZam = True
             ElseIf mPrintOsCislo = "" Then
                 TlacZam = True
             Else
@@ -581,7 +581,7 @@ Public Class CPrintDZ1d
                 ' The employee's day rows are selected only on their first page. Continuation
                 ' pages keep the same array and resume at mItmDennyPrehlad.
                 If mItmDennyPrehlad = 0 Then
-                    mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & mTableSumarDoch.Rows.Item(mItmZam).Item("OsCislo") & "" & "'")
+                    mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & Replace(mTableSumarDoch.Rows.Item(mItmZam).Item("OsCislo") & "", "'", "''") & "'")
                 End If
 
                 mY = mMY + odst
@@ -1074,7 +1074,7 @@ Public Class CPrintDZ1d
 
                 If mItmSumarPrerus = 0 Then
                     'Sumar prerusenia
-                    mSelZam = " OsCislo = '" & mTableSumarDoch.Rows.Item(mItmZam).Item("OsCislo") & "' AND " & _
+                    mSelZam = " OsCislo = '" & Replace(mTableSumarDoch.Rows.Item(mItmZam).Item("OsCislo") & "", "'", "''") & "' AND " & _
                     " SumarPrerus IS NOT NULL AND SumarPrerus <> ''"
 
 
