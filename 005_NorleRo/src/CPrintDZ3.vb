@@ -265,10 +265,10 @@ Public Class CPrintDZ3
         ' groups, and the loop also ends when the rows run out.
         While mItm < PocetSkupin
 
-            dRows = mTableShow.Select("OsCislo='" & sOsCislo & "'")
+            dRows = mTableShow.Select("OsCislo='" & Replace(sOsCislo, "'", "''") & "'")
 
             mPocetRiadkovPrer = 0
-            drSumarPrer = xTableSumarPrer.Select(" OsCislo = '" & sOsCislo & "'")
+            drSumarPrer = xTableSumarPrer.Select(" OsCislo = '" & Replace(sOsCislo, "'", "''") & "'")
             If drSumarPrer.Length > 0 Then
                 mPocetPrer = drSumarPrer.Length
                 ' Ceiling division for the rows of absence totals. For example, 13 absences at 8
@@ -372,7 +372,7 @@ Public Class CPrintDZ3
                 lTexty = dRows(0).Item("Prerus")
                 e.Graphics.DrawString(lTexty, mFontHlavUdajov, Brushes.Black, CSng(PrintDocument1.DefaultPageSettings.Margins.Left + 10), CSng(mY))
 
-                drSumarDoch = xTableSumarDoch.Select("OsCislo='" & sOsCislo & "'")
+                drSumarDoch = xTableSumarDoch.Select("OsCislo='" & Replace(sOsCislo, "'", "''") & "'")
 
                 ' ZOknaUzav selects closed-period totals (overtime, holiday pay and similar)
                 ' instead of worked hours split by kind of day.
@@ -483,7 +483,7 @@ Public Class CPrintDZ3
 
                 If mPocetRiadkovPrer > 0 Then
 
-                    sSelect = " OsCislo = '" & sOsCislo & "'"
+                    sSelect = " OsCislo = '" & Replace(sOsCislo, "'", "''") & "'"
                     mDrSumarPrerus = xTableSumarPrer.Select(sSelect)
 
                     V1 = 1
