@@ -241,7 +241,7 @@ Public Class CPrintUzavDZ2
 
     Private Function JeDalsiZam() As Boolean
         For ii As Integer = mItmZam To mTableSumarUzav.Rows.Count - 1
-            If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(ii)("OsCislo") & "'").Length = 1 Then
+            If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(ii)("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                 Return True
             End If
         Next
@@ -325,7 +325,7 @@ Public Class CPrintUzavDZ2
             ' TableZam takes precedence over OsCislo. An employee listed in it more than once does
             ' not count as a match, because exactly one row is required.
             If mPrintTableZam IsNot Nothing Then
-                If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "'").Length = 1 Then
+                If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                     VytlacZam = True
                 End If
             ElseIf mPrintOsCislo = "" Then
@@ -357,7 +357,7 @@ Public Class CPrintUzavDZ2
                 ' appear depends on that employee's rows. Columns after the first page reuse these
                 ' widths and positions.
                 If mItmDennyPrehlad = 0 Then
-                    mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "" & "'")
+                    mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'")
                     ' A per-code column gets the standard width only when at least one of the
                     ' employee's rows has a non-empty value in it. An empty column gets width 0
                     ' and so takes no horizontal space.
@@ -793,7 +793,7 @@ Public Class CPrintUzavDZ2
 
                 'sumar preruseni
                 If mItmSumarPrerus = 0 Then
-                    Dim xFilter As String = " OsCislo = '" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "'"
+                    Dim xFilter As String = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'"
                     mDrSumarPrerus = mTableSumarUzavPrer.Select(xFilter, "PoradCislo ASC")
                     xpocet = mDrSumarPrerus.Length
                     If PrintDocument1.DefaultPageSettings.Landscape Then
@@ -868,7 +868,7 @@ Public Class CPrintUzavDZ2
                         e.Graphics.DrawString("Sumarizácia prerušení za kalendárny rok", mFontHlavUdajov, Brushes.Black, xLeft, py)
                         py = py + 1 * VyskaRiadkuFont
                     End If
-                    Dim drPrerRok() As DataRow = xTableSumarUzavPrerROK.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "" & "'")
+                    Dim drPrerRok() As DataRow = xTableSumarUzavPrerROK.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'")
                     xpocet = drPrerRok.Length
                     mPocetPrerusVRiadku = 1
                     ' One item per line here, so the line count equals the item count.
@@ -926,7 +926,7 @@ Public Class CPrintUzavDZ2
                         e.Graphics.DrawString("Archív salda a chýbajúcich hodin", mFontHlavUdajov, Brushes.Black, xLeft + 450, py)
                         py = py + 1 * VyskaRiadkuFont
                     End If
-                    Dim drUzavRok() As DataRow = xTableSumarUzavROK.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "" & "'")
+                    Dim drUzavRok() As DataRow = xTableSumarUzavROK.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'")
                     xpocet = drUzavRok.Length
                     mPocetPrerusVRiadku = 1
                     xpocetvriadku = xpocet \ mPocetPrerusVRiadku
