@@ -240,7 +240,7 @@ Public Class CPrintUzavDZ3
             Dim MenoZam As String = VratZamestnanca(mTableSumarUzav.Rows(mItm).Item("OsCislo"), OrgUtvarZam, SkupinaZam)
 
             ' Picks this employee's interruption rows for the same closing month and year.
-            selectStr = " OsCislo = '" & mTableSumarUzav.Rows(mItm).Item("OsCislo") & "' AND " & _
+            selectStr = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItm).Item("OsCislo") & "", "'", "''") & "' AND " & _
                            "MesiacUzav = " & mTableSumarUzav.Rows(mItm).Item("MesiacUzav") & " AND " & _
                            "RokUzav = " & mTableSumarUzav.Rows(mItm).Item("RokUzav")
 
