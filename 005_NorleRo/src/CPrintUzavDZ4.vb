@@ -191,7 +191,7 @@ Public Class CPrintUzavDZ4
 
     Private Function JeDalsiZam() As Boolean
         For ii As Integer = mItmZam To mTableSumarUzav.Rows.Count - 1
-            If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(ii)("OsCislo") & "'").Length = 1 Then
+            If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(ii)("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                 Return True
             End If
         Next
@@ -433,7 +433,7 @@ Public Class CPrintUzavDZ4
             ' of that table has the number. With no table and no number, everyone is printed.
             ' Otherwise only the employee with that number is printed.
             If mPrintTableZam IsNot Nothing Then
-                If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam)("OsCislo") & "'").Length = 1 Then DoplnitZam = True
+                If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'").Length = 1 Then DoplnitZam = True
             ElseIf mPrintOsCislo = "" Then
                 DoplnitZam = True
             ElseIf mPrintOsCislo <> "" And mTableSumarUzav.Rows(mItmZam)("OsCislo") = mPrintOsCislo Then
@@ -458,7 +458,7 @@ Public Class CPrintUzavDZ4
                 ' The day rows are selected once per employee, at the start of the employee. The
                 ' array is kept so that later pages continue from mItmDennyPrehlad.
                 If mItmDennyPrehlad = 0 Then
-                    mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam)("OsCislo") & "'")
+                    mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'")
                 End If
                 t = mY + cPrirastekY
                 OsCislo = VratZamestnanca(mTableSumarUzav.Rows(mItmZam)("OsCislo"), OrgUtvarZam, SkupinaZam)
@@ -919,7 +919,7 @@ Public Class CPrintUzavDZ4
                 ' not print them again for the same employee.
                 If mItmSumarPrerus = 0 Then
                     Dim FiltrePrerus As String
-                    FiltrePrerus = " OsCislo = '" & mTableSumarUzav.Rows(mItmZam)("OsCislo") & "'"
+                    FiltrePrerus = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'"
                     mDrSumarPrerus = mTableSumarUzavPrer.Select(FiltrePrerus, "PoradCislo ASC")
                     Dim PocetItem As Integer = mDrSumarPrerus.Length
                     Dim PocetRiadkov As Integer
@@ -993,7 +993,7 @@ Public Class CPrintUzavDZ4
                         e.Graphics.DrawString("Prehľad čerpania nadčasov", mFontHlavUdajov, Brushes.Black, LeftMarginT, t)
                         t += 1 * yyInt
                     End If
-                    Dim drNcerp() As DataRow = xTableNadcasyCerpanie.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam)("OsCislo") & "'")
+                    Dim drNcerp() As DataRow = xTableNadcasyCerpanie.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'")
                     Dim PocetItem As Integer = drNcerp.Length
                     Dim PocetRiadkov As Integer
 
