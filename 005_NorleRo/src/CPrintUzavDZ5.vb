@@ -210,7 +210,7 @@ Public Class CPrintUzavDZ5
 
     Private Function JeDalsiZam() As Boolean
         For ii As Integer = mItmZam To mTableSumarUzav.Rows.Count - 1
-            If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(ii)("OsCislo") & "'").Length = 1 Then
+            If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(ii)("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                 Return True
             End If
         Next
@@ -322,7 +322,7 @@ Public Class CPrintUzavDZ5
             If Not mPrintTableZam Is Nothing Then
                 ' An employee is printed only when exactly one filter row has the same OsCislo. No
                 ' match and duplicates are both skipped.
-                If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "'").Length = 1 Then 'Súhlas
+                If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'").Length = 1 Then 'Súhlas
                     uvnPrintZam = True
                 End If
             ElseIf mPrintOsCislo = "" Then
@@ -615,7 +615,7 @@ Public Class CPrintUzavDZ5
                 If mItmSumarPrerus = 0 Then 'Prvé prerušenie zamestnanca, na riadok landscape 3x, portrait 2x
                     ' Absences of this employee, ordered by PoradCislo, fetched once per employee
                     ' while mItmSumarPrerus is 0.
-                    mDrSumarPrerus = mTableSumarUzavPrer.Select(" OsCislo = '" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "'", "PoradCislo ASC")
+                    mDrSumarPrerus = mTableSumarUzavPrer.Select(" OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'", "PoradCislo ASC")
 
                     mPocetPrerPole = mDrSumarPrerus.Length
 
