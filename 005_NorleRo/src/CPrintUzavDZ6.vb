@@ -206,7 +206,7 @@ Public Class CPrintUzavDZ6
 
     Private Function JeDalsiZam() As Boolean
         For ii As Integer = mItmZam To mTableSumarUzav.Rows.Count - 1
-            If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(ii)("OsCislo") & "'").Length = 1 Then
+            If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(ii)("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                 Return True
             End If
         Next
@@ -446,7 +446,7 @@ Public Class CPrintUzavDZ6
                 ' Precedence is mPrintTableZam first, then a non-empty mPrintOsCislo, otherwise
                 ' everyone. With a table, an employee prints only when exactly one row matches, so
                 ' both a missing row and a duplicate row skip the employee.
-                If mPrintTableZam.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "'").Length = 1 Then
+                If mPrintTableZam.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                     priznakTlac = True
                 End If
             Else
@@ -478,7 +478,7 @@ Public Class CPrintUzavDZ6
                 If mItmDennyPrehlad = 0 Then
                     ' Daily rows are selected once per employee. Continuation pages reuse the
                     ' cached array.
-                    mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "" & "'")
+                    mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'")
                 End If
                 xLine = mY + mVyskaPriestoruRiadkyHlav
                 priezviskomeno = VratZamestnanca(mTableSumarUzav.Rows(mItmZam).Item("OsCislo"), nazov, skupina)
@@ -591,7 +591,7 @@ Public Class CPrintUzavDZ6
 
                             ' Sums PREPLAT draws whose source month (MesiacZ/RokZ) is the report
                             ' period.
-                            For Each rowsc As DataRow In xTableNadcasyCerpanie.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "' AND " & "TypCerp='PREPLAT' AND MesiacZ=" & xObdobie.Month & " AND RokZ=" & xObdobie.Year)
+                            For Each rowsc As DataRow In xTableNadcasyCerpanie.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "' AND " & "TypCerp='PREPLAT' AND MesiacZ=" & xObdobie.Month & " AND RokZ=" & xObdobie.Year)
                                 doprepMesiac = HMTime.TimeAdd(doprepMesiac, rowsc("cerpanie") & "")
                             Next
 
@@ -616,7 +616,7 @@ Public Class CPrintUzavDZ6
                             ' Year*100+month orders months as numbers. Month 3 of year Y gives
                             ' Y*100+3, and month 11 of the year before gives (Y-1)*100+11, which
                             ' is smaller.
-                            For Each rowsc As DataRow In xTableNadcasyCerpanie.Select("OsCislo='" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "' AND " & "(TypCerp='PREPLAT' or TypCerp='NV') AND " & "MesiacUzav=" & xObdobie.Month & " AND RokUzav=" & xObdobie.Year & " AND " & "(RokZ*100) + MesiacZ < ((" & xObdobie.Year & " * 100) + " & xObdobie.Month & ")")
+                            For Each rowsc As DataRow In xTableNadcasyCerpanie.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "' AND " & "(TypCerp='PREPLAT' or TypCerp='NV') AND " & "MesiacUzav=" & xObdobie.Month & " AND RokUzav=" & xObdobie.Year & " AND " & "(RokZ*100) + MesiacZ < ((" & xObdobie.Year & " * 100) + " & xObdobie.Month & ")")
                                 doprepMesiac2 = HMTime.TimeAdd(doprepMesiac2, rowsc("cerpanie") & "")
                             Next
                             doprepMesiac = HMTime.TimeDiff(doprepMesiac, doprepMesiac2)
@@ -962,7 +962,7 @@ Public Class CPrintUzavDZ6
                 ' The absence summary is drawn once per employee. 999 marks it done until the
                 ' cursors reset for the next employee.
                 If mItmSumarPrerus = 0 Then
-                    Dim str1 As String = " OsCislo = '" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "'"
+                    Dim str1 As String = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'"
                     mDrSumarPrerus = mTableSumarUzavPrer.Select(str1, "PoradCislo ASC")
 
                     rdp = mDrSumarPrerus.Length
@@ -1040,7 +1040,7 @@ Public Class CPrintUzavDZ6
                         e.Graphics.DrawString("Prehľad čerpania nadčasov", mFontHlavUdajov, Brushes.Black, l, xLine)
                         xLine = xLine + 1 * mVyskaRiadkyHlav
                     End If
-                    Dim selstr As String = "OsCislo='" & mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "" & "'"
+                    Dim selstr As String = "OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'"
                     ' xTableNadcasyCerpanie must be set whenever RozsNadcasNV is "1". Entries are
                     ' listed one per line, ordered by source year and month.
                     Dim mDrSumarCerpanie As DataRow() = xTableNadcasyCerpanie.Select(selstr, "RokZ, MesiacZ")
