@@ -376,7 +376,7 @@ Public Class frmDochZamATlac
                 ' Rows follow TableZam order, which Init may have sorted. An employee without a
                 ' summary row still gets a line with name and number only.
                 For Each zam As DataRow In TableZam.Rows
-                    arr = mTableSumarUzav.Select("OsCislo='" & zam("OsCislo") & "'")
+                    arr = mTableSumarUzav.Select("OsCislo='" & Replace(zam("OsCislo") & "", "'", "''") & "'")
                     If arr.Length > 0 Then
                         rowShow = TableShow.NewRow
                         ' The second argument is a literal, so the org unit set by VratZamestnanca
@@ -410,7 +410,7 @@ Public Class frmDochZamATlac
                         rowShow("NadcasPreplatUzav") = arr(0)("NadcasPreplatUzav")
 
                         Dim arrPrer As DataRow()
-                        arrPrer = mTableSumarPrerUzav.Select("OsCislo='" & zam("OsCislo") & "'")
+                        arrPrer = mTableSumarPrerUzav.Select("OsCislo='" & Replace(zam("OsCislo") & "", "'", "''") & "'")
                         ' With no configured list, each code in mTableSumarPrerUzav is written
                         ' straight into its column. This relies on every such code having a column
                         ' added above, otherwise the indexer throws.
@@ -659,7 +659,7 @@ Public Class frmDochZamATlac
                     Dim jeZam As Boolean = False
                     'zistím či som našiel v zozname zamestnancov
                     If Not Me.TableZamPreTlac Is Nothing Then
-                        If TableZamPreTlac.Select("OsCislo='" & rowCiselnik("OsCislo") & "'").Length = 1 Then
+                        If TableZamPreTlac.Select("OsCislo='" & Replace(rowCiselnik("OsCislo") & "", "'", "''") & "'").Length = 1 Then
                             jeZam = True
                         End If
                     ElseIf Me.OsCislo <> "" Then
@@ -683,7 +683,7 @@ Public Class frmDochZamATlac
                             rowShow("Prerus") = "ODPR"
                             For i = 0 To pocetDni
                                 Dim den2 As String = DateAdd(DateInterval.Day, i, Me.ObdobieOd)
-                                Dim arr As DataRow() = mTableDennyPrehlad.Select("OsCislo='" & rowCiselnik("OsCislo") & "' AND Datum = '" & den2 & "'")
+                                Dim arr As DataRow() = mTableDennyPrehlad.Select("OsCislo='" & Replace(rowCiselnik("OsCislo") & "", "'", "''") & "' AND Datum = '" & den2 & "'")
                                 If arr.Length > 0 Then
                                     VysledokTab = StringToDesCisloStr(CStr(arr(0)("Odprac") & ""), 1, False, False)
                                     If CStr(arr(0)("NeodpracSv") & "") <> "" Then
@@ -713,7 +713,7 @@ Public Class frmDochZamATlac
                                 rowShow("Prerus") = VratSkratkuPrerusenia(KodPrerusenia)
                                 For i = 0 To pocetDni
                                     Dim den2 As String = DateAdd(DateInterval.Day, i, Me.ObdobieOd)
-                                    Dim arr As DataRow() = mTableDennyPrehlad.Select("OsCislo='" & rowCiselnik("OsCislo") & "' AND Datum = '" & den2 & "'")
+                                    Dim arr As DataRow() = mTableDennyPrehlad.Select("OsCislo='" & Replace(rowCiselnik("OsCislo") & "", "'", "''") & "' AND Datum = '" & den2 & "'")
                                     If arr.Length > 0 Then
                                         ' The chosen code is used as a column name of
                                         ' mTableDennyPrehlad. It must exist there whenever the
@@ -798,7 +798,7 @@ Public Class frmDochZamATlac
         ' Employees come from the period summary, not from the year data, so an employee missing
         ' from the period gets no year rows.
         For Each newRow As DataRow In mTableSumarUzav.Rows
-            CelyRokArr = tablecelyRokSPrerus.Select("OsCislo='" & newRow("OsCislo") & "'")
+            CelyRokArr = tablecelyRokSPrerus.Select("OsCislo='" & Replace(newRow("OsCislo") & "", "'", "''") & "'")
             For Each targetRow In dtprer.Rows ' pre každé prerušenie
                 ' KodPrerus holds the running time sum here, starting empty. TimeAdd adds each
                 ' matching year row's DlzkaUzavPrer after ConvertCasUzavNormCas. An interruption
