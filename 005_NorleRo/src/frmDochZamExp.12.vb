@@ -115,7 +115,7 @@ Partial Public Class frmDochZamExp
                 iRiadkov = iRiadkov + 1
                 DniPracovne = 0
 
-                drDenPrehlad = mTableDennyPrehlad.Select("OsCislo = '" & drZamSum("OsCislo") & "'")
+                drDenPrehlad = mTableDennyPrehlad.Select("OsCislo = '" & Replace(drZamSum("OsCislo") & "", "'", "''") & "'")
 
                 If drDenPrehlad.Length > 0 Then
                     ' Each employee takes three rows: arrival, departure and hours. Index 70 adds
@@ -204,7 +204,7 @@ Partial Public Class frmDochZamExp
 
                 iRiadkov = iRiadkov + 1
 
-                drDenPrehlad = mTableDennyPrehlad.Select("OsCislo = '" & drZamSum("OsCislo") & "'")
+                drDenPrehlad = mTableDennyPrehlad.Select("OsCislo = '" & Replace(drZamSum("OsCislo") & "", "'", "''") & "'")
                 If drDenPrehlad.Length > 0 Then
                     For Each drDPData In drDenPrehlad
 
@@ -288,7 +288,7 @@ Partial Public Class frmDochZamExp
                 ' Zam supplies the UA, function and organisation code written into the row below.
                 Main.GlobalLib.NacitajZam(drZamSum("OsCislo"), Zam)
 
-                drDenPrehlad = mTableDennyPrehlad.Select("OsCislo = '" & drZamSum("OsCislo") & "'")
+                drDenPrehlad = mTableDennyPrehlad.Select("OsCislo = '" & Replace(drZamSum("OsCislo") & "", "'", "''") & "'")
                 If drDenPrehlad.Length > 0 Then
                     For Each drDPData In drDenPrehlad
 
