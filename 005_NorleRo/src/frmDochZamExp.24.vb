@@ -90,7 +90,7 @@ Partial Public Class frmDochZamExp
                 Main.GlobalLib.NacitajZam(Row("OsCislo"), Zam)
 
 
-                For Each Row1 In mTableDennyPrehlad.Select("OsCislo='" & Zam.OsCislo & "'")
+                For Each Row1 In mTableDennyPrehlad.Select("OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "'")
                     bVymenOs = False
                     DatumVym = Row1("Datum")
                     ' Appending "" turns DBNull into a string before it is converted to seconds.
@@ -225,7 +225,7 @@ Partial Public Class frmDochZamExp
                 Main.GlobalLib.NacitajZam(Row("OsCislo"), Zam)
 
 
-                For Each Row1 In mTableDennyPrehlad.Select("OsCislo='" & Zam.OsCislo & "'")
+                For Each Row1 In mTableDennyPrehlad.Select("OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "'")
                     DatumVym = Row1("Datum")
                     ICasOdprac = HMTime.StringToSek(Row1(mDochZam.KodStlpcaOdprac) & "")
                     ICasSC = HMTime.StringToSek(Row1(Main.GlobalLib.Nastavenia.PrerusSC) & "")
@@ -327,7 +327,7 @@ Partial Public Class frmDochZamExp
                 Main.GlobalLib.NacitajZam(Row("OsCislo"), Zam)
 
 
-                For Each Row1 In mTableDennyPrehlad.Select("OsCislo='" & Zam.OsCislo & "'")
+                For Each Row1 In mTableDennyPrehlad.Select("OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "'")
                     DatumVym = Row1("Datum")
                     ' IPrerusSC holds the worked-time column, not the trip column.
                     IPrerusSC = HMTime.StringToSek(Row1(mDochZam.KodStlpcaOdprac) & "")
