@@ -41,7 +41,7 @@ Partial Public Class frmDochZamExp
                 TableAdresData.Rows.Add(dr)
                 Dim dn As DataRow()
 
-                dn = mTableDennyPrehlad.Select("OsCislo='" & drNC_RPC("OsCislo") & "'")
+                dn = mTableDennyPrehlad.Select("OsCislo='" & Replace(drNC_RPC("OsCislo") & "", "'", "''") & "'")
                 CopyDennyPrehladToShowTable74(dn, TableUdaje, mDochZam.KodStlpcaOdprac, mDochZam.mIndexColPrerusDennyPrehlad)
             End If
         Next
@@ -165,7 +165,7 @@ Partial Public Class frmDochZamExp
 
                 Dim dn As DataRow()
 
-                dn = mTableDennyPrehlad.Select("OsCislo='" & drNC_RPC("OsCislo") & "'")
+                dn = mTableDennyPrehlad.Select("OsCislo='" & Replace(drNC_RPC("OsCislo") & "", "'", "''") & "'")
                 CopyDennyPrehladToShowTable54(dn, TableUdaje, mDochZam.KodStlpcaOdprac, mDochZam.mIndexColPrerusDennyPrehlad)
             End If
         Next
