@@ -37,7 +37,7 @@ Partial Public Class frmDochZamExp
 
 		Dim ixDen = 0
 
-		aRows2 = mTableDennyPrehlad.Select("OsCislo='" & sOsCislo & "'")
+		aRows2 = mTableDennyPrehlad.Select("OsCislo='" & Replace(sOsCislo, "'", "''") & "'")
 		' Assumes the employee has at least one daily row; with none, aRows2(0) throws.
 		ZD = CType(aRows2(0).Item("Datum"), Date)
 		' Sunday (0) is moved to 7 and then everything is shifted down by one, so Monday gives 0
@@ -214,7 +214,7 @@ Partial Public Class frmDochZamExp
 				End If
 			End If
 			If bPlatZaznam = True Then
-				aRows2 = mTableDennyPrehlad.Select("OsCislo='" & cRowSumar2.Item("OsCislo") & "'")
+				aRows2 = mTableDennyPrehlad.Select("OsCislo='" & Replace(cRowSumar2.Item("OsCislo") & "", "'", "''") & "'")
 				' Only the first exported row of each employee carries OsCislo and name; later
 				' rows get empty strings so the employee shows once per block.
 				Dim nPos As Integer = 0    'aby sa vypinal iba prvy prichod a kazdy dalsi nie
