@@ -54,7 +54,7 @@ Partial Public Class frmDochZamExp
                     bPrac = False
                 End If
                 If bPrac = True Then
-                    ARows = mTableDennyPrehlad.Select("OsCislo='" & Zam.OsCislo & "'")
+                    ARows = mTableDennyPrehlad.Select("OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "'")
                     i = 0
                     PracovneDni = 0
                     PrerPracovneDni = 0
@@ -113,7 +113,7 @@ Partial Public Class frmDochZamExp
                     ' The summary starts one row below the first blank row, so one empty row
                     ' separates it from the day rows.
                     RowCount += 1
-                    ARows = mTableSumarDoch.Select("OsCislo='" & Zam.OsCislo & "'")
+                    ARows = mTableSumarDoch.Select("OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "'")
                     row1 = TableAdresData.NewRow
                     row1("Range") = VratRange(5) & RowCount
                     row1("Hodnota") = "Required hours:"
