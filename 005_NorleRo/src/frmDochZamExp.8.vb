@@ -251,7 +251,7 @@ Partial Public Class frmDochZamExp
 
         For Each row As DataRow In TableZoznam.Rows
             Dim ROWSPRER() As DataRow
-            ROWSPRER = mTableDennyPrehlad.Select("OsCislo='" & OsCislo & "' AND Datum='" & datum & "'")
+            ROWSPRER = mTableDennyPrehlad.Select("OsCislo='" & Replace(OsCislo, "'", "''") & "' AND Datum='" & datum & "'")
             If ROWSPRER.Length = 1 Then
                 row1 = ROWSPRER(0)
                 If CStr(row1.Item(row.Item("KodPrerus")) & "") <> "" Then
@@ -300,7 +300,7 @@ Partial Public Class frmDochZamExp
 
                 ' The day is used only when exactly one overview row matches. No row or duplicate
                 ' rows give nothing for this code.
-                ROWSPRER = mTableDennyPrehlad.Select("OsCislo='" & OsCislo & "' AND Datum='" & datum & "'")
+                ROWSPRER = mTableDennyPrehlad.Select("OsCislo='" & Replace(OsCislo, "'", "''") & "' AND Datum='" & datum & "'")
                 If ROWSPRER.Length = 1 Then
                     Dim row1 = ROWSPRER(0)
 
@@ -369,7 +369,7 @@ Partial Public Class frmDochZamExp
         Dim Dohoda As String
 
         For Each row In TableZoznamPrerus.Rows
-            ROWSPRER = mTableDennyPrehlad.Select("OsCislo='" & OsCislo & "' AND Datum='" & datum & "'")
+            ROWSPRER = mTableDennyPrehlad.Select("OsCislo='" & Replace(OsCislo, "'", "''") & "' AND Datum='" & datum & "'")
             If ROWSPRER.Length = 1 Then
                 Dim row1 = ROWSPRER(0)
 
