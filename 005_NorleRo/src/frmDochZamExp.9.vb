@@ -145,9 +145,8 @@ Partial Public Class frmDochZamExp
                 bAdd = False
             End If
             If bAdd Then
-                ' The number is placed between single quotes in the filter expression, so it must
-                ' not itself contain a quote.
-                rDenne = mTableDennyPrehlad.Select("OsCislo='" & rPrv("OsCislo") & "'")
+                ' Apostrophes in the number are doubled so the filter expression stays valid.
+                rDenne = mTableDennyPrehlad.Select("OsCislo='" & Replace(rPrv("OsCislo") & "", "'", "''") & "'")
                 For i = 0 To rDenne.Length - 1
                     rDen = rDenne(i)
                     rNew = TableUdaje.NewRow
