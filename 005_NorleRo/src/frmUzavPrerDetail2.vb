@@ -82,7 +82,7 @@ Public Class frmUzavPrerDetail2
         End If
 
         If Novy Then
-            Dim filter As String = "OsCislo ='" & drUzavPrer.Item("OsCislo") & "' AND " & _
+            Dim filter As String = "OsCislo ='" & Replace(drUzavPrer.Item("OsCislo") & "", "'", "''") & "' AND " & _
                                    "KodPrerus ='" & Replace(ePrerus.tbText, "'", "''") & "' AND " & _
                                    "RokUzav =" & drUzavPrer.Item("RokUzav") & " AND " & _
                                    "MesiacUzav =" & drUzavPrer.Item("MesiacUzav")
