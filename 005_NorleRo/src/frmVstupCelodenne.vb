@@ -884,7 +884,7 @@ Public Class frmVstupCelodenne
                     ' A schedule correction for this employee and day wins over the employee's
                     ' calendar. Its KodDoba is used and the day is written, subject only to the
                     ' zero-fund and holiday checks below.
-                    sqlStr = "OsCislo='" & Zam.OsCislo & "' AND DatKorekciaDoba ='" & DatumOd & "'"
+                    sqlStr = "OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "' AND DatKorekciaDoba ='" & DatumOd & "'"
                     rows = Me.memTKorekciaDoba.Select(sqlStr)
 
                     If rows.Length > 0 Then
@@ -917,7 +917,7 @@ Public Class frmVstupCelodenne
                             Dim sqlKalendar As String
                             Dim sqlDoba As String
 
-                            sqlZamKal = "OsCislo='" & Zam.OsCislo & "' AND DatZamKalOd <='" & DatumOd & "'"
+                            sqlZamKal = "OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "' AND DatZamKalOd <='" & DatumOd & "'"
                             sqlZamKal = sqlZamKal & "  AND (DatZamKalDo >='" & DatumOd & "'"
                             sqlZamKal = sqlZamKal & "  OR DatZamKalDo IS NULL)"
 
@@ -959,7 +959,7 @@ Public Class frmVstupCelodenne
                         Dim sqlZamKal As String
                         Dim sqlKalendar As String
 
-                        sqlZamKal = "OsCislo='" & Zam.OsCislo & "' AND DatZamKalOd <='" & DatumOd & "'"
+                        sqlZamKal = "OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "' AND DatZamKalOd <='" & DatumOd & "'"
                         sqlZamKal = sqlZamKal & "  AND (DatZamKalDo >='" & DatumOd & "'"
                         sqlZamKal = sqlZamKal & "  OR DatZamKalDo IS NULL)"
 
