@@ -1333,7 +1333,7 @@ Public Class frmZakazkySprac
             If mZobrazDoch Then
                 ' Both views are filtered to the selected employee, and the daily rows are sorted
                 ' by date.
-                mTableDennyPrehlad.DefaultView.RowFilter = "OsCislo = '" & mZamestnanec.OsCislo & "'"
+                mTableDennyPrehlad.DefaultView.RowFilter = "OsCislo = '" & Replace(mZamestnanec.OsCislo, "'", "''") & "'"
                 mTableDennyPrehlad.DefaultView.Sort = "Datum ASC"
                 If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                     gridDennyPrehlad.SetAutoColWidth(10, False)
@@ -1341,7 +1341,7 @@ Public Class frmZakazkySprac
                     gridDennyPrehlad.SetAutoColWidth(9, False)
                 End If
 
-                mTableSumarZakObd.DefaultView.RowFilter = "OsCislo = '" & mZamestnanec.OsCislo & "'"
+                mTableSumarZakObd.DefaultView.RowFilter = "OsCislo = '" & Replace(mZamestnanec.OsCislo, "'", "''") & "'"
                 If SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eZakazka Then
                     gridSumarZakObd.SetAutoColWidth(2, False)
                 Else
@@ -1710,7 +1710,7 @@ Public Class frmZakazkySprac
                 gridRozpisZakDen.SetAutoColWidth(3, False)
             Else
                 If OsCisloS <> "" Then
-                    mTableRozpisZakDen.DefaultView.RowFilter = "OsCislo = '" & OsCisloS & "' And Datum='" & DatumS & "'"
+                    mTableRozpisZakDen.DefaultView.RowFilter = "OsCislo = '" & Replace(OsCisloS, "'", "''") & "' And Datum='" & DatumS & "'"
                     gridRozpisZakDen.SetAutoColWidth(2, False)
                 End If
             End If
