@@ -510,7 +510,7 @@ Public Class frmZamEvidKartaGridDetail
     Private Sub frmZ_OnVybranyZaznam() Handles frmZ.OnVybranyZaznam
 
         ' An employee already in the list by OsCislo is not added twice.
-        If TableZoznamZamHromadne.Select("OsCislo='" & frmZ.VybranyObjekt.OsCislo & "'").Length = 0 Then
+        If TableZoznamZamHromadne.Select("OsCislo='" & Replace(frmZ.VybranyObjekt.OsCislo, "'", "''") & "'").Length = 0 Then
             'ak nie je tento zamestnanec ina zam vyradene
             ZoznamZamOp.PridajRiadok(TableZoznamZamHromadne, Me.frmZ.VybranyObjekt)
         End If
