@@ -215,7 +215,7 @@ Public Class frmZamEvidKartaHodnotenie
             Dim nRow As DataRow = nbd.DataTable.NewRow
             nRow("OsCislo") = zamRow("OsCislo")
             nRow("ZamMeno") = Main.GlobalLib.CeleMenoZam(zamRow)
-            For Each rw As DataRow In dtCis.Select("OsCislo='" & zamRow("OsCislo") & "'")
+            For Each rw As DataRow In dtCis.Select("OsCislo='" & Replace(zamRow("OsCislo") & "", "'", "''") & "'")
                 nRow.Item(rw("ZamIneGriKod")) = rw("ZamIneGriHodnota1") & ""
                 nRow.Item(rw("ZamIneGriKod") & "#####") = rw("ZamIneGriPozn") & ""
             Next
