@@ -167,7 +167,7 @@ Public Class frmZamEvidKartaImport
             End If
 
             For j = 0 To t.Rows.Count - 1
-                riadky = curZam.cisDataTable.Select("OsCislo='" & t.Rows(0).Item("Osobne_cislo") & "'")
+                riadky = curZam.cisDataTable.Select("OsCislo='" & Replace(t.Rows(0).Item("Osobne_cislo") & "", "'", "''") & "'")
                 If riadky.Length <> 1 Then
                     MsgBox("Zamestnanec s osobným číslom " & t.Rows(0).Item("Osobne_cislo") & " sa nenachádza v evidencii.", MsgBoxStyle.Exclamation)
                     pokracuj = False
