@@ -330,7 +330,7 @@ Partial Public Class frmZamestnanci
 
         ' One employee can appear only once under a manager. A pick that is already in the list is
         ' ignored.
-        foundRows = mTableZamList.Select("OsCisloL='" & frmZ.VybranyObjekt.OsCislo & "'")
+        foundRows = mTableZamList.Select("OsCisloL='" & Replace(frmZ.VybranyObjekt.OsCislo, "'", "''") & "'")
         If foundRows.Length = 0 Then 'ak nasiel nevkladam
             If frmZ.VybranyObjekt IsNot Nothing Then
                 aCreatedRow = mTableZamList.NewRow
