@@ -204,7 +204,7 @@ Public Class frmZoznamZam
 	Private Sub frmZ_OnVybranyZaznam() Handles frmZ.OnVybranyZaznam
 
 		' An employee whose OsCislo is already listed is not added again.
-		If TableZoznam.Select("OsCislo='" & frmZ.VybranyObjekt.OsCislo & "'").Length = 0 Then
+		If TableZoznam.Select("OsCislo='" & Replace(frmZ.VybranyObjekt.OsCislo, "'", "''") & "'").Length = 0 Then
 			ZoznamZamOp.PridajRiadok(TableZoznam, frmZ.VybranyObjekt)
 		End If
 		If TableZoznam.Rows.Count > 0 Then
