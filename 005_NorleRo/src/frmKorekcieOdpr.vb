@@ -64,9 +64,9 @@ Public Class frmKorekcieOdpr
     Private mSearchValue As String
 
     ''' <summary>
-    ''' Transaction handle from TransBegin. -1 means none after a rollback.
+    ''' Transaction handle from TransBegin. -1 means none.
     ''' </summary>
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
 
     'premenne pre savepoint
     Private mSavePoint As String = "frmKorekcieOdpr"
@@ -617,6 +617,7 @@ Public Class frmKorekcieOdpr
         ' opened in OnBeforeVlozit or OnBeforeOpravit stays open and the row lock stays held.
         If Not FrmMakeTransSavePoint() Then 'create savepoint
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -1049,6 +1050,7 @@ Public Class frmKorekcieOdpr
         If Me.mTransNumber > -1 Then
             Try
                 Me.dbConn.TransCommit(Me.mTransNumber)
+                Me.mTransNumber = -1
 
                 Return True
 
