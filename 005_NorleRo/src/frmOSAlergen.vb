@@ -37,10 +37,10 @@ Public Class frmOSAlergen
     Private mSearchValue As String
 
     ''' <summary>
-    ''' Number returned by dbConn.TransBegin. FrmTransRollBack sets it to -1, and -1 or lower makes
-    ''' rollback and commit return without calling the connection.
+    ''' Number returned by dbConn.TransBegin. FrmTransCommit and FrmTransRollBack set it to -1, and
+    ''' -1 or lower makes rollback and commit return without calling the connection.
     ''' </summary>
-    Private mTransNumber As Int32
+    Private mTransNumber As Int32 = -1
     ''' <summary>
     ''' One fixed savepoint name, so each new savepoint replaces the previous one of the same name.
     ''' </summary>
@@ -268,6 +268,7 @@ Public Class frmOSAlergen
         ' again.
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -644,6 +645,7 @@ Public Class frmOSAlergen
 
         Try
             dbConn.TransCommit(mTransNumber)
+            mTransNumber = -1
             FrmTransCommit = True
         Catch ex As CDSException
             CGlobalFrm.MessageException(ex)
