@@ -18,7 +18,7 @@ Public Class frmOSDruhStrava
 
     Private mColSearchName As String
     Private mSearchValue As String
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mSavePoint As String = "frmOSDruhStrava"
     Private mExistujeSavePoint As Boolean
     Private mAutoGridMain As Integer = 0
@@ -335,6 +335,7 @@ Public Class frmOSDruhStrava
         ' OnBeforeOpravit stays open.
         If Not FrmMakeTransSavePoint() Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -725,6 +726,7 @@ Public Class frmOSDruhStrava
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 Return True
             Catch exCD As CDSException
                 CGlobalFrm.MessageException(exCD)
