@@ -29,7 +29,7 @@ Public Class frmPSAutomod
     Private mPaintPrvyKrat As Boolean = True
     Private mColSearchName, mSearchValue As String
 
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mSavePoint As String = "frmPSAutomodPasma"
     Private mExistujeSavePoint As Boolean
 
@@ -531,6 +531,7 @@ Public Class frmPSAutomod
         ' Vytvorenie savepointu 
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -923,6 +924,7 @@ Public Class frmPSAutomod
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch ex As CalriTro.CDSException
                 MessageException(ex)
