@@ -47,7 +47,7 @@ Public Class frmPSTimezone
     ''' One transaction spans an edit session, from the OnBefore handlers to confirm, cancel or
     ''' close.
     ''' </summary>
-    Private mTransNumber As Integer 'Trans pre cely formular
+    Private mTransNumber As Integer = -1 'Trans pre cely formular
     ''' <summary>
     ''' The savepoint name is fixed, so each confirm or delete sets the same named savepoint again.
     ''' </summary>
@@ -653,6 +653,7 @@ Public Class frmPSTimezone
         ' made, nothing is written.
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -1069,6 +1070,7 @@ Public Class frmPSTimezone
         Dim vystup As Boolean
         Try
             dbConn.TransCommit(mTransNumber)
+            mTransNumber = -1
             vystup = True
         Catch myE As CDSException
             MessageException(myE)
