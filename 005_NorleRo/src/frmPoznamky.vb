@@ -21,7 +21,7 @@ Partial Public Class frmPoznamky
     Private mSQL As String
     Private mColSearchName As String
     Private mSearchValue As String
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mSavePoint As String = "frmPoznamky"
     Private mExistujeSavePoint As Boolean
 
@@ -424,6 +424,7 @@ Partial Public Class frmPoznamky
             'Makne Savepoint pre transakciu ak ide o novu polozku
             If FrmMakeTransSavePoint() = False Then
                 Windows.Forms.Cursor.Current = Cursors.Default
+                pokracuj = False
                 Exit Sub
             End If
         Else
@@ -843,6 +844,7 @@ Partial Public Class frmPoznamky
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch ecd As CalriTro.CDSException
                 CGlobalFrm.MessageException(ecd)
@@ -854,7 +856,7 @@ Partial Public Class frmPoznamky
         End If
     End Function
     Private Function FrmTransRollBack() As Boolean
-        ' Only a rollback resets mTransNumber to -1. FrmTransCommit leaves the number as it is.
+        ' A rollback, like FrmTransCommit, resets mTransNumber to -1.
         If mTransNumber > -1 Then
             Try
                 dbConn.TransRollBack(mTransNumber)
