@@ -59,7 +59,7 @@ Public Class frmPracCinn
     Private mSearchValue As String
 
     'Transaction
-    Dim mTransNumber As Integer
+    Dim mTransNumber As Integer = -1
     ''' <summary>
     ''' A single savepoint name is reused, so every new savepoint replaces the previous one of the
     ''' same name.
@@ -319,6 +319,7 @@ Public Class frmPracCinn
         'save point
         If Not FrmMakeTransSavePoint() Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -784,6 +785,7 @@ Public Class frmPracCinn
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 Return True
 
             Catch cds As CDSException
