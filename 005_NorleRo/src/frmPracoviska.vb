@@ -33,7 +33,7 @@ Public Class frmPracoviska
     Private mSearchValue As String
 
     'Transakcne spracovanie
-    Private mTransNumber As Integer ' cislo transakcie
+    Private mTransNumber As Integer = -1 ' cislo transakcie
     ''' <summary>
     ''' Fixed savepoint name for this form. Rolling back to it undoes only the write made after it,
     ''' and leaves the transaction itself open.
@@ -330,6 +330,7 @@ Public Class frmPracoviska
 
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
         chyba = False
@@ -742,7 +743,7 @@ Public Class frmPracoviska
     End Function
 
     ''' <summary>
-    ''' mTransNumber is the handle later passed to commit and rollback. Rollback sets it to -1 to
+    ''' mTransNumber is the handle later passed to commit and rollback. Both set it to -1 to
     ''' mean no open transaction.
     ''' </summary>
     Private Function FrmTransBegin() As Boolean
@@ -765,6 +766,7 @@ Public Class frmPracoviska
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 Return True
             Catch exdb As CDSException
                 CGlobalFrm.MessageException(exdb)
