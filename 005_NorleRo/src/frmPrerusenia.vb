@@ -33,7 +33,7 @@ Public Class frmPrerusenia
     Private mPaintPrvyKrat As Boolean = True
     Private mColSearchName As String
     Private mSearchValue As String
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     ''' <summary>
     ''' One savepoint name is reused for every save in this form.
     ''' </summary>
@@ -633,6 +633,7 @@ Public Class frmPrerusenia
         ' so the user can correct the detail and confirm again.
         If Not FrmMakeTransSavePoint() Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -1081,6 +1082,7 @@ Public Class frmPrerusenia
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch dbEx As CDSException
                 CGlobalFrm.MessageException(dbEx)
