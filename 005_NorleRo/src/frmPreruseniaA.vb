@@ -32,7 +32,7 @@ Public Class frmPreruseniaA
     Private mPaintPrvyKrat As Boolean = True
     Private mColSearchName As String
     Private mSearchValue As String
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     ''' <summary>
     ''' One savepoint name is reused for every save in this form.
     ''' </summary>
@@ -672,6 +672,7 @@ Public Class frmPreruseniaA
         ' so the user can correct the detail and confirm again.
         If Not FrmMakeTransSavePoint() Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -1122,6 +1123,7 @@ Public Class frmPreruseniaA
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch dbEx As CDSException
                 CGlobalFrm.MessageException(dbEx)
