@@ -55,9 +55,9 @@ Public Class frmSkupiny
     ''' </summary>
     Private mDeleteZam As ArrayList                                 'pole odstranenych zamestnancov zo skupiny
     ''' <summary>
-    ''' This is set to -1 after a rollback. Its starting value is 0.
+    ''' This is -1 at the start and after a commit or rollback.
     ''' </summary>
-    Private mTransNumber As Integer                                 'Transakcia
+    Private mTransNumber As Integer = -1                                 'Transakcia
     Private mSavePoint As String = "frmSkupiny"                     'Save Point v databaze pre docasne ulozenie transakcie
     Private mExistujeSavePoint As Boolean                           'Ci bol vytvoreny Save Point
 
@@ -590,6 +590,7 @@ Public Class frmSkupiny
         ' holds.
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -1223,11 +1224,11 @@ Public Class frmSkupiny
 
 
     Private Function FrmTransCommit() As Boolean
-        ' Commit and rollback act only when mTransNumber is above -1. A rollback sets it to -1,
-        ' but a commit does not change it.
+        ' Commit and rollback act only when mTransNumber is above -1. Both set it to -1.
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch bex As CDSException
                 CGlobalFrm.MessageException(bex)
