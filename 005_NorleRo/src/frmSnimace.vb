@@ -28,7 +28,7 @@ Public Class frmSnimace
     Private mColSearchName As String
     Private mSearchValue As String
 
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mSavePoint As String = "frmSnimace"
     Private mExistujeSavePoint As Boolean
 
@@ -321,6 +321,7 @@ Public Class frmSnimace
         ' form in edit mode so the user can correct the record and confirm again.
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
         ErrorTerm = False
@@ -668,6 +669,7 @@ Public Class frmSnimace
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch ce As CDSException
                 Call CGlobalFrm.MessageException(ce)
