@@ -47,10 +47,10 @@ Public Class frmVstupChyba
     Private mColSearchName As String
     Private mSearchValue As String
     ''' <summary>
-    ''' -1 means no open transaction; commit and rollback act only when the value is above -1. Only
-    ''' FrmTransRollBack sets it back to -1.
+    ''' -1 means no open transaction; commit and rollback act only when the value is above -1.
+    ''' FrmTransCommit and FrmTransRollBack set it back to -1.
     ''' </summary>
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     ''' <summary>
     ''' The same name is used to create the savepoint and to roll back to it, so both must keep
     ''' using this field.
@@ -445,6 +445,7 @@ Public Class frmVstupChyba
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch ex As CDSException
                 CGlobalFrm.MessageException(ex)
