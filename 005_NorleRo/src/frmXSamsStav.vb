@@ -38,7 +38,7 @@ Public Class frmXSamsStav
     ''' <summary>
     ''' -1 means no transaction is open.
     ''' </summary>
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mSavePoint As String = "frmXSamsStav"
     Private mExistujeSavePoint As Boolean
 
@@ -234,6 +234,7 @@ Public Class frmXSamsStav
         mCurrentSHRStavKod.SHRStavText1 = eNazovSk.tbText
         If Not FrmMakeTransSavePoint() Then
             System.Windows.Forms.Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
         Dim errorNastal As Boolean = False
@@ -603,6 +604,7 @@ Public Class frmXSamsStav
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 Return True
             Catch errorDS As CDSException
                 CGlobalFrm.MessageException(errorDS)
