@@ -54,7 +54,7 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
 
 
     'transakcia
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
 
     ''' <summary>
     ''' Name of the savepoint used to undo a single failed statement without ending the whole
@@ -290,6 +290,7 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
         ' lock, stay open so the user can correct the entry and confirm again.
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -722,6 +723,7 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch eSQL As CDSException
                 CGlobalFrm.MessageException(eSQL)
