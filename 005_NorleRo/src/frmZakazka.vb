@@ -33,7 +33,7 @@ Public Class frmZakazka
     Private mSearchValue As String                                  ' Hodnota muceho sa ma najst
 
     ' pre transakcie
-    Private mTransNumber As Integer                                 ' cislo transakcie
+    Private mTransNumber As Integer = -1                                 ' cislo transakcie
     Private mSavePoint As String = "frmZakazka"                     ' savepoint modulu
     Private mExistujeSavePoint As Boolean                           ' Vola sa pred zapisom jedneho zaznamu
 
@@ -344,6 +344,7 @@ Public Class frmZakazka
         ' data and confirm again.
         If Not FrmMakeTransSavePoint() Then
             System.Windows.Forms.Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -879,11 +880,12 @@ Public Class frmZakazka
     ' commit transaction
     Private Function FrmTransCommit() As Boolean
 
-        ' With no open transaction (mTransNumber = -1 after a rollback) nothing is sent and the
-        ' function returns False without a message. A commit does not reset mTransNumber.
+        ' With no open transaction (mTransNumber = -1 after a commit or rollback) nothing is sent and the
+        ' function returns False without a message.
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch ex As CDSException
 
@@ -903,7 +905,7 @@ Public Class frmZakazka
     ' roolback transaction
     Private Function FrmTransRollBack() As Boolean
 
-        ' mTransNumber becomes -1 only after a successful rollback, so repeated calls do nothing.
+        ' mTransNumber becomes -1 after a commit or a successful rollback, so repeated calls do nothing.
         ' That is why Closing can call this unconditionally.
         If mTransNumber > -1 Then
             Try
