@@ -21,7 +21,7 @@ Partial Public Class frmZakazkaFormaty
 
     Public WhereString As String
 
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mSavePoint As String = "frmZakazkaFormaty"
     Private mExistujeSavePoint As Boolean
 
@@ -233,6 +233,7 @@ Partial Public Class frmZakazkaFormaty
         ' The savepoint is made after validation, so a failed save can undo just this attempt.
         If Not FrmMakeTransSavePoint() Then
             System.Windows.Forms.Cursor.Current = Cursors.Default
+            pokracuj = False
             Return
         End If
 
@@ -630,6 +631,7 @@ Partial Public Class frmZakazkaFormaty
         If (mTransNumber > -1) Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch cex As CDSException
                 CGlobalFrm.MessageException(cex)
