@@ -28,7 +28,7 @@ Public Class frmZamInePolCis
 	Private mPaintPrvyKrat As Boolean = True
 	Private mColSearchName As String
 	Private mSearchValue As String
-	Private mTransNumber As Integer
+	Private mTransNumber As Integer = -1
 	Private mSavePoint As String = "frmZamInePolCis"
 	Private mExistujeSavePoint As Boolean
 	Private mAktZaznam As ZamInePolCis
@@ -710,6 +710,7 @@ Public Class frmZamInePolCis
 		' can correct the data and confirm again.
 		If Not FrmMakeTransSavePoint() Then
 			Cursor.Current = Cursors.Default
+			pokracuj = False
 			Exit Sub
 		End If
 
@@ -1133,6 +1134,7 @@ koniec:
 		If mTransNumber > -1 Then
 			Try
 				dbConn.TransCommit(mTransNumber)
+				mTransNumber = -1
 				Return True
 			Catch ex As CDSException
 				MessageException(ex)
