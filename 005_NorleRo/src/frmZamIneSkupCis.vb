@@ -60,10 +60,10 @@ Public Class frmZamIneSkupCis
     Dim mColSearchName As String
     Dim mSearchValue As String
     ''' <summary>
-    ''' Set by TransBegin. Commit and rollback act only while it is above -1. Only a rollback sets
-    ''' it back to -1; a commit leaves it unchanged.
+    ''' Set by TransBegin. Commit and rollback act only while it is above -1. A commit or rollback
+    ''' sets it back to -1.
     ''' </summary>
-    Dim mTransNumber As Integer
+    Dim mTransNumber As Integer = -1
     ''' <summary>
     ''' One fixed savepoint name, created again before every save or delete.
     ''' </summary>
@@ -415,6 +415,7 @@ Public Class frmZamIneSkupCis
         'Vytvorenie savepointu
         If Not FrmMakeTransSavePoint() Then
             System.Windows.Forms.Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -906,6 +907,7 @@ Public Class frmZamIneSkupCis
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch oex As CDSException
                 CGlobalFrm.MessageException(oex)
