@@ -33,7 +33,7 @@ Public Class frmZamKategoria1
     Private mSearchValue As String
 
     'Transakcne spracovanie
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     ''' <summary>
     ''' Savepoint name used by FrmMakeTransSavePoint and FrmTransRollBackToSave; mExistujeSavePoint
     ''' keeps the result of TransSave.
@@ -274,6 +274,7 @@ Public Class frmZamKategoria1
         'odosli na update
         If Me.FrmMakeTransSavePoint = False Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
 
             Exit Sub
         End If
@@ -699,11 +700,11 @@ Public Class frmZamKategoria1
     End Function
     'vrati false ak nastane chyba - v pripade, ze nie je platna tranzakcia, nerobi nic a vracia false
     Private Function FrmTransCommit() As Boolean
-        ' mTransNumber starts at 0, not -1, and only a successful rollback sets it to -1; commit
-        ' leaves it unchanged.
+        ' mTransNumber starts at -1, and a successful commit or rollback sets it back to -1.
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 Return True
             Catch ex As CalriTro.CDSException
                 CGlobalFrm.MessageException(ex)
