@@ -23,7 +23,7 @@ Public Class frmZamZaradenie2
 
 #Region " Transakcie "
 
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mSavePoint As String = "frmZamZaradenie2"
     Private mExistujeSavePoint As Boolean
 
@@ -317,6 +317,7 @@ Public Class frmZamZaradenie2
             'OK save point urobeny alebo neexistuje predchadzajuci
         Else
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -773,6 +774,7 @@ Public Class frmZamZaradenie2
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 FrmTransCommit = True
             Catch ex As CDSException
                 CGlobalFrm.MessageException(ex)
