@@ -37,7 +37,7 @@ Partial Public Class frmZamZaradenie3
   ''' </summary>
   Private mSearchValue As String
   'na riadenie transakcii
-  Private mTransNumber As Integer
+  Private mTransNumber As Integer = -1
   Private mSavePoint As String = "frmZamZaradenie3"
   ''' <summary>
   ''' Set from TransSave and read by FrmTransRollBackToSave to decide whether a rollback to the
@@ -331,6 +331,7 @@ Partial Public Class frmZamZaradenie3
     'urob savepoint ak este nebol urobeny
     If Not FrmMakeTransSavePoint() Then
       Cursor.Current = Cursors.Default
+      pokracuj = False
       Exit Sub
     End If
 
@@ -759,11 +760,12 @@ Partial Public Class frmZamZaradenie3
   End Function
 
   Private Function FrmTransCommit() As Boolean
-    ' Without a transaction number above -1 the function ends with its default value False. Unlike
-    ' FrmTransRollBack, it leaves mTransNumber unchanged after a commit.
+    ' Without a transaction number above -1 the function ends with its default value False. Like
+    ' FrmTransRollBack, it sets mTransNumber to -1 after a commit.
     If mTransNumber > -1 Then
       Try
         dbConn.TransCommit(mTransNumber)
+        mTransNumber = -1
         Return True
       Catch dsEx As CDSException
         Call CGlobalFrm.MessageException(dsEx)
