@@ -70,7 +70,7 @@ Partial Public Class frmZamestnanci
     Dim mColSearchName As String
     Dim mSearchValue As String
 
-    Dim mTransNumber As Integer
+    Dim mTransNumber As Integer = -1
     Dim mExistujeSavePoint As Boolean
     Dim mPovodnyZam As Zamestnanec
 
