@@ -456,11 +456,12 @@ Partial Public Class frmZamestnanci
        End Function
 
        Private Function FrmTransCommit() As Boolean
-           ' -1 marks "no open transaction". Only a rollback resets it, and an error keeps the
+           ' -1 marks "no open transaction". A commit or rollback resets it, and an error keeps the
            ' number so the rollback can be retried.
            If mTransNumber > -1 Then
                Try
                    dbConn.TransCommit(mTransNumber)
+                   mTransNumber = -1
                    Return True
                Catch ex As CDSException
                    CGlobalFrm.MessageException(ex)
