@@ -319,6 +319,7 @@ Partial Public Class frmZamestnanci
 		' back the employee together with calendars, plans, rights and interruptions.
 		If Not FrmMakeTransSavePoint() Then
 			Cursor.Current = Cursors.Default
+			pokracuj = False
 			Exit Sub
 		End If
 
