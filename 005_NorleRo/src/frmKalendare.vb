@@ -82,7 +82,7 @@ Partial Public Class frmKalendare
     Private mPaintPrvyKrat As Boolean = True
     Private mColSearchName As String
     Private mSearchValue As String
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     ''' <summary>
     ''' The savepoint name is fixed per form, while mExistujeSavePoint starts False, so no savepoint
     ''' is assumed to exist until it is set.
