@@ -130,9 +130,9 @@ Partial Public Class frmDoby
     Private mColSearchName As String
     Private mSearchValue As String
     ''' <summary>
-    ''' Integer fields start at 0 until they are assigned.
+    ''' -1 means no open transaction.
     ''' </summary>
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     ''' <summary>
     ''' Defaults to the form's class name. mExistujeSavePoint starts False, as every Boolean field
     ''' does.
