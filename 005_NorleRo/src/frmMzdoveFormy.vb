@@ -220,6 +220,7 @@ Public Class frmMzdoveFormy
 
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
