@@ -286,6 +286,7 @@ Public Class frmPSAccess
 
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
