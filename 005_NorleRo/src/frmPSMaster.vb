@@ -213,6 +213,7 @@ Public Class frmPSMaster
 
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
