@@ -217,6 +217,7 @@ Public Class frmPSPreddef
 
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
