@@ -254,6 +254,7 @@ Public Class frmZakazka2Cis
 
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
