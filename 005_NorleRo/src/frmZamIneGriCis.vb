@@ -256,6 +256,7 @@ Public Class frmZamIneGriCis
 
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
