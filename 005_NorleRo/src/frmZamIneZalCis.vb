@@ -243,6 +243,7 @@ Public Class frmZamIneZalCis
 
         If Not FrmMakeTransSavePoint() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
