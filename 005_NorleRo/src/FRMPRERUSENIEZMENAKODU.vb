@@ -65,6 +65,7 @@ Partial Public Class frmPrerusenieZmenaKodu
         ' leaves the transaction as it was.
         If Me.FrmMakeTransSavePoint = False Then
             Cursor.Current = System.Windows.Forms.Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
