@@ -74,6 +74,7 @@ Public Class frmOrgStruktZmenaKodu
         ' open transaction.
         If FrmMakeTransSavePoint() = False Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
