@@ -64,6 +64,7 @@ Public Class frmPSMasterZmenaKodu
         ' input never touches the transaction.
         If Not Me.FrmMakeTransSavePoint Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
