@@ -55,6 +55,7 @@ Public Class frmSkupinyZmenaKodu
             ' back to this point.
             If Not FrmMakeTransSavePoint() Then
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                pokracuj = False
                 Exit Sub
             End If
             mSkupina = New CalriTro.SkupinaOp
