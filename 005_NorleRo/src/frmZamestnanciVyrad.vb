@@ -79,6 +79,7 @@ Public Class frmZamestnanciVyrad
         ' Nothing is written if the savepoint cannot be made; the error has already been shown.
         If Not Me.FrmMakeTransSavePoint() Then
             System.Windows.Forms.Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
