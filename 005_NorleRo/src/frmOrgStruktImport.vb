@@ -57,7 +57,7 @@ Public Class frmOrgStruktImport
         End Try
         ' Chyba is set only by the cancel handler. It is reset here so the next confirm starts
         ' without it.
-        If Chyba Then
+        If Chyba Or ImportSuborNeuspesny Then
             Chyba = False
             pokracuj = False
             ZakazPotvrdit(False)
@@ -71,7 +71,7 @@ Public Class frmOrgStruktImport
         ' Only rows up to the first blank KOD are counted, and only those are imported. Anything
         ' after a blank KOD row is ignored.
         For i = 0 To tableDataExcel.Rows.Count - 1
-            If Trim(tableDataExcel.Rows(i).Item("KOD") & "") = "" Then
+            If Not tableDataExcel.Columns.Contains("KOD") OrElse Trim(tableDataExcel.Rows(i).Item("KOD") & "") = "" Then
                 Exit For
             End If
             pocRezyzKn += 1
@@ -169,12 +169,12 @@ Public Class frmOrgStruktImport
             ' When NOVY_KOD is filled, both variables hold the new code, and a non-empty
             ' KodOrgPovodny marks the row as a code change. The lookup below then checks whether
             ' the new code already exists, not KOD.
-            If RowX(KontrolaMena(2)) & "" <> "" Then
-                KodOrgNovy = CStr(RowX(KontrolaMena(2)))
+            If Trim(RowX(KontrolaMena(2)) & "") <> "" Then
+                KodOrgNovy = Trim(CStr(RowX(KontrolaMena(2))))
                 KodOrgPovodny = KodOrgNovy
             Else
                 KodOrgPovodny = ""
-                KodOrgNovy = CStr(RowX(KontrolaMena(0)))
+                KodOrgNovy = Trim(CStr(RowX(KontrolaMena(0))))
             End If
             ' Apostrophes are doubled so the code stays a single SQL string literal.
             mCisM.WhereString = "KodOrg ='" & KodOrgNovy.Replace("'", "''") & "'"
@@ -208,6 +208,7 @@ Public Class frmOrgStruktImport
                     PrepisFrm.NazovOrgPovodny = Osobne.NazovOrg
                     PrepisFrm.ShowDialog(Me)
                     PrepisStav = PrepisFrm.Result
+                    PrepisFrm.Dispose()
                     If PrepisStav = frmOrgStruktImportMsg.eTypPrepis.PrepisatVsetky Then
                         PrepisatVsetky = True
                         prepisat = True
@@ -231,7 +232,7 @@ Public Class frmOrgStruktImport
             End If
             If KodOrgPovodny = "" Then
                 'nemenim
-                Osobne.KodOrg = CStr(RowX(KontrolaMena(0)))
+                Osobne.KodOrg = Trim(CStr(RowX(KontrolaMena(0))))
                 Osobne.NazovOrg = RowX(KontrolaMena(1)) & ""
             Else
                 Osobne.KodOrg = KodOrgNovy
@@ -245,7 +246,7 @@ Public Class frmOrgStruktImport
                     ' so UpdateDSzamestnanec can move the employees from KOD to the new code. Only
                     ' after that is the KOD row deleted.
                     If KodOrgPovodny <> "" Then
-                        Osobne.KodOrg = CStr(RowX(KontrolaMena(0)))
+                        Osobne.KodOrg = Trim(CStr(RowX(KontrolaMena(0))))
                         mCisM.UpdateDSzamestnanec(Osobne, KodOrgPovodny)
                         mCisM.DeleteRecord(Osobne)
                     End If
@@ -255,7 +256,8 @@ Public Class frmOrgStruktImport
                         If KodOrgPovodny = "" Then
                             mCisM.UpdateRecord(Osobne)
                         Else
-                            mCisM.InsertRecord(Osobne)
+                            mCisM.UpdateRecord(Osobne)
+                            Osobne.KodOrg = Trim(CStr(RowX(KontrolaMena(0))))
                             mCisM.UpdateDSzamestnanec(Osobne, KodOrgPovodny)
                             mCisM.DeleteRecord(Osobne)
                         End If
@@ -272,6 +274,11 @@ Public Class frmOrgStruktImport
             End Try
             Osobne = Nothing
         Next i
+        If ImportSuborNeuspesny Then
+            ZakazPotvrdit(False)
+            pokracuj = False
+            Exit Sub
+        End If
 
         CMsgText.MessageWDS("171", "", "", "") '"Import úspešne ukončený # !"
         ' True lets the dialog close after a completed import.
