@@ -199,6 +199,8 @@ Public Class frmPSAutomodPasmo
       Else
         Call CMsgText.MessageWDS("110", "", "", "")
         Cursor.Current = Cursors.Default
+        pokracuj = False
+        Exit Sub
       End If
     End If
 
