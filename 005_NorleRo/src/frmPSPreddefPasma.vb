@@ -286,6 +286,8 @@ Public Class frmPSPreddefPasma
                         objPreddefPasma = Nothing
                     End If
                 Next
+            Else
+                Ulozit = True
             End If
         Catch ex As CDSException
             CGlobalFrm.MessageException(ex)
@@ -295,7 +297,7 @@ Public Class frmPSPreddefPasma
             Ulozit = True
         End Try
         If Ulozit Then GoTo CleanUp
-        FrmTransCommit()
+        If Not FrmTransCommit() Then GoTo CleanUp
         System.Windows.Forms.Cursor.Current = Cursors.Default
         ' Mark as saved only after the commit, so closing the form afterwards does not ask again.
         mUlozenyPreddef = True
@@ -311,6 +313,7 @@ CleanUp:
     ''' The returned number identifies the transaction for FrmTransCommit and FrmTransRollBack.
     ''' </summary>
     Private Function FrmTransBegin() As Boolean
+        mTransNumber = -1
         Try
             mTransNumber = dbConn.TransBegin()
             Return True
