@@ -400,6 +400,8 @@ Public Class frmPSTimezone
     Private Function FormatujPristup(ByRef CelyObjekt As Object, ByRef o As Object, ByRef imgIndex As Integer) As String
         If o Is Nothing Then
             Return ""
+        ElseIf o Is DBNull.Value Then
+            Return GlobalLib.PrelozTextSlovnik("Nedefinované")
         Else
             Select Case CStr(o)
                 Case "0" : Return GlobalLib.PrelozTextSlovnik("Zakázaný")
@@ -716,6 +718,7 @@ Public Class frmPSTimezone
             Exit Sub
         Else
             If FrmTransCommit() = False Then
+                pokracuj = False
                 Cursor.Current = Cursors.Default
                 Exit Sub
             End If
@@ -1232,6 +1235,7 @@ Public Class frmPSTimezone
             NastavTlacidlagridPasmaEDIT()
             gridPasma.GridFocus()
         End If
+        frmPasm.Dispose()
         frmPasm = Nothing
     End Sub
 
@@ -1349,6 +1353,7 @@ Public Class frmPSTimezone
             End If
             gridPasma.GridFocus()
         End If
+        frmPasm.Dispose()
         frmPasm = Nothing
     End Sub
 
