@@ -24,7 +24,7 @@ Public Class frmPSTimezonePasmo
         If Pasmo IsNot Nothing Then
             cboPristup.SelectedIndex = 1
             ' A missing or non-numeric Pristup keeps the "Povolený" default set just above.
-            If IsNumeric(Pasmo.Pristup) AndAlso (CInt(Pasmo.Pristup) >= 0 And CInt(Pasmo.Pristup) <= 6) Then
+            If IsNumeric(Pasmo.Pristup) AndAlso (CInt(Pasmo.Pristup) >= 0 And CInt(Pasmo.Pristup) <= 1) Then
                 cboPristup.SelectedIndex = CInt(Pasmo.Pristup)
             End If
             eRozsahOd.Text = Pasmo.CasOd
@@ -177,6 +177,8 @@ Public Class frmPSTimezonePasmo
             Else
                 CMsgText.MessageWDS("110", "", "", "")
                 System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                pokracuj = False
+                Return
             End If
         End If
         ' Pasmo is replaced only once validation and any database write have succeeded.
