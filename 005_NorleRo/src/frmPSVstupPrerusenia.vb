@@ -130,13 +130,9 @@ Public Class frmPSVstupPrerusenia
                 eDatum.DateValue = Datum
             End If
 
-            ' Defaults the period to the whole current month, from day 1 to DaysInMonth. The text
-            ' is parsed by CDate in day.month.year order, so it depends on a culture that reads
-            ' dates day first.
-            eObdobieOd.DateValue = CDate("1." & DateTime.Today.Month & "." & _
-                        DateTime.Today.Year)
-            eObdobieDo.DateValue = CDate(DateTime.DaysInMonth(DateTime.Today.Year, DateTime.Today.Month) & "." & DateTime.Today.Month & "." & _
-                        DateTime.Today.Year)
+            ' Defaults the period to the whole current month, from day 1 to DaysInMonth.
+            eObdobieOd.DateValue = DateSerial(DateTime.Today.Year, DateTime.Today.Month, 1)
+            eObdobieDo.DateValue = DateSerial(DateTime.Today.Year, DateTime.Today.Month, DateTime.DaysInMonth(DateTime.Today.Year, DateTime.Today.Month))
 
         Else
             opObdobie.Checked = True
@@ -251,9 +247,9 @@ Public Class frmPSVstupPrerusenia
                     Datum = CDate(rowx("DatumSv"))
                     sqla = "VstupDat='" & Datum & "'"
                     result = mTableM.Select(sqla)
-                    If result.Length = 1 Then
-                        result(0)("Sviatok") = "1"
-                    End If
+                    For Each acRow In result
+                        acRow("Sviatok") = "1"
+                    Next
                 Next
                 sviatok = Nothing
                 dt = Nothing
@@ -650,6 +646,7 @@ Public Class frmPSVstupPrerusenia
         Try
 
             mCisM.Refresh(SQLFrm)
+            DoplnDenSviatok()
             NetBrowseDet1.SetDataBinding(mTableM)
             NetBrowseDet1.SetLastColWidth()
 
@@ -950,10 +947,8 @@ Public Class frmPSVstupPrerusenia
     End Sub
 
     Private Sub cmdObdAkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAkt.Click
-        eObdobieOd.DateValue = CDate("1." & DateTime.Today.Month & "." & _
-                                   DateTime.Today.Year)
-        eObdobieDo.DateValue = CDate(DateTime.DaysInMonth(DateTime.Today.Year, DateTime.Today.Month) & "." & DateTime.Today.Month & "." & _
-                                   DateTime.Today.Year)
+        eObdobieOd.DateValue = DateSerial(DateTime.Today.Year, DateTime.Today.Month, 1)
+        eObdobieDo.DateValue = DateSerial(DateTime.Today.Year, DateTime.Today.Month, DateTime.DaysInMonth(DateTime.Today.Year, DateTime.Today.Month))
     End Sub
 
     Private Sub cmdObdDalsi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdDalsi.Click
@@ -963,15 +958,33 @@ Public Class frmPSVstupPrerusenia
             ' Same as the previous-month button, but one month forward.
             If datum > CDate(Nothing) Then
                 datum = DateAdd(DateInterval.Month, 1, datum)
-                eObdobieOd.DateValue = CDate("1." & datum.Month & "." & _
-                                   datum.Year)
-                eObdobieDo.DateValue = CDate(DateTime.DaysInMonth(datum.Year, datum.Month) & "." & datum.Month & "." & _
-                                           datum.Year)
+                eObdobieOd.DateValue = DateSerial(datum.Year, datum.Month, 1)
+                eObdobieDo.DateValue = DateSerial(datum.Year, datum.Month, DateTime.DaysInMonth(datum.Year, datum.Month))
             End If
         End If
     End Sub
 
 #End Region
+
+    ' doplni stlpce Den a Sviatok po znovunacitani udajov
+    Private Sub DoplnDenSviatok()
+        Dim acRow As DataRow
+        For Each acRow In mTableM.Rows
+            acRow("Den") = GlobalLib.Den(acRow("VstupDat"), False)
+        Next
+
+        Dim sviatok As New SviatokOp
+        sviatok.TableName = "dsSviatok"
+        sviatok.Init(dbConn, False, "", "", False)
+        sviatok.LoadData()
+        sviatok.WhereString = "DatumSV >='" & CGlobalLibrary.MakeSQLDateFormat(eObdobieOd.DateValue) & "' AND DatumSV <='" & CGlobalLibrary.MakeSQLDateFormat(eObdobieDo.DateValue) & "'"
+        Dim rowx As DataRow
+        For Each rowx In sviatok.cisDataTable.Rows
+            For Each acRow In mTableM.Select("VstupDat='" & CDate(rowx("DatumSv")) & "'")
+                acRow("Sviatok") = "1"
+            Next
+        Next
+    End Sub
 
     Private Sub NetBrowseDet1_OnFirstPaint() Handles NetBrowseDet1.OnFirstPaint
 
