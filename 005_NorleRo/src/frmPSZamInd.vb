@@ -194,7 +194,7 @@ Public Class frmPSZamInd
                                 ' Entries beyond the 32 access columns are ignored.
                                 If iA < 32 Then 'tak toto mi preskočí nadbytočné konfig. 'na zmenu, ak adresa bude aj SCAN. Access, tak ja sem nepôjdem
                                     Dim cbo As ComboBox = combos(iRa, iA)
-                                    If cbo.Enabled Then
+                                    If cbo IsNot Nothing AndAlso cbo.Enabled Then
                                         If aTZ(iA) = "0" Then aTZ(iA) = " "
                                         ' Setting the value fires cbo_SelectedIndexChanged, which
                                         ' recolours the combo and enables Save.
@@ -270,7 +270,11 @@ Public Class frmPSZamInd
             Exit Sub
         End If
 
-        Call FrmTransCommit()
+        If Not FrmTransCommit() Then
+            Call FrmTransRollBack()
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+            Exit Sub
+        End If
 
         System.Windows.Forms.Cursor.Current = Cursors.Default
         mUlozeny = True
@@ -373,6 +377,7 @@ Public Class frmPSZamInd
             End Try
         End If
         'nie je transakcia..nevadi
+        Return (True)
     End Function
 
     Private Function FrmTransRollBack() As Boolean
