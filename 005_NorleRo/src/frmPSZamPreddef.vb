@@ -142,7 +142,7 @@ Public Class frmPSZamPreddef
         Dim IDDEF As String = CelyObjekt.ITEM("IDDEF") & ""
 
         If IDDEF = "-1" Then
-            brushB = New SolidBrush(Color.LimeGreen)
+            brushB = Brushes.LimeGreen
         End If
 
         ' Red is assigned after green, so a past leaving date overrides the individual-access
@@ -150,7 +150,7 @@ Public Class frmPSZamPreddef
         If IDDEF <> "" Then
             If CelyObjekt.ITEM("DatVystup") IsNot DBNull.Value Then
                 If CDate(CelyObjekt.ITEM("DatVystup")) < Date.Today Then
-                    brushB = New SolidBrush(Color.Red)
+                    brushB = Brushes.Red
                 End If
             End If
         End If
@@ -322,9 +322,11 @@ Public Class frmPSZamPreddef
             ' Every row in the table is written, not only the edited ones. Each row goes through
             ' DeleteInsertRecord inside the one transaction opened above.
             For Each row In mCisZam.CisDataTable.Rows
-                If Not UlozeniePristupuPreZam(row) Then Exit For
+                If Not UlozeniePristupuPreZam(row) Then
+                    ExitWithError = True
+                    Exit For
+                End If
             Next
-            MsgBox("Nastavenie boli uložené.", MsgBoxStyle.Information)
 
         Catch ex As CDSException
             CGlobalFrm.MessageException(ex)
@@ -339,9 +341,13 @@ Public Class frmPSZamPreddef
             Return False
         End If
 
-        ' Commit is reached only when no exception occurred; the unsaved flag is then cleared so
-        ' closing the form no longer prompts.
-        FrmTransCommit()
+        ' Commit is reached only when every row was written; the unsaved flag is cleared only
+        ' after the commit succeeds, so closing the form no longer prompts.
+        If Not FrmTransCommit() Then
+            FrmTransRollBack()
+            Return False
+        End If
+        MsgBox("Nastavenie boli uložené.", MsgBoxStyle.Information)
         mUlozenyPreddef = True
         Return True
     End Function
@@ -500,6 +506,7 @@ Public Class frmPSZamPreddef
             frmPSPreddef.ShowDialog(Me)
         End If
 
+        frmPSPreddef.Dispose()
         frmPSPreddef = Nothing
     End Sub
 
@@ -755,6 +762,7 @@ Public Class frmPSZamPreddef
         Else
             If Not znovuNacitaj Then mPamatFilter = Nothing
         End If
+        frmFilter.Dispose()
         frmFilter = Nothing
     End Sub
 
@@ -778,6 +786,7 @@ Public Class frmPSZamPreddef
         Dim alZam As New ArrayList
         If gridZam.SelectedRows Is Nothing OrElse gridZam.SelectedRows.Count = 0 Then
 
+            If gridZam.CurrentObject Is Nothing Then Exit Sub
             Dim row As DataRow = gridZam.CurrentObject.row
             If Not row Is Nothing Then
                 ' The profile is cleared in memory before the individual settings open. The reload
@@ -786,6 +795,7 @@ Public Class frmPSZamPreddef
                 Dim frmPSZam As New frmPSZamInd
                 frmPSZam.OsCislo = row("OsCislo")
                 frmPSZam.ShowDialog(Me)
+                frmPSZam.Dispose()
 
                 OnObnovitGridZam()
             End If
@@ -794,20 +804,20 @@ Public Class frmPSZamPreddef
                 If FrmCreateCisObj(zamestnanec, zam, mCisZam) Then
                     alZam.Add(zam.OsCislo)
                 End If
-                'Volanie formulara ZamInd a zastavenie moznosti pracovat s formulariom pod nim
-                Dim frmPSZamInd As New frmPSZamInd
-                frmPSZamInd.ZoznamZamestnancov = alZam
-                ' OK clears the selection and reloads the grid; any other result only returns
-                ' focus to the grid.
-                If frmPSZamInd.ShowDialog(Me) = DialogResult.OK Then
-                    gridZam.UnSelectAll()
-                    OnObnovitGridZam()
-                Else
-                    gridZam.GridFocus()
-                End If
-                System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
-                Exit For
             Next
+            'Volanie formulara ZamInd a zastavenie moznosti pracovat s formulariom pod nim
+            Dim frmPSZamInd As New frmPSZamInd
+            frmPSZamInd.ZoznamZamestnancov = alZam
+            ' OK clears the selection and reloads the grid; any other result only returns
+            ' focus to the grid.
+            If frmPSZamInd.ShowDialog(Me) = DialogResult.OK Then
+                gridZam.UnSelectAll()
+                OnObnovitGridZam()
+            Else
+                gridZam.GridFocus()
+            End If
+            frmPSZamInd.Dispose()
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
         End If
     End Sub
 
