@@ -22,6 +22,7 @@ Public Class frmParamPrintDZ2
         ' one, selects Narrow when it is installed.
         If GlobalLib.Nastavenia.NastaveniaTLZ2.T2FontNazov = "ARIAL" Then
             Me.opFontArial.Checked = True
+            Me.opFontArialNarrow.Enabled = GlobalLib.JeFontNaPC("Arial Narrow")
         Else
             ' Without Arial Narrow the option is disabled and the choice falls back to Arial.
             If GlobalLib.JeFontNaPC("Arial Narrow") Then
