@@ -259,6 +259,7 @@ Public Class frmPracoviskaImport
                     frm.NazovPracPovodny = pracO.NazovPrac
                     frm.ShowDialog(Me)
                     result1 = frm.Result
+                    frm.Dispose()
                     frm = Nothing
 
                     If result1 = frmPracoviskaImportMsg.eTypPrepis.PrepisatVsetky Then
@@ -308,6 +309,11 @@ Public Class frmPracoviskaImport
             End Try
             ' Cleared so that the next row does not reuse this row's object.
             pracO = Nothing
+            If err Then
+                ZakazPotvrdit(False)
+                pokracuj = False
+                Exit Sub
+            End If
         Next
 
         CMsgText.MessageWDS("171")
