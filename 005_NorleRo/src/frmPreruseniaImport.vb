@@ -86,13 +86,19 @@ Public Class frmPreruseniaImport
             CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-OnPotvrditClick1"))
             Stav = True
         End Try
-        If Chyba Then
+        If Stav Then
             Chyba = False
             pokracuj = False
             ZakazPotvrdit(False)
             Exit Sub
         End If
         RecordCount = 0
+        If Not ExcelTable.Columns.Contains("KODPRERUS") Then
+            CMsgText.MessageWDS("168", "KODPRERUS", "", "")
+            pokracuj = False
+            ZakazPotvrdit(False)
+            Exit Sub
+        End If
         For IterRec = 0 To ExcelTable.Rows.Count - 1
             ' Counting stops at the first row whose KODPRERUS is blank, so any rows below a blank
             ' one are never validated or imported.
@@ -266,6 +272,11 @@ Public Class frmPreruseniaImport
                     Cursor.Current = Cursors.Default
                     Stav = True
                 End Try
+                If Stav Then
+                    ZakazPotvrdit(False)
+                    pokracuj = False
+                    Exit Sub
+                End If
             End If
             ' Clearing the object makes the next row start from a new Prerusenie instead of
             ' reusing this row's values.
