@@ -65,7 +65,7 @@ Public Class frmPrikazNadcasPrehlad
         Dim cbmesiacSS As CStringInt
         Dim mesiacnr As Integer
         For mesiacnr = 1 To 12
-            Dim cbMesiacVal As Integer = CInt(Microsoft.VisualBasic.Right("0" & mesiacnr, 2))
+            Dim cbMesiacVal As String = Microsoft.VisualBasic.Right("0" & mesiacnr, 2)
             cbmesiacSS = New CStringInt(cbMesiacVal, mesiacnr)
             dtList2.Add(cbmesiacSS)
         Next
