@@ -6,6 +6,8 @@ Public Class frmPritomnostPrint
 
 	Public Sub Init()
 		[Global].JazykovaVerzia(Me)
+		chkCiaraH.Checked = TlacHCiar
+		chkCiaraV.Checked = TlacVCiar
 	End Sub
 
 	''' <summary>
