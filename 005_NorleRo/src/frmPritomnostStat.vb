@@ -139,6 +139,7 @@ Public Class frmPritomnostStat
                     Me.TableZoznam = CType(orgop, CBaseClass).cisDataTable
                 Else
                     Dim row As System.Data.DataRow
+                    Me.TableZoznam.Clear()
                     row = Me.TableZoznam.NewRow()
                     row("KodOrg") = Me.eOrg.tbText
                     row("NazovOrg") = Me.eOrg.Caption
@@ -197,7 +198,7 @@ Public Class frmPritomnostStat
         If Me.opJeden.Checked Then
             Me.eOrg.EnableEdit = True
             If Me.eOrg.tbText <> "" Then
-                Me.chkOrgPod.Enabled = True
+                Me.chkOrgPod.EnableEdit = True
             End If
             Me.netBrowseDetail1.Enabled = False
             Me.netBrowseDetail1.ButtonEnable(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
@@ -227,6 +228,7 @@ Public Class frmPritomnostStat
         End If
         ' This runs only after the modal dialog closes, because the selection handler reads
         ' Me.frmO while the dialog is open.
+        Me.frmO.Dispose()
         frmO = Nothing
     End Sub
 
