@@ -207,6 +207,7 @@ Public Class frmSkupiny
 
     End Sub
 
+    Private Shared ReadOnly mBrushFarba As New SolidBrush(Color.White)
     ''' <summary>
     ''' Draws the row background from the note column PoznamkaSkup, not from FarbaSkup. The text
     ''' before the last "|" is split on "|", and only a numeric first part is used as an ARGB value.
@@ -236,7 +237,8 @@ Public Class frmSkupiny
             If polefarba(0) <> "" Then
                 If IsNumeric(polefarba(0)) Then
                     PoloFarbaCislo = CType(polefarba(0), Integer)
-                    brushB = New SolidBrush(FromArgb(PoloFarbaCislo))
+                    mBrushFarba.Color = FromArgb(PoloFarbaCislo)
+                    brushB = mBrushFarba
                 End If
             End If
         End If
@@ -407,6 +409,8 @@ Public Class frmSkupiny
         Catch ex As Exception
             CGlobalFrm.MessageException(New CalriTro.CDSException(ex.Message, ex, Name & "-VyplnZamestnancovSkupiny"))
             GridZamSkupiny.WarningShow()
+        Finally
+            GridZamSkupiny.ResumeBinding()
         End Try
 
         Cursor.Current = Cursors.Default
@@ -446,6 +450,8 @@ Public Class frmSkupiny
         ' the row being copied.
         If FrmTransBegin() Then
             pokracuj = True
+            mTableD_Zam.Clear()
+            GridZamSkupiny.SetDataBinding(mTableD_Zam)
         Else
             Cursor.Current = Cursors.Default
             pokracuj = False
@@ -689,6 +695,7 @@ Public Class frmSkupiny
         'Final with Commit/Rollback transaction
         If Not FrmTransCommit() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -1024,7 +1031,8 @@ Public Class frmSkupiny
                         netBrowseDetail1.SetGridPosition(0)
                     End If
                     netBrowseDetail1.GridFocus()
-                    pokracuj = True
+                    pokracuj = False
+                    ChybaPriUpdate = True
 
                 Case -2
                     'Objekt bol zmenený
