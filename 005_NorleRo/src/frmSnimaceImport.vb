@@ -85,8 +85,8 @@ Public Class frmSnimaceImport
                         sR("PORT") = Trim(lenLine(4))
                         sR("IPADRESA") = Trim(lenLine(5))
                         sR("KARTY") = Trim(lenLine(6))
-                        sR("SALDODAT") = Trim(lenLine(7))
-                        sR("AKTIVNY") = Trim(lenLine(8))
+                        If lenLine.Length > 7 Then sR("SALDODAT") = Trim(lenLine(7))
+                        If lenLine.Length > 8 Then sR("AKTIVNY") = Trim(lenLine(8))
                         ' Columns 10 to 13 are optional. A missing POPIS or INTCLOCK stays DBNull,
                         ' and a missing CARDDOWN or PRERUSDOWN defaults to "1".
                         If lenLine.Length > 9 Then sR("POPIS") = Trim(lenLine(9))
@@ -139,7 +139,7 @@ Public Class frmSnimaceImport
                         cItemI.IDSnimac = sR("INTCLOCK")
                     End If
                     ' Only the first 50 characters of the description are kept as the name.
-                    cItemI.NazovSnimac = Mid(sR("POPIS"), 1, 50)
+                    cItemI.NazovSnimac = Mid(sR("POPIS") & "", 1, 50)
                     cItemI.PoznamkaSnimac = "T|"
                     cOp.InsertRecord(cItemI)
 
@@ -152,7 +152,7 @@ Public Class frmSnimaceImport
                     Else
                         cItemI.IDSnimac = sR("INTCLOCK")
                     End If
-                    cItemI.NazovSnimac = Mid(sR("POPIS"), 1, 50)
+                    cItemI.NazovSnimac = Mid(sR("POPIS") & "", 1, 50)
                     ' A non-empty existing note is kept; an empty or null note becomes "T|", the
                     ' same value inserted rows get.
                     If cTable.Rows(0)("PoznamkaSnimac") & "" = "" Then
@@ -169,7 +169,8 @@ Public Class frmSnimaceImport
             Next
 
             ' Second pass. Loads terminals through a fresh SnimacOp without setting WhereString,
-            ' then deletes each one whose ID does not appear in the file's INTCLOCK column.
+            ' then deletes each one whose ID was not used by the first pass (INTCLOCK, or CLOCK
+            ' for rows without INTCLOCK).
             cOp = New SnimacOp
             cOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
 
@@ -179,7 +180,7 @@ Public Class frmSnimaceImport
             For Each sR In cTable.Rows
                 ' Quotes are doubled here too because DataTable.Select parses the ID as a string
                 ' literal.
-                If sTable.Select("INTCLOCK = '" & Replace(sR("IDSnimac") & "", "'", "''") & "'").Length = 0 Then
+                If sTable.Select("INTCLOCK = '" & Replace(sR("IDSnimac") & "", "'", "''") & "' OR (ISNULL(INTCLOCK, '') = '' AND CLOCK = '" & Replace(sR("IDSnimac") & "", "'", "''") & "')").Length = 0 Then
                     cItemI = New Snimac
                     cItemI.IDSnimac = sR("IDSnimac")
                     cOp.DeleteRecord(cItemI)
@@ -190,6 +191,10 @@ Public Class frmSnimaceImport
         Catch ex As Exception
             ' The reader is closed in Finally whether or not an error was shown.
             MsgBox(ex.Message, MsgBoxStyle.OkOnly)
+            ZakazPotvrdit(False)
+            pokracuj = False
+            Chyba = True
+            Exit Sub
         Finally
             If Not (f Is Nothing) Then
                 f.Close()
