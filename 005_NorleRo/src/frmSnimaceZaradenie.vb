@@ -296,11 +296,11 @@ Partial Public Class frmSnimaceZaradenie
                     kz.KodOrg = CStr(rowKZ("KodOrg"))
                     kz.ZoznamTerm = rowKZ("ZoznamTerm") & ""
                     If Not mCisKZ.InsertUpdateRecord(kz) Then
+                        Err = True
                         Exit For
                     End If
                     kz = Nothing
                 Next
-                MsgBox("Nastavenie boli uložené.", MsgBoxStyle.Information, Nothing)
             Catch ex As CalriTro.CDSException
                 CGlobalFrm.MessageException(ex)
                 Err = True
@@ -314,10 +314,14 @@ Partial Public Class frmSnimaceZaradenie
             Me.FrmTransRollBack()
             Return False
         Else
-            Me.FrmTransCommit()
+            If Not Me.FrmTransCommit() Then
+                Me.FrmTransRollBack()
+                Return False
+            End If
             ' Cleared only after commit, so closing the form still warns about unsaved changes
             ' after a rollback.
             Me.mUlozeny = True
+            MsgBox("Nastavenie boli uložené.", MsgBoxStyle.Information, Nothing)
             Return True
         End If
     End Function
@@ -442,7 +446,7 @@ Partial Public Class frmSnimaceZaradenie
             id = Me.gridZam.CurrentObject.Row.item("KodOrg")
         End If
         OrgCisAndControlRefresh()
-        If Not o Is Nothing Then
+        If Not id Is Nothing Then
             Me.gridZam.FindRow(0, id, 0)
         Else
             Me.gridZam.SetGridPosition(0)
@@ -456,6 +460,7 @@ Partial Public Class frmSnimaceZaradenie
         Me.gridZam.SuspendBinding()
         Try
             mCisKZ.Refresh(FormSQL())
+            RefreshPocet()
             Me.gridZam.SetLastColWidth()
             Return True
         Catch ex As CalriTro.CDSException
