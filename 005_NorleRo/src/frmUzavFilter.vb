@@ -114,7 +114,7 @@ Public Class frmUzavFilter
                         Else
                             Me.eKodSkup.tbText = GlobalLib.Nastavenia.NastaveniaPrihlasZam.KodSkup
                         End If
-                        CGlobalFrm.NacitajSkup(Me.eKodSkup, GlobalLib.Nastavenia.NastaveniaPrihlasZam.KodSkup)
+                        CGlobalFrm.NacitajSkup(Me.eKodSkup, Me.eKodSkup.tbText)
                     End If
             End Select
             ' A remembered employee or unit is restored only if the rights block above left that
@@ -222,6 +222,9 @@ Public Class frmUzavFilter
         Me.Pamat.MesiacDo = CInt(Me.cboMesiacDo.SelectedValue)
         Me.Pamat.RokDo = CInt(Me.cboRokDo.SelectedValue)
 
+        Me.Pamat.OsCislo = ""
+        Me.Pamat.KodOrg = ""
+        Me.Pamat.KodSkup = ""
         If Me.opZam.rbChecked AndAlso Me.eZam.tbText <> "" Then
             Me.Pamat.OsCislo = Me.eZam.tbText
         End If
