@@ -112,7 +112,8 @@ Public Class frmUzavImport2
                 If imp.cisDataTable.Select("KodPrerus='" & tbl.Columns(i).ColumnName & "'").Length <> 1 Then
                     MsgBox("Prerušenie s kódom " & tbl.Columns(i).ColumnName & " sa nenachádza v číselníku prerušení a príplatkov.", MsgBoxStyle.Exclamation)
                     imp = Nothing
-                    Exit Sub
+                    Err = True
+                    Exit For
                 End If
             Next
         Catch ex As CDSException
