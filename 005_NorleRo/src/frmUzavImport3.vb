@@ -130,6 +130,7 @@ Partial Public Class frmUzavImport3
         For i = 0 To rozsah
             riadok = Tabula.Rows(i)
 
+            Try
             rok = riadok.Item("ROK")
             mesiac = riadok.Item("MESIAC")
             ' Maximum is poc, so the value i + 1 fills the bar on the last row.
@@ -138,7 +139,6 @@ Partial Public Class frmUzavImport3
             ' Apostrophes are doubled so the employee number stays inside the SQL string literal.
             mCisM.WhereString = "OsCislo ='" & Replace(riadok.Item("OSOBNE_CISLO") & "", "'", "''") & "' AND " & _
                                 "MesiacUzav=" & mesiac & " AND " & "RokUzav=" & rok
-            Try
                 ' The table is cleared before loading so rows left from the previous employee do
                 ' not count towards Rows.Count below.
                 If Not mCisM.cisDataTable Is Nothing Then mCisM.cisDataTable.Clear()
