@@ -52,7 +52,7 @@ Public Class frmUzavKorekciePripl
                 Dim zam As New Zamestnanec
                 ' Turns the comma-separated setting into a quoted SQL list, so "A,B" becomes
                 ' 'A','B'.
-                Dim zap As String = "'" & Main.GlobalLib.Nastavenia.ZapNadcKratPriplZoz.Replace(",", "','") & "'"
+                Dim zap As String = "'" & String.Join("','", Array.ConvertAll(Main.GlobalLib.Nastavenia.ZapNadcKratPriplZoz.Split(","c), Function(k As String) Trim(k))) & "'"
                 Dim prerus As New PrerusenieOp
                 prerus.Init(Main.GlobalLib.DBConnection, False, "", "", False)
                 prerus.TableName = "dsPrerusenie"
@@ -334,7 +334,8 @@ Public Class frmUzavKorekciePripl
         Dim Ponuka() As String
         Dim DlzkaPrerus As Integer
 
-        ' Works in seconds. The sign set on PMNadcasPrenos is not read here.
+        ' Works in seconds. A negative carried overtime on PMNadcasPrenos leaves everything as it is.
+        If Not PMNadcasPrenos.KladnaHodnota Then Exit Sub
         PrezNadcNaKrat = HMTime.StringToSek(eNadcasPrenosUzav.TimeValue)
 
 
