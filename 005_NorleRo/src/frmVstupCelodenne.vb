@@ -642,6 +642,7 @@ Public Class frmVstupCelodenne
                             Exit For
                         End If
                     Next
+                    If cur Then Exit For
                 Next
             End If
 
@@ -807,8 +808,8 @@ Public Class frmVstupCelodenne
             Vstup.ZmenaVstup = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
 
             Dim CasVyp As Date
-            Dim dlzkaDokonc As Date
-            Dim dlzkaPol As Date
+            Dim dlzkaDokonc As Date = Nothing
+            Dim dlzkaPol As Date = Nothing
 
             ' Deletion runs before the weekend, holiday and calendar checks below. When the user
             ' chose eDoplnit, every day of the range loses its earlier entries, including days
@@ -1098,6 +1099,7 @@ Public Class frmVstupCelodenne
                     CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-frmVstupCelodenne_OnPotvrdClick") With {.InfoText = "IDVstup: " & Vstup.IDVstup})
                     error1 = True
                 End Try
+                If error1 = True Then Exit For
             End If  '---zapisat
             Vstup = Nothing
             Zaznam = Nothing
