@@ -223,6 +223,9 @@ Public Class frmVstupDetail
                 Dim newID As Integer
                 mCisM.InsertRecord(vstup, newID)
                 IDVstup = newID
+                vstup.IDVstup = newID
+                mVstup = vstup
+                mNovyZaznam = False
                 If Main.GlobalLib.Nastavenia.DB_RozsUzav Then
                     'Doplnime poznamku ak existuje.
                     If Me.ePoznamka.Text <> "" Then
@@ -251,6 +254,7 @@ Public Class frmVstupDetail
                     Dim newID As Integer
                     mCisM.InsertRecord(vstup, newID)
                     IDVstup = newID
+                    mVstup.IDVstup = newID
                 Else
                     mCisM.UpdateRecord(vstup)
                     IDVstup = vstup.IDVstup
