@@ -353,6 +353,7 @@ Public Class frmVstupElZiadost
             ' afterwards; with no rows it stays 0.
             RowIndex = NetBrowseDet1.GetPosition
             dRow = NetBrowseDet1.CurrentObject.Row
+            If dRow("IDVstup") Is DBNull.Value OrElse dRow("VstupDat") Is DBNull.Value Then Exit Sub
             VstupOp.IDVstup = dRow("IDVstup")
             ' Entries dated before the local machine's today are refused, and the list is not
             ' reloaded in that case.
@@ -389,7 +390,7 @@ Public Class frmVstupElZiadost
             If mTableZiad.Rows.Count > 0 Then
                 Dim dRow As DataRow
                 dRow = NetBrowseDet1.CurrentObject.Row
-                OldID = dRow("IDVstup")
+                OldID = dRow("IDZiadost") & ""
             End If
         Else
             OldID = IDVstup
