@@ -351,6 +351,9 @@ Public Class frmVstupElZiadostPrehlad
             ' reloading.
             row = NetBrowseDet1.CurrentObject.Row
 
+            If row("IDVstup") Is DBNull.Value OrElse row("VstupDat") Is DBNull.Value Then
+                Exit Sub
+            End If
             vstup1.IDVstup = row("IDVstup")
             'Kontrola Datumu ?
             If CType(row("VstupDat"), Date) < Date.Today Then
@@ -389,7 +392,7 @@ Public Class frmVstupElZiadostPrehlad
             If mTableZiad.Rows.Count > 0 Then
                 ' The current row's ID is taken before reloading so that row can be found again
                 ' afterwards.
-                vstupIDStr = NetBrowseDet1.CurrentObject.Row("IDVstup")
+                vstupIDStr = NetBrowseDet1.CurrentObject.Row("IDZiadost") & ""
             End If
         Else
             vstupIDStr = IDVstup
