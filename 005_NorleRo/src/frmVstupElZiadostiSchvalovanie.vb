@@ -470,6 +470,7 @@ Public Class frmVstupElZiadostiSchvalovanie
     Private Function SQLFrm() As String
         Dim pom As String
         pom = WhereFrm()
+        mWhereString = pom
         If pom <> "" Then
             SQLFrm = mCisM.SQLOp & " WHERE " & pom
         Else
@@ -694,7 +695,7 @@ Public Class frmVstupElZiadostiSchvalovanie
                 If Trim(text) = "" Then
                     text = prerusenie.KodPrerus
                 Else
-                    If InStr(text, prerusenie.KodPrerus) <= 0 Then
+                    If InStr("," & Replace(text, " ", "") & ",", "," & prerusenie.KodPrerus & ",") <= 0 Then
                         If Microsoft.VisualBasic.Right(text, 1) <> "," Then
                             text = text & "," & prerusenie.KodPrerus
                         Else
@@ -873,12 +874,11 @@ Public Class frmVstupElZiadostiSchvalovanie
     End Sub
 
     ''' <summary>
-    ''' The text is in day.month.year order and converted implicitly to Date. For April it runs from
-    ''' 1.4. to 30.4.
+    ''' For April it runs from 1.4. to 30.4.
     ''' </summary>
     Private Sub cmdObdAkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAkt.Click
-        eObdobieOd.DateValue = "1." & Date.Today.Month & "." & Date.Today.Year
-        eObdobieDo.DateValue = System.DateTime.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month & "." & Date.Today.Year
+        eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+        eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, System.DateTime.DaysInMonth(Date.Today.Year, Date.Today.Month))
     End Sub
 
     ''' <summary>
@@ -897,8 +897,8 @@ Public Class frmVstupElZiadostiSchvalovanie
         If strDatum > Date.MinValue Then
             obdDalsi = DateAdd(DateInterval.Month, 1, strDatum)
 
-            eObdobieOd.DateValue = "1." & obdDalsi.Month & "." & obdDalsi.Year
-            eObdobieDo.DateValue = System.DateTime.DaysInMonth(obdDalsi.Year, obdDalsi.Month) & "." & obdDalsi.Month & "." & obdDalsi.Year
+            eObdobieOd.DateValue = DateSerial(obdDalsi.Year, obdDalsi.Month, 1)
+            eObdobieDo.DateValue = DateSerial(obdDalsi.Year, obdDalsi.Month, System.DateTime.DaysInMonth(obdDalsi.Year, obdDalsi.Month))
 
         End If
 
@@ -1026,9 +1026,9 @@ Public Class frmVstupElZiadostiSchvalovanie
     End Sub
 
     ''' <summary>
-    ''' Deletes every request matching WhereFrm. WhereFrm reads the filter fields as they are now,
-    ''' so if they were changed after the last OK the deleted set can differ from the rows in the
-    ''' grid. Only access right "4" may run it. The count logged afterwards stays 0 when the delete
+    ''' Deletes every request matching mWhereString, the filter used by the last load, so the
+    ''' deleted set matches the rows in the grid even if the filter fields were changed since.
+    ''' Only access right "4" may run it. The count logged afterwards stays 0 when the delete
     ''' throws.
     ''' </summary>
     Private Sub NetBrowseDet1_OnButton2() Handles NetBrowseDet1.OnButton2
@@ -1038,7 +1038,7 @@ Public Class frmVstupElZiadostiSchvalovanie
 
         If MsgBox("Skutočne chcete odstrániť všetky zobrazené žiadosti?", MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then Exit Sub
         where = ""
-        where = WhereFrm()
+        where = mWhereString
         GlobalLib.ZapisDBLog("Odstránenie zobr. žiadostí '" & where, True)
         pocet = 0
         Try
