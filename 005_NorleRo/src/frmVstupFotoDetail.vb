@@ -167,6 +167,11 @@ Public Class frmVstupFotoDetail
             ePrerus.TextBoxFocus()
             Return False
         End If
+        If PictureBox1.Image Is Nothing Then
+            CMsgText.MessageWDS("100", Label1.Text, "", "")
+            eSubor.TextBoxFocus()
+            Return False
+        End If
 
         Return True
 
@@ -200,7 +205,7 @@ Public Class frmVstupFotoDetail
         ' Saving in the image's own RawFormat keeps the stored bytes in the type of the chosen
         ' file. This needs a picture already loaded by eSubor_OnSelectClick.
         Me.PictureBox1.Image.Save(stream, PictureBox1.Image.RawFormat)
-        Dim BFoto() As Byte = stream.GetBuffer
+        Dim BFoto() As Byte = stream.ToArray()
 
         stream.Close()
 
@@ -235,6 +240,7 @@ Public Class frmVstupFotoDetail
         If (ExceptionChybaVstup = True) Then
             Cursor.Current = Cursors.Default
             pokracuj = False
+            Return
         End If
 
         Cursor.Current = Cursors.Default
@@ -309,7 +315,9 @@ Public Class frmVstupFotoDetail
             ' Open the selected file to read.
             eSubor.tbText = openFD.FileName
             ' The file stays locked until this Image is disposed.
+            Dim oldImage As Image = PictureBox1.Image
             PictureBox1.Image = Image.FromFile(openFD.FileName)
+            If oldImage IsNot Nothing Then oldImage.Dispose()
         End If
 
 
