@@ -154,10 +154,10 @@ Public Class frmVstupPrerusPlanSchval
 
                     riadky = mTableM.Select("VstupDat='" & datum & "'")
 
-                    If riadky.Length = 1 Then
-                        riadky(0)("Sviatok") = "1"
+                    For Each rs As DataRow In riadky
+                        rs("Sviatok") = "1"
 
-                    End If
+                    Next
                 Next
                 os = Nothing
                 tableSviatok = Nothing
@@ -454,6 +454,8 @@ Public Class frmVstupPrerusPlanSchval
 
     End Function
 
+    Private Shared ReadOnly mBrushZmaz As New SolidBrush(System.Drawing.Color.FromArgb(200, 200, 200))
+    Private Shared ReadOnly mBrushPrerus As New SolidBrush(System.Drawing.Color.FromArgb(150, 150, 150))
     ''' <summary>
     ''' Greys the text of type "D" entries lighter (200) than that of type "P" entries (150). Option
     ''' Compare Text makes the comparison case-insensitive.
@@ -467,9 +469,9 @@ Public Class frmVstupPrerusPlanSchval
         kodSposobSnim = CelyObjekt.ITEM("KodSposobSnim")
 
         If kodSposobSnim = "D" Then
-            BrushF = New SolidBrush(System.Drawing.Color.FromArgb(200, 200, 200))
+            BrushF = mBrushZmaz
         ElseIf kodSposobSnim = "P" Then
-            BrushF = New SolidBrush(System.Drawing.Color.FromArgb(150, 150, 150))
+            BrushF = mBrushPrerus
         End If
 
 
@@ -727,10 +729,10 @@ Public Class frmVstupPrerusPlanSchval
 
                 riadky = mTableM.Select("VstupDat='" & r("DatumSv") & "'")
 
-                If riadky.Length = 1 Then
-                    riadky(0)("Sviatok") = "1"
+                For Each rs As DataRow In riadky
+                    rs("Sviatok") = "1"
 
-                End If
+                Next
             Next
             os = Nothing
             tableSviatok = Nothing
@@ -806,6 +808,7 @@ Public Class frmVstupPrerusPlanSchval
                 Dim msgFrm As New frmVstupOdstranit
                 vysledok = CType(msgFrm.ShowDialog(Me), MsgBoxResult)
                 poznamka = msgFrm.poznamka
+                msgFrm.Dispose()
             Else
                 vysledok = Msg.MessageWDS("101", "")
             End If
@@ -1203,7 +1206,7 @@ Public Class frmVstupPrerusPlanSchval
             strKod = Split(text, ",", , CompareMethod.Text)
 
             For i = 0 To strKod.Length - 1
-                strSelect = "KodPrerus" & "='" & Trim(strKod(i)) & "'"
+                strSelect = "KodPrerus" & "='" & Replace(Trim(strKod(i)), "'", "''") & "'"
                 rowsM = dt.Select(strSelect)
 
                 If rowsM.Length = 1 Then
@@ -1318,10 +1321,9 @@ Public Class frmVstupPrerusPlanSchval
 
     Private Sub cmdObdAkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAkt.Click
 
-        ' The string is built as day.month.year, so CDate depends on the current culture reading
-        ' that order.
-        Me.eObdobieOd.DateValue = CDate("1." & Date.Today.Month & "." & Date.Today.Year)
-        Me.eObdobieDo.DateValue = CDate(Date.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month & "." & Date.Today.Year)
+        ' The bounds are built with DateSerial, so they do not depend on the current culture.
+        Me.eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+        Me.eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
 
 
     End Sub
@@ -1335,10 +1337,10 @@ Public Class frmVstupPrerusPlanSchval
             If pomDate > CDate(#12:00:00 AM#) Then
                 pomDate = DateAdd(DateInterval.Month, 1, pomDate)
 
-                ' Same day.month.year string as in cmdObdAkt_Click, with the same dependence on
-                ' the culture.
-                Me.eObdobieOd.DateValue = CDate("1." & pomDate.Month & "." & pomDate.Year)
-                Me.eObdobieDo.DateValue = CDate(Date.DaysInMonth(pomDate.Year, pomDate.Month) & "." & pomDate.Month & "." & pomDate.Year)
+                ' Same DateSerial bounds as in cmdObdAkt_Click, independent of the
+                ' culture.
+                Me.eObdobieOd.DateValue = DateSerial(pomDate.Year, pomDate.Month, 1)
+                Me.eObdobieDo.DateValue = DateSerial(pomDate.Year, pomDate.Month, Date.DaysInMonth(pomDate.Year, pomDate.Month))
             End If
         End If
     End Sub
