@@ -33,6 +33,9 @@ Public Class frmVstupPrerusVolby
 
     Dim mSQL As String
 
+    Dim mBrushZmaz As New SolidBrush(Color.FromArgb(200, 200, 200))
+    Dim mBrushPrerus As New SolidBrush(Color.FromArgb(150, 150, 150))
+
     Public Function Init() As Boolean
 
         Dim strS As String
@@ -100,12 +103,11 @@ Public Class frmVstupPrerusVolby
                 For Each DSreg In DStab.Rows()
                     Dim hDat As Date
                     hDat = CDate(DSreg("DatumSv"))
-                    ' Only a date with exactly one entry gets the holiday flag. A date with two or
-                    ' more entries keeps Sviatok null.
+                    ' Every entry on the date gets the holiday flag.
                     Dim rows() As DataRow = mTableM.Select("VstupDat='" & hDat.ToShortDateString & "'")
-                    If rows.Length = 1 Then
-                        rows(0)("Sviatok") = "1"
-                    End If
+                    For Each rSv As DataRow In rows
+                        rSv("Sviatok") = "1"
+                    Next
                 Next
 
 
@@ -294,9 +296,9 @@ Public Class frmVstupPrerusVolby
         ' Deleted entries (200) are drawn lighter than capture interruptions (150). Other codes
         ' keep the default text brush.
         If hStav = "D" Then ' zmazanie
-            BrushF = New SolidBrush(Color.FromArgb(200, 200, 200))
+            BrushF = mBrushZmaz
         ElseIf hStav = "P" Then   'prerusenie snimania 
-            BrushF = New SolidBrush(Color.FromArgb(150, 150, 150))
+            BrushF = mBrushPrerus
         End If
     End Function
 
@@ -353,6 +355,11 @@ Public Class frmVstupPrerusVolby
             NetBrowseDet1.GridFocus()
             mPaintPrvyKrat = False
         End If
+    End Sub
+
+    Private Sub frmVstupPrerusVolby_Disposed(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Disposed
+        mBrushZmaz.Dispose()
+        mBrushPrerus.Dispose()
     End Sub
 
     Private Sub cmdPotvrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPotvrd.Click
