@@ -83,8 +83,7 @@ Public Class frmVstupPreruseniaSZ
         Else
             ' Day mode still pre-fills the period boxes, so switching to period later has a range.
             ' When none is passed, this is the whole current month, e.g. 1st to 30th in a 30-day
-            ' month. The strings are parsed in day.month.year order, so the current culture must
-            ' accept that format.
+            ' month.
             If ZaObdobie = False Then
                 opZaDen.Checked = True
                 mZaDen = True
@@ -98,12 +97,12 @@ Public Class frmVstupPreruseniaSZ
                 If ZaObdobieOd > CType("00:00:00", Date) Then
                     eObdobieOd.DateValue = ZaObdobieOd
                 Else
-                    eObdobieOd.DateValue = CType("1." & Date.Today.Month() & "." & Date.Today.Year(), Date)
+                    eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
                 End If
                 If ZaObdobieDo > CType("00:00:00", Date) Then
                     eObdobieDo.DateValue = ZaObdobieDo
                 Else
-                    eObdobieDo.DateValue = CType(Date.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month() & "." & Date.Today.Year(), Date)
+                    eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
                 End If
             Else
                 opObdobie.Checked = True
@@ -181,9 +180,9 @@ Public Class frmVstupPreruseniaSZ
                     Datum = dr("DatumSv")
                     Dim rows As DataRow()
                     rows = mTableM.Select("VstupDat='" & CType(Datum, String) & "'")
-                    If rows.Length = 1 Then
-                        rows(0)("Sviatok") = "1"
-                    End If
+                    For Each rowSv As DataRow In rows
+                        rowSv("Sviatok") = "1"
+                    Next
                 Next
                 sv = Nothing
                 tableSviatok = Nothing
@@ -514,6 +513,8 @@ Public Class frmVstupPreruseniaSZ
         Return Nothing
     End Function
 
+    Private Shared ReadOnly mBrushZmaz As New System.Drawing.SolidBrush(Color.FromArgb(200, 200, 200))
+    Private Shared ReadOnly mBrushPrerus As New System.Drawing.SolidBrush(Color.FromArgb(150, 150, 150))
     ''' <summary>
     ''' Greys the text of deactivated (D) entries lighter than P entries. Every other code keeps the
     ''' default text colour.
@@ -522,9 +523,9 @@ Public Class frmVstupPreruseniaSZ
         Dim tx As String
         tx = CelyObjekt.ITEM("KodSposobSnim")
         If tx = "D" Then
-            BrushF = New System.Drawing.SolidBrush(Color.FromArgb(200, 200, 200))
+            BrushF = mBrushZmaz
         ElseIf tx = "P" Then
-            BrushF = New System.Drawing.SolidBrush(Color.FromArgb(150, 150, 150))
+            BrushF = mBrushPrerus
         End If
         Return Nothing
     End Function
@@ -788,9 +789,9 @@ Public Class frmVstupPreruseniaSZ
             For Each dr In tableSviatok.Rows
                 Dim rows As DataRow()
                 rows = mTableM.Select("VstupDat='" & dr("DatumSv") & "'")
-                If rows.Length = 1 Then
-                    rows(0)("Sviatok") = "1"
-                End If
+                For Each rowSv As DataRow In rows
+                    rowSv("Sviatok") = "1"
+                Next
             Next
 
             sv = Nothing
@@ -860,6 +861,7 @@ Public Class frmVstupPreruseniaSZ
                 Dim frm As New frmVstupOdstranit
                 AnoNie = frm.ShowDialog(Me)
                 poznText = frm.poznamka
+                frm.Dispose()
             Else
                 AnoNie = CMsgText.MessageWDS("101", "", "", "")
             End If
@@ -1148,8 +1150,8 @@ Public Class frmVstupPreruseniaSZ
     End Function
 
     ''' <summary>
-    ''' The tooltip always shows column mColZaevidoval of the hovered row, whichever cell is
-    ''' hovered. It is rebuilt only when the pointer moves to another cell.
+    ''' The tooltip always shows the column after mColZaevidoval of the hovered row, whichever cell
+    ''' is hovered. It is rebuilt only when the pointer moves to another cell.
     ''' </summary>
     Private Sub NetBrowseDet1_OnGridMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles NetBrowseDet1.OnGridMouseMove
         Dim grid As DataGrid = NetBrowseDet1.DataGrid()
@@ -1165,7 +1167,7 @@ Public Class frmVstupPreruseniaSZ
 
 
             If hti.Column > -1 Then
-                tx = NetBrowseDet1.DataGrid(hti.Row, mColZaevidoval).ToString()
+                tx = NetBrowseDet1.DataGrid(hti.Row, mColZaevidoval + 1).ToString()
                 If tx <> "" Then tx = "Zaevidoval: " & tx
             End If
 
@@ -1317,6 +1319,7 @@ Public Class frmVstupPreruseniaSZ
                         Cursor.Current = Cursors.Default
                     End If
                 End With
+                frm.Dispose()
                 ' Always False here, so the standard single-row edit does not also open after the
                 ' bulk path.
                 pokracuj = False
@@ -1389,7 +1392,7 @@ Public Class frmVstupPreruseniaSZ
             Dim rows() As DataRow
             Dim pom_text As String
             For ii = 0 To hod_pole.Length - 1
-                select_string = "KodPrerus='" & Trim(hod_pole(ii)) & "'"
+                select_string = "KodPrerus='" & Replace(Trim(hod_pole(ii)), "'", "''") & "'"
                 rows = ciselnik.Select(select_string)
                 If rows.Length = 1 Then
                     If pom_text = "" Then
@@ -1541,8 +1544,8 @@ Public Class frmVstupPreruseniaSZ
     End Sub
 
     Private Sub cmdObdAkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAkt.Click
-        eObdobieOd.DateValue() = CType("1." & Date.Today.Month() & "." & Date.Today.Year(), Date)
-        eObdobieDo.DateValue() = CType(Date.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month() & "." & Date.Today.Year(), Date)
+        eObdobieOd.DateValue() = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+        eObdobieDo.DateValue() = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
     End Sub
 
     ''' <summary>
@@ -1554,8 +1557,8 @@ Public Class frmVstupPreruseniaSZ
             Dim vst As Date = eObdobieOd.DateValue()
             If vst > "00:00:00" Then
                 vst = DateAdd(DateInterval.Month, +1, vst)
-                eObdobieOd.DateValue = CType("1." & vst.Month() & "." & vst.Year(), Date)
-                eObdobieDo.DateValue() = CType(Date.DaysInMonth(vst.Year, vst.Month) & "." & vst.Month() & "." & vst.Year(), Date)
+                eObdobieOd.DateValue = DateSerial(vst.Year, vst.Month, 1)
+                eObdobieDo.DateValue() = DateSerial(vst.Year, vst.Month, Date.DaysInMonth(vst.Year, vst.Month))
             End If
         End If
     End Sub
