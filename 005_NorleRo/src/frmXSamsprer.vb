@@ -323,6 +323,7 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
 
 
         If Not FrmTransCommit() Then
+            pokracuj = False
             Cursor.Current = Cursors.Default
             Exit Sub
         End If
@@ -529,7 +530,7 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
                 Me.Close()
             End If
         ElseIf e.KeyCode = Windows.Forms.Keys.F5 Then
-            OnObnovitNetBrowseDetail()
+            If Not netBrowseDetail1.EnableEdit Then OnObnovitNetBrowseDetail()
         ElseIf e.KeyCode = Windows.Forms.Keys.F1 Then
             ZobrazPomoc()
         End If
@@ -941,6 +942,7 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
                 End Try
                 ' Reset so the next row starts from a new object unless a stored one is found.
                 obj = Nothing
+                vyskytlaSaVynimka = False
             Next
             outTabs.WhereString = ""
             OnObnovitNetBrowseDetail()
