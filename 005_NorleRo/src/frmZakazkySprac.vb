@@ -520,6 +520,8 @@ Public Class frmZakazkySprac
 
                     frmPriebeh.Inkrementacia(zm.Priezvisko & " " & zm.Meno, lPrerusit)
                     If lPrerusit Then
+                        System.Windows.Forms.Cursor.Current = Cursors.Default
+                        SkryPriebeh()
                         Return False
                     End If
 
@@ -1091,7 +1093,7 @@ Public Class frmZakazkySprac
                     BrushF = GlobalLib.gBrushBezKalendara
                 Case Else
                     If HMTime.StringToSek(CelyObjekt.ITEM("RozdielSum") & "") > 0 Then
-                        BrushF = New SolidBrush(Color.Green)
+                        BrushF = Brushes.Green
                     End If
             End Select
 
@@ -1474,7 +1476,8 @@ Public Class frmZakazkySprac
                 frmVstupPrerusenia.ZaObdobieOd = ObdobieOd
                 frmVstupPrerusenia.ZaObdobieDo = ObdobieDo
             Else
-                frmVstupPrerusenia.Datum = gridDennyPrehlad.CurrentObject.item("Datum")
+                frmVstupPrerusenia.ZaObdobieOd = ObdobieOd
+                frmVstupPrerusenia.ZaObdobieDo = ObdobieDo
             End If
         Else
             frmVstupPrerusenia.KodZakazka = KodZakazka
@@ -1737,7 +1740,7 @@ Public Class frmZakazkySprac
     Private Sub eZak_OnDataValidating(ByRef text As String, ByRef popis As String, ByVal validate As Boolean, ByRef focusTextBox As Boolean) Handles eZak.OnDataValidating
         Dim Where As String
 
-        Where = "KodZakazka = '%" & Replace(text, "'", "''") & "'"
+        Where = "KodZakazka = '" & Replace(text, "'", "''") & "'"
 
 
         Dim oZak As Zakazka
