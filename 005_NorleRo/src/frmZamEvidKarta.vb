@@ -219,8 +219,8 @@ Public Class frmZamEvidKarta
                     tableR.Columns.Add("STAV", GetType(String))
                     tableR.Columns.Add("OBDOBIE", GetType(String))
                     tableR.Columns.Add("OBDOBIEPORADIE", GetType(String))
-                    Dim ukaz(ukazovatele.Rows.Count + 1) As String
-                    Dim nazovy(ukazovatele.Rows.Count + 1) As String
+                    Dim ukaz(ukazovatele.Rows.Count - 1) As String
+                    Dim nazovy(ukazovatele.Rows.Count - 1) As String
                     Dim poc As Integer = 0
                     'pre každý ukazovateľ v skupine
                     'pridám stĺpce pre hodnotu a poznámku
@@ -627,12 +627,13 @@ Public Class frmZamEvidKarta
         colstyles.Add(coldef)
 
     End Sub
+    Private Shared ReadOnly mBrushZmaz As New SolidBrush(Color.FromArgb(200, 200, 200))
     Private Function FormatujDeleteColor(ByRef CelyObjekt As Object, ByRef o As Object, ByRef BrushF As Brush, ByRef brushB As Brush, _
                                          ByVal MappingName As String, ByVal bounds As Rectangle) As String
         ' Deleted rows are drawn in light gray text. All other rows keep the grid's default
         ' colours.
         If CStr(CelyObjekt.ITEM("STAV")) = "D" Then
-            BrushF = New SolidBrush(Color.FromArgb(200, 200, 200))
+            BrushF = mBrushZmaz
 
 
         End If
@@ -816,6 +817,7 @@ Public Class frmZamEvidKarta
                 nbd.DataTable.Rows.Add(dlg.UdajeRow)
                 nbd.RefreshControl()
             End If
+            dlg.Dispose()
 
         Else
             Dim combo As ComboBox
@@ -880,6 +882,7 @@ Public Class frmZamEvidKarta
 
 
             End If
+            dlg.Dispose()
 
         End If
 
@@ -906,6 +909,7 @@ Public Class frmZamEvidKarta
 
                 nbd.RefreshControl()
             End If
+            dlg.Dispose()
 
         Else
             Dim dlg As New frmZamEvidKartaGridDetail
@@ -946,6 +950,7 @@ Public Class frmZamEvidKarta
 
                 nbd.RefreshControl()
             End If
+            dlg.Dispose()
         End If
     End Sub
 
