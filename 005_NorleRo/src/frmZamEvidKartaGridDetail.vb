@@ -310,7 +310,7 @@ Public Class frmZamEvidKartaGridDetail
                 If PovolenaZamPostupnostHodnota <> "" Then
 
                     'ak je nastaveny zoznam pouzivatelov
-                    If mPolozkaVyb.ZamIneSkupKodZoznam <> "" Then
+                    If mPolozkaVyb IsNot Nothing AndAlso mPolozkaVyb.ZamIneSkupKodZoznam <> "" Then
                         Dim PovoleneLS() As String
                         PovoleneLS = Split(mPolozkaVyb.ZamIneSkupKodZoznam, ",")
 
@@ -456,6 +456,7 @@ Public Class frmZamEvidKartaGridDetail
 
         ' This works only for a record already stored, since it selects by PolHod.ZamIneGriID.
         ' Nothing is written when no bytes come back.
+        If Me.PolHod Is Nothing Then Exit Sub
         mselect = "Select ZamIneGriFile from dsZamIneGri where ZamIneGriID=" & Me.PolHod.ZamIneGriID
 
         ResultByte = mcbasecis.LoadDataByte(mselect, "ZamIneGriFile")
