@@ -6,6 +6,7 @@ Imports CalriTro.Formularove_frmVýber
 Imports System.Data.SqlClient
 Imports CalriTro.Formularove_Tlač
 Imports CalriTro.ZamestnanecEvidData
+Imports System.Text.RegularExpressions
 
 Public Class frmZamEvidKartaGridRiaDetail
     Inherits AfrmOkZrusit
@@ -187,13 +188,15 @@ Public Class frmZamEvidKartaGridRiaDetail
                         ' this pass. Each column name is swapped for its value, ignoring case:
                         ' with Tag "A1*2" and A1 = "5", "5*2" evaluates to "10".
                         For i = startPol To j - 1
-                            strPom = Replace(strPom, UdajeRow.Table.Columns(i).ColumnName, CType(UdajeRow(UdajeRow.Table.Columns(i).ColumnName), String), , , CompareMethod.Text)
+                            Dim hodn As String = CType(UdajeRow(UdajeRow.Table.Columns(i).ColumnName), String)
+                            strPom = Regex.Replace(strPom, "(?<!\w)" & Regex.Escape(UdajeRow.Table.Columns(i).ColumnName) & "(?!\w)", Function(m As Match) hodn, RegexOptions.IgnoreCase)
                         Next
-                        ' If evaluation throws, the column keeps the value it had before.
+                        ' If evaluation throws, the column is left empty rather than keeping its old value.
                         Try
                             Dim c As New SelvelioCalc.CalcEngine
                             UdajeRow(UdajeRow.Table.Columns(j).ColumnName) = c.Evaluate(strPom).ToString
                         Catch ex As Exception
+                            UdajeRow(UdajeRow.Table.Columns(j).ColumnName) = ""
                         End Try
                     Else
                         'obyc hodnota tak ju vloz
