@@ -19,7 +19,7 @@ Public Class frmZamEvidKartaHodnotenie
             Dim tp As New TabPage
             tp.Name = "tab" & row("ZamIneZalKod")
             tp.Text = CStr(row("ZamIneZalText"))
-            ' cmdFilterOk_Click finds the tab again through this Tag value.
+            ' The Tag holds this category's group list.
             tp.Tag = row("ZamIneSkupKodZoznam") & ""
             VytvorTab(tp, row("ZamIneZalKod"), CStr(row("ZamIneZalTypObd") & ""), CStr(row("ZamIneSkupKodZoznam") & ""))
             TabControl1.TabPages.Add(tp)
@@ -344,9 +344,9 @@ Public Class frmZamEvidKartaHodnotenie
         Dim row As DataRow = cisOp.cisDataTable.Rows(0)
 
         For Each tb As TabPage In TabControl1.TabPages
-            ' The tab is found by its group-list Tag rather than its name, and the search stops at
+            ' The tab is found by its name, built from the category code, and the search stops at
             ' the first match.
-            If tb.Tag = row("ZamIneSkupKodZoznam") & "" Then
+            If tb.Name = "tab" & row("ZamIneZalKod") Then
                 VyplnHornyTab(tb, row("ZamIneZalKod"), row("ZamIneSkupKodZoznam") & "")
                 Exit For
             End If
@@ -493,6 +493,7 @@ Public Class frmZamEvidKartaHodnotenie
         If frm.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             ZobrazHistoriu(obj, nbd.CurrentObject)
         End If
+        frm.Dispose()
 
     End Sub
 
@@ -510,6 +511,7 @@ Public Class frmZamEvidKartaHodnotenie
         frm.ZapisDoDB = True
         frm.Init()
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 
     Private Sub nbd_OnOdstranit(ByRef obj As Object)
@@ -549,6 +551,7 @@ Public Class frmZamEvidKartaHodnotenie
         frm.ZapisDoDB = True
         frm.Init()
         frm.ShowDialog(Me)
+        frm.Dispose()
 
     End Sub
 
