@@ -149,9 +149,10 @@ Public Class frmZamHZM
                 Dim cisTable As DataTable = clsSvi.cisDataTable
                 For Each rw In cisTable.Rows
                     Dim rwSvi() = mTableM.Select("DatumHZM='" & rw.Item("DatumSv") & "'")
-                    ' A holiday date flags a row only when exactly one loaded row has that date;
-                    ' with two or more rows on the same day none is marked.
-                    If rwSvi.Length = 1 Then rwSvi(0).Item("Sviatok") = "1"
+                    ' A holiday date flags every loaded row that has that date.
+                    For i As Integer = 0 To rwSvi.Length - 1
+                        rwSvi(i).Item("Sviatok") = "1"
+                    Next
                 Next
                 clsSvi = Nothing
                 cisTable = Nothing
@@ -565,7 +566,9 @@ Public Class frmZamHZM
             Dim cisTable As DataTable = clsSvi.cisDataTable
             For Each rw In cisTable.Rows
                 Dim rwSvi() = mTableM.Select("DatumHZM='" & rw.Item("DatumSv") & "'")
-                If rwSvi.Length = 1 Then rwSvi(0).Item("Sviatok") = "1"
+                For i As Integer = 0 To rwSvi.Length - 1
+                    rwSvi(i).Item("Sviatok") = "1"
+                Next
             Next
             clsSvi = Nothing
             cisTable = Nothing
@@ -642,11 +645,12 @@ Public Class frmZamHZM
         frm.OsCislo = eZam.tbText
         frm.Datum = Datum
         If frm.Init() Then
-            frm.ShowDialog(Me)
+            If frm.ShowDialog(Me) = DialogResult.OK Then ZmenaUdajov = True
             ' Reloads whatever the dialog result and focuses the record the detail form reports in
             ' IDHZM.
             MyCisAndControlRefresh(frm.IDHZM)
         End If
+        frm.Dispose()
         frm = Nothing
 
     End Sub
@@ -675,6 +679,7 @@ Public Class frmZamHZM
             ' Reloads even when the detail form's Init failed; ZmenaUdajov is set only when the
             ' dialog returns OK.
             MyCisAndControlRefresh(frm.IDHZM)
+            frm.Dispose()
             frm = Nothing
         End If
     End Sub
@@ -796,6 +801,7 @@ Public Class frmZamHZM
         If frm.Init Then
             frm.ShowDialog(Me)
         End If
+        frm.Dispose()
         frm = Nothing
     End Sub
 
@@ -959,9 +965,8 @@ Public Class frmZamHZM
     End Sub
 
     Private Sub cmdObdAkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAkt.Click
-        ' The text is parsed by CDate in the current culture and must read as day.month.year.
-        eObdobieOd.DateValue = CDate("1." & Date.Today.Month & "." & Date.Today.Year)
-        eObdobieDo.DateValue = CDate(System.DateTime.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month & "." & Date.Today.Year)
+        eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+        eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, System.DateTime.DaysInMonth(Date.Today.Year, Date.Today.Month))
     End Sub
 
     Private Sub cmdObdDalsi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdDalsi.Click
@@ -969,8 +974,8 @@ Public Class frmZamHZM
         Dim vDate As Date = eObdobieOd.DateValue
         If vDate > Date.MinValue Then
             vDate = DateAdd(DateInterval.Month, 1, vDate)
-            eObdobieOd.DateValue = CDate("1." & vDate.Month & "." & vDate.Year)
-            eObdobieDo.DateValue = CDate(System.DateTime.DaysInMonth(vDate.Year, vDate.Month) & "." & vDate.Month & "." & vDate.Year)
+            eObdobieOd.DateValue = DateSerial(vDate.Year, vDate.Month, 1)
+            eObdobieDo.DateValue = DateSerial(vDate.Year, vDate.Month, System.DateTime.DaysInMonth(vDate.Year, vDate.Month))
         End If
     End Sub
 
