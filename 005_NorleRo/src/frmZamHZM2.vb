@@ -17,8 +17,8 @@ Partial Public Class frmZamHZM2
     End Sub
 
     ''' <summary>
-    ''' Set by the caller before Init. ZmenaUdajov becomes True after a delete or after an edit
-    ''' closed with OK, so the caller can tell whether to reload.
+    ''' Set by the caller before Init. ZmenaUdajov becomes True after a delete or after an add or
+    ''' edit closed with OK, so the caller can tell whether to reload.
     ''' </summary>
     Public OsCislo As String
     Public Datum As Date
@@ -196,15 +196,13 @@ Partial Public Class frmZamHZM2
                 Dim rRows() As DataRow
 
                 For Each r In oSviatkyTable.Rows
-                    ' Only a holiday date that matches exactly one loaded row is marked. If a
-                    ' holiday has two or more records (several employees, or several entries for
-                    ' one person), none of them is marked, and the grid shows no holiday colour
-                    ' for it.
+                    ' Every loaded row on a holiday date is marked, whether the holiday has one
+                    ' record or several (several employees, or several entries for one person).
                     rRows = mTableM.Select("DatumHZM='" & r("DatumSv") & "'")
 
-                    If rRows.Length = 1 Then
-                        rRows(0).Item("Sviatok") = "1"
-                    End If
+                    For Each rSv As DataRow In rRows
+                        rSv.Item("Sviatok") = "1"
+                    Next
                 Next
 
                 oSviatok = Nothing
@@ -665,9 +663,9 @@ Partial Public Class frmZamHZM2
             For Each r In oSviatkyTable.Rows
                 rRows = mTableM.Select("DatumHZM='" & r("DatumSv") & "'")
 
-                If rRows.Length = 1 Then
-                    rRows(0).Item("Sviatok") = "1"
-                End If
+                For Each rSv As DataRow In rRows
+                    rSv.Item("Sviatok") = "1"
+                Next
             Next
 
             oSviatok = Nothing
@@ -763,8 +761,8 @@ Partial Public Class frmZamHZM2
 
     ''' <summary>
     ''' Passes the Datum field, not eDatum, and the employee currently in eZam, which may be empty.
-    ''' The refresh selects the new record by the ID the detail form returns. This path leaves
-    ''' ZmenaUdajov unchanged.
+    ''' The refresh selects the new record by the ID the detail form returns. This path sets
+    ''' ZmenaUdajov only when the detail form closes with OK.
     ''' </summary>
     Private Sub NetBrowseDet1_OnVlozit() Handles NetBrowseDet1.OnVlozit
 
@@ -778,10 +776,11 @@ Partial Public Class frmZamHZM2
         frmD.Datum = Datum
 
         If frmD.Init Then
-            frmD.ShowDialog(Me)
+            If frmD.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then ZmenaUdajov = True
             MyCisAndControlRefresh(frmD.IDHZM)
         End If
 
+        frmD.Dispose()
         frmD = Nothing
 
     End Sub
@@ -822,6 +821,7 @@ Partial Public Class frmZamHZM2
 
             MyCisAndControlRefresh(frmD.IDHZM)
 
+            frmD.Dispose()
             frmD = Nothing
 
         End If
@@ -971,6 +971,7 @@ Partial Public Class frmZamHZM2
             frmExp.ShowDialog(Me)
         End If
 
+        frmExp.Dispose()
         frmExp = Nothing
 
         Exit Sub
@@ -1145,10 +1146,8 @@ Partial Public Class frmZamHZM2
 
     Private Sub cmdObdAkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAkt.Click
 
-        ' CDate parses "day.month.year" using the current culture, so this depends on a culture
-        ' that reads that order.
-        eObdobieOd.DateValue = CDate("1." & Date.Today.Month & "." & Date.Today.Year)
-        eObdobieDo.DateValue = CDate(Date.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month & "." & Date.Today.Year)
+        eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+        eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
 
     End Sub
 
@@ -1162,8 +1161,8 @@ Partial Public Class frmZamHZM2
             dPom = eObdobieOd.DateValue
             If dPom > Nothing Then
                 dPom = DateAdd(DateInterval.Month, 1, dPom)
-                eObdobieOd.DateValue = CDate("1." & dPom.Month & "." & dPom.Year)
-                eObdobieDo.DateValue = CDate(Date.DaysInMonth(dPom.Year, dPom.Month) & "." & dPom.Month & "." & dPom.Year)
+                eObdobieOd.DateValue = DateSerial(dPom.Year, dPom.Month, 1)
+                eObdobieDo.DateValue = DateSerial(dPom.Year, dPom.Month, Date.DaysInMonth(dPom.Year, dPom.Month))
             End If
         End If
     End Sub
