@@ -135,9 +135,10 @@ Public Class frmZamHZMDetail
                     End If
 
                     eCas.TimeValue = zhzm.TrvanieHZM
+                    ePozn.Text = zhzm.PoznHZM
 
                     If zhzm.Pol4HZM > 0 Then
-                        eVykon.Text = zhzm.Pol4HZM
+                        eVykon.tbText = zhzm.Pol4HZM
                     End If
                     VypocetPlneniaNormy()
                 End If
@@ -339,6 +340,10 @@ Public Class frmZamHZMDetail
         End If
         Dim zam As New Zamestnanec
         CGlobalFrm.VyberZam(Me, eZam, text, popis, validate, focusTextBox, comboEnable, False, zam, True, False, False)
+        eZamHS.Text = ""
+        eZamZ.Text = ""
+        eZamMzdaHod.tbText = ""
+        eZamMzdaPriem.tbText = ""
         If Not zam Is Nothing Then
             If zam.KodHospodStred <> "" Then
                 Dim hs As New HospodStred
