@@ -107,10 +107,10 @@ Public Class frmZamHZMExp
 
         Catch ex As Exception
             MsgBox(ex.Message)
-            ' Setting frm to Nothing here keeps the hide after End Try from running a second time.
-            If Not frm Is Nothing Then frm.Hide() : frm = Nothing
+            ' Setting frm to Nothing here keeps the release after End Try from running a second time.
+            If Not frm Is Nothing Then frm.Dispose() : frm = Nothing
         End Try
-        If Not frm Is Nothing Then frm.Hide() : frm = Nothing
+        If Not frm Is Nothing Then frm.Dispose() : frm = Nothing
     End Sub
 
     ''' <summary>
