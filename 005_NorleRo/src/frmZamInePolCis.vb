@@ -498,6 +498,7 @@ Public Class frmZamInePolCis
 			If frmCis.Init Then
 				frmCis.ShowDialog(Me)
 			End If
+			frmCis.Dispose()
 			frmCis = Nothing
 		End If
 
@@ -553,6 +554,7 @@ Public Class frmZamInePolCis
 				gridCis.GridFocus()
 			End If
 		End If
+		frmCis.Dispose()
 		frmCis = Nothing
 	End Sub
 
@@ -655,6 +657,7 @@ Public Class frmZamInePolCis
 				End If
 			End If
 		End If
+		frmCis.Dispose()
 		frmCis = Nothing
 
 	End Sub
@@ -799,6 +802,7 @@ Public Class frmZamInePolCis
 		' This commit ends the transaction opened before the edit or insert, which also releases
 		' the record lock.
 		If Not FrmTransCommit() Then
+			pokracuj = False
 			Cursor.Current = Cursors.Default
 			Exit Sub
 		End If
@@ -1228,7 +1232,7 @@ koniec:
 		' Option Compare Text makes these comparisons ignore case, so the upper-cased name still
 		' matches the mixed-case field names.
 		If S = "ZamInePolKod" OrElse S = "ZamInePolText" OrElse S = "ZamInePolPozn" Then
-			Zobrazit = False
+			Zobrazit = True
 		Else
 			Zobrazit = True
 		End If
@@ -1467,6 +1471,7 @@ koniec:
 		frm.OsCislo = ""
 		frm.Init()
 		frm.ShowDialog(Me)
+		frm.Dispose()
 	End Sub
 
 End Class
