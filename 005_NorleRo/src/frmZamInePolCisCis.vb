@@ -123,10 +123,12 @@ Public Class frmZamInePolCisCis
                 End Try
 
             Else
-                ' The message is shown, but the dialog still closes with OK and returns the entry
-                ' unsaved.
+                ' The message is shown and the dialog stays open, so no unsaved entry is returned
+                ' with OK.
                 CMsgText.MessageWDS("110")
                 Windows.Forms.Cursor.Current = Cursors.Default
+                pokracuj = False
+                Exit Sub
             End If
 
         End If
