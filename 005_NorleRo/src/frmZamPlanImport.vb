@@ -77,6 +77,9 @@ Public Class frmZamPlanImport
                 If zamestnanci.cisDataTable.Select("OsCislo='" & Replace(zdroj.Columns(rozsahZamestnancov).ColumnName, "'", "''") & "'").Length <> 1 Then
                     MsgBox("Zamestnanec s osobným číslom " & zdroj.Columns(rozsahZamestnancov).ColumnName & " sa nenachádza v evidencii.", MsgBoxStyle.Exclamation)
                     zamestnanci = Nothing
+                    Chyba = False
+                    pokracuj = False
+                    ZakazPotvrdit(False)
                     Exit Sub
                 End If
             Next
@@ -123,6 +126,8 @@ Public Class frmZamPlanImport
         Dim mesiace As Integer
         Dim nove As CalriTro.ZamPlan
         Dim zamestnanec As String
+        Dim zapis As Boolean
+        Dim fond As String = Nothing
 
         Try
             ' Columns 0 and 1 are skipped. From index 2 on, each column header is a personal
@@ -135,19 +140,21 @@ Public Class frmZamPlanImport
                     nove.OsCislo = zamestnanec
                     nove.PlanZamMesiac = CType(zdroj.Rows(mesiace).Item("Mesiac"), Integer)
                     nove.PlanZamRok = CType(zdroj.Rows(mesiace).Item("Rok"), Integer)
+                    ' A cell of -1 leaves the month deleted with no new value written.
+                    zapis = (zdroj.Rows(mesiace).Item(zamestnanec) <> -1) 'nebola vymazana
+                    If zapis Then fond = CalriTro.HMTime.DesCisloToString(CType(zdroj.Rows(mesiace).Item(zamestnanec), Decimal))
                     ' Every month of every column is deleted first, so a re-import replaces the
                     ' stored value instead of adding a second row.
                     mCisM.DeleteRecord(nove) 'zmaze sa pripadna stara hodnota
                     nove = Nothing
 
-                    ' A cell of -1 leaves the month deleted with no new value written.
-                    If zdroj.Rows(mesiace).Item(zamestnanec) <> -1 Then 'nebola vymazana
+                    If zapis Then
                         'ulozenie
                         nove = New CalriTro.ZamPlan
                         nove.OsCislo = zamestnanec
                         nove.PlanZamMesiac = CType(zdroj.Rows(mesiace).Item("Mesiac"), Integer)
                         nove.PlanZamRok = CType(zdroj.Rows(mesiace).Item("Rok"), Integer)
-                        nove.PlanZamFond = CalriTro.HMTime.DesCisloToString(CType(zdroj.Rows(mesiace).Item(zamestnanec), Decimal))
+                        nove.PlanZamFond = fond
 
                         mCisM.InsertRecord(nove)
                         nove = Nothing
