@@ -122,14 +122,12 @@ Public Class frmZamPrCinn
                 eDatum.DateValue = Datum
             End If
             'pre obdobie
-            eObdobieOd.DateValue = CDate("1." & Date.Today.Month & "." & Date.Today.Year)
-            eObdobieDo.DateValue = CDate(Date.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month & "." & Date.Today.Year)
+            eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+            eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
         Else
             opObdobie.Checked = True
             mZaDen = False
             If ZaObdobieOd = #12:00:00 AM# Then
-                ' DateSerial builds the same month bounds without going through culture-dependent
-                ' text.
                 ZaObdobieOd = DateSerial(Date.Today.Year, Date.Today.Month, 1)
             End If
             If ZaObdobieDo = #12:00:00 AM# Then
@@ -203,9 +201,9 @@ Public Class frmZamPrCinn
                 ' Writing "1" into Sviatok is what FormatujColor reads to colour holiday rows.
                 For Each rs As DataRow In tabSviatok.Rows
                     Dim rr() As DataRow = mTableM.Select("DatumPrCinn='" & rs.Item("DatumSv") & "'")
-                    If rr.Length = 1 Then
-                        rr(0).Item("Sviatok") = "1"
-                    End If
+                    For Each rSv As DataRow In rr
+                        rSv.Item("Sviatok") = "1"
+                    Next
                 Next
                 s = Nothing
                 tabSviatok = Nothing
@@ -623,9 +621,9 @@ Public Class frmZamPrCinn
             Dim tabSviatok As DataTable = s.cisDataTable
             For Each rs As DataRow In tabSviatok.Rows
                 Dim rr() As DataRow = mTableM.Select("DatumPrCinn='" & rs.Item("DatumSv") & "'")
-                If rr.Length = 1 Then
-                    rr(0).Item("Sviatok") = "1"
-                End If
+                For Each rSv As DataRow In rr
+                    rSv.Item("Sviatok") = "1"
+                Next
             Next
             s = Nothing
             tabSviatok = Nothing
@@ -672,6 +670,7 @@ Public Class frmZamPrCinn
             rPoz = NetBrowseDet1.GetPosition
             Dim r As DataRow = NetBrowseDet1.CurrentObject.Row
             statZamPrCinn.IDZamPrCinn = r.Item("IDZamPrCinn")
+            statZamPrCinn.OsCislo = r.Item("OsCislo")
             If Not CGlobalFrm.PristupPravaVlozenieOprava(statZamPrCinn.OsCislo, False) Then Exit Sub
             If CMsgText.MessageWDS("101", "", "", "") <> MsgBoxResult.Yes Then Exit Sub
             Try
@@ -701,6 +700,7 @@ Public Class frmZamPrCinn
         If mTableM.Rows.Count > 0 Then
             Dim statZamPrCinn As New ZamPrCinn
             Dim r As DataRow = NetBrowseDet1.CurrentObject.Row
+            statZamPrCinn.OsCislo = r.Item("OsCislo")
             If CGlobalFrm.PristupPravaVlozenieOprava(statZamPrCinn.OsCislo, False) Then
                 formZamPrCinn.OsCislo = r.Item("OsCislo")
                 formZamPrCinn.DatumOd = DateAdd(DateInterval.Day, 1, CDate(r.Item("DatumPrCinn")))
@@ -715,6 +715,7 @@ Public Class frmZamPrCinn
 
             Call MyCisAndControlRefresh()
         End If
+        formZamPrCinn.Dispose()
         formZamPrCinn = Nothing
     End Sub
 
@@ -737,6 +738,7 @@ Public Class frmZamPrCinn
                 If afVst.Init Then
                     If afVst.ShowDialog = System.Windows.Forms.DialogResult.OK Then ZmenaUdajov = True
                 End If
+                afVst.Dispose()
                 afVst = Nothing
 
                 Call MyCisAndControlRefresh()
@@ -1094,13 +1096,12 @@ Public Class frmZamPrCinn
     End Sub
 
     Private Sub cmdObdAkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAkt.Click
-        eObdobieOd.DateValue = CDate("1." & Date.Today.Month & "." & Date.Today.Year)
-        eObdobieDo.DateValue = CDate(Date.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month & "." & Date.Today.Year)
+        eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+        eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
     End Sub
 
     ''' <summary>
-    ''' Same as cmdObdPred_Click but one month forward. Here the bounds are built as "d.M.yyyy"
-    ''' text, so the result depends on the culture reading the day first.
+    ''' Same as cmdObdPred_Click but one month forward.
     ''' </summary>
     Private Sub cmdObdDalsi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdDalsi.Click
         Dim d As Date
@@ -1108,8 +1109,8 @@ Public Class frmZamPrCinn
             d = eObdobieOd.DateValue
             If d > #12:00:00 AM# Then
                 d = DateAdd(DateInterval.Month, 1, d)
-                eObdobieOd.DateValue = CDate("1." & d.Month & "." & d.Year)
-                eObdobieDo.DateValue = CDate(Date.DaysInMonth(d.Year, d.Month) & "." & d.Month & "." & d.Year)
+                eObdobieOd.DateValue = DateSerial(d.Year, d.Month, 1)
+                eObdobieDo.DateValue = DateSerial(d.Year, d.Month, Date.DaysInMonth(d.Year, d.Month))
             End If
         End If
     End Sub
