@@ -161,6 +161,9 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
         Else
             Me.opVsZam.EnableEdit = False
             Me.opOrg.EnableEdit = False
+            Me.chkOrgPod.EnableEdit = False
+            Me.opSkup.EnableEdit = False
+            Me.opVybrZam.EnableEdit = False
             eZam.EnableEdit = False
         End If
 
@@ -649,9 +652,9 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
             Else
                 x = False
                 For Each vstupOp1 In ZamList
-                    For Each DoDat In Me.chbKalendar.Datumy
-                        OdDat = DoDat
-                        If ZapisZaznam(vstupOp1, OdDat, DoDat, pokracuj, l, x) Then PocetZamestnancovZaoberanych = PocetZamestnancovZaoberanych + 1
+                    For Each den As Date In Me.chbKalendar.Datumy
+                        OdDat = den
+                        If ZapisZaznam(vstupOp1, OdDat, den, pokracuj, l, x) Then PocetZamestnancovZaoberanych = PocetZamestnancovZaoberanych + 1
                         ' Exit For leaves only the day loop, and later employees are still tried.
                         ' Ukoncit stays True, though, so the whole transaction is rolled back
                         ' below.
@@ -668,8 +671,7 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
 
             Cursor.Current = Cursors.Default
 
-            If Not Ukoncit Then
-                FrmTransCommit()
+            If Not Ukoncit AndAlso FrmTransCommit() Then
 
                 ' l counts inserted records, not employees. Zero means nothing was written, for
                 ' example when no employee matched the filter.
@@ -739,7 +741,7 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
     ''' Inserts one ZamPrCinn per day from DatOd to DatDo for one employee, all sharing the form's
     ''' workplace, activity, duration and note. PocetZapisanych is ByRef and accumulates across
     ''' calls; the caller uses it to choose the saved or not-saved panel. Returns False and sets
-    ''' pokracuj False when gg is set after the loop.
+    ''' pokracuj False when any insert in the loop failed.
     ''' </summary>
     Private Function ZapisZaznam(ByVal Zam As CalriTro.Zamestnanec, ByVal DatOd As Date, ByVal DatDo As Date, ByRef pokracuj As Boolean, ByRef PocetZapisanych As Integer, ByVal CezInterval As Boolean) As Boolean
         Dim OsCisZam As String
@@ -749,6 +751,7 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
 
         Dim vstupModT As CalriTro.ZamPrCinn
         Dim gg As Boolean
+        Dim chyba As Boolean
         Dim x As Date
         Dim z As Date, l As Integer
         Dim ExistujeZaz As Boolean
@@ -805,8 +808,8 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
 
             Dim dosiels As Boolean = Me.chkZapisatDuplicity.Checked
 
-            ' gg is reset before each insert, so the value checked after the loop reflects only
-            ' the last attempted insert. An error is still shown for every failing day.
+            ' gg is reset before each insert; chyba keeps any failure, so the check after the
+            ' loop covers every day. An error is still shown for every failing day.
             If ExistujeZaz Then
                 gg = False
                 Try
@@ -822,13 +825,14 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
                     CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-frmZamPrCinnDetail_OnPotvrdClick") With {.InfoText = "ID: " & vstupModT.IDZamPrCinn})
                     gg = True
                 End Try
+                If gg Then chyba = True
             End If
 
             vstupModT = Nothing
 
         Next
 
-        If gg Then
+        If gg Or chyba Then
             Cursor.Current = Cursors.Default
             pokracuj = False
             Return False
@@ -1067,6 +1071,7 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
                 ZobrazPocetZam()
             End If
         End If
+        frmZ.Dispose()
     End Sub
     ''' <summary>
     ''' Slovak plural forms: 1 gives "zamestnanec", 2–4 give "zamestnanci", and 0 or 5 and more give
