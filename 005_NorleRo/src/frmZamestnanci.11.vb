@@ -157,6 +157,8 @@ Partial Public Class frmZamestnanci
 
                        End If
                        Cursor.Current = Cursors.Default
+                   Else
+                       FrmTransRollBack()
                    End If
 
                    ' multiselect - opravit
@@ -255,6 +257,7 @@ Partial Public Class frmZamestnanci
                        '--------------------------------
                    Case -2
                        MessageWDS("112") '  zaznam sa nepodarilo opravit
+                       FrmTransRollBack()
 
                        Dim transGridPos As Integer
 
@@ -270,6 +273,7 @@ Partial Public Class frmZamestnanci
                End Select
            Else
                ' exception
+               FrmTransRollBack()
                netBrowseDetail1.GridFocus()
                pokracuj = False
            End If
@@ -647,7 +651,7 @@ Partial Public Class frmZamestnanci
            ' poziadame formular o nazov
            ' snazime sa naplnit control
            VyberZCiselnika(Me, False, eKodOrg, "CalriTro.OrgStruktOp", "WDSForm.frmOrgStrukt", "dsOrgStrukt", where, "KodOrg", "NazovOrg", "", "", "KodOrg", _
-               Text, "", False, True, False, Nothing, "", True, True, "", "")
+               KodOrg, "", False, True, False, Nothing, "", True, True, "", "")
        End Sub
 
 #End Region
