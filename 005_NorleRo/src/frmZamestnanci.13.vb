@@ -436,7 +436,7 @@ Partial Public Class frmZamestnanci
             filter = "KodParam like 'PamNF" & Replace(text, "'", "''") & "%'"
 
             If netBrowseDetail1.EnableEdit Then
-                If eMzForma.EnableEdit Then
+                If eDruhNadcasu.EnableEdit Then
                     disableEdit = False
                 Else
                     disableEdit = True
@@ -468,7 +468,7 @@ Partial Public Class frmZamestnanci
         filter = "KodParam = 'PamMF" & Replace(Kod, "'", "''") & "'"
         CGlobalFrm.VyberZCiselnika(Me, Not Me.Validate, eMzForma, "CalriTro.MzdFormaOp", "WDSForm.frmMzdoveFormy", "dsParam", _
                         filter, "KodParam", _
-                        "HodnotaParam", "Kod", "Nazov", "KodParam", "PamMF" & Me.Text, "", False, True, False, Nothing, "", False, True, "", "")
+                        "HodnotaParam", "Kod", "Nazov", "KodParam", "PamMF" & Kod, "", False, True, False, Nothing, "", False, True, "", "")
     End Sub
     Private Sub DoplnNazovDruhNadcasu(ByVal Kod As String)
         If Kod = "" Then
@@ -482,7 +482,7 @@ Partial Public Class frmZamestnanci
         filter = "KodParam = 'PamNF" & Replace(Kod, "'", "''") & "'"
         CGlobalFrm.VyberZCiselnika(Me, Not Me.Validate, eDruhNadcasu, "CalriTro.MzdFormaOp", "WDSForm.frmMzdoveFormy", "dsParam", _
                         filter, "KodParam", _
-                        "HodnotaParam", "Kod", "Nazov", "KodParam", "PamNF" & Me.Text, "", False, True, False, Nothing, "", False, True, "", "")
+                        "HodnotaParam", "Kod", "Nazov", "KodParam", "PamNF" & Kod, "", False, True, False, Nothing, "", False, True, "", "")
 
 
     End Sub
