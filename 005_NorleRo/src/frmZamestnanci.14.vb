@@ -42,10 +42,10 @@ Partial Public Class frmZamestnanci
                             Dim aRow As DataRow
 
                             rowindex = CInt(gridPrSkup.GetGridPosition)
-                            gridPrSkup.SuspendBinding()
                             ' The database delete runs first. If it throws, the Remove below is
                             ' skipped and the row stays in the grid.
                             mCisZamSkup.DeleteRecord(aCisObj)
+                            gridPrSkup.SuspendBinding()
                             aRow = mCisZamSkup.cisDataTable.Rows.Item(rowindex)
                             mCisZamSkup.cisDataTable.Rows.Remove(aRow)
                             If mCisZamSkup.cisDataTable.Rows.Count = 0 Then mCisZamSkup.cisDataTable.Clear()
@@ -73,7 +73,7 @@ Partial Public Class frmZamestnanci
             If Not FrmCreateCisObj(gridPrSkup.CurrentObject.Row, aCisObj, mCisZamSkup) Then Exit Sub
         End If
         'naviazanost
-        naviaze = gridPrSkup.CurrentObject.Row.Item("novy")
+        naviaze = CInt(Val(gridPrSkup.CurrentObject.Row.Item("novy") & ""))
         myFrm.SkupinaZam = aCisObj
         myFrm.modFrm = CGlobalFrm.eModFormulara.modOprava
         myFrm.Init()
@@ -196,7 +196,7 @@ Partial Public Class frmZamestnanci
             If Not FrmCreateCisObj(gridPrOrg.CurrentObject.Row, aCisObj, mCisZamOrg) Then Exit Sub
         End If
         'naviazanost
-        naviaze = gridPrOrg.CurrentObject.Row.Item("novy")
+        naviaze = CInt(Val(gridPrOrg.CurrentObject.Row.Item("novy") & ""))
         myFrm.OrgZam = aCisObj
         myFrm.modFrm = CGlobalFrm.eModFormulara.modOprava
         myFrm.Init()
