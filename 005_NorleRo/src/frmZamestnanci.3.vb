@@ -335,8 +335,11 @@ Partial Public Class frmZamestnanci
             SnimacEmul.Add(New CKodText("Z1", "Zoznam prerušení č.1"))
             SnimacEmul.Add(New CKodText("Z2", "Zoznam prerušení č.2"))
             SnimacEmul.Add(New CKodText("Z3", "Zoznam prerušení č.3"))
-            ' Tooltips are passed ByRef and appended to. Running Init again adds to whatever text
-            ' they already hold.
+            ' Tooltips are passed ByRef and appended to, so they are cleared first and a repeated
+            ' Init rebuilds them.
+            mTTemul1 = ""
+            mTTemul2 = ""
+            mTTemul3 = ""
             NaplnTooltipEmulator(GlobalLib.Nastavenia.EmulatorZoznam1, mTTemul1)
             NaplnTooltipEmulator(GlobalLib.Nastavenia.EmulatorZoznam2, mTTemul2)
             NaplnTooltipEmulator(GlobalLib.Nastavenia.EmulatorZoznam3, mTTemul3)
