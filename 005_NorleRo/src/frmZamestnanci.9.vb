@@ -513,7 +513,15 @@ Partial Public Class frmZamestnanci
 		If Not chyba Then
 			' Interruption records are linked to the current personal number, which also covers a
 			' changed number.
-			mCisZamPrerusKon.UpdatePrerusKon(cisobj.OsCislo, mTableZamPrerusKon)
+			Try
+				mCisZamPrerusKon.UpdatePrerusKon(cisobj.OsCislo, mTableZamPrerusKon)
+			Catch dso As CDSException
+				CGlobalFrm.MessageException(dso)
+				chyba = True
+			Catch ex As Exception
+				CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-netBrowseDetail1_OnPotvrdit"))
+				chyba = True
+			End Try
 		End If
 
 		' Rollback happens only when a savepoint exists; otherwise the save is just cancelled.
@@ -530,6 +538,7 @@ Partial Public Class frmZamestnanci
 	' Poptvrdit zaznam
 		If Not FrmTransCommit() Then
 			Cursor.Current = Cursors.Default
+			pokracuj = False
 			Exit Sub
 		End If
 
