@@ -26,6 +26,7 @@ Partial Public Class frmZamestnanci
             netBrowseDetail1.SetGridPosition(0)
             Cursor.Current = Cursors.Default
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub mnuImportSkupOsCislo2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
@@ -39,6 +40,7 @@ Partial Public Class frmZamestnanci
             netBrowseDetail1.SetGridPosition(0)
             Cursor.Current = Cursors.Default
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub mnuImportOrgOsCislo2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
@@ -52,6 +54,7 @@ Partial Public Class frmZamestnanci
             netBrowseDetail1.SetGridPosition(0)
             Cursor.Current = Cursors.Default
         End If
+        frm.Dispose()
     End Sub
 
     Private Sub mnuExportKarty2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _
@@ -95,7 +98,7 @@ Partial Public Class frmZamestnanci
                 ' file has already been deleted.
                 If mCisM.cisDataTable.Rows.Count > 0 Then
                     ' Encoding.Default is the system ANSI code page, not UTF-8.
-                    Dim dpWrite As New StreamWriter(gFile, True, System.Text.Encoding.Default)
+                    Using dpWrite As New StreamWriter(gFile, True, System.Text.Encoding.Default)
                     Dim row As DataRow
                     Dim zam As Zamestnanec
                     For Each row In mCisM.cisDataTable.Rows
@@ -104,6 +107,7 @@ Partial Public Class frmZamestnanci
                         dpWrite.WriteLine(zam.CisloKarty2)
                     Next
                     dpWrite.Close()
+                    End Using
                     MsgBox("Export ukončený.", MsgBoxStyle.Information)
                 End If
             Catch ex As Exception
@@ -132,6 +136,7 @@ Partial Public Class frmZamestnanci
             Dim frm As frmZamestnanciOdstrPrerNarok
             frm = New frmZamestnanciOdstrPrerNarok
             frm.ShowDialog(Me)
+            frm.Dispose()
             ' The list is refreshed whatever the dialog result was.
             OnObnovitNetBrowseDet()
         End If
@@ -192,6 +197,7 @@ Partial Public Class frmZamestnanci
             FrmTransRollBack()
         End If
 
+        frm.Dispose()
         frm = Nothing
 
     End Sub
@@ -212,6 +218,7 @@ Partial Public Class frmZamestnanci
             netBrowseDetail1.SetGridPosition(0)
             Cursor.Current = Cursors.Default
         End If
+        frm.Dispose()
     End Sub
 
 
