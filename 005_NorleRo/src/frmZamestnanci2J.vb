@@ -367,7 +367,7 @@ Public Class frmZamestnanci2J
         Dim hodnota As Object = CelyObjekt.ITEM("AutDoplnanie")
         ' The personal-number cell turns light green when AutDoplnanie is neither DBNull nor
         ' "0".
-        If hodnota IsNot DBNull.Value AndAlso hodnota <> "0" Then brushB = New System.Drawing.SolidBrush(System.Drawing.Color.LightGreen)
+        If hodnota IsNot DBNull.Value AndAlso hodnota <> "0" Then brushB = System.Drawing.Brushes.LightGreen
 
         Return text
 
@@ -605,6 +605,7 @@ Public Class frmZamestnanci2J
 
             OnObnovitNetBrowseDet()
             zapnutFilter = True
+            frmZamF.Dispose()
             frmZamF = Nothing
             Exit Sub
         End If
@@ -614,6 +615,7 @@ Public Class frmZamestnanci2J
             mPamatFilter = Nothing
         End If
 
+        frmZamF.Dispose()
         frmZamF = Nothing
 
     End Sub
