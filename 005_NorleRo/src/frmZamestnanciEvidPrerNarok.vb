@@ -62,6 +62,9 @@ Public Class frmZamestnanciEvidPrerNarok
     Private Sub ZobrazRok()
         ' Old rows are cleared and the layout position reset so that switching the year rebuilds
         ' the list from the top.
+        For i As Integer = pnlPrer2.Controls.Count - 1 To 0 Step -1
+            pnlPrer2.Controls(i).Dispose()
+        Next
         pnlPrer2.Controls.Clear()
         m_Location = New Point(10, 10)
 
@@ -140,17 +143,18 @@ Public Class frmZamestnanciEvidPrerNarok
                     rec = Nothing
                 End If
             Next
+            Me.DialogResult = DialogResult.OK
         Catch CDBEx As CalriTro.CDSException
             CGlobalFrm.MessageException(CDBEx)
             Windows.Forms.Cursor.Current = Cursors.Default
+            pokracuj = False
 
         Catch ex As Exception
             CGlobalFrm.MessageException(New CalriTro.CDSException(ex.Message, ex, Me.Name & "-OnPotvrdClick"))
+            pokracuj = False
         End Try
 
         nar = Nothing
-
-        Me.DialogResult = DialogResult.OK
     End Sub
 
     Private Sub frmZamestnanciEvidPrerNarok_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
