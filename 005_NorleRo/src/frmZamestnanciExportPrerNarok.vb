@@ -144,9 +144,9 @@ Partial Public Class frmZamestnanciExportPrerNarok
                 ImpTable.Rows.Add(drNew)
             End If
         Next
-        MsgBox("Prerušenia boli vyexportované.", MsgBoxStyle.Information)
         ' The file name uses the current year, not the year of the reference date.
         CGlobalFrm.ExportTableToXLS(Me, "ImportNarokPreruseni" & Date.Now.Year, ImpTable)
+        MsgBox("Prerušenia boli vyexportované.", MsgBoxStyle.Information)
 
     End Sub
     Private Sub NastavGrid(ByRef colstyles As Collection)
@@ -178,6 +178,7 @@ Partial Public Class frmZamestnanciExportPrerNarok
         If frmP.Init("", "") Then
             frmP.ShowDialog(Me)
         End If
+        frmP.Dispose()
         frmP = Nothing
     End Sub
     ''' <summary>
