@@ -464,9 +464,9 @@ Public Class frmZamestnanciFilter
         Dim popis As String
         ' Skips the lookup while the cancel button holds focus.
         If Me.ButtonZrusit.Focused = False Then
-            Dim w As String = "KodOrg = '" & Text & "'"
+            Dim w As String = "KodOrg = '" & ZdvojApostrof(eKodOrg.tbText) & "'"
             Dim o As New OrgStrukt
-            CGlobalFrm.VyberZCiselnika(Me, True, eKodOrg, "CalriTro.OrgStruktOp", "SYTERIAForm.frmOrgStrukt", "dsOrgStrukt", w, "KodOrg", "NazovOrg", "", "", "KodOrg", Text, "", True, False, False, o, popis, True, False, "", "")
+            CGlobalFrm.VyberZCiselnika(Me, True, eKodOrg, "CalriTro.OrgStruktOp", "SYTERIAForm.frmOrgStrukt", "dsOrgStrukt", w, "KodOrg", "NazovOrg", "", "", "KodOrg", eKodOrg.tbText, "", True, False, False, o, popis, True, False, "", "")
             If Not o Is Nothing Then eKodOrg.Text = o.KodOrg
         End If
     End Sub
@@ -474,9 +474,9 @@ Public Class frmZamestnanciFilter
     Private Sub eKodSkup_OnSelectClick() Handles eKodSkup.OnSelectClick
         Dim popis As String
         If Me.ButtonZrusit.Focused = False Then
-            Dim w As String = "KodSkup like '" & Text & "%'"
+            Dim w As String = "KodSkup like '" & ZdvojApostrof(eKodSkup.tbText) & "%'"
             Dim o As New Skupina
-            CGlobalFrm.VyberZCiselnika(Me, True, eKodSkup, "CalriTro.SkupinaOp", "SYTERIAForm.frmSkupiny", "dsSkupina", w, "KodSkup", "NazovSkup", "", "", "KodSkup", Text, "", True, False, False, o, popis, True, False, "", "")
+            CGlobalFrm.VyberZCiselnika(Me, True, eKodSkup, "CalriTro.SkupinaOp", "SYTERIAForm.frmSkupiny", "dsSkupina", w, "KodSkup", "NazovSkup", "", "", "KodSkup", eKodSkup.tbText, "", True, False, False, o, popis, True, False, "", "")
             If Not o Is Nothing Then eKodSkup.Text = o.KodSkup
         End If
     End Sub
