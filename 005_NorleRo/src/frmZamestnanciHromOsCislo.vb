@@ -212,10 +212,10 @@ Public Class frmZamestnanciHromOsCislo
                 prbPriebeh.Value = lsc + 1
                 ' Rows with an empty new number are skipped.
                 If rd.Item("NOVE_OSOBNE_CISLO") & "" <> "" Then
-                    CGlobalFrm.NacitajZam(Nothing, rd.Item("OSOBNE_CISLO"), azam)
+                    CGlobalFrm.NacitajZam(Nothing, Trim(rd.Item("OSOBNE_CISLO") & ""), azam)
                     ' Current numbers with no matching employee are skipped without a message.
                     If Not azam Is Nothing Then
-                        mCisM.OpravaOsCislo(azam, rd.Item("NOVE_OSOBNE_CISLO"))
+                        mCisM.OpravaOsCislo(azam, Trim(rd.Item("NOVE_OSOBNE_CISLO") & ""))
                     End If
                 End If
 
@@ -235,8 +235,12 @@ Public Class frmZamestnanciHromOsCislo
         '/ Možný výpis nenačítaných záznamov
         er = Trim(er)
 
-        '/ Koniec spracovania zoznamu ,,Zápis informácií do databázy dokončené"
-        CMsgText.MessageWDS("171", "", "", "")
+        If er <> "" Then
+            MsgBox("Nepodarilo sa prepísať osobné čísla: " & Trim(Mid(er, 2)), MsgBoxStyle.Exclamation)
+        Else
+            '/ Koniec spracovania zoznamu ,,Zápis informácií do databázy dokončené"
+            CMsgText.MessageWDS("171", "", "", "")
+        End If
         pokracuj = True : Chyba = False
     End Sub
 
