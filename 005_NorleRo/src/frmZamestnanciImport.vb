@@ -105,7 +105,7 @@ Public Class frmZamestnanciImport
         End Try
 
         ' Chyba is set to True by the cancel handler.
-        If Chyba = True Then
+        If Chyba = True OrElse JeChyba = True Then
             Chyba = False
             pokracuj = False
             ZakazPotvrdit(False)
@@ -236,6 +236,12 @@ Public Class frmZamestnanciImport
         End Try
 
         ' FIN TEST EXISTENCIE CISELNIKOV
+        If Chyba = True Then
+            Chyba = False
+            ZakazPotvrdit(False)
+            pokracuj = False
+            Return
+        End If
 
         For riadok = 0 To pocet - 1
             ' i runs from 1 for the first data row, so messages report i + 1; the first data row
@@ -328,7 +334,7 @@ Public Class frmZamestnanciImport
             NovyZaznam = True
 
             ' OSOBNE_CISLO
-            mCisM.WhereString = "OsCislo ='" & Replace(Xrow(Polozky(0)) & "", "'", "''") & "'"
+            mCisM.WhereString = "OsCislo ='" & Replace(Trim(Xrow(Polozky(0)) & ""), "'", "''") & "'"
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable
@@ -350,7 +356,11 @@ Public Class frmZamestnanciImport
 
             If mTableM.Rows.Count > 0 Then
                 NovyZaznam = False
-                FrmCreateCisObj(mTableM.Rows(0), ZamestnanecObj, mCisM)
+                If FrmCreateCisObj(mTableM.Rows(0), ZamestnanecObj, mCisM) = False Then
+                    ZakazPotvrdit(False)
+                    pokracuj = False
+                    Return
+                End If
                 ' Once "overwrite all" is chosen, no further prompts appear and every later
                 ' existing employee is updated.
                 If PrepisatVsetkych = False Then
@@ -362,6 +372,7 @@ Public Class frmZamestnanciImport
                     ' Lets pending paint messages run before the long loop continues.
                     Application.DoEvents()
                     TypPrepisu = frm.Result
+                    frm.Dispose()
                     If TypPrepisu = frmZamestnanciImportMsg.eTypPrepis.PrepisatVsetky Then
                         PrepisatVsetkych = True
                         PrepisatCurrObj = True
@@ -415,7 +426,7 @@ Public Class frmZamestnanciImport
 
 
             ' LOGIN
-            ZamestnanecObj.Login = Xrow(Polozky(8)) & ""
+            ZamestnanecObj.Login = Trim(Xrow(Polozky(8)) & "")
 
             ' HESLO
             If chkNekodovanieHesiel.Checked = True Then
@@ -436,10 +447,10 @@ Public Class frmZamestnanciImport
             End If
 
             ' FUNKCIA
-            ZamestnanecObj.Funkcia = Xrow(Polozky(11)) & ""
+            ZamestnanecObj.Funkcia = Trim(Xrow(Polozky(11)) & "")
 
             ' SKUPINA
-            ZamestnanecObj.KodSkup = Xrow(Polozky(12)) & ""
+            ZamestnanecObj.KodSkup = Trim(Xrow(Polozky(12)) & "")
 
             ' TELEFON
             Try
@@ -470,8 +481,7 @@ Public Class frmZamestnanciImport
             Catch ex As CDSException
                 CGlobalFrm.MessageException(ex)
                 Windows.Forms.Cursor.Current = Cursors.Default
-                ' The loop goes on, and the JeChyba check after the next row's lookup ends the
-                ' import.
+                ' The loop goes on, and the next JeChyba check ends the import.
                 JeChyba = True
             Catch ex As System.Exception
                 CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-OnPotvrditClick4"))
@@ -482,6 +492,12 @@ Public Class frmZamestnanciImport
             ' Cleared so the next row starts from a new object or a freshly loaded record.
             ZamestnanecObj = Nothing
         Next riadok
+
+        If JeChyba Then
+            ZakazPotvrdit(False)
+            pokracuj = False
+            Return
+        End If
 
         CMsgText.MessageWDS("171", "", "", "")
         pokracuj = True
