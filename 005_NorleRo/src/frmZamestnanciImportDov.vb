@@ -213,7 +213,7 @@ Public Class frmZamestnanciImportDov
 
             ' Single quotes are doubled to keep the personal number inside the SQL literal, so O'B
             ' becomes 'O''B'.
-            mCisM.WhereString = "OsCislo ='" & Replace(row(MenoStlpca(0)) & "", "'", "''") & "'"
+            mCisM.WhereString = "OsCislo ='" & Replace(Trim(row(MenoStlpca(0)) & ""), "'", "''") & "'"
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable
@@ -270,6 +270,11 @@ Public Class frmZamestnanciImportDov
             ' Clearing Zam gives every row a fresh object, so no values carry over from the
             ' previous employee.
             Zam = Nothing
+            If bChyba Then
+                ZakazPotvrdit(False)
+                pokracuj = False
+                Exit Sub
+            End If
         Next
         CMsgText.MessageWDS("171")
 
