@@ -260,7 +260,7 @@ Public Class frmZamestnanciImportLogin
 
             ' Employees are matched by OsCislo. Quotes are doubled so a value such as O'B stays
             ' inside the SQL literal.
-            sZmp = "OsCislo ='" & Replace(CStr(row.Item(aColNames(0)) & ""), "'", "''") & "'"
+            sZmp = "OsCislo ='" & Replace(Trim(CStr(row.Item(aColNames(0)) & "")), "'", "''") & "'"
             mCisM.WhereString = sZmp
             Try
                 mCisM.LoadData()
@@ -291,9 +291,9 @@ Public Class frmZamestnanciImportLogin
                     FrmCreateCisObj(mTableM.Rows(0), Zamestnanec, mCisM)
 
                     Zamestnanec.OsCislo = Trim$(row.Item(aColNames(0)))
-                    ' The login is written as it appears in the sheet, without trimming; an empty
+                    ' The login is written trimmed, as it was checked; an empty
                     ' cell gives an empty login.
-                    Zamestnanec.Login = row.Item(aColNames(3)) & ""
+                    Zamestnanec.Login = Trim(row.Item(aColNames(3)) & "")
 
                     Try
 
@@ -316,6 +316,12 @@ Public Class frmZamestnanciImportLogin
             Zamestnanec = Nothing
 
         Next
+
+        If lChyba Then
+            ZakazPotvrdit(False)
+            pokracuj = False
+            Exit Sub
+        End If
 
         MessageWDS("171", "", "", "")
 
