@@ -76,7 +76,7 @@ Public Class frmZamestnanciImportOrg
         End Try
 
         ' Chyba is set by the cancel handler. Clearing it here lets the next confirm start fresh.
-        If Chyba Then
+        If Chyba OrElse copen Then
             Chyba = False
             pokracuj = False
             ZakazPotvrdit(False)
@@ -173,6 +173,13 @@ Public Class frmZamestnanciImportOrg
             End Try
         End With
 
+        If Chyba Then
+            Chyba = False
+            ZakazPotvrdit(False)
+            pokracuj = False
+            Exit Sub
+        End If
+
         Dim row As Data.DataRow
         ' Every row is validated before any row is written, so one bad row stops the import with
         ' no employee moved.
@@ -250,6 +257,12 @@ Public Class frmZamestnanciImportOrg
 
             zamestn = Nothing
         Next
+
+        If copen Then
+            ZakazPotvrdit(False)
+            pokracuj = False
+            Exit Sub
+        End If
 
         CMsgText.MessageWDS("171", "", "", "")
         pokracuj = True
