@@ -76,7 +76,7 @@ Public Class frmZamestnanciImportOrgOc2
         End Try
 
         ' Chyba is set by the cancel handler.
-        If Chyba Then
+        If Chyba OrElse vCancel Then
             Chyba = False
             pokracuj = False
             ZakazPotvrdit(False)
@@ -247,7 +247,7 @@ Public Class frmZamestnanciImportOrgOc2
             vRiadok = table.Rows(i)
             prbPriebeh.Value = i + 1
             ' Apostrophes are doubled so the value stays one SQL string literal.
-            mCisM.WhereString = "OsCislo =" & "'" & Replace(CStr(vRiadok(vStlpce(0)) & ""), "'", "''") & "'"
+            mCisM.WhereString = "OsCislo =" & "'" & Replace(Trim(CStr(vRiadok(vStlpce(0)) & "")), "'", "''") & "'"
 
             Try
                 mCisM.LoadData()
@@ -275,8 +275,8 @@ Public Class frmZamestnanciImportOrgOc2
                 Call FrmCreateCisObj(mTableM.Rows(0), vZamestnanec, mCisM)
 
                 vZamestnanec.OsCislo = Trim(vRiadok(vStlpce(0)))
-                vZamestnanec.KodOrg = vRiadok(vStlpce(3)) & ""
-                vZamestnanec.OsCislo2 = vRiadok(vStlpce(4)) & ""
+                vZamestnanec.KodOrg = Trim(vRiadok(vStlpce(3)) & "")
+                vZamestnanec.OsCislo2 = Trim(vRiadok(vStlpce(4)) & "")
 
                 Try
                     mCisM.UpdateOrgOsCislo2(vZamestnanec)
@@ -289,6 +289,12 @@ Public Class frmZamestnanciImportOrgOc2
                     Cursor.Current = Cursors.Default
                     vCancel = True
                 End Try
+
+                If vCancel Then
+                    ZakazPotvrdit(False)
+                    pokracuj = False
+                    Exit Sub
+                End If
             End If
 
             vZamestnanec = Nothing
