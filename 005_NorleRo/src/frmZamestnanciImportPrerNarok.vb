@@ -106,7 +106,8 @@ Public Class frmZamestnanciImportPrerNarok
                 If objOp.cisDataTable.Select("KodPrerus='" & Replace(tbl.Columns(i).ColumnName, "'", "''") & "'").Length <> 1 Then
                     MsgBox("Prerušenie s kódom " & tbl.Columns(i).ColumnName & " sa nenachádza v číselníku prerušení a príplatkov.", MsgBoxStyle.Exclamation)
                     objOp = Nothing
-                    Exit Sub
+                    chybaTr = True
+                    Exit For
                 End If
             Next
         Catch ex As CalriTro.CDSException
