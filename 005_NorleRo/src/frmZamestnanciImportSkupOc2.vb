@@ -70,7 +70,7 @@ Public Class frmZamestnanciImportSkupOc2
         End Try
 
         ' Chyba is set by the cancel handler; it is cleared here so the next confirm starts fresh.
-        If Chyba Then
+        If Chyba Or stopStatus Then
             Chyba = False
             pokracuj = False
             ZakazPotvrdit(False)
@@ -220,7 +220,7 @@ Public Class frmZamestnanciImportSkupOc2
 
             ' Apostrophes are doubled so a personal number like O'1 becomes the literal 'O''1' and
             ' cannot end the string early.
-            mCisM.WhereString = "OsCislo ='" & CStr(data(fix(0)) & "").Replace("'", "''") & "'"
+            mCisM.WhereString = "OsCislo ='" & Trim(CStr(data(fix(0)) & "")).Replace("'", "''") & "'"
 
             Try
                 mCisM.LoadData()
@@ -257,8 +257,8 @@ Public Class frmZamestnanciImportSkupOc2
 
                 zamestnanec.OsCislo = Trim(data(fix(0)))
                 ' Appending "" turns an empty DBNull cell into an empty string.
-                zamestnanec.KodSkup = data(fix(3)) & ""
-                zamestnanec.OsCislo2 = data(fix(4)) & ""
+                zamestnanec.KodSkup = Trim(data(fix(3)) & "")
+                zamestnanec.OsCislo2 = Trim(data(fix(4)) & "")
 
                 Try
                     mCisM.UpdateSkupOsCislo2(zamestnanec)
@@ -272,6 +272,12 @@ Public Class frmZamestnanciImportSkupOc2
                     System.Windows.Forms.Cursor.Current = Cursors.Default
                     jeChyba = True
                 End Try
+
+                If jeChyba Then
+                    ZakazPotvrdit(False)
+                    pokracuj = False
+                    Exit Sub
+                End If
 
             End If
 
