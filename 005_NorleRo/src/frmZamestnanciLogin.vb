@@ -95,7 +95,11 @@ Public Class frmZamestnanciLogin
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
         ' Every update from here to FrmTransCommit runs in one transaction, and any exception
         ' rolls back all of them.
-        Call FrmTransBegin()
+        If Not FrmTransBegin() Then
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            pokracuj = False
+            Exit Sub
+        End If
 
         Dim pocPrebehnuty As Integer = 0
         NeuspesnychZamestnancov = 0
@@ -112,6 +116,8 @@ Public Class frmZamestnanciLogin
                 ' If one row cannot be turned into a Zamestnanec, every change made so far in this
                 ' run is rolled back.
                 If Not Me.FrmCreateCisObj(ZamestnanciDR, ZamestnanecCls, ZamestnanciClsOP) Then
+                    System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+                    pokracuj = False
                     Call FrmTransRollBack()
                     Exit Sub
                 End If
@@ -183,7 +189,12 @@ Public Class frmZamestnanciLogin
             Exit Sub
         End Try
 
-        Call FrmTransCommit()
+        If Not FrmTransCommit() Then
+            System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            pokracuj = False
+            Call FrmTransRollBack()
+            Exit Sub
+        End If
 
         ' prihNum counts employees who received a login, and NeuspesnychZamestnancov counts those
         ' skipped for a clash.
