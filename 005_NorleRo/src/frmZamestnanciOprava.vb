@@ -266,7 +266,11 @@ Public Class frmZamestnanciOprava
                 ' negative, so -1 cannot collide with them. The two checkboxes clear each other,
                 ' so at most one of these two writes runs.
                 If chkDopracFondNadcas.Checked Then
-                    mCisM.OpravaTolerancia(strZam, -1)
+                    If opDopracFondNadcasAkt.rbChecked Then
+                        mCisM.OpravaTolerancia(strZam, -1)
+                    Else
+                        mCisM.OpravaTolerancia(strZam, 0)
+                    End If
                 End If
                 If chkTolerancia.Checked Then
                     mCisM.OpravaTolerancia(strZam, CInt(eTolerancia.tbText))
