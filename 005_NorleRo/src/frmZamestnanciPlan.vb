@@ -123,10 +123,11 @@ Public Class frmZamestnanciPlan
                 End Try
 
             Else
-                ' With no connection the message is shown, but the dialog still closes with OK and
-                ' hands back the unsaved record.
+                ' With no connection the message is shown and the dialog stays open.
                 CMsgText.MessageWDS("110", "", "", "")
                 Cursor.Current = Cursors.Default
+                pokracuj = False
+                Exit Sub
             End If
         End If
 
