@@ -25,6 +25,7 @@ Public Class frmZamestnanciPrerusKon
         If Not ZamPrerusKoniec Is Nothing Then
 
             ePrerus.tbText = ZamPrerusKoniec.KodPrerus
+            If modFrm <> CGlobalFrm.eModFormulara.modNovy Then eTrvanie.tbText = CStr(ZamPrerusKoniec.TrvanieMinuty)
 
             ' Limit the code list to the stored code so the caption shows that interruption's
             ' name.
@@ -100,6 +101,14 @@ Public Class frmZamestnanciPrerusKon
     End Sub
 
     Private Function KontrolaPoloziek() As Boolean
+
+        Dim trvanie As Integer
+
+        If Not Integer.TryParse(Trim(eTrvanie.tbText), trvanie) Then
+            CMsgText.MessageWDS("100", Label1.Text, "", "")
+            eTrvanie.TextBoxFocus()
+            Return False
+        End If
 
         If Trim(ePrerus.tbText) = "" Then
             CMsgText.MessageWDS("100", lblPrerus.Text, "", "")
