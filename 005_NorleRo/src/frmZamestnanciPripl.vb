@@ -200,7 +200,7 @@ Public Class frmZamestnanciPripl
             If IsNumeric(Me.ePerc.tbText) Then
                 pripl.ZamPriplPerc = CDbl(Me.ePerc.tbText)
             Else
-                pripl.ZamPriplPerc = Decimal.MinValue
+                pripl.ZamPriplPerc = Double.MinValue
             End If
 
             If Me.opA.Checked Then
@@ -325,10 +325,11 @@ Public Class frmZamestnanciPripl
                     End Try
 
                 Else
-                    ' Without a connection only a message is shown. The dialog still closes with
-                    ' OK.
+                    ' Without a connection the message is shown and the dialog stays open.
                     CMsgText.MessageWDS("110", "", "", "")
                     System.Windows.Forms.Cursor.Current = Cursors.Default
+                    pokracuj = False
+                    Exit Sub
                 End If
             End If
             System.Windows.Forms.Cursor.Current = Cursors.Default
