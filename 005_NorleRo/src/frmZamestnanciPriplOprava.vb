@@ -533,6 +533,7 @@ Public Class frmZamestnanciPriplOprava
             ' The ID of the new record from the dialog puts the cursor on it after the reload.
             MyCisAndControlRefresh(fCisZam.InyPripl.IDZamPripl)
         End If
+        fCisZam.Dispose()
         fCisZam = Nothing
 
     End Sub
@@ -599,8 +600,11 @@ Public Class frmZamestnanciPriplOprava
                     Dim ChybovaHlaska As String = zamPo.Chyba
                     NetBrowseDet1.GridFocus()
                 End If
+                zamPo.Dispose()
                 Cursor.Current = Cursors.Default
                 Exit Sub
+            Else
+                FrmTransRollBack()
             End If
 
 
@@ -619,6 +623,7 @@ Public Class frmZamestnanciPriplOprava
             If fCisZam.Init() Then
                 fCisZam.ShowDialog(Me)
             End If
+            fCisZam.Dispose()
             fCisZam = Nothing
             ' bola chyba pri aktualizacii: ak EviPri je 0435 a zadali sme do čiar az do ROZ, v OP sa zobrazovali IDČka (12, 13, 14) 
             MyCisAndControlRefresh(oneRec.IDZamPripl)
@@ -853,10 +858,8 @@ Public Class frmZamestnanciPriplOprava
     End Sub
 
     Private Sub cmdObdAkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAkt.Click
-        ' The date is built as day.month.year text and converted implicitly, which relies on the
-        ' current culture reading the day first.
-        eObdobieOd.DateValue = "1." & Date.Today.Month & "." & Date.Today.Year
-        eObdobieDo.DateValue = Date.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month & "." & Date.Today.Year
+        eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+        eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
     End Sub
 
     Private Sub cmdObdDalsi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdDalsi.Click
@@ -866,9 +869,8 @@ Public Class frmZamestnanciPriplOprava
             If novDat > Date.MinValue Then
                 novDat = DateAdd(DateInterval.Month, 1, novDat)
 
-                ' Same day-first text conversion as in cmdObdAkt_Click.
-                eObdobieOd.DateValue = "1." & novDat.Month & "." & novDat.Year
-                eObdobieDo.DateValue = Date.DaysInMonth(novDat.Year, novDat.Month) & "." & novDat.Month & "." & novDat.Year
+                eObdobieOd.DateValue = DateSerial(novDat.Year, novDat.Month, 1)
+                eObdobieDo.DateValue = DateSerial(novDat.Year, novDat.Month, Date.DaysInMonth(novDat.Year, novDat.Month))
 
 
             End If
