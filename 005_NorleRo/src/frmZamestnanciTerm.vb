@@ -40,7 +40,7 @@ Public Class frmZamestnanciTerm
     ''' <summary>
     ''' Handle returned by TransBegin. Commit and rollback do nothing while it is -1.
     ''' </summary>
-    Private mTransNumber As Integer
+    Private mTransNumber As Integer = -1
     Private mInit As Boolean
 
     ''' <summary>
@@ -376,10 +376,12 @@ Public Class frmZamestnanciTerm
         Try
             For Each lRow As DataRow In mCisZam.cisDataTable.Rows
                 If lRow("xzmena") & "" = "1" Then
-                    If Not mCisZam.OpravaObmedzeniaPristupu(lRow("OsCislo"), lRow("Zaradenie") & "") Then Exit For
+                    If Not mCisZam.OpravaObmedzeniaPristupu(lRow("OsCislo"), lRow("Zaradenie") & "") Then
+                        lErr = True
+                        Exit For
+                    End If
                 End If
             Next
-            MsgBox("Nastavenie boli uložené.", MsgBoxStyle.Information)
 
         Catch gEx As CDSException
             CGlobalFrm.MessageException(gEx)
@@ -392,7 +394,11 @@ Public Class frmZamestnanciTerm
             FrmTransRollBack()
             Return False
         Else
-            FrmTransCommit()
+            If Not FrmTransCommit() Then
+                FrmTransRollBack()
+                Return False
+            End If
+            MsgBox("Nastavenie boli uložené.", MsgBoxStyle.Information)
         End If
         ' Only reached after the commit call, so a rolled-back save leaves the form marked as
         ' unsaved.
@@ -433,6 +439,7 @@ Public Class frmZamestnanciTerm
         If mTransNumber > -1 Then
             Try
                 dbConn.TransCommit(mTransNumber)
+                mTransNumber = -1
                 Return True
             Catch gEx As CDSException
                 CGlobalFrm.MessageException(gEx)
