@@ -41,12 +41,13 @@ Public Class frmZamestnanciUFImport
 
         mPocetUpoz = 0
 
+        Dim reader As StreamReader = Nothing
         Try
             Dim z As New ZamestnanecOp
             z.Init(Main.GlobalLib.DBConnection, False, "", "", False)
 
             ' Encoding.Default reads the file in the system ANSI code page.
-            Dim reader As StreamReader = New StreamReader(eSubor.Text, System.Text.Encoding.Default)
+            reader = New StreamReader(eSubor.Text, System.Text.Encoding.Default)
             Dim zam As Zamestnanec
             Dim p() As String
             ' Line numbers start at 1 and count every line, including faulty ones.
@@ -106,6 +107,7 @@ Public Class frmZamestnanciUFImport
                                     Chyba(riadok, "Zrušenie uloženia do databázy")
                                 End If
                             End If
+                            nasDialog.Dispose()
                         End If
 
                     Else
@@ -127,6 +129,7 @@ Public Class frmZamestnanciUFImport
                 Exit Sub
             End If
         Catch ex As Exception
+            If reader IsNot Nothing Then reader.Close()
             CMsgText.MessageWDS("267", ex.Message, "", "")
             pokracuj = False
             Exit Sub
