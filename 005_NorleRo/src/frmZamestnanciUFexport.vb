@@ -62,7 +62,7 @@ Public Class frmZamestnanciUFexport
 
             If zamOp.cisDataTable.Rows.Count > 0 Then
                 ' Encoding.Default writes in the system ANSI code page.
-                Dim writer As New StreamWriter(eSubor.Text, True, Encoding.Default)
+                Using writer As New StreamWriter(eSubor.Text, True, Encoding.Default)
 
                 Dim rowz As DataRow
                 For Each rowz In zamOp.cisDataTable.Rows
@@ -74,6 +74,7 @@ Public Class frmZamestnanciUFexport
                     writer.WriteLine(cisloOsoby)
                 Next
                 writer.Close()
+                End Using
 
                 CMsgText.MessageWDS("264", "", "", "")
 
