@@ -162,6 +162,7 @@ Public Class frmZamestnanciVyber
 
     Private Sub frmZamestnanciVyber_OnPotvrdClick(ByRef pokracuj As Boolean) Handles Me.OnPotvrdClick
         ' OsCislo is filled only on confirm, from the row current at that moment.
+        If GridZoznamZam.CurrentObject Is Nothing Then pokracuj = False : Return
         OsCislo = GridZoznamZam.CurrentObject.row.item("OsCislo")
     End Sub
 
