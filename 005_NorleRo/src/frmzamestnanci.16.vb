@@ -67,7 +67,11 @@ Partial Public Class frmZamestnanci
 
                 frmZamestnanciHInePripl.ZoznamZamestnancov = ZamArr
 
-                If Not frmZamestnanciHInePripl.Init() Then Exit Sub
+                If Not frmZamestnanciHInePripl.Init() Then
+                    FrmTransRollBack()
+                    Cursor.Current = Cursors.Default
+                    Exit Sub
+                End If
 
                 ' Commit happens only on OK. Any other result rolls back, and a message is shown
                 ' only when the dialog reports an error.
@@ -216,7 +220,7 @@ Partial Public Class frmZamestnanci
                 EnableEdit = True
             End If
             CGlobalFrm.VyberZCiselnika(Me, True, eMzdaHod, "CalriTro.MzdaOp", "NorleRo.frmMzda", "dsMzda", _
-            "", "HodnMzda", "NazovMzda", "", "", "HodnMzda", Text, "", True, False, EnableEdit, Nothing, "", True, False, "", "")
+            "", "HodnMzda", "NazovMzda", "", "", "HodnMzda", eMzdaHod.Text, "", True, False, EnableEdit, Nothing, "", True, False, "", "")
             eMzdaHod.Text = eMzdaHod.tbText
         End If
     End Sub
@@ -330,6 +334,7 @@ Partial Public Class frmZamestnanci
             End If
         End If
 
+        frmZamestnanciZamPlanOprava.Dispose()
         frmZamestnanciZamPlanOprava = Nothing
     End Sub
 
@@ -352,9 +357,7 @@ Partial Public Class frmZamestnanci
             frmZamestnanciZamPlanOprava.TablePlan = mTableZamPlan
         End If
 
-        frmZamestnanciZamPlanOprava.Init()
-
-        If (frmZamestnanciZamPlanOprava.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
+        If frmZamestnanciZamPlanOprava.Init() AndAlso (frmZamestnanciZamPlanOprava.ShowDialog(Me) = Windows.Forms.DialogResult.OK) Then
             If Not netBrowseDetail1.NovyZaznam Then
                 RefreshZamPlan(frmZamestnanciZamPlanOprava.ZamestPlan)
                 NastavTlacidlaGridZamPlanEDIT()
@@ -389,6 +392,7 @@ Partial Public Class frmZamestnanci
             End If
         End If
 
+        frmZamestnanciZamPlanOprava.Dispose()
         frmZamestnanciZamPlanOprava = Nothing
     End Sub
 
