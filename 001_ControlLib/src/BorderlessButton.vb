@@ -10,9 +10,9 @@ Public Class BorderlessButton
         MyBase.OnPaint(pe)
         ' A 5-pixel pen in the back colour paints over the standard button border, so the button
         ' looks borderless.
-        Dim P As New Pen(Me.BackColor, 5)
-        pe.Graphics.DrawRectangle(P, Me.ClientRectangle)
-        P.Dispose()
+        Using P As New Pen(Me.BackColor, 5)
+            pe.Graphics.DrawRectangle(P, Me.ClientRectangle)
+        End Using
     End Sub
 
 
