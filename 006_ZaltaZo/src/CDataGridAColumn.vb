@@ -52,8 +52,7 @@ Public Class CDataGridAColumn
     End Property
 
     ''' <summary>
-    ''' This caches the selection state of the last painted row, so repaints of one row skip the
-    ''' SelectedRows.Contains scan.
+    ''' This records the selection state of the last painted row.
     ''' </summary>
     Private m_c_rowID As Integer = -1
     Private m_c_rowSel As Boolean = False
@@ -109,6 +108,7 @@ Public Class CDataGridAColumn
         Dim c_rowValue As Object
         Dim c_rowObj As Object
         Dim indirectNameformat As Boolean = False
+        Dim ownBrushes As Boolean = False
 
         c_rowValue = GetColumnValueAtRow(source, rowNum)
         c_rowObj = source.List(rowNum)
@@ -122,14 +122,10 @@ Public Class CDataGridAColumn
             If Me.EnableMultiSelection Then
                 Dim x As Object
 
-                If Me.m_c_rowID = rowNum Then
-                    riadokSel = Me.m_c_rowSel
-                Else
-                    x = source.List(rowNum)
-                    riadokSel = Me.SelectedRows.Contains(x)
-                    Me.m_c_rowID = rowNum
-                    Me.m_c_rowSel = riadokSel
-                End If
+                x = source.List(rowNum)
+                riadokSel = Me.SelectedRows.Contains(x)
+                Me.m_c_rowID = rowNum
+                Me.m_c_rowSel = riadokSel
 
             End If
 
@@ -143,6 +139,7 @@ Public Class CDataGridAColumn
             End If
 
             Dim p As Integer = source.Position
+            ownBrushes = riadokSel OrElse rowNum = p
             ' Selected non-current rows get pale yellow with black text. The selected current row
             ' gets blue with white, and the unselected current row dark blue with white. All other
             ' rows go to the colour formatter.
@@ -208,6 +205,11 @@ Public Class CDataGridAColumn
                 ' Example: bounds.X = 10, width 100, image 16 gives 10 + (100 - 16) / 2 = 52.
                 Me.ImageList.Draw(g, CInt(bounds.X + (bounds.Width - Me.ImageList.Images(Me.ImageIndex).Width) / 2), bounds.Y, Me.ImageIndex)
             End If
+        End If
+
+        If ownBrushes Then
+            backBrush.Dispose()
+            foreBrush.Dispose()
         End If
 
         Return
