@@ -1805,8 +1805,8 @@ Public Class CParam
 
     Public Shared Function ReadParam(ByVal xmlfile As String, ByVal startupPath As String) As String
         'cita parametre z XML suboru
-        Dim XML As New CXMLINI(gSuborXML)
-        ' ReadParam opens gSuborXML and fills a new CParam into the shared gParamXMLConfig. It
+        Dim XML As New CXMLINI(xmlfile)
+        ' ReadParam opens xmlfile and fills a new CParam into the shared gParamXMLConfig. It
         ' returns its status as a String: "0" when every setting was read, "-1" when CXMLINI
         ' reports ChybaXML, "-2" when any step inside the Try throws.
         Dim strsystem As String
