@@ -12,7 +12,7 @@ Public Class CamDllold
         Try
             ' The configuration is read from camera.cfg in the application folder. Errors only
             ' show a message box.
-            CameraCtrlLoadCfg(Application.StartupPath() & "\camera.cfg")
+            Return CameraCtrlLoadCfg(Application.StartupPath() & "\camera.cfg")
         Catch exp As Exception
             MsgBox(exp.Message)
         End Try
@@ -20,7 +20,7 @@ Public Class CamDllold
 
     Public Function StartCam() As Boolean
         Try
-            CameraCtrlInit()
+            Return CameraCtrlInit()
         Catch exp As Exception
             MsgBox(exp.Message)
         End Try
