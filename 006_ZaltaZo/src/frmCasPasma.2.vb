@@ -35,6 +35,8 @@ Partial Public Class frmCasPasma
         Catch e As Exception
             ' A failed terminal query is written to the log and Init returns False.
             ZapisDoProtokolSuboru("#err(cptt)# " & e.Message, "", False)
+            DBConnectionCLOSE(Con)
+            Cursor.Current = Cursors.Default
             Return False
         End Try
         Dim arrTerm As New ArrayList
