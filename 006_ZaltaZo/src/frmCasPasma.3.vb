@@ -74,6 +74,7 @@ Partial Public Class frmCasPasma
             mVyplnenieDetailu = False
         Else
             mVyplnenieDetailu = True
+            mCurrentRow = Nothing
             ClearDet()
             mVyplnenieDetailu = False
         End If
