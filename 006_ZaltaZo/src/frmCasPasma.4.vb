@@ -26,7 +26,7 @@ Partial Public Class frmCasPasma
             If sender Is PI01 Then Pole = "PI"
             If sender Is SO01 Then Pole = "SO"
             If sender Is NE01 Then Pole = "NE"
-            If Pole <> "" Then
+            If Pole <> "" AndAlso mCurrentRow IsNot Nothing Then
                 If sender.checked = True Then
                     mCurrentRow.Item(Pole) = "1"
                 Else
@@ -203,13 +203,18 @@ Partial Public Class frmCasPasma
         ' Init fills the help text. Without it the label keeps its designer text.
         f.Init()
         f.ShowDialog(Me)
+        f.Dispose()
     End Sub
 
     Private Sub cmdStandard_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdStandard.Click
 
-        ' Clear empties the whole table, so the bands of every terminal in it are removed, not
-        ' only those of the selected one.
-        mTablePasma.Clear()
+        ' Only the bands of the selected terminal are removed; other terminals keep theirs.
+        Dim i As Integer
+        For i = mTablePasma.Rows.Count - 1 To 0 Step -1
+            If mTablePasma.Rows(i).Item("IDSnimac") & "" = cboTerminal.SelectedValue Then
+                mTablePasma.Rows.RemoveAt(i)
+            End If
+        Next
         'pridaj definovane prstence
         '1. riadok (bud 0 alebo 00:01)
         'posledny riadok 23:59
