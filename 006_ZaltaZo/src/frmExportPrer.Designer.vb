@@ -289,7 +289,7 @@ Partial Class frmExportPrer
         Me.opSEC.Name = "opSEC"
         Me.opSEC.Size = New System.Drawing.Size(240, 20)
         Me.opSEC.TabIndex = 1
-        Me.opSEC.Text = "Primárne databázové pripojenie"
+        Me.opSEC.Text = "Sekundárne databázové pripojenie"
         '
         'frmExportPrer
         '
