@@ -41,6 +41,10 @@ Public Class frmExportPrer
         ' Only dates are compared. On a single day with the start time after the end time, the
         ' query returns no rows and no warning is shown.
         If eDatOd.DateValue > eDatDo.DateValue Then MsgBox("Nesprávne zadaný interval.", MsgBoxStyle.Exclamation, "ZaltaZo") : Exit Sub
+        If Not (IsNumeric(eCasHOd.Text) AndAlso IsNumeric(eCasMOd.Text) AndAlso IsNumeric(eCasSOd.Text) _
+            AndAlso IsNumeric(eCasHDo.Text) AndAlso IsNumeric(eCasMDo.Text) AndAlso IsNumeric(eCasSDo.Text)) Then
+            MsgBox("Nesprávne zadaný čas.", MsgBoxStyle.Exclamation, "ZaltaZo") : Exit Sub
+        End If
 
         Dim mySqlConnection As SqlConnection
         Dim myConnOpened As Boolean
@@ -51,6 +55,7 @@ Public Class frmExportPrer
         End If
 
         If myConnOpened Then
+          Try
 
             Dim l_sql As String
             Dim l_row As DataRow
@@ -163,6 +168,9 @@ Public Class frmExportPrer
             ' This closes the dialog even if the file choice was cancelled.
             Me.DialogResult = DialogResult.OK
 
+          Finally
+            mySqlConnection.Dispose()
+          End Try
         End If
 
     End Sub
