@@ -229,7 +229,7 @@ Partial Public Class frmMain
             ' Version "1" needs exactly one PrenosKarietVer row with value "1". A missing row or
             ' duplicate rows fall back to "0".
             If SQLDT2.Rows.Count = 1 Then
-                If SQLDT2.Rows(0).Item("HodnotaParam") = "1" Then
+                If SQLDT2.Rows(0).Item("HodnotaParam") & "" = "1" Then
                     verzSetting = "1"
                 End If
             End If
@@ -386,11 +386,15 @@ Partial Public Class frmMain
                             param2 = ReplaceDecSep(param2)
                             If IsNumeric(param2) Then
                                 param10 = CDec(param2)
+                            Else
+                                param10 = 0
                             End If
                             param2 = rSTR(10)
                             param2 = ReplaceDecSep(param2)
                             If IsNumeric(param2) Then
                                 param11 = CDec(param2)
+                            Else
+                                param11 = 0
                             End If
                             param12 = rSTR(11)
 
@@ -471,6 +475,7 @@ Partial Public Class frmMain
             Catch oEx As Exception
                 Call ZapisDoProtokolSuboru("Import2 - CHYBA !!! " & vbNewLine & "  Súbor: " & subor & vbNewLine & "  Riadok: " & stmp & vbNewLine & "  Chyba: " & oEx.Message, gSuborLOG, False)
                 ' Returns False. Finally still closes the reader after this Exit.
+                DBConn4Import.Close()
                 Exit Function
             Finally
                 If fSR Is Nothing = False Then
@@ -701,6 +706,7 @@ Partial Public Class frmMain
 
             End If
 
+            Return True
         End If
     End Function
 
