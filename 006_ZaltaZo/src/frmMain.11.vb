@@ -247,6 +247,7 @@ Partial Public Class frmMain
 
             TextUdalosti = "Pri načítaní zamestnanca došlo k chybe k chybe!" & vbCrLf & "[" & TextChyby & "]"
             Main.ZapisDoProtokolSuboru("#err(lzps)# " & TextUdalosti, "", False)
+            Return -2
         End If
 
         ' ak chcem signalizovat neplatnost karty
@@ -361,6 +362,7 @@ Partial Public Class frmMain
 
         ' ak nastala chyba pri nacitani zam., tak vrátim z funkcie chybový stav
         If (existChybaF) Then
+            Main.ZapisDoProtokolSuboru("#err(zd)# " & TextChybyF, "", False)
             ' -3 means the lookup failed and the connection is missing or not open, and -2 means
             ' it failed on an open connection.
             If (DBConn Is Nothing) Then
@@ -404,6 +406,8 @@ Partial Public Class frmMain
                     noveId = CInt(cmd.ExecuteScalar())
                 Catch ex As Exception
                     Main.ZapisDoProtokolSuboru("#inf(ip)# " & tblZamF.Rows.Count & ex.Message, "", False)
+                    TextChybyF = ex.Message
+                    Vysledok = -2
                 End Try
                 cmd = Nothing
 
