@@ -172,7 +172,7 @@ Partial Public Class frmMain
                 ' This branch reaches into the previous hour, e.g. DeleteLast 5 at 08:02 covers
                 ' 07:57 to 08:02. Only the one previous hour is searched.
                 SqlWhere = " KartaZam=@KartaZam AND" _
-                             & " ( (   Snimac=@Snimac AND " _
+                             & " ( (   Snimac=@Snimac AND Access=@Access AND Head=@Head AND " _
                              & "   (    " _
                              & " VstupDat='" & MakeSQLDateFormat(zaznam.Datum) & "' AND" _
                              & "      ( " _
@@ -428,15 +428,16 @@ Partial Public Class frmMain
                 ' Fits the value to the placeholder width. It either pads with zeros on the left
                 ' ("7" in width 4 gives "0007") or keeps the rightmost characters (2024 in width 2
                 ' gives "24").
+                Dim upravene As String = replacestr
                 If pocetznakov > Len(replacestr) Then
-                    replacestr = Microsoft.VisualBasic.Right(Retazec0(pocetznakov) & replacestr, pocetznakov)
+                    upravene = Microsoft.VisualBasic.Right(Retazec0(pocetznakov) & replacestr, pocetznakov)
                 ElseIf pocetznakov < Len(replacestr) Then
-                    replacestr = Microsoft.VisualBasic.Right(replacestr, pocetznakov)
+                    upravene = Microsoft.VisualBasic.Right(replacestr, pocetznakov)
                 End If
                 ' Every placeholder of this exact width is replaced at once. The loop then repeats
                 ' for the same key at other widths until no "[kluc" is left, so each one must read
                 ' exactly "[kluc-n]" with a numeric n.
-                zak = Replace(zak, "[" & kluc & "-" & pocetznakov & "]", replacestr)
+                zak = Replace(zak, "[" & kluc & "-" & pocetznakov & "]", upravene)
             End If
         Loop Until p = 0
 
