@@ -339,6 +339,7 @@ Partial Public Class frmMain
                 Return False
             End If
             If Not DBConnectionOPEN(Me, conMSTR, eTypConn.eConnMSTR, True, True, "") Then
+                DBConnectionCLOSE(conTPRX)
                 InicializaciaTimerIne()
                 StandardnePristupneTlacidla()
                 Return False
@@ -371,6 +372,8 @@ Partial Public Class frmMain
                                 ClockTerminalu = frmVsetkyD.ClockTerminalu
                             End If
                         Else
+                            DBConnectionCLOSE(conTPRX)
+                            DBConnectionCLOSE(conMSTR)
                             InicializaciaTimerIne()
                             StandardnePristupneTlacidla()
                             Return True
@@ -436,6 +439,7 @@ Partial Public Class frmMain
                 Exit Sub
             End If
             If Not DBConnectionOPEN(Me, conMSTR, eTypConn.eConnMSTR, True, True, "") Then
+                DBConnectionCLOSE(conTPRX)
                 InicializaciaTimerIne()
                 StandardnePristupneTlacidla()
                 chyba = True
