@@ -49,10 +49,11 @@ Partial Public Class frmMain
             Else
                 VytvorArrayTerminalov2(ZoznamTerm, eTypTerminalu.eMaster, DBConnPRI)
             End If
+            If DBConnPRI IsNot Nothing Then DBConnPRI.Dispose()
 
             If Not ZoznamTerm Is Nothing Then
                 If ZoznamTerm.Count > 1 Then
-                    Dim frmVyberTerm As New frmVyberTerm2
+                    Using frmVyberTerm As New frmVyberTerm2
                     frmVyberTerm.zoznamTerm = ZoznamTerm
                     frmVyberTerm.TypTerminalu = TypTerminalu
                     frmVyberTerm.Init(TextVyberTerminalu)
@@ -64,6 +65,7 @@ Partial Public Class frmMain
                         RunXFantom = eVysledok.PrerusenePouzivatelom
                         Exit Function
                     End If
+                    End Using
                 End If
             End If
         End If
@@ -366,7 +368,7 @@ Partial Public Class frmMain
             End If
         End If
 
-        ' Set before the balance and export steps; cleared on balance failure and at the end.
+        ' Set before the balance and export steps; cleared on every early return and at the end.
         mPrenosUpload = True
         If gParamXMLConfig.NoTransDB = "0" And ZExtSuboruTimeprox = False Then
             Dim CommandText As String
@@ -457,10 +459,12 @@ Partial Public Class frmMain
             Dim ZoznamOK1 As Boolean = VytvorZoznamKarietDAT(Manualny, ClockCmd, DBConnPRI, DBConnSEC, "")
             Dim ZoznamOK2 As Boolean = VytvorZoznamKarietPF(Manualny, ClockCmd, DBConnPRI, DBConnSEC)
 
+            If ZoznamOK1 = False Or ZoznamOK2 = False Then mPrenosUpload = False
             If ZoznamOK1 = False Then Return ZoznamOK1
             If ZoznamOK2 = False Then Return ZoznamOK2
         Else
             MsgBox("V tejto verzii neprístupné", MsgBoxStyle.Information)
+            mPrenosUpload = False
             Return False
         End If
 
