@@ -35,6 +35,7 @@ Partial Public Class frmMain
         Dim i As Integer
         Dim PPKRec As PlatnaKarta
         Dim nPocetZnKarty As Integer = 6
+        Dim trPRI As SqlTransaction
 
         ' If any step throws, the outer handler logs the sDBkrok value, so the log shows which
         ' step failed. sDBkrok is ByRef, so the caller can read the last step as well.
@@ -107,11 +108,13 @@ Partial Public Class frmMain
                 ZAMDataAdapter.Dispose()
 
                 sDBkrok = "04"
+                trPRI = DBConnPRI.BeginTransaction()
                 Dim cmd0 As New SqlCommand
                 With cmd0
                     .Connection = DBConnPRI
-                    ' The delete and the inserts are separate commands with no transaction. If a
-                    ' command fails partway, dsPlatnaKarta holds only the rows inserted so far.
+                    .Transaction = trPRI
+                    ' The delete and the inserts run in one transaction. If a command fails
+                    ' partway, it is rolled back and dsPlatnaKarta keeps its previous rows.
                     sSQL = "DELETE FROM dsPlatnaKarta"
                     .CommandText = sSQL
                     .CommandTimeout = gParamXMLConfig.CmdTimeout
@@ -164,6 +167,7 @@ Partial Public Class frmMain
                     Dim PLCmd As New SqlCommand
                     With PLCmd
                         .Connection = DBConnPRI
+                        .Transaction = trPRI
                         .CommandText = sSQL
                         ' These lengths are fixed at 16 and 32, whatever CardNum, Name and Saldo
                         ' are set to.
@@ -175,6 +179,7 @@ Partial Public Class frmMain
                     End With
                     PPKRec = Nothing
                 Next
+                trPRI.Commit()
                 TableZam = Nothing
                 TableTRADr = Nothing
             End If
@@ -384,6 +389,12 @@ Partial Public Class frmMain
             System.Windows.Forms.Cursor.Current = Cursors.Default
             ChybaPopis = exc.Message
             ZapisDoProtokolSuboru("#err(xp)# [" & sDBkrok & "] " & exc.Message, "", False)
+            If trPRI IsNot Nothing AndAlso trPRI.Connection IsNot Nothing Then
+                Try
+                    trPRI.Rollback()
+                Catch
+                End Try
+            End If
             mPrenosUpload = False
             Return False
         End Try
