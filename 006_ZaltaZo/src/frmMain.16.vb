@@ -39,11 +39,11 @@ Partial Public Class frmMain
             If Not System.IO.File.Exists(System.Windows.Forms.Application.StartupPath & "\InspectedCards\" & Format$(Date.Today(), "yyyyMMdd") & ".txt") Then
                 r1 = New Random()
                 For i = 0 To gParamXMLConfig.InspectedCards - 1
-                    ' Draws 1-based row positions from 1 to Rows.Count - 1, because the upper
-                    ' bound of Random.Next is exclusive. The same position can be drawn twice. On
+                    ' Draws 1-based row positions from 1 to Rows.Count; the upper bound of
+                    ' Random.Next is exclusive. The same position can be drawn twice. On
                     ' the first call of a day prinsp therefore holds Integers, which are matched
                     ' against ii below.
-                    prinsp.Add(r1.Next(1, TablePlatKarta.Rows.Count()))
+                    prinsp.Add(r1.Next(1, TablePlatKarta.Rows.Count() + 1))
                 Next
                 sUseInspectedCards = True
             Else
@@ -221,11 +221,15 @@ Partial Public Class frmMain
                                 Dim objwriter As New StreamWriter(System.Windows.Forms.Application.StartupPath & "\InspectedCards\" & Format$(Date.Today(), "yyyyMMdd") & ".txt", True)
                                 Try
                                     Dim dr3 As DataRow()
-                                    dr3 = TableZam.Select("CisloKartyZam='" & dr.Item("TCisloKart") & "'")
+                                    n = Trim(dr.Item("TCisloKart"))
+                                    If IsNumeric(n) AndAlso PocetZnKarty > gParamXMLConfig.CardNum Then
+                                        n = Strings.Right(sMessage1 + n, PocetZnKarty)
+                                    End If
+                                    dr3 = TableZam.Select("CisloKartyZam='" & n & "'")
 
                                     t = ""
                                     If dr3.Length > 0 Then
-                                        t = dr3(0).Item("CisloKartyZam") & " - " & dr3(0).Item("Priezvisko") & " " & dr3(0).Item("Meno")
+                                        t = Trim(dr.Item("TCisloKart")) & " - " & dr3(0).Item("Priezvisko") & " " & dr3(0).Item("Meno")
                                     End If
                                     objwriter.WriteLine(ii & "-" & t)
                                 Catch Ex As System.Exception
@@ -239,8 +243,8 @@ Partial Public Class frmMain
 
 
                         Else
-                            If Not ok.Contains(dr.Item("TCisloKart")) Then
-                                If prinsp.Contains(dr.Item("TCisloKart")) Then
+                            If Not ok.Contains(Trim(dr.Item("TCisloKart"))) Then
+                                If prinsp.Contains(Trim(dr.Item("TCisloKart"))) Then
                                     Dim t As String
                                     t = dr("Tsaldo") & "                    "
                                     dr("Tsaldo") = Mid(t, 1, 15) & "="
@@ -255,7 +259,8 @@ Partial Public Class frmMain
                     objStreamWriter.WriteLine(sMessage)
                 End If
                 ' Stops once KARTY lines are written, so cards beyond that count are left out.
-                If iRiadok = PocetZam Then
+                ' A PocetZam of 0 sets no limit.
+                If PocetZam > 0 AndAlso iRiadok = PocetZam Then
                     Exit For
                 End If
                 ii = ii + 1
