@@ -303,6 +303,7 @@ Partial Public Class frmMain
                 ZapisDoProtokolSuboru("#err(xkpd)# " & excepSubor.Message, "", False)
                 StandardnePristupneTlacidla()
                 Call InicializaciaTimerIne()
+                Call DBConnectionCLOSE(DBConn)
                 ' Exit Function leaves the result False, so the caller restores the form and does
                 ' not run the transfer.
                 Exit Function
