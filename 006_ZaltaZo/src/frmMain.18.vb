@@ -291,14 +291,15 @@ Partial Public Class frmMain
                 End While
 
             Catch ex As Exception
-
+                MsgBox("Pri rozdelení súboru '" & File.FileName & "' došlo k chybe." & vbCrLf & "[" & ex.Message & "]", MsgBoxStyle.Exclamation, "ZaltaZo")
+                ZapisDoProtokolSuboru("#err(imt3)# " & ex.Message, "", False)
+                Exit Sub
             Finally
                 If Not (stcReader Is Nothing) Then stcReader.Close()
                 If Not (stcWriterTimeprox Is Nothing) Then stcWriterTimeprox.Close()
                 If Not (stcWriterMaster Is Nothing) Then stcWriterMaster.Close()
             End Try
-            ' If the split failed before the paths were set, File.Exists returns False and that
-            ' part is skipped.
+            ' A failed split ends the method above, so neither part is imported.
             If IO.File.Exists(strTMp) Then
                 If JednorazovyManualnyDown(strTMp, eTypTerminalu.eTimeprox, False) Then
                     MsgBox("Prenos údajov terminálu TIMEPROX z externého súboru ukončený.", MsgBoxStyle.Information)
