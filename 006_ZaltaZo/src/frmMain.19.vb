@@ -84,6 +84,7 @@ Partial Public Class frmMain
             If Not DBConnectionOPEN(Me, cn, eTypConn.eTrans, True, True, "") Then
                 InicializaciaTimerIne()
                 StandardnePristupneTlacidla()
+                r.Close()
                 Exit Function
             End If
 
@@ -201,6 +202,8 @@ Partial Public Class frmMain
                 Else
                     ZapisDoProtokolSuboru("Pri importe zamestnancov zo súboru '" & subor & "' došlo k chybe - " & ex.Message, "", False)
                 End If
+            Finally
+                r.Close()
             End Try
 
             If nPocet > 0 Then
@@ -615,7 +618,7 @@ Partial Public Class frmMain
             If Not r Is Nothing Then
                 r.Close()
             End If
-            If SuborSVYDO <> "" Then
+            If Not Ts Is Nothing Then
                 Ts.Close()
             End If
         End Try
