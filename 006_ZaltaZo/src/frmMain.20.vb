@@ -317,6 +317,8 @@ Partial Public Class frmMain
             stext = ex.Message
             MessageBox.Show(stext, "ZaltaZo", MessageBoxButtons.OK, MessageBoxIcon.Error)
             ZapisDoProtokolSuboru("#err(2c)# " & stext)
+            InicializaciaTimerIne()
+            StandardnePristupneTlacidla()
             Exit Sub
         End Try
 
@@ -334,6 +336,8 @@ Partial Public Class frmMain
             sR = New StreamReader(users, System.Text.Encoding.GetEncoding(1250))
             OK = DBConnectionOPEN(Me, mConn, eTypConn.eDTAZaltazo, True, True, "")
             If Not OK Then
+                sR.Close()
+                sR = Nothing
                 InicializaciaTimerIne()
                 StandardnePristupneTlacidla()
                 Exit Sub
@@ -446,6 +450,7 @@ Partial Public Class frmMain
                     sR.Close()
                     sR = Nothing
                 End If
+                DBConnectionCLOSE(mConn)
             End Try
             ' PocZam counts only inserted employees. It is logged even after an exception.
             ZapisDoProtokolSuboru(" Net2 - počet importovaných zamestnancov: " & PocZam)
