@@ -84,6 +84,7 @@ Partial Public Class frmMain
                 Dim msgRec As String
                 Dim errMsg As String
                 Dim retZapisDoDB As Integer
+                Dim bZapisDBZlyhal As Boolean = False
 
                 'precitam SMS spravy a postupne vsetky spracujem
                 For Each sms As ShortMessage In oMessage
@@ -156,21 +157,23 @@ Partial Public Class frmMain
                                 Z.Prerusenie = "???"
                             End If
                             retZapisDoDB = ZapisDoDB(eTypTerminaluTMN.teSMS, msgRec, Z, "", DBConnPRI, DBConnSEC, bNotUsePwd, bNotUseSumcCD, sPlanPwd, sSumCd, True, "", "")
-                            ' -3 leaves at once: the remaining messages are not processed and the
-                            ' delete command below is not sent.
+                            ' -3 does not stop the remaining messages, but the delete command
+                            ' below is not sent.
                             If retZapisDoDB = -3 Then
-                                Exit Sub
+                                bZapisDBZlyhal = True
                             ElseIf retZapisDoDB = -2 Then
                                 ZapisChybnyVstupZapisuSMSDoDB(msgRec)
                             End If
 
                             Z = Nothing
                         Else
+                            bSpravnyFormatSMS = False
                             errMsg = "Nenájdené telefónne číslo"
                         End If
                     End If 'bSpravnyFormatSMS
 
-                    ' Only messages that failed format parsing go to the invalid-SMS backup.
+                    ' Messages that failed format parsing or whose sender was not found go to the
+                    ' invalid-SMS backup.
                     If bSpravnyFormatSMS = False Then
                         ZapisDoBackupNeplatnaSMS(msgRec & "|" & errMsg)
                     End If
@@ -180,7 +183,7 @@ Partial Public Class frmMain
                 'potom ju vymazem
                 command = "AT+CMGD=1,3"
 
-                If Not com.DeleteMsg(port, command) Then
+                If Not bZapisDBZlyhal AndAlso Not com.DeleteMsg(port, command) Then
                     ZapisDoProtokolSuboru("SMSerr(delete) Prečítané SMS sa nepodarilo odstrániť.", "", False)
                 End If
 
@@ -485,6 +488,7 @@ Partial Public Class frmMain
                                                     ' A failed day is logged and the loop moves on to
                                                     ' the next date.
                                                     ZapisDoProtokolSuboru("#err(sap)# " & ex.Message, "", False)
+                                                    iPrestoj = iPrestoj - 1
                                                 Finally
                                                 End Try
                                             End If
@@ -511,6 +515,9 @@ Partial Public Class frmMain
             Finally
                 If Not (objStreamReader Is Nothing) Then
                     objStreamReader.Close()
+                End If
+                If Not (DBConnPRI Is Nothing) Then
+                    DBConnPRI.Close()
                 End If
             End Try
         End If
