@@ -251,9 +251,10 @@ Partial Public Class frmMain
                                                 cnt = cnt + 1
 
                                             Catch ex As Exception
-                                                ' A failed day is logged and not counted in cnt, and
+                                                ' A failed day is logged and still counted in cnt, and
                                                 ' the loop goes on to the next day.
                                                 ZapisDoProtokolSuboru("#err(sap2)# " & ex.Message)
+                                                cnt = cnt + 1
                                             Finally
                                             End Try
                                         End If
