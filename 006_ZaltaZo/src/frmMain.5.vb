@@ -559,7 +559,10 @@ Partial Public Class frmMain
                 mConOpen = True
             End If
             If Not DBConnectionOPEN(Me, tcon2, eTypConn.SECONDARY, False, False, mErrText) Then
+                If Not mConOpen Then DBConnectionCLOSE(tcon1)
                 mConOpen = True
+            ElseIf mConOpen Then
+                DBConnectionCLOSE(tcon2)
             End If
         End If
         If Not mConOpen Then
