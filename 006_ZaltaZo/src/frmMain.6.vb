@@ -12,7 +12,7 @@ Partial Public Class frmMain
 
         Try
             For cnt As Integer = 1 To p
-                Dim intPos As Integer = strRand.Next(0, 35)
+                Dim intPos As Integer = strRand.Next(0, strChars.Length)
                 sb.Append(strChars.Substring(intPos, 1))
             Next
 
@@ -113,6 +113,7 @@ Partial Public Class frmMain
                     fotoMesiacM = Mid(arrPom(0), 3, 2)
                     fotoMesiacD = Mid(arrPom(0), 5, 2)
 
+                    rok = 0
                     If IsNumeric(fotoMesiacR) Then
                         rok = CInt(fotoMesiacR)
                         If rok < 2000 Then rok = 0
