@@ -230,6 +230,7 @@ Partial Public Class frmMain
             vResult = PrenosUdajovDownload1Term(TypTerminalu, Manualny, IndexCmdSuboru, mMailTablePrer, DBConnPRI, DBConnSEC)
             If vResult <> eVysledok.chybaSuborExeDll Then
                 'ok
+                NacitaneTrans = vResult
             Else
                 Application.DoEvents()
                 mPrenosDownload = False
@@ -293,7 +294,7 @@ Partial Public Class frmMain
 
     ''' <summary>
     ''' Downloads from Net2, imports the records, and then moves the stored last-download date and
-    ''' time forward. It returns 0 when Net2 is off or on success, -2 when stopped, and otherwise
+    ''' time forward. It returns 0 when Net2 is off or on success, and otherwise the download's or
     ''' the import's error code.
     ''' </summary>
     Private Function PrenosUdajovDownloadNet2(ByVal Manualny As Boolean, ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection) As Integer
@@ -325,6 +326,7 @@ Partial Public Class frmMain
                 sda.Dispose()
 
             Catch ex As Exception
+                ZapisDoProtokolSuboru("Chyba pri načítaní prerušení pre ich posielanie mailom" & vbCrLf & "#err(pm)# " & ex.Message, "", False)
                 mMailTablePrer = Nothing
             End Try
         End If
@@ -343,8 +345,8 @@ Partial Public Class frmMain
 
         vRetSp = Net2Download(directoryNet2, Manualny, vDatum, vCas)
 
-        ' Only -2 means stop. Any other return value still goes on to import.
-        If vRetSp = -2 Then   ' stop
+        ' A failed download stops here, so the last-download mark stays for the next run.
+        If vRetSp <> 0 Then   ' stop
             mPrenosDownload = False
             Application.DoEvents()
 
@@ -430,6 +432,7 @@ Partial Public Class frmMain
 
         ' With neither file present there is nothing to import, so the method returns 0.
         If File.Exists(directoryTransXDat) = False Then
+            mPrenosDownload = False
             Return 0
         End If
         rtNacitaneTrans = NacitanieRepPF(directoryTransXDat, DBConnPRI, DBConnSEC, overwrteTransX)
@@ -585,7 +588,7 @@ Partial Public Class frmMain
         sdaDataParam.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
         sdaDataParam.Fill(dsDataParam)
         If dsDataParam.Rows.Count > 0 Then
-            If dsDataParam.Rows(0)("HodnotaParam") = "1" Then
+            If dsDataParam.Rows(0)("HodnotaParam") & "" = "1" Then
                 PlanCDpovolPRI = True
                 ZoznamPrichodPrerusPRI = ZoznamPrerusPrichod(DBConnPRI)
             End If
@@ -599,7 +602,7 @@ Partial Public Class frmMain
             sdaDataParam.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
             sdaDataParam.Fill(dsDataParam)
             If dsDataParam.Rows.Count > 0 Then
-                If dsDataParam.Rows(0)("HodnotaParam") = "1" Then
+                If dsDataParam.Rows(0)("HodnotaParam") & "" = "1" Then
                     PlanCDpovolSEC = True
                     ZoznamPrichodPrerusSEC = ZoznamPrerusPrichod(DBConnSEC)
                 End If
