@@ -108,8 +108,13 @@ Partial Public Class frmMain
                                     zaznam.Snimac = Mid(riadkyPole(0), 1, 2)
                                 End If
 
-                                zaznam.Access = Microsoft.VisualBasic.Right("0" & Trim(riadkyPole(1)), 2)
-                                zaznam.Head = Microsoft.VisualBasic.Right("0" & Trim(riadkyPole(2)), 2)
+                                If riadkyPole.Length = 7 Then
+                                    zaznam.Access = Microsoft.VisualBasic.Right("0" & Trim(riadkyPole(1)), 2)
+                                    zaznam.Head = Microsoft.VisualBasic.Right("0" & Trim(riadkyPole(2)), 2)
+                                Else
+                                    zaznam.Access = Mid(riadkyPole(0), 3, 2)
+                                    zaznam.Head = Mid(riadkyPole(0), 5, 2)
+                                End If
 
                                 ' Only the last CardNum characters are kept. A shorter number
                                 ' stays whole.
