@@ -52,9 +52,9 @@ Partial Public Class frmMain
                 ' instead of moved, so older saved lines are kept. TransRepChangeClock later
                 ' appends this file to the new REP file and deletes it.
                 If (File.Exists(NovyREP)) Then 'IC
+                    Dim File_Reader As StreamWriter = Nothing
+                    Dim File_ReaderZaloha As StreamReader = Nothing
                     Try
-                        Dim File_Reader As StreamWriter
-                        Dim File_ReaderZaloha As StreamReader
                         File_Reader = New StreamWriter(NovyREP, True)
                         File_ReaderZaloha = New StreamReader(SuborREP)
                         Do While File_ReaderZaloha.Peek() >= 0
@@ -66,6 +66,14 @@ Partial Public Class frmMain
                         File.Delete(SuborREP)
                     Catch ex As Exception
                         Main.ZapisDoProtokolSuboru("#err(db1xA)# " & ex.Message, "", False)
+                        Return eVysledok.chybaIna
+                    Finally
+                        If Not File_ReaderZaloha Is Nothing Then
+                            File_ReaderZaloha.Close()
+                        End If
+                        If Not File_Reader Is Nothing Then
+                            File_Reader.Close()
+                        End If
                     End Try
                     File.Delete(SuborREP)
                 Else
@@ -493,8 +501,8 @@ Partial Public Class frmMain
         If Not File.Exists(transrep) Then
             Return eVysledok.vPoriadku
         End If
-        Dim SW As StreamWriter
-        Dim sr As StreamReader
+        Dim SW As StreamWriter = Nothing
+        Dim sr As StreamReader = Nothing
         Try
             'Trans.rep sa presunie do trans + datetime + orig transrep
             Dim nowdttm As DateTime = DateTime.Now
@@ -556,6 +564,13 @@ Partial Public Class frmMain
         Catch ex As Exception
             Main.ZapisDoProtokolSuboru("#err(trpc)# " & ex.Message, "", False)
             Return -5
+        Finally
+            If Not sr Is Nothing Then
+                sr.Close()
+            End If
+            If Not SW Is Nothing Then
+                SW.Close()
+            End If
         End Try
         Return 0
 
@@ -579,7 +594,7 @@ Partial Public Class frmMain
                 Dim Chyba As String = ex.Message
                 ZapisDoProtokolSuboru("#err(2c)# " & Chyba, "", False)
                 MsgBox("Pri odstraňovaní súboru '" & SuborREP & "' došlo k chybe." & vbCrLf & "(" & ex.Message & ")", vbExclamation)
-                Exit Function
+                Return eVysledok.chybaIna
             End Try
 
         End If
@@ -620,7 +635,7 @@ Partial Public Class frmMain
             Dim Chyba As String = ex.Message
             MessageBox.Show(Chyba, "ZaltaZo", MessageBoxButtons.OK, MessageBoxIcon.Error)
             ZapisDoProtokolSuboru("#err(2b)# " & Chyba, "", False)
-            Exit Function
+            Return eVysledok.chybaIna
         End Try
 
         Pauza(500)
@@ -631,7 +646,7 @@ Partial Public Class frmMain
             Dim Chyba As String = "Pri prenose zaznamenaných prerušení z Net2 Access Control došlo k chybe." & vbCrLf & vbCrLf & "V súbore '" & ChybaNet2Vrat & "' je uvedený popis chyby."
             ZapisDoProtokolSuboru("#err(2f)# Pri prenose zaznamenaných prerušení z Net2 Access Control došlo k chybe. ('Net2Comm.err').", "", False)
             ZapisPhantomErrDoProtokol(ChybaNet2Vrat, Not Manualny)
-            Exit Function
+            Return eVysledok.chybaIna
         End If
 
     End Function
