@@ -98,6 +98,7 @@ Public Class frmMasterPrer
                             s0 = Split(s1, " ")
                             '  EI MASTER ACCESS HEAD TC [PRER2]
                             If s0.Length = 4 Or s0.Length = 5 Or s0.Length = 6 Then
+                                sKod2 = ""
                                 If s0.Length = 4 Then
                                     s2 = "DS"
                                     sMaster = s0(0)
@@ -452,6 +453,7 @@ Public Class frmMasterPrer
             row("Access") = f.Access
             row("Head") = f.Hlava
             mTableShow.Rows.Add(row)
+            mUlozeneNastavenie = False
             ' The new row is the last one in the table, and this position selects it.
             index = mTableShow.Rows.Count - 1
             NetBrowseDet1.SetGridPosition(index)
@@ -478,6 +480,7 @@ Public Class frmMasterPrer
         ' Binding is suspended so the grid does not read the removed row while the table changes.
         NetBrowseDet1.SuspendBinding()
         mTableShow.Rows.Remove(row)
+        mUlozeneNastavenie = False
         If mTableShow.Rows.Count = 0 Then
             '  nieje mozne aby bol zobrazovany jedny riadok, ktory sa neda vymazat tak sa vymaze viecej ako jeden riadok
             mTableShow.Clear()
