@@ -51,6 +51,7 @@ Public Class frmNet2Prer
 		dataAdapter.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
 		dataAdapter.Fill(mTablePrerus)
 		dataAdapter.Dispose()
+		conn.Close()
 
 
 		' *********** zoznam zariadeni *********
@@ -321,6 +322,7 @@ Public Class frmNet2Prer
 			row("KodPrerus") = ""
 			row("NazovPrerus") = ""
 			mTableShow.Rows.Add(row)
+			mUlozeneNastavenie = False
 			' The new row is always appended last, so the cursor moves to Count - 1.
 			poz = mTableShow.Rows.Count - 1
 			NetBrowseDet1.SetGridPosition(poz)
@@ -338,6 +340,7 @@ Public Class frmNet2Prer
 		If obj Is Nothing Then Exit Sub
 
 		mTableShow.Rows.Remove(obj.row)
+		mUlozeneNastavenie = False
 		If mTableShow.Rows.Count = 0 Then
 			mTableShow.Rows.Clear() 'zmaze aj to posledne
 			NetBrowseDet1.SetGridPosition(0)
