@@ -39,6 +39,8 @@ Public Class frmOSHistoria
             SQLAdapter.Fill(SQLTable)
         Catch ex As Exception
             ZapisDoProtokolSuboru("#err(cptt)# " & ex.Message, "", False)
+            If SQLAdapter IsNot Nothing Then SQLAdapter.Dispose()
+            DBConnectionCLOSE(ConSQL)
             Return False
         End Try
         SQLAdapter.Dispose()
