@@ -126,6 +126,8 @@ Public Class frmOSPrehladObj
             DatAdapter.Fill(sTable)
         Catch ex As Exception
             ZapisDoProtokolSuboru("#err(cptx)# " & ex.Message, "", False)
+            If refresh Then gridHistoria.ResumeBinding()
+            DBConnectionCLOSE(connvou)
             Return False
         End Try
         DatAdapter.Dispose()
