@@ -21,6 +21,7 @@ Public Class frmOSVolneJedlo
     ''' boxes, so keypad input stops at three digits, up to 999.
     ''' </summary>
     Private Sub AddCislo(cislo As Integer)
+        If mFTB = 1 AndAlso eCisloJedla.ReadOnly Then Exit Sub
         If cislo = -1 Then
             If (mFTB = 1) Then
                 If Len(eCisloJedla.Text) > 0 Then eCisloJedla.Text = Mid(eCisloJedla.Text, 1, Len(eCisloJedla.Text) - 1)
@@ -92,7 +93,7 @@ Public Class frmOSVolneJedlo
         Dim strSQL As String
         Dim sSem As String = ""
 
-        ' Both checks show their warning in lblInfo and leave the dialog open, so staff can fix
+        ' Each check shows its warning in lblInfo and leaves the dialog open, so staff can fix
         ' the entry.
         If Trim(eCisloJedla.Text) = "" Then
             lblInfo.Text = "Zadajte číslo jedla"
@@ -106,9 +107,16 @@ Public Class frmOSVolneJedlo
             Exit Sub
         End If
 
+        Dim iPocet As Integer
+        If Not Integer.TryParse(eMaxPocet.Text, iPocet) Then
+            lblInfo.Text = "Zadajte počet jedál pre výdaj"
+            lblInfo.Refresh()
+            Exit Sub
+        End If
+
         CisloJedla = eCisloJedla.Text
         ' Leading zeros are dropped here, so "007" is stored as 7.
-        Mnozstvo = CInt(eMaxPocet.Text)
+        Mnozstvo = iPocet
 
 
         Dim sqlConnMain As SqlConnection
@@ -219,6 +227,8 @@ Public Class frmOSVolneJedlo
                 MsgBox("Pri uložení do databázy došlo k chybe." & vbCrLf & ex.Message, MsgBoxStyle.Exclamation)
                 ZapisDoProtokolSuboru("#err(osvj01)# " & ex.Message, "", False)
                 Exit Sub
+            Finally
+                sqlConnMain.Dispose()
             End Try
             ' Setting DialogResult closes the form when it was opened with ShowDialog.
             Me.DialogResult = DialogResult.OK
