@@ -52,9 +52,9 @@ Public Class frmOSVyberDruh
                 panelWidth = Screen.PrimaryScreen.WorkingArea.Width
                 ' Tile width leaves a 100 px gap before each tile and after the last one. For
                 ' example, a 1280 px wide screen with 3 meal types gives (1280 - 400) \ 3 = 293.
-                ' With no rows this divides by zero, the Catch logs it, and no tile is shown, not
-                ' even the "ALL" one.
-                ncen = (panelWidth - ((row + 1) * ncec)) \ row
+                ' With no rows the width is computed as for one row, so the "ALL" tile is still
+                ' shown.
+                ncen = (panelWidth - ((row + 1) * ncec)) \ Math.Max(row, 1)
                 ' Tile height is half the working area minus 200. For example, 1024 px gives 312.
                 k = (panelHeight \ 2) - 200
                 CurrPos = 0
@@ -105,6 +105,7 @@ Public Class frmOSVyberDruh
         If frmDV_.Init = True Then
             frmDV_.ShowDialog(Me)
         End If
+        frmDV_.Dispose()
         frmDV_ = Nothing
     End Sub
 
@@ -114,6 +115,7 @@ Public Class frmOSVyberDruh
         If frmPO_.Init = True Then
             frmPO_.ShowDialog(Me)
         End If
+        frmPO_.Dispose()
         frmPO_ = Nothing
     End Sub
 End Class
