@@ -33,10 +33,21 @@ Public Class frmOSVyberZam
         If Len(lblInput.Text) >= 2 Then
             VyplnZam(lblInput.Text)
         Else
-            pnlZam.Controls.Clear()
+            ZrusTlacidla()
             pnlZam.Top = 0
             pnlZam.Height = pnlMain.Height - 10
         End If
+    End Sub
+
+    ' The employee buttons and their fonts are disposed before the list is emptied.
+    Private Sub ZrusTlacidla()
+        For i As Integer = pnlZam.Controls.Count - 1 To 0 Step -1
+            Dim oldCtl As System.Windows.Forms.Control = pnlZam.Controls(i)
+            Dim oldFont As System.Drawing.Font = oldCtl.Font
+            oldCtl.Dispose()
+            If oldFont IsNot pnlZam.Font Then oldFont.Dispose()
+        Next
+        pnlZam.Controls.Clear()
     End Sub
 
     ''' <summary>
@@ -60,7 +71,7 @@ Public Class frmOSVyberZam
                 Dim Zar As String()
                 Dim psclr As Integer
 
-                pnlZam.Controls.Clear()
+                ZrusTlacidla()
 
                 DT = New DataTable
                 Sel = "SELECT * FROM dsZamestnanec " &
