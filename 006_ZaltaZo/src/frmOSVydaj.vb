@@ -439,6 +439,7 @@ Public Class frmOSVydaj
                 ZobrazInfoOznam("Chyba vstupu " & mText)
             End If
             RecordEW = Nothing
+            DBConnectionCLOSE(dbConnObj)
         End If
 
     End Sub
@@ -467,6 +468,7 @@ Public Class frmOSVydaj
                 End If
             Next
         End If
+        mform.Dispose()
         mform = Nothing
     End Sub
 
@@ -567,6 +569,7 @@ Public Class frmOSVydaj
                 End With
                 command = Nothing
             End If
+            DBConnectionCLOSE(DBConnPRI)
             RefreshPocetObjedVydaj()
 
         End If
@@ -612,6 +615,7 @@ Public Class frmOSVydaj
         End If
         RozmiestniDlazdice()
         RefreshPocetObjedVydaj()
+        mform.Dispose()
         mform = Nothing
 
     End Sub
@@ -749,9 +753,12 @@ Public Class frmOSVydaj
 
             Next
         Catch ex As SqlException
+            ZapisDoProtokolSuboru("#err(rpv)# " & ex.Number & " - " & ex.Message)
         Catch ex As Exception
+            ZapisDoProtokolSuboru("#err(rpv)# " & ex.Message)
         End Try
 
+        DBConnectionCLOSE(DBConnPRI1)
     End Sub
 
     ''' <summary>
@@ -766,6 +773,7 @@ Public Class frmOSVydaj
         Dim mErrDBconn = ""
         Dim mSQLint As String
         DBConnectionOPEN(Me, DBConnPRI, eTypConn.PRIMARY)
+        Try
 
         For i = 0 To boxes.Length - 1
             If boxes(i).Vymazany = False Then
@@ -914,6 +922,9 @@ Public Class frmOSVydaj
                 End If
             End If
         Next
+        Finally
+            DBConnectionCLOSE(DBConnPRI)
+        End Try
 
         ClearForm()
         RefreshPocetObjedVydaj()
@@ -1548,8 +1559,18 @@ Public Class frmOSVydaj
 
                     Catch ex As Exception
                         ZapisDoProtokolSuboru("#err(db1xA)# " & ex.Message)
+                    Finally
+                        If myStreamReaderTMP IsNot Nothing Then
+                            myStreamReaderTMP.Close()
+                        End If
+                        If myStreamWriterTMP IsNot Nothing Then
+                            Try
+                                myStreamWriterTMP.Close()
+                            Catch ex2 As Exception
+                                ZapisDoProtokolSuboru("#err(db1xA)# " & ex2.Message)
+                            End Try
+                        End If
                     End Try
-                    File.Delete(mADRESAR)
                 Else
                     File.Move(mADRESAR, mADRESARFILETMP)
 
@@ -2430,6 +2451,7 @@ Public Class frmOSVydaj
             mForm.ShowDialog(Me)
 
         End If
+        mForm.Dispose()
         mForm = Nothing
 
     End Sub
@@ -2462,6 +2484,7 @@ Public Class frmOSVydaj
             End If
 
         End If
+        mForm.Dispose()
 
     End Sub
 
