@@ -328,8 +328,9 @@ Partial Public Class frmParamDF
 
         Dim xComApp As String
         ' Keep the previous ComApp. The new choice is written to the shared configuration before
-        ' the communication-program checks below. Each failing check puts this value back, so a
-        ' rejected confirm leaves ComApp as it was.
+        ' the communication-program checks below. Each failing check puts this value back, and it is
+        ' also put back after those checks until all later checks pass, so a rejected confirm leaves
+        ' ComApp as it was.
         xComApp = gParamXMLConfig.ComApp
 
         If opComPhant32.Checked Then
@@ -361,6 +362,9 @@ Partial Public Class frmParamDF
         End If
 
 
+        Dim xComAppNew As String = gParamXMLConfig.ComApp
+        gParamXMLConfig.ComApp = xComApp
+
         If opTypConfTermStd0.Checked Then
             gParamXMLConfig.TypConfTerm = "0"
         Else
@@ -384,6 +388,7 @@ Partial Public Class frmParamDF
             If eFileSVYDO.Text = "" Then
                 TabControl1.SelectedTab = TabVseob1
                 MsgBox("Pri nastavenom dopĺňaní pokračovania celodenných prerušení nie je zadaná cesta k súboru 'SVYDO.EXE'.", vbExclamation)
+                Exit Sub
             ElseIf Not File.Exists(eFileSVYDO.Text) Then
                 TabControl1.SelectedTab = TabVseob1
                 MsgBox("Súbor 'SVYDO.EXE' nebol nájdený.", vbExclamation)
@@ -467,6 +472,7 @@ Partial Public Class frmParamDF
             Next
         End If
 
+        gParamXMLConfig.ComApp = xComAppNew
         NastavComApp()
 
         ' An empty field is stored as 0. Any other text is assigned to the property as it is.
