@@ -44,8 +44,8 @@ Partial Public Class frmParamDF
                     IO.File.SetAttributes(FSubor, IO.FileAttributes.Normal)
                 End If
                 ' From here the original is gone and TEMP holds the only full copy of its old
-                ' content until the rewrite below finishes; a failure after this point leaves the
-                ' original missing or partly written.
+                ' content until the rewrite below finishes; a failure after this point copies
+                ' TEMP back over the original.
                 Kill(FSubor)
             Catch ex As Exception
                 MsgBox("Chyba pri odstraňovaní pôvodného súboru." & vbCrLf & ex.Message)
@@ -55,8 +55,7 @@ Partial Public Class frmParamDF
             Try
                 ' Both streams use their UTF-8 default, so the file is written back as UTF-8
                 ' without a byte-order mark, whatever encoding it had.
-                Dim fileReader = New StreamReader(FSuborTEMP)
-                Dim fileWriter = New StreamWriter(FSubor)
+                Using fileReader As New StreamReader(FSuborTEMP), fileWriter As New StreamWriter(FSubor)
                 Dim DatumVetaS As String
                 Do
                     DatumVetaS = fileReader.ReadLine
@@ -87,9 +86,14 @@ Partial Public Class frmParamDF
                 Loop While Not DatumVetaS Is Nothing
                 fileWriter.Close()
                 fileReader.Close()
+                End Using
 
             Catch ex As Exception
                 MsgBox("Chyba pri zápise do súboru." & vbCrLf & ex.Message)
+                Try
+                    IO.File.Copy(FSuborTEMP, FSubor, True)
+                Catch
+                End Try
             End Try
         End If
     End Sub
@@ -180,8 +184,7 @@ Partial Public Class frmParamDF
             End Try
 
             Try
-                Dim fileReader = New StreamReader(TEMPsubor)
-                Dim fileWriter = New StreamWriter(subor)
+                Using fileReader As New StreamReader(TEMPsubor), fileWriter As New StreamWriter(subor)
                 Do
                     DatumVeta = fileReader.ReadLine
                     If InStr(DatumVeta, "Date of daylight savings begins") > 0 Then
@@ -202,6 +205,7 @@ Partial Public Class frmParamDF
                 Loop While Not DatumVeta Is Nothing
                 fileWriter.Close()
                 fileReader.Close()
+                End Using
 
             Catch ex As Exception
                 MsgBox("Chyba pri zápise do súboru." & vbCrLf & ex.Message)
