@@ -286,9 +286,16 @@ Partial Public Class frmParamDF
 
             sErr = ""
             Dim sftpClient As New SFTP.CSFTPClient
-            ' The port text must convert with CInt. Empty or non-numeric text raises an exception
-            ' here, before any upload starts.
-            sftpClient.InitSFTP(Main.gParamXMLConfig.ExportVPFTP, Main.gParamXMLConfig.ExportVPLogin, Main.gParamXMLConfig.ExportVPPwd, CInt(Main.gParamXMLConfig.ExportVPPort), Main.gParamXMLConfig.ExportVPKey)
+            ' The port text must convert with CInt. Empty or non-numeric text shows an error
+            ' message here, before any upload starts.
+            Dim nPort As Integer
+            Try
+                nPort = CInt(Main.gParamXMLConfig.ExportVPPort)
+            Catch ex As Exception
+                MsgBox("Neplatné číslo portu: " & ex.Message, MsgBoxStyle.Critical)
+                Exit Sub
+            End Try
+            sftpClient.InitSFTP(Main.gParamXMLConfig.ExportVPFTP, Main.gParamXMLConfig.ExportVPLogin, Main.gParamXMLConfig.ExportVPPwd, nPort, Main.gParamXMLConfig.ExportVPKey)
             ' The file uploaded is the one just written. The remote path is "/upload/" plus the
             ' same file name. When UploadFile returns False, sErr holds the text shown in the
             ' error message below.
