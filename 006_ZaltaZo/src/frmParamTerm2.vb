@@ -774,6 +774,7 @@ Public Class frmParamTerm2
                     config.PARAM1 = row("PARAM1") & ""
                     config.PARAM2 = row("PARAM2") & ""
 
+                    Dim sr As StreamReader = Nothing
                     'preberanie celeho obsahu zo suboru A zapisovanie po riadkoch do suboru B
                     Try
                         If IndexSuboru <> "" Then
@@ -806,7 +807,7 @@ Public Class frmParamTerm2
 
                         ' The template is read once per selected row, so every terminal gets a
                         ' full copy of it in the output.
-                        Dim sr As New StreamReader(FileName)
+                        sr = New StreamReader(FileName)
                         Dim Line As String
                         Dim WRITE As Boolean = False
                         'zapisujem obsah a doplnam udaje
@@ -978,6 +979,10 @@ Public Class frmParamTerm2
                         End If
                         sr.Close()
                     Catch ex As Exception
+                        If Not sr Is Nothing Then
+                            sr.Close()
+                        End If
+                        sw.Close()
                         MsgBox("Chyba pri vytváraní súboru " & pepFile & "." & vbCrLf & vbCrLf & ex.Message)
                         Return False
                     End Try
@@ -1059,6 +1064,7 @@ Public Class frmParamTerm2
                     config.AKTIVNY = row("AKTIVNY") & ""
                     config.DOT = row("DOT") & ""
 
+                    Dim sr As StreamReader = Nothing
                     'preberanie celeho obsahu zo suboru A zapisovanie po riadkoch do suboru B
                     Try
                         If Not Directory.Exists(vstFileName & "Master") Then
@@ -1075,7 +1081,7 @@ Public Class frmParamTerm2
                             Return False
                         End If
 
-                        Dim sr As New StreamReader(FileName)
+                        sr = New StreamReader(FileName)
                         Dim Line As String
                         Dim WRITE As Boolean = False
                         'zapisujem obsah a doplnam udaje
@@ -1200,10 +1206,15 @@ Public Class frmParamTerm2
                                 PEPEclock = ""
                             End If
                             If KonfiguraciaMasterCfg(Me, ClockM, eTypZmenyMasterCfg.eAccess, config.ADR, config.ACCESS, config.DOT, PEPEclock) Then
+                                sw.Close()
                                 Return False
                             End If
                         End If
                     Catch ex As Exception
+                        If Not sr Is Nothing Then
+                            sr.Close()
+                        End If
+                        sw.Close()
 
                         MsgBox("Chyba pri vytváraní súboru " & pepFile & "." & vbCrLf & vbCrLf & ex.Message)
                         Return False
@@ -1370,6 +1381,7 @@ Public Class frmParamTerm2
         End If
 
         gridKonfM.RefreshControl()
+        NastavTlacidloGridKonfM()
 
         form = Nothing
 
