@@ -158,18 +158,18 @@ Public Class frmParamTermM2Det
         Next
 
         ' Non-numeric or empty items and numbers outside 1 to 16 are dropped silently. Duplicates
-        ' are dropped by comparing the earlier trimmed texts, e.g. "3, 5,3,20,,7" becomes "3,5,7".
+        ' are dropped by comparing the earlier items' numbers, e.g. "3, 5,3,20,,7" becomes "3,5,7".
         ' If every item is dropped, an empty list is stored, because the empty check ran on the
         ' raw text.
         SList = Split(eACCESS.Text, ",")
         For i = 0 To SList.Length - 1
             Jexist = False
             If IsNumeric(Trim(SList(i))) Then
-                j = CInt(Int(Trim(SList(i))))           ' cislo zoznamovej polozky
+                j = CInt(Math.Min(Int(CDbl(Trim(SList(i)))), 17))           ' cislo zoznamovej polozky
                 If j >= 1 And j <= 16 Then
                     ' l held the text length above and is reused here as an index.
                     For l = 0 To i - 1
-                        If Trim(SList(l)) = CStr(j) Then
+                        If IsNumeric(Trim(SList(l))) AndAlso Int(CDbl(Trim(SList(l)))) = j Then
                             Jexist = True
                         End If
                     Next
@@ -270,6 +270,7 @@ Public Class frmParamTermM2Det
         If frmZoz.ShowDialog(Me) = DialogResult.OK Then
             eAdr.Text = frmZoz.ADR
         End If
+        frmZoz.Dispose()
         frmZoz = Nothing
     End Sub
 
@@ -295,5 +296,6 @@ Public Class frmParamTermM2Det
         frm.ZoznamIP = eIPadresa.Text
         frm.Init()
         frm.ShowDialog(Me)
+        frm.Dispose()
     End Sub
 End Class
