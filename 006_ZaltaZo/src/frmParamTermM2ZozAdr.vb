@@ -38,8 +38,9 @@ Public Class frmParamTermM2ZozAdr
         'pridaj atributy DataTable
         tableKonf.Columns.Add("ADR", Type.GetType("System.String"))
 
-        ' GetDirectories throws if the PhantomMaster folder is missing, and nothing here catches
-        ' it.
+        ' GetDirectories throws if the PhantomMaster folder is missing or unreadable; the list is
+        ' then left empty.
+        Try
         For Each adresar As String In System.IO.Directory.GetDirectories(Application.StartupPath & _
             "\PhantomMaster")
             Dim row As DataRow
@@ -56,6 +57,9 @@ Public Class frmParamTermM2ZozAdr
             row.Item("ADR") = adresar.ToUpper
             tableKonf.Rows.Add(row)
         Next
+        Catch ex As System.IO.IOException
+        Catch ex As UnauthorizedAccessException
+        End Try
     End Sub
 
     Private Sub NastavGrid(ByRef cs As Collection)
