@@ -193,6 +193,7 @@ Public Class frmParamTermT2Det
 		If f.ShowDialog(Me) = DialogResult.OK Then
 			ePep.Text = f.PEP
 		End If
+		f.Dispose()
 		f = Nothing
 	End Sub
 
@@ -228,5 +229,6 @@ Public Class frmParamTermT2Det
 		f.ZoznamIP = eIPadresa.Text
 		f.Init()
 		f.ShowDialog(Me)
+		f.Dispose()
 	End Sub
 End Class
