@@ -48,6 +48,7 @@ Public Class frmParamTermT2HZPEP
             ePep.Text = frmZOZPep.PEP
         End If
 
+        frmZOZPep.Dispose()
         frmZOZPep = Nothing
     End Sub
 End Class
