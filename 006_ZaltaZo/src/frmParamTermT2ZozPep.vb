@@ -35,6 +35,7 @@ Public Class frmParamTermT2ZozPep
             opNajdene.Checked = True
         Else
             opVyberPep.Checked = True
+            opNajdene_CheckedChanged(opNajdene, EventArgs.Empty)
         End If
 
         Return True
@@ -101,6 +102,9 @@ Public Class frmParamTermT2ZozPep
 
             If Not gridPep.CurrentObject Is Nothing Then
                 PEPE = gridPep.CurrentObject.row.item("pep")
+            Else
+                MsgBox("Nezadaná aplikácia pre snímací terminál.", MsgBoxStyle.Exclamation)
+                Exit Sub
             End If
 
         Else
@@ -147,6 +151,7 @@ Public Class frmParamTermT2ZozPep
 
         End If
 
+        oFolder.Dispose()
         oFolder = Nothing
 
     End Sub
