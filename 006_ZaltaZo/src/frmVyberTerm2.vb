@@ -30,6 +30,7 @@ Public Class frmVyberTerm2
         Else
             Dim mCSSS As CSSS
             mCSSS = cboTerm.SelectedItem
+            If mCSSS Is Nothing Then Exit Sub
             TypTerminalu = CInt(mCSSS.Kod3)
             ClockTerminalu = mCSSS.Kod2
         End If
