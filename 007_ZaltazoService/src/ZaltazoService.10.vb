@@ -162,6 +162,7 @@ Partial Public Class ZaltazoService
                                                 poc2 = poc2 + 1
                                             Catch ex As Exception
                                                 ZapisLogFile("#err(sap2)# " + ex.Message, False, EventLogEntryType.Error, "")
+                                                poc2 = poc2 + 1
                                             Finally
                                             End Try
                                         End If
@@ -320,7 +321,7 @@ Partial Public Class ZaltazoService
                                 ' and the delete below is skipped, so they stay on the modem. -2
                                 ' is written to ErrorSMSDB.txt and processing goes on.
                                 If iRet = -3 Then
-                                    Return
+                                    Exit Try
                                 ElseIf iRet = -2 Then
                                     ZapisChybnyVstupZapisuSMSDoDB(smsOrig)
                                 End If
@@ -437,7 +438,7 @@ Partial Public Class ZaltazoService
         Try
             For i As Integer = 1 To p
                 Dim rr As Integer
-                rr = r.Next(0, 35)
+                rr = r.Next(0, Base.Length)
                 newString.Append(Base.Substring(rr, 1))
             Next
         Catch ex As Exception
