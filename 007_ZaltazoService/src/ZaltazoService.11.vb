@@ -246,6 +246,7 @@ Partial Public Class ZaltazoService
         End Try
 
         If SQLerr Then
+            Call ZapisLogFile("#err(zd)# " & ChybovaSprava, False, EventLogEntryType.Error, "")
             If conn Is Nothing Then
                 ZapisDoDBFoto = -3
             Else
