@@ -80,8 +80,13 @@ Partial Public Class ZaltazoService
                                 Else
                                     Zaznam.Snimac = Mid(mVstup(0), 1, 2)
                                 End If
-                                Zaznam.Access = Right("0" & Trim(mVstup(1)), 2)
-                                Zaznam.Head = Right("0" & Trim(mVstup(2)), 2)
+                                If mVstup.Length = 7 Then
+                                    Zaznam.Access = Right("0" & Trim(mVstup(1)), 2)
+                                    Zaznam.Head = Right("0" & Trim(mVstup(2)), 2)
+                                Else
+                                    Zaznam.Access = Mid(mVstup(0), 3, 2)
+                                    Zaznam.Head = Mid(mVstup(0), 5, 2)
+                                End If
                                 ' Keeps only the last CardNum characters. With CardNum 8,
                                 ' "0012345678" becomes "12345678".
                                 Zaznam.CisloKarty = Right(Trim(mVstup(3 - DIF)), gParamXMLConfig.CardNum)
