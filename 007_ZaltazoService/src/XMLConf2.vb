@@ -142,6 +142,7 @@ Public Class XMLConf2
             ' match is removed.
             nodeXY.RemoveAll()
             nodeXY.ParentNode.RemoveChild(nodeXY)
+            Delete = True
         End If
     End Function
 
