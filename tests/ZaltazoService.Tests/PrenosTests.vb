@@ -17,13 +17,13 @@ Public Class PrenosTests
         Return d
     End Function
 
-    Private Shared Function Pripoj() As SqlConnection
+    Friend Shared Function Pripoj() As SqlConnection
         Dim c As New SqlConnection("Data Source=127.0.0.1;Initial Catalog=SVYDO;User ID=sa;Password=svydo")
         c.Open()
         Return c
     End Function
 
-    Private Shared Sub Sql(c As SqlConnection, prikaz As String, ParamArray hodnoty() As Object)
+    Friend Shared Sub Sql(c As SqlConnection, prikaz As String, ParamArray hodnoty() As Object)
         Using cmd As New SqlCommand(prikaz, c)
             For i As Integer = 0 To hodnoty.Length - 1
                 cmd.Parameters.AddWithValue("@p" & i, hodnoty(i))
@@ -32,7 +32,7 @@ Public Class PrenosTests
         End Using
     End Sub
 
-    Private Shared Function Pocet(c As SqlConnection, prikaz As String, ParamArray hodnoty() As Object) As Integer
+    Friend Shared Function Pocet(c As SqlConnection, prikaz As String, ParamArray hodnoty() As Object) As Integer
         Using cmd As New SqlCommand(prikaz, c)
             For i As Integer = 0 To hodnoty.Length - 1
                 cmd.Parameters.AddWithValue("@p" & i, hodnoty(i))

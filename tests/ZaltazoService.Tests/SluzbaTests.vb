@@ -79,4 +79,34 @@ Public Class SluzbaTests
         Assert.StartsWith(Now.ToString("dd.MM.yyyy "), pamat(Array.IndexOf(pamat, "[TIMEDATE]") + 1))
     End Sub
 
+    <Fact>
+    Public Sub PrechodCasovaca_MasterPatPolozkovyZaznamZapiseAccessAHeadZPrvejPolozky()
+        ' A Master terminal's pass of five items ("010203" packs master 01, access 02, head 03); with
+        ' EvidDochMaster 1 the punch is stored with the access and head it names.
+        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-mstr-" & Guid.NewGuid.ToString("N"))
+        Dim phantomM As String = Path.Combine(d, "PhantomMaster")
+        Directory.CreateDirectory(phantomM)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Fantom.dll"), Path.Combine(phantomM, "Fantom.dll"))
+        File.WriteAllLines(Path.Combine(d, "ZoznamTermM.dat"), {"01|1|IP|9600|3001|127.0.0.1|1|1|Brána|001|"})
+        File.WriteAllLines(Path.Combine(phantomM, "citaj01.cmd"), {"CLOCK = 01", "ReadTransactions trans.rep", "ExitPhantom"})
+        File.WriteAllLines(Path.Combine(phantomM, "Terminal01.txt"), {"[TRANS]", "010203 55443322 15.12.2026 08:30:00 type=pass"})
+        Dim x As New CXMLINI(Path.Combine(d, "ZaltaZo.xml"))
+        x.SaveSetting("trans", "ComApp", "D")
+        x.SaveSetting("upload", "CardNum", "8")
+        x.SaveSetting("general", "EvidDochMaster", "1")
+        Using c As SqlClient.SqlConnection = PrenosTests.Pripoj()
+            PrenosTests.Sql(c, "DELETE FROM dsVstup WHERE KartaZam = '55443322'")
+            PrenosTests.Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T9002'")
+            PrenosTests.Sql(c, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam) VALUES ('T9002', 'Eva', 'Testová', '55443322')")
+            Try
+                JedenPrechod(d, x)
+                Assert.Equal(1, PrenosTests.Pocet(c, "SELECT COUNT(*) FROM dsVstup WHERE KartaZam = '55443322' AND Snimac = '01' AND Access = '02' AND Head = '03'"))
+            Finally
+                PrenosTests.Sql(c, "DELETE FROM dsVstup WHERE KartaZam = '55443322'")
+                PrenosTests.Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T9002'")
+            End Try
+        End Using
+    End Sub
+
+
 End Class
