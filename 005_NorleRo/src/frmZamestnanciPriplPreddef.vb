@@ -94,10 +94,11 @@ Public Class frmZamestnanciPriplPreddef
 					Exit Sub
 				End Try
 			Else
-				' Without a connection the message is shown, but the dialog still closes with OK
-				' and the record exists only in PreddefPripl.
+				' Without a connection the message is shown and the dialog stays open.
 				CMsgText.MessageWDS("110", "", "", "")
 				Cursor.Current = Cursors.Default
+				pokracuj = False
+				Exit Sub
 			End If
 
 		End If
