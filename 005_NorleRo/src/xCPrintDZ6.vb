@@ -216,6 +216,7 @@ Public Class xCPrintDZ6
         e.Graphics.DrawLine(lPen, _
         PrintDocument1.DefaultPageSettings.Margins.Left, lY, _
                                mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, lY)
+        lPen.Dispose()
     End Sub
 
     Const cWDen As String = "NE"
@@ -735,6 +736,7 @@ Public Class xCPrintDZ6
                     e.Graphics.DrawLine(lPen, _
                           PrintDocument1.DefaultPageSettings.Margins.Left, lY11, _
                                                  mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, lY11)
+                    lPen.Dispose()
                 End If
                 ' Portrait ("0") leaves more space before the column headers than landscape.
                 If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.Orientacia = "1" Then
@@ -1026,6 +1028,7 @@ Public Class xCPrintDZ6
                     e.Graphics.DrawLine(lPen, _
                         PrintDocument1.DefaultPageSettings.Margins.Left, lY11, _
                                            mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, lY11)
+                    lPen.Dispose()
 
                 End If
 
