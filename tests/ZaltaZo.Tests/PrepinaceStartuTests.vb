@@ -94,4 +94,25 @@ Public Class PrepinaceStartuTests
         Assert.DoesNotContain("25250001", File.ReadAllText(Path.Combine(d, "PhantomMaster", "cards10.dat")))
     End Sub
 
+    <Fact>
+    Public Sub PrepinacFILETPRXSALDODAT_BezPoctuKarietZapiseVsetkyKartyTerminalu()
+        Dim d As String = Instaluj()
+        ' terminal 01 without a card count; the first card in the list is only terminal 02's
+        File.WriteAllLines(Path.Combine(d, "ZoznamTermT.dat"), {"#CLOCK|PEP|TYPPRIPOJ|RYCHLOST|PORT|IPADRESA|KARTY|SALDODAT|AKTIVNY|POPIS|INTCLOCK|CARDDOWN|PRERUSDOWN",
+                                                             "01|1|IP|9600|3001|127.0.0.1||CNB|1|Vratnica|001|1|1", "02|1|IP|9600|3001|127.0.0.2|5|CNB|1|Dielna|002|1|1"})
+        Using c As New SqlConnection("Data Source=127.0.0.1;Initial Catalog=SVYDO;User ID=sa;Password=svydo")
+            c.Open()
+            Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo IN ('T2502', 'T2503')")
+            Sql(c, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam, Zaradenie) VALUES ('T2502', 'Jan', 'Dielna', '00000001', '02|')")
+            Sql(c, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam, Zaradenie) VALUES ('T2503', 'Ida', 'Vratna', '25250003', '01|')")
+            Try
+                Spusti(d, "FILETPRXSALDODAT")
+            Finally
+                Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo IN ('T2502', 'T2503')")
+                Sql(c, "DELETE FROM dsPlatnaKarta WHERE TCisloKart IN ('00000001', '25250003')")
+            End Try
+        End Using
+        Assert.Contains("25250003;Vratna Ida", File.ReadAllText(Path.Combine(d, "Phantom", "saldo01.dat")))
+    End Sub
+
 End Class
