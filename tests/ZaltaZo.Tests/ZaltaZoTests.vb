@@ -87,4 +87,17 @@ Public Class ZaltaZoTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub NahradZak_RokVDvochSirkachZakazky()
+        Dim f As New frmMain
+        Try
+            ' the year goes into the order number in width 2 first, then in width 4
+            Dim args() As Object = {"ROK", "2026", "", "", "A[ROK-2]B[ROK-4]"}
+            GetType(frmMain).GetMethod("NahradZak", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, args)
+            Assert.Equal("A26B2026", CStr(args(4)))
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
 End Class
