@@ -100,4 +100,27 @@ Public Class ZaltaZoTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub ZapisDBPlatnyVstup2_DeleteLastNemazePriechodInehoVstupu()
+        If Main.gParamXMLConfig Is Nothing Then Main.gParamXMLConfig = New CParam
+        Main.gParamXMLConfig.DeleteLast = 5
+        Dim f As New frmMain
+        Using c As New System.Data.SqlClient.SqlConnection("Data Source=127.0.0.1;Initial Catalog=SVYDO;User ID=sa;Password=svydo")
+            c.Open()
+            Sql(c, "DELETE FROM dsVstup WHERE KartaZam = '25259999'")
+            ' a pass at 07:59 through access 2 of reader M1, then one at 08:02 through its access 1
+            Sql(c, "INSERT INTO dsVstup (Snimac, Access, Head, OsCislo, KartaZam, VstupDat, VstupCas, Prerusenie, KodSposobSnim) VALUES ('M1', '2', '1', 'T2599', '25259999', '2026-12-18', '07:59', 'IN', 'A')")
+            Try
+                Dim z As New CZaznam With {.Snimac = "M1", .Access = "1", .Head = "1", .OsCislo = "T2599", .CisloKarty = "25259999",
+                                           .Datum = New Date(2026, 12, 18), .Cas = New Date(1899, 12, 30, 8, 2, 0), .Prerusenie = "OT"}
+                GetType(frmMain).GetMethod("ZapisDBPlatnyVstup2", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, New Object() {z, c, False, ""})
+                Assert.Equal(2, Pocet(c, "SELECT COUNT(*) FROM dsVstup WHERE KartaZam = '25259999'"))
+            Finally
+                Sql(c, "DELETE FROM dsVstup WHERE KartaZam = '25259999'")
+                Main.gParamXMLConfig.DeleteLast = 0
+                f.Dispose()
+            End Try
+        End Using
+    End Sub
+
 End Class
