@@ -123,4 +123,34 @@ Public Class ZaltaZoTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub CasovePasma_StandardnePasmaLenVybranemuTerminalu()
+        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-pasma-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(d)
+        File.WriteAllLines(Path.Combine(d, "ZoznamTermT.dat"), {"#CLOCK|PEP", "01|1|IP|9600|3001|127.0.0.1|100|CNB|1|Vratnica|001|1|1||",
+                                                             "02|1|IP|9600|3001|127.0.0.2|100|CNB|1|Dielna|002|1|1||"})
+        Dim x As New CXMLINI(Path.Combine(d, "ZaltaZo.xml"))
+        x.SaveSetting("conn", "Server", "127.0.0.1")
+        x.SaveSetting("conn", "Database", "SVYDO")
+        x.SaveSetting("conn", "User", "sa")
+        x.SaveSetting("conn", "Pwd", New Crypto("YOUR_CRYPTO_KEY_").StringEncrypt("svydo"))
+        Module1.gDirZaltaZo = d
+        Main.gSuborXML = Path.Combine(d, "ZaltaZo.xml")
+        Assert.Equal("0", CParam.ReadParam(Main.gSuborXML, d))
+        Module1.ReadKonfTIMEPROX(Nothing, Module1.gTableConfigT)
+        Dim f As New frmCasPasma
+        Try
+            Assert.True(f.Init())
+            f.Show()
+            Pole(Of Button)(f, "cmdOprava").PerformClick()
+            Pole(Of Button)(f, "cmdStandard").PerformClick()
+            Application.DoEvents()
+            ' terminal 01's standard bands leave terminal 02's bands; the detail then shows no band
+            Assert.Equal(15, Pole(Of DataTable)(f, "mTablePasma").Select("IDSnimac='02'").Length)
+            Pole(Of CheckBox)(f, "PO01").Checked = Not Pole(Of CheckBox)(f, "PO01").Checked
+        Finally
+            f.Dispose()
+        End Try
+    End Sub
+
 End Class
