@@ -27,6 +27,7 @@ Public Class frmTimeproxPrer
         adapter.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
         adapter.Fill(mTablePrerus)
         adapter.Dispose()
+        DBConnectionCLOSE(conn)
 
 
         ' Init stays False until the display table's columns exist.
