@@ -98,9 +98,9 @@ Public Class frmZamEvidKartaImport
             CGlobalFrm.MessageException(New CDSException(ee.Message, ee, Me.Name & "-OnPotvrditClick1"))
             blnErr = True
         End Try
-        ' Chyba is set only by the cancel handler. It is checked and reset after each reading
-        ' phase so that a cancel stops the import before anything is saved.
-        If Me.Chyba Then
+        ' Chyba is set only by the cancel handler. It and a reading error are checked after each
+        ' reading phase so that either stops the import before anything is saved.
+        If Me.Chyba OrElse blnErr Then
             Me.Chyba = False
             pokracuj = False
             Me.ZakazPotvrdit(False)
@@ -167,9 +167,9 @@ Public Class frmZamEvidKartaImport
             End If
 
             For j = 0 To t.Rows.Count - 1
-                riadky = curZam.cisDataTable.Select("OsCislo='" & Replace(t.Rows(0).Item("Osobne_cislo") & "", "'", "''") & "'")
-                If riadky.Length <> 1 Then
-                    MsgBox("Zamestnanec s osobným číslom " & t.Rows(0).Item("Osobne_cislo") & " sa nenachádza v evidencii.", MsgBoxStyle.Exclamation)
+                riadky = curZam.cisDataTable.Select("OsCislo='" & Replace(t.Rows(j).Item("Osobne_cislo") & "", "'", "''") & "'")
+                If riadky.Length <> 1 AndAlso (t.Rows(j).Item("Osobne_cislo") & "") <> "" Then
+                    MsgBox("Zamestnanec s osobným číslom " & t.Rows(j).Item("Osobne_cislo") & " sa nenachádza v evidencii.", MsgBoxStyle.Exclamation)
                     pokracuj = False
                     curZam = Nothing
                     ZakazPotvrdit(False)
@@ -185,7 +185,7 @@ Public Class frmZamEvidKartaImport
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
             blnErr = True
         End Try
-        If Me.Chyba Then
+        If Me.Chyba OrElse blnErr Then
             Me.Chyba = False
             pokracuj = False
             Me.ZakazPotvrdit(False)
@@ -225,7 +225,7 @@ Public Class frmZamEvidKartaImport
                 Me.prbPriebeh.Value = i
                 If mTyp = eTypImport.ePol Then
                     For j = 0 To t.Rows.Count - 1
-                        If t.Rows(j).Item("OSOBNE_CISLO") <> "" Then
+                        If (t.Rows(j).Item("OSOBNE_CISLO") & "") <> "" Then
                             mCisMpZ = New ZamInePol
                             mCisMpZ.ZamInePolKod = t.Columns(i).ColumnName
                             mCisMpZ.OsCislo = CStr(t.Rows(j).Item("OSOBNE_CISLO"))
