@@ -192,6 +192,7 @@ Public Class frmZamIneSkupCis
 
     End Sub
 
+    Private Shared ReadOnly mBrushSkup As New SolidBrush(Color.White)
     ''' <summary>
     ''' Gives the name column a background colour read from the group's note. The note must contain
     ''' at least one "|". The text before the last "|" is split on "|", and its first piece, if
@@ -207,11 +208,12 @@ Public Class frmZamIneSkupCis
 
         If Stlpcek <> "" AndAlso InStr(Stlpcek, "|") > 0 Then
             ColorStr = Split(Mid(Stlpcek, 1, InStrRev(Stlpcek, "|") - 1), "|")
-            If ColorStr.Length > 0 AndAlso ColorStr(0) <> "" AndAlso IsNumeric(ColorStr(0)) Then
-                ' A numeric value outside Integer range makes CInt throw. A value with no alpha
+            If ColorStr.Length > 0 AndAlso ColorStr(0) <> "" AndAlso IsNumeric(ColorStr(0)) AndAlso CDbl(ColorStr(0)) >= Integer.MinValue AndAlso CDbl(ColorStr(0)) <= Integer.MaxValue Then
+                ' A numeric value outside Integer range is skipped. A value with no alpha
                 ' byte draws transparent: 16711680 (0x00FF0000) has alpha 0.
                 ColorBack = CInt(ColorStr(0))
-                brushB = New SolidBrush(Color.FromArgb(ColorBack))
+                mBrushSkup.Color = Color.FromArgb(ColorBack)
+                brushB = mBrushSkup
             End If
         End If
     End Function
@@ -452,6 +454,7 @@ Public Class frmZamIneSkupCis
         ' Prerobenie na prezeranie
         If Not FrmTransCommit() Then
             System.Windows.Forms.Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
