@@ -351,6 +351,7 @@ Public Class frmZamZaradenie2
         End If
 
         If Not Me.FrmTransCommit() Then
+            pokracuj = False
             Cursor.Current = Cursors.Default
             Exit Sub
         End If
