@@ -365,6 +365,7 @@ Partial Public Class frmZamZaradenie3
     ' OnBeforeOpravit.
     If Not FrmTransCommit() Then
       Cursor.Current = Cursors.Default
+      pokracuj = False
       Exit Sub
     End If
 
