@@ -317,6 +317,7 @@ Public Class frmZamKategoria1
 
         If Me.FrmTransCommit() = False Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
 
             Return
         End If
