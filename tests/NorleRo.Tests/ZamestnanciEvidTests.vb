@@ -71,4 +71,35 @@ Public Class ZamestnanciEvidTests
         End Try
     End Sub
 
+    ' two evaluation tabs with the same (empty) group list: OK on the second one reloads that tab
+    <Fact>
+    Public Sub Hodnotenie_OKNaDruhejZalozkeNacitaTuZalozku()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        Sql(gl, "DELETE FROM dsZamIneGriCis WHERE ZamIneZalKod IN ('T-H1', 'T-H2')")
+        Sql(gl, "DELETE FROM dsZamIneZalCis WHERE ZamIneZalKod IN ('T-H1', 'T-H2')")
+        Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-HOD'")
+        Sql(gl, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, DatNastup, SledNadcasAN, DovolenkaNarok, DovolenkaNarokMinRok, AktivnyAN) VALUES ('T-HOD', 'Test', 'Hodnotenie', '2020-01-01', 0, 0, 0, 1)")
+        For Each zal In {"T-H1", "T-H2"}
+            Sql(gl, "INSERT INTO dsZamIneZalCis (ZamIneZalKod, ZamIneZalHodnotenie, ZamIneZalText, ZamIneZalTypObd) VALUES (@p0, 1, @p0, '2')", zal)
+            Sql(gl, "INSERT INTO dsZamIneGriCis (ZamIneGriKod, ZamIneGriText, ZamIneGriPor, ZamIneZalKod) VALUES (@p0, @p0, '1', @p1)", zal & "P", zal)
+        Next
+
+        Dim f As New frmZamEvidKartaHodnotenie With {.Datum = New Date(2032, 1, 1)}
+        Try
+            f.Init()
+            Dim tab = f.Controls.Find("tabT-H2", True)(0)
+            Dim grid = CType(tab.Controls.Find("gridT-H2", False)(0), ControlLib.netBrowseDet)
+            grid.DataTable.Clear()
+            GetType(frmZamEvidKartaHodnotenie).GetMethod("cmdFilterOk_Click", Skryte).Invoke(f, {tab.Controls.Find("cmdOKT-H2", False)(0), EventArgs.Empty})
+            Assert.Single(grid.DataTable.Select("OSCISLO = 'T-HOD'"))
+        Finally
+            f.Dispose()
+            Sql(gl, "DELETE FROM dsZamIneGriCis WHERE ZamIneZalKod IN ('T-H1', 'T-H2')")
+            Sql(gl, "DELETE FROM dsZamIneZalCis WHERE ZamIneZalKod IN ('T-H1', 'T-H2')")
+            Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-HOD'")
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
 End Class
