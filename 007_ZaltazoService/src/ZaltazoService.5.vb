@@ -138,7 +138,7 @@ Partial Public Class ZaltazoService
             Else
                 ' cez hodinu: napr 7:00 - 7:04
                 DeleteCasText = " KartaZam=@KartaZam" & _
-                    " AND ( (   Snimac=@Snimac AND " & _
+                    " AND ( (   Snimac=@Snimac AND Access=@Access AND Head=@Head AND " & _
                     "   (     VstupDat='" & MakeSQLDateFormat(zaznam.Datum) & "' AND  " & _
                     "    (  " & _
                     "    datepart(hour,VstupCas)=" & zaznam.Cas.Hour - 1 & " AND datepart(minute,VstupCas)>=" & MinTimeX.Minute & _
