@@ -598,7 +598,7 @@ Partial Public Class ZaltazoService
                 End If
 
                 'Preruš cyklus načítaním údajov pre zoznam všetkých zamestnancov
-                If CurPocetZam = PocetZam_FromConfig Then Exit For
+                If PocetZam_FromConfig > 0 AndAlso CurPocetZam = PocetZam_FromConfig Then Exit For
 
             Next
 
