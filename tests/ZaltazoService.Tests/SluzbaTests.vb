@@ -108,5 +108,35 @@ Public Class SluzbaTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PrechodCasovaca_DeleteLastCezHodinuNechaZaznamInehoAccessAHead()
+        ' DeleteLast 5 and a Master pass at 08:02: the window reaches back to 07:57 of the previous
+        ' hour. The card's 07:59 reading on the same master's other access and head stays.
+        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-dl-" & Guid.NewGuid.ToString("N"))
+        Dim phantomM As String = Path.Combine(d, "PhantomMaster")
+        Directory.CreateDirectory(phantomM)
+        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Fantom.dll"), Path.Combine(phantomM, "Fantom.dll"))
+        File.WriteAllLines(Path.Combine(d, "ZoznamTermM.dat"), {"01|1|IP|9600|3001|127.0.0.1|1|1|Brána|001|"})
+        File.WriteAllLines(Path.Combine(phantomM, "citaj01.cmd"), {"CLOCK = 01", "ReadTransactions trans.rep", "ExitPhantom"})
+        File.WriteAllLines(Path.Combine(phantomM, "Terminal01.txt"), {"[TRANS]", "010203 55443322 15.12.2026 08:02:00 type=pass"})
+        Dim x As New CXMLINI(Path.Combine(d, "ZaltaZo.xml"))
+        x.SaveSetting("trans", "ComApp", "D")
+        x.SaveSetting("trans", "DeleteLast", "5")
+        x.SaveSetting("upload", "CardNum", "8")
+        x.SaveSetting("general", "EvidDochMaster", "1")
+        Using c As SqlClient.SqlConnection = PrenosTests.Pripoj()
+            PrenosTests.Sql(c, "DELETE FROM dsVstup WHERE KartaZam = '55443322'")
+            PrenosTests.Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T9002'")
+            PrenosTests.Sql(c, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam) VALUES ('T9002', 'Eva', 'Testová', '55443322')")
+            PrenosTests.Sql(c, "INSERT INTO dsVstup (Snimac, Access, Head, OsCislo, KartaZam, VstupDat, VstupCas, Prerusenie, KodSposobSnim) VALUES ('01', '09', '09', 'T9002', '55443322', '2026-12-15', '07:59', 'IN', 'A')")
+            Try
+                JedenPrechod(d, x)
+                Assert.Equal(2, PrenosTests.Pocet(c, "SELECT COUNT(*) FROM dsVstup WHERE KartaZam = '55443322'"))
+            Finally
+                PrenosTests.Sql(c, "DELETE FROM dsVstup WHERE KartaZam = '55443322'")
+                PrenosTests.Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T9002'")
+            End Try
+        End Using
+    End Sub
 
 End Class
