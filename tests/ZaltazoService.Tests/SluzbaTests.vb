@@ -139,4 +139,31 @@ Public Class SluzbaTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub PrechodCasovaca_AutUploadBezPoctuKarietTerminaluZapiseJehoKarty()
+        ' AUTUPLOAD 1 asks the pass for the card lists. Terminal 01 gives no KARTY count, so its
+        ' saldo01.dat has no row limit; the card sorted first has no terminal and is left out.
+        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-saldo-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(Path.Combine(d, "Phantom"))
+        File.WriteAllLines(Path.Combine(d, "ZoznamTermT.dat"), {"01|1|SP|9600|1|||CNB|1|Vrátnica|001|1|1||"})
+        Dim x As New CXMLINI(Path.Combine(d, "ZaltaZo.xml"))
+        x.SaveSetting("upload", "CardNum", "8")
+        x.SaveSetting("trans", "UploadSetClock", "1")
+        Using c As SqlClient.SqlConnection = PrenosTests.Pripoj()
+            PrenosTests.Sql(c, "DELETE FROM dsParam WHERE KodParam = 'AUTUPLOAD'")
+            PrenosTests.Sql(c, "INSERT INTO dsParam (KodParam, HodnotaParam) VALUES ('AUTUPLOAD', '1')")
+            PrenosTests.Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo IN ('T9003', 'T9004')")
+            PrenosTests.Sql(c, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam, Zaradenie) VALUES ('T9003', 'Adam', 'Prvý', '00000001', '')")
+            PrenosTests.Sql(c, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam, Zaradenie) VALUES ('T9004', 'Eva', 'Testová', '55443344', '01|')")
+            Try
+                JedenPrechod(d, x)
+                Assert.Contains("55443344", File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Phantom", "saldo01.dat")))
+            Finally
+                PrenosTests.Sql(c, "DELETE FROM dsParam WHERE KodParam = 'AUTUPLOAD'")
+                PrenosTests.Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo IN ('T9003', 'T9004')")
+                PrenosTests.Sql(c, "DELETE FROM dsPlatnaKarta WHERE TCisloKart IN ('00000001', '55443344')")
+            End Try
+        End Using
+    End Sub
+
 End Class
