@@ -266,6 +266,7 @@ Public Class frmXSamsStav
         End If
 
         If Not FrmTransCommit() Then
+            pokracuj = False
             System.Windows.Forms.Cursor.Current = Cursors.Default
             Exit Sub
         End If
@@ -425,7 +426,7 @@ Public Class frmXSamsStav
                 Exit Sub
             End If
         ElseIf e.KeyCode = Keys.F5 Then
-            OnObnovitNetBrowseDet()
+            If Not netBrowseDetail1.EnableEdit Then OnObnovitNetBrowseDet()
             Exit Sub
         ElseIf e.KeyCode = Keys.F1 Then
             ZobrazPomoc()
