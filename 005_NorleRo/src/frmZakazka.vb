@@ -398,6 +398,7 @@ Public Class frmZakazka
         ' vsetko je v poriadku mozeme komitnut transakciu a vyplnit upozornenie
         If Not FrmTransCommit() Then
             System.Windows.Forms.Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
@@ -615,7 +616,7 @@ Public Class frmZakazka
         ' ak je stlačený escape a detail nieje v editačnom móde tak zatvor
         If e.KeyCode = Keys.Escape Then If netBrowseDetail1.EnableEdit = False Then Me.Close()
 
-        If e.KeyCode = Keys.F5 Then
+        If e.KeyCode = Keys.F5 AndAlso netBrowseDetail1.EnableEdit = False Then
             OnObnovitNetBrowseDetail()
         End If
 
@@ -1030,11 +1031,11 @@ Public Class frmZakazka
 
         Select Case Col.ToUpper()
             Case "KODZakazka"
-                Zobrazit = False
+                Zobrazit = True
             Case "NAZOVZakazka"
-                Zobrazit = False
+                Zobrazit = True
             Case "POZNAMKAZakazka"
-                Zobrazit = False
+                Zobrazit = True
 
             Case Else
                 Zobrazit = True
