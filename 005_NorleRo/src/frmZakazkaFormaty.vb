@@ -282,6 +282,7 @@ Partial Public Class frmZakazkaFormaty
 
         If Not FrmTransCommit() Then
             System.Windows.Forms.Cursor.Current = Cursors.Default
+            pokracuj = False
             Return
         End If
 
@@ -437,7 +438,7 @@ Partial Public Class frmZakazkaFormaty
             ' record is being edited.
             If Not netBrowseDetail1.EnableEdit Then Me.Close()
         ElseIf e.KeyCode = Keys.F5 Then  'Obnovit
-            OnObnovitNetBrowseDetail()
+            If Not netBrowseDetail1.EnableEdit Then OnObnovitNetBrowseDetail()
         ElseIf e.KeyCode = Keys.F1 Then
             ZobrazPomoc()
         End If
@@ -732,9 +733,9 @@ Partial Public Class frmZakazkaFormaty
         ' Option Compare Text makes these comparisons case-insensitive, so the upper-cased name
         ' still matches the mixed-case literals.
         If ss = "FormatCisloZakazky" OrElse ss = "FormatCisloTPRX" OrElse ss = "PocetZnakov" Then
-            Zobrazit = False
-        Else
             Zobrazit = True
+        Else
+            Zobrazit = False
         End If
     End Function
     Private Sub mnuExpExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExpExcel.Click
