@@ -76,4 +76,44 @@ Public Class Net2Tests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Net2Download_ServerNeodpovieNechaPoslednyPrenos()
+        Dim kultura As CultureInfo = Thread.CurrentThread.CurrentCulture
+        Thread.CurrentThread.CurrentCulture = New CultureInfo("sk-SK")
+        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-net2-" & Guid.NewGuid.ToString("N"))
+        Dim net2 As String = Path.Combine(Application.StartupPath, "Net2")
+        Directory.CreateDirectory(d)
+        Directory.CreateDirectory(net2)
+        ' no Net2Server.txt: the server does not answer and Net2Comm leaves Net2Comm.err
+        For Each s As String In {"Net2Comm.exe", "Fantom.dll"}
+            File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, s), Path.Combine(net2, s), True)
+        Next
+        Dim x As New CXMLINI(Path.Combine(d, "ZaltaZo.xml"))
+        x.SaveSetting("conn", "Server", "127.0.0.1")
+        x.SaveSetting("conn", "Database", "SVYDO")
+        x.SaveSetting("Net2", "N2LastDate", "01-12-2026")
+        x.SaveSetting("Net2", "N2LastTime", "06:00:00")
+        Module1.gDirZaltaZo = d
+        Main.gSuborXML = Path.Combine(d, "ZaltaZo.xml")
+        Main.gSuborLOG = Path.Combine(d, "ZaltaZo.log")
+        Module1.gLogFile = Main.gSuborLOG
+        Assert.Equal("0", CParam.ReadParam(Main.gSuborXML, d))
+        Main.gParamXMLConfig.N2On = "1"
+        Main.gParamXMLConfig.N2Backup = Path.Combine(d, "BackupNet2.txt")
+
+        Dim f As New frmMain
+        Using c As New SqlConnection("Data Source=127.0.0.1;Initial Catalog=SVYDO;User ID=sa;Password=svydo")
+            c.Open()
+            Try
+                Dim args() As Object = {False, c, Nothing}
+                Assert.NotEqual(0, CInt(GetType(frmMain).GetMethod("PrenosUdajovDownloadNet2", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, args)))
+                Assert.Equal("01-12-2026", New CXMLINI(Main.gSuborXML).GetSetting("Net2", "N2LastDate", ""))
+            Finally
+                f.Dispose()
+                Directory.Delete(net2, True)
+                Thread.CurrentThread.CurrentCulture = kultura
+            End Try
+        End Using
+    End Sub
+
 End Class
