@@ -7,7 +7,8 @@ Imports ZaltazoService
 
 ''' <summary>
 ''' A Master's trans.rep imported as Timeprox passes (Master2Timeprox 1): the line's reader into
-''' dsVstup. Database: the stand-in's SVYDO.
+''' dsVstup; and the readers' interruption codes of master.dat (Prerušenia MASTER). Database: the
+''' stand-in's SVYDO.
 ''' </summary>
 Public Class MasterImportTests
 
@@ -46,6 +47,42 @@ Public Class MasterImportTests
                 Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo = 'MST01'")
             End Try
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub PreruseniaMaster_RiadokBezDruhehoKoduHoNepreberaZPredoslehoRiadku()
+        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-mstr-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(d)
+        Dim x As New CXMLINI(Path.Combine(d, "ZaltaZo.xml"))
+        x.SaveSetting("conn", "Server", "127.0.0.1")
+        x.SaveSetting("conn", "Database", "SVYDO")
+        x.SaveSetting("conn", "User", "sa")
+        x.SaveSetting("conn", "Pwd", New Crypto("YOUR_CRYPTO_KEY_").StringEncrypt("svydo"))
+        Module1.gDirZaltaZo = d
+        Main.gSuborXML = Path.Combine(d, "ZaltaZo.xml")
+        Assert.Equal("0", CParam.ReadParam(Main.gSuborXML, d))
+        ' one Master, clock 01 with access 1
+        Module1.ReadKonfMASTER(Nothing, Module1.gTableConfigM)
+        Dim r As DataRow = Module1.gTableConfigM.NewRow
+        For Each c As DataColumn In Module1.gTableConfigM.Columns
+            r(c) = ""
+        Next
+        r("CLOCK") = "01" : r("ACCESS") = "1" : r("AKTIVNY") = "1"
+        Module1.gTableConfigM.Rows.Add(r)
+        Dim md As String = Path.Combine(Application.StartupPath, "master.dat")
+        Dim stary As String = If(File.Exists(md), File.ReadAllText(md), Nothing)
+        ' a line with both codes, then one with a single code
+        File.WriteAllLines(md, {"PS 05 01 00 A B", "DS 01 01 00 A"})
+        Try
+            Using f As New frmMasterPrer
+                f.Init()
+                Dim t As DataTable = CType(GetType(frmMasterPrer).GetField("mTableShow", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(f), DataTable)
+                Assert.Equal("B", t.Select("EI='PS'")(0)("KodPrerus2"))
+                Assert.Equal("", t.Select("EI='DS' AND Access='01' AND Head='00'")(0)("KodPrerus2"))
+            End Using
+        Finally
+            If stary Is Nothing Then File.Delete(md) Else File.WriteAllText(md, stary)
+        End Try
     End Sub
 
 End Class
