@@ -311,7 +311,7 @@ Partial Public Class ZaltazoService
                 'verzia  '1'= create, update, delete; poriesena vo fantom.ini
                 'verzia  '2'= len delete v key.day; v .rep sa nepozre; poriesena vo fantom.ini
 
-                If ParamPT.Rows(0).Item("HodnotaParam") = "1" Then
+                If ParamPT.Rows(0).Item("HodnotaParam") & "" = "1" Then
                     vAutPT = "1"
                 End If
             End If
