@@ -207,7 +207,7 @@ Partial Public Class ZaltazoService
         adpPrerus.Fill(TableNajdene)
         ' PlanCD is enabled per database only by a PlanCD row with value "1". The arrival-code
         ' list is fetched only then and stays "" otherwise.
-        If TableNajdene.Rows.Count > 0 AndAlso TableNajdene.Rows(0).Item("HodnotaParam") = "1" Then
+        If TableNajdene.Rows.Count > 0 AndAlso TableNajdene.Rows(0).Item("HodnotaParam") & "" = "1" Then
             PlanCDpovolPRI = True
             ZoznamPrichodPrerusPRI = ZoznamPrerusPrichod(DBConnPRI)
         End If
@@ -221,7 +221,7 @@ Partial Public Class ZaltazoService
             TableNajdene = New DataTable
             adpPrerus.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
             adpPrerus.Fill(TableNajdene)
-            If TableNajdene.Rows.Count > 0 AndAlso TableNajdene.Rows(0).Item("HodnotaParam") = "1" Then
+            If TableNajdene.Rows.Count > 0 AndAlso TableNajdene.Rows(0).Item("HodnotaParam") & "" = "1" Then
                 PlanCDpovolSEC = True
                 ZoznamPrichodPrerusSEC = ZoznamPrerusPrichod(DBConnSEC)
             End If
