@@ -182,7 +182,10 @@ Public Class Preklad
         If p Is Nothing OrElse p.Count = 0 Then Exit Sub
         For Each t In l
             Dim v As Object = Nothing
-            If t.Typ = TypTokenu.Premenna AndAlso p.TryGetValue(t.Text.ToLowerInvariant(), v) Then t.Vystup = HodnotaSql(v)
+            If t.Typ = TypTokenu.Premenna AndAlso p.TryGetValue(t.Text.ToLowerInvariant(), v) Then
+                t.Vystup = HodnotaSql(v)
+                If TypeOf v Is String Then t.Hodnota = CStr(v) ' vzor LIKE s [abc] (Spolocne)
+            End If
         Next
     End Sub
 
@@ -304,7 +307,7 @@ Public Class Preklad
                     If u = "LIKE" Then
                         ' porovnanie bez ohladu na velkost pismen ako v SQL Serveri; [abc] ako SIMILAR TO
                         t.Vystup = "ILIKE"
-                        If nasl IsNot Nothing AndAlso nasl.Typ = TypTokenu.Retazec AndAlso nasl.Hodnota.Contains("[") Then
+                        If nasl IsNot Nothing AndAlso (nasl.Typ = TypTokenu.Retazec OrElse nasl.Typ = TypTokenu.Premenna) AndAlso If(nasl.Hodnota, "").Contains("[") Then
                             t.Vystup = "SIMILAR TO"
                             nasl.Vystup = Literal(Regex.Replace(nasl.Hodnota, "[|*+?{}()\\]", "\$0"))
                         End If
