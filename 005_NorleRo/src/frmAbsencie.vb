@@ -75,14 +75,13 @@ Public Class frmAbsencie
 
         ' Datum left at its default (Date.MinValue) means the current month is used.
         If Datum > Date.MinValue Then
-            ' These strings are day.month.year text that the assignment converts to a date. For a
-            ' Datum in February of a leap year they give 1.2.<year> and 29.2.<year>, which is the
-            ' whole month.
-            Me.eObdobieOd.DateValue = "1." & Datum.Month & "." & Datum.Year
-            Me.eObdobieDo.DateValue = Date.DaysInMonth(Datum.Year, Datum.Month) & "." & Datum.Month & "." & Datum.Year
+            ' For a Datum in February of a leap year they give 1.2.<year> and 29.2.<year>, which is
+            ' the whole month.
+            Me.eObdobieOd.DateValue = DateSerial(Datum.Year, Datum.Month, 1)
+            Me.eObdobieDo.DateValue = DateSerial(Datum.Year, Datum.Month, Date.DaysInMonth(Datum.Year, Datum.Month))
         Else
-            Me.eObdobieOd.DateValue = "1." & Date.Today.Month & "." & Date.Today.Year
-            Me.eObdobieDo.DateValue = Date.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month & "." & Date.Today.Year
+            Me.eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+            Me.eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
         End If
 
         'Ak v nastaveniach je sposob zadavania absenci 1 (poznamky) potom
