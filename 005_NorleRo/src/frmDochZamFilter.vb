@@ -106,10 +106,8 @@ Public Class frmDochZamFilter
         If GlobalLib.Nastavenia.SledNadcasPripl = "1" Then
             NastavInterval1Vcera()
         Else
-            ' CDate reads the text as day.month.year under the current culture, so this line and
-            ' the similar ones below rely on a culture that puts the day first.
-            Dim datObd1 As DateTime = CDate("1." & DateTime.Today.Month & "." & DateTime.Today.Year)
-            Dim datObdDo As DateTime = CDate(DateTime.DaysInMonth(DateTime.Today.Year, DateTime.Today.Month) & "." & DateTime.Today.Month & "." & DateTime.Today.Year)
+            Dim datObd1 As DateTime = DateSerial(DateTime.Today.Year, DateTime.Today.Month, 1)
+            Dim datObdDo As DateTime = DateSerial(DateTime.Today.Year, DateTime.Today.Month, DateTime.DaysInMonth(DateTime.Today.Year, DateTime.Today.Month))
             eObdobieOd.DateValue = datObd1
             eObdobieDo.DateValue = datObdDo
         End If
@@ -551,8 +549,8 @@ Public Class frmDochZamFilter
     End Sub
 
     Private Sub cmdObdAkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAkt.Click
-        eObdobieOd.DateValue = CDate("1." & DateTime.Today.Month & "." & DateTime.Today.Year)
-        eObdobieDo.DateValue = CDate(DateTime.DaysInMonth(DateTime.Today.Year, DateTime.Today.Month) & "." & DateTime.Today.Month & "." & DateTime.Today.Year)
+        eObdobieOd.DateValue = DateSerial(DateTime.Today.Year, DateTime.Today.Month, 1)
+        eObdobieDo.DateValue = DateSerial(DateTime.Today.Year, DateTime.Today.Month, DateTime.DaysInMonth(DateTime.Today.Year, DateTime.Today.Month))
     End Sub
 
     Private Sub cmdObdAktInt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAktInt.Click
@@ -564,7 +562,7 @@ Public Class frmDochZamFilter
     ''' </summary>
     Private Sub NastavInterval1Vcera()
         eObdobieDo.DateValue = DateAdd(DateInterval.Day, -1, DateTime.Today)
-        eObdobieOd.DateValue = CDate("1." & eObdobieDo.DateValue.Month & "." & eObdobieDo.DateValue.Year)
+        eObdobieOd.DateValue = DateSerial(eObdobieDo.DateValue.Year, eObdobieDo.DateValue.Month, 1)
     End Sub
 
     Private Sub cmdObdPred_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdPred.Click
@@ -586,8 +584,8 @@ Public Class frmDochZamFilter
             Dim datum As Date = eObdobieOd.DateValue
             If datum > Nothing Then
                 datum = DateAdd(DateInterval.Month, 1, datum)
-                eObdobieOd.DateValue = CDate("1." & datum.Month & "." & datum.Year)
-                eObdobieDo.DateValue = CDate(DateTime.DaysInMonth(datum.Year, datum.Month) & "." & datum.Month & "." & datum.Year)
+                eObdobieOd.DateValue = DateSerial(datum.Year, datum.Month, 1)
+                eObdobieDo.DateValue = DateSerial(datum.Year, datum.Month, DateTime.DaysInMonth(datum.Year, datum.Month))
             End If
         End If
     End Sub
