@@ -125,17 +125,15 @@ Partial Public Class frmDochZamFilter2
                 If Date.Today.Day <= 10 Then
                     Dim Datum As Date = Date.Today
                     Datum = DateAdd(DateInterval.Month, -1, Datum)
-                    ' CDate parses with the current culture, so these "day.month.year" strings
-                    ' rely on a day-first date format.
-                    Me.eObdobieOd.DateValue = CDate("1." & Datum.Month & "." & Datum.Year)
-                    Me.eObdobieDo.DateValue = CDate(Date.DaysInMonth(Datum.Year, Datum.Month) & "." & Datum.Month & "." & Datum.Year)
+                    Me.eObdobieOd.DateValue = DateSerial(Datum.Year, Datum.Month, 1)
+                    Me.eObdobieDo.DateValue = DateSerial(Datum.Year, Datum.Month, Date.DaysInMonth(Datum.Year, Datum.Month))
                 Else
-                    Me.eObdobieOd.DateValue = CDate("1." & Date.Today.Month & "." & Date.Today.Year)
-                    Me.eObdobieDo.DateValue = CDate(Date.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month & "." & Date.Today.Year)
+                    Me.eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+                    Me.eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
                 End If
             Else
-                Me.eObdobieOd.DateValue = CDate("1." & Date.Today.Month & "." & Date.Today.Year)
-                Me.eObdobieDo.DateValue = CDate(Date.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month & "." & Date.Today.Year)
+                Me.eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+                Me.eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
             End If
         End If
 
@@ -463,8 +461,8 @@ Partial Public Class frmDochZamFilter2
     End Sub
 
     Private Sub cmdObdAkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAkt.Click
-        Me.eObdobieOd.DateValue = CDate("1." & Date.Today.Month & "." & Date.Today.Year)
-        Me.eObdobieDo.DateValue = CDate(Date.DaysInMonth(Date.Today.Year, Date.Today.Month) & "." & Date.Today.Month & "." & Date.Today.Year)
+        Me.eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+        Me.eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
         Me.NacitajZamestnancov()
     End Sub
 
@@ -479,7 +477,7 @@ Partial Public Class frmDochZamFilter2
     ''' </summary>
     Private Sub NastavInterval1Vcera()
         Me.eObdobieDo.DateValue = DateAdd(DateInterval.Day, -1, Date.Today)
-        Me.eObdobieOd.DateValue = CDate("1." & Me.eObdobieDo.DateValue.Month & "." & Me.eObdobieDo.DateValue.Year)
+        Me.eObdobieOd.DateValue = DateSerial(Me.eObdobieDo.DateValue.Year, Me.eObdobieDo.DateValue.Month, 1)
     End Sub
 
     Private Sub cmdObdPred_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdObdPred.Click
@@ -501,8 +499,8 @@ Partial Public Class frmDochZamFilter2
             Dim dat As Date = Me.eObdobieOd.DateValue
             If dat > Date.MinValue Then
                 dat = DateAdd(DateInterval.Month, 1, dat)
-                Me.eObdobieOd.DateValue = CDate("1." & dat.Month & "." & dat.Year)
-                Me.eObdobieDo.DateValue = CDate(Date.DaysInMonth(dat.Year, dat.Month) & "." & dat.Month & "." & dat.Year)
+                Me.eObdobieOd.DateValue = DateSerial(dat.Year, dat.Month, 1)
+                Me.eObdobieDo.DateValue = DateSerial(dat.Year, dat.Month, Date.DaysInMonth(dat.Year, dat.Month))
                 Me.NacitajZamestnancov()
             End If
         End If
