@@ -308,8 +308,8 @@ Public Class frmDochZamFilterZak
 
 
     Private Sub cmdObdAkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAkt.Click
-        eObdobieOd.DateValue = CDate("1." & Date.Today.Month & "." & Date.Today.Year)
-        eObdobieDo.DateValue = CDate(CStr(System.DateTime.DaysInMonth(Date.Today.Year, Date.Today.Month)) + "." + CStr(Date.Today.Month) + "." + CStr(Date.Today.Year))
+        eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+        eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, System.DateTime.DaysInMonth(Date.Today.Year, Date.Today.Month))
     End Sub
 
     Private Sub cmdObdAktInt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAktInt.Click
@@ -321,7 +321,7 @@ Public Class frmDochZamFilterZak
         ' range covers the whole previous month. Example: on the 1st of month 4 the range is the
         ' 1st to 31st of month 3.
         eObdobieDo.DateValue = DateAdd(DateInterval.Day, -1, Date.Today)
-        eObdobieOd.DateValue = CDate("1." & eObdobieDo.DateValue.Month & "." & eObdobieDo.DateValue.Year)
+        eObdobieOd.DateValue = DateSerial(eObdobieDo.DateValue.Year, eObdobieDo.DateValue.Month, 1)
     End Sub
 
     ''' <summary>
@@ -348,8 +348,8 @@ Public Class frmDochZamFilterZak
                 ' DateAdd clamps the day to the target month: day 31 of month 1 plus one month
                 ' lands on the last day of month 2, so no month is skipped.
                 xtime1 = DateAdd(DateInterval.Month, 1, xtime1)
-                eObdobieOd.DateValue = CDate("1." & xtime1.Month & "." & xtime1.Year)
-                eObdobieDo.DateValue = CDate(CStr(System.DateTime.DaysInMonth(xtime1.Year, xtime1.Month)) + "." + CStr(xtime1.Month) + "." + CStr(xtime1.Year))
+                eObdobieOd.DateValue = DateSerial(xtime1.Year, xtime1.Month, 1)
+                eObdobieDo.DateValue = DateSerial(xtime1.Year, xtime1.Month, System.DateTime.DaysInMonth(xtime1.Year, xtime1.Month))
             End If
         End If
 
