@@ -117,10 +117,9 @@ Public Class frmKorekcieOdpr
         ' February it is day 1 to day 29.
         If DatumOd = Date.MinValue Then
             'nastav Obdobie na aktualny rok, mesiac od 1.dna do poslednoho dna
-            Me.eObdobieOd.DateValue = CDate("1." & System.DateTime.Today.Month & "." & System.DateTime.Today.Year)
-            Me.eObdobieDo.DateValue = CStr(System.DateTime.DaysInMonth _
-                                          (System.DateTime.Today.Year, System.DateTime.Today.Month)) _
-                                                  & "." & CStr(System.DateTime.Today.Month) & "." & CStr(System.DateTime.Today.Year)
+            Me.eObdobieOd.DateValue = DateSerial(System.DateTime.Today.Year, System.DateTime.Today.Month, 1)
+            Me.eObdobieDo.DateValue = DateSerial(System.DateTime.Today.Year, System.DateTime.Today.Month, System.DateTime.DaysInMonth _
+                                          (System.DateTime.Today.Year, System.DateTime.Today.Month))
 
         Else
             Me.eObdobieOd.DateValue = DatumOd
