@@ -89,11 +89,10 @@ Partial Public Class frmKorekciePrer
         Dim mOrg As New OrgStrukt
 
         ' Without a period from the caller, the filter covers the current month, from day 1 to
-        ' DaysInMonth (for example 1 to 30 in a 30-day month). The strings are in day.month.year
-        ' order and rely on the current culture reading dates that way.
+        ' DaysInMonth (for example 1 to 30 in a 30-day month).
         If DatumOd = Nothing Then
-            eObdobieOd.DateValue = "1." & DateTime.Today.Month & "." & DateTime.Today.Year
-            eObdobieDo.DateValue = Date.DaysInMonth(DateTime.Today.Year, DateTime.Today.Month) & "." & DateTime.Today.Month & "." & DateTime.Today.Year
+            eObdobieOd.DateValue = DateSerial(DateTime.Today.Year, DateTime.Today.Month, 1)
+            eObdobieDo.DateValue = DateSerial(DateTime.Today.Year, DateTime.Today.Month, Date.DaysInMonth(DateTime.Today.Year, DateTime.Today.Month))
         Else
             eObdobieOd.DateValue = DatumOd
             eObdobieDo.DateValue = DatumDo
