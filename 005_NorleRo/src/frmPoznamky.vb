@@ -40,17 +40,11 @@ Partial Public Class frmPoznamky
         ' The filter covers the whole month of Datum, or of today when Datum is unset. For
         ' example, February of a leap year gives the 1st to the 29th.
         If Datum > Date.MinValue Then
-            ' The text is built as day.month.year, so CDate relies on the current culture reading
-            ' the day first.
-            Me.eObdobieOd.DateValue = CDate("1." & Datum.Month & "." & Datum.Year)
-            Me.eObdobieDo.DateValue = CDate(Date.DaysInMonth(Datum.Year, Datum.Month) _
-            & "." & Datum.Month & "." & Datum.Year)
+            Me.eObdobieOd.DateValue = DateSerial(Datum.Year, Datum.Month, 1)
+            Me.eObdobieDo.DateValue = DateSerial(Datum.Year, Datum.Month, Date.DaysInMonth(Datum.Year, Datum.Month))
         Else
-            ' A string is assigned to DateValue here and converted implicitly, with the same
-            ' day-first parsing.
-            Me.eObdobieOd.DateValue = "1." & Date.Today.Month & "." & Date.Today.Year
-            Me.eObdobieDo.DateValue = Date.DaysInMonth(Date.Today.Year, Date.Today.Month) _
-            & "." & Date.Today.Month & "." & Date.Today.Year
+            Me.eObdobieOd.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, 1)
+            Me.eObdobieDo.DateValue = DateSerial(Date.Today.Year, Date.Today.Month, Date.DaysInMonth(Date.Today.Year, Date.Today.Month))
         End If
 
 
