@@ -121,16 +121,14 @@ Public Class frmVstupPrerusenia
             If ZaObdobieOd > System.DateTime.MinValue Then
                 eObdobieOd.DateValue = ZaObdobieOd
             Else
-                ' The first day is built as text "1.<month>.<year>" and converted with CType. For
-                ' a 30-day month, the end-of-month line below gives day 30. Both conversions
-                ' depend on the current culture reading the day.month.year order.
-                eObdobieOd.DateValue = CType("1." & System.DateTime.Today.Month & "." & System.DateTime.Today.Year, Date)
+                ' For a 30-day month, the end-of-month line below gives day 30.
+                eObdobieOd.DateValue = DateSerial(System.DateTime.Today.Year, System.DateTime.Today.Month, 1)
             End If
 
             If ZaObdobieDo > System.DateTime.MinValue Then
                 eObdobieDo.DateValue = ZaObdobieDo
             Else
-                eObdobieDo.DateValue = CType(System.DateTime.DaysInMonth(System.DateTime.Today.Year, System.DateTime.Today.Month) & "." & System.DateTime.Today.Month & "." & System.DateTime.Today.Year, Date)
+                eObdobieDo.DateValue = DateSerial(System.DateTime.Today.Year, System.DateTime.Today.Month, System.DateTime.DaysInMonth(System.DateTime.Today.Year, System.DateTime.Today.Month))
             End If
 
         Else
@@ -1483,6 +1481,7 @@ Public Class frmVstupPrerusenia
                         FrmTransRollBack()
                         Cursor.Current = Cursors.Default
                     End If
+                    frm.Dispose()
                     pokracuj = False
                 End If
             End If
@@ -1935,13 +1934,12 @@ Public Class frmVstupPrerusenia
     End Sub
 
     Private Sub cmdObdAkt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdAkt.Click
-        eObdobieOd.DateValue = CType("1." & System.DateTime.Today.Month & "." & System.DateTime.Today.Year, Date)
-        eObdobieDo.DateValue = CType(System.DateTime.DaysInMonth(System.DateTime.Today.Year, System.DateTime.Today.Month) & "." & System.DateTime.Today.Month & "." & System.DateTime.Today.Year, Date)
+        eObdobieOd.DateValue = DateSerial(System.DateTime.Today.Year, System.DateTime.Today.Month, 1)
+        eObdobieDo.DateValue = DateSerial(System.DateTime.Today.Year, System.DateTime.Today.Month, System.DateTime.DaysInMonth(System.DateTime.Today.Year, System.DateTime.Today.Month))
     End Sub
 
     ''' <summary>
-    ''' Moves the period to the whole next month. Like the startup default, it builds the dates as
-    ''' culture-dependent text.
+    ''' Moves the period to the whole next month.
     ''' </summary>
     Private Sub cmdObdDalsi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdDalsi.Click
         Dim D As DateTime
@@ -1949,8 +1947,8 @@ Public Class frmVstupPrerusenia
         D = eObdobieOd.DateValue
         If D > System.DateTime.MinValue Then
             D = DateAdd(DateInterval.Month, 1, D)
-            eObdobieOd.DateValue = CType("1." & D.Month & "." & D.Year, Date)
-            eObdobieDo.DateValue = CType(System.DateTime.DaysInMonth(D.Year, D.Month) & "." & D.Month & "." & D.Year, Date)
+            eObdobieOd.DateValue = DateSerial(D.Year, D.Month, 1)
+            eObdobieDo.DateValue = DateSerial(D.Year, D.Month, System.DateTime.DaysInMonth(D.Year, D.Month))
         End If
     End Sub
 
