@@ -432,13 +432,15 @@ Public Class frmOSObjednavky
     End Function
 
 
+    Private Shared ReadOnly mBrushRiadok As New System.Drawing.SolidBrush(System.Drawing.Color.White)
     Private Function FormatujRiadok(ByRef CelyObjekt As Object, ByRef o As Object, ByRef BrushF As System.Drawing.Brush, ByRef brushB As System.Drawing.Brush, ByVal MappingName As String, ByVal bounds As System.Drawing.Rectangle) As String
 
         ' Only rows with a FarbaRGB value get a background brush. FromArgb takes the stored
         ' integer as a full ARGB value. Rows with null keep brushB unchanged.
         If CelyObjekt.ITEM("FarbaRGB") IsNot System.DBNull.Value Then
             Dim farba As Integer = CelyObjekt.ITEM("FarbaRGB")
-            brushB = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(farba))
+            mBrushRiadok.Color = System.Drawing.Color.FromArgb(farba)
+            brushB = mBrushRiadok
         End If
     End Function
 
@@ -1138,10 +1140,8 @@ Public Class frmOSObjednavky
     End Sub
 
     Private Sub cmdAktM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdAktM.Click
-        ' The day.month.year string is converted to Date using the current culture, so this relies
-        ' on day-first dot-separated parsing.
-        eDatumOd.DateValue = "1." & DateTime.Today.Month & "." & DateTime.Today.Year
-        eDatumDo.DateValue = DateTime.DaysInMonth(DateTime.Today.Year, DateTime.Today.Month) & "." & DateTime.Today.Month & "." & DateTime.Today.Year
+        eDatumOd.DateValue = DateSerial(DateTime.Today.Year, DateTime.Today.Month, 1)
+        eDatumDo.DateValue = DateSerial(DateTime.Today.Year, DateTime.Today.Month, DateTime.DaysInMonth(DateTime.Today.Year, DateTime.Today.Month))
     End Sub
 
     Private Sub cmdNaslM_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdNaslM.Click
@@ -1149,8 +1149,8 @@ Public Class frmOSObjednavky
             Dim D As Date = eDatumOd.DateValue
             If D > Date.MinValue Then
                 D = DateAdd(DateInterval.Month, 1, D)
-                eDatumOd.DateValue = "1." & D.Month & "." & D.Year
-                eDatumDo.DateValue = DateTime.DaysInMonth(D.Year, D.Month) & "." & D.Month & "." & D.Year
+                eDatumOd.DateValue = DateSerial(D.Year, D.Month, 1)
+                eDatumDo.DateValue = DateSerial(D.Year, D.Month, DateTime.DaysInMonth(D.Year, D.Month))
             End If
         End If
     End Sub
