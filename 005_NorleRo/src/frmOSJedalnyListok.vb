@@ -231,12 +231,14 @@ Public Class frmOSJedalnyListok
     colstyles.Add(clm)
   End Sub
 
+    Private Shared ReadOnly mBrushRiadok As New SolidBrush(Color.White)
     Private Function FormatujRiadok(ByRef CelyObjekt As Object, ByRef o As Object, ByRef BrushF As Drawing.Brush, ByRef brushB As System.Drawing.Brush, ByVal MappingName As String, ByVal bounds As Rectangle) As String
         Dim farba As Integer
         ' FarbaRGB is not a grid column, but it must be in the loaded table. It colours every cell
         ' of the row, as a packed ARGB integer.
         farba = CelyObjekt.ITEM("FarbaRGB")
-        brushB = New SolidBrush(Color.FromArgb(farba))
+        mBrushRiadok.Color = Color.FromArgb(farba)
+        brushB = mBrushRiadok
     End Function
 
     Private Function FormatujObj(ByRef CelyObjekt As Object, ByRef o As Object, ByRef imgIndex As Integer) As String
