@@ -417,6 +417,7 @@ Public Class frmOSVydaje
         End If
     End Function
 
+    Private Shared ReadOnly mBrushRiadok As New SolidBrush(Color.White)
     ''' <summary>
     ''' Every styled column of both main grids uses this, so each row of mTableM and mTableM2 must
     ''' carry FarbaRGB. The value is taken as a full 32-bit ARGB integer, so the alpha byte comes
@@ -425,7 +426,8 @@ Public Class frmOSVydaje
     Private Function FormatujRiadok(ByRef CelyObjekt As Object, ByRef o As Object, ByRef BrushF As Brush, ByRef brushB As Brush, ByVal MappingName As String, ByVal bounds As Rectangle) As String
         Dim OZammer As Integer = CelyObjekt.Item("FarbaRGB")
 
-        brushB = New SolidBrush(Color.FromArgb(OZammer))
+        mBrushRiadok.Color = Color.FromArgb(OZammer)
+        brushB = mBrushRiadok
 
 
     End Function
