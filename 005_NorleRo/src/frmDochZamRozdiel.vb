@@ -152,9 +152,9 @@ Public Class frmDochZamRozdiel
             ' Concatenating with "" turns DBNull into an empty string before parsing.
             Dim S As String = CelyObjekt.ITEM("Odprac") & ""
             If HMTime.StringToSek(CelyObjekt.ITEM("OdpracKor") & "") > HMTime.StringToSek(S) Then
-                BrushF = New System.Drawing.SolidBrush(System.Drawing.Color.Green)
+                BrushF = System.Drawing.Brushes.Green
             Else
-                BrushF = New System.Drawing.SolidBrush(System.Drawing.Color.Black)
+                BrushF = System.Drawing.Brushes.Black
             End If
         End If
     End Function
@@ -182,7 +182,7 @@ Public Class frmDochZamRozdiel
     Private Function FormatujFarbaNadcas(ByRef CelyObjekt As Object, ByRef o As Object, ByRef BrushF As System.Drawing.Brush, ByRef brushB As System.Drawing.Brush, ByVal MappingName As String, ByVal bounds As System.Drawing.Rectangle) As String
         If MappingName = "Nadcas" Then
             If CelyObjekt.ITEM("Nadcas") & "" = "1" Then
-                brushB = New System.Drawing.SolidBrush(System.Drawing.Color.LightGreen)
+                brushB = System.Drawing.Brushes.LightGreen
             End If
         End If
     End Function
