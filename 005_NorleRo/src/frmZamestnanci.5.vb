@@ -214,7 +214,7 @@ Partial Public Class frmZamestnanci
         Dim AutDoch As Object
         AutDoch = CelyObjekt.ITEM("AutDoplnanie")
         If AutDoch IsNot DBNull.Value AndAlso AutDoch <> "0" Then
-            brushB = New SolidBrush(Color.LightGreen)
+            brushB = Brushes.LightGreen
         End If
     End Function
 
