@@ -125,6 +125,7 @@ Public Class frmDochZamIP5
         Dim RozdSize = mFormGFX.MeasureString(Akt, mFontN, Size)
         Dim xac As Int32 = (fSpolu - RozdSize.Width) \ 2
         mFormGFX.DrawString(Akt, mFontN, oFill, xac + x, y + 2)
+        oFill.Dispose()
         y = y + mFontN.Height + mMedzY
         Size.Height = mFontHeight
         '*****************************************************************************************
@@ -370,6 +371,7 @@ Public Class frmDochZamIP5
         If SPAINPP = True Then
             mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
         End If
+        oFillGrey.Dispose()
         mFormGFX.FillRectangle(FarbaB, stlpce(j).SurX, y, stlpce(j).Sirka, mFontHeight + 2 * mBOkr)
         rSirka = mFormGFX.MeasureString(RozdielSum, stlpce(j).Font)
         i = stlpce(j).SurX + stlpce(j).Sirka - rSirka.Width \ 1
@@ -649,6 +651,7 @@ Public Class frmDochZamIP5
         Size = mFormGFX.MeasureString(mCMZ, mFontN, RozdSize)
         Dim oFill As Brush = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.FarbaIPpis))
         mFormGFX.DrawString(mCMZ, mFontN, oFill, (RozdSize.Width - Size.Width) \ 2, 15)
+        oFill.Dispose()
 
         ' ykor is the name height plus 30. ZobrazDoch uses it only as an offset when centering the
         ' tables vertically.
