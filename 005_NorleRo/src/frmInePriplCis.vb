@@ -939,7 +939,7 @@ Public Class frmInePriplCis
         ' still matches these mixed-case literals. The result is passed back through Zobrazit.
         Select Case Col.ToUpper
             Case "InePriplKod", "InePriplText", "InePriplPozn"
-                Zobrazit = False
+                Zobrazit = True
             Case Else
                 Zobrazit = True
         End Select
