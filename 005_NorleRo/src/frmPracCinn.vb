@@ -356,6 +356,7 @@ Public Class frmPracCinn
         ' OnBeforeOpravit.
         If Not FrmTransCommit() Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
