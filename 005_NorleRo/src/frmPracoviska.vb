@@ -363,6 +363,7 @@ Public Class frmPracoviska
         ' ID. Its index may have moved.
         If Not FrmTransCommit() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
