@@ -761,13 +761,15 @@ Partial Public Class frmPritomnost
     End Function
 
 
+    Private Shared ReadOnly mBrushSkup As New System.Drawing.SolidBrush(System.Drawing.Color.White)
     Private Function FormatujColorSkup(ByRef CelyObjekt As Object, ByRef o As Object, ByRef BrushF As System.Drawing.Brush, ByRef brushB As System.Drawing.Brush, ByVal MappingName As String, ByVal bounds As System.Drawing.Rectangle) As String
         Dim s As String = CStr(CelyObjekt.ITEM("FarbaPoz"))
 
         ' FarbaPoz holds a colour as an ARGB integer. A non-numeric or empty value leaves the
         ' background unchanged.
         If s <> "" AndAlso IsNumeric(s) Then
-            brushB = New SolidBrush(Color.FromArgb(CInt(s)))
+            mBrushSkup.Color = Color.FromArgb(CInt(s))
+            brushB = mBrushSkup
         End If
     End Function
 
@@ -1219,7 +1221,7 @@ Partial Public Class frmPritomnost
                     str = riadok("Prichod") & ""
                     e.Graphics.DrawString(str, mFontUdajov, Brushes.Black, mXpalc(4) + mPosuvVpravo, startLinky)
 
-                    str = riadok("Odchod")
+                    str = riadok("Odchod") & ""
                     ' Same rule as FormatujCD: a 23:59 departure (86340 s) with no arrival and
                     ' PNP "2" prints as empty. Keep the two in sync.
                     If riadok("Prichod") & "" = "" And HMTime.StringToSek(riadok("Odchod") & "") = 86340 And riadok("PNP") & "" = "2" Then str = ""
@@ -1691,8 +1693,8 @@ Partial Public Class frmPritomnost
         Dim ObdobieDo As Date
 
         ' Defaultne datum
-        ObdobieOd = CDate("1." & System.DateTime.Today.Month & "." & System.DateTime.Today.Year)
-        ObdobieDo = CDate(System.DateTime.DaysInMonth(System.DateTime.Today.Year, System.DateTime.Today.Month) & "." & System.DateTime.Today.Month & "." & System.DateTime.Today.Year)
+        ObdobieOd = DateSerial(System.DateTime.Today.Year, System.DateTime.Today.Month, 1)
+        ObdobieDo = DateSerial(System.DateTime.Today.Year, System.DateTime.Today.Month, System.DateTime.DaysInMonth(System.DateTime.Today.Year, System.DateTime.Today.Month))
         Dim Cas As Date
 
         Dim ZoznamOrg As DataTable
