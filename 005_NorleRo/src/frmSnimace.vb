@@ -350,6 +350,7 @@ Public Class frmSnimace
         ' fails the form stays as it is.
         If Not FrmTransCommit() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
         Call MyCisAndControlRefresh()
