@@ -288,7 +288,7 @@ Public Class frmPSAutomod
             Exit Function
         End If
         ' Codes 0 to 8 map to access methods; any other value shows "Nedefinované".
-        Select Case CStr(o)
+        Select Case o & ""
             Case "0"
                 FormatujPristup = "Karta"
             Case "1"
@@ -594,6 +594,7 @@ Public Class frmPSAutomod
         'Commit transaction
         If Not FrmTransCommit() Then
             Cursor.Current = Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
         MyCisAndControlRefresh()
@@ -1082,6 +1083,7 @@ Public Class frmPSAutomod
             NastavTlacidlagridPasmaEDIT()
             gridPasma.GridFocus()
         End If
+        frm.Dispose()
         frm = Nothing
     End Sub
 
@@ -1207,6 +1209,7 @@ Public Class frmPSAutomod
                 gridPasma.GridFocus()
             End If
         End If
+        frm.Dispose()
         frm = Nothing
     End Sub
 
