@@ -711,6 +711,7 @@ Public Class frmPreruseniaA
         ' grid is not refreshed.
         If Not FrmTransCommit() Then
             System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
+            pokracuj = False
             Exit Sub
         End If
 
