@@ -74,6 +74,32 @@ Public Class SkupinyPracoviskaTests
         End Try
     End Sub
 
+    ' A group copied to a new code leaves the employees of the original group where they are.
+    <Fact>
+    Public Sub Skupiny_KopiaNepresunieZamestnancovPovodnejSkupiny()
+        Sql(mGl, "DELETE FROM dsSkupina WHERE KodSkup LIKE 'T18%'")
+        Sql(mGl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T18Z'")
+        Sql(mGl, "INSERT INTO dsSkupina (KodSkup, NazovSkup, PoznamkaSkup) VALUES ('T18G', 'Ranná', '-256|')")
+        Sql(mGl, "INSERT INTO dsZamestnanec (OsCislo, Priezvisko, Meno, KodSkup, DatNastup, AktivnyAN, SledNadcasAN, Tolerancia, AutDoplnanie, DovolenkaNarok, DovolenkaNarokMinRok) VALUES ('T18Z', 'Skupinová', 'Eva', 'T18G', '2020-01-01', 1, 0, 0, '0', 25, 0)")
+        Dim f As New frmSkupiny With {.ModFormulara = Mod_, .WhereString = "KodSkup LIKE 'T18%'"}
+        Try
+            Assert.True(f.Init("", "", False))
+            Dim grid = CType(Pole(f, "netBrowseDetail1"), ControlLib.netBrowseDet)
+            grid.VlozitKopiouClick()
+            CType(Pole(f, "eKodSkup"), ControlLib.netEditBox).tbText = "T18H"
+            Potvrd(grid)
+            Assert.Empty(mSpravy)
+            Assert.Equal("Ranná", Hodnota("SELECT NazovSkup FROM dsSkupina WHERE KodSkup = 'T18H'"))
+            Assert.Equal("T18G", Hodnota("SELECT KodSkup FROM dsZamestnanec WHERE OsCislo = 'T18Z'"))
+        Finally
+            mZatvor.Stop()
+            f.Dispose()
+            Sql(mGl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T18Z'")
+            Sql(mGl, "DELETE FROM dsSkupina WHERE KodSkup LIKE 'T18%'")
+            mGl.CloseDBConnection()
+        End Try
+    End Sub
+
     ' The list opens with rows, and after a workplace is saved it loads again, each row with its
     ' KodNazov (PracoviskoOp.SQLop).
     <Fact>
