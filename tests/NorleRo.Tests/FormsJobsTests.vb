@@ -41,6 +41,29 @@ Public Class FormsJobsTests
         End Try
     End Sub
 
+    ' Denná prítomnosť > Štatistika: units added in list mode, then single-unit mode confirmed with one
+    ' unit: the dialog hands back that unit alone.
+    <Fact>
+    Public Sub PritomnostStat_JedenUtvarPoZozname_LenTenUtvar()
+        Dim gl = Start()
+        Dim zoznam As New DataTable
+        zoznam.Columns.Add("KodOrg")
+        zoznam.Columns.Add("NazovOrg")
+        zoznam.Rows.Add("01", "Výroba")
+        zoznam.Rows.Add("02", "Sklad")
+        Dim f As New frmPritomnostStat With {.ObdobieOd = New Date(2026, 3, 2), .ObdobieDo = New Date(2026, 3, 6), .TableZoznam = zoznam}
+        Try
+            f.Init()
+            CType(Pole(f, "opJeden"), Windows.Forms.RadioButton).Checked = True
+            CType(Pole(f, "eOrg"), ControlLib.netEditBox).tbText = "03"
+            GetType(AfrmOkZrusit).GetMethod("cmdPotvrd_Click", Skryte).Invoke(f, {Nothing, EventArgs.Empty})
+            Assert.Equal({"03"}, f.TableZoznam.Rows.Cast(Of DataRow).Select(Function(r) r("KodOrg") & ""))
+        Finally
+            f.Dispose()
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
     ' Evidencia > Mzdové formy / Druhy nadčasov: each list shows the dsParam codes of its own prefix
     ' without it, and the pick hands the code back as the employee form's box holds it.
     <Fact>
