@@ -64,6 +64,34 @@ Public Class FormsJobsTests
         End Try
     End Sub
 
+    ' Prístupový systém > Prerušenia: the punches of a holiday are all marked with their weekday and
+    ' the holiday, also after the list is loaded again.
+    <Fact>
+    Public Sub PSVstupPrerusenia_VsetkyZaznamySviatkuOznacene()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        Dim den As New Date(2031, 5, 1)
+        Sql(gl, "DELETE FROM psVstupPS WHERE OsCislo = 'T-SV'")
+        Sql(gl, "DELETE FROM dsSviatok WHERE DatumSv = @p0", den)
+        Sql(gl, "INSERT INTO dsSviatok (DatumSv, NazovSv) VALUES (@p0, 'Sviatok práce')", den)
+        For Each cas In {8, 16}
+            Sql(gl, "INSERT INTO psVstupPS (OsCislo, VstupDat, VstupCas) VALUES ('T-SV', @p0, @p1)", den, New Date(1899, 12, 30, cas, 0, 0))
+        Next
+        Dim f As New frmPSVstupPrerusenia With {.ZaObdobie = True, .ZaObdobieOd = den, .ZaObdobieDo = den}
+        Dim oznacenie = Function() String.Join(",", CType(Pole(f, "mTableM"), DataTable).Select("OsCislo = 'T-SV'").Select(Function(r) r("Den") & "/" & r("Sviatok")))
+        Try
+            Assert.True(f.Init())
+            Assert.Equal("Št/1,Št/1", oznacenie())
+            GetType(frmPSVstupPrerusenia).GetMethod("MyCisAndControlRefresh", Skryte).Invoke(f, {""})
+            Assert.Equal("Št/1,Št/1", oznacenie())
+        Finally
+            f.Dispose()
+            Sql(gl, "DELETE FROM psVstupPS WHERE OsCislo = 'T-SV'")
+            Sql(gl, "DELETE FROM dsSviatok WHERE DatumSv = @p0", den)
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
     ' Evidencia > Mzdové formy / Druhy nadčasov: each list shows the dsParam codes of its own prefix
     ' without it, and the pick hands the code back as the employee form's box holds it.
     <Fact>
