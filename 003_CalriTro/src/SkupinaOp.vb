@@ -61,8 +61,8 @@ Public Class SkupinaOp
     End Function
 
     ''' <summary>
-    ''' Returns 0 when nothing changed, -1 when the row no longer exists, and -2 when the name,
-    ''' colour or note differs. The stored row is split as CreateCisObj splits it, the form's
+    ''' Returns 0 when nothing changed, -1 when the name, colour or note differs, and -2 when the
+    ''' row no longer exists. The stored row is split as CreateCisObj splits it, the form's
     ''' object having come from CreateCisObj too.
     ''' </summary>
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
@@ -81,11 +81,11 @@ Public Class SkupinaOp
             rd = cmd.ExecuteReader
             If rd.Read Then
                 Dim ulozena As Skupina = CreateCisObj(rd)
-                If ulozena.NazovSkup <> obj.NazovSkup Then Res = -2
-                If ulozena.FarbaSkup <> obj.FarbaSkup Then Res = -2
-                If ulozena.PoznamkaSkup <> obj.PoznamkaSkup Then Res = -2
+                If ulozena.NazovSkup <> obj.NazovSkup Then Res = -1
+                If ulozena.FarbaSkup <> obj.FarbaSkup Then Res = -1
+                If ulozena.PoznamkaSkup <> obj.PoznamkaSkup Then Res = -1
             Else
-                Res = -1
+                Res = -2
             End If
             rd.Close
             cmd = Nothing

@@ -1000,8 +1000,8 @@ Public Class frmSkupiny
 
         If iG <> -999 Then
 
-            ' The results of ChangedObject are 0 for unchanged, -1 for deleted and -2 for changed
-            ' by someone else, as the case comments say. Only the unchanged case continues into
+            ' The results of ChangedObject are 0 for unchanged, -1 for changed and -2 for deleted
+            ' by someone else, as messages 111 and 112 say. Only the unchanged case continues into
             ' editing with the lock held.
             Select Case iG
                 Case 0

@@ -40,8 +40,8 @@ Public Class SkupinyPracoviskaTests
     End Sub
 
     ' An unchanged group ("colour|note" stored, split in the form) opens for editing and keeps its
-    ' colour; a group changed meanwhile reads as changed (-2, message 112), a deleted one as deleted
-    ' (-1, message 111).
+    ' colour; a group changed meanwhile reads as changed (-1, message 111), a deleted one as deleted
+    ' (-2, message 112).
     <Fact>
     Public Sub Skupiny_OpravaNezmenenejSkupinyAZmenenaAZmazana()
         Sql(mGl, "DELETE FROM dsSkupina WHERE KodSkup = 'T18G'")
@@ -63,9 +63,9 @@ Public Class SkupinyPracoviskaTests
 
             Dim skup = op.CreateCisObj(op.cisDataTable.Rows(0))
             Sql(mGl, "UPDATE dsSkupina SET PoznamkaSkup = '-256|iná' WHERE KodSkup = 'T18G'")
-            Assert.Equal(-2, op.ChangedObject(skup))
-            Sql(mGl, "DELETE FROM dsSkupina WHERE KodSkup = 'T18G'")
             Assert.Equal(-1, op.ChangedObject(skup))
+            Sql(mGl, "DELETE FROM dsSkupina WHERE KodSkup = 'T18G'")
+            Assert.Equal(-2, op.ChangedObject(skup))
         Finally
             mZatvor.Stop()
             f.Dispose()
