@@ -79,21 +79,29 @@ Public Class SluzbaTests
         Assert.StartsWith(Now.ToString("dd.MM.yyyy "), pamat(Array.IndexOf(pamat, "[TIMEDATE]") + 1))
     End Sub
 
-    <Fact>
-    Public Sub PrechodCasovaca_MasterPatPolozkovyZaznamZapiseAccessAHeadZPrvejPolozky()
-        ' A Master terminal's pass of five items ("010203" packs master 01, access 02, head 03); with
-        ' EvidDochMaster 1 the punch is stored with the access and head it names.
-        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-mstr-" & Guid.NewGuid.ToString("N"))
+    ' Master terminal 01 in a folder of its own (d) whose memory holds one pass line; EvidDochMaster 1
+    ' stores the punch with the access and head that the line names.
+    Private Function MasterTerminal(prechod As String, ByRef d As String) As CXMLINI
+        d = Path.Combine(Path.GetTempPath(), "zaltazo-mstr-" & Guid.NewGuid.ToString("N"))
         Dim phantomM As String = Path.Combine(d, "PhantomMaster")
         Directory.CreateDirectory(phantomM)
         File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Fantom.dll"), Path.Combine(phantomM, "Fantom.dll"))
         File.WriteAllLines(Path.Combine(d, "ZoznamTermM.dat"), {"01|1|IP|9600|3001|127.0.0.1|1|1|Brána|001|"})
         File.WriteAllLines(Path.Combine(phantomM, "citaj01.cmd"), {"CLOCK = 01", "ReadTransactions trans.rep", "ExitPhantom"})
-        File.WriteAllLines(Path.Combine(phantomM, "Terminal01.txt"), {"[TRANS]", "010203 55443322 15.12.2026 08:30:00 type=pass"})
+        File.WriteAllLines(Path.Combine(phantomM, "Terminal01.txt"), {"[TRANS]", prechod})
         Dim x As New CXMLINI(Path.Combine(d, "ZaltaZo.xml"))
         x.SaveSetting("trans", "ComApp", "D")
         x.SaveSetting("upload", "CardNum", "8")
         x.SaveSetting("general", "EvidDochMaster", "1")
+        Return x
+    End Function
+
+    <Fact>
+    Public Sub PrechodCasovaca_MasterPatPolozkovyZaznamZapiseAccessAHeadZPrvejPolozky()
+        ' A Master terminal's pass of five items ("010203" packs master 01, access 02, head 03); with
+        ' EvidDochMaster 1 the punch is stored with the access and head it names.
+        Dim d As String = Nothing
+        Dim x As CXMLINI = MasterTerminal("010203 55443322 15.12.2026 08:30:00 type=pass", d)
         Using c As SqlClient.SqlConnection = PrenosTests.Pripoj()
             PrenosTests.Sql(c, "DELETE FROM dsVstup WHERE KartaZam = '55443322'")
             PrenosTests.Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T9002'")
@@ -112,18 +120,9 @@ Public Class SluzbaTests
     Public Sub PrechodCasovaca_DeleteLastCezHodinuNechaZaznamInehoAccessAHead()
         ' DeleteLast 5 and a Master pass at 08:02: the window reaches back to 07:57 of the previous
         ' hour. The card's 07:59 reading on the same master's other access and head stays.
-        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-dl-" & Guid.NewGuid.ToString("N"))
-        Dim phantomM As String = Path.Combine(d, "PhantomMaster")
-        Directory.CreateDirectory(phantomM)
-        File.Copy(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Fantom.dll"), Path.Combine(phantomM, "Fantom.dll"))
-        File.WriteAllLines(Path.Combine(d, "ZoznamTermM.dat"), {"01|1|IP|9600|3001|127.0.0.1|1|1|Brána|001|"})
-        File.WriteAllLines(Path.Combine(phantomM, "citaj01.cmd"), {"CLOCK = 01", "ReadTransactions trans.rep", "ExitPhantom"})
-        File.WriteAllLines(Path.Combine(phantomM, "Terminal01.txt"), {"[TRANS]", "010203 55443322 15.12.2026 08:02:00 type=pass"})
-        Dim x As New CXMLINI(Path.Combine(d, "ZaltaZo.xml"))
-        x.SaveSetting("trans", "ComApp", "D")
+        Dim d As String = Nothing
+        Dim x As CXMLINI = MasterTerminal("010203 55443322 15.12.2026 08:02:00 type=pass", d)
         x.SaveSetting("trans", "DeleteLast", "5")
-        x.SaveSetting("upload", "CardNum", "8")
-        x.SaveSetting("general", "EvidDochMaster", "1")
         Using c As SqlClient.SqlConnection = PrenosTests.Pripoj()
             PrenosTests.Sql(c, "DELETE FROM dsVstup WHERE KartaZam = '55443322'")
             PrenosTests.Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T9002'")
