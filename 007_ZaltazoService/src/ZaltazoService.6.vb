@@ -222,8 +222,8 @@ Partial Public Class ZaltazoService
                 cstemp = IO.Path.GetDirectoryName(nazovTranRepSuboru) & "\" & IO.Path.GetFileNameWithoutExtension(nazovTranRepSuboru) & "tmpIC.rep"
                 If File.Exists(cstemp) Then
                     Try
-                        Dim oSW As New IO.StreamWriter(cstemp, True)
-                        Dim oSR1 As New IO.StreamReader(nazovTranRepSuboru)
+                        Using oSW As New IO.StreamWriter(cstemp, True)
+                        Using oSR1 As New IO.StreamReader(nazovTranRepSuboru)
                         Dim tempTextLine As String
                         While oSR1.Peek >= 0
                             tempTextLine = oSR1.ReadLine
@@ -231,6 +231,8 @@ Partial Public Class ZaltazoService
                         End While
                         oSR1.Close()
                         oSW.Close()
+                        End Using
+                        End Using
                         File.Delete(nazovTranRepSuboru)
                     Catch ex As Exception
                         ZapisLogFile("#err(db1xA)# " & ex.Message, False, EventLogEntryType.Error, "")
@@ -290,7 +292,7 @@ Partial Public Class ZaltazoService
                 Dim ret = ZalohaPreruseni(TypTerminalu, nazovTranRepSuboru, TypZalohy, "")
 
                 If Not ret Then
-                    DownloadBackup1X = ret
+                    DownloadBackup1X = eVysledok.chybaIna
                     Exit Function
                 End If
             End If
