@@ -109,6 +109,8 @@ Partial Public Class ZaltazoService
 
         Catch ex As Exception
             ZapisLogFile("#err(trpc)# " & ex.Message, False, EventLogEntryType.Error, "")
+            If Not SR Is Nothing Then SR.Close()
+            If Not SW Is Nothing Then SW.Close()
             Return -5
         End Try
         Return 0
@@ -182,14 +184,13 @@ Partial Public Class ZaltazoService
                                     ' The date is the fourth space-separated field for Timeprox
                                     ' lines and the fifth for Master lines. Split counts every
                                     ' single space, so doubled spaces shift the fields. A line
-                                    ' with too few fields throws, which ends the whole backup with
-                                    ' False.
-                                    If Not TransJeDatum(Trim(suradnice(3)), datum, False) Then
+                                    ' with too few fields goes only to the main backup.
+                                    If suradnice.Length < 4 OrElse Not TransJeDatum(Trim(suradnice(3)), datum, False) Then
                                         VypisDenTest = False
                                     End If
                                     SubZaloha = VratAdresarLomitko(gParamXMLConfig.DirBackupDay) & "Backup"
                                 ElseIf TypTerminalu = eTypTerminalu.eMaster Then
-                                    If Not TransJeDatum(Trim(suradnice(4)), datum, False) Then
+                                    If suradnice.Length < 5 OrElse Not TransJeDatum(Trim(suradnice(4)), datum, False) Then
                                         VypisDenTest = False
                                     End If
                                     SubZaloha = VratAdresarLomitko(gParamXMLConfig.DirBackupDay) & "BackupMaster"
