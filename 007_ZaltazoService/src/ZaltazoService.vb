@@ -215,7 +215,7 @@ Partial Public Class ZaltazoService
         Dim bolChyba As Boolean
 
         ' The timer is stopped for the whole pass so a slow pass never overlaps the next tick. It
-        ' is re-armed only at the end, so every early exit leaves the timer stopped.
+        ' is re-armed at the end of the pass.
         mTimer.Change(-1, -1)
 
         '------------------------------------------AD 
@@ -245,9 +245,9 @@ Partial Public Class ZaltazoService
 
                 If globLib.OpenDBConnection2(strErr, "20060511", gParamXMLConfig.User, gParamXMLConfig.Pwd, gParamXMLConfig.Server, gParamXMLConfig.Database, gParamXMLConfig.WinAut) = False Then
                     ZapisLogFile("OpenDB " & strErr, False, EventLogEntryType.Error, "")
-                    ' Leaving here skips the re-arm at the end of this method, so no further
-                    ' passes run after a failed connection.
-                    Exit Sub
+                    ' Leaving here skips the rest of this block only; the timer is still
+                    ' re-armed at the end of this method.
+                    Exit Try
                 End If
                 If globLib.NacitajDBNastavenia = True Then
                     mSpracPrit = New SpracovaniePritomnosti()
@@ -321,6 +321,7 @@ Partial Public Class ZaltazoService
         End If
         '------------------------------------------
 
+        Try
         If (bolChyba = False) Then
             '------------------------------------------AU 
 
@@ -390,10 +391,6 @@ Partial Public Class ZaltazoService
                     End If
                 End If
             End If
-            '------------------------------------------DB CLOSE
-            DBConnectionCLOSE(DBConnPRI)
-            DBConnectionCLOSE(DBConnSEC)
-            '------------------------------------------
             If okChybaPrenosEot = eVysledok.chybaPriDb Or _
                 okChybaPrenosEot = eVysledok.chybaInitTCom Or _
                 okChybaPrenosMas = eVysledok.chybaPriDb Or _
@@ -401,6 +398,12 @@ Partial Public Class ZaltazoService
                 Return False
             End If
         End If
+        Finally
+            '------------------------------------------DB CLOSE
+            DBConnectionCLOSE(DBConnPRI)
+            DBConnectionCLOSE(DBConnSEC)
+            '------------------------------------------
+        End Try
         Return True
     End Function
 
