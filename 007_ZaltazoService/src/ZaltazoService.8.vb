@@ -48,6 +48,7 @@ Partial Public Class ZaltazoService
         Dim NazovSuborVYDOKARTY As String
         Dim NazovSuborMASTERCARDS As String
         Dim ErrMsg As String
+        Dim trans As SqlTransaction = Nothing
 
         Try
             ' sDBkrok marks the step reached, and the outer handler writes it into the log so a
@@ -120,11 +121,13 @@ Partial Public Class ZaltazoService
                 'Vymaž obsah tabulky dsPlatnaKarta
                 cmd = New SqlCommand
                 cmd.Connection = DBConnPRI
+                trans = DBConnPRI.BeginTransaction()
+                cmd.Transaction = trans
                 StrSQL = "DELETE FROM dsPlatnaKarta"
                 cmd.CommandText = StrSQL
                 cmd.CommandTimeout = gParamXMLConfig.CmdTimeout
-                ' The delete and the inserts run as separate statements with no transaction, so an
-                ' error mid-loop leaves the table holding only the rows inserted so far.
+                ' The delete and the inserts run in one transaction, so an error mid-loop rolls
+                ' the table back to its previous rows.
                 cmd.ExecuteNonQuery()
 
                 sDBkrok = "05"
@@ -173,6 +176,7 @@ Partial Public Class ZaltazoService
                              "VALUES(@TCisloKart, @TZam, @TSaldo)"
                     cmd = New SqlCommand
                     cmd.Connection = DBConnPRI
+                    cmd.Transaction = trans
                     cmd.CommandText = StrSQL
                     ' Values are cut to 16, 32 and 32 characters before the insert, and shorter
                     ' values pass unchanged.
@@ -184,6 +188,8 @@ Partial Public Class ZaltazoService
 
                     PlatKarta = Nothing
                 Next
+                trans.Commit()
+                trans = Nothing
                 DT = Nothing
                 dtPK = Nothing
             End If
@@ -219,6 +225,8 @@ Partial Public Class ZaltazoService
                 'Vymaž obsah tabulky dsPlatnaKarta
                 cmd = New SqlCommand
                 cmd.Connection = DBConnSEC
+                trans = DBConnSEC.BeginTransaction()
+                cmd.Transaction = trans
                 StrSQL = "DELETE FROM dsPlatnaKarta"
                 cmd.CommandText = StrSQL
                 cmd.CommandTimeout = gParamXMLConfig.CmdTimeout
@@ -268,6 +276,7 @@ Partial Public Class ZaltazoService
                              "VALUES(@TCisloKart, @TZam, @TSaldo)"
                     cmd = New SqlCommand
                     cmd.Connection = DBConnSEC
+                    cmd.Transaction = trans
                     cmd.CommandText = StrSQL
                     cmd.Parameters.AddWithValue("@TCisloKart", Mid(PlatKarta.TCisloKart, 1, 16))
                     cmd.Parameters.AddWithValue("@TZam", Mid(PlatKarta.TZam, 1, 32))
@@ -277,6 +286,8 @@ Partial Public Class ZaltazoService
 
                     PlatKarta = Nothing
                 Next
+                trans.Commit()
+                trans = Nothing
                 DT = Nothing
                 dtPK = Nothing
             End If
@@ -410,6 +421,12 @@ Partial Public Class ZaltazoService
 
         Catch ex As Exception
             ErrMsg = ex.Message
+            If trans IsNot Nothing Then
+                Try
+                    trans.Rollback()
+                Catch
+                End Try
+            End If
             ZapisLogFile("#err(xp)#" & " [" & sDBkrok & "] " & ex.Message, False, EventLogEntryType.Error, "")
             mPrenosUpload = False
             Return False
