@@ -117,7 +117,7 @@ Partial Public Class frmMain
         If File.Exists(SuborREP) Then
             Dim ChybaCitania As Boolean = ZalohaPreruseni(TypTerminalu, SuborREP, If(bSuborZmazany, 1, 0), "")
             If Not ChybaCitania Then
-                Return CType(CInt(ChybaCitania), eVysledok)
+                Return eVysledok.chybaIna
             End If
         End If
         Return eVysledok.vPoriadku
