@@ -79,17 +79,16 @@ Partial Public Class frmMain
                                 If Trim(stmp) <> "" Then
                                     ' Split with no delimiter breaks on single spaces. The date is
                                     ' field 4 for self-service and field 5 for master terminals. A
-                                    ' line with fewer fields throws, which ends the copy and
-                                    ' returns False; earlier lines are already written.
+                                    ' line with fewer fields goes only to the main backup.
                                     rSTR = Split(stmp)
 
                                     If TypTerminalu = eTypTerminalu.eSamosluzba Then
-                                        If Not TransJeDatum(Trim(rSTR(3)), dt, False) Then
+                                        If rSTR.Length < 4 OrElse Not TransJeDatum(Trim(rSTR(3)), dt, False) Then
                                             statusPreneseny = False 'ak zlyha transformacia datumu -> zaznam sa neprenasa
                                         End If
                                         Cesta = VratAdresarLomitko(gParamXMLConfig.DirBackupDay) & "Backup"
                                     ElseIf TypTerminalu = eTypTerminalu.eMaster Then
-                                        If Not TransJeDatum(Trim(rSTR(4)), dt, False) Then
+                                        If rSTR.Length < 5 OrElse Not TransJeDatum(Trim(rSTR(4)), dt, False) Then
                                             statusPreneseny = False 'ak zlyha transformacia datumu -> zaznam sa neprenasa
                                         End If
                                         Cesta = VratAdresarLomitko(gParamXMLConfig.DirBackupDay) & "BackupMaster"
