@@ -1600,8 +1600,7 @@ Public Class frmOSVydaj
 
             Dim CisloRow As Boolean = ZalohaPreruseni(TypTerminalu, mADRESAR, mAA)
             If Not CisloRow Then
-                ' CInt(False) is 0, so a failed backup returns the eVysledok member with value 0.
-                Return CType(CInt(CisloRow), eVysledok)
+                Return eVysledok.chybaIna
             End If
 
         End If
@@ -1660,8 +1659,8 @@ Public Class frmOSVydaj
                             ' Here mChyba set means the date field parsed. Timeprox lines carry
                             ' the date in field 3 and Master lines in field 4. The line is copied
                             ' to DirBackupDay + "Backup" (or "BackupMaster") +
-                            ' FormatRRRRMMDD(date) + ".txt". A line with too few fields throws on
-                            ' the index, which ends the backup with False.
+                            ' FormatRRRRMMDD(date) + ".txt". A line with too few fields goes only
+                            ' to the main backup.
                             If mZalohaDenna Then 'denna zaloha
                                 mChyba = True
 
@@ -1669,10 +1668,10 @@ Public Class frmOSVydaj
                                     Dim mDD As String()
                                     mDD = Split(myInputString, " ")
                                     If TypTerminalu = eTypTerminalu.eTimeprox Then
-                                        If TransJeDatum(Trim(mDD(3)), Datum, False) = False Then mChyba = False
+                                        If mDD.Length < 4 OrElse TransJeDatum(Trim(mDD(3)), Datum, False) = False Then mChyba = False
                                         DirBackupDOW = VratAdresarLomitko(gParamXMLConfig.DirBackupDay) & "Backup"
                                     ElseIf TypTerminalu = eTypTerminalu.eMaster Then
-                                        If TransJeDatum(Trim(mDD(4)), Datum, False) = False Then mChyba = False
+                                        If mDD.Length < 5 OrElse TransJeDatum(Trim(mDD(4)), Datum, False) = False Then mChyba = False
                                         DirBackupDOW = VratAdresarLomitko(gParamXMLConfig.DirBackupDay) & "BackupMaster"
                                     Else
                                         mChyba = False
