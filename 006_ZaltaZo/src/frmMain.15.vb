@@ -36,6 +36,7 @@ Partial Public Class frmMain
         Dim PPKRec As PlatnaKarta
         Dim nPocetZnKarty As Integer = 6
         Dim trPRI As SqlTransaction
+        Dim trSEC As SqlTransaction
 
         ' If any step throws, the outer handler logs the sDBkrok value, so the log shows which
         ' step failed. sDBkrok is ByRef, so the caller can read the last step as well.
@@ -210,9 +211,11 @@ Partial Public Class frmMain
 
 
                 sDBkrok = "04s"
+                trSEC = DBConnSEC.BeginTransaction()
                 Dim cmd0 As New SqlCommand
                 With cmd0
                     .Connection = DBConnSec
+                    .Transaction = trSEC
                     sSQL = "DELETE FROM dsPlatnaKarta"
                     .CommandText = sSQL
                     .CommandTimeout = gParamXMLConfig.CmdTimeout
@@ -254,6 +257,7 @@ Partial Public Class frmMain
                     Dim PLCmd As New SqlCommand
                     With PLCmd
                         .Connection = DBConnSEC
+                        .Transaction = trSEC
                         .CommandText = sSQL
                         .Parameters.Add("@TCisloKart", Mid(PPKRec.TCisloKart, 1, 16))
                         .Parameters.Add("@TZam", Mid(PPKRec.TZam, 1, 32))
@@ -263,6 +267,7 @@ Partial Public Class frmMain
                     End With
                     PPKRec = Nothing
                 Next
+                trSEC.Commit()
                 TableZam = Nothing
                 TableTRADr = Nothing
             End If
@@ -392,6 +397,12 @@ Partial Public Class frmMain
             If trPRI IsNot Nothing AndAlso trPRI.Connection IsNot Nothing Then
                 Try
                     trPRI.Rollback()
+                Catch
+                End Try
+            End If
+            If trSEC IsNot Nothing AndAlso trSEC.Connection IsNot Nothing Then
+                Try
+                    trSEC.Rollback()
                 Catch
                 End Try
             End If
