@@ -117,6 +117,24 @@ Public Class SluzbaTests
     End Sub
 
     <Fact>
+    Public Sub PrechodCasovaca_DennaZalohaKratkyRiadokZalohujeDalsiPrechod()
+        ' With a day backup folder, a Master line of two fields goes to the main backup only, and the
+        ' pass after it is still backed up.
+        Dim d As String = Nothing
+        Dim x As CXMLINI = MasterTerminal("010203 55443399" & vbCrLf & "010203 55443322 15.12.2026 08:30:00 type=pass", d)
+        x.SaveSetting("trans", "FileBackupMaster", Path.Combine(d, "zaloha.txt"))
+        x.SaveSetting("trans", "DirBackupDay", d)
+        Using c As SqlClient.SqlConnection = PrenosTests.Pripoj()
+            Try
+                JedenPrechod(d, x)
+                Assert.Contains("010203 55443322 15.12.2026", File.ReadAllText(Path.Combine(d, "zaloha.txt")))
+            Finally
+                PrenosTests.Sql(c, "DELETE FROM dsNeopravnenyVstup WHERE CisloNeevidKarty IN ('55443322', '55443399')")
+            End Try
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PrechodCasovaca_DeleteLastCezHodinuNechaZaznamInehoAccessAHead()
         ' DeleteLast 5 and a Master pass at 08:02: the window reaches back to 07:57 of the previous
         ' hour. The card's 07:59 reading on the same master's other access and head stays.
