@@ -4,7 +4,7 @@
 ' terminal's (Fantom.PamatTerminalu):
 '   [USERS]   one user a line: card|surname|name|personal number|org code|org name
 '   [EVENTS]  one pass a line: yyyy-MM-dd HH:mm:ss card address subaddress
-' Called as ZaltaZo calls it (frmMain.9.vb Net2Download, frmMain.20.vb Net2ImportZam):
+' Called as ZaltaZo calls it (frmMain.DownloadBackup.vb Net2Download, frmMain.MasterConfNet2.vb Net2ImportZam):
 '   Net2Comm <server> <port> "<user>" "<password>" D "<from>" "<to>"
 '       the passes from..to (yyyy-MM-dd HH:mm:ss, both included) into Net2Comm.rep, as the memory holds them
 '   Net2Comm <server> <port> "<user>" "<password>" Z

@@ -1,6 +1,6 @@
 ' STAND-IN: replaces ZberPF, the collector that gathers the passes of the PF terminals for ZaltaZo
 ' (the terminals are devices; not to be had here). It runs as the process ZberPF, which ZaltaZo looks
-' for (frmMain.5.vb ZberPFSpusteny), in ZaltaZo's folder ZberPF\ until it is ended. A PF terminal's
+' for (frmMain.StartStop.vb ZberPFSpusteny), in ZaltaZo's folder ZberPF\ until it is ended. A PF terminal's
 ' memory is a file beside it, Terminal<n>.txt, kept as the Phantom stand-in keeps a terminal's
 ' (Fantom.PamatTerminalu): one pass a line "CLOCK CARD TIME DATE DIR". Every few seconds (the first
 ' argument, default 5) the collector
