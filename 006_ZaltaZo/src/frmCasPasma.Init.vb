@@ -21,7 +21,7 @@ Partial Public Class frmCasPasma
         Application.DoEvents()
         Cursor.Current = Cursors.WaitCursor
         Dim Con As SqlConnection
-        If Not DBConnectionOPEN(Me, Con, eTypConn.eMSSQL, True, True, "") Then
+        If Not DBConnectionOPEN(Me, Con, eTypConn.PRIMARY, True, True, "") Then
             Return False
         End If
         Dim SQL As String

@@ -74,12 +74,12 @@ Partial Public Class frmMain
                             ' Both connections are opened even when the first one fails, and both
                             ' are closed below on either path. The upload runs only when both
                             ' opened.
-                            If DBConnectionOPEN(Me, DBConnectionDK, eTypConn.RRC, False, False, "") = False Then
+                            If DBConnectionOPEN(Me, DBConnectionDK, eTypConn.PRIMARY, False, False, "") = False Then
                                 InicializaciaTimerIne()
                                 StandardnePristupneTlacidla()
                                 RRC = True
                             End If
-                            If DBConnectionOPEN(Me, DBConnectionGR, eTypConn.[REM], False, False, "") = False Then
+                            If DBConnectionOPEN(Me, DBConnectionGR, eTypConn.SECONDARY, False, False, "") = False Then
                                 RRC = True
                             End If
                             If RRC = False Then
@@ -222,7 +222,7 @@ Partial Public Class frmMain
             Dim tabDate As String
             Dim kodParams As New List(Of String)
 
-            If Not DBConnectionOPEN(Me, DBConnection, eTypConn.RRC, False, False, "") Then
+            If Not DBConnectionOPEN(Me, DBConnection, eTypConn.PRIMARY, False, False, "") Then
                 Return False
             End If
 

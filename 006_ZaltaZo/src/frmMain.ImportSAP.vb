@@ -54,7 +54,7 @@ Partial Public Class frmMain
         Dim cmd As SqlClient.SqlCommand = Nothing
         Dim con As SqlClient.SqlConnection = Nothing
 
-        DBConnectionOPEN(Me, con, eTypConn.conApp)
+        DBConnectionOPEN(Me, con, eTypConn.PRIMARY)
 
         Try
 
@@ -330,7 +330,7 @@ Partial Public Class frmMain
         rzab.PrerusenieF = "IN"
         rzab.SuborF = "c:\aaa\bbb\ccc"
         Dim connD As SqlClient.SqlConnection = Nothing
-        If DBConnectionOPEN(Me, connD, eTypConn.conApp) Then
+        If DBConnectionOPEN(Me, connD, eTypConn.PRIMARY) Then
             ZapisDoDBFoto(rzab, connD)
         End If
         ' Runs even when the open failed, so DBConnectionCLOSE receives whatever DBConnectionOPEN

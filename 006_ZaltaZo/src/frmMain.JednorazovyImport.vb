@@ -302,7 +302,7 @@ Partial Public Class frmMain
         ' function returns False without a log entry.
         If System.IO.File.Exists(subor) Then
             Dim DBConn4Import As System.Data.SqlClient.SqlConnection
-            If DBConnectionOPEN(Me, DBConn4Import, eTypConn.eCon_PRI, True, False, "") = False Then
+            If DBConnectionOPEN(Me, DBConn4Import, eTypConn.PRIMARY, True, False, "") = False Then
                 Exit Function
             End If
 

@@ -332,13 +332,13 @@ Partial Public Class frmMain
         ' When NoTransDB is not "0" no connection is opened, and conTPRX and conMSTR are passed on
         ' as Nothing.
         If gParamXMLConfig.NoTransDB = "0" Then
-            If Not DBConnectionOPEN(Me, conTPRX, eTypConn.eConnTPRX, True, True, "") Then
+            If Not DBConnectionOPEN(Me, conTPRX, eTypConn.PRIMARY, True, True, "") Then
                 InicializaciaTimerIne()
 
                 StandardnePristupneTlacidla()
                 Return False
             End If
-            If Not DBConnectionOPEN(Me, conMSTR, eTypConn.eConnMSTR, True, True, "") Then
+            If Not DBConnectionOPEN(Me, conMSTR, eTypConn.SECONDARY, True, True, "") Then
                 DBConnectionCLOSE(conTPRX)
                 InicializaciaTimerIne()
                 StandardnePristupneTlacidla()
@@ -432,13 +432,13 @@ Partial Public Class frmMain
         If gParamXMLConfig.NoTransDB = "0" Then
             ' A failed connection returns with chyba set, after restoring the buttons and the
             ' timer.
-            If Not DBConnectionOPEN(Me, conTPRX, eTypConn.eConnTPRX, True, True, "") Then
+            If Not DBConnectionOPEN(Me, conTPRX, eTypConn.PRIMARY, True, True, "") Then
                 InicializaciaTimerIne()
                 StandardnePristupneTlacidla()
                 chyba = True
                 Exit Sub
             End If
-            If Not DBConnectionOPEN(Me, conMSTR, eTypConn.eConnMSTR, True, True, "") Then
+            If Not DBConnectionOPEN(Me, conMSTR, eTypConn.SECONDARY, True, True, "") Then
                 DBConnectionCLOSE(conTPRX)
                 InicializaciaTimerIne()
                 StandardnePristupneTlacidla()

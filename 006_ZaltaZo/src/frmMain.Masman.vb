@@ -81,7 +81,7 @@ Partial Public Class frmMain
 
             ' On connection failure the function ends with its default False, which the caller
             ' treats like a missing file.
-            If Not DBConnectionOPEN(Me, cn, eTypConn.eTrans, True, True, "") Then
+            If Not DBConnectionOPEN(Me, cn, eTypConn.PRIMARY, True, True, "") Then
                 InicializaciaTimerIne()
                 StandardnePristupneTlacidla()
                 r.Close()
@@ -306,7 +306,7 @@ Partial Public Class frmMain
         Dim cnMS As System.Data.SqlClient.SqlConnection
         ' And, not AndAlso: both connections are opened even if the first fails. The export stops
         ' when either one fails.
-        If DBConnectionOPEN(Me, cn, eTypConn.eTrans, False, False, "") And DBConnectionOPEN(Me, cnMS, eTypConn.eSvyd, False, False, "") Then
+        If DBConnectionOPEN(Me, cn, eTypConn.PRIMARY, False, False, "") And DBConnectionOPEN(Me, cnMS, eTypConn.SECONDARY, False, False, "") Then
         Else
             ZapisDoProtokolSuboru("Export údajov z aplikácii MASMAN a SVYDO prerušený - pri načítaní zoznamu zamestnancov z databázy došlo k chybe.", "", False)
             Exit Sub

@@ -42,8 +42,8 @@ Partial Public Class frmMain
         Application.DoEvents()
 
         ' Ak tu budu vytvorene pripojenia do prepojenych tabuliek, tak je potreba otvorit este jedno spojenie do DB s prepojenymi tabulkami
-        DBConnectionOPEN(Me, mConn, eTypConn.eDTAZaltazo, True, True, "")
-        DBConnectionOPEN(Me, mConn2, eTypConn.eDbPrepojenie, True, True, "")
+        DBConnectionOPEN(Me, mConn, eTypConn.PRIMARY, True, True, "")
+        DBConnectionOPEN(Me, mConn2, eTypConn.SECONDARY, True, True, "")
 
         pokus = VytvorZoznamKarietDAT(True, "", mConn, mConn2, "") ' Sem sa posielaju info o karte
         ' Both connections are closed before the result is checked, so the failure branch has
@@ -93,8 +93,8 @@ Partial Public Class frmMain
                 If MsgBox("UPOZORNENIE" & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Pred resetom terminálu boli v pamäti terminálu zosnímané prerušenia zamestnancov, ktoré ešte neboli prenesené do databázy." & Chr(13) & Chr(10) & Chr(13) & Chr(10) & "Chcete uložiť tieto prerušenia do databázy dochádzkového systému?", MsgBoxStyle.YesNo + MsgBoxStyle.Question) = MsgBoxResult.No Then
                     ZapisDoProtokolSuboru("RSCFGMSTR PRBCK " & gParamXMLConfig.ComApp)
                 Else
-                    DBConnectionOPEN(Me, mConnR, eTypConn.eDTAZaltazo, True, True, "")
-                    DBConnectionOPEN(Me, mConnR2, eTypConn.eDbPrepojenie, True, True, "")
+                    DBConnectionOPEN(Me, mConnR, eTypConn.PRIMARY, True, True, "")
+                    DBConnectionOPEN(Me, mConnR2, eTypConn.SECONDARY, True, True, "")
                     NacitanieRepMaster(strFile, True, mConnR, mConnR2)
                     ' The counters are logged with this reset and then zeroed, so the next read
                     ' reports only its own counts.
@@ -334,7 +334,7 @@ Partial Public Class frmMain
         ElseIf System.IO.File.Exists(users) Then
             ' Windows code page 1250 (Central European) is used to read the users file.
             sR = New StreamReader(users, System.Text.Encoding.GetEncoding(1250))
-            OK = DBConnectionOPEN(Me, mConn, eTypConn.eDTAZaltazo, True, True, "")
+            OK = DBConnectionOPEN(Me, mConn, eTypConn.PRIMARY, True, True, "")
             If Not OK Then
                 sR.Close()
                 sR = Nothing

@@ -286,7 +286,7 @@ Partial Public Class frmMain
         Dim KodPrerus As String
 
         ' Without a connection the old file is left untouched and nothing is written.
-        If Not DBConnectionOPEN(Me, DBConn, eTypConn.eMaster, True, True, "") Then
+        If Not DBConnectionOPEN(Me, DBConn, eTypConn.PRIMARY, True, True, "") Then
             VytvorSuborTprxPrerusDat = False
             Exit Function
         End If

@@ -322,7 +322,7 @@ Partial Public Class frmMain
             Dim sError As String
             Dim bOK As Boolean
 
-            DBConnectionOPEN(Me, DBConnPRI, eTypConn.tcPRI, True, True, "")
+            DBConnectionOPEN(Me, DBConnPRI, eTypConn.PRIMARY, True, True, "")
 
             ' Employees, absence codes and holidays are loaded once, so each file line is matched
             ' in memory.

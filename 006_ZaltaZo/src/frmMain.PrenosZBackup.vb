@@ -53,8 +53,8 @@ Partial Public Class frmMain
                     Dim mDBconnTransportOLD As SqlConnection
                     Dim mDBconnTransportACT As SqlConnection
 
-                    DBConnectionOPEN(Me, mDBconnTransportOLD, eTypConn.ConnExternAppOLD, True, True, "")
-                    DBConnectionOPEN(Me, mDBconnTransportACT, eTypConn.ConnExternAppACT, True, True, "")
+                    DBConnectionOPEN(Me, mDBconnTransportOLD, eTypConn.PRIMARY, True, True, "")
+                    DBConnectionOPEN(Me, mDBconnTransportACT, eTypConn.SECONDARY, True, True, "")
                     NacitanieRepTimeprox(strFileRepTM, True, mDBconnTransportOLD, mDBconnTransportACT, -1)
                     ' The counters are filled during the read above. They are logged and then
                     ' zeroed so the next import starts from zero.

@@ -17,7 +17,7 @@ Public Class frmMasterPrer
         ' The flag starts as saved, so closing without edits does not prompt.
         mUlozeneNastavenie = True
 
-        If DBConnectionOPEN(Me, con, eTypConn.ADO, True, True, "") Then
+        If DBConnectionOPEN(Me, con, eTypConn.PRIMARY, True, True, "") Then
             Dim strSQL As String
             Dim dataadapter1 As SqlDataAdapter
             Dim colstyles As Collection

@@ -39,7 +39,7 @@ Public Class frmNet2Prer
 		mUlozeneNastavenie = True
 
 		conn = Nothing
-		If Not DBConnectionOPEN(Me, conn, eTypConn.ConnAccessControl, True, True, "") Then
+		If Not DBConnectionOPEN(Me, conn, eTypConn.PRIMARY, True, True, "") Then
 			Init = False
 			Exit Function
 		End If

@@ -15,7 +15,7 @@ Public Class frmOSHistoria
         '###############################
         'inicializacia pripojenia na databazu
         Dim ConSQL As SqlConnection
-        If DBConnectionOPEN(Me, ConSQL, eTypConn.TC, True, True, "") = False Then Return False
+        If DBConnectionOPEN(Me, ConSQL, eTypConn.PRIMARY, True, True, "") = False Then Return False
 
         Dim SQLAdapter As SqlDataAdapter
         Dim SQLTable As DataTable

@@ -92,7 +92,7 @@ Public Class frmOSPrehladObj
         Dim DatAdapter As SqlDataAdapter
         Dim datumOd, datumDo As Date
 
-        If Not DBConnectionOPEN(Me, connvou, eTypConn.gConnARABICA, True, True, "") Then
+        If Not DBConnectionOPEN(Me, connvou, eTypConn.PRIMARY, True, True, "") Then
             Return False
         End If
 

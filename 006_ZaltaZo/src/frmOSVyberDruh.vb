@@ -13,7 +13,7 @@ Public Class frmOSVyberDruh
 
     Private Sub frmOSVyberDruh_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Dim DbConn As SqlConnection
-        If DBConnectionOPEN(Me, DbConn, eTypConn.EcoP, True, True, "") = True Then
+        If DBConnectionOPEN(Me, DbConn, eTypConn.PRIMARY, True, True, "") = True Then
             Try
                 Dim DT As DataTable
                 Dim DR As DataRow

@@ -56,7 +56,7 @@ Public Class frmOSVyberZam
     ''' </summary>
     Private Function VyplnZam(priez As String)
         Dim DbConn As SqlConnection
-        If DBConnectionOPEN(Me, DbConn, eTypConn.EcoP, True, True, "") = True Then
+        If DBConnectionOPEN(Me, DbConn, eTypConn.PRIMARY, True, True, "") = True Then
             Try
                 Dim DT As DataTable
                 Dim DR As DataRow

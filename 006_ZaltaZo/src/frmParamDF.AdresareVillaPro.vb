@@ -240,7 +240,7 @@ Partial Public Class frmParamDF
                 Dim sSQL As String
                 ' If the connection does not open, the routine returns without writing or
                 ' uploading anything.
-                If Not Main.DBConnectionOPEN(Me, sqlConn, eTypConn.MainDB, True, False, "") Then
+                If Not Main.DBConnectionOPEN(Me, sqlConn, eTypConn.PRIMARY, True, False, "") Then
                     Exit Sub
                 End If
                 ' Only rows with a null CisloKarty2 are excluded. An empty string still produces a

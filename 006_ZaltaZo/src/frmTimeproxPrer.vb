@@ -18,7 +18,7 @@ Public Class frmTimeproxPrer
         ' Start as saved, so closing right after loading does not prompt.
         mUlozeneNastavenie = True
         ' If the connection cannot be opened, Init returns False before any table is built.
-        If DBConnectionOPEN(Me, conn, eTypConn.eSql, True, True, "") = False Then
+        If DBConnectionOPEN(Me, conn, eTypConn.PRIMARY, True, True, "") = False Then
             Return False
         End If
         Dim selectStr As String = "SELECT * FROM dsPrerusenie "

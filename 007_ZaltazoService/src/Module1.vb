@@ -90,35 +90,11 @@ Public Module Module1
     End Enum
 
     ''' <summary>
-    ''' Primarna ([conn]) a sekundarna ([connSEC]) databaza. ZaltaZo ich vola aj inymi menami; dvojice
-    ''' otvarane spolu (prva primarna, druha sekundarna) su eTrans/eSvyd, RRC/REM,
-    ''' eDTAZaltazo/eDbPrepojenie, eConnTPRX/eConnMSTR a ConnExternAppOLD/ConnExternAppACT.
+    ''' Primarna ([conn]) a sekundarna ([connSEC]) databaza.
     ''' </summary>
     Public Enum eTypConn
         PRIMARY = 0
         SECONDARY = 1
-        eMSSQL = PRIMARY
-        eSql = PRIMARY
-        MainDB = PRIMARY
-        ADO = PRIMARY
-        TC = PRIMARY
-        EcoP = PRIMARY
-        conApp = PRIMARY
-        tcPRI = PRIMARY
-        eCon_PRI = PRIMARY
-        eMaster = PRIMARY
-        ConnAccessControl = PRIMARY
-        gConnARABICA = PRIMARY
-        eTrans = PRIMARY
-        eSvyd = SECONDARY
-        RRC = PRIMARY
-        [REM] = SECONDARY
-        eDTAZaltazo = PRIMARY
-        eDbPrepojenie = SECONDARY
-        eConnTPRX = PRIMARY
-        eConnMSTR = SECONDARY
-        ConnExternAppOLD = PRIMARY
-        ConnExternAppACT = SECONDARY
     End Enum
 
 #Region "protokol"
