@@ -387,7 +387,7 @@ Partial Public Class frmMain
             Dim kratkyNazovTerminalu As String
             kratkyNazovTerminalu = zaznam.Snimac
 
-            If typTerminalu = eTypTerminaluTMN.Bezny Then
+            If typTerminalu = eTypTerminaluTMN.eTimeprox Then
                 If gParamXMLConfig.UseInternalClock = "1" Then
                     tr = gTableConfigT.Select("INTCLOCK='" & zaznam.Snimac & "'")
                     ' The short name is replaced only when exactly one terminal row matches.

@@ -156,7 +156,7 @@ Partial Public Class frmMain
                                 ' with "???" as its absence code.
                                 Z.Prerusenie = "???"
                             End If
-                            retZapisDoDB = ZapisDoDB(eTypTerminaluTMN.teSMS, msgRec, Z, "", DBConnPRI, DBConnSEC, bNotUsePwd, bNotUseSumcCD, sPlanPwd, sSumCd, True, "", "")
+                            retZapisDoDB = ZapisDoDB(eTypTerminaluTMN.T_SMS, msgRec, Z, "", DBConnPRI, DBConnSEC, bNotUsePwd, bNotUseSumcCD, sPlanPwd, sSumCd, True, "", "")
                             ' -3 does not stop the remaining messages, but the delete command
                             ' below is not sent.
                             If retZapisDoDB = -3 Then

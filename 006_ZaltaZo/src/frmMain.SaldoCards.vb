@@ -101,7 +101,7 @@ Partial Public Class frmMain
 
         Try
             Dim PocetZam As Integer = 0
-            NazovSuboru = VratDirFile(eTypTerminalu.Timeprox, "saldo.dat", IDSnimac, ExtDirectory, "", "")
+            NazovSuboru = VratDirFile(eTypTerminalu.eTimeprox, "saldo.dat", IDSnimac, ExtDirectory, "", "")
             objStreamWriter = New StreamWriter(NazovSuboru)
             Dim iRiadok As Integer
             Dim s1 As String = "KNB"
@@ -549,7 +549,7 @@ Partial Public Class frmMain
             End If
 
             Dim PocetZam As Integer = 0
-            NazovSuboru = VratDirFile(eTypTerminalu.MasterError, "cards.dat", IDSnimac, "", "", "")
+            NazovSuboru = VratDirFile(eTypTerminalu.eMaster, "cards.dat", IDSnimac, "", "", "")
             objStreamWriter = New StreamWriter(NazovSuboru)
 
             ' Two header lines and an empty third line come before the card rows.

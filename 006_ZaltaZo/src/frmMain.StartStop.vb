@@ -637,7 +637,7 @@ Partial Public Class frmMain
 
             Else
                 'poziadavka na extract udajov zo suborovych databaz z predosleho dna 
-                mDirFileTP = VratDirFile(eTypTerminalu.eTimeproxFile, "trans.rep", "", "", "", "")
+                mDirFileTP = VratDirFile(eTypTerminalu.eTimeprox, "trans.rep", "", "", "", "")
                 mResPR = PrenosUdajovDownload(eTypTerminaluTM.eTimeprox, False, mDirFileTP, "", tcon1, tcon2)
                 mDirFileMSTR = VratDirFile(eTypTerminalu.eMaster, "trans.rep", "", "", "", "")
                 mResMS = PrenosUdajovDownload(eTypTerminaluTM.eMaster, False, mDirFileMSTR, "", tcon1, tcon2)

@@ -496,7 +496,7 @@ Partial Public Class frmMain
         Dim sw As IO.TextWriter
         ' A failed file write is ignored and does not stop the database insert.
         Try
-            If TypTerm = eTypTerminalu.PRI Then
+            If TypTerm = eTypTerminalu.eInterny Then
                 sw = IO.File.AppendText(Application.StartupPath & "\Error.txt")
             Else
                 sw = IO.File.AppendText(Application.StartupPath & "\ErrorMaster.txt")
@@ -547,7 +547,7 @@ Partial Public Class frmMain
     Private Function ZapisChybnyVstupZapisuDoDB(ByVal TypTerm As eTypTerminalu, ByVal text As String) As Boolean Implements IZapisVstupov.ZapisChybnyVstupZapisuDoDB
         Dim sw As IO.TextWriter
         Try
-            If TypTerm = eTypTerminalu.PRI Then
+            If TypTerm = eTypTerminalu.eInterny Then
                 sw = IO.File.AppendText(Application.StartupPath & "\ErrorDB.txt")
             Else
                 sw = IO.File.AppendText(Application.StartupPath & "\ErrorMasterDB.txt")

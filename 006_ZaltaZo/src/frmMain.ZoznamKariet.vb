@@ -48,7 +48,7 @@ Partial Public Class frmMain
             If ExtDirectory = "" Then
                 If gParamXMLConfig.TerminalTimeproxKonf Then
                     Dim TimeC As String
-                    TimeC = VratDirFile(eTypTerminalu.Timepro, "saldo.dat", "*", "", "", "")
+                    TimeC = VratDirFile(eTypTerminalu.eTimeprox, "saldo.dat", "*", "", "", "")
                     Try
                         ' A missing file is not an error. Any other failure stops the method
                         ' before either database is changed.
@@ -67,7 +67,7 @@ Partial Public Class frmMain
 
                 If gParamXMLConfig.TerminalMasterKonf Then
                     Dim client3c As String
-                    client3c = VratDirFile(eTypTerminalu.Master, "cards.dat", "*", "", "", "")
+                    client3c = VratDirFile(eTypTerminalu.eMaster, "cards.dat", "*", "", "", "")
                     Try
                         Kill(client3c)
                     Catch ex As System.IO.FileNotFoundException

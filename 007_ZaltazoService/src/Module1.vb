@@ -35,9 +35,9 @@ Public Module Module1
     End Interface
 
     ''' <summary>
-    ''' Typ terminalu. TimeproxKonf a MasterKonf (subory zoznamu kariet sluzby) a mena, ktorymi ich
-    ''' vola ZaltaZo, su terminaly TIMEPROX a MASTER: VratDirFile ich subory hlada v Phantom\ a
-    ''' PhantomMaster\, kde ich citaju prikazove subory saldo*.cmd a card*.cmd.
+    ''' Typ terminalu. TimeproxKonf a MasterKonf (subory zoznamu kariet sluzby) su terminaly TIMEPROX
+    ''' a MASTER: VratDirFile ich subory hlada v Phantom\ a PhantomMaster\, kde ich citaju prikazove
+    ''' subory saldo*.cmd a card*.cmd.
     ''' </summary>
     Public Enum eTypTerminalu
         eTimeprox = 0
@@ -48,13 +48,6 @@ Public Module Module1
         eZmes = 7
         TimeproxKonf = eTimeprox
         MasterKonf = eMaster
-        ' mena, pod ktorymi ZaltaZo vola tie iste hodnoty
-        eTimeproxFile = eTimeprox
-        PRI = eInterny
-        Timepro = eTimeprox
-        Timeprox = eTimeprox
-        Master = eMaster
-        MasterError = eMaster
     End Enum
 
     Public Enum eTypTerminaluTM
@@ -64,7 +57,7 @@ Public Module Module1
 
     ''' <summary>
     ''' Typ zaznamu pre ZapisDoDB. Zaznamy terminalu TIMEPROX (eTimeprox) su bezne zaznamy
-    ''' snimaca: pre ne hladaju fotografiu IP kamery sluzba (CL_TR_PRICLOCK) aj ZaltaZo (Bezny).
+    ''' snimaca: pre ne hladaju fotografiu IP kamery sluzba (CL_TR_PRICLOCK) aj ZaltaZo (eTimeprox).
     ''' </summary>
     Public Enum eTypTerminaluTMN
         eTimeprox = 0
@@ -72,9 +65,6 @@ Public Module Module1
         T_SMS = 3
         ePF = 4
         CL_TR_PRICLOCK = eTimeprox
-        ' mena, pod ktorymi ZaltaZo vola tie iste hodnoty
-        Bezny = eTimeprox
-        teSMS = T_SMS
     End Enum
 
     Public Enum eVysledok
