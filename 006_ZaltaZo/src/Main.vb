@@ -15,14 +15,6 @@ Public Module Main
         POZASTAV = 2
     End Enum
 
-    Public Enum eTypChybyTransfer
-        bez_chyby = eVysledok.vPoriadku
-    End Enum
-
-    Public Enum eRunXFCodes
-        eOK = eVysledok.vPoriadku
-    End Enum
-
     Public Enum eZalohaPreruseni
         eAutomaticka = 0
     End Enum

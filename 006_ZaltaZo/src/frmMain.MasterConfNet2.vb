@@ -83,7 +83,7 @@ Partial Public Class frmMain
         retcode = RunXFantom(eTypTerminaluTM.eMaster, ProcessWindowStyle.Normal, False, "setup.cmd", "", True, "Reset terminálov MASTER", errcode, i)
         ' Only eOK goes on to look for trans.rep. Any other code goes straight to restoring the
         ' timer and buttons without a message here.
-        If retcode = eRunXFCodes.eOK Then
+        If retcode = eVysledok.vPoriadku Then
             strFile = VratDirFile(eTypTerminaluTM.eMaster, "trans.rep", "", "", "", "")
             If System.IO.File.Exists(strFile) Then
                 ' The clockings are backed up before asking, so they are kept whatever the user

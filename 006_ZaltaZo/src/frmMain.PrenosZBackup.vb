@@ -31,9 +31,9 @@ Partial Public Class frmMain
         ZapisDoProtokolSuboru("RSTPRX " & gParamXMLConfig.ComApp, "", False)
 
         Dim vyst1 As Int32, vyst2 As Int32
-        Dim ret As eTypChybyTransfer
+        Dim ret As eVysledok
         ret = RunXFantom(eTypTerminaluTM.eTimeprox, ProcessWindowStyle.Normal, False, "pep.cmd", "", True, "Reset terminálu", vyst1, vyst2)
-        If ret = eTypChybyTransfer.bez_chyby Then
+        If ret = eVysledok.vPoriadku Then
             cmdTimeproxReset.BackColor = SystemColors.Control
 
             Dim strFileRepTM As String
@@ -145,9 +145,9 @@ Partial Public Class frmMain
         Dim pomstr As String
         pomstr = "Nastavenie zimného a letného času"
         Dim vyst1 As Int32, vyst2 As Int32
-        Dim ret As eTypChybyTransfer
+        Dim ret As eVysledok
         ret = RunXFantom(eTypTerminaluTM.eTimeprox, ProcessWindowStyle.Normal, False, "general.cmd", "", True, pomstr, vyst1, vyst2)
-        If ret = eTypChybyTransfer.bez_chyby Then
+        If ret = eVysledok.vPoriadku Then
             MsgBox("Nastavenie zimného a letného času ukončené.", MsgBoxStyle.Information)
             cmdTimeproxZLcas.BackColor = SystemColors.Control
         End If
@@ -367,9 +367,9 @@ Partial Public Class frmMain
         pomstr = "Nastavenie časových pásiem"
 
         Dim vyst1 As Int32, vyst2 As Int32
-        Dim ret As eTypChybyTransfer
+        Dim ret As eVysledok
         ret = RunXFantom(eTypTerminaluTM.eTimeprox, ProcessWindowStyle.Normal, False, "ttable.cmd", "", True, pomstr, vyst1, vyst2)
-        If ret = eTypChybyTransfer.bez_chyby Then
+        If ret = eVysledok.vPoriadku Then
             MsgBox("Nastavenie časových pásiem ukončené.", MsgBoxStyle.Information)
             cmdTimeproxCasTab.BackColor = SystemColors.Control
         End If
