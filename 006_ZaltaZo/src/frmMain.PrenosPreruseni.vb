@@ -49,13 +49,13 @@ Partial Public Class frmMain
 #Region " Resetovanie časov v termináloch TIMEPROX, WEBTIME "
 
     ''' <summary>
-    ''' Reads the service state again on every call and stores it in gParamXMLConfig. Only state 1
+    ''' Reads the service state again on every call and stores it in gParamXMLConfig. Only SPUSTEN
     ''' blocks the action; any other value lets it go ahead.
     ''' </summary>
     Private Function DetectZaltazoServiceOznam() As Boolean
 
         gParamXMLConfig.StavZaltazoService = RefreshStavZaltazoService()
-        If gParamXMLConfig.StavZaltazoService = 1 Then
+        If gParamXMLConfig.StavZaltazoService = eStavTraService.SPUSTEN Then
             MsgBox("Túto činnosť nie je možné vykonať pri spustenej službe ZaltazoService.", MsgBoxStyle.Exclamation)
             Return False
         End If
@@ -112,9 +112,9 @@ Partial Public Class frmMain
                 ErrCode, _
                 PokusO)
 
-        ' The button colour and the message depend only on ResRun = 0. The timer and buttons are
-        ' restored whatever the result.
-        If ResRun = 0 Then
+        ' The button colour and the message depend only on ResRun = eVysledok.vPoriadku. The timer
+        ' and buttons are restored whatever the result.
+        If ResRun = eVysledok.vPoriadku Then
             If Not PriamoPreVsetky Then
                 MsgBox("Nastavenie času a dátumu ukončené.", MsgBoxStyle.Information)
             End If
@@ -250,9 +250,9 @@ Partial Public Class frmMain
                 ErrCode, _
                 PokusO)
 
-        ' The button colour is reset only when RunXFantom returns 0; after a failed run it keeps
+        ' The button colour is reset only when RunXFantom returns vPoriadku; after a failed run it keeps
         ' its current colour.
-        If ResRun = 0 Then
+        If ResRun = eVysledok.vPoriadku Then
             If Not mStartVykonajPrenosPrerusTPRXASkonci Then MsgBox("Prenos prerušení do terminálu ukončený.", MsgBoxStyle.Information)
             cmdTimeproxPrer.BackColor = SystemColors.Control
         End If
