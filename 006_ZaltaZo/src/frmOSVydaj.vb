@@ -1196,7 +1196,7 @@ Public Class frmOSVydaj
                 Return eVysledok.vPoriadku
             End If
 
-            If TypTerminalu = 0 And gParamXMLConfig.TerminalTimeproxKonf = False Then
+            If TypTerminalu = eTypTerminaluTM.eTimeprox And gParamXMLConfig.TerminalTimeproxKonf = False Then
                 Return eVysledok.vPoriadku
             End If
 
@@ -1455,7 +1455,7 @@ Public Class frmOSVydaj
             Return eVysledok.vPoriadku
         End If
 
-        If TypTerminalu = 0 And gParamXMLConfig.TerminalTimeproxKonf = False Then
+        If TypTerminalu = eTypTerminaluTM.eTimeprox And gParamXMLConfig.TerminalTimeproxKonf = False Then
             Return eVysledok.vPoriadku
         End If
 
@@ -2058,7 +2058,7 @@ Public Class frmOSVydaj
 
         If gParamXMLConfig.TypConfTerm = "1" Then
             If ClockCmd = "" Then
-                If TypTerminalu = 0 Then
+                If TypTerminalu = eTypTerminaluTM.eTimeprox Then
                     For Each mNazovTS In gTableConfigT.Rows
                         Dim TerminalRun As Boolean
                         Dim IndexCmdSuboruO As String
@@ -2133,7 +2133,7 @@ Public Class frmOSVydaj
                     If mPhant Then RunStatus = eVysledok.chybaJePhantErr
                 End If
             Else
-                If TypTerminalu = 0 Then
+                If TypTerminalu = eTypTerminaluTM.eTimeprox Then
                     If CmdSuborBezAdresara = "saldo.cmd" Then
                         Dim mNazovTerminalaXX() As DataRow
                         mNazovTerminalaXX = gTableConfigT.Select("Clock='" & ClockCmd & "'")
@@ -2188,7 +2188,7 @@ Public Class frmOSVydaj
             End If
         Else
             '------------------pustenie starej verzie citaj.cmd---------------------
-            If TypTerminalu = 0 Then
+            If TypTerminalu = eTypTerminaluTM.eTimeprox Then
                 Dim mResultCmd As String = ""
                 Dim mResultErr As String = ""
                 Dim cmdSuborSAdresarom1 As String
