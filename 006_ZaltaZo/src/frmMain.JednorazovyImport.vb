@@ -417,7 +417,7 @@ Partial Public Class frmMain
                             cmdSQLINS = New System.Data.SqlClient.SqlCommand()
                             cmdSQLINS.Connection = DBConn4Import
                             cmdSQLINS.CommandText = SYNC_SQLstr
-                            cmdSQLINS.Parameters.Add("@SHRdOsCislo", CStr(param1))
+                            cmdSQLINS.Parameters.Add("@SHRdOsCislo", param1)
                             cmdSQLINS.Parameters.Add("@SHRdDatum", dat1)
                             If param3 = "" Then
                                 cmdSQLINS.Parameters.Add("@SHRPrerKod", DBNull.Value)

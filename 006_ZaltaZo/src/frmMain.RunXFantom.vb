@@ -507,7 +507,7 @@ Partial Public Class frmMain
             CommandDBaseSec = New SqlCommand
             CommandDBaseSec.Connection = DBConnPRI
             CommandDBaseSec.CommandText = CommandTextSec
-            CommandDBaseSec.Parameters.Add("@KodParam", CStr("LastExpZam"))
+            CommandDBaseSec.Parameters.Add("@KodParam", "LastExpZam")
             ' The stored time uses the current culture's short date and time formats, so its text
             ' depends on the machine's regional settings.
             CommandDBaseSec.Parameters.Add("@HodnotaParam", CStr(Date.Now.ToShortDateString) & " " & CStr(Date.Now.ToShortTimeString))

@@ -322,7 +322,7 @@ Public Class frmParamTerm2
     ''' </summary>
     Private Function FormatujCardDown(ByRef CelyObjekt As Object, ByRef o As Object, ByRef imgIndex As Integer) As String
         If o IsNot DBNull.Value Then
-            If CStr(o) = CStr(0) Then
+            If CStr(o) = "0" Then
                 imgIndex = 0
             Else
                 imgIndex = -1
@@ -337,7 +337,7 @@ Public Class frmParamTerm2
     ''' </summary>
     Private Function FormatujPrerusDown(ByRef CelyObjekt As Object, ByRef o As Object, ByRef imgIndex As Integer) As String
         If o IsNot DBNull.Value Then
-            If CStr(o) = CStr(0) Then
+            If CStr(o) = "0" Then
                 imgIndex = 1
             Else
                 imgIndex = -1
