@@ -295,7 +295,7 @@ Partial Public Class frmMain
         Dim mSPUSTEN As Boolean
         Dim mText As String
         Dim mStav As String
-        mStav = CStr(0)
+        mStav = CStr(eColor.Black)
 
 
         Main.DetectZaltazoService(mINST, mSPUSTEN)
@@ -305,11 +305,11 @@ Partial Public Class frmMain
         Else
             mText = "Služba je nainštalovaná a "
             If mSPUSTEN Then
-                mStav = CStr(2)
+                mStav = CStr(eColor.Green)
                 mText = mText & "spustená"
                 RefreshStavZaltazoService = eStavTraService.SPUSTEN
             Else
-                mStav = CStr(1)
+                mStav = CStr(eColor.Red)
                 mText = mText & "nie je spustená"
                 RefreshStavZaltazoService = eStavTraService.POZASTAV
             End If
