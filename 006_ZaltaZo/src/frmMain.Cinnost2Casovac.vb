@@ -69,28 +69,28 @@ Partial Public Class frmMain
                         If DetectZaltazoServiceOznam() = True Then
                             Dim RRC As Boolean
                             RRC = False
-                            Dim DBConnectionDK, DBConnectionGR As SqlConnection
+                            Dim DBConnPRI, DBConnSEC As SqlConnection
                             Dim tPocetZmien, tStav As Integer
                             ' Both connections are opened even when the first one fails, and both
                             ' are closed below on either path. The upload runs only when both
                             ' opened.
-                            If DBConnectionOPEN(Me, DBConnectionDK, eTypConn.PRIMARY, False, False, "") = False Then
+                            If DBConnectionOPEN(Me, DBConnPRI, eTypConn.PRIMARY, False, False, "") = False Then
                                 InicializaciaTimerIne()
                                 StandardnePristupneTlacidla()
                                 RRC = True
                             End If
-                            If DBConnectionOPEN(Me, DBConnectionGR, eTypConn.SECONDARY, False, False, "") = False Then
+                            If DBConnectionOPEN(Me, DBConnSEC, eTypConn.SECONDARY, False, False, "") = False Then
                                 RRC = True
                             End If
                             If RRC = False Then
-                                PrenosUdajovUpload(False, True, DBConnectionDK, DBConnectionGR, False, tPocetZmien, tStav)
+                                PrenosUdajovUpload(False, True, DBConnPRI, DBConnSEC, False, tPocetZmien, tStav)
                             Else
                                 ' The error window is shown only when ErrContDown is "1";
                                 ' otherwise the failure passes silently here.
                                 If gParamXMLConfig.ErrContDown = "1" Then ZobrazFrmChyba("Chyba UPLOAD (CONN)")
                             End If
-                            DBConnectionCLOSE(DBConnectionDK)
-                            DBConnectionCLOSE(DBConnectionGR)
+                            DBConnectionCLOSE(DBConnPRI)
+                            DBConnectionCLOSE(DBConnSEC)
                         Else
                             Exit Sub
                         End If

@@ -317,7 +317,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function JednorazovyManualnyDown(ExtSubor As String, TypTerminaluTM As eTypTerminalu, PonuknutVyberTerm As Boolean) As Boolean
 
-        Dim conTPRX, conMSTR As SqlConnection
+        Dim DBConnPRI, DBConnSEC As SqlConnection
         'zakaz Tlacidla
         ZakazTlacidla()
 
@@ -329,17 +329,17 @@ Partial Public Class frmMain
         Dim ChybnyPrenos As Boolean = False
 
         Dim ClockTerminalu As String = ""
-        ' When NoTransDB is not "0" no connection is opened, and conTPRX and conMSTR are passed on
-        ' as Nothing.
+        ' When NoTransDB is not "0" no connection is opened, and DBConnPRI and DBConnSEC are passed
+        ' on as Nothing.
         If gParamXMLConfig.NoTransDB = "0" Then
-            If Not DBConnectionOPEN(Me, conTPRX, eTypConn.PRIMARY, True, True, "") Then
+            If Not DBConnectionOPEN(Me, DBConnPRI, eTypConn.PRIMARY, True, True, "") Then
                 InicializaciaTimerIne()
 
                 StandardnePristupneTlacidla()
                 Return False
             End If
-            If Not DBConnectionOPEN(Me, conMSTR, eTypConn.SECONDARY, True, True, "") Then
-                DBConnectionCLOSE(conTPRX)
+            If Not DBConnectionOPEN(Me, DBConnSEC, eTypConn.SECONDARY, True, True, "") Then
+                DBConnectionCLOSE(DBConnPRI)
                 InicializaciaTimerIne()
                 StandardnePristupneTlacidla()
                 Return False
@@ -348,7 +348,7 @@ Partial Public Class frmMain
         ' With N2On = "1" the Net2 transfer is used, and ExtSubor, the terminal choice and
         ' TypTerminaluTM are all ignored.
         If gParamXMLConfig.N2On = "1" Then
-            VysledokCyklus = PrenosUdajovDownloadNet2(False, conTPRX, conMSTR)
+            VysledokCyklus = PrenosUdajovDownloadNet2(False, DBConnPRI, DBConnSEC)
             If VysledokCyklus <> 0 Then
                 ChybnyPrenos = True
             End If
@@ -357,7 +357,7 @@ Partial Public Class frmMain
                 'Ak pri timeproxe je vstup aj do MASTER tak sa nezobrazi namiesto toho sa zmeni typTerm
                 If PonuknutVyberTerm Then
                     Dim zoznamTerm As New ArrayList
-                    VytvorArrayTerminalov2(zoznamTerm, eTypTerminalu.eTimeproxMaster, conTPRX)
+                    VytvorArrayTerminalov2(zoznamTerm, eTypTerminalu.eTimeproxMaster, DBConnPRI)
                     ' The selection dialog appears only for more than one terminal. With zero or
                     ' one, the caller's terminal type and an empty clock are kept.
                     If Not zoznamTerm Is Nothing AndAlso zoznamTerm.Count > 1 Then
@@ -372,8 +372,8 @@ Partial Public Class frmMain
                                 ClockTerminalu = frmVsetkyD.ClockTerminalu
                             End If
                         Else
-                            DBConnectionCLOSE(conTPRX)
-                            DBConnectionCLOSE(conMSTR)
+                            DBConnectionCLOSE(DBConnPRI)
+                            DBConnectionCLOSE(DBConnSEC)
                             InicializaciaTimerIne()
                             StandardnePristupneTlacidla()
                             Return True
@@ -388,21 +388,21 @@ Partial Public Class frmMain
                 ' preto potrebujeme 2 klubove prepinace po jednom ku kazdemu termnialu. Prepinac TerminalTimeprox
                 ' a TerminalMaster sa uz pouzivaju len na priznaky, ze je ci nie je dany terminal vybaveny pre klubove prepinace
                 ' nemusi byt vzdy aj otupnyeny tak ako je to pri vstupoch, kde sa doplna aj Tlacitka a reader so zasuvkou.
-                VysledokCyklus = PrenosUdajovDownload(eTypTerminaluTM.eTimeprox, True, ExtSubor, ClockTerminalu, conTPRX, conMSTR)
-                Dim VysledokMaster As Integer = PrenosUdajovDownload(eTypTerminaluTM.eMaster, True, ExtSubor, ClockTerminalu, conTPRX, conMSTR)
+                VysledokCyklus = PrenosUdajovDownload(eTypTerminaluTM.eTimeprox, True, ExtSubor, ClockTerminalu, DBConnPRI, DBConnSEC)
+                Dim VysledokMaster As Integer = PrenosUdajovDownload(eTypTerminaluTM.eMaster, True, ExtSubor, ClockTerminalu, DBConnPRI, DBConnSEC)
                 If VysledokCyklus <> 0 Or VysledokMaster <> 0 Then
                     ChybnyPrenos = True
                 End If
             Else
-                VysledokCyklus = PrenosUdajovDownload(TypTerminaluTM, True, ExtSubor, ClockTerminalu, conTPRX, conMSTR)
+                VysledokCyklus = PrenosUdajovDownload(TypTerminaluTM, True, ExtSubor, ClockTerminalu, DBConnPRI, DBConnSEC)
                 If VysledokCyklus <> 0 Then
                     ChybnyPrenos = True
                 End If
             End If
         End If
 
-        DBConnectionCLOSE(conTPRX)
-        DBConnectionCLOSE(conMSTR)
+        DBConnectionCLOSE(DBConnPRI)
+        DBConnectionCLOSE(DBConnSEC)
 
         '-------------Upravy - zapnutie timeru - zastavil sa po vadzkach.
         InicializaciaTimerIne()
@@ -420,7 +420,7 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub JednorazovyManualnyUp(ByRef chyba As Boolean, Optional ByVal ZExtSuboru As Boolean = False)
         Dim UspesnostPrenosu As Boolean
-        Dim conTPRX, conMSTR As SqlConnection
+        Dim DBConnPRI, DBConnSEC As SqlConnection
 
         'zakaz Tlacidla
         ZakazTlacidla()
@@ -432,14 +432,14 @@ Partial Public Class frmMain
         If gParamXMLConfig.NoTransDB = "0" Then
             ' A failed connection returns with chyba set, after restoring the buttons and the
             ' timer.
-            If Not DBConnectionOPEN(Me, conTPRX, eTypConn.PRIMARY, True, True, "") Then
+            If Not DBConnectionOPEN(Me, DBConnPRI, eTypConn.PRIMARY, True, True, "") Then
                 InicializaciaTimerIne()
                 StandardnePristupneTlacidla()
                 chyba = True
                 Exit Sub
             End If
-            If Not DBConnectionOPEN(Me, conMSTR, eTypConn.SECONDARY, True, True, "") Then
-                DBConnectionCLOSE(conTPRX)
+            If Not DBConnectionOPEN(Me, DBConnSEC, eTypConn.SECONDARY, True, True, "") Then
+                DBConnectionCLOSE(DBConnPRI)
                 InicializaciaTimerIne()
                 StandardnePristupneTlacidla()
                 chyba = True
@@ -449,10 +449,10 @@ Partial Public Class frmMain
         Dim CasPocZac As Integer
         Dim CasPocKon As Integer
 
-        UspesnostPrenosu = PrenosUdajovUpload(True, False, conTPRX, conMSTR, ZExtSuboru, CasPocZac, CasPocKon)
+        UspesnostPrenosu = PrenosUdajovUpload(True, False, DBConnPRI, DBConnSEC, ZExtSuboru, CasPocZac, CasPocKon)
 
-        DBConnectionCLOSE(conTPRX)
-        DBConnectionCLOSE(conMSTR)
+        DBConnectionCLOSE(DBConnPRI)
+        DBConnectionCLOSE(DBConnSEC)
         StandardnePristupneTlacidla()
         '-------------Upravy - zapnutie timeru - zastavil sa po vadzkach.
         InicializaciaTimerIne()

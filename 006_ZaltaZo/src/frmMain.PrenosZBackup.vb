@@ -50,19 +50,19 @@ Partial Public Class frmMain
                           MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.No Then
                     ZapisDoProtokolSuboru("RSTPRX PRBCK " & gParamXMLConfig.ComApp, "", False)
                 Else
-                    Dim mDBconnTransportOLD As SqlConnection
-                    Dim mDBconnTransportACT As SqlConnection
+                    Dim DBConnPRI As SqlConnection
+                    Dim DBConnSEC As SqlConnection
 
-                    DBConnectionOPEN(Me, mDBconnTransportOLD, eTypConn.PRIMARY, True, True, "")
-                    DBConnectionOPEN(Me, mDBconnTransportACT, eTypConn.SECONDARY, True, True, "")
-                    NacitanieRepTimeprox(strFileRepTM, True, mDBconnTransportOLD, mDBconnTransportACT, -1)
+                    DBConnectionOPEN(Me, DBConnPRI, eTypConn.PRIMARY, True, True, "")
+                    DBConnectionOPEN(Me, DBConnSEC, eTypConn.SECONDARY, True, True, "")
+                    NacitanieRepTimeprox(strFileRepTM, True, DBConnPRI, DBConnSEC, -1)
                     ' The counters are filled during the read above. They are logged and then
                     ' zeroed so the next import starts from zero.
                     ZapisDoProtokolSuboru("[" & mPlatneKarty & ";" & mNeplatneKarty & "] RSTPRX " & gParamXMLConfig.ComApp, "", False)
                     mPlatneKarty = 0
                     mNeplatneKarty = 0
-                    DBConnectionCLOSE(mDBconnTransportOLD)
-                    DBConnectionCLOSE(mDBconnTransportACT)
+                    DBConnectionCLOSE(DBConnPRI)
+                    DBConnectionCLOSE(DBConnSEC)
                 End If
 
                 Try

@@ -87,12 +87,12 @@ Public Class frmOSPrehladObj
     End Sub
 
     Private Function ZobrazObj(Optional ByVal refresh As Boolean = False) As Boolean
-        Dim connvou As SqlClient.SqlConnection
+        Dim DbConn As SqlClient.SqlConnection
         Dim sqlSt, sqlWhereSt As String
         Dim DatAdapter As SqlDataAdapter
         Dim datumOd, datumDo As Date
 
-        If Not DBConnectionOPEN(Me, connvou, eTypConn.PRIMARY, True, True, "") Then
+        If Not DBConnectionOPEN(Me, DbConn, eTypConn.PRIMARY, True, True, "") Then
             Return False
         End If
 
@@ -118,7 +118,7 @@ Public Class frmOSPrehladObj
             ' One row per day and meal number, with the ordered quantities summed.
             sqlSt = "SELECT DatumObj, CisloJedlaJL, sum(MnozstvoObj) as SUMAOBJ FROM osObjed " & sqlWhereSt & " GROUP BY DatumObj, CisloJedlaJL  ORDER BY DatumObj, CisloJedlaJL "
 
-            DatAdapter = New SqlDataAdapter(sqlSt, connvou)
+            DatAdapter = New SqlDataAdapter(sqlSt, DbConn)
             DatAdapter.SelectCommand.Parameters.Add("@datumOd", SqlDbType.DateTime).Value = datumOd
             DatAdapter.SelectCommand.Parameters.Add("@datumDo", SqlDbType.DateTime).Value = datumDo
             ' nastavuje sa timeout - z konfiguraku
@@ -127,7 +127,7 @@ Public Class frmOSPrehladObj
         Catch ex As Exception
             ZapisDoProtokolSuboru("#err(cptx)# " & ex.Message, "", False)
             If refresh Then gridHistoria.ResumeBinding()
-            DBConnectionCLOSE(connvou)
+            DBConnectionCLOSE(DbConn)
             Return False
         End Try
         DatAdapter.Dispose()
@@ -146,7 +146,7 @@ Public Class frmOSPrehladObj
             gridHistoria.SetLastColWidth()
         End If
 
-        DBConnectionCLOSE(connvou)
+        DBConnectionCLOSE(DbConn)
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.Default
 
