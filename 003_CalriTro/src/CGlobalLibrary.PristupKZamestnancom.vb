@@ -1,6 +1,6 @@
 Partial Public Class CGlobalLibrary
 
-    'Private Shared Function SqlText(Hodnota As Object) As String   'deklarovane v CGlobalLibrary.7.vb
+    'Private Shared Function SqlText(Hodnota As Object) As String   'deklarovane v CGlobalLibrary.PristupNaUtvareASkupiny.vb
         '' Doubles every single quote so the value stays inside its SQL literal: O'Neil becomes
         '' O''Neil. A null value becomes an empty literal.
         'Return Convert.ToString(Hodnota).Replace("'", "''")

@@ -258,7 +258,7 @@ Partial Public Class CGlobalLibrary
     ''' Single quotes are doubled so the value stays inside one SQL string literal. DBNull converts
     ''' to an empty string.
     ''' </summary>
-    'Private Shared Function SqlText(ByVal value As Object) As String   'deklarovane v CGlobalLibrary.7.vb
+    'Private Shared Function SqlText(ByVal value As Object) As String   'deklarovane v CGlobalLibrary.PristupNaUtvareASkupiny.vb
         'Return Replace(Convert.ToString(value), "'", "''")
     'End Function
 

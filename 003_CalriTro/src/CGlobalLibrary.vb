@@ -28,7 +28,7 @@ Partial Public Class CGlobalLibrary
     Const cKY1c As String = "<KEY_PART_C>"
     Const cKYP As String = "#akA*Ba-vbnS!1He"
     Const cKYEM As String = "tjHFo5vP#s@Qt2q7"
-    'Const cKYEL As String = "<EL_PASSWORD_KEY>"   'deklarovane v CGlobalLibrary.10.vb
+    'Const cKYEL As String = "<EL_PASSWORD_KEY>"   'deklarovane v CGlobalLibrary.PrekladAPomocne.vb
     Public gBrushPritomny As Brush
     Public gBrushNepritomny
     Public gBrushSN

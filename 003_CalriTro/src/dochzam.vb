@@ -18,7 +18,7 @@ Partial Public Class DochZam
     'Vystupne Tabulky
     Public TableSumarDoch As DataTable
     Public TableSumarPrerUzav As DataTable
-    'Public TableDennyPrehlad As DataTable   'deklarovane v DochZam.20.vb
+    'Public TableDennyPrehlad As DataTable   'deklarovane v DochZam.VytvorTabulky.vb
     'Public TableSumarCD As DataTable
     'Public TableZoznamCD As DataTable                      'NEUKLADA sa, len sa obnovuje na zobrazenie 
     Public TableProtokol As DataTable

@@ -31,7 +31,7 @@ Public Class HMTimeTests
         Assert.Equal(3, HMTime.VratPrienikCasov(#10:00:00 PM#, #6:00:00 AM#, #5:00:00 AM#, #11:00:00 PM#, p1Od, p1Do, p2Od, p2Do))
         Assert.Equal("22:00-23:00", HMTime.FormatHHMM(p1Od) & "-" & HMTime.FormatHHMM(p1Do))
         Assert.Equal("05:00-06:00", HMTime.FormatHHMM(p2Od) & "-" & HMTime.FormatHHMM(p2Do))
-        ' jeden prienik (DochZam.13/18): prienik len po polnoci sa vrati ako jediny
+        ' jeden prienik (DochZam.NacitanieTabuliek, DochZam.SpecAPpNoPriplatky): prienik len po polnoci sa vrati ako jediny
         Assert.True(HMTime.VratPrienikCasov(#10:00:00 PM#, #6:00:00 AM#, #2:00:00 AM#, #4:00:00 AM#, p1Od, p1Do) > 0)
         Assert.Equal("02:00-04:00", HMTime.FormatHHMM(p1Od) & "-" & HMTime.FormatHHMM(p1Do))
         Assert.Equal(0, HMTime.VratPrienikCasov(#8:00:00 AM#, #12:00:00 PM#, #12:00:00 PM#, #4:00:00 PM#, p1Od, p1Do))
