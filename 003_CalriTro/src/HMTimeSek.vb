@@ -101,8 +101,7 @@ Public Class HMTimeSek
 
         Dim nSek1 As Integer = StringToSek(cas1)
         Dim nSek2 As Integer = StringToSek(cas2)
-        Dim sRozdiel As String = SekToString(nSek1 - nSek2)
-        Return sRozdiel
+        Return SekToString(nSek1 - nSek2)
     End Function
     Public Shared Function TimeDiff(ByVal cas1 As String, ByVal cas2 As Date) As String
         If JeCasKorekcia(cas1) Then cas1 = Mid(cas1, 2)

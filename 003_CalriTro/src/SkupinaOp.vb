@@ -317,16 +317,16 @@ Public Class SkupinaOp
         Dim PoznamkaSkup As String
 
         If Insert Then
-            cmd.Parameters.Add("@KodSkup", CType(o.KodSkup, String))
+            cmd.Parameters.Add("@KodSkup", o.KodSkup)
         End If
-        cmd.Parameters.Add("@NazovSkup", CType(o.NazovSkup, String))
+        cmd.Parameters.Add("@NazovSkup", o.NazovSkup)
 
         PoznamkaSkup = o.PoznamkaSkup
         o.PoznamkaSkup = o.FarbaSkup & "|" & PoznamkaSkup
         If o.PoznamkaSkup = "" Then
             cmd.Parameters.Add("@PoznamkaSkup", DBNull.Value)
         Else
-            cmd.Parameters.Add("@PoznamkaSkup", CType(o.PoznamkaSkup, String))
+            cmd.Parameters.Add("@PoznamkaSkup", o.PoznamkaSkup)
         End If
     End Sub
 

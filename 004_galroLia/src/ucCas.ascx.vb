@@ -40,7 +40,7 @@ Public Class ucCas
 
     Public Property Cas() As String
         Get
-            Return CType(eCas.Text, String)
+            Return eCas.Text
         End Get
         Set(value As String)
             ' Values that fail the check are ignored and the box keeps its previous text, so an

@@ -136,7 +136,7 @@ Public Class wpgNadcas
         If IsPostBack = False Then
             If GlobalObj.Globallib.OpenDBConnection(chybaT, "20060511", False) = False Then
 
-                Session("chyba") = CStr(chybaT)
+                Session("chyba") = chybaT
                 Response.Redirect("wpgDochError.aspx")
                 Exit Sub
             End If
@@ -376,7 +376,7 @@ Public Class wpgNadcas
 
 
         If GlobalObj.Globallib.OpenDBConnection(chybaT, "20060511", False) = False Then
-            Session("chyba") = CStr(chybaT)
+            Session("chyba") = chybaT
             Response.Redirect("wpgDochError.aspx")
             Exit Sub
 
