@@ -313,8 +313,7 @@ Partial Public Class DochZam
             Dim PozadieDatum As String = ""
             Dim d As Date = CDate(r("Datum") & "")
 
-            ' DayOfWeek 0 is Sunday.
-            If d.DayOfWeek = 0 Then
+            If d.DayOfWeek = DayOfWeek.Sunday Then
                 PozadieDatum = "#e6e6e6"
             End If
 

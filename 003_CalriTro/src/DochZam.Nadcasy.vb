@@ -18,8 +18,8 @@ Partial Public Class DochZam
             Sv = "0"
             If PridatLog Then RaiseEvent OnPridajProtokol(OsCislo, " Spracovanie nadčasu v sobotu ako v pracovný deň")
         End If
-        ' 0 is DayOfWeek.Sunday, which is summed whatever Sv holds.
-        If Dat.DayOfWeek = 0 Then
+        ' Sunday is summed whatever Sv holds.
+        If Dat.DayOfWeek = DayOfWeek.Sunday Then
             Hod = TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("NadcasNedelaSum") & ""
             TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("NadcasNedelaSum") = HMTime.TimeAdd(Hod, trvanie)
         ElseIf Dat.DayOfWeek = DayOfWeek.Saturday And Sv <> "0" Then

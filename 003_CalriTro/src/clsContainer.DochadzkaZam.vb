@@ -1947,7 +1947,7 @@ Partial Public Class DochZam
             If VratTyzden(Zam.OsCislo, ObdobieDo, rowsTyzd) > 0 Then
                 If CDate(rowsTyzd("DatumDo")) > ObdobieDo Then
                     'doplni fond do konca posledneho tyzdna
-                    If ObdobieDo.DayOfWeek > 0 Then
+                    If ObdobieDo.DayOfWeek > DayOfWeek.Sunday Then
                         Dim koniectyzden As Boolean = False
                         Do
                             datjedendalsi = DateAdd(DateInterval.Day, 1, datjedendalsi)
