@@ -981,7 +981,7 @@ Public Class wpgElZiadSchval
     Protected Sub lnkSchvalitVsetky_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkSchvalitVsetky.Click
 
         Dim Gdatgr As GridView
-        Gdatgr = CType(gridPrehlad, GridView)
+        Gdatgr = gridPrehlad
 
         Dim workTable As DataTable
         ' The DataSource is the session table bound in Page_Load, which runs before this handler.
@@ -1080,7 +1080,7 @@ Public Class wpgElZiadSchval
     Private Sub lnkZamietnutVsetky_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkZamietnutVsetky.Click
 
         Dim Gdatgr As GridView
-        Gdatgr = CType(gridPrehlad, GridView)
+        Gdatgr = gridPrehlad
 
         Dim workTable As DataTable
         workTable = CType(Gdatgr.DataSource, DataTable)
@@ -1254,16 +1254,16 @@ Public Class wpgElZiadSchval
                 rowOut("PrerusenieKod") = row2("NovyKodPrerus") & ""
                 rowOut("PrerusenieNazov") = row2("PRERNAZN") & ""
                 ' A null date leaves the cell empty instead of formatting DBNull.
-                If Not CType(row2("NovyDatum"), Object) Is DBNull.Value Then
+                If Not row2("NovyDatum") Is DBNull.Value Then
                     rowOut("PrerusenieDatum") = Format(row2("NovyDatum"), "dd.MM.yyyy")
                 End If
-                If Not CType(row2("NovyCas"), Object) Is DBNull.Value Then
+                If Not row2("NovyCas") Is DBNull.Value Then
                     rowOut("PrerusenieCas") = Format(row2("NovyCas"), "HH:mm")
                 End If
                 rowOut("Poznamka") = row2("PoznamkaZiadost") & ""
                 rowOut("PriezMenoSchval") = row2("MenoSchvalil") & ""
 
-                If Not CType(row2("DatumSchvalil"), Object) Is DBNull.Value Then
+                If Not row2("DatumSchvalil") Is DBNull.Value Then
                     rowOut("DatumSchval") = Format(row2("DatumSchvalil"), "dd.MM.yyyy HH:mm")
                 End If
                 rowOut("ZaZamestnanca") = row2("MenoOdpoved") & ""
