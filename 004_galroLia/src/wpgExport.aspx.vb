@@ -33,26 +33,26 @@ Public Class wpgExport
         Dim dtSumarDochMes, dtDennyPrehladMes, dtSumarPrerMes, dtTelepraca As DataTable
         Dim dtShow As DataTable  'tabuľka s denným prehľadom pre jeden výstupný riadok na sumár
 
-        ' The session value is pipe-separated: the first part goes to os, and the optional later
-        ' parts fill org, dane and m in that order. Parts that are absent stay empty. An empty or
-        ' missing value produces no file at all.
+        ' The session value is pipe-separated: the first part goes to pismenoPriez, and the optional
+        ' later parts fill osCislo, kodOrg and kodSkup in that order. Parts that are absent stay
+        ' empty. An empty or missing value produces no file at all.
         Dim s As String = CType(Session("exportxls"), String)
 
 
         If s <> "" Then
 
 
-            Dim os As String
-            Dim org As String = ""
-            Dim dane As String = ""
-            Dim m As String = ""
+            Dim pismenoPriez As String
+            Dim osCislo As String = ""
+            Dim kodOrg As String = ""
+            Dim kodSkup As String = ""
             Dim p() As String
             p = Split(s, "|")
 
-            os = p(0)
-            If p.Length > 1 Then org = p(1)
-            If p.Length > 2 Then dane = p(2)
-            If p.Length > 3 Then m = p(3)
+            pismenoPriez = p(0)
+            If p.Length > 1 Then osCislo = p(1)
+            If p.Length > 2 Then kodOrg = p(2)
+            If p.Length > 3 Then kodSkup = p(3)
 
             Dim s2 As String = ""
             ' On failure the error text goes to the session for the error page, and the redirect
@@ -66,7 +66,7 @@ Public Class wpgExport
             Dim zamOut As ArrayList
             ' A failed load is only logged. Its message stays in s2, and the check below then
             ' skips the whole export.
-            If Not Globallib.NacitanieZamestnancov(zamOut, s2, os, org, dane, m, "", CType(Session("datum_od"), Date), CType(Session("datum_do"), Date), "") Then
+            If Not Globallib.NacitanieZamestnancov(zamOut, s2, pismenoPriez, osCislo, kodOrg, kodSkup, "", CType(Session("datum_od"), Date), CType(Session("datum_do"), Date), "") Then
                 FileLogger.WriteLog(s2)
             End If
 
