@@ -253,10 +253,10 @@ Public Class wpgTelep
 
         Dim mRowsPracCinn() As DataRow
         Dim mI2 As Integer
-        ' In the year of mDnes, months before its month stay 0, its own month is read from the
-        ' daily overview from mDnes to month end, and later months come from closures. In any
-        ' other year every looped month comes from closures.
-        Const mDnes As Date = #8/18/2025#
+        ' In the year of mDatumZaciatkuTP, months before its month stay 0, its own month is read
+        ' from the daily overview from mDatumZaciatkuTP to month end, and later months come from
+        ' closures. In any other year every looped month comes from closures.
+        Const mDatumZaciatkuTP As Date = #8/18/2025#
         Try
 
             mTableShow = New DataTable
@@ -344,19 +344,19 @@ Public Class wpgTelep
                         mRow.Item("Mes" & CStr(mI)) = 0
                         mOKSpracuj = False
 
-                        If mDnes.Year = mRok Then
-                            If mI <= mDnes.Month Then
+                        If mDatumZaciatkuTP.Year = mRok Then
+                            If mI <= mDatumZaciatkuTP.Month Then
                                 mOKSpracuj = False
 
                                 'ak je to terajsi mesiac
-                                If mDnes.Month = mI Then
+                                If mDatumZaciatkuTP.Month = mI Then
 
                                     mDochZamOAx = New DochZamOAx
                                     mDochZamOAx.Nastavenia = GlobalObj.Globallib.Nastavenia
                                     mDochZamOAx.DBConn = GlobalObj.Globallib.DBConnection
-                                    mDochZamOAx.NacitajTableDennyPrehlad2(mZam.OsCislo, mDnes,
-                                                                        DateSerial(mDnes.Year, mDnes.Month,
-                                                                        Date.DaysInMonth(mDnes.Year, mDnes.Month)), mTable)
+                                    mDochZamOAx.NacitajTableDennyPrehlad2(mZam.OsCislo, mDatumZaciatkuTP,
+                                                                        DateSerial(mDatumZaciatkuTP.Year, mDatumZaciatkuTP.Month,
+                                                                        Date.DaysInMonth(mDatumZaciatkuTP.Year, mDatumZaciatkuTP.Month)), mTable)
 
                                     mStrCasTeor = ""
                                     mPomerPrac = ""
