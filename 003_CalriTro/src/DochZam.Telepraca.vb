@@ -11,7 +11,7 @@ Partial Public Class DochZam
     ''' </summary>
     Private Sub X1VypocetTelepraca(ByVal drSD As DataRow)
 
-        Const DatumZaciatkuTP As Date = #8/18/2025#
+        Const DatumZaciatkuTP As Date = CKonstLib.cDatumTelepOd
 
         Dim DTUzavPrer As UzavPrerOp
         Dim strWhere As String

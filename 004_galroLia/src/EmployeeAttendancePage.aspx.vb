@@ -92,9 +92,9 @@ Public Class EmployeeAttendancePage
         Else
             ltlSumTelep.Text = Globallib.PrelozTextSlovnik("Prehľad telepráce", "")
             Dim datODsession As Date = CDate(Session("datum_od"))
-            ' When the period starts in the same year as this date literal, labels describing a
+            ' When the period starts in the year telework started, labels describing a
             ' partial-year calculation are used; any other year gets the whole-year wording.
-            If #8/18/2025#.Year = datODsession.Year Then
+            If CKonstLib.cDatumTelepOd.Year = datODsession.Year Then
                 lblTelepRokL.Text = Globallib.PrelozTextSlovnik("Pomer telepráce od 18.8.2025", "")
                 lblTelepRok2L.Text = Globallib.PrelozTextSlovnik("Pomer telepráce od 18.8.2025", "")
                 lblTelepInfoR.Text = Globallib.PrelozTextSlovnik("Ročná kalkulácia 2025: Súčet Telework IN od 18.08.2025 / Súčet odpracovaných hodín bez nadčasu od 18.8.2025", "")

@@ -256,7 +256,7 @@ Public Class wpgTelep
         ' In the year of mDatumZaciatkuTP, months before its month stay 0, its own month is read
         ' from the daily overview from mDatumZaciatkuTP to month end, and later months come from
         ' closures. In any other year every looped month comes from closures.
-        Const mDatumZaciatkuTP As Date = #8/18/2025#
+        Const mDatumZaciatkuTP As Date = CKonstLib.cDatumTelepOd
         Try
 
             mTableShow = New DataTable
