@@ -301,7 +301,7 @@ Partial Public Class CGlobalLibrary
                 ' Nothing, which is #1/1/0001#. CDate("00:00") would also give #1/1/0001#, so a
                 ' stored midnight could not be told apart from "not set" without this special
                 ' value.
-                Nastavenia.AutPriradInterval = #12/30/1899#
+                Nastavenia.AutPriradInterval = CKonstLib.cCasPolnocDate
             Else
                 Nastavenia.AutPriradInterval = CDate(x)
             End If
@@ -660,7 +660,7 @@ Partial Public Class CGlobalLibrary
         ' midnight value is stored as #12/30/1899# so it stays distinct from Nothing.
         If x <> "" Then
             If JeCasPolnoc(x) Then
-                Nastavenia.PauzaPoOdpracovani = #12/30/1899#
+                Nastavenia.PauzaPoOdpracovani = CKonstLib.cCasPolnocDate
             Else
                 Nastavenia.PauzaPoOdpracovani = CDate(x)
             End If
@@ -675,7 +675,7 @@ Partial Public Class CGlobalLibrary
         ' anything else must convert with CDate.
         If x <> "" Then
             If JeCasPolnoc(x) Then
-                Nastavenia.Pauza2x = #12/30/1899#
+                Nastavenia.Pauza2x = CKonstLib.cCasPolnocDate
             Else
                 Nastavenia.Pauza2x = CDate(x)
             End If
@@ -697,13 +697,13 @@ Partial Public Class CGlobalLibrary
                 ' Here an empty time field counts as midnight, not as Nothing. So a present but
                 ' blank field still yields a usable #12/30/1899#.
                 If JeCasPolnoc(dd1(1)) Or dd1(1) = "" Then
-                    Nastavenia.PauzaInd1O = #12/30/1899#
+                    Nastavenia.PauzaInd1O = CKonstLib.cCasPolnocDate
                 Else
                     Nastavenia.PauzaInd1O = CDate(dd1(1))
                 End If
 
                 If JeCasPolnoc(dd1(2)) Or dd1(2) = "" Then
-                    Nastavenia.PauzaInd1T = #12/30/1899#
+                    Nastavenia.PauzaInd1T = CKonstLib.cCasPolnocDate
                 Else
                     Nastavenia.PauzaInd1T = CDate(dd1(2))
                 End If
@@ -729,13 +729,13 @@ Partial Public Class CGlobalLibrary
                 Nastavenia.PauzaInd2 = dd1(0)
 
                 If JeCasPolnoc(dd1(1)) Or dd1(1) = "" Then
-                    Nastavenia.PauzaInd2O = #12/30/1899#
+                    Nastavenia.PauzaInd2O = CKonstLib.cCasPolnocDate
                 Else
                     Nastavenia.PauzaInd2O = CDate(dd1(1))
                 End If
 
                 If JeCasPolnoc(dd1(2)) Or dd1(2) = "" Then
-                    Nastavenia.PauzaInd2T = #12/30/1899#
+                    Nastavenia.PauzaInd2T = CKonstLib.cCasPolnocDate
                 Else
                     Nastavenia.PauzaInd2T = CDate(dd1(2))
                 End If

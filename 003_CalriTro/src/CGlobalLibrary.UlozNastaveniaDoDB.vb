@@ -112,7 +112,7 @@ Partial Public Class CGlobalLibrary
         Dim vInterval As String
         If Nastavenia.AutPriradInterval = #12:00:00 AM# Then
             vInterval = ""
-        ElseIf Nastavenia.AutPriradInterval = #12/30/1899# Then
+        ElseIf Nastavenia.AutPriradInterval = CKonstLib.cCasPolnocDate Then
             vInterval = "0:00:00"
         Else
             ' Example: 12/30/1899 00:45 equals neither sentinel. Under a 24-hour short time
@@ -256,7 +256,7 @@ Partial Public Class CGlobalLibrary
         ' but every branch assigns it, so no earlier value carries over.
         If Nastavenia.PauzaPoOdpracovani = #12:00:00 AM# Then
             vInterval = ""
-        ElseIf Nastavenia.PauzaPoOdpracovani = #12/30/1899# Then
+        ElseIf Nastavenia.PauzaPoOdpracovani = CKonstLib.cCasPolnocDate Then
             vInterval = "0:00:00"
         Else
             vInterval = Nastavenia.PauzaPoOdpracovani.ToShortTimeString()
@@ -264,7 +264,7 @@ Partial Public Class CGlobalLibrary
         WriteDBParam("PauzaPoOdpracovani", vInterval)
         If Nastavenia.Pauza2x = #12:00:00 AM# Then
             vInterval = ""
-        ElseIf Nastavenia.Pauza2x = #12/30/1899# Then
+        ElseIf Nastavenia.Pauza2x = CKonstLib.cCasPolnocDate Then
             vInterval = "0:00:00"
         Else
             vInterval = Nastavenia.Pauza2x.ToShortTimeString()
@@ -279,7 +279,7 @@ Partial Public Class CGlobalLibrary
         Dim vIntervalO As String
         If Nastavenia.PauzaInd1O = #12:00:00 AM# Then
             vIntervalO = ""
-        ElseIf Nastavenia.PauzaInd1O = #12/30/1899# Then
+        ElseIf Nastavenia.PauzaInd1O = CKonstLib.cCasPolnocDate Then
             vIntervalO = "0:00:00"
         Else
             vIntervalO = Nastavenia.PauzaInd1O.ToShortTimeString()
@@ -287,7 +287,7 @@ Partial Public Class CGlobalLibrary
         Dim vIntervalT As String
         If Nastavenia.PauzaInd1T = #12:00:00 AM# Then
             vIntervalT = ""
-        ElseIf Nastavenia.PauzaInd1T = #12/30/1899# Then
+        ElseIf Nastavenia.PauzaInd1T = CKonstLib.cCasPolnocDate Then
             vIntervalT = "0:00:00"
         Else
             vIntervalT = Nastavenia.PauzaInd1T.ToShortTimeString()
@@ -300,14 +300,14 @@ Partial Public Class CGlobalLibrary
         vInterval = Nastavenia.PauzaInd2
         If Nastavenia.PauzaInd2O = #12:00:00 AM# Then
             vIntervalO = ""
-        ElseIf Nastavenia.PauzaInd2O = #12/30/1899# Then
+        ElseIf Nastavenia.PauzaInd2O = CKonstLib.cCasPolnocDate Then
             vIntervalO = "0:00:00"
         Else
             vIntervalO = Nastavenia.PauzaInd2O.ToShortTimeString()
         End If
         If Nastavenia.PauzaInd2T = #12:00:00 AM# Then
             vIntervalT = ""
-        ElseIf Nastavenia.PauzaInd2T = #12/30/1899# Then
+        ElseIf Nastavenia.PauzaInd2T = CKonstLib.cCasPolnocDate Then
             vIntervalT = "0:00:00"
         Else
             vIntervalT = Nastavenia.PauzaInd2T.ToShortTimeString()

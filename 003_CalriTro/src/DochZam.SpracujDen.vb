@@ -454,7 +454,7 @@ Partial Public Class DochZam
                         drDP("DobaPreDen") = DobaAktDen.KodDoba
                         Select Case KalAktDen.XDenBezDoby
                             Case "2" 'specialne - v pripade, že boli zaevidované prichody nastavi prac. doba na DennyFond = 0
-                                DobaAktDen.DennyFond = #12/30/1899#
+                                DobaAktDen.DennyFond = CKonstLib.cCasPolnocDate
                             Case "1"
                             Case Else
                         End Select

@@ -667,7 +667,7 @@ Public Class PokracovanieCD
                     Vstup.VstupDat = sDatum
                     ' Time 23:59 places the inserted entry after every other entry of the day when
                     ' entries are read by date and time.
-                    Vstup.VstupCas = #11:59:00 PM#
+                    Vstup.VstupCas = CKonstLib.cZacCelodenne
                     Vstup.Prerusenie = Prer.KodPrerus
                     If AutomatickeDoplnenie = True Then
                         Vstup.ZmenaVstup = ""

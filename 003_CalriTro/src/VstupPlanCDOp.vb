@@ -223,7 +223,7 @@ LabelLoadData:
                 Vstup.VstupDat = DatumVdt
                 ' Every planned entry gets the fixed time 23:59, so a rerun for the same day
                 ' builds an identical entry.
-                Vstup.VstupCas = #11:59:00 PM#
+                Vstup.VstupCas = CKonstLib.cZacCelodenne
                 Vstup.Snimac = ""
                 Vstup.KartaZam = zam.CisloKartyZam
                 Vstup.Prerusenie = KodPrerus

@@ -217,7 +217,7 @@ Public Class wpgEvidCD
 
             xPrerus.VstupDat = xDatum
             ' Every generated entry uses the fixed time 23:59.
-            xPrerus.VstupCas = #11:59:00 PM#
+            xPrerus.VstupCas = CKonstLib.cZacCelodenne
 
             xPrerus.Snimac = ""
             xPrerus.KartaZam = ""
