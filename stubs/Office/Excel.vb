@@ -1,5 +1,5 @@
 ' STAND-IN: replaces Microsoft Excel, the COM server "Excel.Application" that 005_NorleRo starts
-' late-bound (CreateObject in CExportXlsTxt.vb and frmDochZam.16.vb) and drives through the members
+' late-bound (CreateObject in CExportXlsTxt.vb and frmDochZam.ExportPAMAUdalostiDochZam.vb) and drives through the members
 ' below, the only ones its code calls. The workbooks are real Office Open XML files, read and written
 ' by ClosedXML; SaveAs writes that format under whatever name the code gives (also *.xls), and Open
 ' reads it (a template is such a file under the name the code asks for).
