@@ -31,7 +31,7 @@ Public Class frmDBUsers
             Return False
         End If
         ' A state of 0 is treated like a missing connection and reported with the same message.
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If

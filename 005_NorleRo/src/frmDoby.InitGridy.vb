@@ -40,7 +40,7 @@ Partial Public Class frmDoby
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -91,7 +91,7 @@ Partial Public Class frmDoby
 
         ' Only a state of 1 loads data. Any other non-zero state shows message 110, resets the
         ' wait cursor and returns False, so Init succeeds only on an open connection.
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
 
             Try
                 mCisM.LoadData()

@@ -45,7 +45,7 @@ Partial Public Class frmDobyVKal
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110")
             Return False
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         End If
@@ -57,7 +57,7 @@ Partial Public Class frmDobyVKal
 
         '--- Naplnenie netBrowseDetail komponentu
 
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
 
             ' NastavGrid creates the collection, so it is Nothing until that call.
             Dim ColStyles As Collection

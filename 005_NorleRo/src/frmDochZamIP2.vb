@@ -57,7 +57,7 @@ Public Class frmDochZamIP2
             Global.NorleRo.CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
-        If dbConn.GetStateConn() = 0 Then
+        If dbConn.GetStateConn() = ConnectionState.Closed Then
             Global.NorleRo.CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If

@@ -455,7 +455,7 @@ Public Class frmDochZamIP5
             MessageWDS("110", , , )
             Return False
         End If
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             MessageWDS("110", , , )
             Return False
         End If

@@ -62,7 +62,7 @@ Public Class frmDochZamNadcas
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110")
         Else
-            If dbConn.GetStateConn = 0 Then
+            If dbConn.GetStateConn = ConnectionState.Closed Then
                 CMsgText.MessageWDS("110")
             Else
 
@@ -99,7 +99,7 @@ Public Class frmDochZamNadcas
                 ' Ak true, tak sa kontroluje ci je v DB priznak na prepocitanie, a ked nie je, tak sa v DB nastavi
                 ' Ak je prepocitanie zapnute, tak sa pri inicializácii prepocitajú filtre
 
-                If dbConn.GetStateConn = 1 Then
+                If dbConn.GetStateConn = ConnectionState.Open Then
                     Try
                         ' The history query is limited to this employee and the four preceding
                         ' months.

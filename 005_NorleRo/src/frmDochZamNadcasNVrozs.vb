@@ -72,7 +72,7 @@ Public Class frmDochZamNadcasNVrozs
             Return False
         End If
 
-        If dbConn.GetStateConn() = 0 Then
+        If dbConn.GetStateConn() = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -80,7 +80,7 @@ Public Class frmDochZamNadcasNVrozs
         'vyhodnotenie aktualnych dat za uzavierku
         Application.DoEvents()
         System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
-        If dbConn.GetStateConn() = 1 Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
             Try
                 Dim vCisHist As New UzavOp(True)
                 vCisHist.Init(Main.GlobalLib.DBConnection, False, "", "", False)

@@ -75,7 +75,7 @@ Public Class frmDochZamNadcasNVrozs2
         Else
             ' State 0 means no usable connection. Only state 1 continues below, and other states
             ' fail with the same message.
-            If dbConn.GetStateConn = 0 Then
+            If dbConn.GetStateConn = ConnectionState.Closed Then
                 MessageWDS("110", "", "", "")
                 Init = False
                 Exit Function
@@ -86,7 +86,7 @@ Public Class frmDochZamNadcasNVrozs2
         Cursor.Current = Cursors.WaitCursor
 
         ' Nastavi tabulku
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
 
             Try
                 ' The history table for the grid is built first. Any failure shows the error and

@@ -63,7 +63,7 @@ Public Class frmDochZamNadcasNVrozs3
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110", "", "", "")
             Init = False
-        ElseIf dbConn.GetStateConn() = 0 Then
+        ElseIf dbConn.GetStateConn() = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Init = False
         Else
@@ -71,7 +71,7 @@ Public Class frmDochZamNadcasNVrozs3
             Cursor.Current = Cursors.WaitCursor
             ' The state is read again after DoEvents; only state 1 goes on, and any other non-zero
             ' state shows message 110.
-            If dbConn.GetStateConn() = 1 Then
+            If dbConn.GetStateConn() = ConnectionState.Open Then
                 ' historia uzavierok a zostatkov nadcasu
                 Try
                     Dim vHistOp As New UzavOp(True)

@@ -49,7 +49,7 @@ Public Class frmDochZamNadcasUzav
             CMsgText.MessageWDS("110")
             Result = False
             Return Result
-        ElseIf dbConn.GetStateConn() = 0 Then
+        ElseIf dbConn.GetStateConn() = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Result = False
             Return Result
@@ -57,7 +57,7 @@ Public Class frmDochZamNadcasUzav
 
         System.Windows.Forms.Application.DoEvents()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-        If dbConn.GetStateConn() = 1 Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
             Try
                 mCisM = New CalriTro.UzavOp(False)
                 Call mCisM.Init(Main.GlobalLib.DBConnection, False, "", "", False)

@@ -64,7 +64,7 @@ Public Class frmHospodStred
             Init = False
             Exit Function
         Else
-            If dbConn.GetStateConn() = 0 Then
+            If dbConn.GetStateConn() = ConnectionState.Closed Then
                 CMsgText.MessageWDS("110", "", "", "")
                 Init = False
                 Exit Function
@@ -98,7 +98,7 @@ Public Class frmHospodStred
         mCisM.TableName = "dsHospodStred"
         mCisM.Init(dbConn, False, Where, Order, False)
 
-        If dbConn.GetStateConn() = 1 Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable

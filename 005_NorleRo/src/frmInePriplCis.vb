@@ -60,7 +60,7 @@ Public Class frmInePriplCis
             Return False
         End If
 
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         End If
@@ -87,7 +87,7 @@ Public Class frmInePriplCis
         mCisM.Init(dbConn, False, WhereString, OrderString)
 
         ' The state is checked again after mCisM.Init; only state 1 goes on to load data.
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
 
             Try
                 mCisM.LoadData()

@@ -30,7 +30,7 @@ Public Class frmInePriplHrom
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If

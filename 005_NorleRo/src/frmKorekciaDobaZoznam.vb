@@ -44,7 +44,7 @@ Public Class frmKorekciaDobaZoznam
         End If
 
         ' These early exits happen before the wait cursor is set, so they need no cursor reset.
-        If dbConn.GetStateConn() = 0 Then
+        If dbConn.GetStateConn() = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Exit Function
         End If
@@ -54,7 +54,7 @@ Public Class frmKorekciaDobaZoznam
         ' connection state is neither 0 nor 1.
         Cursor.Current = Cursors.WaitCursor
 
-        If dbConn.GetStateConn() = 1 Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
             ' NastavGrid creates the column collection, so it must run before
             ' netBrowseDetail1.Init. Until then colstyles is Nothing.
             NastavGrid(colstyles)

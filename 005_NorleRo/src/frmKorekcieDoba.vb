@@ -58,7 +58,7 @@ Public Class frmKorekcieDoba
             Return False
         End If
 
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -93,7 +93,7 @@ Public Class frmKorekcieDoba
         mCisSviatky.Init(dbConn, False, "", "", False)
 
         ' The time grid is filled only when the connection state is 1.
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 mCisDoby.LoadData()
                 mTableDoby = mCisDoby.cisDataTable

@@ -28,7 +28,7 @@ Public Class frmKorekciePrerDetail
             CMsgText.MessageWDS("110")
             Return False
         End If
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         End If
@@ -56,7 +56,7 @@ Public Class frmKorekciePrerDetail
         End If
 
         ' Only connection state 1 lets the record load. State 0 already returned earlier.
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 eZam.tbText = KorekciaPrer.OsCislo
                 DoplnPriezMenoKarta(eZam.tbText)

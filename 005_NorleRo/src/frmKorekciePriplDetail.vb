@@ -24,7 +24,7 @@ Public Class frmKorekciePriplDetail
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110")
             Return False
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         End If
@@ -73,7 +73,7 @@ Public Class frmKorekciePriplDetail
         mCisM = New CalriTro.KorekciaPriplOp
         Call mCisM.Init(dbConn, False, vQuery)
 
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 If KorekciaPripl.IDKorekciaPripl > 0 Then
                     mNovyZaznam = False
