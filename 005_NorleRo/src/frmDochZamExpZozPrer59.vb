@@ -223,7 +223,7 @@ Public Class frmDochZamExpZozPrer59
 
     Private Sub gridKD_OnVlozit() Handles gridKD.OnVlozit
         frmPKD = New frmPrerusenia
-        frmPKD.ModFormulara = 4
+        frmPKD.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
 
         ' Only codes with PrichodAN = 0 are offered. The second list below narrows this further to
         ' TypPrerus 1 or 2.
@@ -239,7 +239,7 @@ Public Class frmDochZamExpZozPrer59
 
     Private Sub gridO_OnVlozit() Handles gridO.OnVlozit
         frmPO = New frmPrerusenia
-        frmPO.ModFormulara = 4
+        frmPO.ModFormulara = ControlLib.eBrowseDetailMod.modVyber
         frmPO.WhereString = "PrichodAN = 0 AND (TypPrerus ='1' OR TypPrerus ='2')"
         frmPO.MultiVyber = True
         If frmPO.Init("", "") = True Then

@@ -527,7 +527,7 @@ Public Class frmKorekcieSpolDetail
             sql = sql & " ORDER BY  d.VstupDat ASC, d.VstupCas ASC, IDVstup ASC "
             mCisVstupy.LoadData(sql)
 
-            Me.gridPrerusenia.Init(1, mCisVstupy.cisDataTable, colstyles)
+            Me.gridPrerusenia.Init(ControlLib.eBrowseDetailMod.modZobraz, mCisVstupy.cisDataTable, colstyles)
         Catch ex As CDSException
             [Global].MessageException(ex)
             Cursor.Current = Cursors.Default
