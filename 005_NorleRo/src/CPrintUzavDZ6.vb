@@ -775,13 +775,13 @@ Public Class CPrintUzavDZ6
                         If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1FarbaPiPo = "0" Then
                             Dim typdninastavenie As Object
                             typdninastavenie = mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & ""
-                            If typdninastavenie = CStr(1) Then
+                            If typdninastavenie = "1" Then
                                 'sviatky
                                 mBrush = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP)))
-                            ElseIf typdninastavenie = CStr(3) Then
+                            ElseIf typdninastavenie = "3" Then
                                 'den pracovneho pokoja v sobotu
                                 mBrush = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP)))
-                            ElseIf typdninastavenie = CStr(2) Then
+                            ElseIf typdninastavenie = "2" Then
                                 'sobota/nedela
                                 mBrush = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV)))
                             Else
@@ -793,13 +793,13 @@ Public Class CPrintUzavDZ6
                             mBrush = Brushes.Black
                             Dim typdninastavenie As Object
                             typdninastavenie = mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & ""
-                            If typdninastavenie = CStr(1) Then
+                            If typdninastavenie = "1" Then
                                 'sviatky
                                 mbrushback = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP)))
-                            ElseIf typdninastavenie = CStr(3) Then
+                            ElseIf typdninastavenie = "3" Then
                                 'den pracovneho pokoja v sobotu
                                 mbrushback = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP)))
-                            ElseIf typdninastavenie = CStr(2) Then
+                            ElseIf typdninastavenie = "2" Then
                                 'sobota/nedela
                                 mbrushback = New SolidBrush(Color.FromArgb(CInt(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV)))
                             Else

@@ -817,7 +817,7 @@ Partial Public Class frmDochZamFilter2
     ''' </summary>
     Private Function FormatujAnoNie(ByRef CelyObjekt As Object, ByRef o As Object, ByRef imgIndex As System.Int32) As String
         If CelyObjekt IsNot Nothing Then
-            If CBool(CStr(CelyObjekt.ITEM("Spracovat"))) = CBool("1") Then
+            If CBool(CStr(CelyObjekt.ITEM("Spracovat"))) Then
                 imgIndex = 0
             Else
                 imgIndex = 1

@@ -579,7 +579,7 @@ Public Class frmExportPAMFilter
     ''' </summary>
     Private Function FormatujAnoNie(ByRef CelyObjekt As Object, ByRef o As Object, ByRef imgIndex As Integer) As String
         If Not CelyObjekt Is Nothing Then
-            If CBool(CStr(CelyObjekt.ITEM("Spracovat"))) = CBool("1") Then
+            If CBool(CStr(CelyObjekt.ITEM("Spracovat"))) Then
                 imgIndex = 0
             Else
                 imgIndex = 1
