@@ -1563,15 +1563,15 @@ Public Class CPrintDZ1d
 
         Dim xKodPrerus As String = "KodPrerus" & "='" & KodPrerus & "'"
 
-        Dim qqqTab As DataRow() = memTPrerusenie.Select(xKodPrerus)
+        Dim rowsPrerus As DataRow() = memTPrerusenie.Select(xKodPrerus)
 
-        If qqqTab.Length = 1 Then
+        If rowsPrerus.Length = 1 Then
             ' An empty abbreviation, no match or more than one match all return the code
             ' itself.
-            If qqqTab(0)("SkratkaPrerus") & "" = "" Then
+            If rowsPrerus(0)("SkratkaPrerus") & "" = "" Then
                 Return KodPrerus
             Else
-                Return CStr(qqqTab(0)("SkratkaPrerus") & "")
+                Return CStr(rowsPrerus(0)("SkratkaPrerus") & "")
             End If
         Else
 

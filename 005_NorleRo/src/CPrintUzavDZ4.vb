@@ -415,7 +415,7 @@ Public Class CPrintUzavDZ4
 
         Dim VytlacObdobie As Boolean
         Dim t As Integer
-        Dim Kun As String
+        Dim Text As String
         Dim Kun1 As String
         Dim PriznOpravaUzav As String
         Dim hPriznOpravaUzav As String
@@ -463,8 +463,8 @@ Public Class CPrintUzavDZ4
                 t = mY + cPrirastekY
                 OsCislo = VratZamestnanca(mTableSumarUzav.Rows(mItmZam)("OsCislo"), OrgUtvarZam, SkupinaZam)
                 If TestTlac Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Obdobie", "") & ":", mFontHlavUdajov, Brushes.Black, mXDennyPrehladpalc(0), t)
-                Kun = xHlavLabel.xlblOd & " - " & xHlavLabel.xlblDo
-                If TestTlac Then e.Graphics.DrawString(Kun, mFontHlavUdajov, Brushes.Black, 180, t)
+                Text = xHlavLabel.xlblOd & " - " & xHlavLabel.xlblDo
+                If TestTlac Then e.Graphics.DrawString(Text, mFontHlavUdajov, Brushes.Black, 180, t)
                 If TestTlac Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Stav", "") & ":", mFontHlavUdajov, Brushes.Black, 440, t)
                 ' Known status codes get a readable suffix. Any other code is printed as it is.
                 PriznOpravaUzav = mTableSumarUzav.Rows(mItmZam)("PriznOpravaUzav") & ""
@@ -492,14 +492,14 @@ Public Class CPrintUzavDZ4
                         e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", mFontHlavUdajov, Brushes.Black, mXDennyPrehladpalc(0), t)
                         e.Graphics.DrawString(OsCislo, mFontNadpis2Zostavy, Brushes.Black, 180, t - 3)
                     End If
-                    Kun = mTableSumarUzav.Rows(mItmZam)("OsCislo") & ""
+                    Text = mTableSumarUzav.Rows(mItmZam)("OsCislo") & ""
                     If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then
                         t += 1
                         e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Os. číslo", "") & ":", mFontHlavUdajov, Brushes.Black, 440, t + 3)
-                        e.Graphics.DrawString(Kun, mFontHlavVelky, Brushes.Black, 500, t - 2)
+                        e.Graphics.DrawString(Text, mFontHlavVelky, Brushes.Black, 500, t - 2)
                     Else
                         e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Os. číslo", "") & ":", mFontHlavUdajov, Brushes.Black, 440, t)
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, 500, t - 3)
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, 500, t - 3)
                     End If
                     e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Org. útvar", "") & ":", mFontHlavUdajov, Brushes.Black, 650, t)
                     VratZamestnanca(mTableSumarUzav.Rows(mItmZam)("OsCislo"), OrgUtvarZam, SkupinaZam)
@@ -513,8 +513,8 @@ Public Class CPrintUzavDZ4
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblFondL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("FondUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, y, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("FondUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         If TestTlac Then
                             ' Frame around the right-hand summary columns. The top is 10 below the
                             ' first summary row and the left edge is 10 left of the second column.
@@ -530,8 +530,8 @@ Public Class CPrintUzavDZ4
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblNadcasMinMesiacL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasMinMesiac") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, y, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasMinMesiac") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         Kun1 = xHlavLabel.xlblROdpracovaneL
                         e.Graphics.DrawString(Kun1, mFontHlavUdajov, Brushes.Black, x2a, t)
                         Kun1 = xHlavLabel.xlblRNadcasL
@@ -541,76 +541,76 @@ Public Class CPrintUzavDZ4
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracovaneL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("OdpracUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, y, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("OdpracUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         e.Graphics.DrawString(xHlavLabel.xlblPracDniL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PracDniUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2a, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol3Uzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2b, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PracDniUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol3Uzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblNahradaL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NahradaSumUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, y, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NahradaSumUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         e.Graphics.DrawString(xHlavLabel.xlblSvPripL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("SvUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2a, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasSvUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2b, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("SvUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasSvUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
 
                     t += 1 * yyInt
 
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblNeodpracSoZapocL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NeodSoZapFondSumUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, y, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NeodSoZapFondSumUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         e.Graphics.DrawString(xHlavLabel.xlblPpPripL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PpUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2a, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPpUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2b, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PpUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPpUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblNeodpracSvL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NahrSvSumUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, y, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NahrSvSumUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracSobotaL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("OdpracSoUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2a, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol4Uzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2b, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("OdpracSoUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol4Uzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblRozdielL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("RozdielUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, y, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("RozdielUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracNedelaL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("OdpracNeUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2a, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasNeUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2b, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("OdpracNeUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasNeUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblSvPpPripL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("SvPpUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2a, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasSvPpUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2b, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("SvPpUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasSvPpUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
 
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblSvPpPripAleboL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol2Uzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2a, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol5Uzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2b, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol2Uzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol5Uzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
 
                     t += 1 * yyInt
@@ -619,55 +619,55 @@ Public Class CPrintUzavDZ4
                     Dim Top1NCerp As Integer = t + yyInt \ 2
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblNadcasL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, y, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                     End If
 
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPreplatL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPreplatUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, y, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPreplatUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         If Main.GlobalLib.Nastavenia.ZobrazSumPoPripl = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblPopolPripL, mFontHlavUdajov, Brushes.Black, x2, t)
-                            Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PrPopUzav") & "", VytlacObdobie))
-                            e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2a, t)
+                            Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PrPopUzav") & "", VytlacObdobie))
+                            e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
                         End If
                     End If
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPrenosL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPrenosUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, y, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPrenosUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         e.Graphics.DrawString(xHlavLabel.xlblNocnyPripL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PrNocUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2a, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PrNocUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
                     End If
 
                     t += 1 * yyInt
 
                     If TestTlac AndAlso Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
-                        Kun = "Mzdové zvýhodnenia:"
-                        e.Graphics.DrawString(Kun, mFontHlavUdajov, Brushes.Black, x2, t)
+                        Text = "Mzdové zvýhodnenia:"
+                        e.Graphics.DrawString(Text, mFontHlavUdajov, Brushes.Black, x2, t)
                         If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                             e.Graphics.DrawString(xHlavLabel.xlblMzPpL, mFontHlavUdajov, Brushes.Black, x2 + 150, t)
-                            Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzPpUzav") & "", VytlacObdobie))
-                            e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2b, t)
+                            Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzPpUzav") & "", VytlacObdobie))
+                            e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                         Else
                             e.Graphics.DrawString(xHlavLabel.xlblMzSoL, mFontHlavUdajov, Brushes.Black, x2 + 150, t)
-                            Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzSoUzav") & "", VytlacObdobie))
-                            e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2 + 210, t)
+                            Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzSoUzav") & "", VytlacObdobie))
+                            e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2 + 210, t)
                             e.Graphics.DrawString(xHlavLabel.xlblMzNeL, mFontHlavUdajov, Brushes.Black, x2 + 270, t)
-                            Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzNeUzav") & "", VytlacObdobie))
-                            e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2 + 360, t)
+                            Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzNeUzav") & "", VytlacObdobie))
+                            e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2 + 360, t)
                         End If
                     End If
 
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblMzSvL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Kun = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzSvUzav") & "", VytlacObdobie))
-                        e.Graphics.DrawString(Kun, mFontUdajov, Brushes.Black, x2 + 210, t)
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzSvUzav") & "", VytlacObdobie))
+                        e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2 + 210, t)
                     End If
                     If TestTlac Then
                         ' Drawn after all rows, because the frame's bottom is only known once
@@ -770,7 +770,7 @@ Public Class CPrintUzavDZ4
                             End Select
                         End If
 
-                        Kun = mDrDennyPrehlad(mItmDennyPrehlad)("Den") & ""
+                        Text = mDrDennyPrehlad(mItmDennyPrehlad)("Den") & ""
                         ' Once the fill mode has been chosen for one row it stays on for the rest
                         ' of this employee's rows within this call.
                         If maRamcekColor Then
@@ -778,83 +778,83 @@ Public Class CPrintUzavDZ4
                             If BrushMedzera IsNot Brushes.White Then BrushMedzera.Dispose()
                         End If
 
-                        e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, BrushMedzer, mXDennyPrehladpalc(0) + 2, mY + YVelMedzeraDP)
-                        Kun = mDrDennyPrehlad(mItmDennyPrehlad)("Datum") & ""
+                        e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, BrushMedzer, mXDennyPrehladpalc(0) + 2, mY + YVelMedzeraDP)
+                        Text = mDrDennyPrehlad(mItmDennyPrehlad)("Datum") & ""
                         ' Values that are not dates are printed exactly as they are stored.
                         If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1DatumDD = "1" Then
-                            If IsDate(Kun) Then Kun = Format(CDate(Kun), "dd.")
+                            If IsDate(Text) Then Text = Format(CDate(Text), "dd.")
                         Else
-                            If IsDate(Kun) Then Kun = Format(CDate(Kun), "dd.MM.yyyy")
+                            If IsDate(Text) Then Text = Format(CDate(Text), "dd.MM.yyyy")
                         End If
-                        e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, BrushMedzer, mXDennyPrehladpalc(1) + 2, mY + YVelMedzeraDP)
+                        e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, BrushMedzer, mXDennyPrehladpalc(1) + 2, mY + YVelMedzeraDP)
                         If BrushMedzer IsNot Brushes.Black Then BrushMedzer.Dispose()
 
-                        Kun = mDrDennyPrehlad(mItmDennyPrehlad)("Prichod") & ""
-                        e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(2), mY + YVelMedzeraDP)
-                        Kun = mDrDennyPrehlad(mItmDennyPrehlad)("Odchod") & ""
-                        e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(3), mY + YVelMedzeraDP)
+                        Text = mDrDennyPrehlad(mItmDennyPrehlad)("Prichod") & ""
+                        e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(2), mY + YVelMedzeraDP)
+                        Text = mDrDennyPrehlad(mItmDennyPrehlad)("Odchod") & ""
+                        e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(3), mY + YVelMedzeraDP)
                         If Main.GlobalLib.Nastavenia.ManualEvidPrer = "1" Then
-                            Kun = mDrDennyPrehlad(mItmDennyPrehlad)("ManualEvidPrer") & ""
-                            e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(4), mY + YVelMedzeraDP)
+                            Text = mDrDennyPrehlad(mItmDennyPrehlad)("ManualEvidPrer") & ""
+                            e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(4), mY + YVelMedzeraDP)
                         End If
                         If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
-                            Kun = mDrDennyPrehlad(mItmDennyPrehlad)("KorekciaDenPrehl") & ""
-                            e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(5), mY + YVelMedzeraDP)
+                            Text = mDrDennyPrehlad(mItmDennyPrehlad)("KorekciaDenPrehl") & ""
+                            e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(5), mY + YVelMedzeraDP)
                         End If
 
-                        Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("Odprac") & "")
-                        e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(6), mY + YVelMedzeraDP)
+                        Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("Odprac") & "")
+                        e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(6), mY + YVelMedzeraDP)
 
                         If Main.GlobalLib.Nastavenia.ZobrazNahr = "1" Then
-                            Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("OdpracNahrada") & "")
-                            e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(7), mY + YVelMedzeraDP)
+                            Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("OdpracNahrada") & "")
+                            e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(7), mY + YVelMedzeraDP)
                         End If
                         If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
-                            Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("NeodpracSv") & "")
-                            e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(8), mY + YVelMedzeraDP)
+                            Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("NeodpracSv") & "")
+                            e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(8), mY + YVelMedzeraDP)
                         End If
 
                         ' The +/- value can be negative, so it is right-aligned inside its column
                         ' so that the digits line up.
-                        Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("PM") & "")
-                        e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, _
-                        CGlobalFrm.VratXZarovnanieVpravo(mXDennyPrehladpalc(9), mWDennyPrehladpalc(9), e.Graphics, mFontUdajovDennyPrehlad, Kun), mY + YVelMedzeraDP)
+                        Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("PM") & "")
+                        e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, _
+                        CGlobalFrm.VratXZarovnanieVpravo(mXDennyPrehladpalc(9), mWDennyPrehladpalc(9), e.Graphics, mFontUdajovDennyPrehlad, Text), mY + YVelMedzeraDP)
 
-                        Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("NadcasDenny") & "")
-                        e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(10), mY + YVelMedzeraDP)
+                        Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("NadcasDenny") & "")
+                        e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(10), mY + YVelMedzeraDP)
                         If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
-                            Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("PopolPrip") & "")
-                            e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(11), mY + YVelMedzeraDP)
+                            Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("PopolPrip") & "")
+                            e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(11), mY + YVelMedzeraDP)
                         End If
                         If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then
-                            Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("NocnyPrip") & "")
-                            e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(12), mY + YVelMedzeraDP)
+                            Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("NocnyPrip") & "")
+                            e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(12), mY + YVelMedzeraDP)
                         End If
 
                         If Main.GlobalLib.Nastavenia.ZobrazMZ = "1" Then
                             If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
-                                Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("MzZvPp") & "")
-                                Kun = HMTime.FormatujHMTimePreTlac1(Kun)
-                                e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(15) + YVelMedzeraDP, mY + 1)
+                                Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("MzZvPp") & "")
+                                Text = HMTime.FormatujHMTimePreTlac1(Text)
+                                e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(15) + YVelMedzeraDP, mY + 1)
                             Else
-                                Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("MzZvSo") & "")
-                                Kun = HMTime.FormatujHMTimePreTlac1(Kun)
-                                e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(16) + YVelMedzeraDP, mY + 1)
-                                Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("MzZvNe") & "")
-                                Kun = HMTime.FormatujHMTimePreTlac1(Kun)
-                                e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(17) + YVelMedzeraDP, mY + 1)
+                                Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("MzZvSo") & "")
+                                Text = HMTime.FormatujHMTimePreTlac1(Text)
+                                e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(16) + YVelMedzeraDP, mY + 1)
+                                Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("MzZvNe") & "")
+                                Text = HMTime.FormatujHMTimePreTlac1(Text)
+                                e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(17) + YVelMedzeraDP, mY + 1)
                             End If
-                            Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("MzZvSv") & "")
-                            Kun = HMTime.FormatujHMTimePreTlac1(Kun)
-                            e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(18) + YVelMedzeraDP, mY + 1)
+                            Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("MzZvSv") & "")
+                            Text = HMTime.FormatujHMTimePreTlac1(Text)
+                            e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(18) + YVelMedzeraDP, mY + 1)
                         End If
                         For i = IndexStlpecPrerus To mPocetStlpcovDP - 1
                             If mWDennyPrehladpalc(i) > 0 Then
 
                                 ' Absence values are read by column index. This relies on the row
                                 ' having the same column order as mTableDennyPrehlad.
-                                Kun = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)(i) & "")
-                                e.Graphics.DrawString(Kun, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(i), mY + 1)
+                                Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)(i) & "")
+                                e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(i), mY + 1)
 
                             End If
                         Next

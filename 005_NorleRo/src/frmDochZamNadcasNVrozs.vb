@@ -740,21 +740,21 @@ Public Class frmDochZamNadcasNVrozs
             'preplateny nadcas z akt. mesiaca
             OCis.Pol8Uzav = eNadcasPreplatTentoMesiac.TimeValueText
 
-            Dim blPrisloKuKaznyschNaraziet As Boolean = False
+            Dim blChybaUpdate As Boolean = False
             'Update tabulky cis Obd
             Try
                 mCisM.UpdateRecordNadcasRozs(OCis)
             Catch ex As CDSException
                 CGlobalFrm.MessageException(ex)
-                blPrisloKuKaznyschNaraziet = True
+                blChybaUpdate = True
             Catch ex As Exception
                 CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-netBrowseDetail1_OnPotvrdit"))
-                blPrisloKuKaznyschNaraziet = True
+                blChybaUpdate = True
             End Try
 
             ' On a failed update the transaction is rolled back and the dialog stays open with the
             ' entered values.
-            If blPrisloKuKaznyschNaraziet Then
+            If blChybaUpdate Then
                 'Prerušenie transakcie
                 FrmTransRollBack()
                 OCis = Nothing

@@ -16,20 +16,20 @@ Public Class frmInfoPanel6login
         pnlLogin.Left = (Me.Width - pnlLogin.Width) \ 2
 
         cmdClose.ForeColor = System.Drawing.Color.FromArgb(GlobalLib.Nastavenia.FarbaIPpis)
-        Dim MajkolaExist As Boolean = False
+        Dim LogoExist As Boolean = False
         Dim mLogo As Image
 
         If System.IO.File.Exists(Application.StartupPath & "\logo.jpg") Then
             mLogo = Image.FromFile(Application.StartupPath & "\logo.jpg")
-            MajkolaExist = True
+            LogoExist = True
         ElseIf System.IO.File.Exists(Application.StartupPath & "\logo.png") Then
             mLogo = Image.FromFile(Application.StartupPath & "\logo.png")
-            MajkolaExist = True
+            LogoExist = True
         Else
             picLogo.Visible = False
         End If
 
-        If MajkolaExist Then
+        If LogoExist Then
             picLogo.Height = Me.Height - UcKlavesnica1.Height - pnlLogin.Height - 80
             Dim mLogoResized As Image
             mLogoResized = ResizeImage(mLogo, New Size(picLogo.Width, picLogo.Height))
