@@ -1,4 +1,4 @@
-#Region "importaácia mennosårstiev"
+#Region "Importácia menných priestorov"
 
 Imports System.Data.SqlClient
 Imports System.Windows.Forms.Form
@@ -18,7 +18,7 @@ Imports SelvelioCalc
 Partial Public Class frmDochZam
     Inherits System.Windows.Forms.Form
 
-#Region "Mömernre premennrå"
+#Region "Premenné"
     ''' <summary>
     ''' Field initializers run before the constructor body, so Main.GlobalLib must already be set up
     ''' when this form is created.

@@ -12,7 +12,7 @@ Public Class frmDochZamNadcas
 
     Public CerpanieNVAktMesiac As String
 
-    ' Tu je zadefinovaña premenná, ktorá bude označovať pomocou True, že ide o zamestnanca zo Sledovania 
+    ' Tu je zadefinovaná premenná, ktorá bude označovať pomocou True, že ide o zamestnanca zo Sledovania 
     '   a False že ide o zamestnanca zo zoznámu zamestnancov
     Public ZamSledNadcas As Boolean
 
