@@ -435,7 +435,7 @@ Public Class CPrintDZ1d
         Main.GlobalLib.ReadDBParam("Tlac1ZoznPrer", xListPrerusObj, False, False)
 
         ' An empty parameter leaves every interruption column visible.
-        If CStr(xListPrerusObj) <> "" Then
+        If xListPrerusObj <> "" Then
 
             Dim PrerusPolePom() As String
 

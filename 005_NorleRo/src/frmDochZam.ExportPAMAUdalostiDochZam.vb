@@ -136,7 +136,7 @@ Partial Public Class frmDochZam
             rw("Popis") = Text
             mTableProtokol.Rows.Add(rw)
         End If
-        CGlobalFrm.WriteLogFile(CStr(Text))
+        CGlobalFrm.WriteLogFile(Text)
     End Sub
 
     Private Sub mDochZam_OnWriteLogFile(ByVal Text As String) Handles mDochZam.OnWriteLogFile

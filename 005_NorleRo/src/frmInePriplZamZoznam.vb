@@ -65,7 +65,7 @@ Public Class frmInePriplZamZoznam
                 ' Six years are offered: four back, the current one and the next.
                 For rok = Date.Today.Year - 4 To Date.Today.Year + 1
                     s = rok
-                    Obj = New CStringInt(s, CInt(rok))
+                    Obj = New CStringInt(s, rok)
                     colItems.Add(Obj)
                 Next
                 cboRok.DataSource = colItems
@@ -77,7 +77,7 @@ Public Class frmInePriplZamZoznam
                     ' The month is padded to two digits: 3 gives "03", while 12 gives "012" and
                     ' then "12".
                     s = Microsoft.VisualBasic.Right("0" & rok, 2)
-                    Obj = New CStringInt(s, CInt(rok))
+                    Obj = New CStringInt(s, rok)
                     colItems2.Add(Obj)
                 Next
                 cboMesiac.DataSource = colItems2
