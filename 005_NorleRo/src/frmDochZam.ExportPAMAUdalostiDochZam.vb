@@ -208,7 +208,7 @@ Partial Public Class frmDochZam
     ''' Writes dt into a new Excel workbook through late-bound COM. Column names go in row 1 in bold
     ''' and data starts in row 2. For example, 3 columns and 10 rows fill A1 to C11.
     ''' </summary>
-    Public Sub XportToXcel(ByVal dt As DataTable)
+    Public Sub ExportToExcel(ByVal dt As DataTable)
         Dim App As Object = Nothing
         Try
             Dim Sheet, Cell As Object
