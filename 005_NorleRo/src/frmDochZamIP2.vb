@@ -417,7 +417,7 @@ Public Class frmDochZamIP2
     ''' This still fires while the grid has focus, because KeyPreview is set on the form.
     ''' </summary>
     Private Sub frmDochZam_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             ' A card reader types the card number as keys followed by Enter. A number different
             ' from CisloKartyInfoPanel closes the screen, and the same number restarts the
             ' countdown. With Option Compare Text the match ignores letter case.
