@@ -244,9 +244,9 @@ Partial Public Class frmDochZamExp
                     ' current year are not read from closures. Only the cut-off month itself is
                     ' recomputed below, and earlier months stay 0. In any other year, every past
                     ' month goes through the closure branch.
-                    If #8/18/2025#.Year = Date.Today.Year AndAlso i <= #8/18/2025#.Month Then
+                    If CKonstLib.cDatumTelepOd.Year = Date.Today.Year AndAlso i <= CKonstLib.cDatumTelepOd.Month Then
                         bBudUzaverka = False
-                        If #8/18/2025#.Month = i Then
+                        If CKonstLib.cDatumTelepOd.Month = i Then
                             Dim dxx As New DochZamOAx
                             dxx.Nastavenia = GlobalLib.Nastavenia
                             dxx.DBConn = GlobalLib.DBConnection
@@ -254,7 +254,7 @@ Partial Public Class frmDochZamExp
                             ' The daily overview is loaded from the cut-off day, not the first of
                             ' the month, through the last day of that month. So days before the
                             ' cut-off do not count toward that month's share.
-                            dxx.NacitajTableDennyPrehlad2(z.OsCislo, #8/18/2025#, DateSerial(#8/18/2025#.Year, #8/18/2025#.Month, DateTime.DaysInMonth(#8/18/2025#.Year, #8/18/2025#.Month)), dt)
+                            dxx.NacitajTableDennyPrehlad2(z.OsCislo, CKonstLib.cDatumTelepOd, DateSerial(CKonstLib.cDatumTelepOd.Year, CKonstLib.cDatumTelepOd.Month, DateTime.DaysInMonth(CKonstLib.cDatumTelepOd.Year, CKonstLib.cDatumTelepOd.Month)), dt)
                             Dim SumaPracDobaDPcas, SumaNadcasDPcas, SumaPracDobaTeleptacaCas As String
                             SumaPracDobaDPcas = ""
                             SumaNadcasDPcas = ""
