@@ -173,7 +173,7 @@ Public Class frmVstupPrerusenia
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110")
             Return False
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         End If
@@ -183,7 +183,7 @@ Public Class frmVstupPrerusenia
         mCisM = New CalriTro.VstupOp(True)
 
         Call mCisM.Init(dbConn)
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 Call mCisM.LoadData(SQLFrm())
                 mTableM = mCisM.CisDataTable

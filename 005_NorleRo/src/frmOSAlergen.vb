@@ -76,7 +76,7 @@ Public Class frmOSAlergen
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110")
             Return False
-        ElseIf dbConn.GetStateConn() = 0 Then
+        ElseIf dbConn.GetStateConn() = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         Else
@@ -95,7 +95,7 @@ Public Class frmOSAlergen
             mCisM.Init(dbConn, False, whereStr, orderStr, False)
 
             ' Data is loaded only when the connection state is 1.
-            If dbConn.GetStateConn() = 1 Then
+            If dbConn.GetStateConn() = ConnectionState.Open Then
                 Try
                     mCisM.LoadData()
                     mTableM = mCisM.CisDataTable

@@ -44,7 +44,7 @@ Public Class frmOSDruhStrava
         If (dbConn Is Nothing) Then
             CMsgText.MessageWDS("110")
             Return False
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         Else
@@ -75,7 +75,7 @@ Public Class frmOSDruhStrava
             cboZrusDen.DisplayMember = "Text"
             cboZrusDen.ValueMember = "Kod"
 
-            If dbConn.GetStateConn = 1 Then
+            If dbConn.GetStateConn = ConnectionState.Open Then
                 Try
                     mCisM.LoadData()
                     mTableM = mCisM.cisDataTable

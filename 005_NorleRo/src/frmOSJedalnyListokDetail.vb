@@ -33,7 +33,7 @@ Public Class frmOSJedalnyListokDetail
             CMsgText.MessageWDS("110", "", "", "") 'nemoze sa vytvorit pripojenie
             Return False
         End If
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -58,7 +58,7 @@ Public Class frmOSJedalnyListokDetail
         mCisM.Init(dbConn, False, Podm, "", False)
 
         ' Loading continues only when the connection reports state 1.
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 If CInt(IDJL) > -1 Then
                     mNovyZaznam = False

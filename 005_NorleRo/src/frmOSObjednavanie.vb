@@ -547,7 +547,7 @@ Public Class frmOSObjednavanie
         ' not 1, the form shows a message and closes.
         If Not mPaint1x Then
             mPaint1x = True
-            If mLocalDBConn IsNot Nothing AndAlso mLocalDBConn.GetStateConn = 1 Then
+            If mLocalDBConn IsNot Nothing AndAlso mLocalDBConn.GetStateConn = ConnectionState.Open Then
                 WriteStravaLogFile("OB Paint2")
                 ZobrazJedalnyListok()
                 cmdZrus.Focus()

@@ -46,7 +46,7 @@ Public Class frmOSObjednavky
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110")
             Return False
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         Else
@@ -82,7 +82,7 @@ Public Class frmOSObjednavky
                 eZam.EnableEdit = False
             End If
             '-načítanie dát do browsu
-            If dbConn.GetStateConn = 1 Then
+            If dbConn.GetStateConn = ConnectionState.Open Then
                 Try
                     mCisM.LoadData(FormSQL)
                     mTableM = mCisM.cisDataTable

@@ -77,7 +77,7 @@ Public Class frmOSVydaje
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110", "", "", "")
             Init = False
-        ElseIf dbConn.GetStateConn() = 0 Then
+        ElseIf dbConn.GetStateConn() = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Init = False
         Else
@@ -119,7 +119,7 @@ Public Class frmOSVydaje
                 eZam.EnableEdit = False
             End If
 
-            If dbConn.GetStateConn() = 1 Then
+            If dbConn.GetStateConn() = ConnectionState.Open Then
                 Try
                     mCisM.LoadData(FormSQL())
                     mTableM = mCisM.cisDataTable

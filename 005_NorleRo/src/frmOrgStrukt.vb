@@ -56,7 +56,7 @@ Public Class frmOrgStrukt
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110") : Init = False : Exit Function
         End If
-        If dbConn.GetStateConn = 0 Then CMsgText.MessageWDS("110") : Init = False : Exit Function
+        If dbConn.GetStateConn = ConnectionState.Closed Then CMsgText.MessageWDS("110") : Init = False : Exit Function
         Application.DoEvents()
         ' On success the wait cursor is reset in netBrowseDetail1_Load, not here. Each failure
         ' path resets it itself.
@@ -78,7 +78,7 @@ Public Class frmOrgStrukt
         where = mWhereString
         mCisM.TableName = "dsOrgStrukt"
         mCisM.Init(dbConn, False, where, NazovTabulky, False)
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable

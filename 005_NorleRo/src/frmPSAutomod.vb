@@ -54,7 +54,7 @@ Public Class frmPSAutomod
             Init = False
             Exit Function
         End If
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             MessageWDS("110", "", "", "")
             Init = False
             Exit Function
@@ -73,7 +73,7 @@ Public Class frmPSAutomod
 
         ' Data is loaded only when the connection reports state 1; any other state ends Init with
         ' message 110.
-        If dbConn.GetStateConn() = 1 Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable

@@ -37,7 +37,7 @@ Public Class frmPSPreddefPasma
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -50,7 +50,7 @@ Public Class frmPSPreddefPasma
 
         mCisTimezone = New PSTimezoneOp
         mCisTimezone.Init(dbConn, False, "", Nothing, False)
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 ' "0=1" matches no rows, so the grid binds to the timezone columns empty; zones
                 ' are loaded per master in NetBrowseDet1_OnShowDetail.

@@ -81,7 +81,7 @@ Public Class frmPSTimezone
             vystup = False
             Return vystup
         End If
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             vystup = False
             Return vystup
@@ -103,7 +103,7 @@ Public Class frmPSTimezone
         End With
 
         ' State 1 means the connection is open, and only then are tables loaded and grids built.
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             'Nacitanie tabuliek cisenlikov
             Try
                 mCisM.LoadData()
@@ -132,7 +132,7 @@ Public Class frmPSTimezone
             If ModFormulara = eBrowseDetailMod.modVyber Then
                 mnuNovyKopiou.Enabled = False
             End If
-        Else  'dbConn.GetStateConn() = 1
+        Else  'dbConn.GetStateConn() = ConnectionState.Open
             'nepodarilo sa otvorit db
             CMsgText.MessageWDS("110")
             Cursor.Current = Cursors.Default

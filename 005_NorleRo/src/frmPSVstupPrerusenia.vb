@@ -201,7 +201,7 @@ Public Class frmPSVstupPrerusenia
 
 
         ' a naplnit grid datami
-        If dbConn Is Nothing OrElse dbConn.GetStateConn = 0 Then
+        If dbConn Is Nothing OrElse dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -215,7 +215,7 @@ Public Class frmPSVstupPrerusenia
 
         ' Data is loaded only when the connection state is 1. Any other state shows message 110
         ' and Init fails.
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
 
                 mCisM.LoadData(SQLFrm)

@@ -52,7 +52,7 @@ Public Class frmPSZamPreddef
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -61,7 +61,7 @@ Public Class frmPSZamPreddef
         mUlozenyPreddef = True
 
         'nacitanie dat do tabuliek
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
 
             'tabulka defaultnych nastaveni
             Try

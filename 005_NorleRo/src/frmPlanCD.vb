@@ -62,7 +62,7 @@ Public Class frmPlanCD
             Return False
         End If
 
-        If Me.dbConn.GetStateConn = 0 Then
+        If Me.dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False 'aj tak zatvorit
         End If
@@ -83,7 +83,7 @@ Public Class frmPlanCD
         mCisPlan.Init(dbConn, False, "", "", False)
 
 
-        If Me.dbConn.GetStateConn = 1 Then
+        If Me.dbConn.GetStateConn = ConnectionState.Open Then
             'ak je spojenie s DB vytvorene
 
             Try

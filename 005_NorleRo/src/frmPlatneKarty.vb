@@ -48,7 +48,7 @@ Public Class frmPlatneKarty
             CMsgText.MessageWDS("110", "", "", "")
             Return (False)
         End If
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return (False)
         End If
@@ -62,7 +62,7 @@ Public Class frmPlatneKarty
         mCisM.Init(dbConn, False, "", "", False)
         ' Only state 1 allows loading; any other state after mCisM.Init shows message 110 and
         ' fails.
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable

@@ -98,7 +98,7 @@ Public Class frmPracCinn
             Return False
         End If
         ' State 0 is treated as no connection. Only state 1 lets loading go ahead.
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         End If
@@ -114,7 +114,7 @@ Public Class frmPracCinn
         With mCisM
             .TableName = "dsPracCinn"
             .Init(dbConn, False, s, sOrder, False)
-            If dbConn.GetStateConn = 1 Then
+            If dbConn.GetStateConn = ConnectionState.Open Then
 
                 Try
                     mCisM.LoadData()

@@ -73,7 +73,7 @@ Public Class frmPracoviska
             CMsgText.MessageWDS("110", "", "", "")
             Init = False
             Exit Function
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Init = False
             Exit Function
@@ -93,7 +93,7 @@ Public Class frmPracoviska
         ' are ordered by KodPrac ascending.
         mCisM.Init(dbConn, False, mWhereString, "KodPrac ASC", False)
 
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 mCisM.LoadData(SQLZoznam())
                 mTableM = mCisM.cisDataTable

@@ -23,7 +23,7 @@ Public Class frmPrezerBackup
         If CType(dbConn, Object) Is Nothing Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If

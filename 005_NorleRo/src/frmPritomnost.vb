@@ -228,7 +228,7 @@ Partial Public Class frmPritomnost
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -305,7 +305,7 @@ Partial Public Class frmPritomnost
         End If
 
         '> Beh SELECT - u
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             ' Prerušenia
             Try
                 mCisPrerusenie.LoadData()

@@ -35,7 +35,7 @@ Public Class frmVstupDetailSZ
         If dbConn Is Nothing Then
             Call CMsgText.MessageWDS("110", "", "", "")
             Return False
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             Call CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -45,7 +45,7 @@ Public Class frmVstupDetailSZ
         Cursor.Current = Cursors.WaitCursor
         mCisM = New VstupSZOp
         mCisM.Init(dbConn, False, "IDVstup = " & IDVstup, "", False)
-        If dbConn.GetStateConn() = 1 Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
 
             Try
                 If CInt(IDVstup) > -1 Then

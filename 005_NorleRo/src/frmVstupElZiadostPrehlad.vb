@@ -49,7 +49,7 @@ Public Class frmVstupElZiadostPrehlad
             Call CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             Call CMsgText.MessageWDS("110", "", "", "")
             Return False
         Else
@@ -73,7 +73,7 @@ Public Class frmVstupElZiadostPrehlad
 
         ' Data is loaded only when the connection state is 1. State 0 has already returned False
         ' above.
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 mDnesnyDatumServer = CGlobalLibrary.ServerDatumCas(dbConn)
                 mCisZiad.LoadData(SQLFrm(True))

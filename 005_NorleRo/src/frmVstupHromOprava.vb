@@ -22,7 +22,7 @@ Public Class frmVstupHromOprava
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         Else
-            If dbConn.GetStateConn = 0 Then
+            If dbConn.GetStateConn = ConnectionState.Closed Then
                 CMsgText.MessageWDS("110", "", "", "")
                 Return False
             End If

@@ -63,7 +63,7 @@ Public Class frmVstupPrerusVolby
         If dbConn Is Nothing Then
             Call CMsgText.MessageWDS("110", "", "", "")
             Exit Function
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             Call CMsgText.MessageWDS("110", "", "", "")
             Exit Function
         End If
@@ -75,7 +75,7 @@ Public Class frmVstupPrerusVolby
         CType(mCisM, CalriTro.CBaseClass).Init(dbConn, False, "", "", False)
 
         ' Only state 1 loads data. Any other state returns False with the cursor restored.
-        If dbConn.GetStateConn() = 1 Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
             Try
                 CType(mCisM, CalriTro.CBaseClass).LoadData(SQLFrm(True))
                 mTableM = CType(mCisM, CalriTro.CBaseClass).cisDataTable

@@ -148,7 +148,7 @@ Public Class frmVstupPreruseniaSZ
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
-        If dbConn.GetStateConn = 0 Then
+        If dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         End If
@@ -157,7 +157,7 @@ Public Class frmVstupPreruseniaSZ
         Cursor.Current = Cursors.WaitCursor
         mCisM = New CalriTro.VstupSZOp(True)
         mCisM.Init(dbConn, False, "", "", False)
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 mCisM.LoadData(SQLFrm)
                 mTableM = mCisM.cisDataTable

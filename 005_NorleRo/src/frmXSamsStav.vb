@@ -54,7 +54,7 @@ Public Class frmXSamsStav
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110") '# Error DBConnect #
             vOK = False
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110") ' # Error DBConnect #
             vOK = False
         Else
@@ -67,7 +67,7 @@ Public Class frmXSamsStav
             Dim mOrderS As String
             mCisM.TableName = "dsSamHRstav"
             mCisM.Init(dbConn, False, mWhereString, mOrderS)
-            If dbConn.GetStateConn = 1 Then 'Ak je stav DB pripojenia DS_DBOPEN
+            If dbConn.GetStateConn = ConnectionState.Open Then 'Ak je stav DB pripojenia DS_DBOPEN
                 Try
                     mCisM.LoadData() 'Nacitanie dat do cis. classu
                     mTableM = mCisM.cisDataTable

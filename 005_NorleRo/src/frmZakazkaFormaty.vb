@@ -58,7 +58,7 @@ Partial Public Class frmZakazkaFormaty
             Return False
         End If
         ' State 0 means the connection is not open. Only state 1 lets loading proceed below.
-        If (dbConn.GetStateConn() = 0) Then
+        If (dbConn.GetStateConn() = ConnectionState.Closed) Then
             CMsgText.MessageWDS("110")
             Return False
         End If
@@ -71,7 +71,7 @@ Partial Public Class frmZakazkaFormaty
         'predaj datovych tabuliek pre okna
         mCisM.TableName = "dsZakazkaFormaty"
         mCisM.Init(dbConn, False, where, order, False)
-        If dbConn.GetStateConn() = 1 Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable

@@ -156,7 +156,7 @@ Public Class frmZakazkySprac
             CMsgText.MessageWDS("110")
             Return False
         End If
-        If dbConn.GetStateConn() = 0 Then
+        If dbConn.GetStateConn() = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         End If

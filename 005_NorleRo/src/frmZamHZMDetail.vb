@@ -38,7 +38,7 @@ Public Class frmZamHZMDetail
             CMsgText.MessageWDS("110", "", "", "")
             Init = False
             Exit Function
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             CMsgText.MessageWDS("110", "", "", "")
             Init = False
             Exit Function

@@ -57,7 +57,7 @@ Public Class frmZamInePolCis
 			Result = False
 			Exit Function
 		End If
-		If dbConn.GetStateConn = 0 Then
+		If dbConn.GetStateConn = ConnectionState.Closed Then
 			Call MessageWDS("110", "", "", "")
 			Result = False
 			Exit Function
@@ -77,7 +77,7 @@ Public Class frmZamInePolCis
 		With mCisM
 			.TableName = "dsZamInePolCis"
 			.Init(dbConn, False, mWhereString, "", False)
-			If dbConn.GetStateConn = 1 Then
+			If dbConn.GetStateConn = ConnectionState.Open Then
 				Try
 					.LoadData()
 					mTableM = .cisDataTable

@@ -60,7 +60,7 @@ Public Class frmZamKategoria1
             CMsgText.MessageWDS("110", "", "", "")
             Return False
         Else
-            If dbConn.GetStateConn = 0 Then
+            If dbConn.GetStateConn = ConnectionState.Closed Then
                 CMsgText.MessageWDS("110", "", "", "")
                 Return False
             End If
@@ -80,7 +80,7 @@ Public Class frmZamKategoria1
         ' after Init has no effect.
         mCisM.Init(dbConn, False, lPrihlasMeno, lOrderString, False)
 
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable

@@ -164,7 +164,7 @@ Public Class frmZamPrCinn
         If dbConn Is Nothing Then
             Call CMsgText.MessageWDS("110", "", "", "")
             Exit Function
-        ElseIf dbConn.GetStateConn = 0 Then
+        ElseIf dbConn.GetStateConn = ConnectionState.Closed Then
             Call CMsgText.MessageWDS("110", "", "", "")
             Exit Function
         End If
@@ -176,7 +176,7 @@ Public Class frmZamPrCinn
         'Master data binding
         mCisM = New ZamPrCinnOp(True)
         mCisM.Init(dbConn, False, "", "", False)
-        If dbConn.GetStateConn = 1 Then
+        If dbConn.GetStateConn = ConnectionState.Open Then
             Try
                 mCisM.LoadData(SQLFrm)
 

@@ -69,7 +69,7 @@ Public Class frmZamestnanci2J
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110")
             Return False
-        ElseIf dbConn.GetStateConn() = 0 Then
+        ElseIf dbConn.GetStateConn() = ConnectionState.Closed Then
             CMsgText.MessageWDS("110")
             Return False
         End If
@@ -110,7 +110,7 @@ Public Class frmZamestnanci2J
         If mOrderString = "" Then mOrderString = "dsZamestnanec.Priezvisko ASC"
 
         ' State 0 was rejected above. Any state other than 1 also ends here with message 110.
-        If dbConn.GetStateConn() = 1 Then
+        If dbConn.GetStateConn() = ConnectionState.Open Then
 
             ModFormulara = eBrowseDetailMod.modZobraz
 
