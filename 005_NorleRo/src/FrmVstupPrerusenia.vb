@@ -1876,8 +1876,8 @@ Public Class frmVstupPrerusenia
                                     ' two IDs can be exchanged. Both records are then saved with
                                     ' each other's ID.
                                     NewIDVstup = cr.IDVstup
-                                    cr.IDVstup = CType(crn.IDVstup, Integer)
-                                    crn.IDVstup = CType(NewIDVstup, Integer)
+                                    cr.IDVstup = crn.IDVstup
+                                    crn.IDVstup = NewIDVstup
                                     If FrmTransBegin() Then
                                         Try
                                             mCisM.UpdateRecord(cr)

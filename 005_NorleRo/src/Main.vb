@@ -729,8 +729,8 @@ Module Main
                                         icrok = DatePart("yyyy", Date.Today)
                                         icmes = DatePart("m", Date.Today) - 1
                                     End If
-                                    f.ObdobieOd = DateSerial(CInt(icrok), icmes, 1)
-                                    f.ObdobieDo = DateSerial(CInt(icrok), icmes, Date.DaysInMonth(CInt(icrok), icmes))
+                                    f.ObdobieOd = DateSerial(icrok, icmes, 1)
+                                    f.ObdobieDo = DateSerial(icrok, icmes, Date.DaysInMonth(icrok, icmes))
                                     f.SpracovaniePodla = 2
                                     f.Zam = rZam.OsCislo
                                     cstatus = rZam.OsCislo

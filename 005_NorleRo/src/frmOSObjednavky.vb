@@ -824,8 +824,8 @@ Public Class frmOSObjednavky
     Private Sub cmdObdPred_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdObdPred.Click
      
         If eDatumOd.DateValue > Date.MinValue Then
-            eDatumOd.DateValue = DateAdd(DateInterval.Day, -7, CDate(eDatumOd.DateValue))
-            eDatumDo.DateValue = DateAdd(DateInterval.Day, 6, CDate(eDatumOd.DateValue))
+            eDatumOd.DateValue = DateAdd(DateInterval.Day, -7, eDatumOd.DateValue)
+            eDatumDo.DateValue = DateAdd(DateInterval.Day, 6, eDatumOd.DateValue)
         End If
         cmdPotvrd.StartBlik()
     End Sub
@@ -834,8 +834,8 @@ Public Class frmOSObjednavky
         
 
         If eDatumOd.DateValue > Date.MinValue Then
-            eDatumOd.DateValue = DateAdd(DateInterval.Day, 7, CDate(eDatumOd.DateValue))
-            eDatumDo.DateValue = DateAdd(DateInterval.Day, 6, CDate(eDatumOd.DateValue))
+            eDatumOd.DateValue = DateAdd(DateInterval.Day, 7, eDatumOd.DateValue)
+            eDatumDo.DateValue = DateAdd(DateInterval.Day, 6, eDatumOd.DateValue)
         End If
         cmdPotvrd.StartBlik()
 

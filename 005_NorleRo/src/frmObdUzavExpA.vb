@@ -46,7 +46,7 @@ Public Class frmObdUzavExpA : Inherits AfrmOkZrusit
             pom = rm
             pomobd = CStr(pom)
 
-            Rokst.Add(New CStringInt(pomobd, CInt(pom)))
+            Rokst.Add(New CStringInt(pomobd, pom))
         Next
         cboRokOd.DataSource = Rokst
         cboRokOd.DisplayMember = "XString"
@@ -59,7 +59,7 @@ Public Class frmObdUzavExpA : Inherits AfrmOkZrusit
             pom = rm
             pomobd = CStr(pom)
 
-            Rokst1.Add(New CStringInt(pomobd, CInt(pom)))
+            Rokst1.Add(New CStringInt(pomobd, pom))
         Next
         cboRokDo.DataSource = Rokst1
         cboRokDo.DisplayMember = "XString"
@@ -74,7 +74,7 @@ Public Class frmObdUzavExpA : Inherits AfrmOkZrusit
             ' Pads to two digits: 1 gives "01", and 12 gives "012", which Right cuts to "12".
             cisloString = "0" & t
             s = Microsoft.VisualBasic.Right(cisloString, 2)
-            Mesiacst.Add(New CStringInt(s, CInt(pom)))
+            Mesiacst.Add(New CStringInt(s, pom))
         Next
         cboMesiacOd.DataSource = Mesiacst
         cboMesiacOd.DisplayMember = "XString"
@@ -85,7 +85,7 @@ Public Class frmObdUzavExpA : Inherits AfrmOkZrusit
             pom = t
             cisloString = "0" & t
             s = Microsoft.VisualBasic.Right(cisloString, 2)
-            Mesiacst1.Add(New CStringInt(s, CInt(pom)))
+            Mesiacst1.Add(New CStringInt(s, pom))
         Next
         cboMesiacDo.DataSource = Mesiacst1
         cboMesiacDo.DisplayMember = "XString"

@@ -8,7 +8,7 @@ Public Class frmPrikazNadcasDetail
     Private mExistujeSavePoint As Boolean
     Private dbConn As CDBConnection = Main.GlobalLib.DBConnection
     'input
-    Public IDPrikazNadcas As String = CType(-1, String)
+    Public IDPrikazNadcas As String = "-1"
     Public OsCislo As String
     Public Mesiac As Integer
     Public Rok As Integer
@@ -110,7 +110,7 @@ Public Class frmPrikazNadcasDetail
                 ' non-numeric id fails the conversion and ends in the generic handler, so Init
                 ' returns False.
                 If CType(IDPrikazNadcas, Integer) > -1 Then
-                    eID.tbText = CType(IDPrikazNadcas, String)
+                    eID.tbText = IDPrikazNadcas
                     mNovyZaznam = False
                     mCisM.LoadData()
                     mTableM = mCisM.cisDataTable

@@ -1310,7 +1310,7 @@ Public Class frmVstupPrerusPlanSchval
         If IsDate(Me.eObdobieOd.DateValue) Then
             pomDate = Me.eObdobieOd.DateValue
 
-            If pomDate > CDate(#12:00:00 AM#) Then
+            If pomDate > #12:00:00 AM# Then
                 pomDate = DateAdd(DateInterval.Month, -1, pomDate)
 
                 Me.eObdobieOd.DateValue = DateSerial(pomDate.Year, pomDate.Month, 1)
@@ -1334,7 +1334,7 @@ Public Class frmVstupPrerusPlanSchval
         If IsDate(Me.eObdobieOd.DateValue) Then
             pomDate = Me.eObdobieOd.DateValue
 
-            If pomDate > CDate(#12:00:00 AM#) Then
+            If pomDate > #12:00:00 AM# Then
                 pomDate = DateAdd(DateInterval.Month, 1, pomDate)
 
                 ' Same DateSerial bounds as in cmdObdAkt_Click, independent of the

@@ -998,7 +998,7 @@ Public Class frmVstupPreruseniaSZ
     Private Function KontrolaPoloziek() As Boolean
 
         If mZaDen = True Then
-            If eDatum.DateValue = CStr("00:00:00") Then
+            If eDatum.DateValue = "00:00:00" Then
                 CMsgText.MessageWDS("100", opZaDen.Text, "", "")
                 eDatum.Focus()
                 Return False

@@ -729,7 +729,7 @@ Partial Public Class frmZakazkaFormaty
     End Sub
     Private Function ViditelnyStlpec(ByRef Col As String, ByRef Zobrazit As Boolean) As String
         Dim ss As String
-        ss = CType(Col, String).ToUpper()
+        ss = Col.ToUpper()
         ' Option Compare Text makes these comparisons case-insensitive, so the upper-cased name
         ' still matches the mixed-case literals.
         If ss = "FormatCisloZakazky" OrElse ss = "FormatCisloTPRX" OrElse ss = "PocetZnakov" Then
@@ -747,7 +747,7 @@ Partial Public Class frmZakazkaFormaty
     ''' </summary>
     Private Function NazovStlpca(ByRef OldS As String, ByRef NewS As String) As String
         Dim ss As String
-        ss = CType(OldS, String).ToUpper()
+        ss = OldS.ToUpper()
         If ss = "FormatCisloZakazky".ToUpper() Then
             NewS = GlobalLib.PrelozTextSlovnik("Formát čísla zákazky")
         ElseIf ss = "FormatCisloTPRX".ToUpper() Then

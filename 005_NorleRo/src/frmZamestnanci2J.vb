@@ -778,7 +778,7 @@ Public Class frmZamestnanci2J
             Case "TOLERANCIA"
                 NewS = GlobalLib.PrelozTextSlovnik("Tolerancia dochádzky pri pevnej a kĺzavej prac. dobe")
             Case Else
-                NewS = CStr(OldS)
+                NewS = OldS
         End Select
 
     End Function
