@@ -27,7 +27,6 @@ Public Class frmZamestnanci2J
     Private mOrderString As String 'vzostupne poradie 
     Private mWhereDatVystup, mWhereDatVystupX, mWhereStringPoFiltri As String
 
-    '#303
     Private mAktualneUdaje As Boolean
 
     Private mPaintPrvyKrat As Boolean = True
@@ -186,7 +185,6 @@ Public Class frmZamestnanci2J
             If dsstr <> "" Then dsstr = dsstr & " AND "
             dsstr = dsstr & mWhereDatVystup
         End If
-        '#230
         If GlobalLib.Nastavenia.NezobOrg <> "" Then
 
             ' nie su povolene pre konkretny filter - OrgCislo 
@@ -635,7 +633,7 @@ Public Class frmZamestnanci2J
 
     Private Function MyCisAndControlRefresh() As Boolean
 
-        'Po naplneni pred naplnenim databindingu #587
+        'Po naplneni pred naplnenim databindingu
         netBrowseDetail1.SuspendBinding()
         Try
             'spravime refresh cisselnika a nastavime stlpce
