@@ -530,21 +530,21 @@ Public Class frmVstupPrerusenia
         If MappingName = "VstupDat" Or MappingName = "Den" Then
             Dim d As Date = CType(CelyObjekt.ITEM("VstupDat"), Date)
             Dim sviatok As String = CelyObjekt.ITEM("Sviatok") & ""
-            Dim pred As Boolean = False
-            Dim espec As Boolean = False
+            Dim vikend As Boolean = False
+            Dim jeSviatok As Boolean = False
 
             If d.DayOfWeek = System.DayOfWeek.Saturday Or d.DayOfWeek = System.DayOfWeek.Sunday Then
-                pred = True
+                vikend = True
             End If
             If sviatok = "1" Then
-                espec = True
+                jeSviatok = True
             End If
 
-            If pred = True And espec = False Then
+            If vikend = True And jeSviatok = False Then
                 brushB = Main.GlobalLib.gBrushSN
-            ElseIf pred = True And espec = True Then
+            ElseIf vikend = True And jeSviatok = True Then
                 brushB = Main.GlobalLib.gBrushSNSvi(bounds)
-            ElseIf pred = False And espec = True Then
+            ElseIf vikend = False And jeSviatok = True Then
                 brushB = Main.GlobalLib.gBrushSvi
             End If
         End If

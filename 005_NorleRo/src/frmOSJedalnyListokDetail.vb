@@ -174,8 +174,8 @@ Public Class frmOSJedalnyListokDetail
 
         Cursor.Current = Cursors.WaitCursor
 
-        Dim strainaRecord As OSJedalnyListok = New OSJedalnyListok
-        With strainaRecord
+        Dim zaznam As OSJedalnyListok = New OSJedalnyListok
+        With zaznam
             .DatumJL = eDatum.DateValue
             .KodDruhStrava = eDruh.tbText
             .CisloJedlaJL = eCislo.Text
@@ -200,21 +200,21 @@ Public Class frmOSJedalnyListokDetail
 
         Try
             If mNovyZaznam Then
-                mCisM.InsertRecord(strainaRecord, lID)
+                mCisM.InsertRecord(zaznam, lID)
                 ' Hands the new ID back through IDJL so the caller can find the inserted record.
                 IDJL = lID
             Else
-                strainaRecord.IDJL = mJL.IDJL
-                mCisM.UpdateRecord(strainaRecord)
-                IDJL = strainaRecord.IDJL
+                zaznam.IDJL = mJL.IDJL
+                mCisM.UpdateRecord(zaznam)
+                IDJL = zaznam.IDJL
             End If
 
         Catch ex As CDSException
-            ex.InfoText = "IDJL: " & strainaRecord.IDJL
+            ex.InfoText = "IDJL: " & zaznam.IDJL
             CGlobalFrm.MessageException(ex)
             chyba = True
         Catch exc As Exception
-            CGlobalFrm.MessageException(New CDSException(exc.Message, exc, Me.Name & "-frmOSJedalnyListokDetail_OnPotvrdClick") With {.InfoText = "IDJL: " & strainaRecord.IDJL})
+            CGlobalFrm.MessageException(New CDSException(exc.Message, exc, Me.Name & "-frmOSJedalnyListokDetail_OnPotvrdClick") With {.InfoText = "IDJL: " & zaznam.IDJL})
             chyba = True
         End Try
 

@@ -424,9 +424,9 @@ Public Class frmOSVydaje
     ''' from the stored number; &amp;HFFFF0000 is opaque red.
     ''' </summary>
     Private Function FormatujRiadok(ByRef CelyObjekt As Object, ByRef o As Object, ByRef BrushF As Brush, ByRef brushB As Brush, ByVal MappingName As String, ByVal bounds As Rectangle) As String
-        Dim OZammer As Integer = CelyObjekt.Item("FarbaRGB")
+        Dim farbaRGB As Integer = CelyObjekt.Item("FarbaRGB")
 
-        mBrushRiadok.Color = Color.FromArgb(OZammer)
+        mBrushRiadok.Color = Color.FromArgb(farbaRGB)
         brushB = mBrushRiadok
 
 

@@ -602,8 +602,8 @@ Public Class frmPSTimezone
         End If
 
         'Kontrola duplicity
-        Dim ctmOrefCis As New PSTimezoneOp
-        With ctmOrefCis
+        Dim duplicitaOp As New PSTimezoneOp
+        With duplicitaOp
             .Init(GlobalLib.DBConnection)
             ' A duplicate is another zone with the same master and zone number. Both controls
             ' accept digits only, so CLng turns the text into numbers for the SQL condition.
@@ -615,7 +615,7 @@ Public Class frmPSTimezone
             End If
             .LoadData()
         End With
-        If ctmOrefCis.cisDataTable.Rows.Count > 0 Then
+        If duplicitaOp.cisDataTable.Rows.Count > 0 Then
             CMsgText.MessageWDS("113")
             eIDMaster.TextBoxFocus()
             Return False

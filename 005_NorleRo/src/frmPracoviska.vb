@@ -167,12 +167,12 @@ Public Class frmPracoviska
     End Sub
 
     Private Sub NastavGrid(ByRef colstyles As Collection)
-        Dim tsColSack As ControlLib.CDataGridAColumn
+        Dim oCol As ControlLib.CDataGridAColumn
 
         colstyles = New Collection
 
-        tsColSack = New ControlLib.CDataGridAColumn
-        With tsColSack
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             ' IDPrac must stay the first column, because FindRow(0, ...) looks up rows by column
             ' 0.
             .MappingName = "IDPrac"
@@ -180,26 +180,26 @@ Public Class frmPracoviska
             .Width = 40
             .NullText = ""
         End With
-        colstyles.Add(tsColSack)
+        colstyles.Add(oCol)
 
-        tsColSack = New ControlLib.CDataGridAColumn
-        With tsColSack
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "KodPrac"
             .HeaderText = Main.GlobalLib.PrelozTextSlovnik("Kód pracoviska", "")
             .Width = 150
             .NullText = ""
         End With
-        colstyles.Add(tsColSack)
+        colstyles.Add(oCol)
 
-        tsColSack = New ControlLib.CDataGridAColumn
-        With tsColSack
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "NazovPrac"
             .HeaderText = Main.GlobalLib.PrelozTextSlovnik("Názov", "")
             ' The last column is set after load and after each refresh by SetLastColWidth.
             .Width = 2
             .NullText = ""
         End With
-        colstyles.Add(tsColSack)
+        colstyles.Add(oCol)
 
     End Sub
 

@@ -20,8 +20,8 @@ Public Class frmPrikazNadcasDetail
     Private mPaintPrvyKrat As Boolean = True
 
     Public Function Init() As Boolean
-        Dim radSeTy As Integer
-        Dim predzv As Integer
+        Dim i As Integer
+        Dim cisloRoka As Integer
         Dim akt As Integer
         Main.Global.JazykovaVerzia(Me)
         ' Both a missing and a closed connection end Init with message 110 before any list is
@@ -39,9 +39,9 @@ Public Class frmPrikazNadcasDetail
         Dim alCboRok As ArrayList = New ArrayList
         ' Years offered run from 2009 through four years past the current year. A SelectedValue
         ' outside that range has no item to select.
-        For radSeTy = 2009 To Date.Today.Year + 4
-            predzv = CType(CStr(radSeTy), Integer)
-            alCboRok.Add(New CStringInt(CStr(predzv), radSeTy))
+        For i = 2009 To Date.Today.Year + 4
+            cisloRoka = CType(CStr(i), Integer)
+            alCboRok.Add(New CStringInt(CStr(cisloRoka), i))
         Next
 
         cboRokF.DataSource = alCboRok
@@ -49,11 +49,11 @@ Public Class frmPrikazNadcasDetail
         cboRokF.ValueMember = "XInt"
 
         Dim alCboMes As ArrayList = New ArrayList
-        For radSeTy = 1 To 12
+        For i = 1 To 12
             ' The padded text is converted back to Integer, so the zero is lost: month 3 becomes
             ' "03", then 3, and is shown as 3.
-            akt = CType(Microsoft.VisualBasic.Right("0" & CStr(radSeTy), 2), Integer)
-            alCboMes.Add(New CStringInt(CStr(akt), radSeTy))
+            akt = CType(Microsoft.VisualBasic.Right("0" & CStr(i), 2), Integer)
+            alCboMes.Add(New CStringInt(CStr(akt), i))
         Next
 
         cboMesiacF.DataSource = alCboMes

@@ -252,12 +252,12 @@ Public Class frmUzavFilter
         ' validation.
         If ButtonZrusit.Focused Then Exit Sub
         ' Unit codes must match exactly, while group codes below match by prefix.
-        Dim wrepre As String = "KodOrg = '" & Replace(text, "'", "''") & "'"
+        Dim whereOrg As String = "KodOrg = '" & Replace(text, "'", "''") & "'"
         Dim stru As New CalriTro.OrgStrukt
         CGlobalFrm.VyberZCiselnika(Me, Not validate, Me.eKodOrg, _
                                                "CalriTro.OrgStruktOp", _
                                                "WDSForm.frmOrgStrukt", _
-                                               "dsOrgStrukt", wrepre, _
+                                               "dsOrgStrukt", whereOrg, _
                                                "KodOrg", "NazovOrg", "", "", _
                                                "KodOrg", text, "", True, False, False, _
                                                stru, "", True, False, "", "")
@@ -272,14 +272,14 @@ Public Class frmUzavFilter
         Dim wherePS As String = "KodSkup like '" & Replace(text, "'", "''") & "%'"
         Dim skup As New CalriTro.Skupina
         ' An extra restriction passed to the lookup on top of the prefix match.
-        Dim whereCias As String = Main.GlobalLib.WherePrePristupNaSkup
+        Dim wherePrist As String = Main.GlobalLib.WherePrePristupNaSkup
         CGlobalFrm.VyberZCiselnika(Me, Not validate, Me.eKodSkup, _
                                                "CalriTro.SkupinaOp", _
                                                "WDSForm.frmSkupiny", _
                                                "dsSkupina", wherePS, _
                                                "KodSkup", "NazovSkup", "", "", _
                                                "KodSkup", text, "", True, False, False, _
-                                               skup, whereCias, True, False, "", "")
+                                               skup, wherePrist, True, False, "", "")
         If skup IsNot Nothing Then
             text = skup.KodSkup
         End If

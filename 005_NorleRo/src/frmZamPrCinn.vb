@@ -461,8 +461,8 @@ Public Class frmZamPrCinn
 
         Dim den As Date
         Dim sviatok As String
-        Dim victikend As Boolean = False
-        Dim slviatok As Boolean = False
+        Dim vikend As Boolean = False
+        Dim jeSviatok As Boolean = False
 
         If MappingName = "DatumPrCinn" Or MappingName = "Den" Then
 
@@ -471,22 +471,22 @@ Public Class frmZamPrCinn
             den = CelyObjekt.ITEM("DatumPrCinn")
             sviatok = CelyObjekt.ITEM("Sviatok") & ""
 
-            victikend = False
-            slviatok = False
+            vikend = False
+            jeSviatok = False
 
             If den.DayOfWeek = DayOfWeek.Saturday Or den.DayOfWeek = DayOfWeek.Sunday Then
-                victikend = True
+                vikend = True
             End If
 
             If sviatok = "1" Then
-                slviatok = True
+                jeSviatok = True
             End If
 
-            If victikend And Not slviatok Then
+            If vikend And Not jeSviatok Then
                 brushB = GlobalLib.gBrushSN
-            ElseIf victikend And slviatok Then
+            ElseIf vikend And jeSviatok Then
                 brushB = GlobalLib.gBrushSNSvi(bounds)
-            ElseIf Not victikend And slviatok Then
+            ElseIf Not vikend And jeSviatok Then
                 brushB = GlobalLib.gBrushSvi
             End If
         End If

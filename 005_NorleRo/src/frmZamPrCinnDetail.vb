@@ -806,7 +806,7 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
                 vstupModT.ZmenaPrCinn = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
             End If
 
-            Dim dosiels As Boolean = Me.chkZapisatDuplicity.Checked
+            Dim zapisatDuplicity As Boolean = Me.chkZapisatDuplicity.Checked
 
             ' gg is reset before each insert; chyba keeps any failure, so the check after the
             ' loop covers every day. An error is still shown for every failing day.

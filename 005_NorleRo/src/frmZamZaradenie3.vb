@@ -440,7 +440,7 @@ Partial Public Class frmZamZaradenie3
   Private Sub netBrowseDetail1_OnOdstranit() Handles netBrowseDetail1.OnOdstranit
     Dim lCurent As Object
     Dim SavePosition As Integer
-    Dim erbpc As Boolean
+    Dim chyba As Boolean
 
     ' The position is read before the delete, so after the refresh the same index lands on the row
     ' that followed the deleted one.
@@ -469,17 +469,17 @@ Partial Public Class frmZamZaradenie3
         ' has already shown message 115, and -1 has already shown the exception.
         If FrmLockRecordCount(mCisM.TableName, "KodZaradenie3='" & Replace(CStr(lCurent.KodZaradenie3), "'", "''") & "'") > 0 Then
           mCisM.DeleteRecord(lCurent)
-          erbpc = False
+          chyba = False
         Else
-          erbpc = True
+          chyba = True
         End If
       Catch dsEx As CDSException
         dsEx.InfoText = lblKod.Text & ": " & lCurent.KodZaradenie3
         Call CGlobalFrm.MessageException(dsEx)
-        erbpc = True
+        chyba = True
       Catch ex As Exception
         Call CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-netBrowseDetail1_OnOdstranit"))
-        erbpc = True
+        chyba = True
       End Try
 
     Else
@@ -494,7 +494,7 @@ Partial Public Class frmZamZaradenie3
 
     ' A failed delete undoes the work after the savepoint and then the whole transaction, which
     ' also releases the lock. A successful delete commits.
-    If erbpc Then
+    If chyba Then
       FrmTransRollBackToSave()
       FrmTransRollBack()
     Else
@@ -570,10 +570,10 @@ Partial Public Class frmZamZaradenie3
     ' commits it or OnZrusit rolls it back. If begin or lock fails, the transaction is rolled back
     ' and editing is refused.
     Dim o As ZamZaradenie3
-    Dim rbpc As Integer
-    Dim erbpc As Boolean
+    Dim LockValue As Integer
+    Dim chyba As Boolean
 
-    erbpc = False
+    chyba = False
 
     If mCisM.cisDataTable.Rows.Count > 0 Then
       If Not FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, o, mCisM) Then
@@ -591,23 +591,23 @@ Partial Public Class frmZamZaradenie3
       If FrmLockRecord("dszamZaradenie3", "KodZaradenie3='" & Replace(o.KodZaradenie3, "'", "''") & "'") Then
         pokracuj = True
       Else
-        erbpc = True
+        chyba = True
       End If
     Else
-      erbpc = True
+      chyba = True
     End If
 
-    If erbpc Then
+    If chyba Then
       FrmTransRollBack()
       pokracuj = False
       Cursor.Current = Cursors.Default
       Exit Sub
     Else
-      erbpc = False
+      chyba = False
     End If
 
-    If rbpc <> -999 Then
-      Select Case rbpc
+    If LockValue <> -999 Then
+      Select Case LockValue
         Case 0
           pokracuj = True
         Case -1
@@ -629,17 +629,17 @@ Partial Public Class frmZamZaradenie3
           Call Me.netBrowseDetail1.SetGridPosition(savePos)
           Me.netBrowseDetail1.GridFocus()
           pokracuj = False
-          erbpc = True
+          chyba = True
       End Select
     Else
       Me.netBrowseDetail1.GridFocus()
       pokracuj = False
-      erbpc = True
+      chyba = True
     End If
 
     Cursor.Current = Cursors.Default
 
-    If erbpc Then
+    If chyba Then
       FrmTransRollBack()
       pokracuj = False
     End If

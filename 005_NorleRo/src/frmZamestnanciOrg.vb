@@ -101,19 +101,19 @@ Public Class frmZamestnanciOrg
     Private Sub eKodOrg_OnDataValidating(ByRef text As String, ByRef popis As String, ByVal validate As Boolean, ByRef focusTextBox As Boolean) Handles eKodOrg.OnDataValidating
         Dim where As String
         Dim sql As String
-        Dim fiber As Boolean
+        Dim zobrazPrezentacne As Boolean
 
         ' Skip the lookup when focus went to the cancel button, so cancelling does not trigger
         ' validation.
         If Not cmdZrus.Focused Then
             If Me.modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
-                fiber = True
+                zobrazPrezentacne = True
             Else
-                fiber = False
+                zobrazPrezentacne = False
             End If
             where = "KodOrg = '" & Replace(text, "'", "''") & "'"
             sql = GlobalLib.WherePrePristupNaOrgUtvar()
-            CGlobalFrm.VyberZCiselnika(Me, Not validate, eKodOrg, "CalriTro.OrgStruktOp", "WDSForm.frmOrgStrukt", "dsOrgStrukt", where, "KodOrg", "NazovOrg", "", "", "KodOrg", text, "", True, False, fiber, Nothing, sql, True, False, "", "")
+            CGlobalFrm.VyberZCiselnika(Me, Not validate, eKodOrg, "CalriTro.OrgStruktOp", "WDSForm.frmOrgStrukt", "dsOrgStrukt", where, "KodOrg", "NazovOrg", "", "", "KodOrg", text, "", True, False, zobrazPrezentacne, Nothing, sql, True, False, "", "")
             ' Copy the resolved code and name back to the caller of the event.
             popis = eKodOrg.Caption
             text = eKodOrg.tbText

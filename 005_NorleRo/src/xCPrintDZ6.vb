@@ -242,7 +242,7 @@ Public Class xCPrintDZ6
         Dim lOrgUtvar As String
         Dim lX1, lX12, lX2, lX21, lY11, lY21, lY, lX1S, lX2S, lY1S, lY2S, lY11S, lX21S, ilY, lSirka As Integer
         Dim lPen As Pen
-        Dim letprint As Integer
+        Dim xPrerusSumar As Integer
         Dim lLine As String
         Dim lVysdochomPrerusPole() As DataRow
         Dim lVysdochomPrerus As String
@@ -1032,7 +1032,7 @@ Public Class xCPrintDZ6
 
                 End If
 
-                letprint = PrintDocument1.DefaultPageSettings.Margins.Left
+                xPrerusSumar = PrintDocument1.DefaultPageSettings.Margins.Left
 
                 'Vytlacenie sumarneho prerusenia na stranu
                 If mItmSumarPrerus = 0 Then
@@ -1089,10 +1089,10 @@ Public Class xCPrintDZ6
 
                                 e.Graphics.DrawString(mDrSumarPrerus(ilMerandum - 1).Item("SkratkaPrerus") & "", _
                                                                        mFontHlavUdajov, Brushes.Black, _
-                                                                       letprint + (lVyskaVolnychRiadkov - 1) * 110, lY11)
+                                                                       xPrerusSumar + (lVyskaVolnychRiadkov - 1) * 110, lY11)
                                 e.Graphics.DrawString(mDrSumarPrerus(ilMerandum - 1).Item("SumarPrerus"), _
                                                                        mFontUdajov, Brushes.Black, _
-                                                                       letprint + cIndexStlpecPrerus + (lVyskaVolnychRiadkov - 1) * 110, lY11)
+                                                                       xPrerusSumar + cIndexStlpecPrerus + (lVyskaVolnychRiadkov - 1) * 110, lY11)
                                 lVyskaVolnychRiadkov = lVyskaVolnychRiadkov + 1
                                 ' Leaves before the wrap check, so the last line adds no extra
                                 ' line height. The single step after the loop closes the
