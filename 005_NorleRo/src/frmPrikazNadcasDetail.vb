@@ -40,7 +40,7 @@ Public Class frmPrikazNadcasDetail
         ' Years offered run from 2009 through four years past the current year. A SelectedValue
         ' outside that range has no item to select.
         For i = 2009 To Date.Today.Year + 4
-            cisloRoka = CType(CStr(i), Integer)
+            cisloRoka = i
             alCboRok.Add(New CStringInt(CStr(cisloRoka), i))
         Next
 
