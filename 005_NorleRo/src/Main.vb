@@ -731,7 +731,7 @@ Module Main
                                     End If
                                     f.ObdobieOd = DateSerial(icrok, icmes, 1)
                                     f.ObdobieDo = DateSerial(icrok, icmes, Date.DaysInMonth(icrok, icmes))
-                                    f.SpracovaniePodla = 2
+                                    f.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eJedenZam
                                     f.Zam = rZam.OsCislo
                                     cstatus = rZam.OsCislo
                                     If f.Init(True) Then
@@ -745,7 +745,7 @@ Module Main
                             ' today; for example, on day 10 that covers days 1 to 10.
                             fr.ObdobieOd = DateSerial(CInt(DatePart("yyyy", Date.Today)), DatePart("m", Date.Today), 1)
                             fr.ObdobieDo = Date.Today
-                            fr.SpracovaniePodla = 2
+                            fr.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eJedenZam
                             fr.Zam = rZam.OsCislo
                             If fr.Init("Offline spracovanie") Then
                                 fr.SpracovanieOffline()
@@ -885,7 +885,7 @@ Module Main
                             dr_Dzam.AktualnyCas = actdatum
                             dr_Dzam.ObdobieOd = datumOd
                             dr_Dzam.ObdobieDo = datumDo
-                            dr_Dzam.SpracovaniePodla = 2
+                            dr_Dzam.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eJedenZam
                             dr_Dzam.Zam = rZam.OsCislo
                             dr_Dzam.NaPozadi = True
 
@@ -938,7 +938,7 @@ Module Main
                     Dim fr As New frmDochZam
                     fr.ObdobieOd = Date.Today
                     fr.ObdobieDo = Date.Today
-                    fr.SpracovaniePodla = 1
+                    fr.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eVsetciZam
                     If fr.Init(False) Then
                         fr.SpracovanieExportMailNesk()
                     End If
@@ -949,7 +949,7 @@ Module Main
                     Try
                         fr.ObdobieOd = Date.Today
                         fr.ObdobieDo = Date.Today
-                        fr.SpracovaniePodla = 1
+                        fr.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eVsetciZam
                         If fr.Init("") Then
                             fr.SpracovanieMailUpozPrekrocOdprDoba(fr.CasSpracovania)
                         End If
@@ -999,7 +999,7 @@ Module Main
                             Dim vypis As frmDochZam0 = New frmDochZam0
                             vypis.ObdobieOd = Date.Today
                             vypis.ObdobieDo = Date.Today
-                            vypis.SpracovaniePodla = 1
+                            vypis.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eVsetciZam
                             If vypis.Init(True) Then
                                 vypis.SpracovanieMailOdprDoba(DatumDo, cemail)
                             End If
@@ -1009,7 +1009,7 @@ Module Main
                             Dim vypis As frmDochZam0 = New frmDochZam0
                             vypis.ObdobieOd = DatumDo
                             vypis.ObdobieDo = DatumDo
-                            vypis.SpracovaniePodla = 1
+                            vypis.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eVsetciZam
                             If vypis.Init(True) Then
                                 vypis.SpracovanieMailOdprDoba(DatumDo, cemail)
                             End If
@@ -1031,7 +1031,7 @@ Module Main
                         vypis.ObdobieOd = DateSerial(Date.Today.Year, Date.Today.Month, 1)
                         vypis.ObdobieDo = DateAdd(DateInterval.Day, -1, Date.Today)
                     End If
-                    vypis.SpracovaniePodla = 1
+                    vypis.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eVsetciZam
                     If vypis.Init(True) Then
                         vypis.SpracovanieMailOdprDoba1()
                     End If

@@ -96,7 +96,7 @@ Public Class frmOrgStrukt
                 mnuZmenaKodu.Enabled = True
             End If
 
-            If ModFormulara = 1 Then
+            If ModFormulara = ControlLib.eBrowseDetailMod.modZobraz Then
                 mnuNovyKopiou.Enabled = False
                 mnuImport.Enabled = False
             End If
