@@ -1905,7 +1905,7 @@ Public Class frmVstupPrerusenia
                     If ZmenaDat Then
                         Dim Vst As CalriTro.Vstup
                         If Not cr Is Nothing Then
-                            Vst = CType(cr, CalriTro.Vstup)
+                            Vst = cr
                             NewIDVstup = Vst.IDVstup
                         End If
                         MyCisAndControlRefresh(CType(NewIDVstup, String))

@@ -374,7 +374,7 @@ Public Class frmOSObjednavky
 
         ns.MappingName = "DatumZmeny"
         ns.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Dátum")
-        CType(ns, CDataGridAColumn).Format = "dd.MM.yyyy HH:mm:ss"
+        ns.Format = "dd.MM.yyyy HH:mm:ss"
         ns.Width = 150
         ns.NullText = ""
         colstyles.Add(ns)

@@ -1163,7 +1163,7 @@ Public Class frmPSTimezone
 
 
     Private Sub ZobrazPomoc()
-        Help.ShowHelp(CType(Me, Control), CStr([Global].AppHelpPath), HelpNavigator.Topic, "/pg/frmPSTimezonePasma.htm")
+        Help.ShowHelp(Me, CStr([Global].AppHelpPath), HelpNavigator.Topic, "/pg/frmPSTimezonePasma.htm")
     End Sub
 
     Private Sub mnuTlacPriamo_Click(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -630,7 +630,7 @@ Public Class frmPracoviska
                     CMsgText.MessageWDS("111", "", "", "")
                     MyCisAndControlRefresh()
                     If Not cis Is Nothing Then
-                        netBrowseDetail1.FindRow(0, Trim(CType(cis, Pracovisko).IDPrac), 0)
+                        netBrowseDetail1.FindRow(0, Trim(cis.IDPrac), 0)
                     Else
                         netBrowseDetail1.SetGridPosition(0)
                     End If

@@ -65,7 +65,7 @@ Public Class frmPrerusenia
 
         Init = False
 
-        Main.Global.JazykovaVerzia(CType(Me, Form))
+        Main.Global.JazykovaVerzia(Me)
 
         If ColSearchName <> "" Then
             mColSearchName = ColSearchName

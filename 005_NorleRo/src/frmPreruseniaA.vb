@@ -64,7 +64,7 @@ Public Class frmPreruseniaA
 
         Init = False
 
-        Main.Global.JazykovaVerzia(CType(Me, Form))
+        Main.Global.JazykovaVerzia(Me)
 
         If ColSearchName <> "" Then
             mColSearchName = ColSearchName

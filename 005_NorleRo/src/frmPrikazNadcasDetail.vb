@@ -207,7 +207,7 @@ Public Class frmPrikazNadcasDetail
 
 
     Private Sub ZobrazPomoc()
-        System.Windows.Forms.Help.ShowHelp(CType(Me, System.Windows.Forms.Control), CType(Main.Global.AppHelpPath, String), HelpNavigator.Topic, "/pg/frmPrikazNadcasDetail.htm")
+        System.Windows.Forms.Help.ShowHelp(Me, CType(Main.Global.AppHelpPath, String), HelpNavigator.Topic, "/pg/frmPrikazNadcasDetail.htm")
     End Sub
 
     ''' <summary>

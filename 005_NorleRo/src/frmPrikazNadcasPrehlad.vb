@@ -302,7 +302,7 @@ Public Class frmPrikazNadcasPrehlad
         NewColStyle.Width = 70
         NewColStyle.NullText = ""
         NewColStyle.Alignment = HorizontalAlignment.Center
-        CType(NewColStyle, ControlLib.CDataGridAColumn).Format = "dd.MM.yyyy"
+        NewColStyle.Format = "dd.MM.yyyy"
         colstyles.Add(NewColStyle)
 
         NewColStyle = New ControlLib.CDataGridAColumn
@@ -311,7 +311,7 @@ Public Class frmPrikazNadcasPrehlad
         NewColStyle.Width = 70
         NewColStyle.NullText = ""
         NewColStyle.Alignment = HorizontalAlignment.Center
-        CType(NewColStyle, ControlLib.CDataGridAColumn).Format = "dd.MM.yyyy"
+        NewColStyle.Format = "dd.MM.yyyy"
         colstyles.Add(NewColStyle)
     End Sub
 

@@ -26,7 +26,7 @@ Partial Public Class frmSnimaceZaradenie
         Dim colstylesTerm As Collection
         ' mInit stays True if Init returns early with False; it is cleared only on full success.
         mInit = True
-        Main.Global.JazykovaVerzia(CType(Me, Form))
+        Main.Global.JazykovaVerzia(Me)
         If dbConn Is Nothing Then
             CMsgText.MessageWDS("110", "", "", "")
             Return False

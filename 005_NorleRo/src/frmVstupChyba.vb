@@ -75,7 +75,7 @@ Public Class frmVstupChyba
         ' path first shows a message.
         Init = False
 
-        Main.Global.JazykovaVerzia(CType(Me, Form))
+        Main.Global.JazykovaVerzia(Me)
 
         ' The search column and value are kept only when a column name is given.
         ' netBrowseDetail1_Load uses them to put the grid on the matching row.

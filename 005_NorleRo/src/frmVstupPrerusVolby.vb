@@ -47,7 +47,7 @@ Public Class frmVstupPrerusVolby
         Dim DSreg As DataRow
 
         Init = False
-        Main.Global.JazykovaVerzia(CType(Me, Form))
+        Main.Global.JazykovaVerzia(Me)
 
         mInit = True
         ' Defaults to recording no full-day absence until the user confirms with OK.

@@ -1484,7 +1484,7 @@ Public Class frmZakazkySprac
         End If
 
         If frmVstupPrerusenia.Init Then
-            frmVstupPrerusenia.ShowDialog(CType(Me, IWin32Window))
+            frmVstupPrerusenia.ShowDialog(Me)
         End If
 
         frmVstupPrerusenia = Nothing

@@ -47,7 +47,7 @@ Public Class frmZamInePolCis
 		Dim ColStyles As Collection
 		Dim Result As Boolean
 
-		Call [Global].JazykovaVerzia(CType(Me, Form))
+		Call [Global].JazykovaVerzia(Me)
 		If ColSearchName <> "" Then
 			mColSearchName = ColSearchName
 			mSearchValue = SearchValue

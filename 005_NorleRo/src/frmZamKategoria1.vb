@@ -48,7 +48,7 @@ Public Class frmZamKategoria1
         'viacjazykova verzia - preklad formulara
         Dim [Global] As CGlobalFrm = Main.Global
         Dim lPrihlasMeno As String
-        [Global].JazykovaVerzia(CType(Me, Form))
+        [Global].JazykovaVerzia(Me)
         'viacjazykova verzia
 
         If ColSearchName <> "" Then

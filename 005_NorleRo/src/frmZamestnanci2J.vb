@@ -58,7 +58,7 @@ Public Class frmZamestnanci2J
         Dim colstyles As Collection
 
         'Preloz stranku
-        [Global].JazykovaVerzia(CType(Me, Form))
+        [Global].JazykovaVerzia(Me)
 
         If ColSearchName <> "" Then
             mColSearchName = ColSearchName
