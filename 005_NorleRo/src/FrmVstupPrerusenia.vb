@@ -2112,7 +2112,7 @@ Public Class frmVstupPrerusenia
         Dim MyY1, MyY2, MyY3 As Integer
         Dim Koniec As Boolean
         Dim TiskniStranu As Boolean
-        Dim spDT As String
+        Dim textBunky As String
         Dim row As DataRow
 
         mCisloStrany = mCisloStrany + 1
@@ -2147,26 +2147,26 @@ Public Class frmVstupPrerusenia
                 MyY3 = mY + 1
                 row = mTableM.Rows(mItm)
 
-                spDT = CType(row("IDVstup") & "", String)
-                e.Graphics.DrawString(spDT, mFontUdajov, Brushes.Black, mXpalc(0) + mPosuvVpravo, MyY3)
+                textBunky = CType(row("IDVstup") & "", String)
+                e.Graphics.DrawString(textBunky, mFontUdajov, Brushes.Black, mXpalc(0) + mPosuvVpravo, MyY3)
 
-                spDT = CType(row("OsCislo") & "", String)
-                e.Graphics.DrawString(spDT, mFontUdajov, Brushes.Black, mXpalc(1) + mPosuvVpravo, MyY3)
+                textBunky = CType(row("OsCislo") & "", String)
+                e.Graphics.DrawString(textBunky, mFontUdajov, Brushes.Black, mXpalc(1) + mPosuvVpravo, MyY3)
 
-                spDT = CType(row("PriezviskoMeno") & "", String)
-                e.Graphics.DrawString(spDT, mFontUdajov, Brushes.Black, mXpalc(2) + mPosuvVpravo, MyY3)
+                textBunky = CType(row("PriezviskoMeno") & "", String)
+                e.Graphics.DrawString(textBunky, mFontUdajov, Brushes.Black, mXpalc(2) + mPosuvVpravo, MyY3)
 
-                spDT = CType(row("KodSposobSnim") & "", String)
-                e.Graphics.DrawString(spDT, mFontUdajov, Brushes.Black, mXpalc(3) + mPosuvVpravo, MyY3)
+                textBunky = CType(row("KodSposobSnim") & "", String)
+                e.Graphics.DrawString(textBunky, mFontUdajov, Brushes.Black, mXpalc(3) + mPosuvVpravo, MyY3)
 
-                spDT = Format(row("VstupDat"), "dd.MM.yyyy")
-                e.Graphics.DrawString(spDT, mFontUdajov, Brushes.Black, mXpalc(4) + mPosuvVpravo, MyY3)
+                textBunky = Format(row("VstupDat"), "dd.MM.yyyy")
+                e.Graphics.DrawString(textBunky, mFontUdajov, Brushes.Black, mXpalc(4) + mPosuvVpravo, MyY3)
 
-                spDT = Format(row("VstupCas"), "HH:mm:ss")
-                e.Graphics.DrawString(spDT, mFontUdajov, Brushes.Black, mXpalc(5) + mPosuvVpravo, MyY3)
+                textBunky = Format(row("VstupCas"), "HH:mm:ss")
+                e.Graphics.DrawString(textBunky, mFontUdajov, Brushes.Black, mXpalc(5) + mPosuvVpravo, MyY3)
 
-                spDT = CType(row("NazovPrerus") & "", String)
-                e.Graphics.DrawString(spDT, mFontUdajov, Brushes.Black, mXpalc(6) + mPosuvVpravo, MyY3)
+                textBunky = CType(row("NazovPrerus") & "", String)
+                e.Graphics.DrawString(textBunky, mFontUdajov, Brushes.Black, mXpalc(6) + mPosuvVpravo, MyY3)
 
             End If
             MyY1 = mY

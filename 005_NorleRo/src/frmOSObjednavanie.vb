@@ -46,17 +46,17 @@ Public Class frmOSObjednavanie
 
             Dim cont As New CalriTro.VstupOp
             cont.Init(mLocalDBConn, False, "", "", False)
-            Dim apc As System.Data.DataTable
+            Dim casTable As System.Data.DataTable
 
             '----- nacitanie casu zo serveru
             Dim strSql As String = "SELECT GETDATE() as cas"
             Try
                 cont.LoadData(strSql)
-                apc = cont.cisDataTable()
+                casTable = cont.cisDataTable()
                 ' Anything other than exactly one row falls back to the local clock instead of
                 ' failing.
-                If apc.Rows.Count = 1 Then
-                    mCasServer = apc.Rows(0)("cas")
+                If casTable.Rows.Count = 1 Then
+                    mCasServer = casTable.Rows(0)("cas")
                 Else
                     mCasServer = Date.Now
                 End If
@@ -135,11 +135,11 @@ Public Class frmOSObjednavanie
                             cont.Init(mLocalDBConn, False, "", "", False)
                             cont.LoadData(strsql)
                             If cont.cisDataTable.Rows.Count > 0 Then
-                                Dim dobz As Object = cont.cisDataTable.Rows(0)("MaxCas")
-                                If IsDate(dobz) Then
+                                Dim maxCasObjed As Object = cont.cisDataTable.Rows(0)("MaxCas")
+                                If IsDate(maxCasObjed) Then
                                     ' If today's orderable dishes still accept orders later today,
                                     ' Friday stays on the current week.
-                                    If CDate(dobz).TimeOfDay > System.DateTime.Now.TimeOfDay Then
+                                    If CDate(maxCasObjed).TimeOfDay > System.DateTime.Now.TimeOfDay Then
                                         prikazptt = False
                                     End If
                                 End If
@@ -468,12 +468,12 @@ Public Class frmOSObjednavanie
     Private Function NahradCisloJedla(ByVal cj As String) As String
         NahradCisloJedla = cj
         If GlobalLib.Nastavenia.NastaveniaOS.CislaJedal1a <> "" AndAlso GlobalLib.Nastavenia.NastaveniaOS.CislaJedal1b <> "" Then
-            Dim cjp As Integer
+            Dim pozicia As Integer
             Dim apole As String() = Split(GlobalLib.Nastavenia.NastaveniaOS.CislaJedal1a, ",")
             Dim bpole As String() = Split(GlobalLib.Nastavenia.NastaveniaOS.CislaJedal1b, ",")
 
-            If JeVPoli(cj, GlobalLib.Nastavenia.NastaveniaOS.CislaJedal1a, ",", cjp) AndAlso bpole.Length > cjp Then
-                NahradCisloJedla = bpole(cjp)
+            If JeVPoli(cj, GlobalLib.Nastavenia.NastaveniaOS.CislaJedal1a, ",", pozicia) AndAlso bpole.Length > pozicia Then
+                NahradCisloJedla = bpole(pozicia)
             End If
         End If
     End Function
@@ -582,7 +582,7 @@ Public Class frmOSObjednavanie
     Private Sub cmdUloz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUloz.Click
         Dim oc As New CalriTro.OSObjedOp
         oc.Init(mLocalDBConn, False, "", "", False)
-        Dim obz As CalriTro.OSObjed
+        Dim objed As CalriTro.OSObjed
         Dim ctrl As ControlLib.ucObjDen
         Dim con As Control
 
@@ -655,21 +655,21 @@ Public Class frmOSObjednavanie
                 ' Only changed cells are written. Each changed cell is inserted or updated
                 ' separately, using the existing order ID if one was loaded.
                 If ctrl.BolaZmena Then
-                    obz = New CalriTro.OSObjed
-                    obz.IDObj = ctrl.IDObjednavka
-                    obz.OsCislo = mOsCislo
-                    obz.DatumObj = ctrl.Datum
-                    obz.CisloJedlaJL = ctrl.CisloJedla
-                    obz.MnozstvoObj = ctrl.Hodnota
-                    obz.OsCisloPoslZmenaObj = mOsCislo
+                    objed = New CalriTro.OSObjed
+                    objed.IDObj = ctrl.IDObjednavka
+                    objed.OsCislo = mOsCislo
+                    objed.DatumObj = ctrl.Datum
+                    objed.CisloJedlaJL = ctrl.CisloJedla
+                    objed.MnozstvoObj = ctrl.Hodnota
+                    objed.OsCisloPoslZmenaObj = mOsCislo
                     ' A change that only cancels is marked "ZRUS".
                     If ctrl.ZmenaLenZrusenie Then
-                        obz.TypZmena = "ZRUS"
+                        objed.TypZmena = "ZRUS"
                     Else
-                        obz.TypZmena = ""
+                        objed.TypZmena = ""
                     End If
-                    oc.InsertUpdateRecord(obz)
-                    obz = Nothing
+                    oc.InsertUpdateRecord(objed)
+                    objed = Nothing
                 End If
             End If
         Next

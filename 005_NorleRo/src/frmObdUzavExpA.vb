@@ -270,10 +270,10 @@ Public Class frmObdUzavExpA : Inherits AfrmOkZrusit
     Private Sub VyberOrg(ByRef Edit As netEditBox, ByVal wherefrm As String, ByRef text As String, ByRef popis As String, _
                             ByVal validate As Boolean, ByRef focusTextBox As Boolean)
         Dim pPodm As String
-        Dim zneplat As Boolean = False
+        Dim bezEditacie As Boolean = False
         ' A disabled box may still open the picker, but the result is never written into text.
         If Edit.EnableEdit = False Then
-            zneplat = True
+            bezEditacie = True
         End If
         Dim bViacHodnot As Boolean
         Dim iIndex, iIndex2 As Integer
@@ -292,7 +292,7 @@ Public Class frmObdUzavExpA : Inherits AfrmOkZrusit
                                       True, False, False, OrgStrukt, wherefrm, False, False, "", "")
 
             ' Leaves text untouched when editing is disabled.
-            If zneplat = True Then Exit Sub
+            If bezEditacie = True Then Exit Sub
 
             If Not OrgStrukt Is Nothing Then
                 If text = "" Then
@@ -383,9 +383,9 @@ Public Class frmObdUzavExpA : Inherits AfrmOkZrusit
     Private Sub VyberSkup(ByRef Edit As netEditBox, ByVal wherefrm As String, ByRef text As String, ByRef popis As String, _
                            ByVal validate As Boolean, ByRef focusTextBox As Boolean)
         Dim pPodm As String
-        Dim zneplat As Boolean = False
+        Dim bezEditacie As Boolean = False
         If Edit.EnableEdit = False Then
-            zneplat = True
+            bezEditacie = True
         End If
         Dim bViacHodnot As Boolean
         Dim iIndex, iIndex2 As Integer
@@ -404,7 +404,7 @@ Public Class frmObdUzavExpA : Inherits AfrmOkZrusit
                                       True, False, False, Skupina, wherefrm, False, False, "", "")
 
             ' A disabled box does not take the picked group.
-            If zneplat = True Then Exit Sub
+            If bezEditacie = True Then Exit Sub
 
             If Not Skupina Is Nothing Then
                 If text = "" Then

@@ -1003,7 +1003,7 @@ Public Class frmPSVstupPrerusenia
         Dim stlpceOS As String
         stlpceOS = "KodOrg = '" & Replace(text, "'", "''") & "'"
 
-        Dim osr As New OrgStrukt
+        Dim vybranaOrg As New OrgStrukt
         CGlobalFrm.VyberZCiselnika(Me, Not validate, eOrg, _
                           "CalriTro.OrgStruktOp", _
                           "WDSForm.frmOrgStrukt", _
@@ -1011,12 +1011,12 @@ Public Class frmPSVstupPrerusenia
                           stlpceOS, _
                           "KodOrg", "NazovOrg", "", "", _
                           "KodOrg", text, "", True, False, False, _
-                          osr, GlobalLib.WherePrePristupNaOrgUtvar(), True, False, "", "")
+                          vybranaOrg, GlobalLib.WherePrePristupNaOrgUtvar(), True, False, "", "")
 
         ' When a unit was picked, its code and name replace what was typed.
-        If Not osr Is Nothing Then
-            popis = osr.NazovOrg
-            text = osr.KodOrg
+        If Not vybranaOrg Is Nothing Then
+            popis = vybranaOrg.NazovOrg
+            text = vybranaOrg.KodOrg
         Else
             text = text
             If text = "" Then popis = ""

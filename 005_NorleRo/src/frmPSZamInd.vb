@@ -288,12 +288,12 @@ Public Class frmPSZamInd
 
         Dim i_M As Int32
         Dim chyba As Boolean
-        Dim piz As PSZamInd
+        Dim zamInd As PSZamInd
         Dim i_A As Int32
         Dim cbo As ComboBox
         Dim re As String
-        Dim pPduo As New PSZamPreddefOp
-        Call pPduo.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+        Dim preddefOp As New PSZamPreddefOp
+        Call preddefOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
 
         Try
             ' Existing rows of the employee are deleted first and then one row is inserted per
@@ -302,9 +302,9 @@ Public Class frmPSZamInd
                 'insert nových
                 For i_M = 1 To mPocetM
                     re = ""
-                    piz = New PSZamInd
-                    piz.OsCislo = oc
-                    piz.IDMaster = mTabMasters.Rows(i_M - 1).Item("IDMaster")
+                    zamInd = New PSZamInd
+                    zamInd.OsCislo = oc
+                    zamInd.IDMaster = mTabMasters.Rows(i_M - 1).Item("IDMaster")
                     ' Every master row always gets 32 tokens. For example, zones 2 and 5 on the
                     ' first two points give "2 5 0 0 ... 0".
                     For i_A = 1 To 32
@@ -320,23 +320,23 @@ Public Class frmPSZamInd
                         End If
                     Next
                     ' Trim drops the trailing space left by the last token.
-                    piz.TZ = Trim(re)
-                    piz.PlatnostOd = eDatOd.DateValue
-                    piz.PlatnostDo = eDatDo.DateValue
-                    If Not PZO.InsertRecord(piz) Then
+                    zamInd.TZ = Trim(re)
+                    zamInd.PlatnostOd = eDatOd.DateValue
+                    zamInd.PlatnostDo = eDatDo.DateValue
+                    If Not PZO.InsertRecord(zamInd) Then
                         chyba = True
                         Exit For
                     Else
-                        piz = Nothing
+                        zamInd = Nothing
                     End If
                 Next
                 'Pre istotu vymazem z Preddefu
                 Dim pPd As New PSZamPreddef
                 pPd.IDDEF = -1
                 pPd.OsCislo = oc
-                ' pPduo uses the same connection as dbConn, so a failure here is rolled back
+                ' preddefOp uses the same connection as dbConn, so a failure here is rolled back
                 ' together with the inserted rows.
-                If Not pPduo.DeleteInsertRecord(pPd) Then chyba = True
+                If Not preddefOp.DeleteInsertRecord(pPd) Then chyba = True
             Else
                 chyba = True
             End If

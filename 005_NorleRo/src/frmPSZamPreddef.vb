@@ -551,13 +551,13 @@ Public Class frmPSZamPreddef
         ' Image 1 marks an employee with a card number; an empty value or DBNull shows image 0 and
         ' no text.
         If o IsNot DBNull.Value Then
-            Dim zrobeny As String = CStr(o)
-            If zrobeny = "" Then
+            Dim hodnota As String = CStr(o)
+            If hodnota = "" Then
                 imgIndex = 0
-                Return (zrobeny)
+                Return (hodnota)
             Else
                 imgIndex = 1
-                Return (zrobeny)
+                Return (hodnota)
             End If
         End If
         imgIndex = 0

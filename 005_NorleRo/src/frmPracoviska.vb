@@ -576,7 +576,7 @@ Public Class frmPracoviska
     Private Sub netBrowseDetail1_OnBeforeOpravit(ByRef pokracuj As Boolean) Handles netBrowseDetail1.OnBeforeOpravit
         Dim cis As Pracovisko
         Dim chyba As Boolean
-        Dim upcheck As Integer
+        Dim LockValue As Integer
 
         chyba = False
         If mCisM.cisDataTable.Rows.Count > 0 Then
@@ -608,19 +608,19 @@ Public Class frmPracoviska
         End If
 
         Try
-            upcheck = mCisM.ChangedObject(cis)
+            LockValue = mCisM.ChangedObject(cis)
         Catch exdb As CDSException
             CGlobalFrm.MessageException(exdb)
             ' -999 marks an exception here and does not collide with the codes 0, -1 and -2
             ' handled below.
-            upcheck = -999
+            LockValue = -999
         Catch ex As Exception
             CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-netBrowseDetail1_OnBeforeOpravit"))
-            upcheck = -999
+            LockValue = -999
         End Try
         chyba = False
-        If upcheck <> -999 Then
-            Select Case upcheck
+        If LockValue <> -999 Then
+            Select Case LockValue
                 ' Any return value not listed leaves pokracuj True from the lock step, so editing
                 ' goes on.
                 Case 0

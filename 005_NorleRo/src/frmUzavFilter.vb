@@ -26,15 +26,15 @@ Public Class frmUzavFilter
         Dim i As Integer
         Dim txt As String
 
-        Dim cdich As New ArrayList
+        Dim roky As New ArrayList
         ' The year lists run from 2004 to four years past the current year. Each combo gets its
         ' own list: combos bound to one shared list share a binding position, so changing one
         ' would move the other.
         For i = 2004 To Date.Today.Year + 4
             txt = i
-            cdich.Add(New CStringInt(txt, i))
+            roky.Add(New CStringInt(txt, i))
         Next i
-        Me.cboRokOd.DataSource = cdich
+        Me.cboRokOd.DataSource = roky
         Me.cboRokOd.DisplayMember = "XString"
         Me.cboRokOd.ValueMember = "XInt"
 

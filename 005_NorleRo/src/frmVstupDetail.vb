@@ -239,9 +239,9 @@ Public Class frmVstupDetail
                         rec.IDVstup = IDVstup
                         rec.ZaevidovalPozn = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez + " (" + Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo + ")"
                         rec.ZaevidovalPoznDatCas = DateTime.Now
-                        Dim bus As New PoznamkaOp
-                        bus.Init(Main.GlobalLib.DBConnection, False, "", "", False)
-                        bus.InsertRecord(rec, rec.IDPozn)
+                        Dim poznOp As New PoznamkaOp
+                        poznOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+                        poznOp.InsertRecord(rec, rec.IDPozn)
                         rec = Nothing
                     End If
                 End If
@@ -272,9 +272,9 @@ Public Class frmVstupDetail
                         rec.IDVstup = IDVstup
                         rec.ZaevidovalPozn = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez + " (" + Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo + ")"
                         rec.ZaevidovalPoznDatCas = DateTime.Now
-                        Dim bus As New PoznamkaOp
-                        bus.Init(Main.GlobalLib.DBConnection, False, "", "", False)
-                        bus.InsertRecord(rec, rec.IDPozn)
+                        Dim poznOp As New PoznamkaOp
+                        poznOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+                        poznOp.InsertRecord(rec, rec.IDPozn)
                         rec = Nothing
                     End If
                 End If

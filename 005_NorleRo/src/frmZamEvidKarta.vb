@@ -148,12 +148,12 @@ Public Class frmZamEvidKarta
                     ' The tab code in Tag lets the filter handler find the tab "tab" plus code.
                     cbo.Tag = row.Item("ZamIneZalKod")
                     cbo.DropDownStyle = ComboBoxStyle.DropDownList
-                    Dim grs As New CalriTro.ZamIneGriCisOp()
-                    grs.Init(Main.GlobalLib.DBConnection, False, "", "")
-                    grs.WhereString = "ZamIneZalKod='" & SqlText(row.Item("ZamIneZalKod")) & "'"
-                    grs.OrderString = "dsZamIneGriCis.ZamIneZalKod ASC , dsZamIneGriCis.ZamIneGriPor ASC"
-                    grs.LoadData()
-                    cbo.DataSource = CalriTro.CGlobalLibrary.AddEmptyRow0(grs.cisDataTable)
+                    Dim griCisOp As New CalriTro.ZamIneGriCisOp()
+                    griCisOp.Init(Main.GlobalLib.DBConnection, False, "", "")
+                    griCisOp.WhereString = "ZamIneZalKod='" & SqlText(row.Item("ZamIneZalKod")) & "'"
+                    griCisOp.OrderString = "dsZamIneGriCis.ZamIneZalKod ASC , dsZamIneGriCis.ZamIneGriPor ASC"
+                    griCisOp.LoadData()
+                    cbo.DataSource = CalriTro.CGlobalLibrary.AddEmptyRow0(griCisOp.cisDataTable)
                     cbo.ValueMember = "ZamIneGriKod"
                     cbo.DisplayMember = "ZamIneGriText"
                     AddHandler cbo.SelectedIndexChanged, AddressOf cboFilter_SelectedIndexChanged
@@ -206,12 +206,12 @@ Public Class frmZamEvidKarta
                 Else
                     'RIADKOVÉ ZÁLOŽKY - POLOŽKY LEN V POLI, SÚHRNNÁ HODNOTA V POLI
 
-                    Dim grs As New CalriTro.ZamIneGriCisOp()
-                    grs.Init(Main.GlobalLib.DBConnection, False, "", "")
-                    grs.WhereString = "ZamIneZalKod='" & SqlText(row.Item("ZamIneZalKod")) & "'"
-                    grs.OrderString = "dsZamIneGriCis.ZamIneZalKod ASC , dsZamIneGriCis.ZamIneGriPor ASC"
-                    grs.LoadData()
-                    Dim ukazovatele As DataTable = grs.cisDataTable
+                    Dim griCisOp As New CalriTro.ZamIneGriCisOp()
+                    griCisOp.Init(Main.GlobalLib.DBConnection, False, "", "")
+                    griCisOp.WhereString = "ZamIneZalKod='" & SqlText(row.Item("ZamIneZalKod")) & "'"
+                    griCisOp.OrderString = "dsZamIneGriCis.ZamIneZalKod ASC , dsZamIneGriCis.ZamIneGriPor ASC"
+                    griCisOp.LoadData()
+                    Dim ukazovatele As DataTable = griCisOp.cisDataTable
 
                     'TABUĽKA, KTORÁ SA ZOBRAZÍ GRIDOM, V RIADKOCH SÚ OBDOBIA
                     Dim tableR As New DataTable
@@ -975,13 +975,13 @@ Public Class frmZamEvidKarta
         Dim text As Object
         Dim grid As ControlLib.netBrowseDet
         Dim tab As TabPage
-        Dim nbgri As CalriTro.ZamIneGriOp = New CalriTro.ZamIneGriOp
-        nbgri.Init(Main.GlobalLib.DBConnection, False, "")
+        Dim griOp As CalriTro.ZamIneGriOp = New CalriTro.ZamIneGriOp
+        griOp.Init(Main.GlobalLib.DBConnection, False, "")
 
-        Dim polohyd As CalriTro.ZamIneGri
+        Dim zaznamGri As CalriTro.ZamIneGri
         'zápis poli
-        Dim nbz As CalriTro.ZamInePolOp = New CalriTro.ZamInePolOp
-        nbz.Init(Main.GlobalLib.DBConnection, False, "")
+        Dim polOp As CalriTro.ZamInePolOp = New CalriTro.ZamInePolOp
+        polOp.Init(Main.GlobalLib.DBConnection, False, "")
         Dim polhod As CalriTro.ZamInePol
         Dim regrow As DataRow
         Dim outi As Integer
@@ -1010,7 +1010,7 @@ Public Class frmZamEvidKarta
         polhod.ZamInePolEvidDC = DateTime.Now
         polhod.ZamInePolEvidZam = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez
         ' The group list is written every time, even when the box is empty.
-        nbz.DeleteInsertRecord(polhod)
+        polOp.DeleteInsertRecord(polhod)
         ' Only TextBox and ComboBox controls are saved; labels are skipped. Each value goes out
         ' whether or not it changed.
         For Each text In pnlInePol2.Controls
@@ -1022,7 +1022,7 @@ Public Class frmZamEvidKarta
                 polhod.ZamInePolHodnota = ctext.Text
                 polhod.ZamInePolEvidDC = DateTime.Now
                 polhod.ZamInePolEvidZam = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez
-                nbz.DeleteInsertRecord(polhod)
+                polOp.DeleteInsertRecord(polhod)
             ElseIf TypeOf text Is ComboBox Then
                 Dim ctext As ComboBox = CType(text, ComboBox)
                 polhod = New CalriTro.ZamInePol
@@ -1033,7 +1033,7 @@ Public Class frmZamEvidKarta
                 polhod.ZamInePolHodnota = ctext.Text
                 polhod.ZamInePolEvidDC = DateTime.Now
                 polhod.ZamInePolEvidZam = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez
-                nbz.DeleteInsertRecord(polhod)
+                polOp.DeleteInsertRecord(polhod)
             End If
         Next
 
@@ -1058,27 +1058,27 @@ Public Class frmZamEvidKarta
                                     ' here and in the two loops below.
                                     For i As Integer = 3 To grid.DataTable.Columns.Count - 1
                                         If Microsoft.VisualBasic.Right(grid.DataTable.Columns(i).ColumnName, 5) <> "#####" Then
-                                            polohyd = New CalriTro.ZamIneGri
-                                            polohyd.ZamIneGriKod = grid.DataTable.Columns(i).ColumnName
-                                            polohyd.OsCislo = OsCislo
-                                            polohyd.ZamIneGriObd = row("OBDOBIE")
-                                            polohyd.ZamIneGriDatumPoradie = row("OBDOBIEPORADIE")
-                                            polohyd.ZamIneGriHodnota1 = row(grid.DataTable.Columns(i).ColumnName) & ""
-                                            polohyd.ZamIneGriPozn = row(grid.DataTable.Columns(i).ColumnName & "#####") & ""
-                                            polohyd.ZamIneGriEvidZam = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez
-                                            polohyd.ZamIneGriEvidDC = DateTime.Now
-                                            nbgri.DeleteInsertRecordRiadok(polohyd, outi)
+                                            zaznamGri = New CalriTro.ZamIneGri
+                                            zaznamGri.ZamIneGriKod = grid.DataTable.Columns(i).ColumnName
+                                            zaznamGri.OsCislo = OsCislo
+                                            zaznamGri.ZamIneGriObd = row("OBDOBIE")
+                                            zaznamGri.ZamIneGriDatumPoradie = row("OBDOBIEPORADIE")
+                                            zaznamGri.ZamIneGriHodnota1 = row(grid.DataTable.Columns(i).ColumnName) & ""
+                                            zaznamGri.ZamIneGriPozn = row(grid.DataTable.Columns(i).ColumnName & "#####") & ""
+                                            zaznamGri.ZamIneGriEvidZam = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez
+                                            zaznamGri.ZamIneGriEvidDC = DateTime.Now
+                                            griOp.DeleteInsertRecordRiadok(zaznamGri, outi)
                                         End If
                                     Next
 
                                 ElseIf (row("STAV") & "") = "D" Then
                                     For i As Integer = 3 To grid.DataTable.Columns.Count - 1
                                         If Microsoft.VisualBasic.Right(grid.DataTable.Columns(i).ColumnName, 5) <> "#####" Then
-                                            polohyd = New CalriTro.ZamIneGri
-                                            polohyd.ZamIneGriKod = grid.DataTable.Columns(i).ColumnName
-                                            polohyd.OsCislo = OsCislo
-                                            polohyd.ZamIneGriObd = row("OBDOBIE")
-                                            nbgri.DeleteRecordRiadok(polohyd)
+                                            zaznamGri = New CalriTro.ZamIneGri
+                                            zaznamGri.ZamIneGriKod = grid.DataTable.Columns(i).ColumnName
+                                            zaznamGri.OsCislo = OsCislo
+                                            zaznamGri.ZamIneGriObd = row("OBDOBIE")
+                                            griOp.DeleteRecordRiadok(zaznamGri)
                                         End If
                                     Next
 
@@ -1086,16 +1086,16 @@ Public Class frmZamEvidKarta
                                 ElseIf (row("STAV") & "") = "E" Then
                                     For i As Integer = 3 To grid.DataTable.Columns.Count - 1
                                         If Microsoft.VisualBasic.Right(grid.DataTable.Columns(i).ColumnName, 5) <> "#####" Then
-                                            polohyd = New CalriTro.ZamIneGri
-                                            polohyd.ZamIneGriKod = grid.DataTable.Columns(i).ColumnName
-                                            polohyd.OsCislo = OsCislo
-                                            polohyd.ZamIneGriObd = row("OBDOBIE")
-                                            polohyd.ZamIneGriDatumPoradie = row("OBDOBIEPORADIE")
-                                            polohyd.ZamIneGriHodnota1 = row(grid.DataTable.Columns(i).ColumnName) & ""
-                                            polohyd.ZamIneGriPozn = row(grid.DataTable.Columns(i).ColumnName & "#####") & ""
-                                            polohyd.ZamIneGriEvidZam = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez
-                                            polohyd.ZamIneGriEvidDC = DateTime.Now
-                                            nbgri.DeleteInsertRecordRiadok(polohyd, outi)
+                                            zaznamGri = New CalriTro.ZamIneGri
+                                            zaznamGri.ZamIneGriKod = grid.DataTable.Columns(i).ColumnName
+                                            zaznamGri.OsCislo = OsCislo
+                                            zaznamGri.ZamIneGriObd = row("OBDOBIE")
+                                            zaznamGri.ZamIneGriDatumPoradie = row("OBDOBIEPORADIE")
+                                            zaznamGri.ZamIneGriHodnota1 = row(grid.DataTable.Columns(i).ColumnName) & ""
+                                            zaznamGri.ZamIneGriPozn = row(grid.DataTable.Columns(i).ColumnName & "#####") & ""
+                                            zaznamGri.ZamIneGriEvidZam = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez
+                                            zaznamGri.ZamIneGriEvidDC = DateTime.Now
+                                            griOp.DeleteInsertRecordRiadok(zaznamGri, outi)
                                         End If
                                     Next
                                 End If
@@ -1107,16 +1107,16 @@ Public Class frmZamEvidKarta
                                 ' each row. The hidden ID and OsCislo columns are part of what
                                 ' CreateCisObj reads.
                                 If (regrow("STAV") & "") = "A" Then
-                                    polohyd = CType(nbgri.CreateCisObj(regrow), CalriTro.ZamIneGri)
-                                    polohyd.ZamIneGriEvidZam = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
-                                    polohyd.ZamIneGriEvidDC = DateTime.Now
-                                    nbgri.InsertRecord(polohyd, outi)
+                                    zaznamGri = CType(griOp.CreateCisObj(regrow), CalriTro.ZamIneGri)
+                                    zaznamGri.ZamIneGriEvidZam = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
+                                    zaznamGri.ZamIneGriEvidDC = DateTime.Now
+                                    griOp.InsertRecord(zaznamGri, outi)
                                 ElseIf (regrow("STAV") & "") = "D" Then
-                                    polohyd = CType(nbgri.CreateCisObj(regrow), CalriTro.ZamIneGri)
-                                    nbgri.DeleteRecord(polohyd)
+                                    zaznamGri = CType(griOp.CreateCisObj(regrow), CalriTro.ZamIneGri)
+                                    griOp.DeleteRecord(zaznamGri)
                                 ElseIf (regrow("STAV") & "") = "E" Then
-                                    polohyd = CType(nbgri.CreateCisObj(regrow), CalriTro.ZamIneGri)
-                                    nbgri.UpdateRecord(polohyd)
+                                    zaznamGri = CType(griOp.CreateCisObj(regrow), CalriTro.ZamIneGri)
+                                    griOp.UpdateRecord(zaznamGri)
                                 End If
                             Next
                         End If

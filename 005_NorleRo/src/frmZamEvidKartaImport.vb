@@ -111,8 +111,8 @@ Public Class frmZamEvidKartaImport
         mCisMpCis.Init(GlobalLib.DBConnection, False, "", "", False)
         Dim mCisMgCis As New ZamIneGriCisOp
         mCisMgCis.Init(GlobalLib.DBConnection, False, "", "", False)
-        Dim mCIsMHCIs As New ZamInePolCisHodOp
-        mCIsMHCIs.Init(GlobalLib.DBConnection, False, "", "", False)
+        Dim cisHodOp As New ZamInePolCisHodOp
+        cisHodOp.Init(GlobalLib.DBConnection, False, "", "", False)
         Dim curZam As New ZamestnanecOp
         curZam.Init(GlobalLib.DBConnection, False, "", "", False)
         curZam.LoadData()
@@ -123,7 +123,7 @@ Public Class frmZamEvidKartaImport
         Dim mCisMpZ As ZamInePol
         Try
             mCisMpCis.LoadData()
-            mCIsMHCIs.LoadData()
+            cisHodOp.LoadData()
             mCisMgCis.LoadData()
             If mTyp = eTypImport.ePol Then
                 ' Columns 0 and 1 are not item columns. Every remaining header must match exactly
@@ -238,7 +238,7 @@ Public Class frmZamEvidKartaImport
                                 ' stays as Hodnota.
                                 If (riadky(0).Item("ZamInePolCiselnik") & "") = "A" Then
                                     mCisMpZ.ZamInePolHodnotaKod = t.Rows(j).Item(t.Columns(i).ColumnName)
-                                    riadky = mCIsMHCIs.cisDataTable.Select("ZamInePolCisHodKod='" & mCisMpZ.ZamInePolHodnotaKod & "'")
+                                    riadky = cisHodOp.cisDataTable.Select("ZamInePolCisHodKod='" & mCisMpZ.ZamInePolHodnotaKod & "'")
                                     If riadky.Length = 1 Then
                                         mCisMpZ.ZamInePolHodnota = riadky(0).Item("ZamInePolCisHodHodnota") & ""
                                     End If

@@ -1374,7 +1374,7 @@ koniec:
 		Dim vystext As String = ""
 		Dim i As Integer
 		Dim j As Integer
-		Dim cisteho As Boolean = False
+		Dim viacKodov As Boolean = False
 		Dim pridavam As Boolean
 		Dim nast As Boolean = False
 
@@ -1397,7 +1397,7 @@ koniec:
 						text = Obres.ZamIneSkupKod
 					Else
 						text = text + "," + Obres.ZamIneSkupKod
-						cisteho = True
+						viacKodov = True
 					End If
 				End If
 			End If
@@ -1407,7 +1407,7 @@ koniec:
 			zjedin = Split(Edit.tbText, ",")
 			If zjedin.Length > 0 Then
 				If zjedin.Length > 1 Then
-					cisteho = True
+					viacKodov = True
 				End If
 				For i = 0 To zjedin.Length - 1
 					Obres = New ZamIneSkupCis
@@ -1432,7 +1432,7 @@ koniec:
 		End If
 		' Duplicates are removed ignoring case and spaces, keeping the first one. For example,
 		' "S1, s2,s1" becomes "S1,s2".
-		If cisteho = True Then
+		If viacKodov = True Then
 			zjedin = Split(text, ",")
 			If zjedin.Length > 0 Then
 				Dim dlzkazj As Integer

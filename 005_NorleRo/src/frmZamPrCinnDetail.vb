@@ -67,14 +67,14 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
         ptemp.KodPracCinn = ""
         ptemp.NazovPracCinn = ""
 
-        Dim wrkPoCi As New PracCinnOp
-        wrkPoCi.Init(Main.GlobalLib.DBConnection, True, "", "", False)
-        wrkPoCi.LoadData()
+        Dim cinnostiOp As New PracCinnOp
+        cinnostiOp.Init(Main.GlobalLib.DBConnection, True, "", "", False)
+        cinnostiOp.LoadData()
         ' The blank item at index 0 stands for "no activity". The resets after saving and Button1
         ' select it with SelectedIndex = 0.
-        wrkPoCi.Data.Insert(0, ptemp)
+        cinnostiOp.Data.Insert(0, ptemp)
 
-        cboPracCinn.DataSource = wrkPoCi.Data
+        cboPracCinn.DataSource = cinnostiOp.Data
         cboPracCinn.DisplayMember = "NazovPracCinn"
         cboPracCinn.ValueMember = "KodPracCinn"
 

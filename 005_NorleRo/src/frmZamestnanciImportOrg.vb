@@ -36,7 +36,7 @@ Public Class frmZamestnanciImportOrg
     ''' finishes.
     ''' </summary>
     Private Sub frmZamestnanciImportOrg_OnPotvrdClick(ByRef pokracuj As Boolean) Handles MyBase.OnPotvrdClick
-        Dim copen As Boolean = False
+        Dim chybaNacitania As Boolean = False
 
         If Not System.IO.File.Exists(eSubor.Text) Then
             CMsgText.MessageWDS("165", "", "", "")
@@ -69,14 +69,14 @@ Public Class frmZamestnanciImportOrg
             dataAdapter.Dispose()
         Catch ex As CDSException
             CGlobalFrm.MessageException(ex)
-            copen = True
+            chybaNacitania = True
         Catch ex As Exception
             CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-" & "OnPotvrditClick1"))
-            copen = True
+            chybaNacitania = True
         End Try
 
         ' Chyba is set by the cancel handler. Clearing it here lets the next confirm start fresh.
-        If Chyba OrElse copen Then
+        If Chyba OrElse chybaNacitania Then
             Chyba = False
             pokracuj = False
             ZakazPotvrdit(False)
@@ -116,7 +116,7 @@ Public Class frmZamestnanciImportOrg
         prbPriebeh.Maximum = pocByDt
         prbPriebeh.Value = 0
 
-        copen = False
+        chybaNacitania = False
 
         Dim iter As Integer
 
@@ -196,12 +196,12 @@ Public Class frmZamestnanciImportOrg
                             ' iter + 1 gives the sheet line, with one heading line assumed: the
                             ' first data row (i = 0, iter = 1) is reported as row 2.
                             CMsgText.MessageWDS("167", napl(j), iter + 1, "")
-                            copen = True
+                            chybaNacitania = True
                             Exit For
                         End If
                     End If
                 Next
-                If copen Then
+                If chybaNacitania Then
                     ZakazPotvrdit(False)
                     pokracuj = False
                     Exit Sub
@@ -215,12 +215,12 @@ Public Class frmZamestnanciImportOrg
                         ' toward the 15-character limit.
                         If Len(Trim(row(napl(j)) & "")) > maxDlzka(j) Then
                             CMsgText.MessageWDS("169", napl(j), iter + 1, "")
-                            copen = True
+                            chybaNacitania = True
                             Exit For
                         End If
                     End If
                 Next
-                If copen Then
+                If chybaNacitania Then
                     ZakazPotvrdit(False)
                     pokracuj = False
                     Exit Sub
@@ -248,17 +248,17 @@ Public Class frmZamestnanciImportOrg
             Catch ex As CDSException
                 CGlobalFrm.MessageException(ex)
                 Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
-                copen = True
+                chybaNacitania = True
             Catch ex As Exception
                 CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-" & "OnPotvrditClick4"))
                 Windows.Forms.Cursor.Current = Windows.Forms.Cursors.Default
-                copen = True
+                chybaNacitania = True
             End Try
 
             zamestn = Nothing
         Next
 
-        If copen Then
+        If chybaNacitania Then
             ZakazPotvrdit(False)
             pokracuj = False
             Exit Sub

@@ -382,17 +382,17 @@ Public Class frmZamestnanciPriplOprava
 #End Region
 
     Private Function FormSQL() As String
-        Dim sLQ As String = ""
+        Dim sWhere As String = ""
         Dim sOt1 As String = ""
 
 
         'cast prvych parametrov
-        If eZam.tbText <> "" Then sLQ = "dsZamPripl.OsCislo = '" & eZam.tbText.Replace("'", "''") & "'"
+        If eZam.tbText <> "" Then sWhere = "dsZamPripl.OsCislo = '" & eZam.tbText.Replace("'", "''") & "'"
         If ePrerus.tbText <> "" Then
-            If sLQ <> "" Then sLQ = sLQ & " AND "
+            If sWhere <> "" Then sWhere = sWhere & " AND "
             ' Apostrophes are doubled so that a value typed with one stays inside the SQL string
             ' literal.
-            sLQ = sLQ & " dsZamPripl.KodPrerus ='" & ePrerus.tbText.Replace("'", "''") & "'"
+            sWhere = sWhere & " dsZamPripl.KodPrerus ='" & ePrerus.tbText.Replace("'", "''") & "'"
         End If
 
 
@@ -418,8 +418,8 @@ Public Class frmZamestnanciPriplOprava
                     " "
         End If
         If sOt1 <> "" Then
-            If sLQ <> "" Then sLQ = sLQ & " AND "
-            sLQ = sLQ & sOt1
+            If sWhere <> "" Then sWhere = sWhere & " AND "
+            sWhere = sWhere & sOt1
         End If
 
         'cast pre pracovnikov ..................
@@ -429,15 +429,15 @@ Public Class frmZamestnanciPriplOprava
         ' mCisM.SQLZamop has to define it. Each filter part that is present is joined with AND.
         ' With no part at all, the base query runs without a WHERE.
         If sOt4 <> "" Then
-            If sLQ <> "" Then sLQ = sLQ & " AND "
-            sLQ = sLQ & sOt4
+            If sWhere <> "" Then sWhere = sWhere & " AND "
+            sWhere = sWhere & sOt4
         End If
 
         ' koniec casti podla prav pre pristup k zamestnancom ....
 
 
-        If sLQ <> "" Then
-            FormSQL = mCisM.SQLZamop & " WHERE " & sLQ
+        If sWhere <> "" Then
+            FormSQL = mCisM.SQLZamop & " WHERE " & sWhere
         Else
             FormSQL = mCisM.SQLZamop
         End If

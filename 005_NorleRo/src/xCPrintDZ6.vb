@@ -258,7 +258,7 @@ Public Class xCPrintDZ6
         Dim lX, lY12 As Integer
         Dim lFarbaText, lFarbaZvyraznenie As SolidBrush
         Dim lDatum As DateTime
-        Dim lIndexSkup, ilX, ilX1, ilX2, ilMerandum As Integer
+        Dim lIndexSkup, ilX, ilX1, ilX2, ilPrer As Integer
         Dim lText As String
         Dim lArStr() As String
         Dim iText As Integer
@@ -1085,19 +1085,19 @@ Public Class xCPrintDZ6
                         If lPoc1 > 0 Then
                             lY11 = lY11 + 4
                             lVyskaVolnychRiadkov = 1
-                            For ilMerandum = 1 To lPoc
+                            For ilPrer = 1 To lPoc
 
-                                e.Graphics.DrawString(mDrSumarPrerus(ilMerandum - 1).Item("SkratkaPrerus") & "", _
+                                e.Graphics.DrawString(mDrSumarPrerus(ilPrer - 1).Item("SkratkaPrerus") & "", _
                                                                        mFontHlavUdajov, Brushes.Black, _
                                                                        xPrerusSumar + (lVyskaVolnychRiadkov - 1) * 110, lY11)
-                                e.Graphics.DrawString(mDrSumarPrerus(ilMerandum - 1).Item("SumarPrerus"), _
+                                e.Graphics.DrawString(mDrSumarPrerus(ilPrer - 1).Item("SumarPrerus"), _
                                                                        mFontUdajov, Brushes.Black, _
                                                                        xPrerusSumar + cIndexStlpecPrerus + (lVyskaVolnychRiadkov - 1) * 110, lY11)
                                 lVyskaVolnychRiadkov = lVyskaVolnychRiadkov + 1
                                 ' Leaves before the wrap check, so the last line adds no extra
                                 ' line height. The single step after the loop closes the
                                 ' block.
-                                If ilMerandum = lPoc Then Exit For
+                                If ilPrer = lPoc Then Exit For
                                 If lVyskaVolnychRiadkov = mPocetPrerusVRiadku + 1 Then
                                     lVyskaVolnychRiadkov = 1
                                     lY11 = lY11 + 1 * lVyskaRiadkuHlav
