@@ -605,9 +605,9 @@ Public Class frmOrgStrukt
                 ' rolled back at the end.
                 Case -2 'vymazali zaznam
                     CMsgText.MessageWDS("112")
-                    Dim akttek As Integer = CInt(netBrowseDetail1.GetGridPosition)
+                    Dim pozicia As Integer = CInt(netBrowseDetail1.GetGridPosition)
                     Call MyCisAndControlRefresh()
-                    netBrowseDetail1.SetGridPosition(akttek)
+                    netBrowseDetail1.SetGridPosition(pozicia)
                     netBrowseDetail1.GridFocus()
                     pokracuj = False
                     chyba = True

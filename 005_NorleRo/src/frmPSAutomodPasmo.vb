@@ -175,16 +175,16 @@ Public Class frmPSAutomodPasmo
 
     If ZapisDoDB = True Then ' ak je zapisane priamo do DB
       If Not Main.GlobalLib.DBConnection Is Nothing Then
-        Dim pzForm As New PSAutomodPasmaOp
-        Call pzForm.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+        Dim pasmaOp As New PSAutomodPasmaOp
+        Call pasmaOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
         Try
           If modFrm = CGlobalFrm.eModFormulara.modNovy Then
-            Call pzForm.InsertRecord(novePasmo)
+            Call pasmaOp.InsertRecord(novePasmo)
           ElseIf modFrm = CGlobalFrm.eModFormulara.modOprava Then
 
             novePasmo.IDAM = Me.Pasmo.IDAM
 
-            Call pzForm.UpdateRecord(novePasmo)
+            Call pasmaOp.UpdateRecord(novePasmo)
           End If
         Catch ex As CDSException
           Call CGlobalFrm.MessageException(ex)

@@ -61,11 +61,11 @@ Public Class frmPSPreddefPrehlad
                 CisOp.Init(dbConn, False, "", "NazovDef ASC", False)
                 CisOp.LoadData()
 
-                Dim CisS As New PSAccessOp
-                CisS.Init(dbConn, False, "", "IDMaster ASC, Access ASC", False)
-                CisS.LoadData()
+                Dim accessOp As New PSAccessOp
+                accessOp.Init(dbConn, False, "", "IDMaster ASC, Access ASC", False)
+                accessOp.LoadData()
 
-                mTableMA = CisS.cisDataTable
+                mTableMA = accessOp.cisDataTable
 
                 mTable = New DataTable
 

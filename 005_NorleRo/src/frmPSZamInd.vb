@@ -67,30 +67,30 @@ Public Class frmPSZamInd
             mUlozeny = False
 
             'pre vsetkých
-            Dim poMa As New PSMasterOp
-            Call poMa.Init(Main.GlobalLib.DBConnection, False, "", "", False)
-            poMa.OrderString = "IDMaster ASC"
-            poMa.LoadData()
-            mTabMasters = poMa.cisDataTable
+            Dim masterOp As New PSMasterOp
+            Call masterOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+            masterOp.OrderString = "IDMaster ASC"
+            masterOp.LoadData()
+            mTabMasters = masterOp.cisDataTable
             mPocetM = mTabMasters.Rows.Count
             ' VB array bounds are upper limits, so this holds mPocetM+1 by 33 slots. Only indexes
             ' 0 to mPocetM-1 and 0 to 31 are filled and read.
             ReDim Preserve combos(mPocetM, 32)
 
             Dim pomList As New ArrayList
-            Dim pozA As New PSAccessOp
-            Call pozA.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+            Dim accessOp As New PSAccessOp
+            Call accessOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
             Dim poTZ As New PSTimezoneOp
             Call poTZ.Init(Main.GlobalLib.DBConnection, False, "", "", False)
             Dim i_M As Int32 = 1
-            For Each ro As DataRow In poMa.cisDataTable.Rows
+            For Each ro As DataRow In masterOp.cisDataTable.Rows
                 Dim idMa As String = ro.Item("IDMaster")
-                If Not pozA.cisDataTable Is Nothing Then pozA.cisDataTable.Clear()
+                If Not accessOp.cisDataTable Is Nothing Then accessOp.cisDataTable.Clear()
 
                 ' Single quotes are doubled so an IDMaster containing a quote stays inside the SQL
                 ' literal.
-                pozA.WhereString = "IDMaster='" & Replace(idMa, "'", "''") & "'" 'zoznam zon pre daného masteru
-                pozA.LoadData()
+                accessOp.WhereString = "IDMaster='" & Replace(idMa, "'", "''") & "'" 'zoznam zon pre daného masteru
+                accessOp.LoadData()
 
                 If Not poTZ.cisDataTable Is Nothing Then poTZ.cisDataTable.Rows.Clear()
                 poTZ.LoadData(poTZ.SQL2Combo & " WHERE IDMaster='" & Replace(idMa, "'", "''") & "'")
@@ -148,7 +148,7 @@ Public Class frmPSZamInd
                     pnlNastav.Controls.Add(comboX)
                     ' Access codes are two-digit and zero-padded, so access 5 looks up "05" and
                     ' access 12 looks up "12".
-                    Dim ic() As DataRow = pozA.cisDataTable.Select("Access='" & Microsoft.VisualBasic.Right("0" & CStr(i_A), 2) & "'")
+                    Dim ic() As DataRow = accessOp.cisDataTable.Select("Access='" & Microsoft.VisualBasic.Right("0" & CStr(i_A), 2) & "'")
                     ' An access point with no row for this master stays disabled and is always
                     ' saved as "0".
                     If ic.Length = 0 Then
@@ -283,8 +283,8 @@ Public Class frmPSZamInd
     End Sub
 
     Private Function ZapisIndPristup2Zam(ByVal oc As String) As Boolean
-        Dim PZO As New PSZamIndOp
-        Call PZO.Init(dbConn, False, "", "", False)
+        Dim zamIndOp As New PSZamIndOp
+        Call zamIndOp.Init(dbConn, False, "", "", False)
 
         Dim i_M As Int32
         Dim chyba As Boolean
@@ -298,7 +298,7 @@ Public Class frmPSZamInd
         Try
             ' Existing rows of the employee are deleted first and then one row is inserted per
             ' master. If the delete fails, nothing is inserted.
-            If PZO.DeleteRecordZam(oc) Then
+            If zamIndOp.DeleteRecordZam(oc) Then
                 'insert nových
                 For i_M = 1 To mPocetM
                     re = ""
@@ -323,7 +323,7 @@ Public Class frmPSZamInd
                     zamInd.TZ = Trim(re)
                     zamInd.PlatnostOd = eDatOd.DateValue
                     zamInd.PlatnostDo = eDatDo.DateValue
-                    If Not PZO.InsertRecord(zamInd) Then
+                    If Not zamIndOp.InsertRecord(zamInd) Then
                         chyba = True
                         Exit For
                     Else

@@ -327,21 +327,21 @@ Public Class frmVstupPreruseniaSZ
     Private Sub NastavGrid(ByRef colstyles As Collection)
 
         colstyles = New Collection
-        Dim CellKrstvec As New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        Dim oCol As New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "IDVstup"
             .HeaderText = Main.GlobalLib.PrelozTextSlovnik("P.č.", "")
-            CellKrstvec.DataColorFormatter = AddressOf FormatujDeleteColor
+            oCol.DataColorFormatter = AddressOf FormatujDeleteColor
             .Width = 60
             .NullText = ""
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
-        CellKrstvec = New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "OsCislo"
             .HeaderText = Main.GlobalLib.PrelozTextSlovnik("Os. číslo", "")
-            CellKrstvec.DataColorFormatter = AddressOf FormatujDeleteColor
+            oCol.DataColorFormatter = AddressOf FormatujDeleteColor
             ' When one employee is chosen, the number and name columns get width 0 because every
             ' row repeats the same values.
             If eZam.tbText <> "" Then
@@ -351,13 +351,13 @@ Public Class frmVstupPreruseniaSZ
             End If
             .NullText = ""
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
-        CellKrstvec = New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "PriezviskoMeno"
             .HeaderText = Main.GlobalLib.PrelozTextSlovnik("Priezvisko, meno, titul", "")
-            CellKrstvec.DataColorFormatter = AddressOf FormatujDeleteColor
+            oCol.DataColorFormatter = AddressOf FormatujDeleteColor
             If eZam.tbText <> "" Then
                 .Width = 0
             Else
@@ -365,10 +365,10 @@ Public Class frmVstupPreruseniaSZ
             End If
             .NullText = ""
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
-        CellKrstvec = New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "Sviatok"
             .HeaderText = "Sv"
             ' Sviatok is hidden but must stay in the table, because FormatujColor reads it from
@@ -376,34 +376,34 @@ Public Class frmVstupPreruseniaSZ
             .Width = 0
             .NullText = "0"
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
-        CellKrstvec = New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "Den"
             .HeaderText = ""
-            CellKrstvec.DataColorFormatter = AddressOf FormatujColor
+            oCol.DataColorFormatter = AddressOf FormatujColor
             .Width = 25
             .NullText = ""
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
-        CellKrstvec = New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "VstupDat"
             .HeaderText = Main.GlobalLib.PrelozTextSlovnik("Dátum", "")
-            CellKrstvec.DataColorFormatter = AddressOf FormatujColor
+            oCol.DataColorFormatter = AddressOf FormatujColor
             .Width = 65
             .Format = "dd.MM.yyyy"
             .NullText = ""
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
-        CellKrstvec = New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "VstupCas"
             .HeaderText = Main.GlobalLib.PrelozTextSlovnik("Čas", "")
-            CellKrstvec.DataColorFormatter = AddressOf FormatujDeleteColor
+            oCol.DataColorFormatter = AddressOf FormatujDeleteColor
             .NullText = ""
             ' ZobrazPrerusSek = "1" shows seconds, and the column is widened from 45 to 55 to fit
             ' them.
@@ -415,70 +415,70 @@ Public Class frmVstupPreruseniaSZ
                 .Format = "HH:mm"
             End If
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
-        CellKrstvec = New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "Snimac"
             .HeaderText = Main.GlobalLib.PrelozTextSlovnik("Snímač", "")
-            CellKrstvec.DataColorFormatter = AddressOf FormatujDeleteColor
+            oCol.DataColorFormatter = AddressOf FormatujDeleteColor
             .Width = 55
             .NullText = ""
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
-        CellKrstvec = New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "KodSposobSnim"
             .HeaderText = ""
             .Width = 30
-            CellKrstvec.ImageAlignment = HorizontalAlignment.Center
-            CellKrstvec.ImageList = ImageList1
+            oCol.ImageAlignment = HorizontalAlignment.Center
+            oCol.ImageList = ImageList1
             ' The capture code is drawn as an icon from ImageList1, chosen by FormatujSnim.
-            CellKrstvec.DataFormatter = AddressOf FormatujSnim
+            oCol.DataFormatter = AddressOf FormatujSnim
             .NullText = ""
-            CellKrstvec.DrawImage = True
+            oCol.DrawImage = True
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
-        CellKrstvec = New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "Prerusenie"
             .HeaderText = Main.GlobalLib.PrelozTextSlovnik("Kód", "")
-            CellKrstvec.DataColorFormatter = AddressOf FormatujDeleteColor
+            oCol.DataColorFormatter = AddressOf FormatujDeleteColor
             .Width = 40
             .NullText = ""
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
-        CellKrstvec = New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "KodZak01"
             .HeaderText = Main.GlobalLib.PrelozTextSlovnik("Zákazka", "")
-            CellKrstvec.DataColorFormatter = AddressOf FormatujDeleteColor
+            oCol.DataColorFormatter = AddressOf FormatujDeleteColor
             .Width = 100
             .NullText = ""
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
-        CellKrstvec = New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "textPrerusZak"
             .HeaderText = Main.GlobalLib.PrelozTextSlovnik("Názov zákazky / prerušenia", "")
-            CellKrstvec.DataColorFormatter = AddressOf FormatujDeleteColor
+            oCol.DataColorFormatter = AddressOf FormatujDeleteColor
             .Width = 10
             .NullText = ""
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
-        CellKrstvec = New ControlLib.CDataGridAColumn
-        With CellKrstvec
+        oCol = New ControlLib.CDataGridAColumn
+        With oCol
             .MappingName = "PriezviskoMenoZmena"
             .HeaderText = ""
             .Width = 0
             .NullText = ""
         End With
-        colstyles.Add(CellKrstvec)
+        colstyles.Add(oCol)
 
     End Sub
 

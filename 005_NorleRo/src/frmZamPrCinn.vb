@@ -69,7 +69,7 @@ Public Class frmZamPrCinn
         Dim statPracCinn As PracCinn
         Dim cis As PracCinnOp
         Dim statPracovisko As Pracovisko
-        Dim cispark As PracoviskoOp
+        Dim cisPracovisko As PracoviskoOp
 
         [Global].JazykovaVerzia(Me)
 
@@ -100,11 +100,11 @@ Public Class frmZamPrCinn
         ' is greater than 0.
         statPracovisko.IDPrac = "-1"
         statPracovisko.KodNazov = ""
-        cispark = New PracoviskoOp
-        cispark.Init(GlobalLib.DBConnection, True, "", "", False)
-        cispark.LoadData(cispark.SQLop)
-        cispark.Data.Insert(0, statPracovisko)
-        cboPracovisko.DataSource = cispark.Data
+        cisPracovisko = New PracoviskoOp
+        cisPracovisko.Init(GlobalLib.DBConnection, True, "", "", False)
+        cisPracovisko.LoadData(cisPracovisko.SQLop)
+        cisPracovisko.Data.Insert(0, statPracovisko)
+        cboPracovisko.DataSource = cisPracovisko.Data
         cboPracovisko.DisplayMember = "KodNazov"
         cboPracovisko.ValueMember = "IDPrac"
 

@@ -471,20 +471,20 @@ Public Class frmZamestnanciOprava
         If ButtonZrusit.Focused = True Then
             Exit Sub
         End If
-        Dim evar1 As OrgStrukt
+        Dim org As OrgStrukt
         Dim sw As String
         ' Quotes are doubled so the typed text stays inside the SQL literal. The department needs
         ' an exact code match, while group and calendar below match by prefix with LIKE.
         sw = "KodOrg = '" & Replace(text, "'", "''") & "'"
-        evar1 = New OrgStrukt
+        org = New OrgStrukt
         ' The selection is limited by the access filter from WherePrePristupNaOrgUtvar, so only
         ' departments visible to the user can be chosen.
         CGlobalFrm.VyberZCiselnika(Me, Not validate, eOrg, "CalriTro.OrgStruktOp", "WDSForm.frmOrgStrukt", "dsOrgStrukt", _
-                        sw, "KodOrg", "NazovOrg", "", "", "KodOrg", text, "", True, False, False, evar1, Main.GlobalLib.WherePrePristupNaOrgUtvar(), _
+                        sw, "KodOrg", "NazovOrg", "", "", "KodOrg", text, "", True, False, False, org, Main.GlobalLib.WherePrePristupNaOrgUtvar(), _
                         True, False, "", "")
-        If Not evar1 Is Nothing Then
-            popis = evar1.NazovOrg
-            text = evar1.KodOrg
+        If Not org Is Nothing Then
+            popis = org.NazovOrg
+            text = org.KodOrg
         End If
     End Sub
 
@@ -492,16 +492,16 @@ Public Class frmZamestnanciOprava
         If ButtonZrusit.Focused = True Then
             Exit Sub
         End If
-        Dim evar1 As Skupina
+        Dim skup As Skupina
         Dim sw As String
         sw = "KodSkup like '" & Replace(text, "'", "''") & "%'"
-        evar1 = New Skupina
+        skup = New Skupina
         CGlobalFrm.VyberZCiselnika(Me, Not validate, eSkup, "CalriTro.SkupinaOp", "WDSForm.frmSkupiny", "dsSkupina", _
-                        sw, "KodSkup", "NazovSkup", "", "", "KodSkup", text, "", True, False, False, evar1, Main.GlobalLib.WherePrePristupNaSkup(), _
+                        sw, "KodSkup", "NazovSkup", "", "", "KodSkup", text, "", True, False, False, skup, Main.GlobalLib.WherePrePristupNaSkup(), _
                         True, False, "", "")
-        If Not evar1 Is Nothing Then
-            popis = evar1.NazovSkup
-            text = evar1.KodSkup
+        If Not skup Is Nothing Then
+            popis = skup.NazovSkup
+            text = skup.KodSkup
         End If
     End Sub
 
@@ -509,16 +509,16 @@ Public Class frmZamestnanciOprava
         If ButtonZrusit.Focused = True Then
             Exit Sub
         End If
-        Dim evar1 As Kalendar
+        Dim kal As Kalendar
         Dim sw As String
         sw = "KodKal like '" & Replace(text, "'", "''") & "%'"
-        evar1 = New Kalendar
+        kal = New Kalendar
         CGlobalFrm.VyberZCiselnika(Me, Not validate, eKal, "CalriTro.KalendarOp", "WDSForm.frmKalendare", "dsKalendar", _
-                        sw, "KodKal", "NazovKal", "", "", "KodKal", text, "", True, False, False, evar1, "", _
+                        sw, "KodKal", "NazovKal", "", "", "KodKal", text, "", True, False, False, kal, "", _
                         True, False, "", "")
-        If Not evar1 Is Nothing Then
-            popis = evar1.NazovKal
-            text = evar1.KodKal
+        If Not kal Is Nothing Then
+            popis = kal.NazovKal
+            text = kal.KodKal
         End If
     End Sub
 
