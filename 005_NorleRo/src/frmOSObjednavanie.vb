@@ -580,8 +580,8 @@ Public Class frmOSObjednavanie
     ''' Both checks run over every day before anything is written, so a failed check saves nothing.
     ''' </summary>
     Private Sub cmdUloz_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdUloz.Click
-        Dim oc As New CalriTro.OSObjedOp
-        oc.Init(mLocalDBConn, False, "", "", False)
+        Dim objedOp As New CalriTro.OSObjedOp
+        objedOp.Init(mLocalDBConn, False, "", "", False)
         Dim objed As CalriTro.OSObjed
         Dim ctrl As ControlLib.ucObjDen
         Dim con As Control
@@ -668,13 +668,13 @@ Public Class frmOSObjednavanie
                     Else
                         objed.TypZmena = ""
                     End If
-                    oc.InsertUpdateRecord(objed)
+                    objedOp.InsertUpdateRecord(objed)
                     objed = Nothing
                 End If
             End If
         Next
 
-        oc = Nothing
+        objedOp = Nothing
 
         If GlobalLib.Nastavenia.NastaveniaOS.PoUlozObjZatv = "1" Then
             Close()

@@ -479,7 +479,7 @@ Public Class frmPSAutomod
 
     Private Sub netBrowseDetail1_OnPotvrdit(ByVal novyzaznam As Boolean, ByRef pokracuj As Boolean) Handles netBrowseDetail1.OnPotvrdit
         Dim automod As CalriTro.PSAutomod
-        Dim cmd As CalriTro.PSAutomodOp
+        Dim automodOp As CalriTro.PSAutomodOp
         Dim chyba As Boolean
 
         'kontrola správnosti
@@ -501,32 +501,32 @@ Public Class frmPSAutomod
         automod.PoznamkaAM = ePoznamkaAM.tbText
 
         'kontrola
-        cmd = New CalriTro.PSAutomodOp
-        cmd.Init(GlobalLib.DBConnection, False, "", "", False)
+        automodOp = New CalriTro.PSAutomodOp
+        automodOp.Init(GlobalLib.DBConnection, False, "", "", False)
 
         If netBrowseDetail1.NovyZaznam Then
             ' Insert
-            cmd.WhereString = "IDMaster='" & Replace(automod.IDMaster, "'", "''") & "'"
+            automodOp.WhereString = "IDMaster='" & Replace(automod.IDMaster, "'", "''") & "'"
         Else
             ' Update
             If automod.IDMaster <> mPovodnyAutomod.IDMaster Then
-                cmd.WhereString = "IDMaster='" & Replace(automod.IDMaster, "'", "''") & "'"
+                automodOp.WhereString = "IDMaster='" & Replace(automod.IDMaster, "'", "''") & "'"
             End If
         End If
 
         ' WhereString stays empty on an update that keeps the same master, so the count check is
         ' skipped there and the record never counts against itself.
-        If cmd.WhereString <> "" Then
-            cmd.LoadData()
+        If automodOp.WhereString <> "" Then
+            automodOp.LoadData()
             ' This counts every automod already stored for the chosen master. It blocks only when
             ' 8 or more exist; with exactly 7 the save goes ahead.
-            If cmd.cisDataTable.Rows.Count > 7 Then
+            If automodOp.cisDataTable.Rows.Count > 7 Then
                 MsgBox("Pre MASTER " & automod.IDMaster & " už je zaevidovaných viac ako 7 automódov.", MsgBoxStyle.Exclamation)
-                cmd = Nothing
+                automodOp = Nothing
                 pokracuj = False
                 Exit Sub
             End If
-            cmd = Nothing
+            automodOp = Nothing
         End If
         ' Vytvorenie savepointu 
         If Not FrmMakeTransSavePoint() Then

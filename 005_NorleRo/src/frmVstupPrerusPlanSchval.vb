@@ -139,13 +139,13 @@ Public Class frmVstupPrerusPlanSchval
                 Next
 
 
-                Dim os As New SviatokOp
-                os.TableName = "dsSviatok"
-                os.Init(dbConn)
-                os.LoadData()
-                os.WhereString = "DatumSV >='" & CGlobalLibrary.MakeSQLDateFormat(eObdobieOd.DateValue) & "' AND " & _
+                Dim sviatkyOp As New SviatokOp
+                sviatkyOp.TableName = "dsSviatok"
+                sviatkyOp.Init(dbConn)
+                sviatkyOp.LoadData()
+                sviatkyOp.WhereString = "DatumSV >='" & CGlobalLibrary.MakeSQLDateFormat(eObdobieOd.DateValue) & "' AND " & _
                                 "DatumSV <='" & CGlobalLibrary.MakeSQLDateFormat(eObdobieDo.DateValue) & "'"
-                Dim tableSviatok As DataTable = os.cisDataTable
+                Dim tableSviatok As DataTable = sviatkyOp.cisDataTable
                 Dim riadky As DataRow()
                 Dim datum As Date
 
@@ -159,7 +159,7 @@ Public Class frmVstupPrerusPlanSchval
 
                     Next
                 Next
-                os = Nothing
+                sviatkyOp = Nothing
                 tableSviatok = Nothing
 
 
@@ -715,13 +715,13 @@ Public Class frmVstupPrerusPlanSchval
             Next
 
 
-            Dim os As New SviatokOp
-            os.TableName = "dsSviatok"
-            os.Init(dbConn)
-            os.LoadData()
-            os.WhereString = "DatumSV >='" & CGlobalLibrary.MakeSQLDateFormat(eObdobieOd.DateValue) & "' AND " & _
+            Dim sviatkyOp As New SviatokOp
+            sviatkyOp.TableName = "dsSviatok"
+            sviatkyOp.Init(dbConn)
+            sviatkyOp.LoadData()
+            sviatkyOp.WhereString = "DatumSV >='" & CGlobalLibrary.MakeSQLDateFormat(eObdobieOd.DateValue) & "' AND " & _
                             "DatumSV <='" & CGlobalLibrary.MakeSQLDateFormat(eObdobieDo.DateValue) & "'"
-            Dim tableSviatok As DataTable = os.cisDataTable
+            Dim tableSviatok As DataTable = sviatkyOp.cisDataTable
             Dim riadky As DataRow()
             Dim datum As Date
 
@@ -734,7 +734,7 @@ Public Class frmVstupPrerusPlanSchval
 
                 Next
             Next
-            os = Nothing
+            sviatkyOp = Nothing
             tableSviatok = Nothing
 
 

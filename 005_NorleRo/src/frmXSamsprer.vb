@@ -875,10 +875,10 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
             colname(1) = "TEXT"
             ' Uses a separate XSamsprerOp, so the form's own filter and table are not touched. No
             ' transaction is opened around the import.
-            Dim outTabs As New XSamsprerOp
+            Dim samsprerOp As New XSamsprerOp
 
-            outTabs.TableName = "dsSamHRprer"
-            outTabs.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+            samsprerOp.TableName = "dsSamHRprer"
+            samsprerOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
 
             Dim obj As XSamsprer
             Dim dr As DataRow
@@ -889,10 +889,10 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
                 novyzaznam = True
                 ' Each code is looked up first. An existing code is updated and a missing one
                 ' inserted.
-                outTabs.WhereString = "SHRprerKod ='" & Replace(CStr(dr(colname(0)) & ""), "'", "''") & "'"
+                samsprerOp.WhereString = "SHRprerKod ='" & Replace(CStr(dr(colname(0)) & ""), "'", "''") & "'"
                 Try
-                    outTabs.LoadData()
-                    dtcheck = outTabs.cisDataTable
+                    samsprerOp.LoadData()
+                    dtcheck = samsprerOp.cisDataTable
 
                 Catch eSQL As CDSException
                     CGlobalFrm.MessageException(eSQL)
@@ -909,7 +909,7 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
                 If dtcheck.Rows.Count > 0 Then
                     novyzaznam = False
                     ' Updating the loaded object keeps any fields the sheet does not supply.
-                    FrmCreateCisObj(dtcheck.Rows(0), obj, outTabs)
+                    FrmCreateCisObj(dtcheck.Rows(0), obj, samsprerOp)
                     dtcheck.Clear()
                 End If
 
@@ -926,9 +926,9 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
                 Try
 
                     If novyzaznam Then
-                        outTabs.InsertRecord(obj)
+                        samsprerOp.InsertRecord(obj)
                     Else
-                        outTabs.UpdateRecord(obj)
+                        samsprerOp.UpdateRecord(obj)
                     End If
 
                 Catch eSQL As CDSException
@@ -944,7 +944,7 @@ Public Class frmXSamsprer : Inherits System.Windows.Forms.Form
                 obj = Nothing
                 vyskytlaSaVynimka = False
             Next
-            outTabs.WhereString = ""
+            samsprerOp.WhereString = ""
             OnObnovitNetBrowseDetail()
 
             ' Shown after the loop whether or not single rows failed.

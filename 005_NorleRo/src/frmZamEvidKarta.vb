@@ -104,14 +104,14 @@ Public Class frmZamEvidKarta
 
 
         If OsCislo <> "" Then
-            Dim zip As New CalriTro.ZamInePolOp
-            zip.Init(Main.GlobalLib.DBConnection, False, "")
+            Dim polOp As New CalriTro.ZamInePolOp
+            polOp.Init(Main.GlobalLib.DBConnection, False, "")
             ' The employee's group list is stored as an extra field with the code KODSKUPINAUDAJ.
             ' Only the first row found is used.
-            zip.WhereString = "ZamInePolKod ='KODSKUPINAUDAJ' AND OsCislo ='" & SqlText(OsCislo) & "'"
-            zip.LoadData()
-            If zip.cisDataTable.Rows.Count > 0 Then
-                mKodSkupinaPol = zip.cisDataTable.Rows(0)("ZamInePolHodnota") & ""
+            polOp.WhereString = "ZamInePolKod ='KODSKUPINAUDAJ' AND OsCislo ='" & SqlText(OsCislo) & "'"
+            polOp.LoadData()
+            If polOp.cisDataTable.Rows.Count > 0 Then
+                mKodSkupinaPol = polOp.cisDataTable.Rows(0)("ZamInePolHodnota") & ""
                 If mKodSkupinaPol <> "" Then
                     eSkupPol.tbText = mKodSkupinaPol
                 End If
@@ -341,8 +341,8 @@ Public Class frmZamEvidKarta
             End If
         Next
 
-        Dim zip2 As New CalriTro.ZamInePolCisOp
-        zip2.Init(Main.GlobalLib.DBConnection, False, "")
+        Dim polCisOp As New CalriTro.ZamInePolCisOp
+        polCisOp.Init(Main.GlobalLib.DBConnection, False, "")
 
         Dim where As String
         If mKodSkupinaPol <> "" Then
@@ -356,10 +356,10 @@ Public Class frmZamEvidKarta
             If where <> "" Then where &= " AND "
             where &= (" (ZamInePolUtaj <> 'A' OR ZamInePolUtaj is NULL)")
         End If
-        zip2.WhereString = where
+        polCisOp.WhereString = where
 
 
-        zip2.LoadData()
+        polCisOp.LoadData()
 
         'NAČÍTANIE NÁZOVOV INÝCH POLOŽIEK V ZÁLOŽKE OSOBNÉ ÚDAJE
         'zistenie dĺžky obrazovky podla vytvorených stpcov
@@ -369,7 +369,7 @@ Public Class frmZamEvidKarta
         Dim reg3 As DataTable = regGri.cisDataTable
         ' Without any configured field, MAX is DBNull. No field controls are then built, and
         ' pnlInePol2 keeps its designer height.
-        Dim max As Object = zip2.cisDataTable.Compute("MAX(ZamInePolStlpec)", "")
+        Dim max As Object = polCisOp.cisDataTable.Compute("MAX(ZamInePolStlpec)", "")
 
         'VYTVORENIE TEXT LÁBELOV A EDIT BOXOV/Comboboxov PRE jednotlivé položuky
         If max IsNot DBNull.Value Then
@@ -384,7 +384,7 @@ Public Class frmZamEvidKarta
             Dim combobox As ComboBox
             Dim vyska As Integer
             Dim vyskariadok As Integer = 24
-            For Each row In zip2.cisDataTable.Rows
+            For Each row In polCisOp.cisDataTable.Rows
                 Dim lbl As New Label()
                 lbl.Text = row.Item("ZamInePolText")
                 lbl.AutoSize = True

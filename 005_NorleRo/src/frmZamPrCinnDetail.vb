@@ -519,7 +519,7 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
 
         Cursor.Current = Cursors.WaitCursor
 
-        Dim vstupOp As New ZamestnanecOp
+        Dim zamOp As New ZamestnanecOp
         Dim oc As String
         Dim Order As String
         Dim ZamList As New ArrayList
@@ -601,17 +601,17 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
 
             ' Načítanie zamestnancov do objektu ZamestnanecOP
 
-            vstupOp = New ZamestnanecOp
+            zamOp = New ZamestnanecOp
 
             ' Records are written in surname, then first-name order.
             Order = "Priezvisko ASC, Meno ASC"
 
-            vstupOp.TableName = "dsZamestnanec"
+            zamOp.TableName = "dsZamestnanec"
             Try
 
-                vstupOp.Init(dbConn, True, oc, Order, False)
-                vstupOp.LoadData()
-                ZamList = vstupOp.Data
+                zamOp.Init(dbConn, True, oc, Order, False)
+                zamOp.LoadData()
+                ZamList = zamOp.Data
 
             Catch ex As CDSException
                 ex.InfoText = "-op1"
