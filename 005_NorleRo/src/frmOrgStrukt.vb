@@ -106,7 +106,7 @@ Public Class frmOrgStrukt
                 mnuImport.Enabled = False
                 mnuZmenaKodu.Enabled = False
             End If
-            If mModFormulara = 4 Then
+            If mModFormulara = ControlLib.eBrowseDetailMod.modVyber Then
                 mnuNovyKopiou.Enabled = False
                 mnuImport.Enabled = False
                 mnuZmenaKodu.Enabled = False
