@@ -114,7 +114,7 @@ Public Class frmPSAutomod
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub frmPSAutomodPasma_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPSAutomod_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmMain))
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Cursor.Current = Cursors.WaitCursor
@@ -729,7 +729,7 @@ Public Class frmPSAutomod
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub frmPSAutomodPasma_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub frmPSAutomod_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         If e.KeyCode = Keys.Escape Then
             ' Escape closes the form only outside edit mode, so an edit cannot be left by that
             ' key.
@@ -842,7 +842,7 @@ Public Class frmPSAutomod
     End Sub
 
 
-    Private Sub frmPSAutomodPasma_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmPSAutomod_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' While editing, the user must confirm closing; answering No cancels the close.
         If netBrowseDetail1.EnableEdit Then
             If MessageWDS("102", "", "", "") = MsgBoxResult.No Then
@@ -859,7 +859,7 @@ Public Class frmPSAutomod
     End Sub
 
 
-    Private Sub frmPSAutomodPasma_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub frmPSAutomod_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         ' Focus is moved to the grid only on the first paint.
         If mPaintPrvyKrat Then
             ' Focus

@@ -153,7 +153,7 @@ Public Class frmPSTimezone
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub frmPSTimezonePasma_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub frmPSTimezone_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(frmMain))
 
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
@@ -873,7 +873,7 @@ Public Class frmPSTimezone
         Cursor.Current = Cursors.Default
     End Sub
 
-    Private Sub frmPSTimezonePasma_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+    Private Sub frmPSTimezone_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Select Case e.KeyCode
             Case Keys.Escape
                 ' Esc closes the form only outside edit mode, so a keystroke cannot drop pending
@@ -988,7 +988,7 @@ Public Class frmPSTimezone
         eIDMaster.TextBoxFocus()
     End Sub
 
-    Private Sub frmPSTimezonePasma_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+    Private Sub frmPSTimezone_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         ' While editing, closing asks for confirmation, and No keeps the form open.
         If netBrowseDetail1.EnableEdit Then
             If CMsgText.MessageWDS("102") = MsgBoxResult.No Then
@@ -1002,7 +1002,7 @@ Public Class frmPSTimezone
         mCisM = Nothing
     End Sub
 
-    Private Sub frmPSTimezonePasma_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
+    Private Sub frmPSTimezone_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint
         'focus nie je v gride, pri paint je viditelne
         If mPaintPrvyKrat Then
             netBrowseDetail1.GridFocus()
