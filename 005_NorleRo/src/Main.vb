@@ -439,7 +439,7 @@ Module Main
                         ' If building the employee object fails, errb is set. The check still
                         ' runs, but the process exits at the errb test below before any login
                         ' message.
-                        prihlZam = dsProgparam.CreateCisObj(CType(dsProgparam.cisDataTable.Rows(0), DataRow))
+                        prihlZam = dsProgparam.CreateCisObj(dsProgparam.cisDataTable.Rows(0))
                     Catch ex As CDSException
                         CGlobalFrm.MessageException(ex)
                         errb = True
@@ -743,7 +743,7 @@ Module Main
                             Dim fr As New frmDochZam0
                             ' The current month is always recalculated from its first day to
                             ' today; for example, on day 10 that covers days 1 to 10.
-                            fr.ObdobieOd = DateSerial(CInt(DatePart("yyyy", Date.Today)), DatePart("m", Date.Today), 1)
+                            fr.ObdobieOd = DateSerial(DatePart("yyyy", Date.Today), DatePart("m", Date.Today), 1)
                             fr.ObdobieDo = Date.Today
                             fr.SpracovaniePodla = CalriTro.CGlobalLibrary.eSpracovaniePodla.eJedenZam
                             fr.Zam = rZam.OsCislo

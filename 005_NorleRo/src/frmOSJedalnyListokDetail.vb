@@ -66,7 +66,7 @@ Public Class frmOSJedalnyListokDetail
                     mTableM = mCisM.cisDataTable
                     If mTableM.Rows.Count > 0 Then
                         ' naplnim controly datami z prveho riadku datatable
-                        With CType(mTableM.Rows(0), DataRow)
+                        With mTableM.Rows(0)
 
                             ' Only the first row is used. The filter on IDJL is expected to return
                             ' at most one row.
