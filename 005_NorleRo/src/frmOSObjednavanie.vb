@@ -123,7 +123,7 @@ Public Class frmOSObjednavanie
                 ' Without weekend service, Friday to Sunday normally open on next week's Monday,
                 ' since this week has nothing left to order.
                 If System.DateTime.Today.DayOfWeek = DayOfWeek.Friday Or System.DateTime.Today.DayOfWeek = DayOfWeek.Saturday Or System.DateTime.Today.DayOfWeek = DayOfWeek.Sunday Then
-                    Dim prikazptt As Boolean = True
+                    Dim posunTyzden As Boolean = True
 
                     If System.DateTime.Today.DayOfWeek = DayOfWeek.Friday Then
                         'zistenie posledneho casu objed pre tento den
@@ -140,17 +140,17 @@ Public Class frmOSObjednavanie
                                     ' If today's orderable dishes still accept orders later today,
                                     ' Friday stays on the current week.
                                     If CDate(maxCasObjed).TimeOfDay > System.DateTime.Now.TimeOfDay Then
-                                        prikazptt = False
+                                        posunTyzden = False
                                     End If
                                 End If
                             End If
                         Catch ex As Exception
                             ' A failed query keeps the current week rather than jumping ahead.
-                            prikazptt = False
+                            posunTyzden = False
                         End Try
                     End If
 
-                    If prikazptt Then
+                    If posunTyzden Then
                         dPonedelok = DateAdd(DateInterval.Day, 7, dPonedelok)
                         mDatumOd = dPonedelok
                         ' The jump only happens in the five-day branch, so the end is always

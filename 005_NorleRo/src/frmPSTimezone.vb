@@ -1366,15 +1366,15 @@ Public Class frmPSTimezone
         If Not netBrowseDetail1.ButtonZrusit.Focused Then
             ' Single quotes are doubled to keep the typed value inside the SQL literal.
             Dim where As String = "IDMaster = '" & Replace(text, "'", "''") & "'"
-            Dim nonrelacneuvazovanie As Boolean
+            Dim zobrazPrezentacne As Boolean
             ' The flag passed to the lookup is the inverse of EnableEdit.
             If eIDMaster.EnableEdit = True Then
-                nonrelacneuvazovanie = False
+                zobrazPrezentacne = False
             Else
-                nonrelacneuvazovanie = True
+                zobrazPrezentacne = True
             End If
 
-            VyberZCiselnika(Me, Not validate, eIDMaster, "CalriTro.psMasterOp", "WDSForm.frmPSMaster", "psMaster", where, "IDMaster", "NazovMaster", "", "", "IDMaster", text, , True, False, nonrelacneuvazovanie, , , True, False)
+            VyberZCiselnika(Me, Not validate, eIDMaster, "CalriTro.psMasterOp", "WDSForm.frmPSMaster", "psMaster", where, "IDMaster", "NazovMaster", "", "", "IDMaster", text, , True, False, zobrazPrezentacne, , , True, False)
             ' Caption and text are read back from the control, so the caller sees what the lookup
             ' put there.
             popis = eIDMaster.Caption

@@ -73,7 +73,7 @@ Public Class frmZamestnanciImportLogin
         Dim aColNames As String()
         Dim aColLen As Integer()
         Dim row As DataRow
-        Dim sZmp As String
+        Dim whereZam As String
         Dim dtaExcel As Data.OleDb.OleDbDataAdapter
         Dim dtaTemp As DataTable = New DataTable
         Dim lFound As Boolean
@@ -260,8 +260,8 @@ Public Class frmZamestnanciImportLogin
 
             ' Employees are matched by OsCislo. Quotes are doubled so a value such as O'B stays
             ' inside the SQL literal.
-            sZmp = "OsCislo ='" & Replace(Trim(CStr(row.Item(aColNames(0)) & "")), "'", "''") & "'"
-            mCisM.WhereString = sZmp
+            whereZam = "OsCislo ='" & Replace(Trim(CStr(row.Item(aColNames(0)) & "")), "'", "''") & "'"
+            mCisM.WhereString = whereZam
             Try
                 mCisM.LoadData()
                 Me.mTableM = mCisM.cisDataTable

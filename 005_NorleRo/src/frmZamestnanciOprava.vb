@@ -237,7 +237,7 @@ Public Class frmZamestnanciOprava
         End If
 
         Dim strZam As String
-        Dim kszam As Boolean
+        Dim chybaOpravy As Boolean
         ' Both buttons stay disabled while the loop runs, so a second click cannot start another
         ' pass. They are re-enabled only on error, because on success the dialog closes.
         cmdPotvrd.Enabled = False
@@ -246,7 +246,7 @@ Public Class frmZamestnanciOprava
             ' All checked changes are applied to one employee before moving to the next. An
             ' exception ends the whole loop, and strZam still names the employee that failed.
             For Each strZam In ZoznamZamestnancov
-                kszam = False
+                chybaOpravy = False
                 If chkOrg.Checked Then
                     mCisM.OpravaOrgUtvar(strZam, eOrg.tbText)
                 End If
@@ -319,14 +319,14 @@ Public Class frmZamestnanciOprava
         Catch ex As CDSException
             ex.InfoText = "OC: " & strZam
             CGlobalFrm.MessageException(ex)
-            kszam = True
+            chybaOpravy = True
         Catch ex As Exception
             CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-OnPotvrdClick") With {.InfoText = "OC: " & strZam})
-            kszam = True
+            chybaOpravy = True
         End Try
         ' Chyba is set even on success, so a caller reading it after OK sees False.
-        Chyba = kszam
-        If kszam Then
+        Chyba = chybaOpravy
+        If chybaOpravy Then
             pokracuj = False
             cmdPotvrd.Enabled = True
             cmdZrus.Enabled = True
