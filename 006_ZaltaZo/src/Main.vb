@@ -163,7 +163,7 @@ Public Module Main
 
     Public Function VratSkrTypTerminalu(ByVal TypTerminalu As eTypTerminalu) As String
         Select Case TypTerminalu
-            Case eTypTerminalu.eMaster, eTypTerminalu.MasterKonf
+            Case eTypTerminalu.eMaster
                 Return "M"
             Case eTypTerminalu.eTimeproxMaster
                 Return "TM"

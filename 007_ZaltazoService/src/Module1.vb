@@ -35,9 +35,8 @@ Public Module Module1
     End Interface
 
     ''' <summary>
-    ''' Typ terminalu. TimeproxKonf a MasterKonf (subory zoznamu kariet sluzby) su terminaly TIMEPROX
-    ''' a MASTER: VratDirFile ich subory hlada v Phantom\ a PhantomMaster\, kde ich citaju prikazove
-    ''' subory saldo*.cmd a card*.cmd.
+    ''' Typ terminalu. VratDirFile hlada subory terminalov TIMEPROX a MASTER v Phantom\ a PhantomMaster\,
+    ''' kde ich citaju prikazove subory saldo*.cmd a card*.cmd.
     ''' </summary>
     Public Enum eTypTerminalu
         eTimeprox = 0
@@ -46,8 +45,6 @@ Public Module Module1
         eTimeproxMaster = 5
         eSamosluzba = 6
         eZmes = 7
-        TimeproxKonf = eTimeprox
-        MasterKonf = eMaster
     End Enum
 
     Public Enum eTypTerminaluTM
@@ -57,14 +54,13 @@ Public Module Module1
 
     ''' <summary>
     ''' Typ zaznamu pre ZapisDoDB. Zaznamy terminalu TIMEPROX (eTimeprox) su bezne zaznamy
-    ''' snimaca: pre ne hladaju fotografiu IP kamery sluzba (CL_TR_PRICLOCK) aj ZaltaZo (eTimeprox).
+    ''' snimaca: pre ne hladaju fotografiu IP kamery sluzba aj ZaltaZo.
     ''' </summary>
     Public Enum eTypTerminaluTMN
         eTimeprox = 0
         eMaster = 1
         T_SMS = 3
         ePF = 4
-        CL_TR_PRICLOCK = eTimeprox
     End Enum
 
     Public Enum eVysledok
@@ -76,7 +72,6 @@ Public Module Module1
         chybaSpusteniaExe
         chybaSuborExeDll
         PrerusenePouzivatelom
-        eOK = vPoriadku
     End Enum
 
     ''' <summary>

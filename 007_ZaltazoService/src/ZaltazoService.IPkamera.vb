@@ -86,7 +86,7 @@ Partial Public Class ZaltazoService
             Dim dbFoto As String = ""
             Dim suborPreDB As String = ""
             Dim td As String = CType(zaznam.Snimac, String)
-            If (typTerminalu = eTypTerminaluTMN.CL_TR_PRICLOCK) Then
+            If (typTerminalu = eTypTerminaluTMN.eTimeprox) Then
                 If gParamXMLConfig.UseInternalClock = "1" Then
                     dbRow = gTableConfigT.Select("INTCLOCK='" & zaznam.Snimac & "'")
                     ' td takes the configured INTCLOCK value only when exactly one row matches.

@@ -477,7 +477,7 @@ Partial Public Class ZaltazoService
         ZapisLogFile("Upload end " & PocetCmdBezErrSuboru & "/" & PocetCmdCelkom, False, EventLogEntryType.Error, "")
 
         ' LastCommErr "55" only tags the log entry written when storing the time fails.
-        If ret = eVysledok.eOK Then
+        If ret = eVysledok.vPoriadku Then
             LastCommErr = "55"
             Dim cmdM As SqlClient.SqlCommand = New SqlClient.SqlCommand
             Dim sqlStrM As String

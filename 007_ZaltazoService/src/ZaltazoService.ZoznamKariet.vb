@@ -62,7 +62,7 @@ Partial Public Class ZaltazoService
 
                 If gParamXMLConfig.TerminalTimeproxKonf Then
 
-                    SuborNaVymazanie = VratDirFile(Module1.eTypTerminalu.TimeproxKonf, "saldo.dat", "*", "", "", "")
+                    SuborNaVymazanie = VratDirFile(Module1.eTypTerminalu.eTimeprox, "saldo.dat", "*", "", "", "")
                     Try
                         Kill(SuborNaVymazanie)
                     Catch exFnf As FileNotFoundException
@@ -76,7 +76,7 @@ Partial Public Class ZaltazoService
 
                 If gParamXMLConfig.TerminalMasterKonf Then
 
-                    SuborNaVymazanie = VratDirFile(Module1.eTypTerminalu.MasterKonf, "cards.dat", "*", "", "", "")
+                    SuborNaVymazanie = VratDirFile(Module1.eTypTerminalu.eMaster, "cards.dat", "*", "", "", "")
                     Try
                         Kill(SuborNaVymazanie)
                     Catch exFnf As FileNotFoundException
@@ -471,7 +471,7 @@ Partial Public Class ZaltazoService
         Try
             Dim PocetZam_FromConfig As Integer = 0
             'Vytvor definiciu vystupného textu 
-            NazovSuboru = VratDirFile(Module1.eTypTerminalu.TimeproxKonf, "saldo.dat", IDSnimac, ExtDirectory, "", "")
+            NazovSuboru = VratDirFile(Module1.eTypTerminalu.eTimeprox, "saldo.dat", IDSnimac, ExtDirectory, "", "")
             ' StreamWriter with a path creates or overwrites the file and writes UTF-8 without a
             ' byte order mark.
             SW = New StreamWriter(NazovSuboru)
