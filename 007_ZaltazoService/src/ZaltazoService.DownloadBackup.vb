@@ -388,7 +388,7 @@ Partial Public Class ZaltazoService
             ' method returns at once without running the marking command.
             If Opakovanie = 1 Then
                 'Ak som nevykonal ziadny citaci prikaz, a retcode je 0, tak nemam pokracovat v citani
-                If RetCode = 0 Then
+                If RetCode = eVysledok.vPoriadku Then
                     If File.Exists(nazovTranRepSuboru) = False Then
                         DownloadBackup2_1X = RetCode
                         Exit Function
@@ -416,7 +416,7 @@ Partial Public Class ZaltazoService
                 MyRetCode = ZalohaPreruseni(TypTerminalu, nazovTranRepSuboru, TypZalohy, DateBefore)
             End If
 
-            If RetCode = 0 Then
+            If RetCode = eVysledok.vPoriadku Then
                 If File.Exists(nazovTranRepSuboru) Then
                     If KontrolaRepSuboru(eTypTerminalu.eTimeprox, nazovTranRepSuboru, PocetRiadkovREPsuboru, i) Then
                         PreruseniaBoliZosnimane = True
