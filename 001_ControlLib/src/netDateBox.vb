@@ -133,7 +133,7 @@ Public Class netDateBox
             Exit Sub
         End If
 
-        If e.KeyCode = 46 Then ' Delete
+        If e.KeyCode = Keys.Delete Then
             cPrve = InStr(1, TextBox1.Text, ".")
             cDvoje = InStr(cPrve + 1, TextBox1.Text, ".")
             ' InStr is one-based and SelectionStart zero-based, so cPrve - 1 is the index of the

@@ -212,7 +212,7 @@ Partial Public Class frmMain
                     Call RunNonQuery("update dsZamestnanec SET Meno='DEL', Priezvisko='DEL', Email='DEL', Telefon='DEL'", NazovDB)
                     'nastavenie osobneho cisla ako login pre bezneho pouzivatela
                     Call RunNonQuery("update dsZamestnanec SET Login=OsCislo Where PristupPrava<>'4'", NazovDB)
-                    MsgBox("V databáze '" + NazovDB + "' boli odstránené osobné údaje.", 64)
+                    MsgBox("V databáze '" + NazovDB + "' boli odstránené osobné údaje.", MsgBoxStyle.Information)
                 Catch exc As Exception
                     Call PotvrditEnabled()
                     MsgBox("Pri odstraňovaní osobných údajov došlo k chybe: " + exc.Message, MsgBoxStyle.Exclamation)
@@ -607,14 +607,14 @@ Partial Public Class frmMain
 
             Dim DTName As DataTable = RunQuery("RESTORE FILELISTONLY FROM DISK = '" + SqlStr(AdresarSuborDest) + "'")
             If DTName Is Nothing Then
-                MsgBox("Chyba pri zisťovaní hlavičky zálohy (1).", 48, "DBBR")
+                MsgBox("Chyba pri zisťovaní hlavičky zálohy (1).", MsgBoxStyle.Exclamation, "DBBR")
                 ObnovaDB = False : Exit Function
             End If
 
             ' Only backups with exactly one data file and one log file are accepted. Row 0 is
             ' taken as the data file and row 1 as the log, and both are relocated by MOVE below.
             If DTName.Rows.Count <> 2 Then
-                MsgBox("Chyba pri zisťovaní hlavičky zálohy (2).", 48, "DBBR")
+                MsgBox("Chyba pri zisťovaní hlavičky zálohy (2).", MsgBoxStyle.Exclamation, "DBBR")
                 ObnovaDB = False : Exit Function
             End If
 
