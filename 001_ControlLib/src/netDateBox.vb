@@ -158,7 +158,7 @@ Public Class netDateBox
     End Sub
 
     Private Sub MyValidatingCode()
-        If CType(TextBox1.Text, String).Length = 0 Then Exit Sub
+        If TextBox1.Text.Length = 0 Then Exit Sub
         ' Impossible dates such as day 31 in a short month pass the per-key checks and are reset
         ' to ".." here; empty text is left as it is.
         If Not IsDate(TextBox1.Text) OrElse Year(CDate(TextBox1.Text)) <= 0 Then

@@ -385,7 +385,7 @@ Public Module Module1
         If typTerminalu = eTypTerminaluTMN.eMaster And (gParamXMLConfig.DeleteTPRXonly = "1") Then
             bSkontrolujPRER = False
         End If
-        If CStr(zaznam.KodSposobSnim) = "P" Then
+        If zaznam.KodSposobSnim = "P" Then
             bSkontrolujPRER = False
         End If
 

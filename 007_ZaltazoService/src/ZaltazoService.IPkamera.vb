@@ -85,7 +85,7 @@ Partial Public Class ZaltazoService
             End If
             Dim dbFoto As String = ""
             Dim suborPreDB As String = ""
-            Dim td As String = CType(zaznam.Snimac, String)
+            Dim td As String = zaznam.Snimac
             If (typTerminalu = eTypTerminaluTMN.eTimeprox) Then
                 If gParamXMLConfig.UseInternalClock = "1" Then
                     dbRow = gTableConfigT.Select("INTCLOCK='" & zaznam.Snimac & "'")
