@@ -907,7 +907,7 @@ Public Class netTreeDetail
         End If
     End Sub
     ''' <summary>
-    ''' Insert, Delete and Ctrl+K act only with modInsert set and while the matching button is
+    ''' Insert, Delete and Ctrl+K act only with modEditacia set and while the matching button is
     ''' enabled, so the keyboard follows the same rules as the buttons. Space is ignored.
     ''' </summary>
     Private Sub Tree_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Tree.KeyDown
@@ -1001,7 +1001,7 @@ Public Class netTreeDetail
 
 #Region " Tree "
     ''' <summary>
-    ''' modSelect takes priority. With it set, a double-click never starts editing, even when Vybrat
+    ''' modVyber takes priority. With it set, a double-click never starts editing, even when Vybrat
     ''' is disabled.
     ''' </summary>
     Private Sub TreeNodeDoubleClick()
