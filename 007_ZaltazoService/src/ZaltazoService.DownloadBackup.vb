@@ -346,7 +346,7 @@ Partial Public Class ZaltazoService
         'ak sa jedna o timeprox, tak ak je to možne pingnem adresu terminalu
         If dbRows.Length = 1 Then
             If dbRows(0).Item("TYPPRIPOJ") = "IP" AndAlso gParamXMLConfig.Ping1Time > 0 Then
-                If ICMP_Packet.TestPing.ExportedPingTestFunction(CStr(dbRows(0).Item("IPADRESA") & ""), gParamXMLConfig.Ping1Time, ping1Name) = False Then
+                If ICMP_Packet.TestPing.TestPing(CStr(dbRows(0).Item("IPADRESA") & ""), gParamXMLConfig.Ping1Time, ping1Name) = False Then
                     ZapisLogFile("#err(PING)# " & dbRows(0).Item("IPADRESA") & " " & ping1Name, False, EventLogEntryType.Error, "")
                     ' An unreachable terminal is reported as vPoriadku, so no download or marking
                     ' is attempted and the caller sees no error.

@@ -19,10 +19,6 @@ Public Class TestPing
             Return False
         End Try
     End Function
-
-    Public Shared Function ExportedPingTestFunction(ByVal IPAdresa As String, ByVal Timeout As Integer, ByRef Sprava As String) As Boolean
-        Return TestPing(IPAdresa, Timeout, Sprava)
-    End Function
 End Class
 
 ''' <summary>
