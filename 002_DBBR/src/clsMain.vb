@@ -231,13 +231,13 @@ Module Main
                     If IsNumeric(DeleteBakFilesTempDir) Then
                         num = DeleteBakFilesTempDir
                         If Not (num >= 0 And num <= 3) Then
-                            DeleteBakFilesTempDir = "0"
+                            DeleteBakFilesTempDir = cDeleteNo
                         End If
                     Else
-                        DeleteBakFilesTempDir = "0"
+                        DeleteBakFilesTempDir = cDeleteNo
                     End If
                 Else
-                    DeleteBakFilesTempDir = "0"
+                    DeleteBakFilesTempDir = cDeleteNo
                 End If
                 ZIP = xml.ReadValue("Zip")
                 ' Zip accepts only "0" or "1"; anything else, including empty, becomes "0".

@@ -29,7 +29,7 @@ Public Class frmAutoConf
             eDB.Text = gDatabase
         End If
         ' --- Autentifikácia
-        If gAutentif = "WIN" Then
+        If gAutentif = cWinAut Then
             opWinAut.Checked = True
         Else
             opSQLAut.Checked = True
@@ -98,9 +98,9 @@ Public Class frmAutoConf
             End If
             gUser = eMeno.Text
             gPwd = eHeslo.Text
-            gAutentif = "SQL"
+            gAutentif = cSQLAut
         Else
-            gAutentif = "WIN"
+            gAutentif = cWinAut
         End If
 
         ' --- Adresár pre ukladanie záloh

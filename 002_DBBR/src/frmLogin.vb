@@ -11,7 +11,7 @@ Public Class frmLogin
 
         If gServer <> "" Then cboZoznamServer.SelectedValue = gServer
         Text = " DBBR   10.00"
-        If gAutentif = "WIN" Then
+        If gAutentif = cWinAut Then
             opWinAut.Checked = True
         Else
             opSQLAut.Checked = True
@@ -41,7 +41,7 @@ Public Class frmLogin
         ' Under Windows authentication gUser and gPwd keep their earlier values and are still
         ' encrypted and written below.
         If opSQLAut.Checked Then
-            gAutentif = "SQL"
+            gAutentif = cSQLAut
             If eMeno.Text = "" Then
                 MsgBox("Nezadané prihlasovacie meno.", MsgBoxStyle.Exclamation, "DBBR")
                 eMeno.Focus()
@@ -50,7 +50,7 @@ Public Class frmLogin
                 gUser = eMeno.Text
             End If
             gPwd = eHeslo.Text
-        Else : gAutentif = "WIN"
+        Else : gAutentif = cWinAut
         End If
         System.Windows.Forms.Application.DoEvents()
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor

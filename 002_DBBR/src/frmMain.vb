@@ -392,16 +392,16 @@ Partial Public Class frmMain
             ' GDPR runs skip the purge of old backups entirely. The purge runs before the new
             ' backup is written, so the new file is never among the files it deletes.
             If ObnovaGDPR = False Then 'kontrola mazania suboru
-                If DeleteBakFilesInDestDir <> "0" Then
+                If DeleteBakFilesInDestDir <> cDeleteNo Then
                     Dim YesToDeleteBakFilesInDestDir As Boolean
                     If AutoModZalohy = False Then
                         Dim Jozo As String
                         Select Case DeleteBakFilesInDestDir
-                            Case "1"
+                            Case cDeleteAll
                                 Jozo = "Naozaj chcete odstrániť všetky ostatné súbory so zálohami databázy?"
-                            Case "2"
+                            Case cDeleteWeek
                                 Jozo = "Naozaj chcete odstrániť všetky ostatné súbory so zálohami databázy staršie ako týždeň?"
-                            Case "3"
+                            Case cDeleteMonth
                                 Jozo = "Naozaj chcete odstrániť všetky ostatné súbory so zálohami databázy staršie ako mesiac?"
                         End Select
                         If MsgBox(Jozo, MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then YesToDeleteBakFilesInDestDir = True Else YesToDeleteBakFilesInDestDir = False
@@ -420,14 +420,14 @@ Partial Public Class frmMain
                                 If Microsoft.VisualBasic.Right(arrList(i), 3).ToUpper = "BAK" Or Microsoft.VisualBasic.Right(arrList(i), 3).ToUpper = "ZIP" Then
                                     Dim DeleteBakFiles As Boolean = False
                                     Select Case DeleteBakFilesInDestDir
-                                        Case "1"
+                                        Case cDeleteAll
                                             DeleteBakFiles = True
-                                        Case "2"
+                                        Case cDeleteWeek
                                             ' This uses the creation date and whole calendar days,
                                             ' so "older than a week" means at least 8 days. The
                                             ' month option at 888 uses 31 days.
                                             If DateDiff(DateInterval.Day, System.IO.File.GetCreationTime(arrList(i)), Date.Today) > 7 Then DeleteBakFiles = True
-                                        Case "3"
+                                        Case cDeleteMonth
                                             If DateDiff(DateInterval.Day, System.IO.File.GetCreationTime(arrList(i)), Date.Today) > 31 Then DeleteBakFiles = True
                                     End Select
                                     If DeleteBakFiles Then
@@ -819,7 +819,7 @@ Partial Public Class frmMain
         ' this.
         If NazovDB = "" Then NazovDB = "Master"
         Dim _ConnectStr As String
-        If gAutentif = "WIN" Then
+        If gAutentif = cWinAut Then
             _ConnectStr = "Data Source=" + gServer + ";Database=" + NazovDB + ";integrated security=SSPI;"
         Else
             _ConnectStr = "Data Source=" + gServer + ";Database=" + NazovDB + ";User ID=" + gUser + ";Password=" + gPwd
@@ -846,7 +846,7 @@ Partial Public Class frmMain
     Private Function RunQuery(ByVal que As String, Optional ByVal NazovDB As String = "") As DataTable
         If NazovDB = "" Then NazovDB = "Master"
         Dim _ConnectStr As String
-        If gAutentif = "WIN" Then
+        If gAutentif = cWinAut Then
             _ConnectStr = "Data Source=" + gServer + ";Database=" + NazovDB + ";integrated security=SSPI;"
         Else
             _ConnectStr = "Data Source=" + gServer + ";Database=" + NazovDB + ";User ID=" + gUser + ";Password=" + gPwd
@@ -1083,7 +1083,7 @@ Partial Public Class frmMain
 
     Public Shared Function TestExistujeDB(ByVal database As String) As Boolean
         Dim _ConnectStr As String
-        If gAutentif = "WIN" Then
+        If gAutentif = cWinAut Then
             _ConnectStr = "Data Source=" + gServer + ";Database=Master;integrated security=SSPI;"
         Else
             _ConnectStr = "Data Source=" + gServer + ";Database=Master;User ID=" + gUser + ";Password=" + gPwd
