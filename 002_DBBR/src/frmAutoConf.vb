@@ -47,7 +47,7 @@ Public Class frmAutoConf
         If gTempDir <> "" Then
 
             opZalSiet.Checked = True
-            ' Clearing the field makes the check at 547 require a new temp folder before OK
+            ' Clearing the field makes cmdPotvrd_Click's check require a new temp folder before OK
             ' succeeds.
             If NeexistujeTempLocal Then
                 eDirTempLocal.Text = ""
@@ -63,7 +63,7 @@ Public Class frmAutoConf
             eDir.Text = gDir
 
         End If
-        ' The stored value is the list index written at 555, so the four items above must keep
+        ' The stored value is the list index cmdPotvrd_Click writes, so the four items above must keep
         ' their order.
         cboDeleteDest.SelectedIndex = gDeleteBakFilesTempDir
 

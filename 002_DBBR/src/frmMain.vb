@@ -122,8 +122,8 @@ Partial Public Class frmMain
                     Exit Sub
                 End If
                 AdresarSuborSource = eFileBackupLOC.Text
-                ' Clearing gTempDir here and storing it at 641 decides which mode Init preselects
-                ' on the next start, through the settings saved by ZalohaDB.
+                ' Clearing gTempDir here decides which mode Init preselects on the next start,
+                ' through the settings saved by ZalohaDB.
                 AdresarTemp = ""
                 gTempDir = ""
                 NazovDB = cboDatabazy.Text
@@ -284,7 +284,7 @@ Partial Public Class frmMain
             Exit Function
         End If
 
-        ' TempLocalDir = "" selects the direct mode at 812; any other value selects the
+        ' TempLocalDir = "" selects the direct mode below; any other value selects the
         ' temp-then-move mode.
         TempLocalDir = DoplnLomitko(TempLocalDir)
 
@@ -425,7 +425,7 @@ Partial Public Class frmMain
                                         Case cDeleteWeek
                                             ' This uses the creation date and whole calendar days,
                                             ' so "older than a week" means at least 8 days. The
-                                            ' month option at 888 uses 31 days.
+                                            ' month option below uses 31 days.
                                             If DateDiff(DateInterval.Day, System.IO.File.GetCreationTime(arrList(i)), Date.Today) > 7 Then DeleteBakFiles = True
                                         Case cDeleteMonth
                                             If DateDiff(DateInterval.Day, System.IO.File.GetCreationTime(arrList(i)), Date.Today) > 31 Then DeleteBakFiles = True
