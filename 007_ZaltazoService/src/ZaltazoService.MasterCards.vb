@@ -46,7 +46,7 @@ Partial Public Class ZaltazoService
             End If
             CountUsers = 0
 
-            NazovSuboru = VratDirFile(1, "cards.dat", IDSnimac, "", "", "")
+            NazovSuboru = VratDirFile(eTypTerminalu.eMaster, "cards.dat", IDSnimac, "", "", "")
             FW = New StreamWriter(NazovSuboru)
 
             sTmp = VytvorRiadokMasterPreCardsHlav(1)
