@@ -63,9 +63,9 @@ Partial Public Class frmSnimaceZaradenie
                 ' the grid shows them.
                 RefreshPocet()
                 Me.gridZam.EnableMultiSelection = True
-                Me.gridZam.ButtonVisible(1, False)
-                Me.gridZam.ButtonVisible(2, False)
-                Me.gridZam.ButtonVisible(3, False)
+                Me.gridZam.ButtonVisible(netBrowseDet.eButtons.btnVlozit, False)
+                Me.gridZam.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
+                Me.gridZam.ButtonVisible(netBrowseDet.eButtons.btnOdstranit, False)
                 NastavGridOrg(colstylesZam)
                 Me.gridZam.EnableMultiSelection = True
                 Me.gridZam.Init(9,
