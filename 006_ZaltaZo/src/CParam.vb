@@ -2233,17 +2233,17 @@ Public Class CParam
                 ' exists. An empty one always ends up as BackupNet2.txt in the startup folder,
                 ' e.g. startupPath "C:\App" gives "C:\App\BackupNet2.txt".
                 If gParamXMLConfig.N2Backup = "" Then
-                    Dim resultteam As Boolean = False
+                    Dim pravy_adresar As Boolean = False
                     If gParamXMLConfig.N2Backup = "" Then
-                        resultteam = False
+                        pravy_adresar = False
                     Else
                         If Not Directory.Exists(VratAdresarSuboru(gParamXMLConfig.N2Backup)) Then
-                            resultteam = False
+                            pravy_adresar = False
                         Else
-                            resultteam = True
+                            pravy_adresar = True
                         End If
                     End If
-                    If resultteam = False Then
+                    If pravy_adresar = False Then
                         gParamXMLConfig.N2Backup = VratAdresarLomitko(startupPath) & "BackupNet2.txt"
                     End If
                 End If

@@ -67,8 +67,8 @@ Partial Public Class frmMain
                         mVykonajUpload = False
                         ZapisDoProtokolSuboru("Period upload", "", False)
                         If DetectZaltazoServiceOznam() = True Then
-                            Dim RRC As Boolean
-                            RRC = False
+                            Dim chybaConn As Boolean
+                            chybaConn = False
                             Dim DBConnPRI, DBConnSEC As SqlConnection
                             Dim tPocetZmien, tStav As Integer
                             ' Both connections are opened even when the first one fails, and both
@@ -77,12 +77,12 @@ Partial Public Class frmMain
                             If DBConnectionOPEN(Me, DBConnPRI, eTypConn.PRIMARY, False, False, "") = False Then
                                 InicializaciaTimerIne()
                                 StandardnePristupneTlacidla()
-                                RRC = True
+                                chybaConn = True
                             End If
                             If DBConnectionOPEN(Me, DBConnSEC, eTypConn.SECONDARY, False, False, "") = False Then
-                                RRC = True
+                                chybaConn = True
                             End If
-                            If RRC = False Then
+                            If chybaConn = False Then
                                 PrenosUdajovUpload(False, True, DBConnPRI, DBConnSEC, False, tPocetZmien, tStav)
                             Else
                                 ' The error window is shown only when ErrContDown is "1";

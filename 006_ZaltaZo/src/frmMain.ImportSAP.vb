@@ -323,15 +323,15 @@ Partial Public Class frmMain
     Private Sub Button4_Click_2(sender As System.Object, e As System.EventArgs)
 
         ' Writes one fixed sample record through ZapisDoDBFoto.
-        Dim rzab As New CZaznamF
-        rzab.DatumF = Today
-        rzab.CasF = TimeSerial(10, 5, 35)
-        rzab.KartaZamF = "192229"
-        rzab.PrerusenieF = "IN"
-        rzab.SuborF = "c:\aaa\bbb\ccc"
+        Dim zaznamF As New CZaznamF
+        zaznamF.DatumF = Today
+        zaznamF.CasF = TimeSerial(10, 5, 35)
+        zaznamF.KartaZamF = "192229"
+        zaznamF.PrerusenieF = "IN"
+        zaznamF.SuborF = "c:\aaa\bbb\ccc"
         Dim connD As SqlClient.SqlConnection = Nothing
         If DBConnectionOPEN(Me, connD, eTypConn.PRIMARY) Then
-            ZapisDoDBFoto(rzab, connD)
+            ZapisDoDBFoto(zaznamF, connD)
         End If
         ' Runs even when the open failed, so DBConnectionCLOSE receives whatever DBConnectionOPEN
         ' left in connD.

@@ -236,15 +236,15 @@ Partial Public Class frmMain
             ' Upload runs only for version "0" with exactly one AUTUPLOAD row whose value is "1".
             ' & "" turns a NULL value into "", so NULL counts as not set.
             If SQLDT1.Rows.Count = 1 Then
-                Dim stitDbalo As Boolean = False
+                Dim paRunUpload As Boolean = False
                 If verzSetting = "0" Then
                     If SQLDT1.Rows(0).Item("HodnotaParam") & "" = "1" Then
-                        stitDbalo = True
+                        paRunUpload = True
                         SQLstr2 = "0"
                     End If
                 End If
 
-                If stitDbalo = True Then
+                If paRunUpload = True Then
                     ZapisDoProtokolSuboru("Prenos platných kariet zamestnancov na základe vzdialeného nastavenia z aplikácie SVYDO.", gSuborLOG, False)
 
                     Dim StatusUpload As Boolean

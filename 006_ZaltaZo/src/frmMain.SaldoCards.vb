@@ -14,7 +14,7 @@ Partial Public Class frmMain
         Dim dr As DataRow
         Dim s As String
 
-        Dim Ben As Boolean
+        Dim bolaChyba As Boolean
         Dim pol() As String
         Dim dr1() As DataRow
         Dim pole() As String
@@ -276,13 +276,13 @@ Partial Public Class frmMain
         Catch Ex As Exception
             sMessage = "Chyba pri zápise údajov zo súboru." & ChrW(13) & ChrW(10) & "[" & Ex.Message & "]"
             sMessage2 = Ex.Message
-            Ben = True
+            bolaChyba = True
         Finally
             If Not objStreamWriter Is Nothing Then objStreamWriter.Close()
             ' TableZam is ByVal, so this only drops the local reference.
             TableZam = Nothing
         End Try
-        If Ben Then
+        If bolaChyba Then
             MessageBox.Show(sMessage, "ZaltaZo", MessageBoxButtons.OK, MessageBoxIcon.Hand)
             ZapisDoProtokolSuboru("#err(wr)# " & sMessage2, "", False)
             VytvorSuborTimeproxSALDO = False
@@ -521,7 +521,7 @@ Partial Public Class frmMain
         Dim dr As DataRow
         Dim s As String
 
-        Dim Ben As Boolean
+        Dim bolaChyba As Boolean
         Dim pol() As String
         Dim dr1() As DataRow
         Dim pole() As String
@@ -603,12 +603,12 @@ Partial Public Class frmMain
         Catch Ex As Exception
             sMessage = "Chyba pri zápise údajov do súboru." & ChrW(13) & ChrW(10) & "[" & Ex.Message & "]"
             sMessage2 = Ex.Message
-            Ben = True
+            bolaChyba = True
         Finally
             If Not objStreamWriter Is Nothing Then objStreamWriter.Close()
             TableZam = Nothing
         End Try
-        If Ben Then
+        If bolaChyba Then
             MessageBox.Show(sMessage, "ZaltaZo", MessageBoxButtons.OK, MessageBoxIcon.Hand)
             ZapisDoProtokolSuboru("#err(wrm)# " & sMessage2, "", False)
             VytvorSuborMasterCARDS = False

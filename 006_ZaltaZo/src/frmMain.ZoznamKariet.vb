@@ -29,8 +29,8 @@ Partial Public Class frmMain
         Dim sCislo As String
         Dim sMeno As String
         Dim sSaldoKart As String
-        Dim sTRADr As String
-        Dim sTRADrM As String
+        Dim NazovSuborSALDO As String
+        Dim NazovSuborMASTERCARDS As String
 
         Dim i As Integer
         Dim PPKRec As PlatnaKarta
@@ -47,12 +47,12 @@ Partial Public Class frmMain
             ' terminal files are kept.
             If ExtDirectory = "" Then
                 If gParamXMLConfig.TerminalTimeproxKonf Then
-                    Dim TimeC As String
-                    TimeC = VratDirFile(eTypTerminalu.eTimeprox, "saldo.dat", "*", "", "", "")
+                    Dim SuborNaVymazanie As String
+                    SuborNaVymazanie = VratDirFile(eTypTerminalu.eTimeprox, "saldo.dat", "*", "", "", "")
                     Try
                         ' A missing file is not an error. Any other failure stops the method
                         ' before either database is changed.
-                        Kill(TimeC)
+                        Kill(SuborNaVymazanie)
                     Catch ex As System.IO.FileNotFoundException
                     Catch exc As Exception
                         MsgBox("Pri odstraňovaní súborov so zoznamom platných kartičiek došlo k chybe." &
@@ -66,10 +66,10 @@ Partial Public Class frmMain
                 End If
 
                 If gParamXMLConfig.TerminalMasterKonf Then
-                    Dim client3c As String
-                    client3c = VratDirFile(eTypTerminalu.eMaster, "cards.dat", "*", "", "", "")
+                    Dim SuborNaVymazanie As String
+                    SuborNaVymazanie = VratDirFile(eTypTerminalu.eMaster, "cards.dat", "*", "", "", "")
                     Try
-                        Kill(client3c)
+                        Kill(SuborNaVymazanie)
                     Catch ex As System.IO.FileNotFoundException
                     Catch exc As Exception
                         MsgBox("Pri odstraňovaní súborov so zoznamom platných kartičiek došlo k chybe." &
@@ -350,7 +350,7 @@ Partial Public Class frmMain
             sDBkrok = "07"
             If gParamXMLConfig.TerminalTimeproxKonf Then
                 'Vytvorenie saldo.dat pre TIMEPRO
-                If Not VytvorSuborTimeproxSALDO("", TableZam, TblPlatKart, sTRADr, nPocetZnKarty, TableTRADr, ExtDirectory) Then
+                If Not VytvorSuborTimeproxSALDO("", TableZam, TblPlatKart, NazovSuborSALDO, nPocetZnKarty, TableTRADr, ExtDirectory) Then
                     mPrenosUpload = False
                     Return False
                 End If
@@ -363,7 +363,7 @@ Partial Public Class frmMain
                     Else
                         sCLK = ROW("CLOCK")
                     End If
-                    If Not VytvorSuborTimeproxSALDO(sCLK, TableZam, TblPlatKart, sTRADr, nPocetZnKarty, TableTRADr, ExtDirectory) Then
+                    If Not VytvorSuborTimeproxSALDO(sCLK, TableZam, TblPlatKart, NazovSuborSALDO, nPocetZnKarty, TableTRADr, ExtDirectory) Then
                         mPrenosUpload = False
                         Return False
                     End If
@@ -372,7 +372,7 @@ Partial Public Class frmMain
 
             'Vytvorenie cards.dat pre frmMaster
             If gParamXMLConfig.TerminalMasterKonf Then
-                If Not VytvorSuborMasterCARDS("", TableZam, TblPlatKart, sTRADrM, DBConnPRI) Then
+                If Not VytvorSuborMasterCARDS("", TableZam, TblPlatKart, NazovSuborMASTERCARDS, DBConnPRI) Then
                     mPrenosUpload = False
                     Return False
                 End If
@@ -383,7 +383,7 @@ Partial Public Class frmMain
                     Else
                         sCLK = ROW("CLOCK")
                     End If
-                    If Not VytvorSuborMasterCARDS(sCLK, TableZam, TblPlatKart, sTRADrM, DBConnPRI) Then
+                    If Not VytvorSuborMasterCARDS(sCLK, TableZam, TblPlatKart, NazovSuborMASTERCARDS, DBConnPRI) Then
                         mPrenosUpload = False
                         Return False
                     End If

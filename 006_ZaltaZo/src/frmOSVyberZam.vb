@@ -69,7 +69,7 @@ Public Class frmOSVyberZam
                 Dim txt As BorderlessButton
                 Dim OsCisloHeslo As String
                 Dim Zar As String()
-                Dim psclr As Integer
+                Dim poradie As Integer
 
                 ZrusTlacidla()
 
@@ -102,7 +102,7 @@ Public Class frmOSVyberZam
                 End If
                 OsCisloHeslo = ""
 
-                psclr = 0
+                poradie = 0
 
                 For Each DR In DT.Rows
                     OsCisloHeslo = ""
@@ -121,14 +121,14 @@ Public Class frmOSVyberZam
                     Else
                         txt.BackColor = System.Drawing.Color.White
                     End If
-                    txt.Location = New System.Drawing.Point(bBorder, bBorder + (bBorder + svHeight) * psclr)
+                    txt.Location = New System.Drawing.Point(bBorder, bBorder + (bBorder + svHeight) * poradie)
                     ' The button name carries the result that ucVyberZam_Click hands back.
                     txt.Name = DR("OsCislo") & "|" & DR("CisloKartyZam")
                     txt.Text = DR("Priezvisko") & " " & DR("Meno")
                     AddHandler txt.Click, AddressOf ucVyberZam_Click
                     pnlZam.Controls.Add(txt)
 
-                    psclr += 1
+                    poradie += 1
                 Next
             Catch ex As Exception
                 ZapisDoProtokolSuboru("Chyba" & vbCrLf & "#err(os01)# " & ex.Message, "", False)

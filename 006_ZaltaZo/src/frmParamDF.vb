@@ -4,7 +4,7 @@ Imports System.Data.OleDb
 Partial Public Class frmParamDF
     Inherits System.Windows.Forms.Form
 
-#Region " Kod sprav ave Windows Form Designer "
+#Region " Windows Form Designer generated code "
 
     Friend WithEvents eFileSELVELIO As System.Windows.Forms.TextBox
     Friend WithEvents cmdFileSELVELIO As System.Windows.Forms.Button
