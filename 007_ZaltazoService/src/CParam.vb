@@ -555,7 +555,7 @@ Public Class CParam
             mExportVPFilename = Value
         End Set
     End Property
-#Region "masterman"
+#Region "masman"
     Public Property MSOn() As String
         Get
             Return (mMSOn)
@@ -2084,7 +2084,7 @@ Public Class CParam
                 gParamXMLConfig.SWM = f.GetSetting("general", "SWM", "")
                 gParamXMLConfig.SWT = f.GetSetting("general", "SWT", "")
 
-                'masterman
+                'masman
                 gParamXMLConfig.MSOn = f.GetSetting("masman", "MSOn", "0")
                 gParamXMLConfig.MSOnDZ = f.GetSetting("masman", "MSOnDZ", "0")
                 gParamXMLConfig.MSTime = f.GetSetting("masman", "MSTime", "")

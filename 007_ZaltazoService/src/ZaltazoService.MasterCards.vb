@@ -474,7 +474,7 @@ Partial Public Class ZaltazoService
         Dim cmdSvydo As Process
         Dim rozhranie As String
         Dim pomocStr As String
-        Dim targs As String
+        Dim vystup As String
 
         If System.IO.File.Exists(gParamXMLConfig.SvydoPath) Then
 
@@ -503,10 +503,10 @@ Partial Public Class ZaltazoService
                     .Start()
                     ' Standard error is read to its end before waiting for exit, and standard
                     ' output is read afterwards.
-                    targs = .StandardError.ReadToEnd
+                    vystup = .StandardError.ReadToEnd
                     .WaitForExit()
 
-                    targs = .StandardOutput.ReadToEnd
+                    vystup = .StandardOutput.ReadToEnd
                     .WaitForExit()
 
                     .Close()
@@ -517,8 +517,8 @@ Partial Public Class ZaltazoService
 
             Catch ex As Exception
                 'chyba
-                targs = ex.Message
-                ZapisLogFile("#err(cdp)# " & targs, False, EventLogEntryType.Error, "")
+                vystup = ex.Message
+                ZapisLogFile("#err(cdp)# " & vystup, False, EventLogEntryType.Error, "")
                 ret = False
                 Exit Function
 
@@ -551,8 +551,8 @@ Partial Public Class ZaltazoService
                     End With
 
                 Catch ex As Exception
-                    targs = ex.Message
-                    ZapisLogFile("#err(cds)# " & targs, False, EventLogEntryType.Error, "")
+                    vystup = ex.Message
+                    ZapisLogFile("#err(cds)# " & vystup, False, EventLogEntryType.Error, "")
 
                     ret = False
                     Exit Function

@@ -433,13 +433,13 @@ Partial Public Class ZaltazoService
 
         Dim mSQLstr As String
         Dim mHodnota As String
-        Dim mPrime As DataTable
+        Dim dtZam As DataTable
         Dim mChybaMsg As String = ""
         Dim mChybaPom As String = ""
         Dim mRetCode As Integer = 0
         Dim dbconnstrTemp As SqlConnection
         Try
-            mPrime = New DataTable
+            dtZam = New DataTable
 
             If Not CezSMS Then
                 ' The constant '' column gives each row a writable DBCONN field for the source
@@ -455,14 +455,14 @@ Partial Public Class ZaltazoService
             dbconnstrTemp = DBConnPRI
             mSQLDaP.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
             mSQLDaP.SelectCommand.Parameters.AddWithValue("@Hodnota", mHodnota)
-            mSQLDaP.Fill(mPrime)
+            mSQLDaP.Fill(dtZam)
             mSQLDaP.Dispose()
 
             ' Rows from PRI are tagged before SEC is filled into the same table. After the second
             ' Fill, any row with an empty DBCONN came from SEC. Doing this in the other order
             ' would mark every row "SEC".
-            For m As Integer = 0 To mPrime.Rows.Count - 1
-                mPrime.Rows(m)("DBCONN") = "PRI"
+            For m As Integer = 0 To dtZam.Rows.Count - 1
+                dtZam.Rows(m)("DBCONN") = "PRI"
             Next
 
             If DBConnSEC IsNot Nothing Then
@@ -470,12 +470,12 @@ Partial Public Class ZaltazoService
                 Dim mSQLDaS = New SqlDataAdapter(mSQLstr, DBConnSEC)
                 mSQLDaS.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
                 mSQLDaS.SelectCommand.Parameters.AddWithValue("@Hodnota", mHodnota)
-                mSQLDaS.Fill(mPrime)
+                mSQLDaS.Fill(dtZam)
                 mSQLDaS.Dispose()
 
-                For m As Integer = 0 To mPrime.Rows.Count - 1
-                    If mPrime.Rows(m)("DBCONN") & "" = "" Then
-                        mPrime.Rows(m)("DBCONN") = "SEC"
+                For m As Integer = 0 To dtZam.Rows.Count - 1
+                    If dtZam.Rows(m)("DBCONN") & "" = "" Then
+                        dtZam.Rows(m)("DBCONN") = "SEC"
                     End If
                 Next
             End If
@@ -502,7 +502,7 @@ Partial Public Class ZaltazoService
         End If
 
         'select zamestnanca podla hlavnej karty - hladame v databaze
-        Select Case mPrime.Rows.Count
+        Select Case dtZam.Rows.Count
             ' An unknown card is still recorded as an invalid entry and a backup line, and is
             ' counted as invalid.
             Case 0
@@ -514,7 +514,7 @@ Partial Public Class ZaltazoService
 
             Case 1 '- zapisujeme standardny vstup
                 Dim row As DataRow
-                row = mPrime.Rows(0)
+                row = dtZam.Rows(0)
                 zaznam.OsCislo = row("OsCislo") & ""
                 ' Builds the report name from the first letter of Meno, a dot, then Priezvisko.
                 PriezMeno = Left(row("Meno"), 1) & "." & row("Priezvisko")
@@ -524,20 +524,20 @@ Partial Public Class ZaltazoService
                 ' ZapisDBPlatnyVstup.
                 If typTerminalu = eTypTerminaluTMN.eMaster Then
                     If gParamXMLConfig.EvidDochMaster = "0" Then
-                        If mPrime.Rows(0)("DBCONN") & "" <> "SEC" Then
+                        If dtZam.Rows(0)("DBCONN") & "" <> "SEC" Then
                             mRetCode = ZapisDBPlatnyVstup(typTerminalu, riadok, zaznam, PriezMeno, DBConnPRI, PlanCDpovolPRI, ZoznamPlanPrichodPrerusPRI, ZoznamKoniecZakPRI)
                         Else
                             mRetCode = ZapisDBPlatnyVstup(typTerminalu, riadok, zaznam, PriezMeno, DBConnSEC, PlanCDpovolSEC, ZoznamPlanPrichodPrerusSEC, ZoznamKoniecZakSEC)
                         End If
                     Else
-                        If mPrime.Rows(0)("DBCONN") & "" <> "SEC" Then
+                        If dtZam.Rows(0)("DBCONN") & "" <> "SEC" Then
                             mRetCode = ZapisDBPlatnyVstup2(zaznam, DBConnPRI, PlanCDpovolPRI, ZoznamPlanPrichodPrerusPRI)
                         Else
                             mRetCode = ZapisDBPlatnyVstup2(zaznam, DBConnSEC, PlanCDpovolSEC, ZoznamPlanPrichodPrerusSEC)
                         End If
                     End If
                 Else
-                    If mPrime.Rows(0)("DBCONN") & "" <> "SEC" Then
+                    If dtZam.Rows(0)("DBCONN") & "" <> "SEC" Then
                         mRetCode = ZapisDBPlatnyVstup(typTerminalu, riadok, zaznam, PriezMeno, DBConnPRI, PlanCDpovolPRI, ZoznamPlanPrichodPrerusPRI, ZoznamKoniecZakPRI)
                     Else
                         mRetCode = ZapisDBPlatnyVstup(typTerminalu, riadok, zaznam, PriezMeno, DBConnSEC, PlanCDpovolSEC, ZoznamPlanPrichodPrerusSEC, ZoznamKoniecZakSEC)
@@ -551,7 +551,7 @@ Partial Public Class ZaltazoService
                     Thread.Sleep(30000)
 
                     'uz nezistujeme ci je Pri alebo Sec je to ten isty - uz sme to zistili
-                    If mPrime.Rows(0)("DBCONN") & "" <> "SEC" Then
+                    If dtZam.Rows(0)("DBCONN") & "" <> "SEC" Then
                         mRetCode = ZapisDBPlatnyVstup(typTerminalu, riadok, zaznam, PriezMeno, DBConnPRI, PlanCDpovolPRI, ZoznamPlanPrichodPrerusPRI, ZoznamKoniecZakPRI)
                     Else
                         mRetCode = ZapisDBPlatnyVstup(typTerminalu, riadok, zaznam, PriezMeno, DBConnSEC, PlanCDpovolSEC, ZoznamPlanPrichodPrerusSEC, ZoznamKoniecZakSEC)
@@ -566,11 +566,11 @@ Partial Public Class ZaltazoService
             ' A card assigned to several employees is only logged and counted as invalid. Nothing
             ' is written, and 0 is returned.
             Case Else
-                ZapisLogFile("#err(dk)# Karta s číslom " & zaznam.CisloKarty & " je priradená " & mPrime.Rows.Count & " zamestnancom.", False, EventLogEntryType.Error, "")
+                ZapisLogFile("#err(dk)# Karta s číslom " & zaznam.CisloKarty & " je priradená " & dtZam.Rows.Count & " zamestnancom.", False, EventLogEntryType.Error, "")
                 PriezMeno = "Nepl.karta"
                 mNeplatneKarty = mNeplatneKarty + 1
         End Select
-        mPrime = Nothing
+        dtZam = Nothing
         If mRetCode <> 0 Then
             Return mRetCode
         Else
