@@ -462,10 +462,10 @@ Partial Public Class frmMain
     ''' </summary>
     Private Function ZoznamPrerusPrichod(ByRef DBConn As SqlConnection) As String
         Dim vCmdText As String
-        Dim sdaDataZam As SqlDataAdapter
-        Dim dsDataZam As DataTable
+        Dim sdaDataPrerus As SqlDataAdapter
+        Dim dsDataPrerus As DataTable
         Dim cmd As SqlCommand
-        Dim drDataZam As DataRow
+        Dim drDataPrerus As DataRow
         Dim vPrerus As String
 
         vPrerus = ""
@@ -473,20 +473,20 @@ Partial Public Class frmMain
         vCmdText = "SELECT * FROM dsPrerusenie WHERE PrichodAN=1 "
         cmd = New SqlCommand(vCmdText, DBConn)
 
-        sdaDataZam = New SqlDataAdapter(vCmdText, DBConn)
-        dsDataZam = New DataTable
-        sdaDataZam.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
-        sdaDataZam.Fill(dsDataZam)
-        If dsDataZam.Rows.Count > 0 Then
-            For Each drDataZam In dsDataZam.Rows
+        sdaDataPrerus = New SqlDataAdapter(vCmdText, DBConn)
+        dsDataPrerus = New DataTable
+        sdaDataPrerus.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
+        sdaDataPrerus.Fill(dsDataPrerus)
+        If dsDataPrerus.Rows.Count > 0 Then
+            For Each drDataPrerus In dsDataPrerus.Rows
                 If vPrerus = "" Then
                     vPrerus = "|*|"
                 End If
-                vPrerus = vPrerus & drDataZam("KodPrerus") & "|*|"
+                vPrerus = vPrerus & drDataPrerus("KodPrerus") & "|*|"
             Next
         End If
-        sdaDataZam.Dispose()
-        sdaDataZam = Nothing
+        sdaDataPrerus.Dispose()
+        sdaDataPrerus = Nothing
 
         Return vPrerus
     End Function

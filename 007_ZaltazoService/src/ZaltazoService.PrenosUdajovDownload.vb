@@ -188,10 +188,10 @@ Partial Public Class ZaltazoService
     End Sub
 
     Private Sub ZistiPovolPlanCD(ByRef DBConnPRI As SqlClient.SqlConnection, ByRef DBConnSEC As SqlClient.SqlConnection, ByRef PlanCDpovolPRI As Boolean, ByRef PlanCDpovolSEC As Boolean, ByRef ZoznamPrichodPrerusPRI As String, ByRef ZoznamPrichodPrerusSEC As String) Implements IZapisVstupov.ZistiPovolPlanCD
-        Dim cmdprerus As SqlClient.SqlCommand
-        Dim adpPrerus As SqlClient.SqlDataAdapter
+        Dim cmdParam As SqlClient.SqlCommand
+        Dim adpParam As SqlClient.SqlDataAdapter
         Dim TableNajdene As DataTable
-        Dim SQLZam As String
+        Dim SQLParam As String
 
         PlanCDpovolPRI = False
         PlanCDpovolSEC = False
@@ -199,33 +199,33 @@ Partial Public Class ZaltazoService
         ZoznamPrichodPrerusPRI = ""
         ZoznamPrichodPrerusSEC = ""
 
-        SQLZam = "SELECT * FROM dsParam WHERE" & " KodParam='PlanCD'"
-        cmdprerus = New SqlClient.SqlCommand(SQLZam, DBConnPRI)
-        adpPrerus = New SqlClient.SqlDataAdapter(SQLZam, DBConnPRI)
+        SQLParam = "SELECT * FROM dsParam WHERE" & " KodParam='PlanCD'"
+        cmdParam = New SqlClient.SqlCommand(SQLParam, DBConnPRI)
+        adpParam = New SqlClient.SqlDataAdapter(SQLParam, DBConnPRI)
         TableNajdene = New DataTable
-        adpPrerus.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
-        adpPrerus.Fill(TableNajdene)
+        adpParam.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
+        adpParam.Fill(TableNajdene)
         ' PlanCD is enabled per database only by a PlanCD row with value "1". The arrival-code
         ' list is fetched only then and stays "" otherwise.
         If TableNajdene.Rows.Count > 0 AndAlso TableNajdene.Rows(0).Item("HodnotaParam") & "" = "1" Then
             PlanCDpovolPRI = True
             ZoznamPrichodPrerusPRI = ZoznamPrerusPrichod(DBConnPRI)
         End If
-        adpPrerus.Dispose()
+        adpParam.Dispose()
         TableNajdene = Nothing
 
         ' The secondary database is checked independently, with its own flag and its own list.
         If Not DBConnSEC Is Nothing Then
-            cmdprerus = New SqlClient.SqlCommand(SQLZam, DBConnSEC)
-            adpPrerus = New SqlClient.SqlDataAdapter(SQLZam, DBConnSEC)
+            cmdParam = New SqlClient.SqlCommand(SQLParam, DBConnSEC)
+            adpParam = New SqlClient.SqlDataAdapter(SQLParam, DBConnSEC)
             TableNajdene = New DataTable
-            adpPrerus.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
-            adpPrerus.Fill(TableNajdene)
+            adpParam.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
+            adpParam.Fill(TableNajdene)
             If TableNajdene.Rows.Count > 0 AndAlso TableNajdene.Rows(0).Item("HodnotaParam") & "" = "1" Then
                 PlanCDpovolSEC = True
                 ZoznamPrichodPrerusSEC = ZoznamPrerusPrichod(DBConnSEC)
             End If
-            adpPrerus.Dispose()
+            adpParam.Dispose()
             TableNajdene = Nothing
         End If
 
@@ -234,18 +234,18 @@ Partial Public Class ZaltazoService
     Private Function ZoznamPrerusPrichod(ByRef DBConn As SqlClient.SqlConnection) As String
         Dim sZoznam As String = ""
 
-        Dim cmdSystem As SqlClient.SqlCommand
-        Dim adpSystem As SqlClient.SqlDataAdapter
+        Dim cmdPrerus As SqlClient.SqlCommand
+        Dim adpPrerus As SqlClient.SqlDataAdapter
         Dim TableNajdene As DataTable
 
-        Dim SqlSystem As String = "SELECT * FROM dsPrerusenie WHERE" & _
+        Dim SqlPrerus As String = "SELECT * FROM dsPrerusenie WHERE" & _
                                      " PrichodAN=1 "
 
-        cmdSystem = New SqlClient.SqlCommand(SqlSystem, DBConn)
-        adpSystem = New SqlClient.SqlDataAdapter(SqlSystem, DBConn)
+        cmdPrerus = New SqlClient.SqlCommand(SqlPrerus, DBConn)
+        adpPrerus = New SqlClient.SqlDataAdapter(SqlPrerus, DBConn)
         TableNajdene = New DataTable
-        adpSystem.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
-        adpSystem.Fill(TableNajdene)
+        adpPrerus.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
+        adpPrerus.Fill(TableNajdene)
         If TableNajdene.Rows.Count > 0 Then
             For Each rwPre As System.Data.DataRow In TableNajdene.Rows
                 If sZoznam = "" Then
@@ -257,8 +257,8 @@ Partial Public Class ZaltazoService
                 sZoznam = sZoznam & rwPre("KodPrerus") & "|*|"
             Next rwPre
         End If
-        adpSystem.Dispose()
-        adpSystem = Nothing
+        adpPrerus.Dispose()
+        adpPrerus = Nothing
 
         Return sZoznam
 
