@@ -303,10 +303,10 @@ Partial Public Class frmMain
         TableSVYDO.Columns.Add("Adresa", GetType(String))
 
         Dim cn As System.Data.SqlClient.SqlConnection
-        Dim cnMS As System.Data.SqlClient.SqlConnection
+        Dim cnSEC As System.Data.SqlClient.SqlConnection
         ' And, not AndAlso: both connections are opened even if the first fails. The export stops
         ' when either one fails.
-        If DBConnectionOPEN(Me, cn, eTypConn.PRIMARY, False, False, "") And DBConnectionOPEN(Me, cnMS, eTypConn.SECONDARY, False, False, "") Then
+        If DBConnectionOPEN(Me, cn, eTypConn.PRIMARY, False, False, "") And DBConnectionOPEN(Me, cnSEC, eTypConn.SECONDARY, False, False, "") Then
         Else
             ZapisDoProtokolSuboru("Export údajov z aplikácii MASMAN a SVYDO prerušený - pri načítaní zoznamu zamestnancov z databázy došlo k chybe.", "", False)
             Exit Sub
@@ -332,11 +332,11 @@ Partial Public Class frmMain
         daZam.Fill(TableZam)
         daZam.Dispose()
 
-        If Not cnMS Is Nothing Then
+        If Not cnSEC Is Nothing Then
             ' The same card query runs on the second database and Fill appends into TableZam, so
             ' cards known in either database are accepted. When a card appears twice, the first
             ' row found decides OsCislo.
-            daZam = New System.Data.SqlClient.SqlDataAdapter(SQLstr, cnMS)
+            daZam = New System.Data.SqlClient.SqlDataAdapter(SQLstr, cnSEC)
             daZam.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
             daZam.Fill(TableZam)
             daZam.Dispose()

@@ -91,7 +91,7 @@ Public Class frmOSVolneJedlo
 
     Private Sub cmdOK_Click(sender As Object, e As EventArgs) Handles cmdOK.Click
         Dim strSQL As String
-        Dim sSem As String = ""
+        Dim ErrDBConn As String = ""
 
         ' Each check shows its warning in lblInfo and leaves the dialog open, so staff can fix
         ' the entry.
@@ -123,7 +123,7 @@ Public Class frmOSVolneJedlo
 
         ' If the connection does not open, nothing is saved and DialogResult is not set, so the
         ' dialog stays open.
-        If DBConnectionOPEN(Me, sqlConnMain, eTypConn.PRIMARY, False, False, sSem) Then
+        If DBConnectionOPEN(Me, sqlConnMain, eTypConn.PRIMARY, False, False, ErrDBConn) Then
             Try
                 ' Add mode makes a new meal for today. Edit mode only changes the portion count in
                 ' osVolneJedlo.

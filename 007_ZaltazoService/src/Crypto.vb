@@ -226,10 +226,10 @@ Public Class Crypto
         Dim cryptoXForm As ICryptoTransform
         Dim memStream As MemoryStream
         Dim cryptoStream As CryptoStream
-        Dim uftStream As UTF8Encoding
+        Dim utf8 As UTF8Encoding
         Dim inputBytes() As Byte
 
-        uftStream = New UTF8Encoding
+        utf8 = New UTF8Encoding
         provider = New TripleDESCryptoServiceProvider
         cryptoXForm = provider.CreateDecryptor(mkey, mIV)
         'memmory stream used for decryption
@@ -246,7 +246,7 @@ Public Class Crypto
         cryptoStream.Close()
         memStream.Close()
         provider.Clear()
-        Decrypt = uftStream.GetString(inputBytes)
+        Decrypt = utf8.GetString(inputBytes)
     End Function
 
     Public Sub New()

@@ -657,7 +657,7 @@ Partial Public Class ZaltazoService
     ''' <summary>
     ''' Priprav riadok o rozsahu 32 cislic pre SALDO.DAT
     ''' </summary>
-    ''' <param name="dr">Zázman Platnakarta alebo "Nothing"</param>
+    ''' <param name="dr">Záznam Platnakarta alebo "Nothing"</param>
     ''' <param name="FormatSaldoDat">Formát definici prenosu položiek z tabulky Formát posielaných záznamov</param>
     ''' <returns>string riadok</returns>
     ''' <remarks></remarks>
