@@ -437,7 +437,7 @@ Partial Public Class ZaltazoService
         Dim mChybaMsg As String = ""
         Dim mChybaPom As String = ""
         Dim mRetCode As Integer = 0
-        Dim dbconnstrTemp As SqlConnection
+        Dim DbConnPosledne As SqlConnection
         Try
             dtZam = New DataTable
 
@@ -452,7 +452,7 @@ Partial Public Class ZaltazoService
             End If
 
             Dim mSQLDaP = New SqlDataAdapter(mSQLstr, DBConnPRI)
-            dbconnstrTemp = DBConnPRI
+            DbConnPosledne = DBConnPRI
             mSQLDaP.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
             mSQLDaP.SelectCommand.Parameters.AddWithValue("@Hodnota", mHodnota)
             mSQLDaP.Fill(dtZam)
@@ -466,7 +466,7 @@ Partial Public Class ZaltazoService
             Next
 
             If DBConnSEC IsNot Nothing Then
-                dbconnstrTemp = DBConnSEC
+                DbConnPosledne = DBConnSEC
                 Dim mSQLDaS = New SqlDataAdapter(mSQLstr, DBConnSEC)
                 mSQLDaS.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout
                 mSQLDaS.SelectCommand.Parameters.AddWithValue("@Hodnota", mHodnota)
@@ -486,12 +486,12 @@ Partial Public Class ZaltazoService
         End Try
 
         If mChybaMsg <> "" Then
-            ' dbconnstrTemp holds the connection tried last. A missing or closed one returns -3,
+            ' DbConnPosledne holds the connection tried last. A missing or closed one returns -3,
             ' which stops the whole file. Any other lookup error returns -2, and the caller logs
             ' only that line.
-            If dbconnstrTemp Is Nothing Then
+            If DbConnPosledne Is Nothing Then
                 Return -3
-            ElseIf (dbconnstrTemp.State <> ConnectionState.Open) Then
+            ElseIf (DbConnPosledne.State <> ConnectionState.Open) Then
                 Return -3
             Else
                 Dim ChybaMsg As String
