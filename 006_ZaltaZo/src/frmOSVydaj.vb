@@ -1275,12 +1275,12 @@ Public Class frmOSVydaj
     ''' </summary>
     Private Function NacitanieRepTimeprox(ByVal SuborREP As String, ByVal ZExtSuboru As Boolean,
                                           ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection) As Integer
-        Dim CisloRow As Integer
+        Dim vysledok As Integer
         Dim mDat As DateTime
 
         Dim myStreamReader As System.IO.StreamReader
 
-        CisloRow = 0
+        vysledok = 0
         Dim pocetzaznamov As Integer
         pocetzaznamov = 0
 
@@ -1347,7 +1347,7 @@ Public Class frmOSVydaj
                                     ElseIf mVysledok = -3 Then
                                         'vynimocne ak chyba s connection, a nevie zapisat ani do DB chybneho zapisu, tak sa vrati k chybe aj cely prenos
 
-                                        CisloRow = -3
+                                        vysledok = -3
                                         Exit While
                                     End If
 
@@ -1367,7 +1367,7 @@ Public Class frmOSVydaj
                     ZapisDoProtokolSuboru("#err(nrt1v)# " & mChybovaHlaska)
 
 
-                    CisloRow = -2
+                    vysledok = -2
 
                 Finally
                     If myStreamReader IsNot Nothing Then
@@ -1380,7 +1380,7 @@ Public Class frmOSVydaj
 
             If ZExtSuboru = False Then
 
-                If CisloRow = 0 And System.IO.File.Exists(SuborREP) Then
+                If vysledok = 0 And System.IO.File.Exists(SuborREP) Then
                     Try
                         ' Kill fails on read-only files, so the attribute is cleared first. A file
                         ' that is already gone counts as deleted.
@@ -1406,7 +1406,7 @@ Public Class frmOSVydaj
 
         End If
 
-        Return CisloRow
+        Return vysledok
     End Function
 
     ''' <summary>
@@ -1504,7 +1504,7 @@ Public Class frmOSVydaj
 
         Dim mSoubor As Boolean
         Dim PocetCmdBezErrSuboru As Integer
-        Dim mADRESAR As String
+        Dim mSuborREP As String
 
         Dim mFileName As String
 
@@ -1515,14 +1515,14 @@ Public Class frmOSVydaj
 
 
             mFileName = "citaj.cmd"
-            mADRESAR = VratDirFile(eTypTerminalu.eMaster,
+            mSuborREP = VratDirFile(eTypTerminalu.eMaster,
                                    "trans.rep", "",
                                          "", "", "")
 
         Else
             mFileName = "trans.cmd"
 
-            mADRESAR = VratDirFile(eTypTerminalu.eTimeprox,
+            mSuborREP = VratDirFile(eTypTerminalu.eTimeprox,
                                    "trans.rep", "",
                                          "", "", "")
 
@@ -1532,22 +1532,22 @@ Public Class frmOSVydaj
         ' moved aside to "<name>tmpIC.rep" in the same folder, or appended to it if that file
         ' exists, so trans.rep becomes transtmpIC.rep. Otherwise it stays, and mSoubor makes the
         ' backup mark the block with separator lines.
-        If File.Exists(mADRESAR) Then
-            ZapisDoProtokolSuboru("DB1X - súbor '" & mADRESAR & "' nebol po predchádzajúcom prenose odstránený.")
+        If File.Exists(mSuborREP) Then
+            ZapisDoProtokolSuboru("DB1X - súbor '" & mSuborREP & "' nebol po predchádzajúcom prenose odstránený.")
 
 
             If gParamXMLConfig.UseInternalClock = "1" Then
-                Dim mADRESARFILETMP As String
-                mADRESARFILETMP = Path.GetDirectoryName(mADRESAR) & "\" & Path.GetFileNameWithoutExtension(mADRESAR) & "tmpIC.rep"
-                If File.Exists(mADRESARFILETMP) Then
+                Dim mSuborREPTmp As String
+                mSuborREPTmp = Path.GetDirectoryName(mSuborREP) & "\" & Path.GetFileNameWithoutExtension(mSuborREP) & "tmpIC.rep"
+                If File.Exists(mSuborREPTmp) Then
                     Dim myStreamWriterTMP As StreamWriter
                     Dim myStreamReaderTMP As StreamReader
                     Dim myInputStringTMP As String
 
                     Try
-                        myStreamWriterTMP = New StreamWriter(mADRESARFILETMP, True)
+                        myStreamWriterTMP = New StreamWriter(mSuborREPTmp, True)
 
-                        myStreamReaderTMP = New StreamReader(mADRESAR)
+                        myStreamReaderTMP = New StreamReader(mSuborREP)
                         While myStreamReaderTMP.Peek >= 0
                             myInputStringTMP = myStreamReaderTMP.ReadLine()
                             myStreamWriterTMP.WriteLine(myInputStringTMP)
@@ -1555,7 +1555,7 @@ Public Class frmOSVydaj
 
                         myStreamReaderTMP.Close()
                         myStreamWriterTMP.Close()
-                        File.Delete(mADRESAR)
+                        File.Delete(mSuborREP)
 
                     Catch ex As Exception
                         ZapisDoProtokolSuboru("#err(db1xA)# " & ex.Message)
@@ -1572,7 +1572,7 @@ Public Class frmOSVydaj
                         End If
                     End Try
                 Else
-                    File.Move(mADRESAR, mADRESARFILETMP)
+                    File.Move(mSuborREP, mSuborREPTmp)
 
                 End If
             End If
@@ -1592,14 +1592,14 @@ Public Class frmOSVydaj
             Return VysledokFantomStav
         End If
 
-        If File.Exists(mADRESAR) Then
-            Dim mAA As Integer = 0
+        If File.Exists(mSuborREP) Then
+            Dim mOddelovac As Integer = 0
             If mSoubor Then
-                mAA = 1
+                mOddelovac = 1
             End If
 
-            Dim CisloRow As Boolean = ZalohaPreruseni(TypTerminalu, mADRESAR, mAA)
-            If Not CisloRow Then
+            Dim bZalohaOK As Boolean = ZalohaPreruseni(TypTerminalu, mSuborREP, mOddelovac)
+            If Not bZalohaOK Then
                 Return eVysledok.chybaIna
             End If
 
