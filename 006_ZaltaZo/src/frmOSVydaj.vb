@@ -1024,23 +1024,23 @@ Public Class frmOSVydaj
             Else
 
 
-                Dim mExtRowTerminal As String
-                Dim mTerminal As String
-                Dim mRstr As String
+                Dim mExtSubor As String
+                Dim mNazovSuboru As String
+                Dim mClockTerm As String
 
-                mTerminal = "trans.rep"
-                mRstr = ""
-                mExtRowTerminal = ""
+                mNazovSuboru = "trans.rep"
+                mClockTerm = ""
+                mExtSubor = ""
 
-                Dim mAA1 As String
-                Dim mAA2 As String
+                Dim mSuborSIndexom As String
+                Dim mAdresarSuboru As String
 
-                mAA1 = ""
-                mAA2 = ""
+                mSuborSIndexom = ""
+                mAdresarSuboru = ""
 
-                mExtRowTerminal = VratDirFile(eTypTerminalu.eTimeprox, mTerminal, mRstr, mExtRowTerminal, mAA1, mAA2)
+                mExtSubor = VratDirFile(eTypTerminalu.eTimeprox, mNazovSuboru, mClockTerm, mExtSubor, mSuborSIndexom, mAdresarSuboru)
 
-                mCountSpoluFilesT = PrenosUdajovDownload(eTypTerminaluTM.eTimeprox, False, mExtRowTerminal, "", DBConnPRI, Nothing)
+                mCountSpoluFilesT = PrenosUdajovDownload(eTypTerminaluTM.eTimeprox, False, mExtSubor, "", DBConnPRI, Nothing)
 
             End If
 
@@ -1200,22 +1200,22 @@ Public Class frmOSVydaj
                 Return eVysledok.vPoriadku
             End If
 
-            Dim mExtRowTerminal As String
-            Dim mTerminal As String
-            Dim mRstr As String
+            Dim mExtSubor As String
+            Dim mNazovSuboru As String
+            Dim mClockTerm As String
 
             If TypTerminalu = eTypTerminaluTM.eMaster Then
-                mTerminal = "trans.rep"
-                mRstr = ""
-                mExtRowTerminal = ""
-                VratDirFile(eTypTerminalu.eMaster, mTerminal, mRstr,
-                                         mExtRowTerminal, "", "")
+                mNazovSuboru = "trans.rep"
+                mClockTerm = ""
+                mExtSubor = ""
+                VratDirFile(eTypTerminalu.eMaster, mNazovSuboru, mClockTerm,
+                                         mExtSubor, "", "")
             Else
-                mTerminal = "trans.rep"
-                mRstr = ""
-                mExtRowTerminal = ""
-                VratDirFile(eTypTerminalu.eTimeprox, mTerminal, mRstr,
-                                         mExtRowTerminal, "", "")
+                mNazovSuboru = "trans.rep"
+                mClockTerm = ""
+                mExtSubor = ""
+                VratDirFile(eTypTerminalu.eTimeprox, mNazovSuboru, mClockTerm,
+                                         mExtSubor, "", "")
             End If
 
 
@@ -1440,8 +1440,8 @@ Public Class frmOSVydaj
                                           ByVal IndexCmdSuboru As String, ByVal mMailTablePrer As DataTable,
                                           ByRef DBConnPRI As SqlConnection, ByRef DBConnSEC As SqlConnection) As eVysledok
 
-        Dim mExtRowTerminal As String
-        Dim mTerminal As String
+        Dim mSuborREP As String
+        Dim mNazovSuboru As String
 
         Dim mStatusFANTOM As eVysledok
 
@@ -1464,12 +1464,12 @@ Public Class frmOSVydaj
 
 
         If TypTerminalu = eTypTerminaluTM.eMaster Then
-            mTerminal = "trans.rep"
-            mExtRowTerminal = VratDirFile(eTypTerminalu.eMaster, mTerminal, "",
+            mNazovSuboru = "trans.rep"
+            mSuborREP = VratDirFile(eTypTerminalu.eMaster, mNazovSuboru, "",
                                          "", mResultCmd, mResultErr)
         Else
-            mTerminal = "trans.rep"
-            mExtRowTerminal = VratDirFile(eTypTerminalu.eTimeprox, mTerminal, "",
+            mNazovSuboru = "trans.rep"
+            mSuborREP = VratDirFile(eTypTerminalu.eTimeprox, mNazovSuboru, "",
                                          "", mResultErr, mResultCmd)
         End If
 
@@ -1481,7 +1481,7 @@ Public Class frmOSVydaj
 
             ' Only non-Master logs are imported here; a Master download is only backed up.
             If TypTerminalu <> eTypTerminaluTM.eMaster Then
-                mPocetEvidovanychReplikacii_T = NacitanieRepTimeprox(mExtRowTerminal, False, DBConnPRI, DBConnSEC)
+                mPocetEvidovanychReplikacii_T = NacitanieRepTimeprox(mSuborREP, False, DBConnPRI, DBConnSEC)
             End If
 
 
