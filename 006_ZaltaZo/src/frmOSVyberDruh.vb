@@ -24,8 +24,8 @@ Public Class frmOSVyberDruh
                 Dim panelHeight As Integer
                 Dim CurrPos As Integer
                 Dim k As Integer
-                Dim ncen As Integer
-                Dim ncec As Integer
+                Dim sirkaDlazdice As Integer
+                Dim medzera As Integer
                 Dim newControl As ucVyberDruh
 
                 pnlArea.Controls.Clear()
@@ -47,23 +47,23 @@ Public Class frmOSVyberDruh
 
                 pnlArea.Height = Screen.PrimaryScreen.WorkingArea.Height - 80
                 row = DT.Rows.Count
-                ncec = 100
+                medzera = 100
                 panelHeight = Screen.PrimaryScreen.WorkingArea.Height
                 panelWidth = Screen.PrimaryScreen.WorkingArea.Width
                 ' Tile width leaves a 100 px gap before each tile and after the last one. For
                 ' example, a 1280 px wide screen with 3 meal types gives (1280 - 400) \ 3 = 293.
                 ' With no rows the width is computed as for one row, so the "ALL" tile is still
                 ' shown.
-                ncen = (panelWidth - ((row + 1) * ncec)) \ Math.Max(row, 1)
+                sirkaDlazdice = (panelWidth - ((row + 1) * medzera)) \ Math.Max(row, 1)
                 ' Tile height is half the working area minus 200. For example, 1024 px gives 312.
                 k = (panelHeight \ 2) - 200
                 CurrPos = 0
                 For Each DR In DT.Rows
                     newControl = New ucVyberDruh
-                    newControl.Size = New System.Drawing.Size(ncen, k)
+                    newControl.Size = New System.Drawing.Size(sirkaDlazdice, k)
                     ' The left edge of tile i is i tile widths plus (i + 1) gaps. For example, i =
                     ' 1 with width 293 gives 293 + 200 = 493.
-                    newControl.Location = New System.Drawing.Point(ncen * CurrPos + (ncec * (CurrPos + 1)), 10)
+                    newControl.Location = New System.Drawing.Point(sirkaDlazdice * CurrPos + (medzera * (CurrPos + 1)), 10)
                     newControl.Name = "TextBox" & CurrPos
                     newControl.DruhStravyKod = DR("KodDruhStrava")
                     newControl.DruhStravyText = DR("NazovDruhStrava")
@@ -78,9 +78,9 @@ Public Class frmOSVyberDruh
                 Next
 
                 newControl = New ucVyberDruh
-                newControl.Size = New System.Drawing.Size(ncen, k)
+                newControl.Size = New System.Drawing.Size(sirkaDlazdice, k)
                 ' The "ALL" tile is centred horizontally, 50 px below the bottom of the first row.
-                newControl.Location = New System.Drawing.Point((panelWidth - ncen) \ 2, k + 10 + 50)
+                newControl.Location = New System.Drawing.Point((panelWidth - sirkaDlazdice) \ 2, k + 10 + 50)
                 newControl.Name = "TextBoxV"
                 newControl.DruhStravyKod = "ALL"
                 newControl.DruhStravyText = "Všetky jedlá pre daný deň"
