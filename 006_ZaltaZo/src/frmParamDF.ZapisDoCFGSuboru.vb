@@ -269,10 +269,10 @@ Partial Public Class frmParamDF
     End Sub
 
     Private Sub frmParamDF_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load
-        Dim tapp As Resources.ResourceManager
+        Dim resources As Resources.ResourceManager
         ' The icon is taken from frmMain's resources so both forms show the same icon.
-        tapp = New Resources.ResourceManager(GetType(frmMain))
-        Me.Icon = CType(tapp.GetObject("$this.Icon"), System.Drawing.Icon)
+        resources = New Resources.ResourceManager(GetType(frmMain))
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
     End Sub
 
     Private Sub opUploadMan_CheckedChanged(sender As System.Object, e As System.EventArgs) Handles opUploadMan.CheckedChanged
