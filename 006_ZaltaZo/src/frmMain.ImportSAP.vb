@@ -39,7 +39,7 @@ Partial Public Class frmMain
 
 #End Region
 
-#Region " Import Import SAP "
+#Region " Import SAP "
 
     ''' <summary>
     ''' Reads a comma-separated export in code page 1250 and writes dsVstup entries. Bad rows only

@@ -302,7 +302,7 @@ Partial Public Class frmMain
     End Function
 #End Region
 
-#Region "################ PRENOS ♥ UPLOAD ########################"
+#Region "################ PRENOS UPLOAD ########################"
 
 
     ''' <summary>
