@@ -35,8 +35,8 @@ Public Class CParam
     Private mN2Backup As String
     Private mN2ImpEmpl As String
 
-    Private mMSOn As String 'MAsterSMS
-    Private mMSOnDZ As String 'MAsterSMS
+    Private mMSOn As String 'Masman
+    Private mMSOnDZ As String 'Masman
     Private mMSTime As String
     Private mMSDir As String
     Private mMSExp As String
