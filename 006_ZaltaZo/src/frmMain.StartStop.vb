@@ -42,7 +42,7 @@ Partial Public Class frmMain
         '3-CamExeFile je rovny "" a nie je IP kamerovy system - nenainstalovany
         '4 - nainstalovany IP kamerovy system
         '-1-chyba
-        Dim mPrename() As Process
+        Dim mProcesy() As Process
         Dim mKamSys As Integer
 
         mKamSys = 0
@@ -53,8 +53,8 @@ Partial Public Class frmMain
                 Try
                     ' The process name is matched without the .exe extension. Any running instance
                     ' counts as started.
-                    mPrename = System.Diagnostics.Process.GetProcessesByName("TIMEWATCH")
-                    If mPrename.Length > 0 Then
+                    mProcesy = System.Diagnostics.Process.GetProcessesByName("TIMEWATCH")
+                    If mProcesy.Length > 0 Then
                         mKamSys = 1 'spusteny
                     End If
                 Catch ex As Exception
@@ -118,15 +118,15 @@ Partial Public Class frmMain
         '1-spusteny
         '2-NoCheckStart
         '-1-chyba
-        Dim mPrename() As Process
+        Dim mProcesy() As Process
         Dim mResult As Integer
 
         mResult = 0
         ' NoCheckStart "1" skips the process lookup and returns 2.
         If Main.gParamXMLConfig.NoCheckStart <> "1" Then
             Try
-                mPrename = System.Diagnostics.Process.GetProcessesByName("ZBERPF")
-                If mPrename.Length > 0 Then
+                mProcesy = System.Diagnostics.Process.GetProcessesByName("ZBERPF")
+                If mProcesy.Length > 0 Then
                     mResult = 1 'spusteny
                 End If
             Catch ex As Exception
