@@ -174,13 +174,13 @@ Partial Public Class ZaltazoService
         Dim c As DateTime
         c = DateTime.Now
 
-        Dim aktY, aktH As Integer
-        aktY = c.Minute
-        aktH = c.Hour
+        Dim aktMinuta, aktHodina As Integer
+        aktMinuta = c.Minute
+        aktHodina = c.Hour
         Try
             If gParamXMLConfig.UploadTime <> "" Then
                 If KontrolaCasu(gParamXMLConfig.UploadTime, iCas, iMinuty) = True Then
-                    If aktY = iMinuty And aktH = iCas Then
+                    If aktMinuta = iMinuty And aktHodina = iCas Then
                         ' A one-second timer matches the same minute up to 60 times. This flag
                         ' makes the request fire once per matching minute.
                         If mBolUploadVcase = False Then
@@ -196,7 +196,7 @@ Partial Public Class ZaltazoService
             End If
             If gParamXMLConfig.ContCD <> "" Then
                 If KontrolaCasu(gParamXMLConfig.ContCD, iCas, iMinuty) = True Then
-                    If aktY = iMinuty And aktH = iCas Then
+                    If aktMinuta = iMinuty And aktHodina = iCas Then
                         If mBolCDVcase = False Then
                             mBolCDVcase = True
                             mVykonajCD = True
