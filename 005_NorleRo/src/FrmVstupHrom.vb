@@ -608,7 +608,7 @@ Public Class frmVstupHrom
         Dim strZam As String = Zam.OsCislo
         Dim Vstup As Vstup
         Dim query As String
-        Dim memtFreeSV As DataTable
+        Dim tabSviatky As DataTable
 
         If PrerusenieZapis Then
             pokracuj = False
@@ -625,7 +625,7 @@ Public Class frmVstupHrom
             Try
                 ciselSviatok.Init(dbConn, False, "", "", False)
                 ciselSviatok.LoadData(query)
-                memtFreeSV = ciselSviatok.cisDataTable
+                tabSviatky = ciselSviatok.cisDataTable
             Catch exc As CDSException
                 exc.InfoText = ""
                 CGlobalFrm.MessageException(exc)
@@ -681,10 +681,10 @@ Public Class frmVstupHrom
                 End If
                 'b) sviatky
                 If chkSviatok.Checked = False Then
-                    If memtFreeSV.Rows.Count > 0 Then
+                    If tabSviatky.Rows.Count > 0 Then
                         ' Only a single matching holiday row marks the day. Two rows for the same
                         ' date leave it treated as a normal day.
-                        If memtFreeSV.Select("DatumSV='" & Vstup.VstupDat & "'").Length = 1 Then
+                        If tabSviatky.Select("DatumSV='" & Vstup.VstupDat & "'").Length = 1 Then
                             'datum je sviatok - plnit len ak je zapnuta sobota a nedela a den je sobota alebo nedela
                             If chkSoNe.Checked Then
                                 If Vstup.VstupDat.DayOfWeek = DayOfWeek.Sunday Or Vstup.VstupDat.DayOfWeek = DayOfWeek.Saturday Then

@@ -159,20 +159,20 @@ Public Class frmZamestnanciImportEmul
         Next
 
         stlpec = 1
-        Dim drVzstmKrok As DataRow
+        Dim drRiadok As DataRow
 
         ' This whole pass runs before any database write, so one blank or over-long personal
         ' number stops the import with nothing written. The row number shown is stlpec + 1 to
         ' allow for the header row: the third data row has stlpec = 3 and is reported as row 4.
         For pos = 0 To PocetZaznamov - 1
-            drVzstmKrok = dtRadiaciaTabulka.Rows(pos)
+            drRiadok = dtRadiaciaTabulka.Rows(pos)
             prbPriebeh.Value = stlpec
 
             For ui = 0 To cPocetStlpcov - 1
                 If ui = 0 Then
                     ' Appending "" turns a DBNull cell into an empty string, so blank cells count
                     ' as empty instead of failing in Trim.
-                    If (Trim(drVzstmKrok.Item(KontrolovaneStlpce(ui)) & "") = "") Then
+                    If (Trim(drRiadok.Item(KontrolovaneStlpce(ui)) & "") = "") Then
                         CMsgText.MessageWDS("167", KontrolovaneStlpce(ui), CStr(stlpec + 1), "")
                         jeChyba = True
                         Exit For
@@ -190,7 +190,7 @@ Public Class frmZamestnanciImportEmul
                 If (ui = 0) Or (ui = 3) Then
                     ' In this loop only OSOBNE_CISLO gets a length limit, 15 characters after
                     ' trimming.
-                    If (Len(Trim(drVzstmKrok.Item(KontrolovaneStlpce(ui)) & ""))) > KMAxLen(ui) Then
+                    If (Len(Trim(drRiadok.Item(KontrolovaneStlpce(ui)) & ""))) > KMAxLen(ui) Then
                         CMsgText.MessageWDS("169", KontrolovaneStlpce(ui), CStr(stlpec + 1), "")
                         jeChyba = True
                         Exit For
@@ -217,12 +217,12 @@ Public Class frmZamestnanciImportEmul
         ' Rows are written one at a time. A lookup failure stops the remaining rows, but rows
         ' already updated stay updated.
         For pos = 0 To PocetZaznamov - 1
-            drVzstmKrok = dtRadiaciaTabulka.Rows(pos)
+            drRiadok = dtRadiaciaTabulka.Rows(pos)
             prbPriebeh.Value = pos + 1
 
             ' Single quotes are doubled so that a quote in a personal number cannot break the
             ' filter string.
-            mCisM.WhereString = "OsCislo ='" & Replace(Trim(drVzstmKrok.Item(KontrolovaneStlpce(0))), "'", "''") & "'"
+            mCisM.WhereString = "OsCislo ='" & Replace(Trim(drRiadok.Item(KontrolovaneStlpce(0))), "'", "''") & "'"
             Try
                 mCisM.LoadData()
                 mTableM = mCisM.cisDataTable
@@ -248,8 +248,8 @@ Public Class frmZamestnanciImportEmul
 
 
                 ' tu sa vyplnaju parametre do zamestnanec
-                mZamestnanec.OsCislo = Trim(drVzstmKrok.Item(KontrolovaneStlpce(0)))
-                mZamestnanec.ZaradenieObj.Emulator = Trim(drVzstmKrok.Item(KontrolovaneStlpce(1)) & "")
+                mZamestnanec.OsCislo = Trim(drRiadok.Item(KontrolovaneStlpce(0)))
+                mZamestnanec.ZaradenieObj.Emulator = Trim(drRiadok.Item(KontrolovaneStlpce(1)) & "")
 
                 Try
 

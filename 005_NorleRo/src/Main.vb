@@ -403,17 +403,17 @@ Module Main
                     GlobalLib.ZapisLogUzav(akt_dir, "10.00.04 sKontrolaLoginPwd TRUE")
                 End If
                 Dim errb As Boolean = False
-                Dim dsProgparam As CalriTro.ZamestnanecOp = New CalriTro.ZamestnanecOp
-                dsProgparam.TableName = "dsZamestnanec"
-                dsProgparam.Init(GlobalLib.DBConnection, False, "", "", False)
+                Dim prihlZamOp As CalriTro.ZamestnanecOp = New CalriTro.ZamestnanecOp
+                prihlZamOp.TableName = "dsZamestnanec"
+                prihlZamOp.Init(GlobalLib.DBConnection, False, "", "", False)
                 ' Apostrophes are doubled to escape them in the SQL literal, e.g. a'b becomes
                 ' a''b.
-                dsProgparam.WhereString = "Login='" & Replace(GlobalLib.Nastavenia.NastaveniaPrihlasZam.Login, "'", "''") & "'"
+                prihlZamOp.WhereString = "Login='" & Replace(GlobalLib.Nastavenia.NastaveniaPrihlasZam.Login, "'", "''") & "'"
                 If System.IO.Directory.Exists(adr) = True Then
                     GlobalLib.ZapisLogUzav(akt_dir, " Login=" & GlobalLib.Nastavenia.NastaveniaPrihlasZam.Login)
                 End If
                 Try
-                    dsProgparam.LoadData()
+                    prihlZamOp.LoadData()
                 Catch ex As CDSException
                     CGlobalFrm.MessageException(ex)
                     errb = True
@@ -430,7 +430,7 @@ Module Main
                 Dim bloz As Boolean = False
                 Dim prihlZam As New CalriTro.Zamestnanec
 
-                If dsProgparam.cisDataTable.Rows.Count = 0 Then
+                If prihlZamOp.cisDataTable.Rows.Count = 0 Then
                     '     login neexistuje
                     bloz = True
                     If System.IO.Directory.Exists(adr) = True Then GlobalLib.ZapisLogUzav(akt_dir, " Nenaslo login " & GlobalLib.Nastavenia.NastaveniaPrihlasZam.Login)
@@ -439,7 +439,7 @@ Module Main
                         ' If building the employee object fails, errb is set. The check still
                         ' runs, but the process exits at the errb test below before any login
                         ' message.
-                        prihlZam = dsProgparam.CreateCisObj(dsProgparam.cisDataTable.Rows(0))
+                        prihlZam = prihlZamOp.CreateCisObj(prihlZamOp.cisDataTable.Rows(0))
                     Catch ex As CDSException
                         CGlobalFrm.MessageException(ex)
                         errb = True
@@ -508,7 +508,7 @@ Module Main
                         End If
                     End If
                 End If
-                dsProgparam = Nothing
+                prihlZamOp = Nothing
                 prihlZam = Nothing
 
                 ' errb is tested before bloz, so a load or build error ends the run without

@@ -591,16 +591,16 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub MenuItem14_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem14.Click
-        Dim vFFFK2 As New frmDochZamIP2
-        vFFFK2.ObdobieOd = DateSerial(2008, 7, 1)
-        vFFFK2.ObdobieDo = DateSerial(2008, 7, 31)
-        vFFFK2.OsCislo = "106"
-        vFFFK2.CisloKartyInfoPanel = "010101"
+        Dim vFrm As New frmDochZamIP2
+        vFrm.ObdobieOd = DateSerial(2008, 7, 1)
+        vFrm.ObdobieDo = DateSerial(2008, 7, 31)
+        vFrm.OsCislo = "106"
+        vFrm.CisloKartyInfoPanel = "010101"
 
-        If vFFFK2.Init Then
-            vFFFK2.ShowDialog(Me)
+        If vFrm.Init Then
+            vFrm.ShowDialog(Me)
         End If
-        vFFFK2 = Nothing
+        vFrm = Nothing
 
     End Sub
 

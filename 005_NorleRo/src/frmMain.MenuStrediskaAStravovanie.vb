@@ -328,12 +328,12 @@ Partial Public Class frmMain
     End Sub
 
     Private Sub mnuDBUsers_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuDBUsers.Click
-        Dim frmDeets As New frmDBUsers
-        If frmDeets.Init() Then
+        Dim vFrm As New frmDBUsers
+        If vFrm.Init() Then
             ' Unlike the other screens, this one is a non-modal MDI child. The handler returns at
             ' once and the main window stays usable. Windows Forms only accepts MdiParent when
             ' this form is an MDI container.
-            frmDeets.MdiParent = Me : frmDeets.Show()
+            vFrm.MdiParent = Me : vFrm.Show()
         End If
     End Sub
 
@@ -503,10 +503,10 @@ Partial Public Class frmMain
         Try
             ' GetProcessesByName takes the name without the ".exe" extension. It matches any such
             ' process on the local computer, not only one started from this window.
-            Dim m3dSvydoProcess() As Process = Process.GetProcessesByName("ZberHIK")
+            Dim procesyZberHIK() As Process = Process.GetProcessesByName("ZberHIK")
 
             'ak existuje proces tak zrus opakovane spustenie
-            For Each proc As Process In m3dSvydoProcess
+            For Each proc As Process In procesyZberHIK
 
                 ' Any returned entry counts as running. The loop only looks at the first one.
                 If proc Is Nothing Then

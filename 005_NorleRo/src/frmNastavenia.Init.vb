@@ -34,21 +34,21 @@ Partial Public Class frmNastavenia
         Dim prerRow, prerRow2 As DataRow
 
         Dim pocetFontov As Integer = 0
-        Dim exideFont As Integer = 0
+        Dim indexFont As Integer = 0
 
         [Global].JazykovaVerzia(Me)
 
         ' Items are added in the same order as FontFamily.Families, so the running counter equals
         ' each name's combo index. The match ignores case. When the stored name is not installed,
-        ' exideFont stays 0 and the first family is selected.
+        ' indexFont stays 0 and the first family is selected.
         For Each ff As FontFamily In FontFamily.Families
             cboT1FontName.Items.Add(ff.Name)
             If ff.Name.ToUpper = GlobalLib.Nastavenia.NastaveniaTLZ1.T1FontNazov.ToUpper Then
-                exideFont = pocetFontov
+                indexFont = pocetFontov
             End If
             pocetFontov += 1
         Next ff
-        cboT1FontName.SelectedIndex = exideFont
+        cboT1FontName.SelectedIndex = indexFont
 
         lblZaltaZodi.Text = "Táto možnosť je určená pre tých odberateľov, ktorí si chcú prenášať zaznamenané prerušenia z terminálu manuálne, resp. nepotrebujú periodický prenos údajov v aplikácii ZaltaZo"
 

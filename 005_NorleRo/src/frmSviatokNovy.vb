@@ -63,11 +63,11 @@ Public Class frmSviatokNovy
 
     Private Sub frmSviatokNovy_OnPotvrdClick(ByRef pokracuj As Boolean) Handles Me.OnPotvrdClick
 
-        Dim aSelvelioRoka As CalriTro.SviatokOp
-        Dim aSelvelioRokaOld As CalriTro.SviatokOp
+        Dim aSviatkyRoka As CalriTro.SviatokOp
+        Dim aSviatkyRokaOld As CalriTro.SviatokOp
         Dim L As System.Data.DataTable
         Dim J As System.Data.DataTable
-        Dim samo As Boolean
+        Dim existuje As Boolean
         Dim sKriterium As String
         Dim sOrderBy As String
         Dim aRow As System.Data.DataRow
@@ -80,17 +80,17 @@ Public Class frmSviatokNovy
 
         '----------------------------------------------------------------
 
-        aSelvelioRokaOld = New CalriTro.SviatokOp
+        aSviatkyRokaOld = New CalriTro.SviatokOp
         L = New System.Data.DataTable
         ' The dates compare as 'YYYYMMDD' text, so the source year must be four digits. The Leave
         ' handler pads it with "0000".
         sKriterium = "DatumSv >='" & Me.txtPodla.tbText & "0101' AND DatumSv <='" & Me.txtPodla.tbText & "1231'"
         sOrderBy = "DatumSv ASC"
 
-        aSelvelioRokaOld.Init(Main.GlobalLib.DBConnection, False, sKriterium, sOrderBy, False)
+        aSviatkyRokaOld.Init(Main.GlobalLib.DBConnection, False, sKriterium, sOrderBy, False)
         Try
-            aSelvelioRokaOld.LoadData()
-            J = aSelvelioRokaOld.cisDataTable
+            aSviatkyRokaOld.LoadData()
+            J = aSviatkyRokaOld.cisDataTable
         Catch e
             CGlobalFrm.MessageException(e)
             Return
@@ -104,29 +104,29 @@ Public Class frmSviatokNovy
 
         nRozdielRokov = Me.txtPre.tbText - Me.txtPodla.tbText
 
-        aSelvelioRoka = New CalriTro.SviatokOp
-        aSelvelioRoka.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+        aSviatkyRoka = New CalriTro.SviatokOp
+        aSviatkyRoka.Init(Main.GlobalLib.DBConnection, False, "", "", False)
 
-        aSelvelioRoka.cisDataTable = L
+        aSviatkyRoka.cisDataTable = L
 
         For Each aRow In J.Rows
 
             objSviatok = New CalriTro.Sviatok
-            objSviatok = aSelvelioRokaOld.CreateCisObj(aRow)
-            samo = False
+            objSviatok = aSviatkyRokaOld.CreateCisObj(aRow)
+            existuje = False
             ' The lookup uses the same year shift as the new record below. DateAdd moves 29
             ' February to 28 February in a non-leap year, e.g. 2024-02-29 plus 1 year gives
             ' 2025-02-28.
-            aSelvelioRoka.WhereString = "DatumSv ='" & CalriTro.CGlobalLibrary.MakeSQLDateFormat(DateAdd(DateInterval.Year, nRozdielRokov, objSviatok.DatumSv)) & "'"
+            aSviatkyRoka.WhereString = "DatumSv ='" & CalriTro.CGlobalLibrary.MakeSQLDateFormat(DateAdd(DateInterval.Year, nRozdielRokov, objSviatok.DatumSv)) & "'"
 
             Try
-                aSelvelioRoka.Refresh("")
+                aSviatkyRoka.Refresh("")
                 ' A holiday already on the target date is updated rather than inserted a second
                 ' time.
-                If aSelvelioRoka.cisDataTable.Rows.Count = 0 Then
-                    samo = False
+                If aSviatkyRoka.cisDataTable.Rows.Count = 0 Then
+                    existuje = False
                 Else
-                    samo = True
+                    existuje = True
                 End If
             Catch e
                 CGlobalFrm.MessageException(e)
@@ -143,10 +143,10 @@ Public Class frmSviatokNovy
             objSviatokNew.DatumSv = DateAdd(DateInterval.Year, nRozdielRokov, objSviatok.DatumSv)
             objSviatokNew.NazovSv = objSviatok.NazovSv
 
-            If samo Then
-                aSelvelioRoka.UpdateRecord(objSviatokNew, objSviatokNew)
+            If existuje Then
+                aSviatkyRoka.UpdateRecord(objSviatokNew, objSviatokNew)
             Else
-                aSelvelioRoka.InsertRecord(objSviatokNew)
+                aSviatkyRoka.InsertRecord(objSviatokNew)
             End If
 
             objSviatokNew = Nothing
@@ -154,7 +154,7 @@ Public Class frmSviatokNovy
 
         Next
 
-        aSelvelioRokaOld = Nothing
+        aSviatkyRokaOld = Nothing
 
         CMsgText.MessageWDS("104", "", "", "")
         Me.DialogResult = DialogResult.OK

@@ -439,27 +439,27 @@ Public Class frmVstupElZiadostiSchvalovanie
             End If
             whOdpoved = whOdpoved & "'0'"
         End If
-        Dim Beznevyb As String
-        Beznevyb = ""
+        Dim whereStav As String
+        whereStav = ""
         If whOdpoved <> "" Then
-            Beznevyb = "d.TypOdpoved IN (" & whOdpoved & ")"
+            whereStav = "d.TypOdpoved IN (" & whOdpoved & ")"
         End If
         If nevybav <> "" Then
-            If Beznevyb <> "" Then
-                Beznevyb = "(" & Beznevyb & " OR " & nevybav & ")"
+            If whereStav <> "" Then
+                whereStav = "(" & whereStav & " OR " & nevybav & ")"
             Else
-                Beznevyb = nevybav
+                whereStav = nevybav
             End If
         End If
 
         ' When no earlier condition exists the status clause stands alone, and it may itself be
         ' empty.
         If WhereFrm <> "" Then
-            If Beznevyb <> "" Then
-                WhereFrm = WhereFrm & " AND " & Beznevyb
+            If whereStav <> "" Then
+                WhereFrm = WhereFrm & " AND " & whereStav
             End If
         Else
-            WhereFrm = Beznevyb
+            WhereFrm = whereStav
         End If
 
     End Function

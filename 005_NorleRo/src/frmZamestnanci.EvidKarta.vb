@@ -439,17 +439,17 @@ Partial Public Class frmZamestnanci
       Dim sfile As String
       sfile = fd.FileName
 
-      Dim cosetZam As New ZamIneZalCisOp
+      Dim zalCisOp As New ZamIneZalCisOp
       Dim W As String
       W = ""
-      cosetZam.Init(GlobalLib.DBConnection, False, W, "ZamIneZalPor ASC")
-      cosetZam.LoadData()
+      zalCisOp.Init(GlobalLib.DBConnection, False, W, "ZamIneZalPor ASC")
+      zalCisOp.LoadData()
 
-      Dim rowSpaceTableZam As DataRow
-      For Each rowSpaceTableZam In cosetZam.cisDataTable.Rows
+      Dim rowZal As DataRow
+      For Each rowZal In zalCisOp.cisDataTable.Rows
         ' Option Compare Text makes this comparison case-insensitive, so sections coded "OU" in
         ' any letter case are left out of the export.
-        If rowSpaceTableZam("ZamIneZalKod") <> "OU" Then
+        If rowZal("ZamIneZalKod") <> "OU" Then
           Dim cos As CBaseClass
 
           cos = New CBaseClass
@@ -462,7 +462,7 @@ Partial Public Class frmZamestnanci
           Dim dtp As DataTable
           ' Sections not laid out in rows are exported as a plain list of grid records, one line
           ' per record, ordered by personal number.
-          If rowSpaceTableZam("ZamIneZalRiadok") = False Then
+          If rowZal("ZamIneZalRiadok") = False Then
             SQL = "Select dsZamIneGri.ZamIneGriID,dsZamIneGri.OsCislo," _
                   & "dsZamIneGri.ZamIneGriKod, dsZamIneGriCis.ZamIneGriText, " _
                   & " dsZamIneGri.ZamIneGriObd,dsZamIneGri.ZamIneGriHodnota1,dsZamIneGri.ZamIneGriHodnota2, " _
@@ -470,17 +470,17 @@ Partial Public Class frmZamestnanci
                   & " dsZamIneGri.ZamIneGriEvidDC,dsZamIneGri.ZamIneGriDatumPoradie,dsZamIneGri.ZamIneGriFileName, " _
                   & " '' as STAV from dsZamIneGri " _
                   & " left join dsZamIneGriCis on (dsZamIneGri.ZamIneGriKod = dsZamIneGriCis.ZamIneGriKod) " _
-                  & " where dsZamIneGriCis.ZamIneZalKod='" & Replace(rowSpaceTableZam("ZamIneZalKod") & "", "'", "''") & "' " _
+                  & " where dsZamIneGriCis.ZamIneZalKod='" & Replace(rowZal("ZamIneZalKod") & "", "'", "''") & "' " _
                   & " order by OsCislo"
             cos.LoadData(SQL)
 
 
             tblEvid = cos.cisDataTable
           Else
-            Dim Ossss As String
-            Ossss = ""
+            Dim whereOsCislo As String
+            whereOsCislo = ""
             If ZoznamOsCislo <> "" Then
-              Ossss = "(" & ZoznamOsCislo & "') AND "
+              whereOsCislo = "(" & ZoznamOsCislo & "') AND "
             End If
 
             Dim tblgris As CBaseClass
@@ -489,7 +489,7 @@ Partial Public Class frmZamestnanci
 
             tblgris.Init(GlobalLib.DBConnection)
 
-            tblgris.WhereString = "ZamIneZalKod='" & Replace(rowSpaceTableZam("ZamIneZalKod") & "", "'", "''") & "'"
+            tblgris.WhereString = "ZamIneZalKod='" & Replace(rowZal("ZamIneZalKod") & "", "'", "''") & "'"
             tblgris.OrderString = "dsZamIneGriCis.ZamIneZalKod ASC , dsZamIneGriCis.ZamIneGriPor ASC"
             tblgris.LoadData()
             tgris = tblgris.cisDataTable
@@ -505,13 +505,13 @@ Partial Public Class frmZamestnanci
             ' A, A#####, B, B#####.
             Dim kod(tgris.Rows.Count + 1), tex(tgris.Rows.Count + 1) As String
             Dim rc As DataRow
-            Dim krsu As Integer = 0
+            Dim iKod As Integer = 0
             For Each rc In tgris.Rows
               tblEvid.Columns.Add(rc("ZamIneGriKod"), GetType(String))
               tblEvid.Columns.Add(rc("ZamIneGriKod") & "#####", GetType(String))
-              kod(krsu) = rc("ZamIneGriKod")
-              tex(krsu) = rc("ZamIneGriText")
-              krsu = krsu + 1
+              kod(iKod) = rc("ZamIneGriKod")
+              tex(iKod) = rc("ZamIneGriText")
+              iKod = iKod + 1
             Next
 
 
@@ -522,7 +522,7 @@ Partial Public Class frmZamestnanci
                   & " (select min(ZamIneGriDatumPoradie) from dsZamIneGri AA where dsZamIneGri.ZamIneGriObd = AA.ZamIneGriObd) as POR  " _
                   & " from dsZamIneGri " _
                   & " left join dsZamIneGriCis on (dsZamIneGri.ZamIneGriKod = dsZamIneGriCis.ZamIneGriKod) " _
-                  & " where " & Ossss & " dsZamIneGriCis.ZamIneZalKod='" & Replace(rowSpaceTableZam("ZamIneZalKod") & "", "'", "''") & "' " _
+                  & " where " & whereOsCislo & " dsZamIneGriCis.ZamIneZalKod='" & Replace(rowZal("ZamIneZalKod") & "", "'", "''") & "' " _
                   & " order by POR "
             cos.LoadData(SQL)
             tblgriidPoradie = cos.cisDataTable
@@ -535,7 +535,7 @@ Partial Public Class frmZamestnanci
             SQL = "Select dsZamIneGri.* from dsZamIneGri " _
                   & " left join dsZamIneGriCis on (dsZamIneGri.ZamIneGriKod = dsZamIneGriCis.ZamIneGriKod) " _
                   & " left join dsZamIneZalCis on (dsZamIneZalCis.ZamIneZalKod = dsZamIneGriCis.ZamIneZalKod) " _
-                  & " where " & Ossss & " dsZamIneGriCis.ZamIneZalKod='" & Replace(rowSpaceTableZam("ZamIneZalKod") & "", "'", "''") & "' "
+                  & " where " & whereOsCislo & " dsZamIneGriCis.ZamIneZalKod='" & Replace(rowZal("ZamIneZalKod") & "", "'", "''") & "' "
             cos.LoadData(SQL)
 
             dtp = cos.cisDataTable
@@ -566,7 +566,7 @@ Partial Public Class frmZamestnanci
           ' Every section goes into the same workbook object XL, one sheet per section named by
           ' its ZamIneZalKod. If XL comes back Nothing, the whole export stops and the remaining
           ' sections are not written.
-          CGlobalFrm.ExportTableToXLSmulti(Me, XL, sfile, tblEvid, 0, 0, Nothing, Nothing, Nothing, CGlobalFrm.TypExcel.xls, Nothing, rowSpaceTableZam("ZamIneZalKod"), False)
+          CGlobalFrm.ExportTableToXLSmulti(Me, XL, sfile, tblEvid, 0, 0, Nothing, Nothing, Nothing, CGlobalFrm.TypExcel.xls, Nothing, rowZal("ZamIneZalKod"), False)
           If XL Is Nothing Then Exit Sub
           tblEvid = Nothing
 

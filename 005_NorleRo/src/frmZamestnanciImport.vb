@@ -45,7 +45,7 @@ Public Class frmZamestnanciImport
     End Sub
 
     Private Sub frmZamestnanciImport_OnPotvrdClick(ByRef pokracuj As Boolean) Handles MyBase.OnPotvrdClick
-        Dim SublorSNazvom As String
+        Dim SuborSNazvom As String
         Dim Odpoved As MsgBoxResult
 
         Dim i, j, riadok As Int32
@@ -84,17 +84,17 @@ Public Class frmZamestnanciImport
 
         lblStav.Text = "Načítanie údajov"
         lblStav.Refresh()
-        SublorSNazvom = eSubor.Text
+        SuborSNazvom = eSubor.Text
         dsImportXLS = New DataTable()
         Try
-            PripojBStr = Main.GlobalLib.GetExcelImportProviderConnString(SublorSNazvom)
+            PripojBStr = Main.GlobalLib.GetExcelImportProviderConnString(SuborSNazvom)
 
-            Dim odapter As System.Data.OleDb.OleDbDataAdapter
+            Dim adapter As System.Data.OleDb.OleDbDataAdapter
             ' The workbook must contain a sheet named Zamestnanci; the trailing $ addresses a
             ' whole worksheet through OLE DB.
-            odapter = New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM [Zamestnanci$]", PripojBStr)
-            odapter.Fill(dsImportXLS)
-            odapter.Dispose()
+            adapter = New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM [Zamestnanci$]", PripojBStr)
+            adapter.Fill(dsImportXLS)
+            adapter.Dispose()
 
         Catch ex As CDSException
             CGlobalFrm.MessageException(ex)
