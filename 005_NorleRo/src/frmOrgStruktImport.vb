@@ -159,7 +159,7 @@ Public Class frmOrgStruktImport
         mCisM.Init(Main.GlobalLib.DBConnection, False, "", "", False)
         Dim PrepisatVsetky As Boolean = False, prepisat As Boolean, jeNovyZaznam As Boolean
         Dim KodOrgPovodny As String, KodOrgNovy As String
-        Dim Osobne As CalriTro.OrgStrukt = Nothing, PrepisFrm As frmOrgStruktImportMsg
+        Dim org As CalriTro.OrgStrukt = Nothing, PrepisFrm As frmOrgStruktImportMsg
         Dim PrepisStav As frmOrgStruktImportMsg.eTypPrepis
 
         For i = 1 To pocRezyzKn
@@ -199,13 +199,13 @@ Public Class frmOrgStruktImport
                 'rovnaky kod
                 jeNovyZaznam = False
 
-                FrmCreateCisObj(mTableM.Rows(0), Osobne, mCisM)
+                FrmCreateCisObj(mTableM.Rows(0), org, mCisM)
                 ' After "overwrite all" is chosen once, every later existing code is overwritten
                 ' without asking.
                 If Not PrepisatVsetky Then
                     PrepisFrm = New frmOrgStruktImportMsg
                     PrepisFrm.KodOrg = KodOrgNovy
-                    PrepisFrm.NazovOrgPovodny = Osobne.NazovOrg
+                    PrepisFrm.NazovOrgPovodny = org.NazovOrg
                     PrepisFrm.ShowDialog(Me)
                     PrepisStav = PrepisFrm.Result
                     PrepisFrm.Dispose()
@@ -227,39 +227,39 @@ Public Class frmOrgStruktImport
                 ' The loaded rows are cleared before the next row's lookup refills the table.
                 mTableM.Clear()
             End If
-            If Osobne Is Nothing Then
-                Osobne = New CalriTro.OrgStrukt
+            If org Is Nothing Then
+                org = New CalriTro.OrgStrukt
             End If
             If KodOrgPovodny = "" Then
                 'nemenim
-                Osobne.KodOrg = Trim(CStr(RowX(KontrolaMena(0))))
-                Osobne.NazovOrg = RowX(KontrolaMena(1)) & ""
+                org.KodOrg = Trim(CStr(RowX(KontrolaMena(0))))
+                org.NazovOrg = RowX(KontrolaMena(1)) & ""
             Else
-                Osobne.KodOrg = KodOrgNovy
-                Osobne.NazovOrg = RowX(KontrolaMena(1)) & ""
+                org.KodOrg = KodOrgNovy
+                org.NazovOrg = RowX(KontrolaMena(1)) & ""
             End If
             Try
 
                 If jeNovyZaznam Then
-                    mCisM.InsertRecord(Osobne)
+                    mCisM.InsertRecord(org)
                     ' The row is first inserted under the new code. KodOrg is then set back to KOD
                     ' so UpdateDSzamestnanec can move the employees from KOD to the new code. Only
                     ' after that is the KOD row deleted.
                     If KodOrgPovodny <> "" Then
-                        Osobne.KodOrg = Trim(CStr(RowX(KontrolaMena(0))))
-                        mCisM.UpdateDSzamestnanec(Osobne, KodOrgPovodny)
-                        mCisM.DeleteRecord(Osobne)
+                        org.KodOrg = Trim(CStr(RowX(KontrolaMena(0))))
+                        mCisM.UpdateDSzamestnanec(org, KodOrgPovodny)
+                        mCisM.DeleteRecord(org)
                     End If
                 Else
                     If prepisat Then
                         ' If the code is not changing, the existing row is updated in place.
                         If KodOrgPovodny = "" Then
-                            mCisM.UpdateRecord(Osobne)
+                            mCisM.UpdateRecord(org)
                         Else
-                            mCisM.UpdateRecord(Osobne)
-                            Osobne.KodOrg = Trim(CStr(RowX(KontrolaMena(0))))
-                            mCisM.UpdateDSzamestnanec(Osobne, KodOrgPovodny)
-                            mCisM.DeleteRecord(Osobne)
+                            mCisM.UpdateRecord(org)
+                            org.KodOrg = Trim(CStr(RowX(KontrolaMena(0))))
+                            mCisM.UpdateDSzamestnanec(org, KodOrgPovodny)
+                            mCisM.DeleteRecord(org)
                         End If
                     End If
                 End If
@@ -272,7 +272,7 @@ Public Class frmOrgStruktImport
                 Cursor.Current = Cursors.Default
                 ImportSuborNeuspesny = True
             End Try
-            Osobne = Nothing
+            org = Nothing
         Next i
         If ImportSuborNeuspesny Then
             ZakazPotvrdit(False)

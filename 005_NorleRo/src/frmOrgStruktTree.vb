@@ -119,20 +119,20 @@ Public Class frmOrgStruktTree
         NetTreeDetail1.DataTree.BeginUpdate()
         NetTreeDetail1.DataTree.Nodes.Clear()
         With mTableM
-            Dim tmpcol As OrgStrukt
+            Dim tmpOrg As OrgStrukt
             Dim i As Int32
             Dim nadradeny As String
 
             For i = 0 To .Rows.Count - 1
-                tmpcol = CType(mCisM.CreateCisObj(.Rows(i)), OrgStrukt)
+                tmpOrg = CType(mCisM.CreateCisObj(.Rows(i)), OrgStrukt)
 
                 ' A code with no prefix in the table becomes a root.
-                nadradeny = VratNadradeny(tmpcol.KodOrg)
+                nadradeny = VratNadradeny(tmpOrg.KodOrg)
                 If nadradeny = "" Then
-                    VytvorKorenStromu(tmpcol)
+                    VytvorKorenStromu(tmpOrg)
                 Else
                     ' If no node with the parent code is in the tree yet, the unit is not shown.
-                    VytvorListStromu(tmpcol, nadradeny)
+                    VytvorListStromu(tmpOrg, nadradeny)
                 End If
             Next
         End With

@@ -419,9 +419,9 @@ Partial Public Class frmSnimaceZaradenie
     End Sub
 
     Private Sub frmPSZamPreedef_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim LoadingForm As New System.Resources.ResourceManager(GetType(frmMain))
+        Dim resources As New System.Resources.ResourceManager(GetType(frmMain))
         ' The icon comes from frmMain's resources, so all forms share it.
-        Me.Icon = CType(LoadingForm.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
     End Sub
 
     Private Sub frmPSZamPreedef_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown

@@ -333,15 +333,15 @@ Public Class frmVstupDetailSZ
 
     Private Sub cmdOT_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdOT.Click
         Dim predpis As String = "TypPrerus = " & "'" & "0" & "'" & "AND PrichodAN = 0 "
-        Dim org As New Prerusenie
+        Dim prer As New Prerusenie
 
-        CGlobalFrm.NacitanieZCiselnika(Nothing, "CalriTro.PrerusenieOp", "dsPrerusenie", predpis, org, "", "", "", "", "", False, "")
+        CGlobalFrm.NacitanieZCiselnika(Nothing, "CalriTro.PrerusenieOp", "dsPrerusenie", predpis, prer, "", "", "", "", "", False, "")
         ' The interruption box changes only when a row was actually selected.
-        If Not org Is Nothing Then
-            ePrerus.Text = org.KodPrerus
-            ePrerus.Caption = org.NazovPrerus
+        If Not prer Is Nothing Then
+            ePrerus.Text = prer.KodPrerus
+            ePrerus.Caption = prer.NazovPrerus
         End If
-        org = Nothing
+        prer = Nothing
     End Sub
 
     ''' <summary>

@@ -348,13 +348,13 @@ Public Class frmVstupElZiadost
         Dim RowIndex As Integer
         If mTableZiad.Rows.Count > 0 Then
             Dim dRow As DataRow
-            Dim VstupOp As New Vstup
+            Dim vstup As New Vstup
             ' Position is taken before reloading so the cursor returns to the same row index
             ' afterwards; with no rows it stays 0.
             RowIndex = NetBrowseDet1.GetPosition
             dRow = NetBrowseDet1.CurrentObject.Row
             If dRow("IDVstup") Is DBNull.Value OrElse dRow("VstupDat") Is DBNull.Value Then Exit Sub
-            VstupOp.IDVstup = dRow("IDVstup")
+            vstup.IDVstup = dRow("IDVstup")
             ' Entries dated before the local machine's today are refused, and the list is not
             ' reloaded in that case.
             If CDate(dRow("VstupDat")) < Date.Today Then
@@ -364,9 +364,9 @@ Public Class frmVstupElZiadost
 
             ' A failed delete is reported but the list is still reloaded below.
             Try
-                mCisVstup.DeleteRecordID(VstupOp.IDVstup, Main.GlobalLib.Nastavenia.DelVstDeakt, Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo)
+                mCisVstup.DeleteRecordID(vstup.IDVstup, Main.GlobalLib.Nastavenia.DelVstDeakt, Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo)
             Catch ds As CDSException
-                ds.InfoText = "IDVstup: " & CType(VstupOp.IDVstup, String)
+                ds.InfoText = "IDVstup: " & CType(vstup.IDVstup, String)
                 CGlobalFrm.MessageException(ds)
             Catch ex As Exception
                 Dim ds As New CDSException(ex.Message, ex, Me.Name & "-" & "netBrowseDet1_OnOdstranit")

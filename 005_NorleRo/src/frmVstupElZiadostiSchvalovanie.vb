@@ -935,7 +935,7 @@ Public Class frmVstupElZiadostiSchvalovanie
     ''' neither the cancel nor the reload happens.
     ''' </summary>
     Private Sub NetBrowseDet1_OnBeforeOpravit(ByRef pokracuj As Boolean) Handles NetBrowseDet1.OnBeforeOpravit
-        Dim frmVstupodp As Vstup
+        Dim vstup As Vstup
         Dim rowObj As Object
 
         If NetBrowseDet1.EnableMultiSelection = True Then
@@ -943,12 +943,12 @@ Public Class frmVstupElZiadostiSchvalovanie
             If Not NetBrowseDet1.SelectedRows Is Nothing Then
                 If NetBrowseDet1.SelectedRows.Count > 0 Then
                     For Each rowObj In NetBrowseDet1.SelectedRows
-                        If FrmCreateCisObj(rowObj, frmVstupodp, mCisM) = True Then
-                            If frmVstupodp.KodSposobSnim = "L" Then
+                        If FrmCreateCisObj(rowObj, vstup, mCisM) = True Then
+                            If vstup.KodSposobSnim = "L" Then
                                 Try
-                                    CGlobalFrm.PristupPravaVlozenieOprava(frmVstupodp.OsCislo, False)
+                                    CGlobalFrm.PristupPravaVlozenieOprava(vstup.OsCislo, False)
                                 Catch ex As CDSException
-                                    ex.InfoText = "IDVstup: " & frmVstupodp.IDVstup
+                                    ex.InfoText = "IDVstup: " & vstup.IDVstup
                                     [Global].MessageException(ex)
                                 Catch ex As Exception
                                     Dim msExc As String = ex.Message
@@ -964,15 +964,15 @@ Public Class frmVstupElZiadostiSchvalovanie
             End If
         Else
             If mTableM.Rows.Count > 0 Then
-                frmVstupodp = New Vstup
+                vstup = New Vstup
                 With CType(NetBrowseDet1.CurrentObject.Row, DataRow)
-                    frmVstupodp.IDVstup = .Item("IDVstup")
-                    frmVstupodp.OsCislo = .Item("OsCislo")
+                    vstup.IDVstup = .Item("IDVstup")
+                    vstup.OsCislo = .Item("OsCislo")
                     If .Item("KodSposobSnim") & "" = "L" Then
                         Try
-                            CGlobalFrm.PristupPravaVlozenieOprava(frmVstupodp.OsCislo, False)
+                            CGlobalFrm.PristupPravaVlozenieOprava(vstup.OsCislo, False)
                         Catch ex As CDSException
-                            ex.InfoText = "IDVstup: " & frmVstupodp.IDVstup
+                            ex.InfoText = "IDVstup: " & vstup.IDVstup
                             [Global].MessageException(ex)
                         Catch ex As Exception
                             Dim msExc As String = ex.Message

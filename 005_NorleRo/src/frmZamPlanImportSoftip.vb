@@ -181,34 +181,34 @@ Public Class frmZamPlanImportSoftip
                     Dim polozky() As String = Split(sRiadok, "|")
 
                     ' aktualizuj údaje
-                    Dim dajZadanie As ZamPlan
+                    Dim planMesiaca As ZamPlan
                     Dim i As Integer
                     ' Only lines with exactly 15 fields pass the first pass, so this runs for
                     ' fields 3 to 14, giving months 1 to 12 (field 3 is January, field 14 is
                     ' December).
                     For i = 3 To polozky.Length - 1
 
-                        dajZadanie = New ZamPlan
-                        dajZadanie.OsCislo = polozky(0)
-                        dajZadanie.PlanZamMesiac = i - 2
-                        dajZadanie.PlanZamRok = CInt(polozky(2))
+                        planMesiaca = New ZamPlan
+                        planMesiaca.OsCislo = polozky(0)
+                        planMesiaca.PlanZamMesiac = i - 2
+                        planMesiaca.PlanZamRok = CInt(polozky(2))
                         ' The month is always deleted first, so an empty field clears that month's
                         ' plan instead of leaving the old value.
-                        mCisM.DeleteRecord(dajZadanie)
-                        dajZadanie = Nothing
+                        mCisM.DeleteRecord(planMesiaca)
+                        planMesiaca = Nothing
 
                         If polozky(i) <> "" Then
 
                             ' urob konverziu fondu
-                            dajZadanie = New ZamPlan
-                            dajZadanie.OsCislo = polozky(0)
-                            dajZadanie.PlanZamMesiac = i - 2
-                            dajZadanie.PlanZamRok = CInt(polozky(2))
+                            planMesiaca = New ZamPlan
+                            planMesiaca.OsCislo = polozky(0)
+                            planMesiaca.PlanZamMesiac = i - 2
+                            planMesiaca.PlanZamRok = CInt(polozky(2))
                             ' CDec parses with the current culture's decimal separator; a
                             ' non-numeric fund or year ends the pass through the catch below.
-                            dajZadanie.PlanZamFond = HMTime.DesCisloToString(CDec(polozky(i)))
-                            mCisM.InsertRecord(dajZadanie)
-                            dajZadanie = Nothing
+                            planMesiaca.PlanZamFond = HMTime.DesCisloToString(CDec(polozky(i)))
+                            mCisM.InsertRecord(planMesiaca)
+                            planMesiaca = Nothing
 
                         End If
 

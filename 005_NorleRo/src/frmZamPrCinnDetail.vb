@@ -633,7 +633,7 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
             Dim Ukoncit As Boolean = False
             Dim PocetZamestnancovZaoberanych As Integer = 0
 
-            Dim vstupOp1 As Zamestnanec
+            Dim oZam As Zamestnanec
 
             Dim l As Integer = 0
             Dim x As Boolean = True
@@ -641,8 +641,8 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
             If Me.TabControl1.SelectedTab Is Me.TabInt Then
                 x = True
                 l = 0
-                For Each vstupOp1 In ZamList
-                    If ZapisZaznam(vstupOp1, OdDat, DoDat, pokracuj, l, x) Then PocetZamestnancovZaoberanych = PocetZamestnancovZaoberanych + 1
+                For Each oZam In ZamList
+                    If ZapisZaznam(oZam, OdDat, DoDat, pokracuj, l, x) Then PocetZamestnancovZaoberanych = PocetZamestnancovZaoberanych + 1
                     If Not pokracuj Then
                         Ukoncit = True
                         Exit For
@@ -651,10 +651,10 @@ Public Class frmZamPrCinnDetail : Inherits AfrmOkZrusit
 
             Else
                 x = False
-                For Each vstupOp1 In ZamList
+                For Each oZam In ZamList
                     For Each den As Date In Me.chbKalendar.Datumy
                         OdDat = den
-                        If ZapisZaznam(vstupOp1, OdDat, den, pokracuj, l, x) Then PocetZamestnancovZaoberanych = PocetZamestnancovZaoberanych + 1
+                        If ZapisZaznam(oZam, OdDat, den, pokracuj, l, x) Then PocetZamestnancovZaoberanych = PocetZamestnancovZaoberanych + 1
                         ' Exit For leaves only the day loop, and later employees are still tried.
                         ' Ukoncit stays True, though, so the whole transaction is rolled back
                         ' below.
