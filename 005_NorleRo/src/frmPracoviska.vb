@@ -38,7 +38,7 @@ Public Class frmPracoviska
     ''' Fixed savepoint name for this form. Rolling back to it undoes only the write made after it,
     ''' and leaves the transaction itself open.
     ''' </summary>
-    Private mSavePoint As String = "frmPracoviska" 'nazov save pointu - zjednogramienty nazov formularu bez CAPSu
+    Private mSavePoint As String = "frmPracoviska" 'nazov save pointu - jednoznacny nazov formularu bez CAPSu
     ''' <summary>
     ''' Holds the result of TransSave. While False, FrmTransRollBackToSave does nothing.
     ''' </summary>

@@ -753,7 +753,7 @@ Public Class frmSkupiny
                     CSkup = Nothing
                 End If
             Else
-                'Ak je gird prázdny, resp. zrelkol BOF/EOF pri pohybe môžeme sa dostať na situáciu,
+                'Ak je gird prázdny, resp. dosiahne BOF/EOF pri pohybe môžeme sa dostať na situáciu,
                 'že currentobject je prázdny, preto kontrola na nothing
                 If mCisM.cisDataTable.Rows.Count > 0 Then
                     If Not FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, CSkup, mCisM) Then Exit Sub

@@ -13,7 +13,7 @@ Public Class frmUzavFilter
     Private mNastavTB As Boolean
 
 
-#Region " Accordion "
+#Region " Enum "
     Public Enum eTypObd
         mesiac = 0
         interval = 1

@@ -997,7 +997,7 @@ Public Class frmZakazka
 
     ' Menové príkazy
 
-#Region " Menové príkazy "
+#Region " Menu príkazy "
 
     Private Sub mnuPomoc_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuPomoc.Click
 

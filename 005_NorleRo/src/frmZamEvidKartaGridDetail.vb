@@ -21,7 +21,7 @@ Public Class frmZamEvidKartaGridDetail
     Public modFrm As CGlobalFrm.eModFormulara
     Public Hromadne As Boolean
 
-#Region "Grid pre zazamentanie hromadne"
+#Region "Grid pre zaevidovanie hromadne"
 
     Private Const cGridZamAC As Integer = 1
 

@@ -732,7 +732,7 @@ Public Class frmZamKategoria1
             End Try
         End If
     End Function
-    'transakcia na ulozenie sbody - vrati false ak nastane chyba aj ked tranzakcia neexistuje
+    'transakcia na ulozenie savepointu - vrati false ak nastane chyba aj ked tranzakcia neexistuje
     Private Function FrmMakeTransSavePoint() As Boolean
         Try
             ' mExistujeSavePoint is never reset here, so a later FrmTransRollBackToSave uses the

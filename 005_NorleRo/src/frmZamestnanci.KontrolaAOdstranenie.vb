@@ -100,7 +100,7 @@ Partial Public Class frmZamestnanci
 #Enable Warning BC42106 ' Výraz je predčasná hodnota - je možné ho použiť jedine ako hodnotu funkcie
 #End Region
 
-#Region "Funkcie pre diaky"
+#Region "Funkcie pre dialogy"
     ''' <summary>
     ''' Vybratie pracovnika pre dialogove okna
     ''' </summary>
