@@ -456,7 +456,7 @@ Partial Public Class frmZamestnanci
         End If
     End Sub
 
-    Private Sub DoplnNazovMzdDormy(ByVal Kod As String)
+    Private Sub DoplnNazovMzdFormy(ByVal Kod As String)
         If Kod = "" Then
             eMzForma.Caption = ""
             Exit Sub

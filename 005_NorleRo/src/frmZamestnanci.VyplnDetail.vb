@@ -77,7 +77,7 @@ Partial Public Class frmZamestnanci
             Me.eZaradenie.tbText = o.ZaradenieObj.OmedzenieTerm
             Me.eVyhodnotTerm.tbText = o.ZaradenieObj.VyhodnotenieTerm
             Me.eMzForma.tbText = o.ZaradenieObj.MzdForma
-            DoplnNazovMzdDormy(o.ZaradenieObj.MzdForma)
+            DoplnNazovMzdFormy(o.ZaradenieObj.MzdForma)
 
             ' The same variable is reused for the PAM export combo; any value other than "1" or
             ' "0" is shown as "0".
