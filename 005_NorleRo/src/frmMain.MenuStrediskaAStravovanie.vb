@@ -184,21 +184,21 @@ Partial Public Class frmMain
 
     Private Sub mnuOSDruh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOSDruh.Click
 
-        Dim frmZakFormaty As New frmOSDruhStrava : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
-        If frmZakFormaty.Init("", "") Then
-            frmZakFormaty.ShowDialog(Me)
+        Dim vFrm As New frmOSDruhStrava : vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
+        If vFrm.Init("", "") Then
+            vFrm.ShowDialog(Me)
         End If
-        frmZakFormaty = Nothing
+        vFrm = Nothing
 
     End Sub
 
     Private Sub mnuOSJedalnyListok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOSJedalnyListok.Click
 
-        Dim frmZakFormaty As New frmOSJedalnyListok : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
-        If frmZakFormaty.Init("", "") Then
-            frmZakFormaty.ShowDialog(Me)
+        Dim vFrm As New frmOSJedalnyListok : vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
+        If vFrm.Init("", "") Then
+            vFrm.ShowDialog(Me)
         End If
-        frmZakFormaty = Nothing
+        vFrm = Nothing
 
     End Sub
 
@@ -248,12 +248,12 @@ Partial Public Class frmMain
             Exit Sub
         End If
 
-        Dim frmZakFormaty As New frmOSObjednavanie : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
-        frmZakFormaty.ModOpravaVydaj = True
-        If frmZakFormaty.Init(zOS) Then
-            frmZakFormaty.ShowDialog(Me)
+        Dim vFrm As New frmOSObjednavanie : vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
+        vFrm.ModOpravaVydaj = True
+        If vFrm.Init(zOS) Then
+            vFrm.ShowDialog(Me)
         End If
-        frmZakFormaty = Nothing
+        vFrm = Nothing
 
     End Sub
 
@@ -270,60 +270,60 @@ Partial Public Class frmMain
 
     Private Sub mnuOSPrehladObj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOSPrehladObj.Click
 
-        Dim frmZakFormaty As New frmOSObjednavky : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
-        If frmZakFormaty.Init("", "") Then
-            frmZakFormaty.ShowDialog(Me)
+        Dim vFrm As New frmOSObjednavky : vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
+        If vFrm.Init("", "") Then
+            vFrm.ShowDialog(Me)
         End If
-        frmZakFormaty = Nothing
+        vFrm = Nothing
 
     End Sub
     Private Sub mnuOSAlergeny_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuOSAlergeny.Click
 
-        Dim frmZakFormaty As New frmOSAlergen : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
-        If frmZakFormaty.Init("", "") Then
-            frmZakFormaty.ShowDialog(Me)
+        Dim vFrm As New frmOSAlergen : vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
+        If vFrm.Init("", "") Then
+            vFrm.ShowDialog(Me)
         End If
-        frmZakFormaty = Nothing
+        vFrm = Nothing
 
     End Sub
 
     Private Sub mnuOSUpravaVydaj_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
 
-        Dim frmZakFormaty As New frmOSVydaje : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
-        If frmZakFormaty.Init("", "") Then
-            frmZakFormaty.ShowDialog(Me)
+        Dim vFrm As New frmOSVydaje : vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
+        If vFrm.Init("", "") Then
+            vFrm.ShowDialog(Me)
         End If
-        frmZakFormaty = Nothing
+        vFrm = Nothing
 
     End Sub
 
     Private Sub mnuZamZarad1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuZamZarad1.Click
 
-        Dim frmZakFormaty As New frmZamZaradenie1 : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
-        If frmZakFormaty.Init("", "") Then
-            frmZakFormaty.ShowDialog(Me)
+        Dim vFrm As New frmZamZaradenie1 : vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
+        If vFrm.Init("", "") Then
+            vFrm.ShowDialog(Me)
         End If
-        frmZakFormaty = Nothing
+        vFrm = Nothing
 
     End Sub
 
     Private Sub mnuZamZarad2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuZamZarad2.Click
 
-        Dim frmZakFormaty As New frmZamZaradenie2 : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
-        If frmZakFormaty.Init("", "") Then
-            frmZakFormaty.ShowDialog(Me)
+        Dim vFrm As New frmZamZaradenie2 : vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
+        If vFrm.Init("", "") Then
+            vFrm.ShowDialog(Me)
         End If
-        frmZakFormaty = Nothing
+        vFrm = Nothing
 
     End Sub
 
     Private Sub mnuZamKateg1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuZamKateg1.Click
 
-        Dim frmZakFormaty As New frmZamKategoria1 : frmZakFormaty.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
-        If frmZakFormaty.Init("", "") Then
-            frmZakFormaty.ShowDialog(Me)
+        Dim vFrm As New frmZamKategoria1 : vFrm.ModFormulara = (ControlLib.eBrowseDetailMod.modEditacia Or ControlLib.eBrowseDetailMod.modFilterEnabled)
+        If vFrm.Init("", "") Then
+            vFrm.ShowDialog(Me)
         End If
-        frmZakFormaty = Nothing
+        vFrm = Nothing
 
     End Sub
 
