@@ -348,7 +348,7 @@ Public Class frmVstupHrom
     End Function
 
     Private Sub frmVstupHrom_OnPotvrdClick(ByRef pokracuj As Boolean) Handles MyBase.OnPotvrdClick
-        Dim komuDat As Date
+        Dim dokeDat As Date
         Dim odkeDat As Date
         Dim strError As String
         Dim whereZam As String
@@ -381,7 +381,7 @@ Public Class frmVstupHrom
 
         Cursor.Current = Cursors.WaitCursor
         odkeDat = eOd.DateValue
-        komuDat = eDo.DateValue
+        dokeDat = eDo.DateValue
 
         Dim objZam As ZamestnanecOp
         Dim Zam As Zamestnanec
@@ -437,7 +437,7 @@ Public Class frmVstupHrom
             'Nacitaj zamestnancov
             If pauzaVstup Then
                 If whereZam <> "" Then whereZam &= " AND "
-                whereZam &= Main.GlobalLib.WhereAktivnyAZobrazovanyZam(odkeDat, komuDat, "dsZamestnanec")
+                whereZam &= Main.GlobalLib.WhereAktivnyAZobrazovanyZam(odkeDat, dokeDat, "dsZamestnanec")
             End If
             objZam = New ZamestnanecOp
             ' Employees are processed alphabetically, which decides which one is reached first
@@ -509,7 +509,7 @@ Public Class frmVstupHrom
                 ' whereZam is reused here as a date filter. The employee filter is no longer
                 ' needed, since listZam is already loaded.
                 whereZam = " (DatVRoku >='" & CGlobalLibrary.MakeSQLDateFormat(odkeDat) & "'" _
-                           & "  AND DatVRoku <='" & CGlobalLibrary.MakeSQLDateFormat(komuDat) & "')"
+                           & "  AND DatVRoku <='" & CGlobalLibrary.MakeSQLDateFormat(dokeDat) & "')"
                 mCisDobyKal.WhereString = whereZam
                 If Not memTDobyKal Is Nothing Then memTDobyKal.Clear()
                 mCisDobyKal.LoadData()
@@ -536,7 +536,7 @@ Public Class frmVstupHrom
                 mCisKorekciaDoba.TableName = "dsKorekciaDoba"
                 mCisKorekciaDoba.Init(dbConn, False, "", "", False)
                 whereZam = " (DatKorekciaDoba >='" & CGlobalLibrary.MakeSQLDateFormat(odkeDat) & "'" _
-                           & "  AND DatKorekciaDoba <='" & CGlobalLibrary.MakeSQLDateFormat(komuDat) & "')"
+                           & "  AND DatKorekciaDoba <='" & CGlobalLibrary.MakeSQLDateFormat(dokeDat) & "')"
                 mCisKorekciaDoba.WhereString = whereZam
                 mCisKorekciaDoba.LoadData()
                 memTKorekciaDoba = mCisKorekciaDoba.cisDataTable
@@ -548,7 +548,7 @@ Public Class frmVstupHrom
             ' not just the failing one.
             Dim pocetZap As Integer = 0
             For Each Zamestn In listZam
-                If ZapisPrerusenie(Zamestn, odkeDat, komuDat, pokracuj, pocetZap) Then
+                If ZapisPrerusenie(Zamestn, odkeDat, dokeDat, pokracuj, pocetZap) Then
                     pozPocetZap = pozPocetZap + 1
                 End If
                 If Not pokracuj Then
