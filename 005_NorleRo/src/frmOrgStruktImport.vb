@@ -63,20 +63,20 @@ Public Class frmOrgStruktImport
             ZakazPotvrdit(False)
             Exit Sub
         End If
-        Dim i, pocRezyzKn As Integer
+        Dim i, pocetZaznamov As Integer
         Dim RowX As DataRow
 
         'kontrola na sumarne vyhodnotenie
-        pocRezyzKn = 0
+        pocetZaznamov = 0
         ' Only rows up to the first blank KOD are counted, and only those are imported. Anything
         ' after a blank KOD row is ignored.
         For i = 0 To tableDataExcel.Rows.Count - 1
             If Not tableDataExcel.Columns.Contains("KOD") OrElse Trim(tableDataExcel.Rows(i).Item("KOD") & "") = "" Then
                 Exit For
             End If
-            pocRezyzKn += 1
+            pocetZaznamov += 1
         Next i
-        If pocRezyzKn = 0 Then
+        If pocetZaznamov = 0 Then
             CMsgText.MessageWDS("224", "", "", "") '"V súbore sa nenachádzajú platné údaje na importovanie !"
             Chyba = False
             pokracuj = False
@@ -84,7 +84,7 @@ Public Class frmOrgStruktImport
             Exit Sub
         End If
 
-        If CMsgText.MessageWDS("162", CStr(pocRezyzKn), "", "") = MsgBoxResult.No Then
+        If CMsgText.MessageWDS("162", CStr(pocetZaznamov), "", "") = MsgBoxResult.No Then
             Chyba = False
             ZakazPotvrdit(False)
             pokracuj = False 'uzivatel nechce importovat
@@ -94,7 +94,7 @@ Public Class frmOrgStruktImport
         lblStav.Text = "Kontrola údajov"
         lblStav.Refresh()
         prbPriebeh.Minimum = 0
-        prbPriebeh.Maximum = pocRezyzKn
+        prbPriebeh.Maximum = pocetZaznamov
         prbPriebeh.Value = 0
         ImportSuborNeuspesny = False
         i = 1 'excel index
@@ -124,7 +124,7 @@ Public Class frmOrgStruktImport
 
         ' i is the data row number, and i + 1 is the spreadsheet row because of the header row.
         ' For example, the first data row (i = 1) is reported as row 2.
-        For i = 1 To pocRezyzKn
+        For i = 1 To pocetZaznamov
             RowX = tableDataExcel.Rows.Item(i - 1)
             prbPriebeh.Value = i '(1.pr.cyklus)
             ' Only KOD and NAZOV must have a value. NOVY_KOD may be empty.
@@ -162,7 +162,7 @@ Public Class frmOrgStruktImport
         Dim org As CalriTro.OrgStrukt = Nothing, PrepisFrm As frmOrgStruktImportMsg
         Dim PrepisStav As frmOrgStruktImportMsg.eTypPrepis
 
-        For i = 1 To pocRezyzKn
+        For i = 1 To pocetZaznamov
             RowX = tableDataExcel.Rows.Item(i - 1)
             prbPriebeh.Value = i
             jeNovyZaznam = True

@@ -192,7 +192,7 @@ Partial Public Class frmZamestnanci
 
     Private Sub mnuZmenaOsCisla_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuZmenaOsCisla.Click
         If mCisM.cisDataTable.Rows.Count > 0 Then
-            Dim bDVLat As Boolean
+            Dim bChyba As Boolean
 
             'Změna osobního čísla
             Dim Zam As Zamestnanec
@@ -202,12 +202,12 @@ Partial Public Class frmZamestnanci
             Cursor.Current = Cursors.WaitCursor
             If FrmTransBegin() Then     ' zacatie transakcie
                 If FrmLockRecordCount("dsZamestnanec", "OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "'") <= 0 Then
-                    bDVLat = True
+                    bChyba = True
                 End If
             Else
-                bDVLat = True 'Nastala chyba
+                bChyba = True 'Nastala chyba
             End If
-            If bDVLat Then
+            If bChyba Then
                 FrmTransRollBack()
                 Cursor.Current = Cursors.Default
                 Exit Sub
@@ -309,7 +309,7 @@ Partial Public Class frmZamestnanci
 
     Private Sub mnuVyradenie_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuVyradenie.Click
         If mCisM.cisDataTable.Rows.Count > 0 Then
-            Dim bDVLat As Boolean
+            Dim bChyba As Boolean
 
             Dim Zam As Zamestnanec
             If Not FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, Zam, mCisM) Then Exit Sub
@@ -318,12 +318,12 @@ Partial Public Class frmZamestnanci
             Cursor.Current = Cursors.WaitCursor
             If FrmTransBegin() Then     ' zacatie transakcie
                 If FrmLockRecordCount("dsZamestnanec", "OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "'") <= 0 Then
-                    bDVLat = True
+                    bChyba = True
                 End If
             Else
-                bDVLat = True 'Nastala chyba
+                bChyba = True 'Nastala chyba
             End If
-            If bDVLat Then
+            If bChyba Then
                 FrmTransRollBack()
                 Cursor.Current = Cursors.Default
                 Exit Sub
