@@ -87,12 +87,12 @@ Public Class frmOSObjednavanie
                 Return False
             End If
 
-            Dim zazoz As String
+            Dim textNarok As String
             If GlobalLib.Nastavenia.NastaveniaOS.NarokZobrazit = "1" Then
-                zazoz = VratNarokVydane()
+                textNarok = VratNarokVydane()
             End If
 
-            lblZam.Text = zazoz & GlobalLib.CeleMenoZam(mZam)
+            lblZam.Text = textNarok & GlobalLib.CeleMenoZam(mZam)
         End If
         If OsCislo = "" Then
 
