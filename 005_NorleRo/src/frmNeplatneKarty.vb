@@ -455,7 +455,7 @@ Public Class frmNeplatneKarty
   Private Sub netBrowseDetail1_OnBeforeOpravit(ByRef pokracuj As Boolean) Handles netBrowseDetail1.OnBeforeOpravit
     Dim vCurObj As NeplatnaKarta
     Dim vErr As Boolean = False
-    Dim vParent As Integer
+    Dim LockValue As Integer
 
     If mCisM.cisDataTable.Rows.Count > 0 Then
       If Not FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, vCurObj, mCisM) Then
@@ -493,17 +493,17 @@ Public Class frmNeplatneKarty
       ' message 111, refreshes and still allows editing. -2 shows message 112, refreshes, keeps
       ' the grid row, refuses editing and rolls back. -999 is this method's own marker for an
       ' exception. Any other value has no Case, so pokracuj stays True from the lock step.
-      vParent = mCisM.ChangedObject(vCurObj)
+      LockValue = mCisM.ChangedObject(vCurObj)
     Catch ex As CDSException
       CGlobalFrm.MessageException(ex)
-      vParent = -999
+      LockValue = -999
     Catch exept As Exception
       CGlobalFrm.MessageException(New CDSException(exept.Message, exept, Me.Name & "-netBrowseDetail1_OnBeforeOpravit"))
-      vParent = -999
+      LockValue = -999
     End Try
     vErr = False
-    If vParent <> -999 Then
-      Select Case vParent
+    If LockValue <> -999 Then
+      Select Case LockValue
         Case 0 '----------reccount = 0
           pokracuj = True
         Case -1 '--------zaznam bol zruseny inym userom

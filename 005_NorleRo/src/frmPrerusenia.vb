@@ -886,7 +886,7 @@ Public Class frmPrerusenia
     Private Sub netBrowseDetail1_OnBeforeOpravit(ByRef pokracuj As Boolean) Handles netBrowseDetail1.OnBeforeOpravit
         ' otestovat ci existuje
         Dim obj As Prerusenie
-        Dim logout As Integer
+        Dim LockValue As Integer
         Dim vrat As Boolean = False
 
         If (mCisM.cisDataTable.Rows.Count > 0) Then
@@ -929,22 +929,22 @@ Public Class frmPrerusenia
         Try
             ' -999 is a local marker for "the check threw". ChangedObject's own results are
             ' handled below.
-            logout = mCisM.ChangedObject(obj)
+            LockValue = mCisM.ChangedObject(obj)
         Catch dbEx As CDSException
             CGlobalFrm.MessageException(dbEx)
-            logout = -999
+            LockValue = -999
         Catch eEx As Exception
             CGlobalFrm.MessageException(New CDSException(eEx.Message, eEx, Me.Name & "-netBrowseDetail1_OnBeforeOpravit"))
-            logout = -999
+            LockValue = -999
         End Try
 
 
         vrat = False
-        If logout <> -999 Then
+        If LockValue <> -999 Then
             ' 0 continues directly. -1 shows message 111, reloads the grid and still continues. -2
             ' shows message 112, reloads, restores the grid index and cancels. Any other value
             ' leaves pokracuj True from the lock step.
-            Select Case logout
+            Select Case LockValue
                 Case 0
                     pokracuj = True
                 Case -1
