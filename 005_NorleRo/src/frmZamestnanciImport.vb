@@ -52,7 +52,7 @@ Public Class frmZamestnanciImport
         Dim pocet As Int32
         Dim Xrow As DataRow
         Dim dsImportXLS As DataTable
-        Dim txXLS_Data As DataTable
+        Dim txOrgStrukt As DataTable
 
         Dim PripojBStr As String
         ' VB array bounds are upper indexes, so these arrays hold 14 slots (0 to 13); only 0 to 12
@@ -209,7 +209,7 @@ Public Class frmZamestnanciImport
         OrgStruktOp.Nastavenia = Main.GlobalLib.Nastavenia
         Try
             OrgStruktOp.LoadData()
-            txXLS_Data = OrgStruktOp.cisDataTable
+            txOrgStrukt = OrgStruktOp.cisDataTable
         Catch ex As CDSException
             CGlobalFrm.MessageException(ex)
             Windows.Forms.Cursor.Current = Cursors.Default
@@ -270,7 +270,7 @@ Public Class frmZamestnanciImport
 
             ' Apostrophes are doubled so a code containing one does not end the DataTable.Select
             ' literal early.
-            If txXLS_Data.Select("KodOrg='" & Replace(Xrow("ORG_UTVAR") & "", "'", "''") & "'").Length = 0 Then
+            If txOrgStrukt.Select("KodOrg='" & Replace(Xrow("ORG_UTVAR") & "", "'", "''") & "'").Length = 0 Then
                 CMsgText.MessageWDS("277", Xrow("ORG_UTVAR") & "", CStr(i + 1), "")
                 ZakazPotvrdit(False)
                 pokracuj = False
