@@ -731,13 +731,13 @@ Public Class frmVstupHrom
                         query = "KodKal='" & dr(0)("KodKal") & "' AND " _
                                 & "DatVRoku ='" & datum & "' "
 
-                        '2. select na dsKalDoby podla KodKal a datumu
+                        '2. select na dsDobyKal podla KodKal a datumu
                         dr = memTDobyKal.Select(query)
                         ' Exactly one schedule row must exist for the calendar and day. A missing
                         ' day, or more than one row, skips it.
                         If dr.Length = 1 Then
                             '3. ak nie je zadany vstupny kod eDoba, plni sa vzdy,
-                            'inak sa musi vstupny kod rovnat KodDoba z KalDoby
+                            'inak sa musi vstupny kod rovnat KodDoba z DobyKal
                             If eDoba.tbText = "" Then
                                 plnit = True
                             ElseIf UCase(dr(0)("KodDoba") & "") = UCase(eDoba.tbText) Then
