@@ -1465,29 +1465,29 @@ Public Class frmZakazkySprac
 #End Region
 #Region "Volanie modalnych okien Korekcia a Prerusenia"
     Private Sub cmdPrerus_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrerus.Click
-        Dim frmVstupPrerusenia As New frmVstupPreruseniaSZ
-        frmVstupPrerusenia.OsCislo = lblOsCislo.Text
+        Dim frmPrerusSZ As New frmVstupPreruseniaSZ
+        frmPrerusSZ.OsCislo = lblOsCislo.Text
 
         If SpracovaniePodla <> CGlobalLibrary.eSpracovaniePodla.eZakazka Then
             If Not (gridDennyPrehlad.CurrentObject Is Nothing) Then
                 ' In employee mode the form gets the current day and the processed period. In
                 ' order mode it gets only the order code.
-                frmVstupPrerusenia.Datum = gridDennyPrehlad.CurrentObject.item("Datum")
-                frmVstupPrerusenia.ZaObdobieOd = ObdobieOd
-                frmVstupPrerusenia.ZaObdobieDo = ObdobieDo
+                frmPrerusSZ.Datum = gridDennyPrehlad.CurrentObject.item("Datum")
+                frmPrerusSZ.ZaObdobieOd = ObdobieOd
+                frmPrerusSZ.ZaObdobieDo = ObdobieDo
             Else
-                frmVstupPrerusenia.ZaObdobieOd = ObdobieOd
-                frmVstupPrerusenia.ZaObdobieDo = ObdobieDo
+                frmPrerusSZ.ZaObdobieOd = ObdobieOd
+                frmPrerusSZ.ZaObdobieDo = ObdobieDo
             End If
         Else
-            frmVstupPrerusenia.KodZakazka = KodZakazka
+            frmPrerusSZ.KodZakazka = KodZakazka
         End If
 
-        If frmVstupPrerusenia.Init Then
-            frmVstupPrerusenia.ShowDialog(Me)
+        If frmPrerusSZ.Init Then
+            frmPrerusSZ.ShowDialog(Me)
         End If
 
-        frmVstupPrerusenia = Nothing
+        frmPrerusSZ = Nothing
 
 
     End Sub
