@@ -1067,7 +1067,7 @@ Public Class netBrowseDet
 
     Public Sub SetGridPosition(ByVal i As Long)
         'Nastavi grid
-        Dim lasercounter As Integer = mShowDetailCounter
+        Dim oldCounter As Integer = mShowDetailCounter
 
         ' The index is clamped instead of failing. For example, with 5 rows, i = 9 selects row 4
         ' and i = -3 selects row 0.
@@ -1082,7 +1082,7 @@ Public Class netBrowseDet
         Grid.ScrollToRow(Grid.CurrentRowIndex)
         ' The counter is unchanged, so moving the grid raised no CurrentChanged (same row, or
         ' binding suspended). ShowDetail is forced here so the host always sees the current row.
-        If lasercounter = mShowDetailCounter Then
+        If oldCounter = mShowDetailCounter Then
             ShowDetail()
         End If
     End Sub
@@ -1461,9 +1461,9 @@ Public Class netBrowseDet
     Public Function FindRow(ByVal colIndex As Integer, ByVal value As String, Optional ByVal startIndex As Integer = 0) As Boolean
         Dim i As Integer
         Dim val As String
-        Dim laserval As Integer
+        Dim oldCounter As Integer
 
-        laserval = mShowDetailCounter
+        oldCounter = mShowDetailCounter
         FindRow = False
         Try
             If Not mCurrencyManager Is Nothing Then
@@ -1490,7 +1490,7 @@ Public Class netBrowseDet
 
         End Try
 
-        If laserval = mShowDetailCounter Then
+        If oldCounter = mShowDetailCounter Then
             ShowDetail()
         End If
     End Function
@@ -1504,9 +1504,9 @@ Public Class netBrowseDet
         Dim ci As Integer
         Dim val(colIndex.Length - 1) As String
         Dim found As Boolean
-        Dim laserval As Integer
+        Dim oldCounter As Integer
 
-        laserval = mShowDetailCounter
+        oldCounter = mShowDetailCounter
         FindRow2 = False
         If Not mCurrencyManager Is Nothing Then
             For i = startIndex To mCurrencyManager.Count - 1
@@ -1533,7 +1533,7 @@ Public Class netBrowseDet
             Next
         End If
 
-        If laserval = mShowDetailCounter Then
+        If oldCounter = mShowDetailCounter Then
             ShowDetail()
         End If
     End Function
@@ -1543,7 +1543,7 @@ Public Class netBrowseDet
         Dim ci As Integer
         Dim val As String
         Dim found As Boolean
-        Dim laserval As Integer
+        Dim oldCounter As Integer
 
         ' Names and values are paired by position and separated by "|"; for example, "Kod|Nazov"
         ' with "12*|A*". Here values are matched only with Like, with no literal comparison.
@@ -1564,7 +1564,7 @@ Public Class netBrowseDet
                 If ColIndex(i) < 0 Then Return False
             Next
 
-            laserval = mShowDetailCounter
+            oldCounter = mShowDetailCounter
             found = False
             If Not mCurrencyManager Is Nothing Then
                 For i = startIndex To mCurrencyManager.Count - 1
@@ -1595,7 +1595,7 @@ Public Class netBrowseDet
             End If
         End With
 
-        If laserval = mShowDetailCounter Then
+        If oldCounter = mShowDetailCounter Then
             ShowDetail()
         End If
 

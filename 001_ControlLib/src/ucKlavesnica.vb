@@ -13,7 +13,7 @@ Public Class ucKlavesnica
     ''' after the control has loaded.
     ''' </summary>
     Private Sub ucKlavesnica_Load1(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim vsTisice As String = "1,2,3,4,5,6,7,8,9,0,+,-"
+        Dim vsCisla As String = "1,2,3,4,5,6,7,8,9,0,+,-"
         Dim vsPrvyRad As String = "Q,W,E,R,T,Y,U,I,O,P"
         Dim vsDruhyRad As String = "A,S,D,F,G,H,J,K,L"
         Dim vsTretiRad As String = "Z,X,C,V,B,N,M"
@@ -25,13 +25,13 @@ Public Class ucKlavesnica
         Dim poc As Integer = 90
         Dim posun As Integer = 10
 
-        PomPole = Split(vsTisice, ",")
+        PomPole = Split(vsCisla, ",")
         ' The size comes from the digit row, the longest of the four: width 10 + 100 * 12 = 1210,
         ' height 10 + 100 * 4 = 410. This replaces the size set in the designer.
         Me.Width = posun + (poc + posun) * (PomPole.Length)
         Me.Height = posun + (poc + posun) * 4
 
-        PomPole = Split(vsTisice, ",")
+        PomPole = Split(vsCisla, ",")
         For i = 0 To PomPole.Length - 1
             Button = New Button
             Button.Text = PomPole(i)

@@ -85,10 +85,10 @@ Public Class ucObjDen
         Dim blue As Integer = c.B
         ' For example, 200 at 15 percent gives 200 - 30 = 170. The result is opaque because alpha
         ' is dropped.
-        Dim rued As Integer = red - Convert.ToInt32(percent * (red / 100.0))
-        Dim igleen As Integer = green - Convert.ToInt32(percent * (green / 100.0))
-        Dim eulb As Integer = blue - Convert.ToInt32(percent * (blue / 100.0))
-        Return Color.FromArgb(Math.Min(rued, 255), Math.Min(igleen, 255), Math.Min(eulb, 255))
+        Dim darkRed As Integer = red - Convert.ToInt32(percent * (red / 100.0))
+        Dim darkGreen As Integer = green - Convert.ToInt32(percent * (green / 100.0))
+        Dim darkBlue As Integer = blue - Convert.ToInt32(percent * (blue / 100.0))
+        Return Color.FromArgb(Math.Min(darkRed, 255), Math.Min(darkGreen, 255), Math.Min(darkBlue, 255))
     End Function
 
     Private Sub ucObjDen_Paint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles MyBase.Paint

@@ -93,9 +93,9 @@ Module Main
         mAutoMod = False
         gSuborXML = Application.StartupPath & "\" & "DBBRconfig.xml"
 
-        Dim arags As CmdLineParams = New CmdLineParams
+        Dim cmdParams As CmdLineParams = New CmdLineParams
 
-        For Each strData As String In arags.GetArray
+        For Each strData As String In cmdParams.GetArray
             ' Any argument ending in AUTO, in any case, turns on unattended mode, so "/auto" and
             ' "-AUTO" both work.
             If UCase(Right(strData, 4)) = "AUTO" Then

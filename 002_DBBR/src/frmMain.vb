@@ -490,14 +490,14 @@ Partial Public Class frmMain
             End Try
 
             'presun suboru so zalohou
-            Dim pres1SLocalESQL_ADR_SUB As String = TempLocalDir + LocalESQL_SUB
+            Dim SuborNaPresun As String = TempLocalDir + LocalESQL_SUB
 
             ' The archive replaces the .bak in the same directory, and the move below then takes
             ' the .zip.
             If Zip = "1" Then
                 Dim NewDestFile As String = Replace(DestFile, ".bak", ".zip")
                 ZipFile(DestFile, NewDestFile)
-                pres1SLocalESQL_ADR_SUB = NewDestFile
+                SuborNaPresun = NewDestFile
                 ' From here on the destination name, the log entry, the attributes and gDir all
                 ' use the .zip name. Example: D:\Zal\Db_1.bak becomes D:\Zal\Db_1.zip. Replace
                 ' changes every lowercase ".bak" in the path.
@@ -518,12 +518,12 @@ Partial Public Class frmMain
                 Try
                     ' File.Move fails if the target exists. The destination file was deleted at
                     ' the start of this function for that reason.
-                    System.IO.File.Move(pres1SLocalESQL_ADR_SUB, AdresarSuborDest)
+                    System.IO.File.Move(SuborNaPresun, AdresarSuborDest)
                 Catch exc As Exception
                     If AutoModZalohy = False Then
-                        MsgBox("Pri presune súboru z '" + pres1SLocalESQL_ADR_SUB + "' do '" + AdresarSuborDest + "' došlo k chybe." + Chr(13) + Chr(10) + exc.Message, MsgBoxStyle.Exclamation, "DBBR")
+                        MsgBox("Pri presune súboru z '" + SuborNaPresun + "' do '" + AdresarSuborDest + "' došlo k chybe." + Chr(13) + Chr(10) + exc.Message, MsgBoxStyle.Exclamation, "DBBR")
                     Else
-                        WriteErrToFile("Pri presune súboru z '" + pres1SLocalESQL_ADR_SUB + "' do '" + AdresarSuborDest + "' došlo k chybe - " + exc.Message, "")
+                        WriteErrToFile("Pri presune súboru z '" + SuborNaPresun + "' do '" + AdresarSuborDest + "' došlo k chybe - " + exc.Message, "")
                     End If
                     ErrOccurs = True
                     ErrTxt = exc.Message
