@@ -890,20 +890,20 @@ Public Class wpgElZiad
                             ZoznamString = " (DatVRoku >='" + CGlobalLibrary.MakeSQLDateFormat(eDatum.Text) + "' " _
                                   & " AND DatVRoku <='" + CGlobalLibrary.MakeSQLDateFormat(eDatumDo.Text) + "' " _
                                   & " AND KodKal IN (" & ZoznamKodKal & "))"
-                            Dim spomInst2 As String = "Select dsDobyKal.*, dsDoba.DennyFond from dsDobyKal left join dsDoba on (dsDobyKal.KodDoba = dsDoba.KodDoba)"
-                            dbDkal.LoadData(spomInst2 & " WHERE " & ZoznamString)
+                            Dim sqlDobyKal As String = "Select dsDobyKal.*, dsDoba.DennyFond from dsDobyKal left join dsDoba on (dsDobyKal.KodDoba = dsDoba.KodDoba)"
+                            dbDkal.LoadData(sqlDobyKal & " WHERE " & ZoznamString)
                             vTab = dbDkal.cisDataTable
                         End If
                     End If
                     For i = 0 To dd
-                        Dim vláme2 As Boolean = True
+                        Dim pracovnyDen As Boolean = True
                         zaznam.NovyDatum = DateAdd(DateInterval.Day, i, CDate(eDatum.Text))
                         If (zaznam.NovyDatum.DayOfWeek = DayOfWeek.Sunday Or zaznam.NovyDatum.DayOfWeek = DayOfWeek.Saturday) AndAlso chkSoNe.Checked = False Then
-                            vláme2 = False
+                            pracovnyDen = False
                         End If
                         rS = tabSviatky.Select("DatumSv='" & zaznam.NovyDatum & "'")
                         If rS.Length > 0 Then
-                            vláme2 = False
+                            pracovnyDen = False
                         End If
                         If (chkFondNula.Checked = False) AndAlso vTab IsNot Nothing Then
                             Dim r As DataRow()
@@ -911,16 +911,16 @@ Public Class wpgElZiad
                             If (r.Length > 0) Then
                                 If (r(0).Item("DennyFond") IsNot DBNull.Value) Then
                                     If HMTime.TimeToSek(r(0).Item("DennyFond"), False) = 0 Then
-                                        vláme2 = False
+                                        pracovnyDen = False
                                     End If
                                 Else
-                                    vláme2 = False
+                                    pracovnyDen = False
                                 End If
 
                             End If
 
                         End If
-                        If vláme2 Then
+                        If pracovnyDen Then
                             dbZiadost.InsertRecord(zaznam, zaznam.IDZiadost)
                             If GlobalObj.Globallib.Nastavenia.NotifPrerZiad <> "" Then
                                 If CGlobalLibrary.JeVPoli(zaznam.NovyKodPrerus, GlobalObj.Globallib.Nastavenia.NotifPrerZiad, ",", -1) Then

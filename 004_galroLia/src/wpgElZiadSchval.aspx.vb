@@ -48,7 +48,7 @@ Public Class wpgElZiadSchval
         Dim DBTable2 As DataTable
         Dim DBTable3 As DataTable
         Dim InsRow2 As DataRow
-        Dim sClovekPr As String
+        Dim whereZam As String
         Dim preOP As PrerusenieOp
         Dim DBTable4 As DataTable
         Dim InsRow4 As DataRow
@@ -107,7 +107,7 @@ Public Class wpgElZiadSchval
 
 
         'volanie funkcie vráti sqlwhere klauzulu
-        sClovekPr = Globallib.WherePrePristupKZamestnancom("dsZamestnanec")
+        whereZam = Globallib.WherePrePristupKZamestnancom("dsZamestnanec")
         ' Only people employed today are offered as requesters: they joined on or before today and
         ' have either no leave date or one from today on.
         seldstr = " (dsZamestnanec.DatNastup <='" & CGlobalLibrary.MakeSQLDateFormat(Date.Today) & "') AND  (dsZamestnanec.DatVystup IS NULL OR " & _
@@ -115,18 +115,18 @@ Public Class wpgElZiadSchval
         ' The parentheses keep this condition intact when it is joined to the access clause with
         ' AND.
         seldstr = "(" & seldstr & ")"
-        If Not sClovekPr = "" Then
-            sClovekPr = sClovekPr & " AND " & seldstr
+        If Not whereZam = "" Then
+            whereZam = whereZam & " AND " & seldstr
         Else
-            sClovekPr = seldstr
+            whereZam = seldstr
         End If
 
 
-        If Not sClovekPr = "" Then
-            sClovekPr = " WHERE " & sClovekPr
+        If Not whereZam = "" Then
+            whereZam = " WHERE " & whereZam
         End If
 
-        sSQL = "select OsCislo, Priezvisko, Meno, Priezvisko + ' ' + Meno as PriezMeno from dsZamestnanec  " & sClovekPr & " ORDER by Priezvisko ASC, Meno ASC"
+        sSQL = "select OsCislo, Priezvisko, Meno, Priezvisko + ' ' + Meno as PriezMeno from dsZamestnanec  " & whereZam & " ORDER by Priezvisko ASC, Meno ASC"
 
         selObj = New ZamestnanecOp
         selObj.TableName = "dsZamestnanec"
@@ -233,9 +233,9 @@ Public Class wpgElZiadSchval
         If Not IsPostBack Then 'if not Ispostback
             LoadGridData()
             If Globallib.Nastavenia.DB_ElZiadosti2 Then
-                Dim eletPOP As New ElZiadostPoznOp
-                eletPOP.Init(Globallib.DBConnection, False, "", "", False)
-                eletPOP.NacitajElZiadostPozn(mTableElZiadPozn)
+                Dim poznOp As New ElZiadostPoznOp
+                poznOp.Init(Globallib.DBConnection, False, "", "", False)
+                poznOp.NacitajElZiadostPozn(mTableElZiadPozn)
                 Session("ElZiadPozn") = mTableElZiadPozn
             End If
             Session("ElZiadSchvalTable") = mTableShow
@@ -755,57 +755,57 @@ Public Class wpgElZiadSchval
             s = ss5
         End If
 
-        Dim sClovekPr As String = ""
+        Dim whereZam As String = ""
 
         ' Unlike the requester list, this access restriction has no employment-date condition.
         ' Requests of people who have left therefore stay visible when access allows. The alias
         ' "z" must match the one passed to WherePrePristupKZamestnancom.
-        sClovekPr = Globallib.WherePrePristupKZamestnancom("z")
-        If sClovekPr <> "" Then
-            sClovekPr = " OsCisloZiadost IN (Select OsCislo from dsZamestnanec z WHERE " & sClovekPr & " )"
+        whereZam = Globallib.WherePrePristupKZamestnancom("z")
+        If whereZam <> "" Then
+            whereZam = " OsCisloZiadost IN (Select OsCislo from dsZamestnanec z WHERE " & whereZam & " )"
         End If
 
-        If sClovekPr <> "" Then
+        If whereZam <> "" Then
             If s <> "" Then
-                s = s & " AND " & sClovekPr
+                s = s & " AND " & whereZam
             Else
-                s = sClovekPr
+                s = whereZam
             End If
         End If
 
         If cboZiadatel.SelectedValue <> "" Then
-            sClovekPr = " OsCisloZiadost ='" & cboZiadatel.SelectedValue.Replace("'", "''") & "'"
+            whereZam = " OsCisloZiadost ='" & cboZiadatel.SelectedValue.Replace("'", "''") & "'"
             If s <> "" Then
-                s = s & " AND " & sClovekPr
+                s = s & " AND " & whereZam
             Else
-                s = sClovekPr
+                s = whereZam
             End If
         End If
 
         If cboOrg.SelectedValue <> "" Then
-            sClovekPr = " ZAM1.KodOrg ='" & cboOrg.SelectedValue.Replace("'", "''") & "'"
+            whereZam = " ZAM1.KodOrg ='" & cboOrg.SelectedValue.Replace("'", "''") & "'"
             If s <> "" Then
-                s = s & " AND " & sClovekPr
+                s = s & " AND " & whereZam
             Else
-                s = sClovekPr
+                s = whereZam
             End If
         End If
 
         If cboSku.SelectedValue <> "" Then
-            sClovekPr = " ZAM1.KodSkup ='" & cboSku.SelectedValue.Replace("'", "''") & "'"
+            whereZam = " ZAM1.KodSkup ='" & cboSku.SelectedValue.Replace("'", "''") & "'"
             If s <> "" Then
-                s = s & " AND " & sClovekPr
+                s = s & " AND " & whereZam
             Else
-                s = sClovekPr
+                s = whereZam
             End If
         End If
 
         If cboPrer.SelectedValue <> "" Then
-            sClovekPr = " PRERUS2.KodPrerus ='" & cboPrer.SelectedValue.Replace("'", "''") & "'"
+            whereZam = " PRERUS2.KodPrerus ='" & cboPrer.SelectedValue.Replace("'", "''") & "'"
             If s <> "" Then
-                s = s & " AND " & sClovekPr
+                s = s & " AND " & whereZam
             Else
-                s = sClovekPr
+                s = whereZam
             End If
         End If
 
@@ -980,14 +980,14 @@ Public Class wpgElZiadSchval
 
     Protected Sub lnkSchvalitVsetky_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkSchvalitVsetky.Click
 
-        Dim Gdatgr As GridView
-        Gdatgr = gridPrehlad
+        Dim grid As GridView
+        grid = gridPrehlad
 
         Dim workTable As DataTable
         ' The DataSource is the session table bound in Page_Load, which runs before this handler.
         ' So the bulk action covers only the rows currently shown, at most 100. Those rows were
         ' filtered at the last Filter, approve or reject, not by what is in the filter boxes now.
-        workTable = CType(Gdatgr.DataSource, DataTable)
+        workTable = CType(grid.DataSource, DataTable)
 
         Dim row1 As DataRow
         Dim sZiad As String
@@ -1079,11 +1079,11 @@ Public Class wpgElZiadSchval
 
     Private Sub lnkZamietnutVsetky_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lnkZamietnutVsetky.Click
 
-        Dim Gdatgr As GridView
-        Gdatgr = gridPrehlad
+        Dim grid As GridView
+        grid = gridPrehlad
 
         Dim workTable As DataTable
-        workTable = CType(Gdatgr.DataSource, DataTable)
+        workTable = CType(grid.DataSource, DataTable)
 
         Dim row1 As DataRow
         Dim sZiad As String

@@ -239,8 +239,8 @@ Public Class wpgNadcas
 
                     Dim tableRes As DataTable = mzdoper01.TableSumarDoch
                     Dim tPrehlad As DataTable = mzdoper01.TableDennyPrehlad
-                    Dim kresult As Boolean = mzdoper01.SpracujDochadzkuZam(CDate(txtDatumOd.Text), CDate(txtDatumDo.Text), polozka, False)
-                    If kresult AndAlso (tPrehlad IsNot Nothing) Then
+                    Dim bSpracovane As Boolean = mzdoper01.SpracujDochadzkuZam(CDate(txtDatumOd.Text), CDate(txtDatumDo.Text), polozka, False)
+                    If bSpracovane AndAlso (tPrehlad IsNot Nothing) Then
                         If (tPrehlad.Rows.Count > 0) Then
                             ' The threshold is converted once per employee, not per day, and in
                             ' the same seconds unit as NadcasDenny so the two can be compared.
@@ -249,7 +249,7 @@ Public Class wpgNadcas
                                 newRow = Me.mTableShow.NewRow
                                 ' Only days with a non-empty NadcasDenny count as overtime days.
                                 If Z_PolRow.Item("NadcasDenny") & "" <> "" Then 'jedna sa o nadcas
-                                    Dim AAA_mzda_za_skutocnyCas As Boolean = True
+                                    Dim zobrazitDen As Boolean = True
                                     If minutyMimoRozvrhu > 0 Then
                                         ' A day is listed only when its overtime is strictly
                                         ' longer than the threshold in eCas. For example, with a
@@ -257,10 +257,10 @@ Public Class wpgNadcas
                                         ' dropped and one with 00:31 is kept. A threshold of zero
                                         ' or less keeps every overtime day.
                                         If minutyMimoRozvrhu >= HMTime.StringToSek(Z_PolRow.Item("NadcasDenny") & "") Then
-                                            AAA_mzda_za_skutocnyCas = False
+                                            zobrazitDen = False
                                         End If
                                     End If
-                                    If AAA_mzda_za_skutocnyCas Then
+                                    If zobrazitDen Then
                                         ' Name and number come from the first summary row, so the
                                         ' summary table must hold a row for this employee. If it
                                         ' doesn't, the exception goes to the catch below and the

@@ -53,7 +53,7 @@ Partial Class wpgPlanCD
             Dim leOrderString As String
             Dim laPrer() As String
             Dim leKodPrerus As String
-            Dim IHPtemp As System.Data.DataTable
+            Dim prerusTable As System.Data.DataTable
 
             leOrderString = "TypPrerus ASC, PrichodAN DESC, NazovPrerus ASC"
             ' Each configured code is quoted and any single quote is doubled, so "A,B" becomes
@@ -70,8 +70,8 @@ Partial Class wpgPlanCD
             oPrerusOp.WhereString = leWhereString
             oPrerusOp.OrderString = leOrderString
             oPrerusOp.LoadData()
-            IHPtemp = oPrerusOp.cisDataTable
-            cboPrerusenia.DataSource = IHPtemp
+            prerusTable = oPrerusOp.cisDataTable
+            cboPrerusenia.DataSource = prerusTable
             cboPrerusenia.DataTextField = "NazovPrerus"
             cboPrerusenia.DataValueField = "KodPrerus"
             cboPrerusenia.DataBind()

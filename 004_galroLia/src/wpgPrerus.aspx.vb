@@ -98,7 +98,7 @@ Public Class wpgPrerus
         ' Columns are built only on the first request. Postbacks depend on the grid's own state to
         ' keep them, and on the "elzia" value stored below.
         If Not IsPostBack Then
-            Dim bolIDVstupstpl As Boolean = False
+            Dim pridatStlpec As Boolean = False
             'grid sa zvolil ako host
             gridPrerus.Columns.Clear()
             Dim stlpce As DataColumnCollection = oplist.cisDataTable.Columns
@@ -166,7 +166,7 @@ Public Class wpgPrerus
             ' This keeps the plus-3 mapping in the row handler valid, so don't skip or reorder
             ' columns here.
             For Each mydatacol As DataColumn In stlpce
-                bolIDVstupstpl = True
+                pridatStlpec = True
                 Dim bc As New BoundField
                 bc.DataField = mydatacol.ColumnName
                 Select Case mydatacol.ColumnName.ToUpper
@@ -210,7 +210,7 @@ Public Class wpgPrerus
                         bc.Visible = False
                 End Select
                 bc.ItemStyle.Wrap = False
-                If bolIDVstupstpl Then
+                If pridatStlpec Then
                     gridPrerus.Columns.Add(bc)
                 End If
             Next

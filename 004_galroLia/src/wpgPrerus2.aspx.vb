@@ -173,7 +173,7 @@ Public Class wpgPrerus2
     End Sub
 
     Sub gridPrerus_RowDataBound(ByVal sender As Object, ByVal e As GridViewRowEventArgs)
-        Dim bonusznacka As Integer
+        Dim posunStlpca As Integer
         If e.Row.RowType = DataControlRowType.DataRow Then
             ' The index stored under "kss" already counts the request column when it exists, so no
             ' extra offset is added here; it is set only on the first request and read back from
@@ -191,13 +191,13 @@ Public Class wpgPrerus2
                     myCell.Controls.Add(image)
             End Select
 
-            bonusznacka = 0
-            If Me.ViewState("elzia") = "1" Then bonusznacka = 1
+            posunStlpca = 0
+            If Me.ViewState("elzia") = "1" Then posunStlpca = 1
             Dim colls As DataColumnCollection = CType(gridPrerus.DataSource, DataTable).Columns
             ' Grid cell positions follow the data table's column order, shifted by one when the
             ' request column comes first. This holds only because every data column, hidden or
             ' not, is added to the grid.
-            Dim pcas As TableCell = e.Row.Cells(colls.IndexOf("VstupCas") + bonusznacka)
+            Dim pcas As TableCell = e.Row.Cells(colls.IndexOf("VstupCas") + posunStlpca)
             Dim dat As DateTime = CDate(CType(e.Row.DataItem, DataRowView)("VstupCas"))
             ' Seconds are shown only when ZobrazPrerusSek is "1".
             If GlobalObj.Globallib.Nastavenia.ZobrazPrerusSek = "1" Then

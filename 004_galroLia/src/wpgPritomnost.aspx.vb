@@ -126,11 +126,11 @@ Public Class wpgPritomnost
                 GridView1.Columns.Clear()
 
                 Dim mycol As DataColumnCollection = tmpTable.Columns
-                Dim celft As New TemplateField
-                celft.HeaderText = ""
-                celft.HeaderStyle.Width = Unit.Pixel(60)
-                celft.HeaderStyle.HorizontalAlign = HorizontalAlign.Center
-                GridView1.Columns.Add(celft)
+                Dim tfStav As New TemplateField
+                tfStav.HeaderText = ""
+                tfStav.HeaderStyle.Width = Unit.Pixel(60)
+                tfStav.HeaderStyle.HorizontalAlign = HorizontalAlign.Center
+                GridView1.Columns.Add(tfStav)
 
                 For Each item As DataColumn In mycol
                     vytvorenieTable = True
