@@ -1186,32 +1186,32 @@ Public Class HMTime
             Exit Function
         End If
 
-        Dim hodStr, minStr, znam, CasBezKorekcie As String
+        Dim minStr, hodStr, znam, CasBezKorekcie As String
         Dim Cas_hod, Cas_min, Cas_minOriginal, Zaok As Integer, casBezKor As Boolean
         ' Plain codes A–E always round on the whole step, whatever Posun the caller passes.
         Select Case TypOrez
             Case "A", "B", "C", "D", "E" 'K penzion, L prumerni hrubou mzdou,M mzda zo zdr.pois,N podnik.aktv,O zratok
                 Posun = 0
         End Select
-        ' Expects text with a colon. minStr holds the part before the colon (the hours) and hodStr
+        ' Expects text with a colon. hodStr holds the part before the colon (the hours) and minStr
         ' the part after it.
         If JeCasKorekcia(Cas) Then
             casBezKor = True
             Cas = Mid(Cas, 2)
         End If
         Dim sCas() As String = Split(Cas, ":")
-        minStr = Trim(sCas(0))
-        hodStr = Trim(sCas(1))
+        hodStr = Trim(sCas(0))
+        minStr = Trim(sCas(1))
         znam = ""
-        If Mid(minStr, 1, 1) = "-" Then  'cas je zaporny
+        If Mid(hodStr, 1, 1) = "-" Then  'cas je zaporny
             znam = "-"
-            minStr = Mid(minStr, 2)
+            hodStr = Mid(hodStr, 2)
         End If
 
 
-        If IsNumeric(hodStr) Then
-            Cas_min = CInt(hodStr)
-            Cas_hod = CInt(minStr)
+        If IsNumeric(minStr) Then
+            Cas_min = CInt(minStr)
+            Cas_hod = CInt(hodStr)
             ' A minute already equal to Posun is on the grid and is returned untouched. With Posun
             ' 0 this includes every full hour.
             If Posun = Cas_min Then
@@ -1423,7 +1423,7 @@ Public Class HMTime
             Exit Function
         End If
 
-        Dim hodStr, minStr, znam, CasBezKorekcie As String
+        Dim minStr, hodStr, znam, CasBezKorekcie As String
         Dim Cas_hod, Cas_min, Cas_minOriginal, Zaok As Integer, casBezKor, polnoc As Boolean
         Select Case TypOrez
             Case "A", "B", "C", "D", "E" 'K penzion, L prumerni hrubou mzdou,M mzda zo zdr.pois,N podnik.aktv,O zratok
@@ -1434,17 +1434,17 @@ Public Class HMTime
             Cas = Mid(Cas, 2)
         End If
         Dim sCas() As String = Split(Cas, ":")
-        minStr = Trim(sCas(0))
-        hodStr = Trim(sCas(1))
+        hodStr = Trim(sCas(0))
+        minStr = Trim(sCas(1))
         znam = ""
-        If Mid(minStr, 1, 1) = "-" Then  'cas je zaporny
+        If Mid(hodStr, 1, 1) = "-" Then  'cas je zaporny
             znam = "-"
-            minStr = Mid(minStr, 2)
+            hodStr = Mid(hodStr, 2)
         End If
 
-        If IsNumeric(hodStr) Then
-            Cas_min = CInt(hodStr)
-            Cas_hod = CInt(minStr)
+        If IsNumeric(minStr) Then
+            Cas_min = CInt(minStr)
+            Cas_hod = CInt(hodStr)
             Cas_minOriginal = Cas_min
             If Posun > 0 Then
                 If Posun = Cas_min Then

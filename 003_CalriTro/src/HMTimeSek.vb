@@ -1363,15 +1363,15 @@ Public Class HMTimeSek
     ''' Rounds a "H:MM" value up to the step chosen by TypOrez. A–E use steps of 5, 10, 15, 30
     ''' and 60 with no offset. K–O use the same steps on a grid moved by Posun minutes. Example:
     ''' "07:12" with "C" gives "07:15"; with "M" and Posun 5 it gives "07:20" (12−5=7, up to 15,
-    ''' plus 5). Cas must contain ":" and carry no "*": borez(1) is read unconditionally, and
+    ''' plus 5). Cas must contain ":" and carry no "*": casti(1) is read unconditionally, and
     ''' the hour part goes to CInt unchecked.
     ''' </summary>
     Public Shared Function ZaokruhliXNahor(ByVal Cas As String, ByVal TypOrez As String, ByRef Zaokruhlenie As Boolean, ByVal Posun As Integer, ByVal Nocna As Boolean) As String
 
         Dim hor As Integer
         Dim min As Integer
-        Dim hormin As String
         Dim minStr As String
+        Dim hodStr As String
         Dim znamCas As String
         Dim bolKorCas As Boolean
 
@@ -1393,17 +1393,17 @@ Public Class HMTimeSek
 
         Dim orezIntervVar As Integer
         bolKorCas = JeCasKorekcia(Cas)
-        Dim borez() As String = Split(If(bolKorCas, Mid(Cas, 2), Cas), ":")
-        minStr = Trim(borez(0))
-        hormin = Trim(borez(1))
+        Dim casti() As String = Split(If(bolKorCas, Mid(Cas, 2), Cas), ":")
+        hodStr = Trim(casti(0))
+        minStr = Trim(casti(1))
         znamCas = ""
-        If Mid(minStr, 1, 1) = "-" Then
+        If Mid(hodStr, 1, 1) = "-" Then
             znamCas = "-"
-            minStr = Mid(minStr, 2)
+            hodStr = Mid(hodStr, 2)
         End If
-        If IsNumeric(hormin) Then
-            min = CInt(hormin)
-            hor = CInt(minStr)
+        If IsNumeric(minStr) Then
+            min = CInt(minStr)
+            hor = CInt(hodStr)
             ' A minute already on the offset, including any full hour when Posun is 0, returns
             ' the input string unchanged. Zaokruhlenie is then left untouched.
             If Posun = min Then
@@ -1626,8 +1626,8 @@ Public Class HMTimeSek
 
         Dim hor As Integer
         Dim min As Integer
-        Dim hormin As String
         Dim minStr As String
+        Dim hodStr As String
         Dim znamCas As String
         Dim bolKorCas As Boolean
         Dim MinuteSource As Integer
@@ -1645,17 +1645,17 @@ Public Class HMTimeSek
         Dim orezIntervVar As Integer
         Dim zapornyCas As Boolean = False
         bolKorCas = JeCasKorekcia(Cas)
-        Dim borez() As String = Split(If(bolKorCas, Mid(Cas, 2), Cas), ":")
-        minStr = Trim(borez(0))
-        hormin = Trim(borez(1))
+        Dim casti() As String = Split(If(bolKorCas, Mid(Cas, 2), Cas), ":")
+        hodStr = Trim(casti(0))
+        minStr = Trim(casti(1))
         znamCas = ""
-        If Mid(minStr, 1, 1) = "-" Then
+        If Mid(hodStr, 1, 1) = "-" Then
             znamCas = "-"
-            minStr = Mid(minStr, 2)
+            hodStr = Mid(hodStr, 2)
         End If
-        If IsNumeric(hormin) Then
-            min = CInt(hormin)
-            hor = CInt(minStr)
+        If IsNumeric(minStr) Then
+            min = CInt(minStr)
+            hor = CInt(hodStr)
             MinuteSource = min
             ' The early return for a minute equal to Posun only happens when Posun is above 0.
             ' With A–E, "07:00" is rebuilt as "07:00" and Zaokruhlenie becomes False.
@@ -1759,11 +1759,11 @@ Public Class HMTimeSek
         ElseIf InStr(Cas, ":") = 0 Then
             If Len(Cas) > 2 Then
                 Dim minuty As String = Right(Cas, 2)
-                Dim hodky As String = Mid(Cas, 1, Len(Cas) - 2)
-                If Mid(hodky, 1, 1) = "-" Then
-                    hodky = Mid(hodky, 2)
+                Dim hodiny As String = Mid(Cas, 1, Len(Cas) - 2)
+                If Mid(hodiny, 1, 1) = "-" Then
+                    hodiny = Mid(hodiny, 2)
                 End If
-                Dim mcas As String = hodky & ":" & minuty
+                Dim mcas As String = hodiny & ":" & minuty
                 KladnyCas = False
                 VratZapCasUzav = mcas
             Else
@@ -1792,13 +1792,13 @@ Public Class HMTimeSek
         ElseIf InStr(Cas, ":") = 0 Then
             If Len(Cas) > 2 Then
                 Dim minuty As String = Right(Cas, 2)
-                Dim hodky As String = Mid(Cas, 1, Len(Cas) - 2)
-                If Mid(hodky, 1, 1) = "-" Then
-                    hodky = Mid(hodky, 2)
+                Dim hodiny As String = Mid(Cas, 1, Len(Cas) - 2)
+                If Mid(hodiny, 1, 1) = "-" Then
+                    hodiny = Mid(hodiny, 2)
                 End If
                 ' Hours and minutes are padded to two digits and prefixed with "-": "130"
                 ' gives "-01:30".
-                Dim mcas As String = "-" & Trim(Right("0" & Trim(hodky), 2) & ":" & Right("0" & Trim(minuty), 2))
+                Dim mcas As String = "-" & Trim(Right("0" & Trim(hodiny), 2) & ":" & Right("0" & Trim(minuty), 2))
                 KladnyCas = False
                 VratZapCasUzavBrowse = mcas
             Else
@@ -1839,11 +1839,11 @@ Public Class HMTimeSek
             If Len(Cas) > 2 Then
                 'prvy test ci je po konverzii cas 0, teda ci sa jedna o napr, "-00:00".....ak ano, tak nice sa tu nedeje, vratime ""
                 Dim minuty As String = Right(Cas, 2)
-                Dim hodky As String = Trim(Mid(Cas, 1, Len(Cas) - 2) & ":" & minuty)
-                If StringToSek(hodky) = 0 Then
+                Dim hodiny As String = Trim(Mid(Cas, 1, Len(Cas) - 2) & ":" & minuty)
+                If StringToSek(hodiny) = 0 Then
                     ConvertCasUzavNormCas = ""
                 Else
-                    nCasMenu = "-" & hodky
+                    nCasMenu = "-" & hodiny
                     ConvertCasUzavNormCas = nCasMenu
                 End If
             Else
