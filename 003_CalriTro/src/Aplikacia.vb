@@ -56,13 +56,13 @@ Public Class DochZamOAx
         Dim i As Integer = 0
 
         Dim p As Integer
-        Dim pocpolozdatavrsteNamd As Integer = doch.cisDataTable.Columns.Count
+        Dim pocStlpcov As Integer = doch.cisDataTable.Columns.Count
         Dim r As DataRow
 
         For p = 0 To doch.cisDataTable.Rows.Count - 1
             r = t.NewRow
             'pre kazdy riadok dokumentu zamestnanca
-            For i = 0 To pocpolozdatavrsteNamd - 1
+            For i = 0 To pocStlpcov - 1
                 ' Copies by position, so t's leading columns must match dsDochZamA in order, as
                 ' built by VytvorTableDennyPrehlad.
                 r.Item(i) = doch.cisDataTable.Rows(p).Item(i)
@@ -93,27 +93,27 @@ Public Class DochZamOAx
                         'v archive sa nenasiel kopirujeme ho tam z akt.cisielnika
 
                         Try
-                            Dim sysprerulAktX As New PrerusenieAOp()
-                            sysprerulAktX.Init(DBConn, False, "", "", False)
+                            Dim prerusAOp As New PrerusenieAOp()
+                            prerusAOp.Init(DBConn, False, "", "", False)
                             ' Checked first so the code enters this month's archive only once,
                             ' even though every later row carrying it fails the same way in this
                             ' call.
-                            sysprerulAktX.WhereString = "KodPrerus ='" & Replace(KodPrerusX, "'", "''") & "' AND PrerusMesiac=" & Mesiac & " AND PrerusRok=" & Rok
-                            sysprerulAktX.LoadData()
-                            If sysprerulAktX.cisDataTable.Rows.Count = 0 Then
-                                Dim archprerusAktX As PrerusenieA
-                                Dim sysprerulX As New PrerusenieOp()
-                                sysprerulX.Init(DBConn, False, "", "", False)
-                                sysprerulX.WhereString = "KodPrerus ='" & Replace(KodPrerusX, "'", "''") & "'"
-                                sysprerulX.LoadData()
-                                If sysprerulX.cisDataTable.Rows.Count > 0 Then
+                            prerusAOp.WhereString = "KodPrerus ='" & Replace(KodPrerusX, "'", "''") & "' AND PrerusMesiac=" & Mesiac & " AND PrerusRok=" & Rok
+                            prerusAOp.LoadData()
+                            If prerusAOp.cisDataTable.Rows.Count = 0 Then
+                                Dim prerusA As PrerusenieA
+                                Dim prerusOp As New PrerusenieOp()
+                                prerusOp.Init(DBConn, False, "", "", False)
+                                prerusOp.WhereString = "KodPrerus ='" & Replace(KodPrerusX, "'", "''") & "'"
+                                prerusOp.LoadData()
+                                If prerusOp.cisDataTable.Rows.Count > 0 Then
                                     Dim Prerusen As New Prerusenie
                                     ' Only the first catalog row for the code is copied.
-                                    Prerusen = sysprerulX.CreateCisObj(sysprerulX.cisDataTable.Rows(0))
-                                    archprerusAktX = New PrerusenieA
-                                    PrerusenieAOp.CopyPrerusPrerusA(Prerusen, archprerusAktX, Mesiac, Rok)
-                                    sysprerulAktX.InsertRecord(archprerusAktX)
-                                    archprerusAktX = Nothing
+                                    Prerusen = prerusOp.CreateCisObj(prerusOp.cisDataTable.Rows(0))
+                                    prerusA = New PrerusenieA
+                                    PrerusenieAOp.CopyPrerusPrerusA(Prerusen, prerusA, Mesiac, Rok)
+                                    prerusAOp.InsertRecord(prerusA)
+                                    prerusA = Nothing
                                     Dim g As New CGlobalLibrary
                                     g.DBConnection = DBConn
                                     g.ZapisDBLog("Doplnenie prerušenia " & Prerusen.KodPrerus & " - " & Prerusen.NazovPrerus & " do archívu číselníka prerušení", True)
@@ -121,9 +121,9 @@ Public Class DochZamOAx
                                     Prerusen = Nothing
                                 End If
 
-                                sysprerulX = Nothing
+                                prerusOp = Nothing
                             End If
-                            sysprerulAktX = Nothing
+                            prerusAOp = Nothing
 
                         Catch
 
@@ -349,12 +349,12 @@ Public Class DochZamOAx
         Dim od As Date = DateSerial(Rok, Mesiac, 1)
         Dim do_ As Date = DateSerial(Rok, Mesiac, DateTime.DaysInMonth(Rok, Mesiac))
 
-        Dim uzcopx As New UzavCerpanieOp
-        uzcopx.Init(DBConn, False, "", "", False)
-        uzcopx.WhereString = " RokUzav=" & Rok & " AND MesiacUzav=" & Mesiac & " AND OsCislo='" & Replace(OsCislo, "'", "''") & "'"
-        uzcopx.OrderString = " RokZ, MesiacZ"
-        uzcopx.LoadData()
-        For Each r1 As DataRow In uzcopx.cisDataTable.Rows
+        Dim uzavCerpOp As New UzavCerpanieOp
+        uzavCerpOp.Init(DBConn, False, "", "", False)
+        uzavCerpOp.WhereString = " RokUzav=" & Rok & " AND MesiacUzav=" & Mesiac & " AND OsCislo='" & Replace(OsCislo, "'", "''") & "'"
+        uzavCerpOp.OrderString = " RokZ, MesiacZ"
+        uzavCerpOp.LoadData()
+        For Each r1 As DataRow In uzavCerpOp.cisDataTable.Rows
             t.ImportRow(r1)
         Next
 
@@ -369,14 +369,14 @@ Public Class DochZamOAx
         Dim od As Date = DateSerial(Rok, Mesiac, 1)
         Dim do_ As Date = DateSerial(Rok, Mesiac, DateTime.DaysInMonth(Rok, Mesiac))
 
-        Dim uzcopx As New UzavCerpanieOp
-        uzcopx.Init(DBConn, False, "", "", False)
+        Dim uzavCerpOp As New UzavCerpanieOp
+        uzavCerpOp.Init(DBConn, False, "", "", False)
         ' Periods compare as year*100+month, so month 12 of one year is below month 1 of the next.
         ' This selects uses that come from earlier months and were closed in this month or later.
-        uzcopx.WhereString = " OsCislo='" & Replace(OsCislo, "'", "''") & "' AND (RokZ*100) + MesiacZ <" & ((Rok * 100) + Mesiac) & " AND (RokUzav*100) + MesiacUzav >=" & ((Rok * 100) + Mesiac) & " AND (TypCerp = 'PREPLAT' OR TypCerp = 'NV' or TypCerp ='ZAPNADCAS' or TypCerp ='ZNIZENIEZAPNADCAS')"
-        uzcopx.OrderString = " RokZ, MesiacZ"
-        uzcopx.LoadData()
-        For Each r1 As DataRow In uzcopx.cisDataTable.Rows
+        uzavCerpOp.WhereString = " OsCislo='" & Replace(OsCislo, "'", "''") & "' AND (RokZ*100) + MesiacZ <" & ((Rok * 100) + Mesiac) & " AND (RokUzav*100) + MesiacUzav >=" & ((Rok * 100) + Mesiac) & " AND (TypCerp = 'PREPLAT' OR TypCerp = 'NV' or TypCerp ='ZAPNADCAS' or TypCerp ='ZNIZENIEZAPNADCAS')"
+        uzavCerpOp.OrderString = " RokZ, MesiacZ"
+        uzavCerpOp.LoadData()
+        For Each r1 As DataRow In uzavCerpOp.cisDataTable.Rows
             t.ImportRow(r1)
         Next
 

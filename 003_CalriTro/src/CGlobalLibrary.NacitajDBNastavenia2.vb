@@ -1638,10 +1638,10 @@ Partial Public Class CGlobalLibrary
 
         Nastavenia.DB_Offline = False
         Try
-            Dim Opp23 As New DochZamOAOp("dsDochZamO") '15.8.2023
-            Opp23.Init(DBConnection, False, "", "", False)
-            Opp23.WhereString = "0=1"
-            Opp23.LoadData()
+            Dim skuskaOp As New DochZamOAOp("dsDochZamO") '15.8.2023
+            skuskaOp.Init(DBConnection, False, "", "", False)
+            skuskaOp.WhereString = "0=1"
+            skuskaOp.LoadData()
             Nastavenia.DB_Offline = True
         Catch ex As Exception
         End Try

@@ -372,9 +372,9 @@ Public Class CPaM
             ' consecutive pipes.
             Case TypPAM.SoftipProfit
                 Dim oddelovac As String = "|"
-                Dim brak As String = "H"
+                Dim znacka As String = "H"
                 Hodnota = VratDesCislo9bodka2(Hodnota)
-                VstupnyRetazec = OsCislo & oddelovac & oddelovac & KodPAM & oddelovac & oddelovac & oddelovac & Hodnota & oddelovac & brak & oddelovac & oddelovac & oddelovac
+                VstupnyRetazec = OsCislo & oddelovac & oddelovac & KodPAM & oddelovac & oddelovac & oddelovac & Hodnota & oddelovac & znacka & oddelovac & oddelovac & oddelovac
             ' One Predzp element per item. Fields that are not used are written as zeros or
             ' null="1". Dates use YYYYMMDD.
             Case TypPAM.HeliosXml
@@ -728,12 +728,12 @@ Public Class CPaM
             ' With dates, four more empty fields follow and then the start day.
             Case TypPAM.Softip3
                 Dim oddelovac As String = "|"
-                Dim brak As String = "H"
+                Dim znacka As String = "H"
                 Hodnota = VratDesCislo9bodka2(Hodnota)
                 If DatumOd Is Nothing Then
-                    VstupnyRetazec = OsCislo & oddelovac & oddelovac & KodPAM & oddelovac & oddelovac & oddelovac & Hodnota & oddelovac & brak & oddelovac & oddelovac & oddelovac
+                    VstupnyRetazec = OsCislo & oddelovac & oddelovac & KodPAM & oddelovac & oddelovac & oddelovac & Hodnota & oddelovac & znacka & oddelovac & oddelovac & oddelovac
                 Else
-                    VstupnyRetazec = OsCislo & oddelovac & oddelovac & KodPAM & oddelovac & oddelovac & oddelovac & Hodnota & oddelovac & brak & oddelovac & oddelovac & oddelovac & oddelovac & oddelovac & oddelovac & oddelovac & VratD(DatumOd) & oddelovac
+                    VstupnyRetazec = OsCislo & oddelovac & oddelovac & KodPAM & oddelovac & oddelovac & oddelovac & Hodnota & oddelovac & znacka & oddelovac & oddelovac & oddelovac & oddelovac & oddelovac & oddelovac & oddelovac & VratD(DatumOd) & oddelovac
                 End If
             Case TypPAM.Somi2
                 Dim oddel As String = ";"

@@ -346,7 +346,7 @@ Partial Public Class DochZam
             If pr0 Then
                 ' kontrola, ci je vstup a existujuca doba AN v zmennej doba
 
-                Dim SatnaDobaDnes As Date
+                Dim CasDobyDnes As Date
 
                 ' In arrival or departure mode the current shift is kept while the reference time
                 ' lies within the tolerance of its start (eIN) or end (eOUT).
@@ -360,19 +360,19 @@ Partial Public Class DochZam
                                     ' shift is not kept and another is searched.
                                     pr0 = False
                                 Else
-                                    SatnaDobaDnes = sDoba.CasPritOd
+                                    CasDobyDnes = sDoba.CasPritOd
                                 End If
                             Else
-                                SatnaDobaDnes = sDoba.CasPritOd
+                                CasDobyDnes = sDoba.CasPritOd
                             End If
                         Else
-                            SatnaDobaDnes = sDoba.CasPritDo
+                            CasDobyDnes = sDoba.CasPritDo
                         End If
                         If pr0 Then
                             ' With a 900 s interval and a shift start of 06:00 (21600 s), an
                             ' arrival at 06:10 (22200 s) lies within 20700..22500, so nothing
                             ' changes.
-                            If HMTime.TimeToSek(SatnaDobaDnes) - IntervalSek <= HMTime.TimeToSek(CasPrichodDo_IN) And HMTime.TimeToSek(SatnaDobaDnes) + IntervalSek >= HMTime.TimeToSek(CasPrichodDo_IN) Then
+                            If HMTime.TimeToSek(CasDobyDnes) - IntervalSek <= HMTime.TimeToSek(CasPrichodDo_IN) And HMTime.TimeToSek(CasDobyDnes) + IntervalSek >= HMTime.TimeToSek(CasPrichodDo_IN) Then
                                 Return False
                             End If
                         End If
@@ -432,16 +432,16 @@ Partial Public Class DochZam
                                 If PodlaIn = eAutKorDoby.eIN Then
                                     If pr1 Then
                                         If sDobaKand.NocnaAN = True Then
-                                            SatnaDobaDnes = sDobaKand.CasPritOd
+                                            CasDobyDnes = sDobaKand.CasPritOd
                                         Else
                                             chekIN_OUT_Noc = False
                                         End If
                                     Else
-                                        SatnaDobaDnes = sDobaKand.CasPritOd
+                                        CasDobyDnes = sDobaKand.CasPritOd
                                     End If
                                 Else
 
-                                    SatnaDobaDnes = sDobaKand.CasPritDo
+                                    CasDobyDnes = sDobaKand.CasPritDo
                                 End If
 
                                 If chekIN_OUT_Noc Then
@@ -454,7 +454,7 @@ Partial Public Class DochZam
                                         ' assigned.
                                         If (sDobaKand.TypDoba = "P" Or sDobaKand.TypDoba = "R" Or sDobaKand.TypDoba = "K") AndAlso HMTime.TimeToSek(sDobaKand.DennyFond) > 0 Then
 
-                                            If HMTime.TimeToSek(SatnaDobaDnes) - IntervalSek <= HMTime.TimeToSek(CasPrichodDo_IN) And HMTime.TimeToSek(SatnaDobaDnes) + IntervalSek >= HMTime.TimeToSek(CasPrichodDo_IN) Then
+                                            If HMTime.TimeToSek(CasDobyDnes) - IntervalSek <= HMTime.TimeToSek(CasPrichodDo_IN) And HMTime.TimeToSek(CasDobyDnes) + IntervalSek >= HMTime.TimeToSek(CasPrichodDo_IN) Then
                                                 sDoba = sDobaKand
                                                 dr("KorDoba") = "2" ' OPS_Autokorekcia
                                                 dr("DobaPreDen") = sDobaKand.KodDoba

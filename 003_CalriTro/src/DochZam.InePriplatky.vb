@@ -121,15 +121,15 @@ Partial Public Class DochZam
             If Doba Is Nothing Then
                 Exit Function
             Else
-                Dim Prrs As String
+                Dim KodPr As String
                 Dim Podmienka As Boolean
                 For Each dr In drX
                     Podmienka = False
-                    Prrs = dr("KodPrerus")
+                    KodPr = dr("KodPrerus")
 
                     ' A correction in the target column stops the whole run, so a corrected value
                     ' is never added to. The remaining rules are skipped too.
-                    If HMTime.JeCasKorekcia(drDP(Prrs) & "") Then
+                    If HMTime.JeCasKorekcia(drDP(KodPr) & "") Then
                         SpracujInePriplatkyZam = False
                         Exit Function
                     End If
@@ -212,7 +212,7 @@ Partial Public Class DochZam
 
                             RaiseEvent OnPridajProtokol(OsCislo, " Interval pre príplatok zamestnanca: " & HMTime.FormatHHMM(Zaciatok) & " - " & HMTime.FormatHHMM(Koniec) & ", trvanie: " & HMTime.FormatHHMM(TrvaniePrerusenia))
 
-                            drDP(Prrs) = HMTime.TimeAdd(drDP(Prrs) & "", TrvaniePrerusenia)
+                            drDP(KodPr) = HMTime.TimeAdd(drDP(KodPr) & "", TrvaniePrerusenia)
                         Else
                             Dim vyv As Integer
                             ' Case 1 credits the first overlap part, case 2 the second, and case 3
@@ -237,7 +237,7 @@ Partial Public Class DochZam
 
                                 End Select
 
-                                drDP(Prrs) = HMTime.TimeAdd(drDP(Prrs) & "", TrvaniePrerusenia)
+                                drDP(KodPr) = HMTime.TimeAdd(drDP(KodPr) & "", TrvaniePrerusenia)
 
                             End If
                         End If
@@ -281,16 +281,16 @@ Partial Public Class DochZam
             If Doba Is Nothing Then
                 Exit Function
             Else
-                Dim Prrs As String
+                Dim KodPr As String
                 Dim Podmienka As Boolean
                 For Each dt In drX
                     Podmienka = False
 
-                    Prrs = dt("KodPrerus")
+                    KodPr = dt("KodPrerus")
 
                     ' A corrected target column ends processing for this schedule, including all
                     ' rules not yet reached.
-                    If HMTime.JeCasKorekcia(dr(Prrs) & "") Then
+                    If HMTime.JeCasKorekcia(dr(KodPr) & "") Then
                         Return False
                     End If
 
@@ -375,7 +375,7 @@ Partial Public Class DochZam
 
                             End Select
 
-                            dr(Prrs) = HMTime.TimeAdd(dr(Prrs) & "", TrvaniePrerusenia)
+                            dr(KodPr) = HMTime.TimeAdd(dr(KodPr) & "", TrvaniePrerusenia)
 
                         End If
 

@@ -1444,7 +1444,7 @@ Partial Public Class DochZam
         Dim RsetVarCelodenne As Boolean
         Dim ZaokrOdchD1 As Boolean
         Dim StopMicro As Date
-        Dim goodA As Boolean
+        Dim OdchodPresunuty As Boolean
         Dim VstupZamMicro As Vstup
         Dim PrerusPredStredomD1 As Boolean
         Dim PrerusenieD1 As Prerusenie
@@ -2303,7 +2303,7 @@ Partial Public Class DochZam
                                                 ' after midnight belongs to the previous day once
                                                 ' the unpaid time is removed. With NeplatKon 30, a
                                                 ' departure at 00:20 moves to the previous VstupDat
-                                                ' with clock time 23:50, and goodA makes it the end
+                                                ' with clock time 23:50, and OdchodPresunuty makes it the end
                                                 ' of the last interval of Datum. Later departures
                                                 ' are only reduced, e.g. 06:00 becomes 05:30.
                                                 If HMTime.TimeToSek(CDate(VstupyZamRowD1(j)("VstupCas")), False) <= DobaAktDen.NeplatKon * 60 Then
@@ -2314,7 +2314,7 @@ Partial Public Class DochZam
                                                     VstupZamMicro.Prerusenie = CStr(VstupyZamRowD1(j)("Prerusenie"))
                                                     VstupZamMicro.VstupDat = CDate(VstupyZamRowD1(j)("VstupDat"))
                                                     VstupZamMicro.VstupCas = CDate(VstupyZamRowD1(j)("VstupCas"))
-                                                    goodA = True
+                                                    OdchodPresunuty = True
                                                     StopMicro = VstupZamMicro.VstupCas
                                                 Else
                                                     VstupyZamRowD1(j)("VstupCas") = DateAdd(DateInterval.Minute, DobaAktDen.NeplatKon * -1, CDate(VstupyZamRowD1(j)("VstupCas")))
@@ -2405,7 +2405,7 @@ Partial Public Class DochZam
                                 End If
                             Else
                                 KodPrerusPosl = PrerIN.KodPrerus
-                                If goodA Then
+                                If OdchodPresunuty Then
                                     SpracujInterval(Datum, zam, VstOT, VstupZamMicro, PrerIN, PrerOT, KalAktDen, DobaAktDen,
                                                     drDP, True, SpracNadcas, True, False, False, True)
                                 Else

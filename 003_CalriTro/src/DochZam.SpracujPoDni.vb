@@ -55,7 +55,7 @@ Partial Public Class DochZam
         Dim OdpracCezSvPom As String
         Dim drTyzden As DataRow
         Dim drTPrerusenia As DataRow
-        Dim CasDLezeVyhodnoteniaVyh As String
+        Dim TrvaniePrerBezKor As String
         Dim sObmedzenie As Obmedzenie
         Dim strWhere As String
         Dim drObmPrer As DataRow()
@@ -191,7 +191,7 @@ Partial Public Class DochZam
         If mPocetObmedzeniTable > 0 AndAlso sDoba IsNot Nothing Then
             For Each drTPrerusenia In mTablePrerusenia.Rows
                 If TableSumarPrer.Select("OsCislo='" & drDP1("OsCislo") & "' AND KodPrerus='" & drTPrerusenia("KodPrerus") & "'").Length > 0 Then
-                    CasDLezeVyhodnoteniaVyh = HMTime.VratCasBezKorekcie(drDP1(drTPrerusenia("KodPrerus")) & "")
+                    TrvaniePrerBezKor = HMTime.VratCasBezKorekcie(drDP1(drTPrerusenia("KodPrerus")) & "")
 
                     If Not HMTime.JeCasKorekcia(drDP1(drTPrerusenia("KodPrerus")) & "") Then
                         If Not sDoba Is Nothing Then
@@ -206,7 +206,7 @@ Partial Public Class DochZam
                                 If Not sObmedzenie Is Nothing Then
                                     ' A limit that isn't a valid time is ignored. Only a longer
                                     ' value is cut, never a shorter one raised.
-                                    If HMTime.IsTimeValue(sObmedzenie.MaxRozsah) AndAlso HMTime.StringToSek(CasDLezeVyhodnoteniaVyh) > HMTime.TimeToSek(sObmedzenie.MaxRozsah) Then
+                                    If HMTime.IsTimeValue(sObmedzenie.MaxRozsah) AndAlso HMTime.StringToSek(TrvaniePrerBezKor) > HMTime.TimeToSek(sObmedzenie.MaxRozsah) Then
                                         RaiseEvent OnPridajProtokol(drDP1("OsCislo"), " Obmedzenie dĺžky trvania prerušenia '" & VratSkratkuPrerusenia(drTPrerusenia("KodPrerus") & "", False) & "' : " & HMTime.FormatHHMM(sObmedzenie.MaxRozsah))
                                         drDP1(drTPrerusenia("KodPrerus")) = HMTime.FormatHHMM(sObmedzenie.MaxRozsah)
                                     End If

@@ -221,32 +221,32 @@ Nasledujuca:            ur1 = Nothing
                                         ' night surcharge, and finally worked interruptions. Each
                                         ' source gives at most what is still missing.
                                         If Nastavenia.PauzaAjIneNeodprPr = "1" Then
-                                            Dim rTriat As DataRow
+                                            Dim rTrvanie As DataRow
                                             Dim xPrerKS As String = ""
                                             Dim xPrerTyp As String = ""
                                             Dim xOdcitList As String = ""
                                             ' Trvanie is the part of an interruption that falls
                                             ' inside the break window.
-                                            For Each rTriat In mTableTrvaniePrerCezPauzu.Rows
-                                                If HMTime.StringToSek(rTriat("Trvanie") & "") > 0 Then
+                                            For Each rTrvanie In mTableTrvaniePrerCezPauzu.Rows
+                                                If HMTime.StringToSek(rTrvanie("Trvanie") & "") > 0 Then
 
-                                                    If rTriat("PracDoba") = "0" Then
+                                                    If rTrvanie("PracDoba") = "0" Then
                                                         ' Interruption cells that hold a correction are
                                                         ' never reduced.
-                                                        If Not HMTime.JeCasKorekcia(drDP1(rTriat("KodPrerus")) & "") Then
+                                                        If Not HMTime.JeCasKorekcia(drDP1(rTrvanie("KodPrerus")) & "") Then
                                                             xPrerTyp = "" : xOdcitList = ""
                                                             xstrDoplnitDPZInt = HMTime.TimeDiff(xstrDoplnitDPZ, xstrAktualCasK2)
                                                             ' The amount taken is the smaller of what is missing
                                                             ' and what the interruption has in the window. For
                                                             ' example, 0:20 missing against 0:15 available takes
                                                             ' 0:15.
-                                                            If HMTime.StringToSek(xstrDoplnitDPZInt) > HMTime.StringToSek(rTriat("Trvanie") & "") Then
-                                                                xstrDoplnitDPZInt = rTriat("Trvanie") & ""
+                                                            If HMTime.StringToSek(xstrDoplnitDPZInt) > HMTime.StringToSek(rTrvanie("Trvanie") & "") Then
+                                                                xstrDoplnitDPZInt = rTrvanie("Trvanie") & ""
                                                             End If
                                                             If HMTime.StringToSek(xstrDoplnitDPZInt) = 0 Then GoTo DalsiaKodPrerus1
                                                             xstrAktualCasK2 = HMTime.TimeAdd(xstrAktualCasK2, xstrDoplnitDPZInt)
 
-                                                            xPrerKS = VratSkratkuPrerusenia(rTriat("KodPrerus"), False)
+                                                            xPrerKS = VratSkratkuPrerusenia(rTrvanie("KodPrerus"), False)
                                                             If Nastavenia.SkutPauza = "0" Then
                                                                 ' When SkutPauza is "0", the amount taken is also
                                                                 ' added to the break column. Otherwise the break
@@ -255,10 +255,10 @@ Nasledujuca:            ur1 = Nothing
                                                             End If
 
                                                             xOdcitList = " v tabuľke sumarizácií prerušení"
-                                                            drDP1(rTriat("KodPrerus")) = HMTime.TimeDiff((drDP1(rTriat("KodPrerus")) & ""), xstrDoplnitDPZInt)
+                                                            drDP1(rTrvanie("KodPrerus")) = HMTime.TimeDiff((drDP1(rTrvanie("KodPrerus")) & ""), xstrDoplnitDPZInt)
                                                             ' A result of zero is stored as an empty string, the
                                                             ' same as an interruption that did not occur.
-                                                            If HMTime.StringToSek(CStr(drDP1(rTriat("KodPrerus")) & "")) = 0 Then drDP1(rTriat("KodPrerus")) = ""
+                                                            If HMTime.StringToSek(CStr(drDP1(rTrvanie("KodPrerus")) & "")) = 0 Then drDP1(rTrvanie("KodPrerus")) = ""
                                                             xOdcitList &= " a v dennom prehľade"
                                                             xPrerTyp = " ('Neodpracované') "
 
@@ -267,7 +267,7 @@ Nasledujuca:            ur1 = Nothing
                                                             ' Trvanie is cleared even when only part of it was
                                                             ' used, so a later break row cannot take from this
                                                             ' interruption again.
-                                                            rTriat("Trvanie") = ""
+                                                            rTrvanie("Trvanie") = ""
                                                         End If
                                                     End If
 
@@ -283,40 +283,40 @@ DalsiaKodPrerus1:
                                         End If
 
                                         If Nastavenia.PauzaAjIneNahrPr = "1" Then
-                                            Dim rTriat As DataRow
+                                            Dim rTrvanie As DataRow
                                             Dim xPrerKS As String = ""
                                             Dim xPrerTyp As String = ""
                                             Dim xOdcitList As String = ""
-                                            For Each rTriat In mTableTrvaniePrerCezPauzu.Rows
-                                                If HMTime.StringToSek(rTriat("Trvanie") & "") > 0 Then
+                                            For Each rTrvanie In mTableTrvaniePrerCezPauzu.Rows
+                                                If HMTime.StringToSek(rTrvanie("Trvanie") & "") > 0 Then
 
                                                     ' This is the same procedure as for non-worked
                                                     ' interruptions, applied to compensation
                                                     ' interruptions of type "3".
-                                                    If rTriat("PracDoba") = "3" Then
-                                                        If Not HMTime.JeCasKorekcia(drDP1(rTriat("KodPrerus")) & "") Then
+                                                    If rTrvanie("PracDoba") = "3" Then
+                                                        If Not HMTime.JeCasKorekcia(drDP1(rTrvanie("KodPrerus")) & "") Then
                                                             xPrerTyp = ""
                                                             xstrDoplnitDPZInt = HMTime.TimeDiff(xstrDoplnitDPZ, xstrAktualCasK2)
-                                                            If HMTime.StringToSek(xstrDoplnitDPZInt) > HMTime.StringToSek(rTriat("Trvanie") & "") Then
-                                                                xstrDoplnitDPZInt = rTriat("Trvanie") & ""
+                                                            If HMTime.StringToSek(xstrDoplnitDPZInt) > HMTime.StringToSek(rTrvanie("Trvanie") & "") Then
+                                                                xstrDoplnitDPZInt = rTrvanie("Trvanie") & ""
                                                             End If
                                                             If HMTime.StringToSek(xstrDoplnitDPZInt) = 0 Then GoTo DalsiaKodPrerus2
                                                             xstrAktualCasK2 = HMTime.TimeAdd(xstrAktualCasK2, xstrDoplnitDPZInt)
 
-                                                            xPrerKS = VratSkratkuPrerusenia(rTriat("KodPrerus"), False)
+                                                            xPrerKS = VratSkratkuPrerusenia(rTrvanie("KodPrerus"), False)
                                                             If Nastavenia.SkutPauza = "0" Then
                                                                 drDP1(xPauzaPrer.xPauzaPrerus) = HMTime.TimeAdd((drDP1(xPauzaPrer.xPauzaPrerus) & ""), xstrDoplnitDPZInt)
                                                             End If
 
                                                             xOdcitList = " v tabuľke sumarizácií prerušení"
-                                                            drDP1(rTriat("KodPrerus")) = HMTime.TimeDiff((drDP1(rTriat("KodPrerus")) & ""), xstrDoplnitDPZInt)
-                                                            If HMTime.StringToSek(CStr(drDP1(rTriat("KodPrerus")) & "")) = 0 Then drDP1(rTriat("KodPrerus")) = ""
+                                                            drDP1(rTrvanie("KodPrerus")) = HMTime.TimeDiff((drDP1(rTrvanie("KodPrerus")) & ""), xstrDoplnitDPZInt)
+                                                            If HMTime.StringToSek(CStr(drDP1(rTrvanie("KodPrerus")) & "")) = 0 Then drDP1(rTrvanie("KodPrerus")) = ""
                                                             xOdcitList &= " a v dennom prehľade"
                                                             xPrerTyp = " ('Náhrada') "
 
                                                             RaiseEvent OnPridajProtokol(OsCislo, " Zníženie trvania prerušenia '" & xPrerKS & "'" &
                                                                                     xPrerTyp & xOdcitList & " o " & xstrDoplnitDPZInt & " (" & CStr(xPauzaIndex + 1) & ". povinná prestávka).")
-                                                            rTriat("Trvanie") = ""
+                                                            rTrvanie("Trvanie") = ""
                                                         End If
                                                     End If
 
@@ -402,57 +402,57 @@ DalsiaKodPrerus2:
                                         ' Worked interruptions come last, after the worked time
                                         ' itself.
                                         If Nastavenia.PauzaAjIneOdprPr = "1" Then
-                                            Dim rTriat As DataRow
-                                            Dim xCastOK As String
+                                            Dim rTrvanie As DataRow
+                                            Dim xZnizenie As String
                                             Dim xPrerKS As String = ""
                                             Dim xPrerTyp As String = ""
                                             Dim xOdcitList As String = ""
-                                            For Each rTriat In mTableTrvaniePrerCezPauzu.Rows
-                                                xCastOK = ""
-                                                If HMTime.StringToSek(rTriat("Trvanie") & "") > 0 Then
+                                            For Each rTrvanie In mTableTrvaniePrerCezPauzu.Rows
+                                                xZnizenie = ""
+                                                If HMTime.StringToSek(rTrvanie("Trvanie") & "") > 0 Then
 
-                                                    If rTriat("PracDoba") = "1" Or rTriat("PracDoba") = "2" Then
+                                                    If rTrvanie("PracDoba") = "1" Or rTrvanie("PracDoba") = "2" Then
 
-                                                        If Not HMTime.JeCasKorekcia(drDP1(rTriat("KodPrerus")) & "") Then
+                                                        If Not HMTime.JeCasKorekcia(drDP1(rTrvanie("KodPrerus")) & "") Then
                                                             xPrerTyp = ""
                                                             xstrDoplnitDPZInt = HMTime.TimeDiff(xstrDoplnitDPZ, xstrAktualCasK2)
-                                                            If HMTime.StringToSek(xstrDoplnitDPZInt) > HMTime.StringToSek(rTriat("Trvanie") & "") Then
-                                                                xstrDoplnitDPZInt = rTriat("Trvanie") & ""
+                                                            If HMTime.StringToSek(xstrDoplnitDPZInt) > HMTime.StringToSek(rTrvanie("Trvanie") & "") Then
+                                                                xstrDoplnitDPZInt = rTrvanie("Trvanie") & ""
                                                             End If
                                                             If HMTime.StringToSek(xstrDoplnitDPZInt) = 0 Then GoTo DalsiaKodPrerus
                                                             xstrAktualCasK2 = HMTime.TimeAdd(xstrAktualCasK2, xstrDoplnitDPZInt)
 
-                                                            xPrerKS = VratSkratkuPrerusenia(rTriat("KodPrerus") & "", False)
+                                                            xPrerKS = VratSkratkuPrerusenia(rTrvanie("KodPrerus") & "", False)
                                                             If Nastavenia.SkutPauza = "0" Then
                                                                 drDP1(xPauzaPrer.xPauzaPrerus) = HMTime.TimeAdd((drDP1(xPauzaPrer.xPauzaPrerus) & ""), xstrDoplnitDPZInt)
                                                             End If
 
                                                             xOdcitList = " v tabuľke sumarizácií prerušení"
-                                                            drDP1(rTriat("KodPrerus")) = HMTime.TimeDiff((drDP1(rTriat("KodPrerus")) & ""), xstrDoplnitDPZInt)
-                                                            If HMTime.StringToSek(CStr(drDP1(rTriat("KodPrerus")) & "")) = 0 Then drDP1(rTriat("KodPrerus")) = ""
+                                                            drDP1(rTrvanie("KodPrerus")) = HMTime.TimeDiff((drDP1(rTrvanie("KodPrerus")) & ""), xstrDoplnitDPZInt)
+                                                            If HMTime.StringToSek(CStr(drDP1(rTrvanie("KodPrerus")) & "")) = 0 Then drDP1(rTrvanie("KodPrerus")) = ""
                                                             xOdcitList &= " a v dennom prehľade"
-                                                            If rTriat("PracDoba") = "1" Then
+                                                            If rTrvanie("PracDoba") = "1" Then
                                                                 xPrerTyp = " ('Odpracované') "
-                                                            ElseIf rTriat("PracDoba") = "2" Then
+                                                            ElseIf rTrvanie("PracDoba") = "2" Then
                                                                 xPrerTyp = " ('Odpracované s príplatkom') "
                                                             End If
                                                             RaiseEvent OnPridajProtokol(OsCislo, " Zníženie trvania prerušenia '" & xPrerKS & "'" & xPrerTyp & xOdcitList & " o " & xstrDoplnitDPZInt & " (" & CStr(xPauzaIndex + 1) & ". povinná prestávka).")
-                                                            rTriat("Trvanie") = ""
+                                                            rTrvanie("Trvanie") = ""
 
                                                             ' For type "2", each surcharge is reduced by no more
                                                             ' than the amount taken. For example, PpPrip 0:20
                                                             ' with 0:10 taken reduces it by 0:10.
-                                                            If rTriat("PracDoba") = "2" Then
-                                                                If rTriat("PpPrip") & "" <> "" Then
-                                                                    xCastOK = rTriat("PpPrip") & ""
-                                                                    If HMTime.StringToSek(xCastOK) > HMTime.StringToSek(xstrDoplnitDPZInt) Then xCastOK = xstrDoplnitDPZInt
-                                                                    ZnizeniePpPriplatku(OsCislo, drDP1, xCastOK, xPrestOdprac1, xPauzaIndex)
+                                                            If rTrvanie("PracDoba") = "2" Then
+                                                                If rTrvanie("PpPrip") & "" <> "" Then
+                                                                    xZnizenie = rTrvanie("PpPrip") & ""
+                                                                    If HMTime.StringToSek(xZnizenie) > HMTime.StringToSek(xstrDoplnitDPZInt) Then xZnizenie = xstrDoplnitDPZInt
+                                                                    ZnizeniePpPriplatku(OsCislo, drDP1, xZnizenie, xPrestOdprac1, xPauzaIndex)
 
                                                                 End If
-                                                                If rTriat("NoPrip") & "" <> "" Then
-                                                                    xCastOK = rTriat("NoPrip") & ""
-                                                                    If HMTime.StringToSek(xCastOK) > HMTime.StringToSek(xstrDoplnitDPZInt) Then xCastOK = xstrDoplnitDPZInt
-                                                                    ZnizenieNoPriplatku(OsCislo, drDP1, xCastOK, xPrestOdprac1, xPauzaIndex)
+                                                                If rTrvanie("NoPrip") & "" <> "" Then
+                                                                    xZnizenie = rTrvanie("NoPrip") & ""
+                                                                    If HMTime.StringToSek(xZnizenie) > HMTime.StringToSek(xstrDoplnitDPZInt) Then xZnizenie = xstrDoplnitDPZInt
+                                                                    ZnizenieNoPriplatku(OsCislo, drDP1, xZnizenie, xPrestOdprac1, xPauzaIndex)
                                                                 End If
                                                             End If
 

@@ -204,15 +204,15 @@ Public Class KalendarOp
             If (Not rs.Read()) Then
                 ChangedObject = -2 'bol vymazany
             Else
-                Dim sto2 = CreateCisObj(rs)
-                If sto2.NazovKal <> obj.NazovKal Then ChangedObject = -1
-                If sto2.PoznamkaKal <> obj.PoznamkaKal Then ChangedObject = -1
-                If sto2.DatPlatKalOd <> obj.DatPlatKalOd Then ChangedObject = -1
-                If sto2.DatPlatKalDo <> obj.DatPlatKalDo Then ChangedObject = -1
-                If sto2.OrezanieDoba <> obj.OrezanieDoba Then ChangedObject = -1
-                If sto2.KratenieDoba <> obj.KratenieDoba Then ChangedObject = -1
-                If (sto2.PrioritaKalAN <> obj.PrioritaKalAN) Then ChangedObject = -1
-                If sto2.DlzkaCelodenne <> obj.DlzkaCelodenne Then ChangedObject = -1
+                Dim dbObj = CreateCisObj(rs)
+                If dbObj.NazovKal <> obj.NazovKal Then ChangedObject = -1
+                If dbObj.PoznamkaKal <> obj.PoznamkaKal Then ChangedObject = -1
+                If dbObj.DatPlatKalOd <> obj.DatPlatKalOd Then ChangedObject = -1
+                If dbObj.DatPlatKalDo <> obj.DatPlatKalDo Then ChangedObject = -1
+                If dbObj.OrezanieDoba <> obj.OrezanieDoba Then ChangedObject = -1
+                If dbObj.KratenieDoba <> obj.KratenieDoba Then ChangedObject = -1
+                If (dbObj.PrioritaKalAN <> obj.PrioritaKalAN) Then ChangedObject = -1
+                If dbObj.DlzkaCelodenne <> obj.DlzkaCelodenne Then ChangedObject = -1
             End If
 
             rs.Close()

@@ -64,22 +64,22 @@ Public Class InePriplZamPreddefOp
     ''' </summary>
     Public Function InsertUpdateDeleteRecord(o As InePriplZamPreddef) As Boolean
         Dim result As Boolean
-        Dim OsoblaOp As New InePriplZamPreddefOp
+        Dim pomOp As New InePriplZamPreddefOp
 
-        OsoblaOp.Init(mDbConn)
+        pomOp.Init(mDbConn)
         If o.InePriplHodn = "" Then
-            result = OsoblaOp.DeleteRecord(o)
+            result = pomOp.DeleteRecord(o)
         Else
             ' Doubling single quotes keeps codes that contain an apostrophe inside the string
             ' literals.
-            OsoblaOp.LoadData("Select top 1 * from dsInePriplZamPreddef where OsCislo='" & Replace(o.OsCislo, "'", "''") & "' AND InePriplKod='" & Replace(o.InePriplKod, "'", "''") & "' ")
-            If OsoblaOp.cisDataTable.Rows.Count = 0 Then
-                result = OsoblaOp.InsertRecord(o)
+            pomOp.LoadData("Select top 1 * from dsInePriplZamPreddef where OsCislo='" & Replace(o.OsCislo, "'", "''") & "' AND InePriplKod='" & Replace(o.InePriplKod, "'", "''") & "' ")
+            If pomOp.cisDataTable.Rows.Count = 0 Then
+                result = pomOp.InsertRecord(o)
 
             Else
-                result = OsoblaOp.UpdateRecord(o)
+                result = pomOp.UpdateRecord(o)
             End If
-            OsoblaOp = Nothing
+            pomOp = Nothing
         End If
         Return result
     End Function

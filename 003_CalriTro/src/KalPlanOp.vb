@@ -10,18 +10,18 @@ Public Class KalPlanOp
     ''' conversion and is rethrown as CDSException.
     ''' </summary>
     Public Overrides Function CreateCisObj(ByVal r) As Object
-        Dim score As KalPlan
+        Dim kalPlanObj As KalPlan
 
         Try
-            score = New KalPlan
+            kalPlanObj = New KalPlan
 
-            score.KodKal = r.Item("KodKal")
-            score.PlanKalRok = r.Item("PlanKalRok")
-            score.PlanKalMesiac = r.Item("PlanKalMesiac")
+            kalPlanObj.KodKal = r.Item("KodKal")
+            kalPlanObj.PlanKalRok = r.Item("PlanKalRok")
+            kalPlanObj.PlanKalMesiac = r.Item("PlanKalMesiac")
             ' DBNull & "" yields "", so a NULL fond loads as empty. Saving it again writes NULL
             ' back, since empty strings are stored as NULL.
-            score.PlanKalFond = r.Item("PlanKalFond") & ""
-            score.PlanKalPozn = r.Item("PlanKalPozn") & ""
+            kalPlanObj.PlanKalFond = r.Item("PlanKalFond") & ""
+            kalPlanObj.PlanKalPozn = r.Item("PlanKalPozn") & ""
 
         Catch ex As SqlClient.SqlException
             Throw New CDSException(ex.Message, ex, "KalPlanOp-CreateCisObj")
@@ -29,7 +29,7 @@ Public Class KalPlanOp
             Throw New CDSException(ex.Message, ex, "KalPlanOp-CreateCisObj")
         End Try
 
-        Return score
+        Return kalPlanObj
 
     End Function
 

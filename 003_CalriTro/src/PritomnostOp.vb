@@ -271,7 +271,7 @@ Public Class PritomnostOp
             Dim mPrichod As Boolean
             Dim mZaradenie As String
             Dim AktNastaveniaZaradenia() As String
-            Dim ZamestanecPrerusilMima As Boolean
+            Dim VstupDoCasu As Boolean
             Dim ZoznamPrerusAuto As String
             Dim KodPrerus As String
             Dim CalcPrit As Boolean
@@ -284,7 +284,7 @@ Public Class PritomnostOp
             Dim RiadokR As DataRow
             Dim DobaZam As String
 
-            Dim ZamstPrestalZam As Boolean
+            Dim StavDnesUrceny As Boolean
 
             Dim Prerusenie As Prerusenie
             Dim x As Integer
@@ -348,8 +348,8 @@ Public Class PritomnostOp
                 mPritShow.PrichodPredchDen = #12:00:00 AM#
                 mPritShow.PocetObjJedal = ""
 
-                ZamstPrestalZam = False
-                ZamestanecPrerusilMima = False
+                StavDnesUrceny = False
+                VstupDoCasu = False
 
                 If Not AktNastaveniaZaradenia Is Nothing Then
                     Array.Clear(AktNastaveniaZaradenia, 0, AktNastaveniaZaradenia.Length)
@@ -420,8 +420,8 @@ Public Class PritomnostOp
                             If HMTime.TimeToSek(mTableM.Rows(i).Item("VstupCas"), False) <= HMTime.TimeToSek(Cas, False) Then
                                 ' POSTUP : prichod vystup
                                 'POCET REDAKOV snimkov bude az kolko bude bud scany alebo prerusenia(automaticke), priblizne polovica
-                                ZamestanecPrerusilMima = True
-                                ZamstPrestalZam = True
+                                VstupDoCasu = True
+                                StavDnesUrceny = True
 
                                 If ZoznamPrerusAuto <> "" Then
                                     ZoznamPrerusAuto = ZoznamPrerusAuto & ", "
@@ -500,12 +500,12 @@ Public Class PritomnostOp
                                 ' the ZoznamPrerus text above used the abbreviation.
                                 mPritShow.KodPrerus = mTableM.Rows(i).Item("KodPrerus")
                             Else
-                                'ZamstPrestalZam= True,
+                                'StavDnesUrceny= True,
                                 'neprepisala sa tabulka v prvej vetve, napr. po prichode prisiel neprisiel po obede
                                 'vynechuje sa tu buď prerusenie celodenne koncom 2 alebo 3, alebo 4
                                 '' ak prerusenie nema nastaveny prichod, t.j. je to vratane normalneho vystupu(napr. obed, sluz. cesta)
                                 'potom je danu neprit. touto casticou
-                                If Not ZamestanecPrerusilMima Then
+                                If Not VstupDoCasu Then
                                     ' This runs only for an entry after Cas when no entry up to
                                     ' Cas has been seen yet. It checks whether the employee's last
                                     ' row of the day is a whole-day interruption.
@@ -523,7 +523,7 @@ Public Class PritomnostOp
                                             ' is after Cas. Under the present-or-absent settings
                                             ' it shows as a plain absence with no code. Otherwise
                                             ' it shows as an interruption. Both set
-                                            ' ZamstPrestalZam, so the previous-day check is
+                                            ' StavDnesUrceny, so the previous-day check is
                                             ' skipped.
                                             If (Me.JePrerusCelodenne(Prerusenie)) Then
                                                 'ak ak prerusEnie ma nastaveny prichod, tak sa zvysi pocet prichodov
@@ -542,14 +542,14 @@ Public Class PritomnostOp
                                                     mPritShow.NazovSnimac = r(r.Length - 1).Item("NazovSnimac") & ""
                                                     mPritShow.KodPrerus = ""
                                                     mPritShow.Stav = ""
-                                                    ZamstPrestalZam = True
+                                                    StavDnesUrceny = True
                                                 Else
                                                     mPritShow.PNP = Me.cPrerus
                                                     mPritShow.Snimac = r(r.Length - 1).Item("Snimac") & ""
                                                     mPritShow.NazovSnimac = r(r.Length - 1).Item("NazovSnimac") & ""
                                                     mPritShow.KodPrerus = Prerusenie.KodPrerus
                                                     mPritShow.Stav = Prerusenie.NazovPrerus
-                                                    ZamstPrestalZam = True
+                                                    StavDnesUrceny = True
                                                 End If
                                             End If
                                         End If
@@ -586,7 +586,7 @@ Public Class PritomnostOp
                 'prerusenie/vstupe) prichod nestane (napr. ostali tab. o 16.00: prichod,odchod. 16.30: prerusenie+odchod,
                 '# 23.00: prerusenie+prichod(vratane prerusenia). poradovo)
                 '
-                If Not ZamstPrestalZam Then
+                If Not StavDnesUrceny Then
                     ' This runs only when nothing today decided the state. The previous day's last
                     ' entry is taken from mTableMLast. If it was an arrival, the employee is
                     ' present since then, and PrichodPredchDen records the date so Stav can say

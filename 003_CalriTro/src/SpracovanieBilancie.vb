@@ -70,7 +70,7 @@ Public Class SpracovanieBilancie
 
         Dim ZamNaSpracovanie As ZamestnanecOp
         Dim podmZam As String = ""
-        Dim zotr As String
+        Dim zoradenie As String
         Dim zoznamZam As ArrayList
         Dim dochZam As DochZam
         Dim tablicaDochSucty, tablicaDennyPrehlad As DataTable
@@ -96,7 +96,7 @@ Public Class SpracovanieBilancie
         podmZam = podmZam & " AND (dsZamestnanec.DatVystup IS NULL OR dsZamestnanec.DatVystup >='" & CGlobalLibrary.MakeSQLDateFormat(DatumOd) & "')"
         podmZam = podmZam & " AND (dsZamestnanec.DatNastup <='" & CGlobalLibrary.MakeSQLDateFormat(DatumDo) & "') "
         ZamNaSpracovanie = New ZamestnanecOp()
-        zotr = "Priezvisko ASC, Meno ASC"
+        zoradenie = "Priezvisko ASC, Meno ASC"
         ZamNaSpracovanie.TableName = "dsZamestnanec"
 
         Try
@@ -104,7 +104,7 @@ Public Class SpracovanieBilancie
             ' The PriezMeno alias carries Meno only.
             str2 = "select dsZamestnanec.*, dsZamestnanec.Meno as PriezMeno from dsZamestnanec "
             If Not podmZam = "" Then str2 = str2 & " WHERE " & podmZam
-            str2 = str2 & " ORDER BY " & zotr
+            str2 = str2 & " ORDER BY " & zoradenie
 
             ZamNaSpracovanie.Init(DBConn, True, "", "", False)
             ZamNaSpracovanie.LoadData(str2)
@@ -218,17 +218,17 @@ Public Class SpracovanieBilancie
                     s1 = ""
                     ' Employees without a card number get no row.
                     If zoznamZam(i).CisloKartyZam <> "" Then
-                        zotr = zoznamZam(i).OsCislo
+                        zoradenie = zoznamZam(i).OsCislo
 
                         Dim loadRows() As DataRow
                         ' A row is written only when exactly one summary row matches the OsCislo.
-                        loadRows = tablicaDochSucty.Select("OsCislo = '" & zotr & "'")
+                        loadRows = tablicaDochSucty.Select("OsCislo = '" & zoradenie & "'")
                         If loadRows.Length = 1 Then
 
 
                             ' The trailing "!" appears when any day in the period has a Chyba
                             ' value other than '0'.
-                            If tablicaDennyPrehlad.Select("OsCislo = '" & zotr & "' AND " & _
+                            If tablicaDennyPrehlad.Select("OsCislo = '" & zoradenie & "' AND " & _
                                                           "Chyba<>'0'").Length > 0 Then s1 = "!"
 
 

@@ -487,16 +487,16 @@ Public Class VstupEZiadostOp
 
                   'len ak nie je opravena vstupom natvrdo
                   If (xVlozit) Then
-                    Dim PromDOP As New DobyKalOp
-                    PromDOP.Init(mDbConn)
-                    PromDOP.WhereString = "KodKal='" & Replace(ZamKalOp.cisDataTable.Rows(0)("KodKal") & "", "'", "''") & "' AND DatVRoku='" & CGlobalLibrary.MakeSQLDateFormat(ez.NovyDatum) & "' "
-                    PromDOP.LoadData()
+                    Dim PomDobyKalOp As New DobyKalOp
+                    PomDobyKalOp.Init(mDbConn)
+                    PomDobyKalOp.WhereString = "KodKal='" & Replace(ZamKalOp.cisDataTable.Rows(0)("KodKal") & "", "'", "''") & "' AND DatVRoku='" & CGlobalLibrary.MakeSQLDateFormat(ez.NovyDatum) & "' "
+                    PomDobyKalOp.LoadData()
                     ' The day must name a work-time code. A day row with an empty KodDoba gives no
                     ' length.
-                    If PromDOP.cisDataTable.Rows.Count = 1 AndAlso (PromDOP.cisDataTable.Rows(0)("KodDoba") & "" <> "") Then
+                    If PomDobyKalOp.cisDataTable.Rows.Count = 1 AndAlso (PomDobyKalOp.cisDataTable.Rows(0)("KodDoba") & "" <> "") Then
                       Dim DoOp As New DobaOp
                       DoOp.Init(mDbConn)
-                      DoOp.WhereString = "KodDoba='" & Replace(PromDOP.cisDataTable.Rows(0)("KodDoba") & "", "'", "''") & "" & "'"
+                      DoOp.WhereString = "KodDoba='" & Replace(PomDobyKalOp.cisDataTable.Rows(0)("KodDoba") & "", "'", "''") & "" & "'"
                       DoOp.LoadData()
                       If DoOp.cisDataTable.Rows.Count = 1 Then
                         xD = DoOp.CreateCisObj(DoOp.cisDataTable.Rows(0))
@@ -504,10 +504,10 @@ Public Class VstupEZiadostOp
                           xTLen = HMTime.VratPolCas(xD.DennyFond)
                         End If
                       End If
-                    ElseIf (PromDOP.cisDataTable.Rows.Count = 0) Then
-                      Dim systemcutbook As Boolean = False
+                    ElseIf (PomDobyKalOp.cisDataTable.Rows.Count = 0) Then
+                      Dim prioritaKal As Boolean = False
                       If (xKAL.PrioritaKalAN) Then
-                        systemcutbook = False
+                        prioritaKal = False
                       End If
                     End If
                   End If

@@ -32,7 +32,7 @@ Public Class ZamPrerusKonOp
         Dim rc As Int16
         Dim hodn As String
         Dim KodPrerus As String
-        Dim zretDsCis As String
+        Dim kluc As String
         Dim list() As String
         '
         If t Is Nothing Then
@@ -60,14 +60,14 @@ Public Class ZamPrerusKonOp
         DataZamPriplKon.LoadData()
         If DataZamPriplKon.cisDataTable.Rows.Count > 0 Then
             For Each rRes In DataZamPriplKon.cisDataTable.Rows
-                zretDsCis = rRes("KodParam")
+                kluc = rRes("KodParam")
                 ' Keys of four characters or fewer are skipped. Longer keys need a "|" after the
                 ' prefix, because list(1) is read.
-                If Len(zretDsCis) > 4 Then
+                If Len(kluc) > 4 Then
                     ' Drops the three-character XK_ prefix, e.g. XK_100|P1 becomes 100|P1, which
                     ' splits into OsCislo 100 and KodPrerus P1.
-                    zretDsCis = Mid$(zretDsCis, 4)
-                    list = Split(zretDsCis, "|", -1)
+                    kluc = Mid$(kluc, 4)
+                    list = Split(kluc, "|", -1)
                     hodn = rRes("HodnotaParam") & ""
                     '
                     rNew = t.NewRow

@@ -109,7 +109,7 @@ Partial Public Class DochZam
             Dim denTyzd As Integer
             Dim tyz As Integer
             Dim koniec As Boolean
-            Dim priecydatum As Boolean
+            Dim pridatTyzden As Boolean
             Dim den As Integer
 
             ' DateSerial copies only the date part of ObdobieOd, so week boundaries carry no time
@@ -149,7 +149,7 @@ Partial Public Class DochZam
             If denTyzd = 0 Then denTyzd = 7
             tyz = 1
             Do
-                priecydatum = True
+                pridatTyzden = True
                 If tyz = 1 Then
                     DatumOd = tyzOd
                     DatumDo = DateAdd(DateInterval.Day, 7 - denTyzd, tyzOd)
@@ -177,13 +177,13 @@ Partial Public Class DochZam
                     ' A week that would start after tyzDo is not added. koniec is never reset, so
                     ' the loop still ends on this pass.
                     If DatumOd > tyzDo Then
-                        priecydatum = False
+                        pridatTyzden = False
                     End If
 
                 End If
 
 
-                If priecydatum = True Then
+                If pridatTyzden = True Then
                     Dim rowtyz As DataRow
                     rowtyz = TableTyzdDoch.NewRow
                     rowtyz("OsCislo") = Zam.OsCislo
@@ -902,7 +902,7 @@ Partial Public Class DochZam
                 Dim DovolDniAktMesiac As Decimal
                 Dim DovolenkaNearovnaneCislo As Decimal
                 Dim Sek As Integer
-                Dim DetnyFond As Integer
+                Dim FondDna As Integer
 
                 'cerpanie dovolenky z predchadzajucich mesiacov roka
                 Dim rokDov As Integer = ObdobieOd.Year
@@ -921,7 +921,7 @@ Partial Public Class DochZam
 
                     For Each row As DataRow In DOUZAV.cisDataTable.Rows
                         Sek = 0
-                        DetnyFond = HMTime.StringToSek(row("Fond") & "")
+                        FondDna = HMTime.StringToSek(row("Fond") & "")
                         ' ZoznamPrerus holds "code;time" pairs separated by "|". Only the first
                         ' pair with the vacation code counts.
                         Dim podzoznam() As String = Split(row("ZoznamPrerus") & "", "|")
@@ -938,9 +938,9 @@ Partial Public Class DochZam
                         ' Days = time / that day's fund, rounded to 2 places: 4:00 of an 8:00 fund
                         ' is 0.5. Days with a zero fund are left out, so there is no division by
                         ' zero.
-                        If Sek > 0 AndAlso DetnyFond > 0 Then
+                        If Sek > 0 AndAlso FondDna > 0 Then
                             DovolDniSumSpoluSek = DovolDniSumSpoluSek + Sek
-                            DovolDniSumSpolu = DovolDniSumSpolu + CGlobalLibrary.zaokruhlenie2(Sek / DetnyFond, CGlobalLibrary.eSposobZaokruhlovania.matematicky, 2)
+                            DovolDniSumSpolu = DovolDniSumSpolu + CGlobalLibrary.zaokruhlenie2(Sek / FondDna, CGlobalLibrary.eSposobZaokruhlovania.matematicky, 2)
                         End If
                     Next
 
@@ -953,12 +953,12 @@ Partial Public Class DochZam
                 denTab = TableDennyPrehlad.Select("OsCislo='" & Zam.OsCislo & "'")
                 For Each dntxt As DataRow In denTab
                     Sek = 0
-                    DetnyFond = HMTime.StringToSek(dntxt("Fond") & "")
+                    FondDna = HMTime.StringToSek(dntxt("Fond") & "")
                     If dntxt.Item(GlobalLibX.Nastavenia.PrerusDOV) & "" <> "" Then
                         Sek = HMTime.StringToSek(dntxt.Item(GlobalLibX.Nastavenia.PrerusDOV) & "")
-                        If Sek > 0 AndAlso DetnyFond > 0 Then
+                        If Sek > 0 AndAlso FondDna > 0 Then
                             DovolDniSumSpoluSek = DovolDniSumSpoluSek + Sek
-                            DovolenkaNearovnaneCislo = CGlobalLibrary.zaokruhlenie2(Sek / DetnyFond, CGlobalLibrary.eSposobZaokruhlovania.matematicky, 2)
+                            DovolenkaNearovnaneCislo = CGlobalLibrary.zaokruhlenie2(Sek / FondDna, CGlobalLibrary.eSposobZaokruhlovania.matematicky, 2)
                             DovolDniSumSpolu = DovolDniSumSpolu + DovolenkaNearovnaneCislo
                             DovolDniAktMesiac = DovolDniAktMesiac + DovolenkaNearovnaneCislo
                         End If
@@ -1108,7 +1108,7 @@ Partial Public Class DochZam
                     End Select
                 Next
                 'zisti pocet pracovnych dni v obdobi
-                Dim SumaDelivery As Integer
+                Dim PracDniObdobia As Integer
                 For AllDays As Integer = 0 To DlzkaObdoby - 1 Step 1
                     Dim NovyDatum As Date
                     NovyDatum = DateAdd(DateInterval.Day, AllDays, ObdobieOd)
@@ -1116,16 +1116,16 @@ Partial Public Class DochZam
                         Case DayOfWeek.Sunday
                         Case DayOfWeek.Saturday
                         Case Else
-                            SumaDelivery += 1
+                            PracDniObdobia += 1
                     End Select
                 Next
 
-                Dim OdviezkaVSkutocnosti As Object
+                Dim FondNaPracDen As Object
 
-                OdviezkaVSkutocnosti = HMTime.StringToSek(planKalOp.cisDataTable.Rows(0)("PlanKalFond") & "") / SumaDivDni
+                FondNaPracDen = HMTime.StringToSek(planKalOp.cisDataTable.Rows(0)("PlanKalFond") & "") / SumaDivDni
 
-                If OdviezkaVSkutocnosti > 0 Then
-                    rowDOCH("FondPodlaKalPlan") = HMTime.SekToString(OdviezkaVSkutocnosti * SumaDelivery)
+                If FondNaPracDen > 0 Then
+                    rowDOCH("FondPodlaKalPlan") = HMTime.SekToString(FondNaPracDen * PracDniObdobia)
                 End If
             End If
         End If
@@ -1137,20 +1137,20 @@ Partial Public Class DochZam
             'zaokruhluje sa vysledok podla moznosti zaokruhlenia kalendara
             Dim zaokrzap As Boolean
             Dim sumaOdpr As String
-            Dim sumAuvod As String
+            Dim sumaOdprPred As String
             Dim Zaokruhlene As Boolean
             RaiseEvent OnPridajProtokol(Zam.OsCislo, " XXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXXX ")
             ' A setting of "0" means rounding is not switched off for this total.
             If Nastavenia.KalZaokNieOdpr = "0" Then
                 zaokrzap = True
                 sumaOdpr = TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("OdpracovaneSum") & ""
-                sumAuvod = sumaOdpr
+                sumaOdprPred = sumaOdpr
                 If Nastavenia.KalZaokLenKladny = "1" Then zaokrzap = True
                 If zaokrzap = True Then
                     Zaokruhlene = False
                     sumaOdpr = HMTime.ZaokruhliVyslednyCas(sumaOdpr, KalProsld.OrezanieDoba, Zaokruhlene)
                     If Zaokruhlene = True Then
-                        RaiseEvent OnPridajProtokol(Zam.OsCislo, " Zaokrúhlenie CELKOVEJ odpr. doby podľa parametra kalendára: " & sumAuvod & " -> " & sumaOdpr)
+                        RaiseEvent OnPridajProtokol(Zam.OsCislo, " Zaokrúhlenie CELKOVEJ odpr. doby podľa parametra kalendára: " & sumaOdprPred & " -> " & sumaOdpr)
                         TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("OdpracovaneSum") = sumaOdpr
                     End If
                 Else
@@ -1161,13 +1161,13 @@ Partial Public Class DochZam
             If Nastavenia.KalZaokNieNadcas = "0" Then
                 zaokrzap = True
                 sumaOdpr = TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("Nadcas") & ""
-                sumAuvod = sumaOdpr
+                sumaOdprPred = sumaOdpr
                 If Nastavenia.KalZaokLenKladny = "1" Then zaokrzap = True
                 If zaokrzap = True Then
                     Zaokruhlene = False
                     sumaOdpr = HMTime.ZaokruhliVyslednyCas(sumaOdpr, KalProsld.OrezanieDoba, Zaokruhlene)
                     If Zaokruhlene = True Then
-                        RaiseEvent OnPridajProtokol(Zam.OsCislo, " Zaokrúhlenie CELKOVÉHO nadčasu podľa parametra kalendára: " & sumAuvod & " -> " & sumaOdpr)
+                        RaiseEvent OnPridajProtokol(Zam.OsCislo, " Zaokrúhlenie CELKOVÉHO nadčasu podľa parametra kalendára: " & sumaOdprPred & " -> " & sumaOdpr)
                         TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("Nadcas") = sumaOdpr
                     End If
                 Else
@@ -1181,19 +1181,19 @@ Partial Public Class DochZam
                 'Popoludnie
                 Zaokruhlene = False
                 sumaOdpr = TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("PopolPrip") & ""
-                sumAuvod = sumaOdpr
+                sumaOdprPred = sumaOdpr
                 sumaOdpr = HMTime.ZaokruhliVyslednyCas(sumaOdpr, KalProsld.OrezanieDoba, Zaokruhlene)
                 If Zaokruhlene = True Then
-                    RaiseEvent OnPridajProtokol(Zam.OsCislo, " Zaokrúhlenie CELKOVÉHO popoludňajšieho príplatku: " & sumAuvod & " -> " & sumaOdpr)
+                    RaiseEvent OnPridajProtokol(Zam.OsCislo, " Zaokrúhlenie CELKOVÉHO popoludňajšieho príplatku: " & sumaOdprPred & " -> " & sumaOdpr)
                     TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("PopolPrip") = sumaOdpr
                 End If
                 'Noc
                 Zaokruhlene = False
                 sumaOdpr = TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("NocnyPrip") & ""
-                sumAuvod = sumaOdpr
+                sumaOdprPred = sumaOdpr
                 sumaOdpr = HMTime.ZaokruhliVyslednyCas(sumaOdpr, KalProsld.OrezanieDoba, Zaokruhlene)
                 If Zaokruhlene = True Then
-                    RaiseEvent OnPridajProtokol(Zam.OsCislo, " Zaokrúhlenie CELKOVÉHO nočho príplatku: " & sumAuvod & " -> " & sumaOdpr)
+                    RaiseEvent OnPridajProtokol(Zam.OsCislo, " Zaokrúhlenie CELKOVÉHO nočho príplatku: " & sumaOdprPred & " -> " & sumaOdpr)
                     TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("NocnyPrip") = sumaOdpr
                 End If
             End If
@@ -1298,29 +1298,29 @@ Partial Public Class DochZam
 
         '***************************************************************************
         'prepocitanie celkoveho nadcasu
-        Dim his18, his24, his31, rowDOCH69 As String
+        Dim odprSum, nadcasMinMes, zapocSum, pomSum As String
         ' Overtime = worked + substitute + unworked-but-counted (+ holidays when NeodSvVyh = "1")
         ' + carry-over (only when RozsNadcasNV = "0") (+ the current month's overtime when
         ' NadcAktRozdiel = "1") - fund. 150:00 + 8:00 + 4:00 - 160:00 gives 2:00.
-        his18 = CStr(rowDOCH("OdpracovaneSum") & "")
-        his24 = CStr(rowDOCH("NadcasMinMesiac") & "")
-        his31 = ""
-        his31 = HMTime.TimeAdd(his31, rowDOCH("OdpracNahradaSum") & "")
-        his31 = HMTime.TimeAdd(his31, rowDOCH("NeodpracSoZapocSum") & "")
+        odprSum = CStr(rowDOCH("OdpracovaneSum") & "")
+        nadcasMinMes = CStr(rowDOCH("NadcasMinMesiac") & "")
+        zapocSum = ""
+        zapocSum = HMTime.TimeAdd(zapocSum, rowDOCH("OdpracNahradaSum") & "")
+        zapocSum = HMTime.TimeAdd(zapocSum, rowDOCH("NeodpracSoZapocSum") & "")
 
         If Nastavenia.NeodSvVyh = "1" Then
-            rowDOCH69 = CStr(TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("NeodpracSvSum") & "")
-            his31 = HMTime.TimeAdd(his31, rowDOCH69)
+            pomSum = CStr(TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("NeodpracSvSum") & "")
+            zapocSum = HMTime.TimeAdd(zapocSum, pomSum)
         End If
 
         Dim OdprBezNadcas As String
-        OdprBezNadcas = HMTime.TimeAdd(his18, his31)
+        OdprBezNadcas = HMTime.TimeAdd(odprSum, zapocSum)
         If GlobalLibX.Nastavenia.RozsNadcasNV = "0" Then
-            OdprBezNadcas = HMTime.TimeAdd(OdprBezNadcas, his24)
+            OdprBezNadcas = HMTime.TimeAdd(OdprBezNadcas, nadcasMinMes)
         End If
         If GlobalLibX.Nastavenia.NadcAktRozdiel = "1" Then
-            rowDOCH69 = CStr(TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("NadcasZaAktMesiac") & "")
-            OdprBezNadcas = HMTime.TimeAdd(OdprBezNadcas, rowDOCH69)
+            pomSum = CStr(TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("NadcasZaAktMesiac") & "")
+            OdprBezNadcas = HMTime.TimeAdd(OdprBezNadcas, pomSum)
         End If
         ' The planned fund replaces Fond before the difference is taken, so every later step sees
         ' the planned value.
@@ -1344,7 +1344,7 @@ Partial Public Class DochZam
                         OdprBezNadcas = HMTime.TimeAdd(OdprBezNadcas, rowDOCH("NahrPriOdprSKorSum") & "")
                         OdprBezNadcas = HMTime.TimeDiff(OdprBezNadcas & "", rowDOCH("NahVolnoPriOdprBezKorSum") & "")
 
-                        OdprBezNadcas = HMTime.TimeAdd(OdprBezNadcas, his24)
+                        OdprBezNadcas = HMTime.TimeAdd(OdprBezNadcas, nadcasMinMes)
                         Nadcas = HMTime.TimeDiff(OdprBezNadcas, rowDOCH("Fond") & "")
 
                         Dim AktumesNahr As String = ""
@@ -1363,10 +1363,10 @@ Partial Public Class DochZam
                         ' larger. Short 3:00, trial 165:00 and fund 160:00 give 5:00 > 3:00, so
                         ' worked rises by 3:00 and overtime becomes 00:00.
                         If HMTime.StringToSek(Nadcas) < 0 Then
-                            Dim nahrandy As String = HMTime.SekToString(HMTime.StringToSek(Nadcas) * -1)
+                            Dim nadcasChyba As String = HMTime.SekToString(HMTime.StringToSek(Nadcas) * -1)
 
-                            If HMTime.StringToSek(HMTime.TimeDiff(LimFondNadc, TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("Fond") & "")) > HMTime.StringToSek(nahrandy) Then
-                                TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("OdpracovaneSum") = HMTime.TimeAdd(his18, nahrandy)
+                            If HMTime.StringToSek(HMTime.TimeDiff(LimFondNadc, TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("Fond") & "")) > HMTime.StringToSek(nadcasChyba) Then
+                                TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("OdpracovaneSum") = HMTime.TimeAdd(odprSum, nadcasChyba)
                                 TableSumarDoch.Rows(TableSumarDoch.Rows.Count - 1)("OdpracSDNadcasSum") = "Odpracované bez nadčasu: " & HMTime.FormatHHMM(OdprBezNadcas) & vbCrLf & "Odpracované s nadčasom: " & HMTime.FormatHHMM(LimFondNadc)
                                 Nadcas = "00:00"
                             End If
@@ -1538,11 +1538,11 @@ Partial Public Class DochZam
             ' This step runs only without tracking. It overwrites worked time with the fund minus
             ' all substitute and unworked parts.
             If GlobalLibX.Nastavenia.UprOdprBezNadc = "1" Then
-                Dim OsobnyAutoVozidla2 As String = HMTime.TimeDiff(rowDOCH("Fond") & "", rowDOCH("OdpracNahradaSum") & "")
-                OsobnyAutoVozidla2 = HMTime.TimeDiff(OsobnyAutoVozidla2, rowDOCH("NeodpracSoZapocSum") & "")
-                OsobnyAutoVozidla2 = HMTime.TimeDiff(OsobnyAutoVozidla2, rowDOCH("NeodpracSvSum") & "")
-                OsobnyAutoVozidla2 = HMTime.TimeDiff(OsobnyAutoVozidla2, rowDOCH("NeodpracBezZapocSum") & "")
-                rowDOCH("OdpracovaneSum") = OsobnyAutoVozidla2
+                Dim OdprUpravene As String = HMTime.TimeDiff(rowDOCH("Fond") & "", rowDOCH("OdpracNahradaSum") & "")
+                OdprUpravene = HMTime.TimeDiff(OdprUpravene, rowDOCH("NeodpracSoZapocSum") & "")
+                OdprUpravene = HMTime.TimeDiff(OdprUpravene, rowDOCH("NeodpracSvSum") & "")
+                OdprUpravene = HMTime.TimeDiff(OdprUpravene, rowDOCH("NeodpracBezZapocSum") & "")
+                rowDOCH("OdpracovaneSum") = OdprUpravene
             End If
         End If
 

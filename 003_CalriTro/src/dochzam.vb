@@ -171,16 +171,16 @@ Partial Public Class DochZam
         ' to the log file. Either way InitB returns False.
         Try
 
-            Dim nasprerprechod As String
-            Dim naspreSistem As String
-            Dim roszoz As String
+            Dim wherePrechod As String
+            Dim whereStrSys As String
+            Dim whereRozs As String
 
             ' Zak2 catalog data and its distinct code list load only when DB_Zak2 is enabled.
             If GlobalLibX.Nastavenia.DB_Zak2 Then
-                Dim Zakazka2CisKlasObj As New Zakazka2CisOp
-                Zakazka2CisKlasObj.Init(DBConn, False, "", "", False)
-                Zakazka2CisKlasObj.LoadData()
-                Me.memTZak2Cis = Zakazka2CisKlasObj.cisDataTable
+                Dim zak2CisOp As New Zakazka2CisOp
+                zak2CisOp.Init(DBConn, False, "", "", False)
+                zak2CisOp.LoadData()
+                Me.memTZak2Cis = zak2CisOp.cisDataTable
                 NacitajDistKodPrerusZak2()                                               'pripravi si zoznam PC pre zak2
             End If
 
@@ -194,19 +194,19 @@ Partial Public Class DochZam
             mCisPrerus.OrderString = "PoradCislo ASC"
 
             If Nastavenia.PrerusPrechod <> "" Then
-                nasprerprechod = " OR KodPrerus IN (" & CGlobalLibrary.VratZoznamPreIn(Nastavenia.PrerusPrechod) & ")"
+                wherePrechod = " OR KodPrerus IN (" & CGlobalLibrary.VratZoznamPreIn(Nastavenia.PrerusPrechod) & ")"
             End If
 
             If Nastavenia.PrerusStrSys <> "" Then
-                naspreSistem = " OR KodPrerus IN (" & CGlobalLibrary.VratZoznamPreIn(Nastavenia.PrerusStrSys) & ")"
+                whereStrSys = " OR KodPrerus IN (" & CGlobalLibrary.VratZoznamPreIn(Nastavenia.PrerusStrSys) & ")"
             End If
 
-            roszoz = ""
+            whereRozs = ""
             ' Codes listed in RozsPrerusZoznam are left out of mTablePrerusenia unless
             ' SpracujRozsirenePrerus is True.
             If Not SpracujRozsirenePrerus Then
                 If Nastavenia.RozsPrerusZoznam <> "" Then
-                    roszoz = " AND KodPrerus NOT IN (" & CGlobalLibrary.VratZoznamPreIn(Nastavenia.RozsPrerusZoznam) & ")"
+                    whereRozs = " AND KodPrerus NOT IN (" & CGlobalLibrary.VratZoznamPreIn(Nastavenia.RozsPrerusZoznam) & ")"
                 End If
             End If
 
@@ -214,7 +214,7 @@ Partial Public Class DochZam
             ' let type '3' codes back in. PrichodAN = 0 still applies to them. With only
             ' PrerusPrechod set, the filter reads: PrichodAN = 0 and (TypPrerus<>'3' OR KodPrerus
             ' IN (...)).
-            mCisPrerus.WhereString = "PrichodAN = 0 and (TypPrerus<>'3'" & nasprerprechod & naspreSistem & ") " & roszoz
+            mCisPrerus.WhereString = "PrichodAN = 0 and (TypPrerus<>'3'" & wherePrechod & whereStrSys & ") " & whereRozs
             mCisPrerus.LoadData()
             Me.mTablePrerusenia = mCisPrerus.cisDataTable
 
