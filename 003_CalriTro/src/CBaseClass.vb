@@ -463,7 +463,7 @@ Public Class CBaseClass
     Public Overridable Function LoadDataByte(sql As String, colFileData As String) As Byte()
 
 
-        Dim nele As Byte() = Nothing
+        Dim fileData As Byte() = Nothing
 
 
         Try
@@ -474,7 +474,7 @@ Public Class CBaseClass
                     End If
                     Using DataReader As SqlDataReader = sqlCmd.ExecuteReader
                         Do While DataReader.Read
-                            nele = DataReader(colFileData)
+                            fileData = DataReader(colFileData)
                         Loop
 
                     End Using
@@ -487,7 +487,7 @@ Public Class CBaseClass
             Throw New CDSException(e.Message, e, CN & "-LoadDataByte")
 
         End Try
-        Return nele
+        Return fileData
 
     End Function
 

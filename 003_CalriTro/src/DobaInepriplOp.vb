@@ -60,8 +60,8 @@ Public Class DobaInepriplOp
         'naplni entitu datami z rowsetu
         '---------------------------------------------------
         Dim o As DobaInepripl
-        Dim ims As SqlException
-        Dim noi As CDSException, FN As String
+        Dim sqlEx As SqlException
+        Dim cdsEx As CDSException, FN As String
         Try
             o = New DobaInepripl
             o.KodDoba = r.Item("KodDoba") & ""
@@ -85,14 +85,14 @@ Public Class DobaInepriplOp
             o.PriplVyhDen = r.Item("PriplVyhDen") & ""
             o.PriplZaok = r.Item("PriplZaok") & ""
             o.PriplPovPrest = r.Item("PriplPovPrest") & ""
-        Catch ims
+        Catch sqlEx
             FN = "DobaInepriplOp-CreateCisObj"
-            noi = New CDSException(ims.Message, ims, FN)
-            Throw noi
+            cdsEx = New CDSException(sqlEx.Message, sqlEx, FN)
+            Throw cdsEx
         Catch ex As Exception
             FN = "DobaInepriplOp-CreateCisObj"
-            noi = New CDSException(ex.Message, ex, FN)
-            Throw noi
+            cdsEx = New CDSException(ex.Message, ex, FN)
+            Throw cdsEx
         End Try
         Return o
     End Function
@@ -107,8 +107,8 @@ Public Class DobaInepriplOp
         Dim ce As DobaInepripl
         Dim k As Integer
 
-        Dim ims As SqlException
-        Dim noi As CDSException, FN As String
+        Dim sqlEx As SqlException
+        Dim cdsEx As CDSException, FN As String
 
         isc.Connection = mDbConn.DBConnMSS
         Try
@@ -156,14 +156,14 @@ Public Class DobaInepriplOp
                 Next
             End If
             out = True
-        Catch ims
+        Catch sqlEx
             FN = "DobaInepriplOp-UpdatePauza"
-            noi = New CDSException(ims.Message, ims, FN)
-            Throw noi
+            cdsEx = New CDSException(sqlEx.Message, sqlEx, FN)
+            Throw cdsEx
         Catch ex As Exception
             FN = "DobaInepriplOp-UpdatePauza"
-            noi = New CDSException(ex.Message, ex, FN)
-            Throw noi
+            cdsEx = New CDSException(ex.Message, ex, FN)
+            Throw cdsEx
         End Try
         Return out
     End Function
@@ -184,8 +184,8 @@ Public Class DobaInepriplOp
     End Sub
     '---------------------------------------------------------------------------
     Public Overrides Function CreateTableRow(ByVal o As Object, ByRef r As DataRow) As DataRow
-        Dim ims As SqlException
-        Dim noi As CDSException, FN As String
+        Dim sqlEx As SqlException
+        Dim cdsEx As CDSException, FN As String
         Try
             r.Item("KodDoba") = o.KodDoba
             r.Item("KodPrerus") = o.KodPrerus
@@ -198,14 +198,14 @@ Public Class DobaInepriplOp
             r.Item("PriplTyp") = o.PriplTyp
             r.Item("PriplZaok") = o.PriplZaok
             r.Item("PriplPovPrest") = o.PriplPovPrest
-        Catch ims
+        Catch sqlEx
             FN = "DobaInepriplOp-CreateTableRow"
-            noi = New CDSException(ims.Message, ims, FN)
-            Throw noi
+            cdsEx = New CDSException(sqlEx.Message, sqlEx, FN)
+            Throw cdsEx
         Catch ex As Exception
             FN = "DobaInepriplOp-CreateTableRow"
-            noi = New CDSException(ex.Message, ex, FN)
-            Throw noi
+            cdsEx = New CDSException(ex.Message, ex, FN)
+            Throw cdsEx
         End Try
         Return r
     End Function

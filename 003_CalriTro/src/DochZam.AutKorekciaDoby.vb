@@ -220,17 +220,17 @@ Partial Public Class DochZam
 
                 FrmCreateCisObj(Vstupy(0), vIn, mCisVstupy)
 
-                Dim IN_OutKalandar As Boolean = False
+                Dim IN_OutKalendar As Boolean = False
                 If GlobalLibX.Nastavenia.AutPriradO20 = 1 Then
 
                     ' With AutPriradO20 = 1, codes starting with O2 to O9 also count as an
                     ' arrival.
                     Select Case Left(vIn.Prerusenie.ToUpper, 2)
                         Case "O2", "O3", "O4", "O5", "O6", "O7", "O8", "O9"
-                            IN_OutKalandar = True
+                            IN_OutKalendar = True
                     End Select
                 End If
-                If vIn.Prerusenie.ToUpper = mPrerPrichod.KodPrerus.ToUpper Or IN_OutKalandar Then
+                If vIn.Prerusenie.ToUpper = mPrerPrichod.KodPrerus.ToUpper Or IN_OutKalendar Then
                     pr0 = True
                     CasPrichodDo_IN = vIn.VstupCas
                 End If

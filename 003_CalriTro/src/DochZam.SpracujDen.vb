@@ -16,7 +16,7 @@ Partial Public Class DochZam
         Dim drDP_KorOdprac As Data.DataRow() 'pole DP datatabulky korekcii odpracovaneho casu
         Dim KalAktDen As Kalendar, sKorDoba As String
         Dim DobaAktDen As Doba
-        Dim CasFondAnd As DateTime, CasFondAndHMS As String
+        Dim PovDennyFond As DateTime, PovDobaPodlaPlanu As String
         Dim VstIN As Vstup
         Dim VstOT As Vstup
         Dim PrerIN As New Prerusenie
@@ -131,13 +131,13 @@ Partial Public Class DochZam
 
         '--------------------------------------------------------------------
         'naplnenie typu dna a kodu dennej doby (pripadne aj korekcie z tabulky korekcii) - zatial naplnane pre zamestnanca
-        VratKalendarDobaKuDnu(zam.OsCislo, Datum, KalAktDen, DobaAktDen, sKorDoba, CasFondAnd, CasFondAndHMS)
+        VratKalendarDobaKuDnu(zam.OsCislo, Datum, KalAktDen, DobaAktDen, sKorDoba, PovDennyFond, PovDobaPodlaPlanu)
 
         If DobaAktDen IsNot Nothing Then
             'falosny fond priradime len za den s pracovnym dňom...
-            If HMTime.TimeToSek(CasFondAnd, False) > 0 Then drSD("FondPodlaKalSum") = HMTime.TimeAdd(drSD("FondPodlaKalSum") & "", CasFondAnd)
+            If HMTime.TimeToSek(PovDennyFond, False) > 0 Then drSD("FondPodlaKalSum") = HMTime.TimeAdd(drSD("FondPodlaKalSum") & "", PovDennyFond)
             'priradime povodnu pracovnu dobu (TPP) ak je v kalendari v poli od 10.04.2015
-            drDP("KodPovDoba") = CasFondAndHMS
+            drDP("KodPovDoba") = PovDobaPodlaPlanu
         End If
 
         ' SpracNadcas is passed ByVal, so switching it on here affects only this day's processing.
@@ -2153,10 +2153,10 @@ Partial Public Class DochZam
                                 ' KontrolaNaAktDenACas is called before SpracujInterval. Its
                                 ' result, or a full-day interruption with DalsiDen "2", sets
                                 ' RsetVarCelodenne.
-                                Dim KontrGeneratorPri As Boolean = KontrolaNaAktDenACas(VstOT, AktDenACas)
+                                Dim KontrolaAktDen As Boolean = KontrolaNaAktDenACas(VstOT, AktDenACas)
                                 SpracujInterval(Datum, zam, VstIN, VstOT, PrerIN, PrerOT, KalAktDen, DobaAktDen,
                                                 drDP, True, SpracNadcas, True, False, False, True)
-                                If Not KontrGeneratorPri Then
+                                If Not KontrolaAktDen Then
                                     If JePrerusCelodenne(PrerIN) AndAlso PrerIN.DalsiDen = "2" Then
                                         RsetVarCelodenne = True
                                     End If

@@ -418,9 +418,9 @@ Public Class DochZamOAOp
 #Region "Update Operacia"
 
 	Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
-		Dim DalIMmodif As String = ""
+		Dim SetDatumEvid As String = ""
 		If mTableName.ToUpper = "DSDOCHZAMO" Then
-			DalIMmodif = ", DatumEvid=@DatumEvid "
+			SetDatumEvid = ", DatumEvid=@DatumEvid "
 		End If
 		Dim MzZvSo As String = ""
 		If mDbConn.Nastavenia.DB_Rok2018 Then
@@ -435,7 +435,7 @@ Public Class DochZamOAOp
 		' already has that employee and date.
 		Dim mySQLString As String = "UPDATE " & mTableName &
 				" SET OsCislo=@OsCislo,Chyba=@Chyba,Sviatok=@Sviatok,Den=@Den,Datum=@Datum,KodKal=@KodKal,KorDoba=@KorDoba,DobaPreDen=@DobaPreDen,Fond=@Fond,GrVyhodnotPri=@GrVyhodnotPri,GrVyhodnotOdch=@GrVyhodnotOdch,Prichod=@Prichod,Odchod=@Odchod,ManualEvidPrer=@ManualEvidPrer,KorekciaDenPrehl=@KorekciaDenPrehl,PrikazNadcas=@PrikazNadcas,Odprac=@Odprac,OdpracPracovisko=@OdpracPracovisko,OdpracNahrada=@OdpracNahrada,NeodpracSv=@NeodpracSv,PM=@PM,NadcasDenny=@NadcasDenny,PopolPrip=@PopolPrip,NocnyPrip=@NocnyPrip,OdpracIPp=@OdpracIPp,OdpracISv=@OdpracISv,OdpracISvPp=@OdpracISvPp,OdpracISo=@OdpracISo,OdpracINe=@OdpracINe,C1=@C1,C2=@C2,C3=@C3,C4=@C4,C5=@C5,MzZvPp=@MzZvPp," & MzZvSo &
-				"MzZvSv=@MzZvSv,MzZvSvPp=@MzZvSvPp,OdpracPrerusenie=@OdpracPrerusenie,OdpracPreruseniePrip=@OdpracPreruseniePrip,OdpracovaneCezPauzu=@OdpracovaneCezPauzu,Tolerancia=@Tolerancia,Poznamka=@Poznamka,NocnaDoba=@NocnaDoba,NeodpracSoZapoc=@NeodpracSoZapoc,OdprCezSv=@OdprCezSv,ZoznamPrerus=@ZoznamPrerus" & DalIMmodif &
+				"MzZvSv=@MzZvSv,MzZvSvPp=@MzZvSvPp,OdpracPrerusenie=@OdpracPrerusenie,OdpracPreruseniePrip=@OdpracPreruseniePrip,OdpracovaneCezPauzu=@OdpracovaneCezPauzu,Tolerancia=@Tolerancia,Poznamka=@Poznamka,NocnaDoba=@NocnaDoba,NeodpracSoZapoc=@NeodpracSoZapoc,OdprCezSv=@OdprCezSv,ZoznamPrerus=@ZoznamPrerus" & SetDatumEvid &
 				" WHERE OsCislo=@OsCislo AND Datum = '" & CGlobalLibrary.MakeSQLDateFormat(CDate(o.Datum)) & "'"
 
 		Dim result As Boolean = False

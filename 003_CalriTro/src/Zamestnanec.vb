@@ -22,50 +22,50 @@ Public Class ZamestanecZaradenieOp
     ''' sets OmedzenieTerm to "A" and VyhodnotenieTerm to "B" and leaves the other ten untouched.
     ''' </summary>
     Public Sub CreateCisObj(zaradenie As String)
-        Dim Datef() As String
+        Dim polozky() As String
         ' Split on an empty string gives one empty element, so an empty input only clears
         ' OmedzenieTerm. A field value that itself contains "|" is split apart here and shifts
         ' every later field by one.
-        Datef = Split(zaradenie, "|")
+        polozky = Split(zaradenie, "|")
 
         ' Each check keeps a shorter string, from a record saved with fewer fields, from raising
         ' an index error.
-        If Datef.Length > 0 Then
-            OmedzenieTerm = Datef(0)
+        If polozky.Length > 0 Then
+            OmedzenieTerm = polozky(0)
         End If
-        If Datef.Length > 1 Then
-            VyhodnotenieTerm = Datef(1)
+        If polozky.Length > 1 Then
+            VyhodnotenieTerm = polozky(1)
         End If
-        If Datef.Length > 2 Then
-            MzdForma = Datef(2)
+        If polozky.Length > 2 Then
+            MzdForma = polozky(2)
         End If
-        If Datef.Length > 3 Then
-            NadcasExportPAM = Datef(3)
+        If polozky.Length > 3 Then
+            NadcasExportPAM = polozky(3)
         End If
-        If Datef.Length > 4 Then
-            Emulator = Datef(4)
+        If polozky.Length > 4 Then
+            Emulator = polozky(4)
         End If
-        If Datef.Length > 5 Then
-            DruhNadcas = Datef(5)
+        If polozky.Length > 5 Then
+            DruhNadcas = polozky(5)
         End If
-        If Datef.Length > 6 Then
-            NahradaSviatok = Datef(6)
+        If polozky.Length > 6 Then
+            NahradaSviatok = polozky(6)
         End If
-        If Datef.Length > 7 Then
-            PSprava = Datef(7)
+        If polozky.Length > 7 Then
+            PSprava = polozky(7)
         End If
-        If Datef.Length > 8 Then
-            LenGenerPrest = Datef(8)
+        If polozky.Length > 8 Then
+            LenGenerPrest = polozky(8)
         End If
-        If Datef.Length > 9 Then
-            NeodpracPrerAkoOdpr = Datef(9)
+        If polozky.Length > 9 Then
+            NeodpracPrerAkoOdpr = polozky(9)
         End If
-        If Datef.Length > 10 Then
-            NevyhNadcas = Datef(10)
+        If polozky.Length > 10 Then
+            NevyhNadcas = polozky(10)
         End If
         ' Anything after the twelfth field is ignored.
-        If Datef.Length > 11 Then
-            BezObjedStravy = Datef(11)
+        If polozky.Length > 11 Then
+            BezObjedStravy = polozky(11)
         End If
 
     End Sub

@@ -100,20 +100,20 @@ Public Class CorrectionPage
 
         'nacitaj co vsetko ide korigovat
         'kurzory na typy prerusenia
-        Dim dspre As New CalriTro.PrerusenieOp
+        Dim prerusOp As New CalriTro.PrerusenieOp
         ' Only break types with PrichodAN=0 and TypPrerus '1' or '2' get a field, sorted by
         ' PoradCislo. cmdOK_Click reloads the same list with the same filter, so the two must
         ' match.
-        dspre.Init(Globallib.DBConnection, False, "", "", False)
-        dspre.TableName = "dsPrerusenie"
-        dspre.WhereString = "PrichodAN=0 AND (TypPrerus='1' OR TypPrerus='2')"
-        dspre.OrderString = "PoradCislo ASC"
-        dspre.LoadData()
+        prerusOp.Init(Globallib.DBConnection, False, "", "", False)
+        prerusOp.TableName = "dsPrerusenie"
+        prerusOp.WhereString = "PrichodAN=0 AND (TypPrerus='1' OR TypPrerus='2')"
+        prerusOp.OrderString = "PoradCislo ASC"
+        prerusOp.LoadData()
 
-        For i As Integer = 0 To dspre.cisDataTable.Rows.Count - 1
+        For i As Integer = 0 To prerusOp.cisDataTable.Rows.Count - 1
             ' Each break type gets the field ID "tbprerus" followed by its KodPrerus, which is how
             ' the stored durations and the save loop locate it.
-            Pridaj("prerus" & dspre.cisDataTable.Rows(i).Item("KodPrerus"), dspre.cisDataTable.Rows(i).Item("NazovPrerus"))
+            Pridaj("prerus" & prerusOp.cisDataTable.Rows(i).Item("KodPrerus"), prerusOp.cisDataTable.Rows(i).Item("NazovPrerus"))
         Next
 
 
@@ -257,10 +257,10 @@ Public Class CorrectionPage
 
 
             Dim polec1() As DataRow
-            ' The break types come from dspre, so a stored row whose KodPrerus is not in that
+            ' The break types come from prerusOp, so a stored row whose KodPrerus is not in that
             ' filtered list is not shown.
             If ds9.cisDataTable.Rows.Count > 0 Then
-                For Each pom1 As Object In dspre.cisDataTable.Rows
+                For Each pom1 As Object In prerusOp.cisDataTable.Rows
                     sel = "KodPrerus ='" & pom1.Item("KodPrerus") & "'"
                     polec1 = ds9.cisDataTable.Select(sel)
                     If polec1.Length > 0 Then
@@ -526,16 +526,16 @@ Public Class CorrectionPage
 
             ' Reloaded with the same filter and order as in Page_Load so that the IDs searched
             ' here match the fields that were created.
-            Dim dspre As New CalriTro.PrerusenieOp
-            dspre.Init(Globallib.DBConnection, False, "", "", False)
-            dspre.TableName = "dsPrerusenie"
-            dspre.WhereString = "PrichodAN=0 AND (TypPrerus='1' OR TypPrerus='2')"
-            dspre.OrderString = "PoradCislo ASC"
-            dspre.LoadData()
+            Dim prerusOp As New CalriTro.PrerusenieOp
+            prerusOp.Init(Globallib.DBConnection, False, "", "", False)
+            prerusOp.TableName = "dsPrerusenie"
+            prerusOp.WhereString = "PrichodAN=0 AND (TypPrerus='1' OR TypPrerus='2')"
+            prerusOp.OrderString = "PoradCislo ASC"
+            prerusOp.LoadData()
 
 
-            For i As Integer = 0 To dspre.cisDataTable.Rows.Count - 1
-                tb = DirectCast(PlaceHolder1.FindControl("tbPrerus" & dspre.cisDataTable.Rows(i).Item("KodPrerus")), ucCas)
+            For i As Integer = 0 To prerusOp.cisDataTable.Rows.Count - 1
+                tb = DirectCast(PlaceHolder1.FindControl("tbPrerus" & prerusOp.cisDataTable.Rows(i).Item("KodPrerus")), ucCas)
                 If tb IsNot Nothing Then
                     If tb.PomCas <> tb.Cas Then
                         'zaznamenaj
@@ -544,12 +544,12 @@ Public Class CorrectionPage
                         pp.DatKorekciaPrer = Me.ViewState("datum")
                         pp.TrvaniePrer = CalriTro.HMTime.StringToTime2(tb.Cas)
                         pp.ZmenaKorekciaPrer = Globallib.Nastavenia.NastaveniaPrihlasZam.OsCislo
-                        pp.KodPrerus = dspre.cisDataTable.Rows(i).Item("KodPrerus")
+                        pp.KodPrerus = prerusOp.cisDataTable.Rows(i).Item("KodPrerus")
                         Dim o1 As New CalriTro.KorekciaPrerOp
                         o1.Init(Globallib.DBConnection, False, "", "", False)
                         ' Deletes only the row for this break type; the insert below follows the
                         ' same zero rule as the other fields.
-                        o1.DeleteRecordPodlaOsCisla(pp.OsCislo, Me.ViewState("datum"), dspre.cisDataTable.Rows(i).Item("KodPrerus"))
+                        o1.DeleteRecordPodlaOsCisla(pp.OsCislo, Me.ViewState("datum"), prerusOp.cisDataTable.Rows(i).Item("KodPrerus"))
                         If pp.TrvaniePrer > CDate("0:00") Then
                             o1.InsertRecord(pp, pp.IDKorekciaPrer)
                         End If

@@ -225,7 +225,7 @@ Public Class wpgNadcas
 
                     Dim newRow As Data.DataRow = Me.mTableShow.NewRow
 
-                    Dim mzdoper01 As DochZam = New DochZam With {.GlobalLibX = GlobalObj.Globallib,
+                    Dim dochZamSprac As DochZam = New DochZam With {.GlobalLibX = GlobalObj.Globallib,
                     .DBConn = GlobalObj.Globallib.DBConnection, _
                     .Nastavenia = GlobalObj.Globallib.Nastavenia,
                     .AktualnyCas = DateTime.Now,
@@ -234,12 +234,12 @@ Public Class wpgNadcas
                     .SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eJedenZam,
                     .Zam = polozka.OsCislo,
                     .OrgUtvar = ""}
-                    mzdoper01.InitA()
-                    mzdoper01.InitB()
+                    dochZamSprac.InitA()
+                    dochZamSprac.InitB()
 
-                    Dim tableRes As DataTable = mzdoper01.TableSumarDoch
-                    Dim tPrehlad As DataTable = mzdoper01.TableDennyPrehlad
-                    Dim bSpracovane As Boolean = mzdoper01.SpracujDochadzkuZam(CDate(txtDatumOd.Text), CDate(txtDatumDo.Text), polozka, False)
+                    Dim tableRes As DataTable = dochZamSprac.TableSumarDoch
+                    Dim tPrehlad As DataTable = dochZamSprac.TableDennyPrehlad
+                    Dim bSpracovane As Boolean = dochZamSprac.SpracujDochadzkuZam(CDate(txtDatumOd.Text), CDate(txtDatumDo.Text), polozka, False)
                     If bSpracovane AndAlso (tPrehlad IsNot Nothing) Then
                         If (tPrehlad.Rows.Count > 0) Then
                             ' The threshold is converted once per employee, not per day, and in
