@@ -1288,7 +1288,7 @@ Public Class netBrowseDet
         ResizeControls(True)
     End Sub
 #End Region
-#Region "Handling Click from Keyboard chňapot enter"
+#Region "Handling Click from Keyboard enter"
 
     Private Sub cmdVybrat_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles cmdVybrat.KeyDown
         If e.KeyCode = Keys.Enter Then 'vybrat buton na form

@@ -266,7 +266,7 @@ Partial Public Class CGlobalLibrary
         'vytvori Where condition z POV prislusneho dsVedOs. Pouziva pri nacitavani skupiny, organizacie, strediska
         'pri vytvarani odfiltrovaneho zoznamu vedeucich zamestnancov
         'pri vyhladavani vedeuceho napr v prerazkovom kalendari a turniketoch
-        'pripadne aj pre zamestnanca pre skupinu v tovniketoch a prerazkovom kalendari
+        'pripadne aj pre zamestnanca pre skupinu v turniketoch a prerazkovom kalendari
         'TableName - nazov tabulky - prAdsZamestnanec
         Dim row As DataRow
         Dim OrgIn, OrgLike, where, WhereTotoOp As String

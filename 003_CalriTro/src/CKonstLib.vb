@@ -163,7 +163,7 @@ Public Class CKonstLib
     Public Const cPrerusVyhOdpracPripl As String = "2"
     Public Const cPrerusVyhNahrada As String = "3"
     Public Const cPrerusVyhNeodpracSoZapoc As String = "4"
-    'kódy preplantia prerušení
+    'kódy preplatenia prerušení
     Public Const cCDPvzdy As String = "0"
     Public Const cCDPslc As String = "1"
     Public Const cCDPdov As String = "2"

@@ -603,7 +603,7 @@ Partial Public Class DochZam
         ' returns this copy unchanged.
         vstupyNew = Vstupy.Clone
 
-        ' ak sa jedna o skrateny den, tj. iba prichod a odchog z pracovneho casu, nenechaj skratit
+        ' ak sa jedna o skrateny den, tj. iba prichod a odchod z pracovneho casu, nenechaj skratit
         If Vstupy.Length = 1 AndAlso VratPrerusenie(Vstupy(0)("Prerusenie") & "", pr) AndAlso JePrerusCelodenne(pr) Then
             Return Vstupy
         End If

@@ -195,7 +195,7 @@ Partial Public Class DochZam
         End If
     End Sub
 
-    'metada vracia kalendar a dobu pre pacloveka
+    'metoda vracia kalendar a dobu pre cloveka
     Sub VratKalendarDobaKuDnu(ByVal OsCislo As String, ByVal AktDatum As Date, ByRef Kalendar As Kalendar, ByRef Doba As Doba, ByRef KorekciaDoby As String,
                               ByRef PovDennyFond As Date,
                               Optional ByRef PovDobaPodlaPlanu As String = "")

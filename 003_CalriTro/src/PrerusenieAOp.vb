@@ -61,7 +61,7 @@ Public Class PrerusenieAOp
 
 #End Region
 
-#Region " CopyTProd "
+#Region " CopyPrerusPrerusA "
 
     ''' <summary>
     ''' prA must already exist, because only its fields are set. The month and year come from the

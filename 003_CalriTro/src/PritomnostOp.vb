@@ -419,7 +419,7 @@ Public Class PritomnostOp
                             '''''ZBER SCANOV MINIMALNE - KED PRISIEL
                             If HMTime.TimeToSek(mTableM.Rows(i).Item("VstupCas"), False) <= HMTime.TimeToSek(Cas, False) Then
                                 ' POSTUP : prichod vystup
-                                'POCET REDAKOV snimkov bude az kolko bude bud scany alebo prerusenia(automaticke), priblizne polovica
+                                'POCET RIADKOV snimkov bude az kolko bude bud scany alebo prerusenia(automaticke), priblizne polovica
                                 VstupDoCasu = True
                                 StavDnesUrceny = True
 

@@ -169,7 +169,7 @@ Public Class Site
                     End If
                 End If
 
-                ' skrytie menu prituomnosti
+                ' skrytie menu pritomnosti
                 If GlobalObj.Globallib.Nastavenia.PritZobrZamZak = "1" AndAlso (GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Or GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "Z") Then
                     mi = NavigationMenu.FindItem("PRIT")
                     If IsNothing(mi) = False Then
