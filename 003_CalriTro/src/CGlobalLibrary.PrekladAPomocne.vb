@@ -23,15 +23,15 @@ Partial Public Class CGlobalLibrary
         cmd.Connection = conn.DBConnMSS
 
         Dim datumSQL As String = "SELECT GETDATE() as cas"
-        Dim DatumOp As ParamOp
+        Dim CasOp As ParamOp
 
         Try
 
-            DatumOp = New ParamOp()
-            DatumOp.Init(conn, False, "", "", False)
-            DatumOp.LoadData(datumSQL)
+            CasOp = New ParamOp()
+            CasOp.Init(conn, False, "", "", False)
+            CasOp.LoadData(datumSQL)
 
-            dtAkt = DatumOp.cisDataTable.Rows(0).Item("cas")
+            dtAkt = CasOp.cisDataTable.Rows(0).Item("cas")
 
         Catch ex As Exception
             ' nepodarilo sa dopitovat sa na server, ostame na aktualnom PC

@@ -83,18 +83,18 @@ Public Class OSVydajOp
     ''' otherwise it updates.
     ''' </summary>
     Public Function InsertUpdateRecord(ByVal o As OSVydaj) As Boolean
-        Dim ObjOp As New OSVydajOp
+        Dim vydajOp As New OSVydajOp
 
-        ObjOp.Init(mDbConn)
+        vydajOp.Init(mDbConn)
 
 
-        ObjOp.LoadData("Select top 1 * from osVydaj where IDVyd=" & o.IDVyd)
-        If ObjOp.cisDataTable.Rows.Count = 0 Then
-            InsertUpdateRecord = ObjOp.InsertRecord(o)
+        vydajOp.LoadData("Select top 1 * from osVydaj where IDVyd=" & o.IDVyd)
+        If vydajOp.cisDataTable.Rows.Count = 0 Then
+            InsertUpdateRecord = vydajOp.InsertRecord(o)
         Else
-            InsertUpdateRecord = ObjOp.UpdateRecord(o)
+            InsertUpdateRecord = vydajOp.UpdateRecord(o)
         End If
-        ObjOp = Nothing
+        vydajOp = Nothing
     End Function
     Public Function InsertRecord(ByVal o As OSVydaj) As Boolean
         Dim SQLString As String

@@ -475,13 +475,13 @@ Public Class VstupEZiadostOp
                 Else
 
                   'kontrola, ci korekcia doby nie je rovnaka ako zaznam v dennom fonde pracovnych dob
-                  Dim MzdaOp As New KorekciaDobaOp
-                  MzdaOp.Init(mDbConn)
-                  MzdaOp.WhereString = "OsCislo='" & Replace(ez.OsCisloZiadost, "'", "''") & "' AND DatKorekciaDoba='" & CGlobalLibrary.MakeSQLDateFormat(ez.NovyDatum) & "' "
-                  MzdaOp.LoadData()
+                  Dim KorDobaOp As New KorekciaDobaOp
+                  KorDobaOp.Init(mDbConn)
+                  KorDobaOp.WhereString = "OsCislo='" & Replace(ez.OsCisloZiadost, "'", "''") & "' AND DatKorekciaDoba='" & CGlobalLibrary.MakeSQLDateFormat(ez.NovyDatum) & "' "
+                  KorDobaOp.LoadData()
                   ' A correction row for this date means the work time was fixed by hand, so the
                   ' daily fund is not used and xTLen keeps its earlier value.
-                  If MzdaOp.cisDataTable.Rows.Count = 1 Then
+                  If KorDobaOp.cisDataTable.Rows.Count = 1 Then
                     xVlozit = False
                   End If
 

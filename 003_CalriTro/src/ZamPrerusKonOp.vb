@@ -24,7 +24,7 @@ Public Class ZamPrerusKonOp
         '
         Dim q As PrerusenieOp
 
-        Dim DataZamPriplKon As ZamPrerusKonOp
+        Dim prerusKonOp As ZamPrerusKonOp
         Dim tRes As DataTable
         Dim rRes As DataRow
         Dim rRes1() As DataRow
@@ -46,20 +46,20 @@ Public Class ZamPrerusKonOp
         q.Init(mDbConn, False, "", "", False)
         q.LoadData()
 
-        DataZamPriplKon = New ZamPrerusKonOp
-        DataZamPriplKon.Init(mDbConn, False, "", "", False)
+        prerusKonOp = New ZamPrerusKonOp
+        prerusKonOp.Init(mDbConn, False, "", "", False)
         '
         If OsCislo <> "" Then
             ' Doubled apostrophes keep an OsCislo that contains a quote inside the SQL literal. An
             ' empty OsCislo loads the entries of all employees.
-            DataZamPriplKon.WhereString = "KodParam like 'XK_" & Replace(OsCislo, "'", "''") & "|%'"
+            prerusKonOp.WhereString = "KodParam like 'XK_" & Replace(OsCislo, "'", "''") & "|%'"
         Else
-            DataZamPriplKon.WhereString = "KodParam like 'XK_%'"
+            prerusKonOp.WhereString = "KodParam like 'XK_%'"
         End If
 
-        DataZamPriplKon.LoadData()
-        If DataZamPriplKon.cisDataTable.Rows.Count > 0 Then
-            For Each rRes In DataZamPriplKon.cisDataTable.Rows
+        prerusKonOp.LoadData()
+        If prerusKonOp.cisDataTable.Rows.Count > 0 Then
+            For Each rRes In prerusKonOp.cisDataTable.Rows
                 kluc = rRes("KodParam")
                 ' Keys of four characters or fewer are skipped. Longer keys need a "|" after the
                 ' prefix, because list(1) is read.
@@ -91,7 +91,7 @@ Public Class ZamPrerusKonOp
                 End If
             Next
         End If
-        DataZamPriplKon = Nothing
+        prerusKonOp = Nothing
         q = Nothing
     End Function
     '/////////////////////////////////////

@@ -859,21 +859,21 @@ Public Class wpgElZiad
 
                     If (chkFondNula.Checked = False) Then
                         'zistit, ci zamestnanec je platny k danemu obdobiu
-                        Dim dbZam As New ZamKalOp
+                        Dim dbZamKal As New ZamKalOp
                         Dim WhereZ As String
                         Dim ZoznamKodKal As String
                         Dim ZoznamString As String
                         Dim r As DataRow
-                        dbZam.TableName = "dsZamKal"
+                        dbZamKal.TableName = "dsZamKal"
 
-                        dbZam.Init(GlobalObj.Globallib.DBConnection, False, "", "", False)
+                        dbZamKal.Init(GlobalObj.Globallib.DBConnection, False, "", "", False)
                         WhereZ = "OsCislo='" + Replace(CStr(ViewState.Item("oscislo")), "'", "''") & "' AND DatZamKalOd <='" + CGlobalLibrary.MakeSQLDateFormat(eDatum.Text) + "' " _
                            & " AND (DatZamKalDo >='" + CGlobalLibrary.MakeSQLDateFormat(eDatumDo.Text) + "' " _
                            & " OR DatZamKalDo IS NULL)"
-                        dbZam.WhereString = WhereZ
+                        dbZamKal.WhereString = WhereZ
 
-                        dbZam.LoadData()
-                        Dim daTabM As DataTable = dbZam.cisDataTable
+                        dbZamKal.LoadData()
+                        Dim daTabM As DataTable = dbZamKal.cisDataTable
                         ZoznamKodKal = ""
                         For Each r In daTabM.Rows
                             If (ZoznamKodKal <> "") Then

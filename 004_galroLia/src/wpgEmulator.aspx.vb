@@ -61,16 +61,16 @@ Partial Public Class wpgEmulator
                 Exit Sub
             End If
 
-            Dim Poziadavka As New PrerusenieOp
+            Dim prerusOp As New PrerusenieOp
             '-----------------------------------------------
             'load informaciu 
             '-----------------------------------------------
 
-            Poziadavka = New PrerusenieOp
-            Poziadavka.TableName = "dsPrerusenie"
-            Poziadavka.Init(GlobalObj.Globallib.DBConnection, False, "", "", False)
-            If Not Poziadavka.cisDataTable Is Nothing Then
-                Poziadavka.cisDataTable.Clear()
+            prerusOp = New PrerusenieOp
+            prerusOp.TableName = "dsPrerusenie"
+            prerusOp.Init(GlobalObj.Globallib.DBConnection, False, "", "", False)
+            If Not prerusOp.cisDataTable Is Nothing Then
+                prerusOp.cisDataTable.Clear()
             End If
 
             Dim dtZam As New DataTable
@@ -158,14 +158,14 @@ Partial Public Class wpgEmulator
             ' Within each type, arrivals (PrichodAN = 1) come before departures, and names are
             ' sorted last.
             OrderSql = "TypPrerus ASC, PrichodAN DESC, NazovPrerus ASC"
-            Poziadavka.WhereString = whereSql
-            Poziadavka.OrderString = OrderSql
+            prerusOp.WhereString = whereSql
+            prerusOp.OrderString = OrderSql
 
-            Poziadavka.LoadData()
+            prerusOp.LoadData()
             Dim DataTable As DataTable
             Dim intRecordCount As Integer
 
-            DataTable = Poziadavka.cisDataTable
+            DataTable = prerusOp.cisDataTable
 
             intRecordCount = DataTable.Rows.Count
 
