@@ -125,7 +125,7 @@ Public Class netDateBox
     End Function
 
     Private Sub TextBox1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TextBox1.KeyDown
-        Dim cDvoje As Object
+        Dim cDruhe As Object
         Dim cPrve As Object
 
         If Not TextBox1.EnableEdit Then
@@ -135,10 +135,10 @@ Public Class netDateBox
 
         If e.KeyCode = Keys.Delete Then
             cPrve = InStr(1, TextBox1.Text, ".")
-            cDvoje = InStr(cPrve + 1, TextBox1.Text, ".")
+            cDruhe = InStr(cPrve + 1, TextBox1.Text, ".")
             ' InStr is one-based and SelectionStart zero-based, so cPrve - 1 is the index of the
             ' first dot; Delete is refused when the caret sits just before a dot.
-            If TextBox1.SelectionStart = cPrve - 1 Or TextBox1.SelectionStart = cDvoje - 1 Then
+            If TextBox1.SelectionStart = cPrve - 1 Or TextBox1.SelectionStart = cDruhe - 1 Then
                 e.Handled = True
             End If
             'Delete Selected Text
@@ -186,13 +186,13 @@ Public Class netDateBox
         '0123456789<BSp>
 
         If InStr(1, "0123456789", e.KeyChar, CompareMethod.Text) = 0 Then 'Povolenie len tychto keysov
-            Dim cDvoje As Object
+            Dim cDruhe As Object
             Dim cPrve As Object
 
             If e.KeyChar = ChrW(8) Then ' mazanie
 
                 cPrve = InStr(1, TextBox1.Text, ".")
-                cDvoje = InStr(cPrve + 1, TextBox1.Text, ".")
+                cDruhe = InStr(cPrve + 1, TextBox1.Text, ".")
 
                 'Delete Selected Text
                 If TextBox1.SelectionLength > 0 Then
@@ -208,7 +208,7 @@ Public Class netDateBox
                 Else
                     ' The caret at index cPrve sits just after the first dot, so Backspace would
                     ' remove it; instead the key is dropped and the caret steps left over the dot.
-                    If TextBox1.SelectionStart = cPrve Or TextBox1.SelectionStart = cDvoje Then
+                    If TextBox1.SelectionStart = cPrve Or TextBox1.SelectionStart = cDruhe Then
                         e.Handled = True
                         If TextBox1.SelectionStart > 0 Then
                             TextBox1.SelectionStart = TextBox1.SelectionStart - 1
@@ -225,13 +225,13 @@ Public Class netDateBox
         Else
             'No handled case
             Dim cPrve As Object
-            Dim cDvoje As Object
+            Dim cDruhe As Object
             If TextBox1.SelectionLength > 0 Then
                 If InStr(TextBox1.SelectedText, ".") > 0 Then
                     e.Handled = True
                 Else
                     cPrve = InStr(1, TextBox1.Text, ".")
-                    cDvoje = InStr(cPrve + 1, TextBox1.Text, ".")
+                    cDruhe = InStr(cPrve + 1, TextBox1.Text, ".")
                     ' total is the text with the selection removed, so the check sees the result
                     ' of typing over the selection.
                     Dim total As Object = Mid(TextBox1.Text, 1, TextBox1.SelectionStart) & Mid(TextBox1.Text, TextBox1.SelectionStart + TextBox1.SelectionLength + 1)
@@ -241,7 +241,7 @@ Public Class netDateBox
                             e.Handled = True
                             Exit Sub
                         End If
-                    ElseIf TextBox1.SelectionStart >= cPrve And TextBox1.SelectionStart < cDvoje Then
+                    ElseIf TextBox1.SelectionStart >= cPrve And TextBox1.SelectionStart < cDruhe Then
                         If Not ValidDate2(total, e.KeyChar, TextBox1.SelectionStart) Then
                             e.Handled = True
                             Exit Sub
@@ -255,19 +255,19 @@ Public Class netDateBox
                 End If
             Else
                 cPrve = InStr(1, TextBox1.Text, ".")
-                cDvoje = InStr(cPrve + 1, TextBox1.Text, ".")
+                cDruhe = InStr(cPrve + 1, TextBox1.Text, ".")
                 If TextBox1.SelectionStart < cPrve Then
                     If Not ValidDate1(TextBox1.Text, e.KeyChar, TextBox1.SelectionStart) Then
                         e.Handled = True
                         Exit Sub
                     End If
-                ElseIf TextBox1.SelectionStart >= cPrve And TextBox1.SelectionStart < cDvoje Then
+                ElseIf TextBox1.SelectionStart >= cPrve And TextBox1.SelectionStart < cDruhe Then
                     If Not ValidDate2(TextBox1.Text, e.KeyChar, TextBox1.SelectionStart) Then
                         e.Handled = True
                         Exit Sub
                     End If
                 Else
-                    If TextBox1.SelectionStart >= cDvoje Then
+                    If TextBox1.SelectionStart >= cDruhe Then
                         If Not ValidDate3(TextBox1.Text, e.KeyChar, TextBox1.SelectionStart) Then
                             e.Handled = True
                             Exit Sub
@@ -279,11 +279,11 @@ Public Class netDateBox
     End Sub
 
     Protected Function ValidDate3(ByVal text As String, ByVal s As String, ByVal pos As Integer) As Boolean
-        Dim cDvoje As Object
+        Dim cDruhe As Object
         Dim cVstup As String
 
-        cDvoje = InStr(InStr(1, text, ".") + 1, text, ".")
-        cVstup = Mid(text, cDvoje + 1) & ""
+        cDruhe = InStr(InStr(1, text, ".") + 1, text, ".")
+        cVstup = Mid(text, cDruhe + 1) & ""
         ' Only the length counts: a digit is accepted while the year part has fewer than four
         ' characters.
         If cVstup.Length >= 4 Then
@@ -322,14 +322,14 @@ Public Class netDateBox
 
     Protected Function ValidDate2(ByVal text As String, ByVal s As String, ByVal pos As Integer) As Boolean
         Dim cPrve As Object
-        Dim cDvoje As Object
+        Dim cDruhe As Object
         Dim cVstup As Object
         Dim MyText As String = text
 
         cPrve = InStr(1, MyText, ".")
-        cDvoje = InStr(cPrve + 1, MyText, ".")
+        cDruhe = InStr(cPrve + 1, MyText, ".")
 
-        cVstup = Mid(MyText, cPrve + 1, cDvoje - cPrve - 1) & ""
+        cVstup = Mid(MyText, cPrve + 1, cDruhe - cPrve - 1) & ""
         ' pos equal to cPrve is the caret right after the first dot, the start of the month part;
         ' the month must stay at or below 12.
         If pos = cPrve Then
@@ -351,17 +351,17 @@ Public Class netDateBox
 
     Private Sub TextBox1_TextChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBox1.TextChanged
         Dim cPrve As Object
-        Dim cDvoje As Object
+        Dim cDruhe As Object
 
         cPrve = InStr(1, TextBox1.Text, ".")
-        cDvoje = InStr(cPrve + 1, TextBox1.Text, ".")
+        cDruhe = InStr(cPrve + 1, TextBox1.Text, ".")
 
         ' When the day or month reaches two characters with the caret just before its dot, the
         ' caret jumps over the dot so typing goes on in the next part.
         If TextBox1.SelectionStart = cPrve - 1 Then
             If (Mid(TextBox1.Text, 1, cPrve - 1) & "").Length = 2 Then TextBox1.SelectionStart += 1
-        ElseIf TextBox1.SelectionStart = cDvoje - 1 Then
-            If (Mid(TextBox1.Text, cPrve + 1, cDvoje - cPrve - 1) & "").Length = 2 Then TextBox1.SelectionStart = TextBox1.SelectionStart + 1
+        ElseIf TextBox1.SelectionStart = cDruhe - 1 Then
+            If (Mid(TextBox1.Text, cPrve + 1, cDruhe - cPrve - 1) & "").Length = 2 Then TextBox1.SelectionStart = TextBox1.SelectionStart + 1
         End If
         ' Raised on every text change, including resets to ".." and values set by code.
         RaiseEvent OnDateBoxChanged()

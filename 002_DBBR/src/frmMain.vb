@@ -395,16 +395,16 @@ Partial Public Class frmMain
                 If DeleteBakFilesInDestDir <> cDeleteNo Then
                     Dim YesToDeleteBakFilesInDestDir As Boolean
                     If AutoModZalohy = False Then
-                        Dim Jozo As String
+                        Dim otazka As String
                         Select Case DeleteBakFilesInDestDir
                             Case cDeleteAll
-                                Jozo = "Naozaj chcete odstrániť všetky ostatné súbory so zálohami databázy?"
+                                otazka = "Naozaj chcete odstrániť všetky ostatné súbory so zálohami databázy?"
                             Case cDeleteWeek
-                                Jozo = "Naozaj chcete odstrániť všetky ostatné súbory so zálohami databázy staršie ako týždeň?"
+                                otazka = "Naozaj chcete odstrániť všetky ostatné súbory so zálohami databázy staršie ako týždeň?"
                             Case cDeleteMonth
-                                Jozo = "Naozaj chcete odstrániť všetky ostatné súbory so zálohami databázy staršie ako mesiac?"
+                                otazka = "Naozaj chcete odstrániť všetky ostatné súbory so zálohami databázy staršie ako mesiac?"
                         End Select
-                        If MsgBox(Jozo, MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then YesToDeleteBakFilesInDestDir = True Else YesToDeleteBakFilesInDestDir = False
+                        If MsgBox(otazka, MsgBoxStyle.Question + MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then YesToDeleteBakFilesInDestDir = True Else YesToDeleteBakFilesInDestDir = False
                     Else
                         YesToDeleteBakFilesInDestDir = True
                     End If

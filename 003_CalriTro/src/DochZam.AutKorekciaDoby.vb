@@ -423,7 +423,7 @@ Partial Public Class DochZam
                     ' the closest one.
                     For Each drDistDobyKal In memTDistDobyKal.Rows
 
-                        Dim chekIN_OUT_Noc As Boolean = True
+                        Dim checkIN_OUT_Noc As Boolean = True
 
                         If drDistDobyKal("KodKal") = sKalendar.KodKal Then
                             sDobaKand = New Doba
@@ -434,7 +434,7 @@ Partial Public Class DochZam
                                         If sDobaKand.NocnaAN = True Then
                                             CasDobyDnes = sDobaKand.CasPritOd
                                         Else
-                                            chekIN_OUT_Noc = False
+                                            checkIN_OUT_Noc = False
                                         End If
                                     Else
                                         CasDobyDnes = sDobaKand.CasPritOd
@@ -444,7 +444,7 @@ Partial Public Class DochZam
                                     CasDobyDnes = sDobaKand.CasPritDo
                                 End If
 
-                                If chekIN_OUT_Noc Then
+                                If checkIN_OUT_Noc Then
 
                                     ' And binds before Or, so a candidate is skipped only when it
                                     ' equals the current shift.
@@ -476,7 +476,7 @@ Partial Public Class DochZam
                     Dim DobaDoCasKand As Date
 
                     For Each drDistDobyKal In memTDistDobyKal.Rows
-                        Dim ncCek_In_Out_Noc As Boolean = True
+                        Dim checkIN_OUT_Noc As Boolean = True
                         If drDistDobyKal("KodKal") = sKalendar.KodKal Then
                             sDobaKand = New Doba
                             If VratDobu(drDistDobyKal("KodDoba"), sDobaKand) Then
@@ -486,14 +486,14 @@ Partial Public Class DochZam
                                         DobaOdCasKand = sDobaKand.CasPritOd
                                         DobaDoCasKand = sDobaKand.CasPritDo
                                     Else
-                                        ncCek_In_Out_Noc = False
+                                        checkIN_OUT_Noc = False
                                     End If
                                 Else
                                     DobaOdCasKand = sDobaKand.CasPritOd
                                     DobaDoCasKand = sDobaKand.CasPritDo
                                 End If
 
-                                If ncCek_In_Out_Noc Then
+                                If checkIN_OUT_Noc Then
                                     If sDobaKand.TypDoba = "P" Or sDobaKand.TypDoba = "R" Or sDobaKand.TypDoba = "K" Then
 
                                         If HMTime.TimeToSek(sDobaKand.DennyFond) > 0 Then
@@ -502,10 +502,10 @@ Partial Public Class DochZam
                                             ' is never a candidate, so the nearest start at or
                                             ' after the arrival wins.
                                             If PodlaIn = eAutKorDoby.eINPred AndAlso HMTime.TimeToSek(DobaOdCasKand) < HMTime.TimeToSek(CasPrichodOd_IN) Then
-                                                ncCek_In_Out_Noc = False
+                                                checkIN_OUT_Noc = False
                                             End If
 
-                                            If ncCek_In_Out_Noc Then
+                                            If checkIN_OUT_Noc Then
                                                 Dim rozdChodyCas As Integer = Math.Abs(HMTime.TimeToSek(DobaOdCasKand) - HMTime.TimeToSek(CasPrichodOd_IN))
                                                 ' The departure distance is left out when the
                                                 ' departure came from a same-day DalsiDen "1" entry.

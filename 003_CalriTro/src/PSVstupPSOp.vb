@@ -40,14 +40,14 @@ Public Class PSVstupPSOp
       If dr.Read = False Then
         vrat = -2
       Else
-        Dim ppin As Object
-        ppin = CreateCisObj(dr)
+        Dim dbObj As Object
+        dbObj = CreateCisObj(dr)
 
-        If ppin.OsCislo <> obj.OsCislo Then vrat = -1
-        If ppin.VstupDat <> obj.VstupDat Then vrat = -1
-        If ppin.VstupCas <> obj.VstupCas Then vrat = -1
-        If ppin.Snimac <> obj.Snimac Then vrat = -1
-        If ppin.KartaZam <> obj.KartaZam Then vrat = -1
+        If dbObj.OsCislo <> obj.OsCislo Then vrat = -1
+        If dbObj.VstupDat <> obj.VstupDat Then vrat = -1
+        If dbObj.VstupCas <> obj.VstupCas Then vrat = -1
+        If dbObj.Snimac <> obj.Snimac Then vrat = -1
+        If dbObj.KartaZam <> obj.KartaZam Then vrat = -1
 
       End If
       dr.Close()

@@ -97,22 +97,22 @@ Public Class ZamPrerusKonOp
     '/////////////////////////////////////
     '
     Public Overrides Function CreateCisObj(ByVal r) As Object
-        Dim MyZamPriplKon As ZamPrerusKon
+        Dim MyZamPrerusKon As ZamPrerusKon
         'Dim ex As SqlException
         Const PROC_NAME As String = "ZamPrerusKonOp-CreateCisObj"
         ' Any failure is rethrown as CDSException tagged with PROC_NAME.
         Try
-            MyZamPriplKon = New ZamPrerusKon
-            MyZamPriplKon.OsCislo = r("OsCislo") & ""
-            MyZamPriplKon.KodPrerus = r("KodPrerus") & ""
-            MyZamPriplKon.NazovPrerus = r("NazovPrerus") & ""
+            MyZamPrerusKon = New ZamPrerusKon
+            MyZamPrerusKon.OsCislo = r("OsCislo") & ""
+            MyZamPrerusKon.KodPrerus = r("KodPrerus") & ""
+            MyZamPrerusKon.NazovPrerus = r("NazovPrerus") & ""
 
             ' A DBNull duration becomes 0.
             If r("TrvanieMinuty") IsNot DBNull.Value Then
-                MyZamPriplKon.TrvanieMinuty = r("TrvanieMinuty")
+                MyZamPrerusKon.TrvanieMinuty = r("TrvanieMinuty")
 
             Else
-                MyZamPriplKon.TrvanieMinuty = 0
+                MyZamPrerusKon.TrvanieMinuty = 0
 
             End If
 
@@ -125,7 +125,7 @@ Public Class ZamPrerusKonOp
             exceptMsg = ex.Message
             Throw New CDSException(exceptMsg, ex, PROC_NAME)
         End Try
-        CreateCisObj = MyZamPriplKon
+        CreateCisObj = MyZamPrerusKon
     End Function
 
 

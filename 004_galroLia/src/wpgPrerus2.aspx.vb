@@ -71,7 +71,7 @@ Public Class wpgPrerus2
         ' The data is reloaded and rebound on every request, postbacks included.
         If Not IsPostBack Then
 
-            Dim ocetstlpce As Boolean = False
+            Dim pridatStlpec As Boolean = False
             Dim pocstlpcov As Integer = 0
             gridPrerus.Columns.Clear()
             Dim coll As DataColumnCollection = vstup.cisDataTable.Columns
@@ -89,7 +89,7 @@ Public Class wpgPrerus2
                 Me.ViewState("elzia") = "1"
             End If
             For Each col As DataColumn In coll
-                ocetstlpce = True
+                pridatStlpec = True
                 Dim bdg As New BoundField()
                 bdg.DataField = col.ColumnName
                 Select Case col.ColumnName.ToUpper
@@ -132,7 +132,7 @@ Public Class wpgPrerus2
                 ' This flag is always True inside the loop, so every data column gets a grid
                 ' column. Hidden columns still take a position and keep cell indexes aligned with
                 ' the data table.
-                If ocetstlpce Then
+                If pridatStlpec Then
                     gridPrerus.Columns.Add(bdg)
                     pocstlpcov += 1
                 End If
