@@ -261,8 +261,8 @@ Public Class netObdobie
     Public Sub GetObdobieOdDo(ByRef DatOd As Date, ByRef DatDo As Date)
         Dim MesOd As Integer
         Dim MesDo As Integer
-        Dim VQ As Integer
-        Dim DQ As Integer
+        Dim MesKvOd As Integer
+        Dim MesKvDo As Integer
 
         Select Case mTypObd
             Case eTypObdobia.eDatumOdDo
@@ -302,20 +302,20 @@ Public Class netObdobie
 
             Case eTypObdobia.eKvartal
                 If cbo2.SelectedIndex = 0 Then
-                    VQ = 1
-                    DQ = 3
+                    MesKvOd = 1
+                    MesKvDo = 3
                 ElseIf cbo2.SelectedIndex = 1 Then
-                    VQ = 4
-                    DQ = 6
+                    MesKvOd = 4
+                    MesKvDo = 6
                 ElseIf cbo2.SelectedIndex = 2 Then
-                    VQ = 7
-                    DQ = 9
+                    MesKvOd = 7
+                    MesKvDo = 9
                 ElseIf cbo2.SelectedIndex = 3 Then
-                    VQ = 10
-                    DQ = 12
+                    MesKvOd = 10
+                    MesKvDo = 12
                 End If
-                DatOd = DateSerial(eRok.tbText, VQ, 1)
-                DatDo = DateSerial(eRok.tbText, DQ, Date.DaysInMonth(eRok.tbText, DQ))
+                DatOd = DateSerial(eRok.tbText, MesKvOd, 1)
+                DatDo = DateSerial(eRok.tbText, MesKvDo, Date.DaysInMonth(eRok.tbText, MesKvDo))
                 Return
 
         End Select

@@ -67,9 +67,9 @@ Public Class ElZiadostPoznOp
 
         Dim cmd As New SqlCommand
         Dim sSQL As String
-        Dim trc As Boolean = False
-        Dim pmt As String
-        Dim pmg As String
+        Dim uspech As Boolean = False
+        Dim kluc As String
+        Dim hodnota As String
         Dim row As DataRow
 
         cmd.Connection = mDbConn.DBConnMSS
@@ -95,23 +95,23 @@ Public Class ElZiadostPoznOp
                 For Each row In t.Rows
                     poradie = poradie + 1
                     ' Two rows with the same KodPrerus and IDPozn produce the same KodParam.
-                    pmt = "XEZP_" & row("KodPrerus") & "|" & row("IDPozn")
-                    pmg = row("TextPozn") & ""
+                    kluc = "XEZP_" & row("KodPrerus") & "|" & row("IDPozn")
+                    hodnota = row("TextPozn") & ""
                     sSQL = "INSERT INTO dsParam (KodParam, HodnotaParam ) " & _
                         "VALUES(@KodParam, @HodnotaParam)"
                     komm = New SqlCommand()
                     komm.Connection = mDbConn.DBConnMSS
                     komm.CommandText = sSQL
                     If mDbConn.DBTransMSS IsNot Nothing Then komm.Transaction = mDbConn.DBTransMSS
-                    komm.Parameters.Add("@KodParam", pmt)
-                    komm.Parameters.Add("@HodnotaParam", pmg)
+                    komm.Parameters.Add("@KodParam", kluc)
+                    komm.Parameters.Add("@HodnotaParam", hodnota)
                     komm.ExecuteNonQuery()
                     komm = Nothing
                 Next
 
             End If
 
-            trc = True
+            uspech = True
 
         Catch ex As SqlException
             Throw New CDSException(ex.Message, ex, "ElZiadostPoznOp-DeleteInsert")
@@ -119,7 +119,7 @@ Public Class ElZiadostPoznOp
             Throw New CDSException(ex.Message, ex, "ElZiadostPoznOp-DeleteInsert")
         End Try
 
-        Return trc
+        Return uspech
     End Function
 
     ''' <summary>

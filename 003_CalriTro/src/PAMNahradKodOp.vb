@@ -67,9 +67,9 @@ Public Class PAMNahradKodOp
 
         Dim cmd As New SqlCommand
         Dim sSQL As String
-        Dim trc As Boolean = False
-        Dim pmt As String
-        Dim pmg As String
+        Dim uspech As Boolean = False
+        Dim kluc As String
+        Dim hodnota As String
         Dim row As DataRow
 
         cmd.Connection = mDbConn.DBConnMSS
@@ -96,8 +96,8 @@ Public Class PAMNahradKodOp
                     poradie = poradie + 1
                     ' Keys are renumbered 1, 2, 3 in row order. The PC column of t is not
                     ' read, so PC on the next load reflects each row's position.
-                    pmt = "XNahradPAM" & "_" & poradie
-                    pmg = row("PovKod") & "|" & row("Typ") & "|" & row("Hodnota") & "|" & row("NovyKod")
+                    kluc = "XNahradPAM" & "_" & poradie
+                    hodnota = row("PovKod") & "|" & row("Typ") & "|" & row("Hodnota") & "|" & row("NovyKod")
 
                     sSQL = "INSERT INTO dsParam (KodParam, HodnotaParam ) " & _
                         "VALUES(@KodParam, @HodnotaParam)"
@@ -105,15 +105,15 @@ Public Class PAMNahradKodOp
                     komm.Connection = mDbConn.DBConnMSS
                     komm.CommandText = sSQL
                     If mDbConn.DBTransMSS IsNot Nothing Then komm.Transaction = mDbConn.DBTransMSS
-                    komm.Parameters.Add("@KodParam", pmt)
-                    komm.Parameters.Add("@HodnotaParam", pmg)
+                    komm.Parameters.Add("@KodParam", kluc)
+                    komm.Parameters.Add("@HodnotaParam", hodnota)
                     komm.ExecuteNonQuery()
                     komm = Nothing
                 Next
 
             End If
 
-            trc = True
+            uspech = True
 
         Catch ex As SqlException
             Throw New CDSException(ex.Message, ex, "PAMNahradKodOp-DeleteInsert")
@@ -121,7 +121,7 @@ Public Class PAMNahradKodOp
             Throw New CDSException(ex.Message, ex, "PAMNahradKodOp-DeleteInsert")
         End Try
 
-        Return trc
+        Return uspech
     End Function
 
     Public Shared Sub VytvorTablePAMNahrada(ByRef t As DataTable)

@@ -65,7 +65,7 @@ Partial Public Class DochZam
     ''' the first failure, so tables from later steps may still be Nothing.
     ''' </summary>
     Public Function InitB() As Boolean
-        Dim Fiter As String
+        Dim Filter As String
         Dim TmpRow As DataRow
 
         ' Takes a snapshot of AktualnyCas. Changing the public field after Init does not affect
@@ -278,8 +278,8 @@ Partial Public Class DochZam
         Dim RowArr() As DataRow
         ' The configuration must have exactly one code with TypPrerus '0' and PrichodAN 0. None
         ' raises message 299 and more than one raises 300, and both stop InitB.
-        Fiter = "TypPrerus = '0' AND PrichodAN = 0"
-        RowArr = memTPrerusenie.Select(Fiter)
+        Filter = "TypPrerus = '0' AND PrichodAN = 0"
+        RowArr = memTPrerusenie.Select(Filter)
         RowsCount = RowArr.Length
 
         If (RowsCount = 0) Then
@@ -293,8 +293,8 @@ Partial Public Class DochZam
         End If
 
         ' The 'IN' code must also exist exactly once. Zero raises 301 and duplicates raise 302.
-        Fiter = "KodPrerus='IN'"
-        RowArr = memTPrerusenie.Select(Fiter)
+        Filter = "KodPrerus='IN'"
+        RowArr = memTPrerusenie.Select(Filter)
         RowsCount = RowArr.Length
 
         If (RowsCount = 0) Then
