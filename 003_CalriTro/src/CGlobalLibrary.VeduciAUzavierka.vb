@@ -289,9 +289,9 @@ Partial Public Class CGlobalLibrary
 
                 'Daco iné ako možnosť: nespracúvaj
                 If Nastavenia.DB_RozsUzav Then
-                    Dim i5 = UzavOp.cisDataTable.Rows(0)("PriznOpravaUzav") & ""
-                    If i5 = "2" Or i5 = "5" Then
-                        ZapisLogUzav(protokolFile, CeleMenoZam(zam) & " (" & zam.OsCislo & ") - zamestnanec už má uzávierku v stave " & i5 & " - uzávierka nebola vytvorená.")
+                    Dim PriznOprava = UzavOp.cisDataTable.Rows(0)("PriznOpravaUzav") & ""
+                    If PriznOprava = "2" Or PriznOprava = "5" Then
+                        ZapisLogUzav(protokolFile, CeleMenoZam(zam) & " (" & zam.OsCislo & ") - zamestnanec už má uzávierku v stave " & PriznOprava & " - uzávierka nebola vytvorená.")
                         vytvorBezKontroly = False
                     Else
                         vytvorBezKontroly = True

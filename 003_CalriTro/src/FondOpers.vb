@@ -163,8 +163,8 @@ Public Class KalendarOp
     End Function
 
     Public Overrides Function LoadData() As Boolean
-        Dim ndbConn As New CBaseClass
-        ndbConn.Init(mDbConn, False, "", "", False)
+        Dim CBC As New CBaseClass
+        CBC.Init(mDbConn, False, "", "", False)
 
         Dim pWherestring As String
         If Me.mWhereString <> "" Then
@@ -179,11 +179,11 @@ Public Class KalendarOp
 
         Dim pSQL As String = mSQL & pWherestring & pOrderstring
 
-        ndbConn.LoadData(pSQL)
-        Me.mCisDataTable = ndbConn.cisDataTable
+        CBC.LoadData(pSQL)
+        Me.mCisDataTable = CBC.cisDataTable
         LoadData = True
 
-        ndbConn = Nothing
+        CBC = Nothing
     End Function
     ''' <summary>
     ''' Returns 0 when unchanged, -1 when any compared field differs, and -2 when the row is gone.

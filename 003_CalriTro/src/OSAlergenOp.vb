@@ -34,8 +34,8 @@ Public Class OSAlergenOp
     ''' mCisDataTable through a separate CBaseClass that shares this connection.
     ''' </summary>
     Public Overrides Function LoadData() As Boolean
-        Dim unit As New CBaseClass
-        unit.Init(Me.mDbConn, False, "", "", False)
+        Dim CBC As New CBaseClass
+        CBC.Init(Me.mDbConn, False, "", "", False)
 
         Dim where, orderby As String
         If Me.mWhereString <> "" Then
@@ -51,9 +51,9 @@ Public Class OSAlergenOp
         End If
 
         mSQL = cSQL & where & orderby
-        unit.LoadData(mSQL)
-        mCisDataTable = unit.cisDataTable
-        unit = Nothing
+        CBC.LoadData(mSQL)
+        mCisDataTable = CBC.cisDataTable
+        CBC = Nothing
     End Function
 
     ''' <summary>
