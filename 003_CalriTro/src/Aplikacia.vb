@@ -238,7 +238,7 @@ Public Class DochZamOAx
 
             Dim uzaven_newX As UzavOp
             Dim NadcasPrenosUzav As String
-            Dim NdcasMinMesiac As String
+            Dim NadcasMinMesiac As String
             If Nastavenia.RozsNadcasNV = "0" Then
                 ' Steps back one month for the carried balance, so month 1 becomes month 12 of the
                 ' previous year. Mesiac and Rok keep these shifted values for the rest of the
@@ -268,14 +268,14 @@ Public Class DochZamOAx
 
                     If Mesiac > 0 Then
 
-                        NdcasMinMesiac = Nothing
+                        NadcasMinMesiac = Nothing
 
                         Dim uzaven_newX2 As New UzavOp(True)
                         uzaven_newX2.Init(DBConn, False, "", "", False)
                         uzaven_newX2.LoadData(uzaven_newX2.SQLUzavHistZostatokNadcas(CStr(r("OsCislo")), DateSerial(Rok, Mesiac, 1), False, False, False))
                         For Each r2 As DataRow In uzaven_newX2.cisDataTable.Rows
 
-                            NdcasMinMesiac = HMTime.TimeAdd(NdcasMinMesiac, HMTime.ConvertCasUzavNormCas(CStr(r2("Pol6Uzav") & "")))
+                            NadcasMinMesiac = HMTime.TimeAdd(NadcasMinMesiac, HMTime.ConvertCasUzavNormCas(CStr(r2("Pol6Uzav") & "")))
 
                         Next
 
@@ -293,17 +293,17 @@ Public Class DochZamOAx
                             Else
                                 nacS = r3("Cerpanie")
                             End If
-                            NdcasMinMesiac = HMTime.TimeAdd(NdcasMinMesiac, nacS)
+                            NadcasMinMesiac = HMTime.TimeAdd(NadcasMinMesiac, nacS)
                         Next
 
                     Else
 
-                        NdcasMinMesiac = ""
+                        NadcasMinMesiac = ""
                     End If
 
 
                     ' The last row is the one ImportRow just appended for r.
-                    t.Rows(t.Rows.Count - 1).Item("NadcasMinMesiac") = NdcasMinMesiac
+                    t.Rows(t.Rows.Count - 1).Item("NadcasMinMesiac") = NadcasMinMesiac
                 Else
                     ' Relies on the previous month's closing loaded above when RozsNadcasNV is
                     ' "0". The carried overtime is looked up per employee rather than taken from

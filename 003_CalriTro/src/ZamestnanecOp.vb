@@ -2413,15 +2413,15 @@ Public Class ZamestnanecOp
     End Function
     Public Shared Function WhereAktivnyPreUzavInt(ByVal rokOd As Integer, ByVal mesiacOd As Integer, ByVal rokDo As Integer, ByVal mesiacDo As Integer, Optional ByVal tabprefix As String = "dsZamestnanec") As String
         Dim PrvyDatumOd As Date = DateSerial(rokOd, mesiacOd, 1)
-        Dim PosledntyDatumDo As Date = DateSerial(rokDo, mesiacDo, Date.DaysInMonth(rokDo, mesiacDo))
+        Dim PoslednyDatumDo As Date = DateSerial(rokDo, mesiacDo, Date.DaysInMonth(rokDo, mesiacDo))
         Return "((" & tabprefix & ".DatVystup >='" & CGlobalLibrary.MakeSQLDateFormat(PrvyDatumOd) _
-            & "' OR " & tabprefix & ".DatVystup IS NULL)  AND (" & tabprefix & ".DatNastup <='" & CGlobalLibrary.MakeSQLDateFormat(PosledntyDatumDo) & "'))"
+            & "' OR " & tabprefix & ".DatVystup IS NULL)  AND (" & tabprefix & ".DatNastup <='" & CGlobalLibrary.MakeSQLDateFormat(PoslednyDatumDo) & "'))"
     End Function
     Public Function WhereAktivnyPreUzav(ByVal rok As Integer, ByVal mesiac As Integer, Optional ByVal tabprefix As String = "dsZamestnanec") As String
         Dim PrvyDatum As Date = DateSerial(rok, mesiac, 1)
-        Dim PosledntyDatum As Date = DateSerial(rok, mesiac, Date.DaysInMonth(rok, mesiac))
+        Dim PoslednyDatum As Date = DateSerial(rok, mesiac, Date.DaysInMonth(rok, mesiac))
         Return "((" & tabprefix & ".DatVystup >='" & CGlobalLibrary.MakeSQLDateFormat(PrvyDatum) _
-            & "' OR " & tabprefix & ".DatVystup IS NULL)  AND (" & tabprefix & ".DatNastup <='" & CGlobalLibrary.MakeSQLDateFormat(PosledntyDatum) & "'))"
+            & "' OR " & tabprefix & ".DatVystup IS NULL)  AND (" & tabprefix & ".DatNastup <='" & CGlobalLibrary.MakeSQLDateFormat(PoslednyDatum) & "'))"
     End Function
 
     Public Function OpravaBezObjedStr(ByVal OsCislo As String, ByVal Aktivovat As Boolean) As Boolean

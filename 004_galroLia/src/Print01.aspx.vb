@@ -359,7 +359,7 @@ Public Class Print01
         Dim Tlac1ZoznPrerText As String = ""
         Dim Tlac1PrerusIDDoZoznamu As String()
 
-        Dim bZapociatat As Boolean
+        Dim bZapocitat As Boolean
         Dim p As Integer
         Dim ChybaStr As String = ""
 
@@ -392,25 +392,25 @@ Public Class Print01
 
             If Tlac1ZoznPrerText <> "" Then
 
-                bZapociatat = False
+                bZapocitat = False
 
                 ' The list is pipe-separated and matched case-insensitively, so "ab|CD" selects
                 ' columns named "AB" and "cd". The array is only filled and read when the setting
                 ' text is non-empty; an empty setting shows every interruption column.
                 For p = 0 To Tlac1PrerusIDDoZoznamu.Length - 1
                     If dsDochTable.Columns(i).ColumnName.ToUpper = Tlac1PrerusIDDoZoznamu(p).ToUpper Then
-                        bZapociatat = True
+                        bZapocitat = True
                         Exit For
                     End If
                 Next
 
             Else
 
-                bZapociatat = True
+                bZapocitat = True
 
             End If
 
-            If bZapociatat = True Then
+            If bZapocitat = True Then
 
                 AddTableHeader(HeaderRow, VratSkratkuPrerusenia(dsDochTable.Columns(i).ColumnName))
 
@@ -491,22 +491,22 @@ Public Class Print01
 
                 If Tlac1ZoznPrerText <> "" Then
 
-                    bZapociatat = False
+                    bZapocitat = False
 
                     For p = 0 To Tlac1PrerusIDDoZoznamu.Length - 1
                         If dsDochTable.Columns(i).ColumnName.ToUpper = Tlac1PrerusIDDoZoznamu(p).ToUpper Then
-                            bZapociatat = True
+                            bZapocitat = True
                             Exit For
                         End If
                     Next
 
                 Else
 
-                    bZapociatat = True
+                    bZapocitat = True
 
                 End If
 
-                If bZapociatat = True Then
+                If bZapocitat = True Then
 
                     AddtableCell(Radek, FormatujHMTimePreTlac(CStr(DatRow.Item(i) & "")), cSirkaStlpCasu, False, Print01.eHorizAlign.right)
 

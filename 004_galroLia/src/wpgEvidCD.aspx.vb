@@ -270,7 +270,7 @@ Public Class wpgEvidCD
                 ' Schedule mode: a personal correction for the day takes precedence over the
                 ' employee's calendar. The day is recorded only when a length and a daily fund can
                 ' be found.
-                Dim SerkundFondPrerus As Integer = 0
+                Dim SekundFondPrerus As Integer = 0
                 sWhereString = "OsCislo='" & OsCislo & "' AND DatKorekciaDoba ='" & CStr(xDatum) & "'"
                 Dim arrKor() As DataRow = dtKorDoba.Select(sWhereString)
                 Dim sKodDoba As String
@@ -286,7 +286,7 @@ Public Class wpgEvidCD
                         If arrTemp.Length = 1 Then
                             If IsDate(arrTemp(0)("DennyFond")) = True Then
                                 DlzkaCeleDen = arrTemp(0)("DennyFond")
-                                SerkundFondPrerus = HMTime.TimeToSek(DlzkaCeleDen, False)
+                                SekundFondPrerus = HMTime.TimeToSek(DlzkaCeleDen, False)
                             Else
                                 DlzkaCeleDen = Nothing
                             End If
@@ -315,7 +315,7 @@ Public Class wpgEvidCD
                             arrZam = dtDoba.Select(sWhereString)
                             If arrZam.Length = 1 Then
                                 If IsDate(arrZam(0)("DennyFond")) Then
-                                    SerkundFondPrerus = HMTime.TimeToSek(CDate(arrZam(0)("DennyFond")), False)
+                                    SekundFondPrerus = HMTime.TimeToSek(CDate(arrZam(0)("DennyFond")), False)
                                 End If
                             End If
 
@@ -339,7 +339,7 @@ Public Class wpgEvidCD
                                 If arrZam.Length = 1 Then
                                     If IsDate(arrZam(0)("DennyFond")) = True Then
                                         DlzkaCeleDen = arrZam(0)("DennyFond")
-                                        SerkundFondPrerus = HMTime.TimeToSek(DlzkaCeleDen, False)
+                                        SekundFondPrerus = HMTime.TimeToSek(DlzkaCeleDen, False)
                                     Else
                                         DlzkaCeleDen = Nothing
                                     End If
@@ -360,7 +360,7 @@ Public Class wpgEvidCD
                                     arrZam = dtDoba.Select(sWhereString)
                                     If arrZam.Length = 1 Then
                                         If IsDate(arrZam(0)("DennyFond")) Then
-                                            SerkundFondPrerus = HMTime.TimeToSek(CDate(arrZam(0)("DennyFond")), False)
+                                            SekundFondPrerus = HMTime.TimeToSek(CDate(arrZam(0)("DennyFond")), False)
                                         End If
 
                                     End If
@@ -379,7 +379,7 @@ Public Class wpgEvidCD
                 End If
                 ' Sekundy z fondu pracovneho casu
 
-                If chkDni0000.Checked = False And SerkundFondPrerus = 0 Then
+                If chkDni0000.Checked = False And SekundFondPrerus = 0 Then
 
                     bPrerus = False
 
