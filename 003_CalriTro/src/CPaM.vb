@@ -75,10 +75,10 @@ Public Class CPaM
 
         If Not datumod Is Nothing Then
             If CDate(datumod) > Date.MinValue Then
-                Dim cdo, coo As String
-                coo = Format(CDate(datumod), "dd.MM.")
+                Dim cdo, cod As String
+                cod = Format(CDate(datumod), "dd.MM.")
                 cdo = Format(CDate(datumdo), "dd.MM.")
-                datumy = coo & "-" & cdo
+                datumy = cod & "-" & cdo
             End If
         End If
 

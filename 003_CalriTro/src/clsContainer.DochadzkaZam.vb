@@ -951,11 +951,11 @@ Partial Public Class DochZam
                 Dim denTab() As DataRow
                 ' TableDennyPrehlad holds other employees too, so it is filtered by OsCislo.
                 denTab = TableDennyPrehlad.Select("OsCislo='" & Zam.OsCislo & "'")
-                For Each dntxt As DataRow In denTab
+                For Each denRow As DataRow In denTab
                     Sek = 0
-                    FondDna = HMTime.StringToSek(dntxt("Fond") & "")
-                    If dntxt.Item(GlobalLibX.Nastavenia.PrerusDOV) & "" <> "" Then
-                        Sek = HMTime.StringToSek(dntxt.Item(GlobalLibX.Nastavenia.PrerusDOV) & "")
+                    FondDna = HMTime.StringToSek(denRow("Fond") & "")
+                    If denRow.Item(GlobalLibX.Nastavenia.PrerusDOV) & "" <> "" Then
+                        Sek = HMTime.StringToSek(denRow.Item(GlobalLibX.Nastavenia.PrerusDOV) & "")
                         If Sek > 0 AndAlso FondDna > 0 Then
                             DovolDniSumSpoluSek = DovolDniSumSpoluSek + Sek
                             DovolenkaNearovnaneCislo = CGlobalLibrary.zaokruhlenie2(Sek / FondDna, CGlobalLibrary.eSposobZaokruhlovania.matematicky, 2)

@@ -209,8 +209,8 @@ Public Class wpgTelep
             End If
 
             'naplnenie roka od roku 2025 (rok od kedy sa vykazuje telepraca)
-            For mIR As Integer = Date.Today.Year To 2025 Step -1
-                YearDropDown.Items.Add(mIR.ToString)
+            For iRok As Integer = Date.Today.Year To 2025 Step -1
+                YearDropDown.Items.Add(iRok.ToString)
             Next
 
             Try
