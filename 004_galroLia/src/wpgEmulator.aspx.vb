@@ -229,26 +229,26 @@ Partial Public Class wpgEmulator
         Dim IDVs As Integer
 
         Try
-            Dim dtazVstup As New CalriTro.Vstup
-            dtazVstup.OsCislo = GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.OsCislo
+            Dim novyVstup As New CalriTro.Vstup
+            novyVstup.OsCislo = GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.OsCislo
 
             If chkDatum.Checked Then
-                dtazVstup.VstupDat = CType(eDatum.Text, Date)
+                novyVstup.VstupDat = CType(eDatum.Text, Date)
                 ' Only hours and minutes are kept, so 14:37:52 is stored as 14:37:00.
-                dtazVstup.VstupCas = TimeSerial(CType(ecas.Text, Date).Hour, CType(ecas.Text, Date).Minute, 0)
+                novyVstup.VstupCas = TimeSerial(CType(ecas.Text, Date).Hour, CType(ecas.Text, Date).Minute, 0)
             Else
-                dtazVstup.VstupDat = Now.Date
-                dtazVstup.VstupCas = TimeSerial(Now.Hour, Now.Minute, 0)
+                novyVstup.VstupDat = Now.Date
+                novyVstup.VstupCas = TimeSerial(Now.Hour, Now.Minute, 0)
             End If
 
-            dtazVstup.Snimac = ""
-            dtazVstup.KartaZam = GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.CisloKartyZam
-            dtazVstup.Prerusenie = cboPrerusenia.SelectedValue
-            dtazVstup.KodSposobSnim = "E"
+            novyVstup.Snimac = ""
+            novyVstup.KartaZam = GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.CisloKartyZam
+            novyVstup.Prerusenie = cboPrerusenia.SelectedValue
+            novyVstup.KodSposobSnim = "E"
 
 
             ' IDVs is passed here so that the note below can link to this record through IDVstup.
-            dtbVstup.InsertRecord(dtazVstup, IDVs)
+            dtbVstup.InsertRecord(novyVstup, IDVs)
 
             ' The note gets the same date and time as the event. It is saved only when notes are
             ' enabled and the text is not empty.
@@ -263,7 +263,7 @@ Partial Public Class wpgEmulator
                     Pozn.CasPozn = TimeSerial(Now.Hour, Now.Minute, 0)
                 End If
 
-                Pozn.OsCislo = dtazVstup.OsCislo
+                Pozn.OsCislo = novyVstup.OsCislo
                 Pozn.TextPozn = ePoznamka.Text
                 Pozn.IDVstup = IDVs
                 Pozn.ZaevidovalPozn = (GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.MenoPriez + " (" + GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.OsCislo + ")")

@@ -156,50 +156,50 @@ Public Class wpgPritomnost
                         Case "PRICHOD"
                             ' Right "0" follows PritZobrZamInOt. Rights "1", "C", "2" and "3"
                             ' follow PritZobrVedInOt. Any other right keeps the column visible.
-                            Dim polepritomno As Boolean = True
+                            Dim zobrazitStlpec As Boolean = True
                             If GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then    ' pracovnik
                                 If GlobalObj.Globallib.Nastavenia.PritZobrZamInOt = "1" Then
-                                    polepritomno = True
+                                    zobrazitStlpec = True
                                 Else
-                                    polepritomno = False
+                                    zobrazitStlpec = False
                                 End If
                             Else
                                 Select Case GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.PristPrava
                                     Case "1", "C", "2", "3"
                                         If GlobalObj.Globallib.Nastavenia.PritZobrVedInOt = "1" Then
-                                            polepritomno = True
+                                            zobrazitStlpec = True
                                         Else
-                                            polepritomno = False
+                                            zobrazitStlpec = False
                                         End If
                                 End Select
                             End If
 
-                            If Not polepritomno Then
+                            If Not zobrazitStlpec Then
                                 bfield.Visible = False
                             Else
                                 bfield.HeaderStyle.Width = Unit.Pixel(50)
                                 bfield.HeaderText = GlobalObj.Globallib.PrelozTextSlovnik("Príchod", "")
                             End If
                         Case "ODCHOD"
-                            Dim polepritomno As Boolean = True
+                            Dim zobrazitStlpec As Boolean = True
                             If GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Then
                                 If GlobalObj.Globallib.Nastavenia.PritZobrZamInOt = "1" Then
-                                    polepritomno = True
+                                    zobrazitStlpec = True
                                 Else
-                                    polepritomno = False
+                                    zobrazitStlpec = False
                                 End If
                             Else
                                 Select Case GlobalObj.Globallib.Nastavenia.NastaveniaPrihlasZam.PristPrava
                                     Case "1", "C", "2", "3"
                                         If GlobalObj.Globallib.Nastavenia.PritZobrVedInOt = "1" Then
-                                            polepritomno = True
+                                            zobrazitStlpec = True
                                         Else
-                                            polepritomno = False
+                                            zobrazitStlpec = False
                                         End If
                                 End Select
 
                             End If
-                            If Not polepritomno Then
+                            If Not zobrazitStlpec Then
                                 bfield.Visible = False
                             Else
                                 bfield.HeaderStyle.Width = Unit.Pixel(50)
