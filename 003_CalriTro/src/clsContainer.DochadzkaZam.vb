@@ -695,7 +695,7 @@ Partial Public Class DochZam
         Dim DatumVrat As Date = Nothing
         Dim DobaDen As Doba
         Dim KalDen As Kalendar
-        Dim CintToleranciaFond As Integer
+        Dim PocetDniSPruznouDobou As Integer
 
         Dim denpom As DataRow
         Do
@@ -735,8 +735,8 @@ Partial Public Class DochZam
             denpom("Chyba") = "0"
             denpom("OsCislo") = Zam.OsCislo
 
-            Dim NaStanicu As Boolean
-            NaStanicu = False
+            Dim VyhodnotenieNeodSvZP As Boolean
+            VyhodnotenieNeodSvZP = False
 
             ' The summary's last fictitious interruption is cleared at the start of every day.
             rowDOCH("PosledneFiktPrerus") = ""
@@ -749,7 +749,7 @@ Partial Public Class DochZam
             DatumVrat = Nothing
 
             If jeZamestnany Then
-                SpracujDen1x(datum, Zam, denpom, rowDOCH, pren, NastalPrerusKon, DobaPoslPrerus, ZostPrerusZ, DatumVrat, DobaDen, KalDen, PoslVstup, CBool(Zam.AutDoplnanie), NaStanicu, CintToleranciaFond)
+                SpracujDen1x(datum, Zam, denpom, rowDOCH, pren, NastalPrerusKon, DobaPoslPrerus, ZostPrerusZ, DatumVrat, DobaDen, KalDen, PoslVstup, CBool(Zam.AutDoplnanie), VyhodnotenieNeodSvZP, PocetDniSPruznouDobou)
             End If
 
             If Nastavenia.PrerusPrechod <> "" Then
@@ -824,7 +824,7 @@ Partial Public Class DochZam
                         End If
                     End If
 
-                    SpracujPoDni(Zam, DobaDen, pren, denpom, rowDOCH, KalDen, Toler, datum, GlobalLibX.CeleMenoZam(Zam), NaStanicu, DruheSpracSNadcasom, PoslPMKD, PrerOdchod)
+                    SpracujPoDni(Zam, DobaDen, pren, denpom, rowDOCH, KalDen, Toler, datum, GlobalLibX.CeleMenoZam(Zam), VyhodnotenieNeodSvZP, DruheSpracSNadcasom, PoslPMKD, PrerOdchod)
 
                 End If
                 ' Interruptions are summed for every employed day, whether or not the day was in
@@ -1488,7 +1488,7 @@ Partial Public Class DochZam
             Else
                 ' A positive difference within the fund tolerance is folded into worked time, in
                 ' the same way as with an overtime order.
-                If GlobalLibX.Nastavenia.VyhPruzBezKladnyRoz = "1" AndAlso CintToleranciaFond > 0 AndAlso HMTime.StringToSek(Nadcas) > 0 Then
+                If GlobalLibX.Nastavenia.VyhPruzBezKladnyRoz = "1" AndAlso PocetDniSPruznouDobou > 0 AndAlso HMTime.StringToSek(Nadcas) > 0 Then
 
                     Dim prikazy As String = HMTime.TimeDiff(rowDOCH("Fond") & "", rowDOCH("NadcasMinMesiac") & "")
                     prikazy = HMTime.TimeDiff(prikazy, rowDOCH("OdpracNahradaSum") & "")
