@@ -60,31 +60,31 @@ Public Class SviatokOp
     ''' CDSException tagged "SviatokOp-CreateCisObj".
     ''' </summary>
     Public Overrides Function CreateCisObj(ByVal r As Object) As Object
-        Dim prec As Sviatok
+        Dim sviatokObj As Sviatok
         Try
-            prec = New Sviatok
-            prec.DatumSv = r("DatumSv")
+            sviatokObj = New Sviatok
+            sviatokObj.DatumSv = r("DatumSv")
             ' Appending "" turns a NULL name into an empty string, so InStrRev and later
             ' comparisons never see DBNull.
-            prec.NazovSv = r("NazovSv") & ""
-            prec.TrvanieSv = 100
+            sviatokObj.NazovSv = r("NazovSv") & ""
+            sviatokObj.TrvanieSv = 100
 
             ' A duration can follow a pipe in the name. "Name|50" gives TrvanieSv 50, "Name|x"
             ' keeps 100, and "A|50|9" reads only the 50. NazovSv keeps the full text, suffix
             ' included.
-            If InStrRev(prec.NazovSv, "|") > 0 Then
+            If InStrRev(sviatokObj.NazovSv, "|") > 0 Then
                 Dim strArr() As String
 
                 ' The name holds at least one pipe here, so Split returns at least two parts and
                 ' index 1 exists.
-                strArr = Split(prec.NazovSv, "|")
+                strArr = Split(sviatokObj.NazovSv, "|")
                 If strArr.Length > 0 Then
                     If IsNumeric(strArr(1)) Then
-                        prec.TrvanieSv = strArr(1)
+                        sviatokObj.TrvanieSv = strArr(1)
                     End If
                 End If
             End If
-            Return prec
+            Return sviatokObj
         Catch ex As SqlException
             Dim err As New CDSException(ex.Message, ex, CN & "-CreateCisObj")
             Throw err

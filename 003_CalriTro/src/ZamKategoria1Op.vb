@@ -52,12 +52,12 @@ Public Class ZamKategoria1Op : Inherits CBaseClass
         If Not (mDbConn.DBTransMSS Is Nothing) Then Command.Transaction = mDbConn.DBTransMSS
         Try
             Using results As SqlDataReader = Command.ExecuteReader
-            Dim nerror As Boolean = False
+            Dim nenasiel As Boolean = False
             If Not results.Read Then
                 ChangeFlag = -2
-                nerror = True
+                nenasiel = True
             End If
-            If Not nerror Then
+            If Not nenasiel Then
                 If results("KodKategoria1") <> obj.KodKategoria1 Then
                     ChangeFlag = -1
                 End If

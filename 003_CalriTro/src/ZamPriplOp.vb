@@ -497,13 +497,13 @@ Public Class ZamPriplOp
         '--------------------------------------------------------------------------------------- 
         Dim ct As Collection = New Collection
         Dim row As DataRow
-        Dim neco As ZamPripl
+        Dim cisObj As ZamPripl
 
         ' One ZamPripl is built per row, in table order. An empty table gives an empty Collection,
         ' not Nothing.
         For Each row In cisDataTable.Rows
-            neco = CType(CreateCisObj(row), ZamPripl)
-            ct.Add(neco)
+            cisObj = CType(CreateCisObj(row), ZamPripl)
+            ct.Add(cisObj)
         Next
 
         Return ct

@@ -77,22 +77,22 @@ Public Class ZamestanecZaradenieOp
     ''' same values, as long as no field contains "|".
     ''' </summary>
     Public Function CreateRetazec() As String
-        Dim predajObj As String
-        predajObj = ""
-        predajObj = predajObj & Me.OmedzenieTerm & "|"
-        predajObj = predajObj & Me.VyhodnotenieTerm & "|"
-        predajObj = predajObj & Me.MzdForma & "|"
-        predajObj = predajObj & Me.NadcasExportPAM & "|"
-        predajObj = predajObj & Me.Emulator & "|"
-        predajObj = predajObj & Me.DruhNadcas & "|"
-        predajObj = predajObj & Me.NahradaSviatok & "|"
-        predajObj = predajObj & Me.PSprava & "|"
-        predajObj = predajObj & Me.LenGenerPrest & "|"
-        predajObj = predajObj & Me.NeodpracPrerAkoOdpr & "|"
-        predajObj = predajObj & Me.NevyhNadcas & "|"
+        Dim retazec As String
+        retazec = ""
+        retazec = retazec & Me.OmedzenieTerm & "|"
+        retazec = retazec & Me.VyhodnotenieTerm & "|"
+        retazec = retazec & Me.MzdForma & "|"
+        retazec = retazec & Me.NadcasExportPAM & "|"
+        retazec = retazec & Me.Emulator & "|"
+        retazec = retazec & Me.DruhNadcas & "|"
+        retazec = retazec & Me.NahradaSviatok & "|"
+        retazec = retazec & Me.PSprava & "|"
+        retazec = retazec & Me.LenGenerPrest & "|"
+        retazec = retazec & Me.NeodpracPrerAkoOdpr & "|"
+        retazec = retazec & Me.NevyhNadcas & "|"
         ' No pipe after the last field, so splitting the result gives exactly twelve parts.
-        predajObj = predajObj & Me.BezObjedStravy
-        Return predajObj
+        retazec = retazec & Me.BezObjedStravy
+        Return retazec
 
     End Function
 
