@@ -104,11 +104,11 @@ Public Class PrerusenieAOp
 #Region " InsertRecord "
 
     Public Overrides Function InsertRecord(ByVal o As Object) As Boolean
-        Dim SQLSelect As System.String
+        Dim SQLInsert As System.String
 
         ' Parameters are bound by name, so the column list and the VALUES list only have to match
         ' each other, not the order in DoplnenieParametrov.
-        SQLSelect = "INSERT INTO " & mTableName & " " _
+        SQLInsert = "INSERT INTO " & mTableName & " " _
                 & "(PrerusMesiac, PrerusRok, KodPrerus, NazovPrerus, SkratkaPrerus, KodPrerusOdchod, KodPAM,  " _
                 & "PracDoba, PrichodAN, TypPrerus, DalsiDen, PrioritaAN, CelodenneAN, PoradCislo,  NazovPrerusTerm, PrerusTerm) " _
                 & "VALUES(@PrerusMesiac, @PrerusRok, @KodPrerus, @NazovPrerus, @SkratkaPrerus, @KodPrerusOdchod, @KodPAM,  " _
@@ -119,7 +119,7 @@ Public Class PrerusenieAOp
 
         cmd = New SqlCommand
         cmd.Connection = mDbConn.DBConnMSS
-        cmd.CommandText = SQLSelect
+        cmd.CommandText = SQLInsert
 
         'Do parameters
         DoplnenieParametrov(cmd, o, True)

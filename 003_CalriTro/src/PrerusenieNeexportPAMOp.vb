@@ -104,7 +104,7 @@ Public Class PrerusenieNeexportPAMOp
     ''' atomic only when mDbConn has an open transaction.
     ''' </summary>
     Public Function DeleteInsert(ByRef t As DataTable) As Object
-        Dim SQLSelect As String
+        Dim SQLText As String
         Dim KodParam As String
         Dim cmd As SqlCommand
         Dim cmdIns As SqlCommand
@@ -121,8 +121,8 @@ Public Class PrerusenieNeexportPAMOp
                 cmd.Transaction = mDbConn.DBTransMSS
             End If
 
-            SQLSelect = "DELETE FROM dsParam WHERE KodParam like 'XNePAM_%'"
-            cmd.CommandText = SQLSelect
+            SQLText = "DELETE FROM dsParam WHERE KodParam like 'XNePAM_%'"
+            cmd.CommandText = SQLText
             cmd.ExecuteNonQuery()
             If t.Rows.Count > 0 Then
                 Dim r As DataRow
@@ -135,11 +135,11 @@ Public Class PrerusenieNeexportPAMOp
                     hodn = Replace(r("KodyPAM") & "", ",", "|")
                     KodParam = "XNePAM_" & pocitadlo
                     KodOrg = r("KodOrg") & "|" & hodn
-                    SQLSelect = "INSERT INTO dsParam (KodParam, HodnotaParam ) VALUES(@KodParam, @HodnotaParam)"
+                    SQLText = "INSERT INTO dsParam (KodParam, HodnotaParam ) VALUES(@KodParam, @HodnotaParam)"
                     cmdIns = New SqlCommand
 
                     cmdIns.Connection = mDbConn.DBConnMSS
-                    cmdIns.CommandText = SQLSelect
+                    cmdIns.CommandText = SQLText
                     If mDbConn.DBTransMSS IsNot Nothing Then
                         cmdIns.Transaction = mDbConn.DBTransMSS
                     End If

@@ -124,21 +124,21 @@ Inherits CBaseClass
     End Function
     ''' <summary>
     ''' Counts menu items dated from mDatumOd to mDatumDo, both ends included, whose number is in
-    ''' the list pomw. The parser runs inside the Try, so a malformed list also surfaces as
+    ''' the list zoznamCisel. The parser runs inside the Try, so a malformed list also surfaces as
     ''' CDSException.
     ''' </summary>
-    Public Function VratPocetJedal(ByVal pomw As String, ByVal mDatumOd As DateTime, ByVal mDatumDo As DateTime) As Integer
+    Public Function VratPocetJedal(ByVal zoznamCisel As String, ByVal mDatumOd As DateTime, ByVal mDatumDo As DateTime) As Integer
         Dim cmd As SqlCommand
-        Dim DeleteString As String
+        Dim SelectString As String
         Dim Result As Integer = -1
         cmd = New SqlCommand
         cmd.Connection = mDbConn.DBConnMSS
         Try
             If mDbConn.DBTransMSS IsNot Nothing Then cmd.Transaction = mDbConn.DBTransMSS
-            DeleteString = "select count(1) from osJedalnyListok "
-            Dim WhereString As String = "WHERE CisloJedlaJL in (" & PridajParametreZoznamu(cmd, pomw) & ") AND (datumJL>='" & CGlobalLibrary.MakeSQLDateFormat(mDatumOd) & "' AND  datumJL<='" & CGlobalLibrary.MakeSQLDateFormat(mDatumDo) & "')"
-            DeleteString = DeleteString & WhereString
-            cmd.CommandText = DeleteString
+            SelectString = "select count(1) from osJedalnyListok "
+            Dim WhereString As String = "WHERE CisloJedlaJL in (" & PridajParametreZoznamu(cmd, zoznamCisel) & ") AND (datumJL>='" & CGlobalLibrary.MakeSQLDateFormat(mDatumOd) & "' AND  datumJL<='" & CGlobalLibrary.MakeSQLDateFormat(mDatumDo) & "')"
+            SelectString = SelectString & WhereString
+            cmd.CommandText = SelectString
             Result = Convert.ToInt32(cmd.ExecuteScalar)
         Catch ex As SqlException
             Throw New CDSException(ex.Message, ex, "osJedalnyListokOp-DeleteRecord")
