@@ -100,19 +100,19 @@ Public Class PSAutomodPasmaOp
 
         Dim CS, sSQL As String
         Dim v_err As SqlException
-        Dim oCn As SqlCommand
+        Dim cmd As SqlCommand
         Dim rData As SqlDataReader
 
         sSQL = "SELECT * FROM psAutomodpasma WHERE IDMaster=@IDMaster"
-        oCn = New SqlCommand(sSQL, mDbConn.DBConnMSS)
-        oCn.Parameters.AddWithValue("@IDMaster", obj.IDMaster & "")
+        cmd = New SqlCommand(sSQL, mDbConn.DBConnMSS)
+        cmd.Parameters.AddWithValue("@IDMaster", obj.IDMaster & "")
         ' A command on a connection with an open local transaction must be given that transaction,
         ' or SqlClient refuses to run it.
-        If Not mDbConn.DBTransMSS Is Nothing Then oCn.Transaction = mDbConn.DBTransMSS
+        If Not mDbConn.DBTransMSS Is Nothing Then cmd.Transaction = mDbConn.DBTransMSS
 
         Try
 
-            rData = oCn.ExecuteReader()
+            rData = cmd.ExecuteReader()
 
             If Not rData.Read Then
                 ChangedV = -2
@@ -123,7 +123,7 @@ Public Class PSAutomodPasmaOp
             End If
 
             rData.Close()
-            oCn = Nothing
+            cmd = Nothing
 
         Catch v_err
             'chyba SQL

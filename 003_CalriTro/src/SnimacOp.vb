@@ -50,18 +50,18 @@ Public Class SnimacOp
         ' the same transaction.
         If mDbConn.DBTransMSS IsNot Nothing Then Comm.Transaction = mDbConn.DBTransMSS
         Try
-            Dim da As SqlClient.SqlDataReader
-            da = Comm.ExecuteReader
+            Dim dr As SqlClient.SqlDataReader
+            dr = Comm.ExecuteReader
             ' Returns -2 if the row no longer exists, -1 if the name or note differs from the
             ' object, and 0 if both match.
-            If Not da.Read Then
+            If Not dr.Read Then
                 Ret = -2
             Else        'zaznam existuje, zisti, ci sa nezmenil
-                If (da("NazovSnimac") & "") <> obj.NazovSnimac Then Ret = -1
+                If (dr("NazovSnimac") & "") <> obj.NazovSnimac Then Ret = -1
                 ' This compares the stored note, with its prefix removed, with the object's note.
-                If PoznamkaBezPredpony(da("PoznamkaSnimac") & "") <> obj.PoznamkaSnimac Then Ret = -1
+                If PoznamkaBezPredpony(dr("PoznamkaSnimac") & "") <> obj.PoznamkaSnimac Then Ret = -1
             End If
-            da.Close()
+            dr.Close()
             Comm = Nothing
         Catch SqlExcept As SqlClient.SqlException
             Throw New CDSException(SqlExcept.Message, SqlExcept, CN & "-ChangedValues")

@@ -101,7 +101,7 @@ Public Class SviatokOp
     ''' </summary>
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
         Dim strSQL As String
-        Dim newConn As SqlCommand
+        Dim cmd As SqlCommand
         Dim reader As SqlDataReader = Nothing
         Dim novy As Object
         Dim iRet As Integer = 0
@@ -110,15 +110,15 @@ Public Class SviatokOp
                  "WHERE DatumSv=" & _
                  "'" & CGlobalLibrary.MakeSQLDateFormat(obj.DatumSv) & "'"
 
-        newConn = New SqlCommand(strSQL, mDbConn.DBConnMSS)
+        cmd = New SqlCommand(strSQL, mDbConn.DBConnMSS)
         ' A command on a connection with a pending transaction must join that transaction, or
         ' ADO.NET refuses to run it.
         If Not (mDbConn.DBTransMSS Is Nothing) Then
-            newConn.Transaction = mDbConn.DBTransMSS
+            cmd.Transaction = mDbConn.DBTransMSS
         End If
 
         Try
-            reader = newConn.ExecuteReader
+            reader = cmd.ExecuteReader
             If Not reader.Read() Then
                 iRet = -2
             Else
@@ -128,7 +128,7 @@ Public Class SviatokOp
                 End If
             End If
             reader.Close()
-            newConn = Nothing
+            cmd = Nothing
         Catch ex As SqlException
             Dim err As New CDSException(ex.Message, ex, CN & "-ChangedValues")
             Throw err
