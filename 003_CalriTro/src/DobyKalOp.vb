@@ -241,10 +241,10 @@ Public Class DobyKalOp
     Public Overrides Function CreateCisCollection() As Collection
         Dim Col As New Collection
         Dim pRow As DataRow
-        Dim cas As DobyKal
+        Dim dobyKalObj As DobyKal
         For Each pRow In cisDataTable.Rows
-            cas = CType(CreateCisObj(pRow), DobyKal)
-            Col.Add(cas)
+            dobyKalObj = CType(CreateCisObj(pRow), DobyKal)
+            Col.Add(dobyKalObj)
         Next
         Return Col
     End Function

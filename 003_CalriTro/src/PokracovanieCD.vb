@@ -195,7 +195,7 @@ Public Class PokracovanieCD
             sZoznamDoplnenych = " Nedoplnenie pokračovania celodenných prerušení - chybný interval (" & DatumOd.ToShortDateString & " - " & DatumDo.ToShortDateString & ")"
             RaiseEvent Log(sZoznamDoplnenych)
         Else
-            Dim PoslVstup As Prerusenie
+            Dim PoslednePrerusenie As Prerusenie
 
             Dim DatumPoslCD As Date
 
@@ -214,7 +214,7 @@ Public Class PokracovanieCD
             RaiseEvent OnAfterStart(aZam.Count)
 
             For Each objZam In aZam
-                PoslVstup = Nothing
+                PoslednePrerusenie = Nothing
 
                 RaiseEvent SpracovanyZam(iPocet)
 
@@ -227,9 +227,9 @@ Public Class PokracovanieCD
                 For i = 1 To 7
                     DatumZam = DateAdd(DateInterval.Day, -i * 1, DatumOd)
 
-                    PoslVstup = VratPosledneCD(DatumZam, objZam, SvOznacene, iIDPoslednyVstupPriNocnej)
+                    PoslednePrerusenie = VratPosledneCD(DatumZam, objZam, SvOznacene, iIDPoslednyVstupPriNocnej)
                     If SvOznacene Then Exit For
-                    If Not PoslVstup Is Nothing Then
+                    If Not PoslednePrerusenie Is Nothing Then
                         Exit For
                     End If
                 Next
@@ -237,7 +237,7 @@ Public Class PokracovanieCD
                 Try
                 For i = 0 To pocetDni
                     DatumZam = DateAdd(DateInterval.Day, i * 1, DatumOd)
-                    If Not DoplnCDPreDen(DatumZam, objZam, PoslVstup, sZoznamDoplnenych, iIDPoslednyVstupPriNocnej) Then
+                    If Not DoplnCDPreDen(DatumZam, objZam, PoslednePrerusenie, sZoznamDoplnenych, iIDPoslednyVstupPriNocnej) Then
                         Exit For
                     Else
                         ' DoplnCDPreDen only returns True, so DatumPoslCD ends at DatumDo once any
