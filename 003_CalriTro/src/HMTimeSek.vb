@@ -911,22 +911,22 @@ Public Class HMTimeSek
         Dim sInt2OdS As Integer = TimeToSek(Interval2Od, False)
         Dim sInt2DoS As Integer = TimeToSek(Interval2Do, False)
 
-        Dim chcennyInt1 As Boolean = False
-        Dim chcennyInt2 As Boolean = False
+        Dim Int1CezPolnoc As Boolean = False
+        Dim Int2CezPolnoc As Boolean = False
 
         If sInt1OdS > sInt1DoS Then
-            chcennyInt1 = True
+            Int1CezPolnoc = True
         End If
         If sInt2OdS > sInt2DoS Then
-            chcennyInt2 = True
+            Int2CezPolnoc = True
         End If
 
-        If chcennyInt1 And chcennyInt2 Then
+        If Int1CezPolnoc And Int2CezPolnoc Then
             sInt2DoS = sInt2DoS + Pocet24hod
             sInt1DoS = sInt1DoS + Pocet24hod
-        ElseIf chcennyInt1 And Not chcennyInt2 Then
+        ElseIf Int1CezPolnoc And Not Int2CezPolnoc Then
             sInt1DoS = sInt1DoS + Pocet24hod
-        ElseIf Not chcennyInt1 And chcennyInt2 Then
+        ElseIf Not Int1CezPolnoc And Int2CezPolnoc Then
             sInt2DoS = sInt2DoS + Pocet24hod
         End If
 
@@ -962,7 +962,7 @@ Public Class HMTimeSek
                 Prienik1Do = SekToDate(sPrienDoS)
             End If
 
-            If chcennyInt1 Or chcennyInt2 Then
+            If Int1CezPolnoc Or Int2CezPolnoc Then
                 Dim BodCidla As Integer
                 Dim BodZaciatku As Integer
                 If sInt1DoS > sInt2DoS Then
@@ -1018,16 +1018,16 @@ Public Class HMTimeSek
         Dim sInt2OdS As Integer = TimeToSek(Interval2Od, False)
         Dim sInt2DoS As Integer = TimeToSek(Interval2Do, False)
 
-        Dim chcennyInt1 As Boolean = False
-        Dim chcennyInt2 As Boolean = False
+        Dim Int1CezPolnoc As Boolean = False
+        Dim Int2CezPolnoc As Boolean = False
 
         ' ">=" rather than ">" makes a zero-length interval such as 08:00–08:00 wrap to a full
         ' day.
         If sInt1OdS >= sInt1DoS Then
-            chcennyInt1 = True
+            Int1CezPolnoc = True
         End If
         If sInt2OdS >= sInt2DoS Then
-            chcennyInt2 = True
+            Int2CezPolnoc = True
         End If
 
         Dim sInt1OdSnpt1 As Integer = 0         'mens prienik 1
@@ -1035,22 +1035,22 @@ Public Class HMTimeSek
         Dim sInt1DoSnpt1 As Integer = 0         'mens prienik 1
         Dim sInt2DoSnpt1 As Integer = 0         'mens prienik 1
 
-        If Not chcennyInt1 And Not chcennyInt2 Then
+        If Not Int1CezPolnoc And Not Int2CezPolnoc Then
             sInt1OdSnpt1 = sInt1OdS       ' begin a fixe
             sInt1DoSnpt1 = sInt1DoS       ' end a fixe
             sInt2OdSnpt1 = sInt2OdS       ' begin b moving
             sInt2DoSnpt1 = sInt2DoS       ' end b moving
-        ElseIf chcennyInt1 And Not chcennyInt2 Then
+        ElseIf Int1CezPolnoc And Not Int2CezPolnoc Then
             sInt1OdSnpt1 = sInt1OdS
             sInt1DoSnpt1 = sInt1DoS + Pocet24hod
             sInt2OdSnpt1 = sInt2OdS
             sInt2DoSnpt1 = sInt2DoS
-        ElseIf Not chcennyInt1 And chcennyInt2 Then
+        ElseIf Not Int1CezPolnoc And Int2CezPolnoc Then
             sInt1OdSnpt1 = sInt2OdS
             sInt1DoSnpt1 = sInt2DoS + Pocet24hod
             sInt2OdSnpt1 = sInt1OdS
             sInt2DoSnpt1 = sInt1DoS
-        ElseIf chcennyInt1 And chcennyInt2 Then
+        ElseIf Int1CezPolnoc And Int2CezPolnoc Then
             sInt1OdSnpt1 = sInt1OdS
             sInt1DoSnpt1 = sInt1DoS + Pocet24hod
             sInt2OdSnpt1 = sInt2OdS
@@ -1086,7 +1086,7 @@ Public Class HMTimeSek
             ' the part that lies after midnight. In the example above, 05:00–23:00 becomes
             ' 104400–169200; it meets 79200–108000 at 104400–108000, which is 05:00–06:00 once
             ' a day is taken off.
-            If chcennyInt1 And Not chcennyInt2 Or Not chcennyInt1 And chcennyInt2 Then
+            If Int1CezPolnoc And Not Int2CezPolnoc Or Not Int1CezPolnoc And Int2CezPolnoc Then
 
                 sInt2OdSnpt1 = sInt2OdSnpt1 + Pocet24hod
                 sInt2DoSnpt1 = sInt2DoSnpt1 + Pocet24hod
@@ -1100,7 +1100,7 @@ Public Class HMTimeSek
                     Prienik2Od = SekToDate(sPrienOdS)
                     Prienik2Do = SekToDate(sPrienDoS)
                 End If
-            ElseIf chcennyInt1 And chcennyInt2 Then
+            ElseIf Int1CezPolnoc And Int2CezPolnoc Then
                 Dim sb1 As Integer
                 Dim se1 As Integer
                 Dim sb2 As Integer
@@ -1192,24 +1192,24 @@ Public Class HMTimeSek
         Dim sInt2OdS As Integer = TimeToSek(Interval2Od, False)
         Dim sInt2DoS As Integer = TimeToSek(Interval2Do, False)
 
-        Dim chcennyInt1 As Boolean = False
-        Dim chcennyInt2 As Boolean = False
+        Dim Int1CezPolnoc As Boolean = False
+        Dim Int2CezPolnoc As Boolean = False
 
         ' Unlike VratPrienikCasov, an interval with equal start and end is not treated as
         ' crossing midnight here. Only 00:00–00:00 is stretched to 24 hours, further below.
         If sInt1OdS > sInt1DoS Then
-            chcennyInt1 = True
+            Int1CezPolnoc = True
         End If
         If sInt2OdS > sInt2DoS Then
-            chcennyInt2 = True
+            Int2CezPolnoc = True
         End If
 
-        If chcennyInt1 And chcennyInt2 Then
+        If Int1CezPolnoc And Int2CezPolnoc Then
             sInt2DoS = sInt2DoS + Pocet24hod
             sInt1DoS = sInt1DoS + Pocet24hod
-        ElseIf chcennyInt1 And Not chcennyInt2 Then
+        ElseIf Int1CezPolnoc And Not Int2CezPolnoc Then
             sInt1DoS = sInt1DoS + Pocet24hod
-        ElseIf Not chcennyInt1 And chcennyInt2 Then
+        ElseIf Not Int1CezPolnoc And Int2CezPolnoc Then
             sInt2DoS = sInt2DoS + Pocet24hod
         End If
 
@@ -1220,47 +1220,47 @@ Public Class HMTimeSek
             sInt2DoS = sInt2DoS + Pocet24hod
         End If
 
-        Dim zau2sInt1OdS As Integer
-        Dim zau2sInt1DoS As Integer
-        Dim zau2sInt2OdS As Integer
-        Dim zau2sInt2DoS As Integer
+        Dim Trvanie2Bez1_Int1OdS As Integer
+        Dim Trvanie2Bez1_Int1DoS As Integer
+        Dim Trvanie2Bez1_Int2OdS As Integer
+        Dim Trvanie2Bez1_Int2DoS As Integer
 
         Dim Typ2Bez1 As Integer
 
         ' The first two branches are the disjoint cases, where all of interval 2 is returned.
         If sInt1OdS < sInt2OdS And sInt1DoS <= sInt2OdS Then
-            zau2sInt1OdS = sInt2OdS
-            zau2sInt1DoS = sInt2DoS
+            Trvanie2Bez1_Int1OdS = sInt2OdS
+            Trvanie2Bez1_Int1DoS = sInt2DoS
             Typ2Bez1 = 1
         ElseIf sInt1OdS >= sInt2DoS And sInt1DoS > sInt2DoS Then
-            zau2sInt1OdS = sInt2OdS
-            zau2sInt1DoS = sInt2DoS
+            Trvanie2Bez1_Int1OdS = sInt2OdS
+            Trvanie2Bez1_Int1DoS = sInt2DoS
             Typ2Bez1 = 1
         ElseIf sInt1OdS <= sInt2OdS And sInt1DoS >= sInt2DoS Then
             Typ2Bez1 = 0
         ElseIf sInt1OdS = sInt2OdS And sInt1DoS = sInt2DoS Then
             Typ2Bez1 = 0
         ElseIf sInt1OdS = sInt2OdS And sInt2DoS > sInt1DoS Then
-            zau2sInt1OdS = sInt1DoS
-            zau2sInt1DoS = sInt2DoS
+            Trvanie2Bez1_Int1OdS = sInt1DoS
+            Trvanie2Bez1_Int1DoS = sInt2DoS
             Typ2Bez1 = 1
         ElseIf sInt1DoS = sInt2DoS And sInt2OdS < sInt1OdS Then
-            zau2sInt1OdS = sInt2OdS
-            zau2sInt1DoS = sInt1OdS
+            Trvanie2Bez1_Int1OdS = sInt2OdS
+            Trvanie2Bez1_Int1DoS = sInt1OdS
             Typ2Bez1 = 1
         ElseIf sInt1OdS < sInt2OdS And sInt1DoS > sInt2OdS Then
-            zau2sInt1OdS = sInt1DoS
-            zau2sInt1DoS = sInt2DoS
+            Trvanie2Bez1_Int1OdS = sInt1DoS
+            Trvanie2Bez1_Int1DoS = sInt2DoS
             Typ2Bez1 = 1
         ElseIf sInt1OdS < sInt2DoS And sInt1DoS > sInt2DoS Then
-            zau2sInt1OdS = sInt2OdS
-            zau2sInt1DoS = sInt1OdS
+            Trvanie2Bez1_Int1OdS = sInt2OdS
+            Trvanie2Bez1_Int1DoS = sInt1OdS
             Typ2Bez1 = 1
         ElseIf sInt1OdS > sInt2OdS And sInt1OdS < sInt2DoS And sInt1DoS > sInt2OdS And sInt1DoS < sInt2DoS Then
-            zau2sInt1OdS = sInt2OdS
-            zau2sInt1DoS = sInt1OdS
-            zau2sInt2OdS = sInt1DoS
-            zau2sInt2DoS = sInt2DoS
+            Trvanie2Bez1_Int1OdS = sInt2OdS
+            Trvanie2Bez1_Int1DoS = sInt1OdS
+            Trvanie2Bez1_Int2OdS = sInt1DoS
+            Trvanie2Bez1_Int2DoS = sInt2DoS
             Typ2Bez1 = 2
         End If
 
@@ -1272,23 +1272,23 @@ Public Class HMTimeSek
         If Typ2Bez1 > 0 Then
             ' Only values strictly above 86400 are reduced here. A value of exactly 86400 is
             ' left for SekToDate, which turns it into 00:00.
-            If zau2sInt1OdS > Pocet24hod Then
-                zau2sInt1OdS = zau2sInt1OdS - Pocet24hod
+            If Trvanie2Bez1_Int1OdS > Pocet24hod Then
+                Trvanie2Bez1_Int1OdS = Trvanie2Bez1_Int1OdS - Pocet24hod
             End If
-            If zau2sInt1DoS > Pocet24hod Then
-                zau2sInt1DoS = zau2sInt1DoS - Pocet24hod
+            If Trvanie2Bez1_Int1DoS > Pocet24hod Then
+                Trvanie2Bez1_Int1DoS = Trvanie2Bez1_Int1DoS - Pocet24hod
             End If
-            Trvanie2Bez1_Int1Od = SekToDate(zau2sInt1OdS)
-            Trvanie2Bez1_Int1Do = SekToDate(zau2sInt1DoS)
+            Trvanie2Bez1_Int1Od = SekToDate(Trvanie2Bez1_Int1OdS)
+            Trvanie2Bez1_Int1Do = SekToDate(Trvanie2Bez1_Int1DoS)
             If Typ2Bez1 = 2 Then
-                If zau2sInt2OdS > Pocet24hod Then
-                    zau2sInt2OdS = zau2sInt2OdS - Pocet24hod
+                If Trvanie2Bez1_Int2OdS > Pocet24hod Then
+                    Trvanie2Bez1_Int2OdS = Trvanie2Bez1_Int2OdS - Pocet24hod
                 End If
-                If zau2sInt2DoS > Pocet24hod Then
-                    zau2sInt2DoS = zau2sInt2DoS - Pocet24hod
+                If Trvanie2Bez1_Int2DoS > Pocet24hod Then
+                    Trvanie2Bez1_Int2DoS = Trvanie2Bez1_Int2DoS - Pocet24hod
                 End If
-                Trvanie2Bez1_Int2Od = SekToDate(zau2sInt2OdS)
-                Trvanie2Bez1_Int2Do = SekToDate(zau2sInt2DoS)
+                Trvanie2Bez1_Int2Od = SekToDate(Trvanie2Bez1_Int2OdS)
+                Trvanie2Bez1_Int2Do = SekToDate(Trvanie2Bez1_Int2DoS)
             End If
 
         End If
