@@ -170,11 +170,11 @@ Public Class HMTimeSek
             tmpTimeOD = DateToHMTimeSek(CasOd, True)
             tmpTimeDo = DateToHMTimeSek(CasDo, False)
             tmpKeep = SubHMTimeSek(tmpTimeDo, tmpTimeOD)
-            Dim Cidlo As String = ""
+            Dim znamienko As String = ""
             If OldTime <> "" Then
                 tmpTimeOldTime = StringSekToHMTimeSek(OldTime)
                 tmpKeep = AddHMTimeSek(tmpKeep, tmpTimeOldTime)
-                VypocetIntervalu = Cidlo & HMTimeSekToStringSek(tmpKeep)
+                VypocetIntervalu = znamienko & HMTimeSekToStringSek(tmpKeep)
             Else
                 VypocetIntervalu = HMTimeSekToStringSek(tmpKeep)
             End If
@@ -232,9 +232,9 @@ Public Class HMTimeSek
             If InStr(cas, ":") = 0 Then
                 FormatHHMM = cas
             Else
-                Dim Cidlo As String = ""
+                Dim znamienko As String = ""
                 If Mid(cas, 1, 1) = "-" Then
-                    Cidlo = "-"
+                    znamienko = "-"
                     If Len(cas) > 1 Then
                         cas = Mid(cas, 2)
                     Else
@@ -245,15 +245,15 @@ Public Class HMTimeSek
                 If IsDate(cas) Then
                     Dim dcas As Date = CDate(cas)
                     If dcas.Hour = 23 And dcas.Minute = 59 And dcas.Second = 59 Then
-                        FormatHHMM = Cidlo & "24:00"
+                        FormatHHMM = znamienko & "24:00"
                     Else
-                        If Cidlo = "-" AndAlso (dcas.Hour = 0 And dcas.Minute = 0 And dcas.Second = 0) Then
-                            Cidlo = ""
+                        If znamienko = "-" AndAlso (dcas.Hour = 0 And dcas.Minute = 0 And dcas.Second = 0) Then
+                            znamienko = ""
                         End If
-                        FormatHHMM = Cidlo & Format(dcas, "HH:mm")
+                        FormatHHMM = znamienko & Format(dcas, "HH:mm")
                     End If
                 Else
-                    FormatHHMM = Cidlo & cas
+                    FormatHHMM = znamienko & cas
                 End If
             End If
         End If
@@ -275,9 +275,9 @@ Public Class HMTimeSek
             If InStr(cas, ":") = 0 Then
                 FormatArchHviezdHHMM = Mid(cas, 1, 8)
             Else
-                Dim Cidlo As String = ""
+                Dim znamienko As String = ""
                 If Mid(cas, 1, 1) = "-" Then
-                    Cidlo = "-"
+                    znamienko = "-"
                     If Len(cas) > 1 Then
                         cas = Mid(cas, 2)
                     Else
@@ -287,9 +287,9 @@ Public Class HMTimeSek
                 End If
                 If IsDate(cas) Then
                     Dim dcas As Date = CDate(cas)
-                    FormatArchHviezdHHMM = Mid(corr & Cidlo & Format(dcas, "HH:mm"), 1, 8)
+                    FormatArchHviezdHHMM = Mid(corr & znamienko & Format(dcas, "HH:mm"), 1, 8)
                 Else
-                    FormatArchHviezdHHMM = Mid(corr & Cidlo & cas, 1, 8)
+                    FormatArchHviezdHHMM = Mid(corr & znamienko & cas, 1, 8)
                 End If
             End If
         End If
@@ -963,22 +963,22 @@ Public Class HMTimeSek
             End If
 
             If Int1CezPolnoc Or Int2CezPolnoc Then
-                Dim BodCidla As Integer
+                Dim BodKonca As Integer
                 Dim BodZaciatku As Integer
                 If sInt1DoS > sInt2DoS Then
-                    BodCidla = sInt1DoS
+                    BodKonca = sInt1DoS
                     BodZaciatku = sInt2OdS
                 Else
-                    BodCidla = sInt2DoS
+                    BodKonca = sInt2DoS
                     BodZaciatku = sInt1OdS
                 End If
-                If BodCidla >= Pocet24hod Then
-                    BodCidla = BodCidla - Pocet24hod
+                If BodKonca >= Pocet24hod Then
+                    BodKonca = BodKonca - Pocet24hod
                 End If
 
-                If BodCidla > BodZaciatku Then
+                If BodKonca > BodZaciatku Then
                     Prienik2Od = SekToDate(BodZaciatku)
-                    Prienik2Do = SekToDate(BodCidla)
+                    Prienik2Do = SekToDate(BodKonca)
                     pocMensPrienikov = 2
                 End If
             End If
