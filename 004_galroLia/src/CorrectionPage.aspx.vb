@@ -121,39 +121,39 @@ Public Class CorrectionPage
         ' restored into the fields must not be overwritten before cmdOK_Click compares them.
         If IsPostBack = False Then
             'pre vykaz odpracovanych udajov
-            Dim ds6 As New CalriTro.KorekciaOdprOp
+            Dim korOdprOp As New CalriTro.KorekciaOdprOp
             ' Single quotes in the personal number are doubled so the value stays inside the SQL
             ' string literal.
             Dim sel As String = "OsCislo='" & Replace(os_cislo, "'", "''") & "' AND DatKorekcia ='" & CalriTro.CGlobalLibrary.MakeSQLDateFormat(CDate(datum)) & "'"
-            ds6.Init(Globallib.DBConnection, False, sel, "", False)
-            ds6.LoadData()
+            korOdprOp.Init(Globallib.DBConnection, False, sel, "", False)
+            korOdprOp.LoadData()
             ' A stored worked-hours correction is shown only when exactly one row exists for the
             ' day. With none or several, the field stays empty.
-            If ds6.cisDataTable.Rows.Count = 1 Then
+            If korOdprOp.cisDataTable.Rows.Count = 1 Then
                 Dim p3 As ucCas = CType(FindControl("tbOdpracovane"), ucCas)
                 If p3 IsNot Nothing Then
                     ' Cas and PomCas get the same stored value. PomCas keeps the original so that
                     ' cmdOK_Click saves only the fields whose Cas was changed, and KodInt1 keeps
                     ' the stored row's ID.
-                    p3.KodInt1 = ds6.cisDataTable.Rows(0).Item("IDKorekcia")
-                    p3.Cas = CalriTro.HMTime.FormatHHMM(ds6.cisDataTable.Rows(0).Item("OdprKorekcia"))
-                    p3.PomCas = CalriTro.HMTime.FormatHHMM(ds6.cisDataTable.Rows(0).Item("OdprKorekcia"))
+                    p3.KodInt1 = korOdprOp.cisDataTable.Rows(0).Item("IDKorekcia")
+                    p3.Cas = CalriTro.HMTime.FormatHHMM(korOdprOp.cisDataTable.Rows(0).Item("OdprKorekcia"))
+                    p3.PomCas = CalriTro.HMTime.FormatHHMM(korOdprOp.cisDataTable.Rows(0).Item("OdprKorekcia"))
                 End If
 
             End If
 
 
             If Globallib.Nastavenia.DB_KorPripl Then
-                Dim ds8 As New CalriTro.KorekciaPriplOp
+                Dim korPriplOp As New CalriTro.KorekciaPriplOp
                 sel = "OsCislo='" & Replace(os_cislo, "'", "''") & "' AND DatKorekciaPripl ='" & CalriTro.CGlobalLibrary.MakeSQLDateFormat(CDate(datum)) & "'"
-                ds8.Init(Globallib.DBConnection, False, sel, "", False)
-                ds8.LoadData()
+                korPriplOp.Init(Globallib.DBConnection, False, sel, "", False)
+                korPriplOp.LoadData()
 
                 Dim polec() As DataRow
 
                 sel = "TypKorekciaPripl='NA'"
                 ' For each supplement type only the first matching row is shown.
-                polec = ds8.cisDataTable.Select(sel)
+                polec = korPriplOp.cisDataTable.Select(sel)
 
                 If polec.Length > 0 Then
                     Dim p3 As ucCas = CType(FindControl("tbNadcas"), ucCas)
@@ -167,7 +167,7 @@ Public Class CorrectionPage
 
 
                 sel = "TypKorekciaPripl='PP'"
-                polec = ds8.cisDataTable.Select(sel)
+                polec = korPriplOp.cisDataTable.Select(sel)
 
                 If polec.Length > 0 Then
                     Dim p3 As ucCas = CType(FindControl("tbPopol"), ucCas)
@@ -181,7 +181,7 @@ Public Class CorrectionPage
 
 
                 sel = "TypKorekciaPripl='NO'"
-                polec = ds8.cisDataTable.Select(sel)
+                polec = korPriplOp.cisDataTable.Select(sel)
 
                 If polec.Length > 0 Then
                     Dim p3 As ucCas = CType(FindControl("tbNocna"), ucCas)
@@ -194,7 +194,7 @@ Public Class CorrectionPage
                 End If
 
                 sel = "TypKorekciaPripl='ZP'"
-                polec = ds8.cisDataTable.Select(sel)
+                polec = korPriplOp.cisDataTable.Select(sel)
 
                 If polec.Length > 0 Then
                     Dim p3 As ucCas = CType(FindControl("tbMZpracpokoja"), ucCas)
@@ -207,7 +207,7 @@ Public Class CorrectionPage
                 End If
 
                 sel = "TypKorekciaPripl='ZO'"
-                polec = ds8.cisDataTable.Select(sel)
+                polec = korPriplOp.cisDataTable.Select(sel)
 
                 If polec.Length > 0 Then
                     Dim p3 As ucCas = CType(FindControl("tbMZsobota"), ucCas)
@@ -220,7 +220,7 @@ Public Class CorrectionPage
                 End If
 
                 sel = "TypKorekciaPripl='ZN'"
-                polec = ds8.cisDataTable.Select(sel)
+                polec = korPriplOp.cisDataTable.Select(sel)
 
                 If polec.Length > 0 Then
                     Dim p3 As ucCas = CType(FindControl("tbMZnedela"), ucCas)
@@ -233,7 +233,7 @@ Public Class CorrectionPage
                 End If
 
                 sel = "TypKorekciaPripl='ZS'"
-                polec = ds8.cisDataTable.Select(sel)
+                polec = korPriplOp.cisDataTable.Select(sel)
 
                 If polec.Length > 0 Then
                     Dim p3 As ucCas = CType(FindControl("tbMZsviatok"), ucCas)
@@ -247,22 +247,22 @@ Public Class CorrectionPage
             End If
 
             'nacitaj data pre prerusenia
-            Dim ds9 As New CalriTro.KorekciaPrerOp
+            Dim korPrerOp As New CalriTro.KorekciaPrerOp
 
 
             Dim ds10 As New CalriTro.KorekciaPrerOp
             sel = "OsCislo='" & Replace(os_cislo, "'", "''") & "' AND DatKorekciaPrer ='" & CalriTro.CGlobalLibrary.MakeSQLDateFormat(CDate(datum)) & "'"
-            ds9.Init(Globallib.DBConnection, False, sel, "", False)
-            ds9.LoadData()
+            korPrerOp.Init(Globallib.DBConnection, False, sel, "", False)
+            korPrerOp.LoadData()
 
 
             Dim polec1() As DataRow
             ' The break types come from prerusOp, so a stored row whose KodPrerus is not in that
             ' filtered list is not shown.
-            If ds9.cisDataTable.Rows.Count > 0 Then
+            If korPrerOp.cisDataTable.Rows.Count > 0 Then
                 For Each pom1 As Object In prerusOp.cisDataTable.Rows
                     sel = "KodPrerus ='" & pom1.Item("KodPrerus") & "'"
-                    polec1 = ds9.cisDataTable.Select(sel)
+                    polec1 = korPrerOp.cisDataTable.Select(sel)
                     If polec1.Length > 0 Then
                         Dim p3 As ucCas = CType(FindControl("tbprerus" & pom1.Item("KodPrerus")), ucCas)
                         If p3 IsNot Nothing Then
