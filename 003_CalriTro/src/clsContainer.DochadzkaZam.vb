@@ -249,10 +249,10 @@ Partial Public Class DochZam
 
                                     Dim KalObd As Kalendar
                                     Dim DobaObd As Doba
-                                    Dim TextNadc As String
+                                    Dim KorDobyObd As String
                                     Dim FondPrepl As Date
-                                    Dim skTextNadc = ""
-                                    VratKalendarDobaKuDnu(Zam.OsCislo, pocitanieOD, KalObd, DobaObd, TextNadc, FondPrepl, skTextNadc)
+                                    Dim PovDobaObd = ""
+                                    VratKalendarDobaKuDnu(Zam.OsCislo, pocitanieOD, KalObd, DobaObd, KorDobyObd, FondPrepl, PovDobaObd)
 
                                     If Not DobaObd Is Nothing Then
                                         ' Only a day with a shift and a positive fund adds to the
@@ -469,14 +469,14 @@ Partial Public Class DochZam
         '*************   Vlastny vypocet pre kazdy den
 
         Dim datum As Date = DatOd
-        Dim ZostPrerusZ As Integer = -1
-        Dim NastalPrerusKon As Boolean
-        Dim DobaPoslPrerus As Date
+        Dim IDPoslVstup As Integer = -1
+        Dim PredchDenNocna As Boolean
+        Dim CasPoslPrerus As Date
         Dim KalProsl As Kalendar
         ' The calendar and last interruption are taken as of the day before DatOd, so that the
-        ' first day sees the state carried in from outside the period. ZostPrerusZ keeps -1 when
+        ' first day sees the state carried in from outside the period. IDPoslVstup keeps -1 when
         ' nothing was found, and that value is checked further down.
-        VratKalendarPoslPrerusKuDnu(Zam.OsCislo, DateAdd(DateInterval.Day, -1, datum), KalProsl, Nothing, DobaPoslPrerus, NastalPrerusKon, ZostPrerusZ)
+        VratKalendarPoslPrerusKuDnu(Zam.OsCislo, DateAdd(DateInterval.Day, -1, datum), KalProsl, Nothing, CasPoslPrerus, PredchDenNocna, IDPoslVstup)
         Dim FondKalProsl As Date
         ' With no calendar, FondKalProsl keeps 00:00. The vacation code below then finds a zero
         ' fund and skips its divisions.
@@ -681,8 +681,8 @@ Partial Public Class DochZam
         ' The last entry is looked up only when the day before DatOd gave no remaining
         ' interruption (-1).
         If Nastavenia.PrerZPredchDna = "1" Then
-            If ZostPrerusZ = -1 Then
-                NacitajPoslVstup(datum, Zam.OsCislo, ZostPrerusZ, PoslVstup)
+            If IDPoslVstup = -1 Then
+                NacitajPoslVstup(datum, Zam.OsCislo, IDPoslVstup, PoslVstup)
             End If
         End If
 
@@ -691,8 +691,8 @@ Partial Public Class DochZam
         Dim PoslPMKD As String
         PoslPMKD = CStr(rowDOCH("NadcasMinMesiac") & "")
 
-        Dim DobaPoslPrerusPred As Date = Nothing
-        Dim DatumVrat As Date = Nothing
+        Dim CasPoslPrerusPred As Date = Nothing
+        Dim CasPoslVstup As Date = Nothing
         Dim DobaDen As Doba
         Dim KalDen As Kalendar
         Dim PocetDniSPruznouDobou As Integer
@@ -743,13 +743,13 @@ Partial Public Class DochZam
 
             'vypocet dochadzky za jeden den
             Dim jeZamestnany As Boolean = CGlobalLibrary.KontrolaZamDatumNastupVystup(Zam.DatNastup, Zam.DatVystup, datum)
-            ' The last interruption end is saved before SpracujDen1x gets DobaPoslPrerus, because
+            ' The last interruption end is saved before SpracujDen1x gets CasPoslPrerus, because
             ' the transition step needs the value from before this day.
-            DobaPoslPrerusPred = DobaPoslPrerus
-            DatumVrat = Nothing
+            CasPoslPrerusPred = CasPoslPrerus
+            CasPoslVstup = Nothing
 
             If jeZamestnany Then
-                SpracujDen1x(datum, Zam, denpom, rowDOCH, pren, NastalPrerusKon, DobaPoslPrerus, ZostPrerusZ, DatumVrat, DobaDen, KalDen, PoslVstup, CBool(Zam.AutDoplnanie), VyhodnotenieNeodSvZP, PocetDniSPruznouDobou)
+                SpracujDen1x(datum, Zam, denpom, rowDOCH, pren, PredchDenNocna, CasPoslPrerus, IDPoslVstup, CasPoslVstup, DobaDen, KalDen, PoslVstup, CBool(Zam.AutDoplnanie), VyhodnotenieNeodSvZP, PocetDniSPruznouDobou)
             End If
 
             If Nastavenia.PrerusPrechod <> "" Then
@@ -762,10 +762,10 @@ Partial Public Class DochZam
                 ' day's processing is passed as the end.
                 If Not DobaDen Is Nothing AndAlso DobaDen.NocnaAN Then
                     UkoncenePreruseniePred = True
-                    DatumPrechodKoniec = DobaPoslPrerus
+                    DatumPrechodKoniec = CasPoslPrerus
                 End If
 
-                SpracujDenPrechody1x(Zam, datum, DobaPoslPrerusPred, DatumPrechodKoniec, denpom, rowDOCH, NastalPrerusKon, UkoncenePreruseniePred)
+                SpracujDenPrechody1x(Zam, datum, CasPoslPrerusPred, DatumPrechodKoniec, denpom, rowDOCH, PredchDenNocna, UkoncenePreruseniePred)
             End If
 
             If Nastavenia.PrerusStrSys <> "" Then
@@ -1045,13 +1045,13 @@ Partial Public Class DochZam
         'kalendar ku koncu obdobia
         Dim KalProsld As Kalendar = Nothing
         Dim DobaProsld As Doba
-        Dim ZostPrerusZd As String = ""
-        Dim KonTimed As Date = Nothing
-        Dim TextNadcd As String = ""
+        Dim KorDobyProsld As String = ""
+        Dim FondProsld As Date = Nothing
+        Dim PovDobaProsld As String = ""
 
         ' The calendar is taken as of the period end, and only if one is found is the shift list
         ' rebuilt.
-        VratKalendarDobaKuDnu(Zam.OsCislo, ObdobieDo, KalProsld, DobaProsld, ZostPrerusZd, KonTimed, TextNadcd)
+        VratKalendarDobaKuDnu(Zam.OsCislo, ObdobieDo, KalProsld, DobaProsld, KorDobyProsld, FondProsld, PovDobaProsld)
 
         If Not KalProsld Is Nothing Then
             Dim DistrDobyKalRows() As DataRow = memTDistDobyKal.Select("KodKal='" & KalProsld.KodKal & "'")
@@ -1941,9 +1941,9 @@ Partial Public Class DochZam
             Dim datjedendalsi As Date = ObdobieDo
             Dim rowsTyzd As DataRow
             Dim DobaTyzden As Doba
-            Dim ZostPrerusZtyzden As String
-            Dim KonTimetyzden As Date
-            Dim TextNadcTyzden As String
+            Dim KorDobyTyzden As String
+            Dim FondTyzden As Date
+            Dim PovDobaTyzden As String
             If VratTyzden(Zam.OsCislo, ObdobieDo, rowsTyzd) > 0 Then
                 If CDate(rowsTyzd("DatumDo")) > ObdobieDo Then
                     'doplni fond do konca posledneho tyzdna
@@ -1952,12 +1952,12 @@ Partial Public Class DochZam
                         Do
                             datjedendalsi = DateAdd(DateInterval.Day, 1, datjedendalsi)
                             If datjedendalsi <= CDate(rowsTyzd("DatumDo")) Then
-                                TextNadcTyzden = ""
-                                VratKalendarDobaKuDnu(Zam.OsCislo, datjedendalsi, KalProsl, DobaTyzden, ZostPrerusZtyzden, KonTimetyzden, TextNadcTyzden)
+                                PovDobaTyzden = ""
+                                VratKalendarDobaKuDnu(Zam.OsCislo, datjedendalsi, KalProsl, DobaTyzden, KorDobyTyzden, FondTyzden, PovDobaTyzden)
                                 If Not DobaTyzden Is Nothing Then
-                                    If HMTime.TimeToSek(KonTimetyzden) > 0 Then
-                                        rowsTyzd("Fond") = HMTime.TimeAdd(CStr(rowsTyzd("Fond") & ""), KonTimetyzden)
-                                        rowsTyzd("NadcasFondPreplatNadcas") = HMTime.TimeAdd(CStr(rowsTyzd("NadcasFondPreplatNadcas") & ""), KonTimetyzden)
+                                    If HMTime.TimeToSek(FondTyzden) > 0 Then
+                                        rowsTyzd("Fond") = HMTime.TimeAdd(CStr(rowsTyzd("Fond") & ""), FondTyzden)
+                                        rowsTyzd("NadcasFondPreplatNadcas") = HMTime.TimeAdd(CStr(rowsTyzd("NadcasFondPreplatNadcas") & ""), FondTyzden)
                                     End If
                                 End If
                             End If
@@ -1978,22 +1978,22 @@ Partial Public Class DochZam
             If datjedendalsi < konFond4M Then
                 Dim KalDalsi As Kalendar
                 Dim DobaDalsi As Doba
-                Dim ZostPrerusZDalsi As String
-                Dim KonTimeDalsi As Date
-                Dim TextNadcDalsi As String
+                Dim KorDobyDalsi As String
+                Dim FondDalsi As Date
+                Dim PovDobaDalsi As String
                 Dim rowTyzdDalsi As DataRow
                 Dim i As Integer
                 ' Days are counted from datFond4MZac, so each day after it is visited once. A day
                 ' is counted only if it has a shift, its week is found, and its fund is positive.
                 For i = 1 To DateAndTime.DateDiff(DateInterval.Day, datjedendalsi, konFond4M)
                     datjedendalsi = DateAdd(DateInterval.Day, i, datFond4MZac)
-                    TextNadcDalsi = ""
-                    VratKalendarDobaKuDnu(Zam.OsCislo, datjedendalsi, KalDalsi, DobaDalsi, ZostPrerusZDalsi, KonTimeDalsi, TextNadcDalsi)
+                    PovDobaDalsi = ""
+                    VratKalendarDobaKuDnu(Zam.OsCislo, datjedendalsi, KalDalsi, DobaDalsi, KorDobyDalsi, FondDalsi, PovDobaDalsi)
                     If Not DobaDalsi Is Nothing Then
                         If VratTyzden(Zam.OsCislo, datjedendalsi, rowTyzdDalsi) > 0 Then
-                            If HMTime.TimeToSek(KonTimeDalsi) > 0 Then
-                                rowTyzdDalsi("Fond") = HMTime.TimeAdd(CStr(rowTyzdDalsi("Fond") & ""), KonTimeDalsi)
-                                rowTyzdDalsi("NadcasFondPreplatNadcas") = HMTime.TimeAdd(CStr(rowTyzdDalsi("NadcasFondPreplatNadcas") & ""), KonTimeDalsi)
+                            If HMTime.TimeToSek(FondDalsi) > 0 Then
+                                rowTyzdDalsi("Fond") = HMTime.TimeAdd(CStr(rowTyzdDalsi("Fond") & ""), FondDalsi)
+                                rowTyzdDalsi("NadcasFondPreplatNadcas") = HMTime.TimeAdd(CStr(rowTyzdDalsi("NadcasFondPreplatNadcas") & ""), FondDalsi)
                             End If
                         End If
                     End If
