@@ -11,48 +11,48 @@ Public Class SVYDOIO
 
         Dim GLib As New CGlobalLibrary
         GLib.Nastavenia = New CNastavenia
-        Dim P1 As String
-        Dim DBServer, DBName, DBPassword As String
-        Dim JazPodFiltr1, JazStupFiltr1 As DataTable
-        Dim DocCond, TabCond, WS2Cond, WS2Del As DataTable
+        Dim sprava As String
+        Dim chyba, ErrP1, ErrP2 As String
+        Dim tTableM, tTableMLast As DataTable
+        Dim tTableZamKal, tTableKorekciaDoba, tTableDobyKal, tTableDoby As DataTable
         Try
 
-            If Not GLib.NacitajXMLNastavenia(False, PathXML, DBServer, DBName, DBPassword) Then
+            If Not GLib.NacitajXMLNastavenia(False, PathXML, chyba, ErrP1, ErrP2) Then
                 Return -1
             End If
 
 
-            If Not GLib.OpenDBConnection(DBServer, "20060511", False) Then
-                P1 = "Chyba pri pripojení k databáze (" & DBServer & ")"
+            If Not GLib.OpenDBConnection(chyba, "20060511", False) Then
+                sprava = "Chyba pri pripojení k databáze (" & chyba & ")"
                 Return -2
             End If
-            Dim TAB_UDPritShow As New DataTable
-            Dim Prit1 As New PritomnostOp
-            Dim Prer1 As New PrerusenieOp
-            Dim DatumPr As Date
-            Dim dPrev As Date
+            Dim TableShow As New DataTable
+            Dim PritOp As New PritomnostOp
+            Dim PrerusOp As New PrerusenieOp
+            Dim Cas As Date
+            Dim Datum As Date
 
             ' The interruption list is loaded first because its table is passed into
             ' SpracujPritomnost.
-            Prer1.Init(GLib.DBConnection, False, "", "", False)
-            Prer1.LoadData()
-            Dim SpecialList As DataTable = Prer1.cisDataTable
+            PrerusOp.Init(GLib.DBConnection, False, "", "", False)
+            PrerusOp.LoadData()
+            Dim TablePrerusenie As DataTable = PrerusOp.cisDataTable
 
-            Prit1.Init(GLib.DBConnection, False, "", "", False)
-            Prit1.GlobalLibX = GLib
-            Prit1.Nastavenia = GLib.Nastavenia
+            PritOp.Init(GLib.DBConnection, False, "", "", False)
+            PritOp.GlobalLibX = GLib
+            PritOp.Nastavenia = GLib.Nastavenia
 
             ' The table needs its columns before SpracujPritomnost can fill it.
-            Prit1.VytvorTablePritShow(TAB_UDPritShow)
+            PritOp.VytvorTablePritShow(TableShow)
 
-            DatumPr = Date.Now
-            dPrev = Date.Today
-            Prit1.SpracujPritomnost(DatumPr, dPrev, OsCislo, "", False, "", "", "", "", JazPodFiltr1, JazStupFiltr1, True, True, True, "",
-                                   DocCond, TabCond, WS2Cond, WS2Del, TAB_UDPritShow, SpecialList, "", "", "", Nothing, "-", False, "")
-            If TAB_UDPritShow.Rows.Count > 0 Then
+            Cas = Date.Now
+            Datum = Date.Today
+            PritOp.SpracujPritomnost(Cas, Datum, OsCislo, "", False, "", "", "", "", tTableM, tTableMLast, True, True, True, "",
+                                   tTableZamKal, tTableKorekciaDoba, tTableDobyKal, tTableDoby, TableShow, TablePrerusenie, "", "", "", Nothing, "-", False, "")
+            If TableShow.Rows.Count > 0 Then
                 ' The value is converted to Integer inside the Try, so a NULL or non-numeric PNP
                 ' ends as -4.
-                Return TAB_UDPritShow.Rows(0)("PNP") & ""
+                Return TableShow.Rows(0)("PNP") & ""
             End If
 
             Return -3

@@ -19,12 +19,12 @@ Public Class SpracovaniePritomnosti
     ''' </summary>
     Public Function SpracujPrit(ByRef sTabShow As DataTable) As Boolean
 
-        Dim tPNadcas As DataTable
-        Dim tPDochBezNadcasu As DataTable
-        Dim tPOdprac As DataTable
-        Dim tPPracDoba As DataTable
-        Dim tPDovoleka As DataTable
-        Dim tPSluzCesta As DataTable
+        Dim tTableM As DataTable
+        Dim tTableMLast As DataTable
+        Dim tTableZamKal As DataTable
+        Dim tTableKorekciaDoba As DataTable
+        Dim tTableDobyKal As DataTable
+        Dim tTableDoby As DataTable
 
         If DBConn Is Nothing Then
             RaiseEvent Log("No connect to DB")
@@ -70,16 +70,16 @@ Public Class SpracovaniePritomnosti
                                       "", _
                                       "", _
                                       "", _
-                                      tPNadcas, _
-                                      tPDochBezNadcasu, _
+                                      tTableM, _
+                                      tTableMLast, _
                                       True, _
                                       True, _
                                       True, _
                                       "", _
-                                      tPOdprac, _
-                                      tPPracDoba, _
-                                      tPDovoleka, _
-                                      tPSluzCesta, _
+                                      tTableZamKal, _
+                                      tTableKorekciaDoba, _
+                                      tTableDobyKal, _
+                                      tTableDoby, _
                                       sTabShow, _
                                       tablePrerusenia, _
                                       "", _
