@@ -68,7 +68,7 @@ Public Class PokracovanieCD
 
         Dim objZam As Zamestnanec
 
-        Dim SvOznacene As Boolean
+        Dim NasloNieCD As Boolean
         Dim iIDPoslednyVstupPriNocnej As Integer
 
         Dim pomZam As New ZamestnanecOp
@@ -222,13 +222,13 @@ Public Class PokracovanieCD
 
                 ' Looks back up to 7 days before DatumOd, newest first. Days with no entries are
                 ' skipped. The search stops at the first day whose last entry is a full-day
-                ' absence (carried forward) or a non-full-day one (SvOznacene, nothing carried).
+                ' absence (carried forward) or a non-full-day one (NasloNieCD, nothing carried).
                 ' The 7 must match the -7 used when loading entries.
                 For i = 1 To 7
                     DatumZam = DateAdd(DateInterval.Day, -i * 1, DatumOd)
 
-                    PoslednePrerusenie = VratPosledneCD(DatumZam, objZam, SvOznacene, iIDPoslednyVstupPriNocnej)
-                    If SvOznacene Then Exit For
+                    PoslednePrerusenie = VratPosledneCD(DatumZam, objZam, NasloNieCD, iIDPoslednyVstupPriNocnej)
+                    If NasloNieCD Then Exit For
                     If Not PoslednePrerusenie Is Nothing Then
                         Exit For
                     End If

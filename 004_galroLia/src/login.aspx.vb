@@ -8,18 +8,18 @@ Partial Public Class login
 
     Private Function LoadNastavenia() As Boolean
         Try
-            Dim parentConn As String
+            Dim ErrNum As String
             Dim errtext As String
             Dim chyba As String
 
             Dim globalLibrary As New CGlobalLibrary()
             globalLibrary.Nastavenia = New CNastavenia()
 
-            parentConn = ""
+            ErrNum = ""
             errtext = ""
             chyba = ""
 
-            If Not globalLibrary.NacitajXMLNastavenia(False, Server.MapPath("bin") & "\SvydoDB.xml", parentConn, chyba, errtext) Then
+            If Not globalLibrary.NacitajXMLNastavenia(False, Server.MapPath("bin") & "\SvydoDB.xml", ErrNum, chyba, errtext) Then
 
 
                 ZobrazInfo(chyba)

@@ -39,7 +39,7 @@ Public Class wpgElZiadSchval
             Response.Redirect("~/login.aspx")
         End If
 
-        Dim strOp As String = ""
+        Dim errMsg As String = ""
         Dim sSQL As String
         Dim DBTable As DataTable
         Dim selObj As ZamestnanecOp
@@ -95,8 +95,8 @@ Public Class wpgElZiadSchval
 
         ' One connection serves all the lookups below and is closed before binding. Row binding
         ' reads only the in-memory tables.
-        If Not Globallib.OpenDBConnection(strOp, "20060511", False) Then
-            Session("chyba") = strOp
+        If Not Globallib.OpenDBConnection(errMsg, "20060511", False) Then
+            Session("chyba") = errMsg
             Response.Redirect("wpgDochError.aspx")
             Exit Sub
         End If
