@@ -236,16 +236,16 @@ Partial Public Class DochZam
                 Return dlzka
             Else
                 Dim lzmena As Boolean
-                Dim kodPAMD As String
-                Dim pouzZaokr As Boolean
-                CPaM.VrakLenKodPAM(prer.KodPAM, kodPAMD, Nastavenia, pouzZaokr)
+                Dim TypZaokPAM As String
+                Dim preObdobie As Boolean
+                CPaM.VrakLenKodPAM(prer.KodPAM, TypZaokPAM, Nastavenia, preObdobie)
                 ' Without a derived rounding code the length is returned unchanged and nothing is
                 ' logged.
-                If kodPAMD <> "" Then
+                If TypZaokPAM <> "" Then
                     'Zaokruhlenie prerusenia
                     lzmena = False
                     Dim dlzkaP As String = dlzka
-                    dlzka = CPaM.ZaokruhleniePAM(dlzka, kodPAMD, lzmena, RozdielMinuty)
+                    dlzka = CPaM.ZaokruhleniePAM(dlzka, TypZaokPAM, lzmena, RozdielMinuty)
 
                     If lzmena = True Then
                         RaiseEvent OnPridajProtokol(OsCislo, " Zaokrúhlenie prerušenia '" & prer.KodPrerus & "' - " & prer.SkratkaPrerus & ": " & dlzkaP & "->" & dlzka)
