@@ -453,13 +453,13 @@ Partial Public Class DochZam
 
 
         'Nacita rozne typy pracovnych transakcii ak existuju
-        Dim pren As Boolean = Zam.SledNadcasAN
+        Dim SpracNadcas As Boolean = Zam.SledNadcasAN
         NacitajPTVstupy(DatOd, DatDo, Zam)
         If Nastavenia.DB_Rozs2 Then
             NacitajPTZamPripl(DatOd, DatDo, Zam)
         End If
 
-        If pren = True Then
+        If SpracNadcas = True Then
             RaiseEvent OnPridajProtokol(Zam.OsCislo, " *** Spracovanie nadčasov ***")
         Else
             RaiseEvent OnPridajProtokol(Zam.OsCislo, " *** Bez spracovania nadčasov ***")
@@ -749,7 +749,7 @@ Partial Public Class DochZam
             CasPoslVstup = Nothing
 
             If jeZamestnany Then
-                SpracujDen1x(datum, Zam, denpom, rowDOCH, pren, PredchDenNocna, CasPoslPrerus, IDPoslVstup, CasPoslVstup, DobaDen, KalDen, PoslVstup, CBool(Zam.AutDoplnanie), VyhodnotenieNeodSvZP, PocetDniSPruznouDobou)
+                SpracujDen1x(datum, Zam, denpom, rowDOCH, SpracNadcas, PredchDenNocna, CasPoslPrerus, IDPoslVstup, CasPoslVstup, DobaDen, KalDen, PoslVstup, CBool(Zam.AutDoplnanie), VyhodnotenieNeodSvZP, PocetDniSPruznouDobou)
             End If
 
             If Nastavenia.PrerusPrechod <> "" Then
@@ -824,7 +824,7 @@ Partial Public Class DochZam
                         End If
                     End If
 
-                    SpracujPoDni(Zam, DobaDen, pren, denpom, rowDOCH, KalDen, Toler, datum, GlobalLibX.CeleMenoZam(Zam), VyhodnotenieNeodSvZP, DruheSpracSNadcasom, PoslPMKD, PrerOdchod)
+                    SpracujPoDni(Zam, DobaDen, SpracNadcas, denpom, rowDOCH, KalDen, Toler, datum, GlobalLibX.CeleMenoZam(Zam), VyhodnotenieNeodSvZP, DruheSpracSNadcasom, PoslPMKD, PrerOdchod)
 
                 End If
                 ' Interruptions are summed for every employed day, whether or not the day was in
