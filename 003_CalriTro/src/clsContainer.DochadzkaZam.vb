@@ -754,18 +754,18 @@ Partial Public Class DochZam
 
             If Nastavenia.PrerusPrechod <> "" Then
                 'pri nocnej dobe ostava koncovy cas v mieste prechodu
-                Dim UkoncenePreruseniePred As Boolean
-                UkoncenePreruseniePred = False
+                Dim AktDenNocna As Boolean
+                AktDenNocna = False
                 Dim DatumPrechodKoniec As Date
                 DatumPrechodKoniec = Nothing
                 ' On a night shift the end time stays at the transition, so the value after the
                 ' day's processing is passed as the end.
                 If Not DobaDen Is Nothing AndAlso DobaDen.NocnaAN Then
-                    UkoncenePreruseniePred = True
+                    AktDenNocna = True
                     DatumPrechodKoniec = CasPoslPrerus
                 End If
 
-                SpracujDenPrechody1x(Zam, datum, CasPoslPrerusPred, DatumPrechodKoniec, denpom, rowDOCH, PredchDenNocna, UkoncenePreruseniePred)
+                SpracujDenPrechody1x(Zam, datum, CasPoslPrerusPred, DatumPrechodKoniec, denpom, rowDOCH, PredchDenNocna, AktDenNocna)
             End If
 
             If Nastavenia.PrerusStrSys <> "" Then

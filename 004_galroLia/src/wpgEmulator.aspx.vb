@@ -89,9 +89,9 @@ Partial Public Class wpgEmulator
             If dtZam.Rows.Count > 0 Then
                 Dim row As DataRow
 
-                Dim Nastavenia As String
+                Dim EmulatorZoznam As String
                 Dim CiselnikNeobm As Boolean
-                Nastavenia = ""
+                EmulatorZoznam = ""
                 CiselnikNeobm = False
 
                 row = dtZam.Rows(0)
@@ -119,13 +119,13 @@ Partial Public Class wpgEmulator
                             Case "E" 'Ostatne
                                 whereSql = "TypPrerus <> '0'"
                             Case "Z1"
-                                Nastavenia = GlobalObj.Globallib.Nastavenia.EmulatorZoznam1
+                                EmulatorZoznam = GlobalObj.Globallib.Nastavenia.EmulatorZoznam1
                                 CiselnikNeobm = True
                             Case "Z2"
-                                Nastavenia = GlobalObj.Globallib.Nastavenia.EmulatorZoznam2
+                                EmulatorZoznam = GlobalObj.Globallib.Nastavenia.EmulatorZoznam2
                                 CiselnikNeobm = True
                             Case "Z3"
-                                Nastavenia = GlobalObj.Globallib.Nastavenia.EmulatorZoznam3
+                                EmulatorZoznam = GlobalObj.Globallib.Nastavenia.EmulatorZoznam3
                                 CiselnikNeobm = True
                         End Select
 
@@ -134,7 +134,7 @@ Partial Public Class wpgEmulator
                         If CiselnikNeobm Then
                             Dim TypPrerus1 As String
                             TypPrerus1 = ""
-                            TypPrerus1 = CalriTro.CGlobalLibrary.VratWhereIn(Nastavenia, "KodPrerus", True)
+                            TypPrerus1 = CalriTro.CGlobalLibrary.VratWhereIn(EmulatorZoznam, "KodPrerus", True)
                             If TypPrerus1 <> "" Then
                                 If whereSql <> "" Then
                                     whereSql = whereSql + " AND " + TypPrerus1
