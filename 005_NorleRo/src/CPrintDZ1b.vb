@@ -1634,9 +1634,9 @@ Public Class CPrintDZ1b
         End If
 
         Dim y As Int32 = PrintDocument1.DefaultPageSettings.Margins.Top + 34
-        Dim NazovUct As String
-        NazovUct = "10.00.04"
-        G.DrawString(NazovUct, Main.[Global].gFontUdajovA6, Brushes.Black, x + 2, y)
+        Dim Verzia As String
+        Verzia = "10.00.04"
+        G.DrawString(Verzia, Main.[Global].gFontUdajovA6, Brushes.Black, x + 2, y)
     End Sub
 
     ''' <summary>

@@ -819,15 +819,15 @@ Public Class CPrintDZ1c
     Public Sub PrintVerziaApv(ByVal G As Graphics)
         Dim PosunX As Integer
         Dim PosunY As Integer
-        Dim xApv As String
+        Dim Verzia As String
         If PrintDocument1.DefaultPageSettings.Landscape Then
             PosunX = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         Else
             PosunX = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         End If
         PosunY = PrintDocument1.DefaultPageSettings.Margins.Top + 34
-        xApv = "10.00.04"
-        G.DrawString(xApv, Main.Global.gFontUdajovA6, Brushes.Black, PosunX + 2, PosunY)
+        Verzia = "10.00.04"
+        G.DrawString(Verzia, Main.Global.gFontUdajovA6, Brushes.Black, PosunX + 2, PosunY)
     End Sub
 
     Public Sub PrintDateTime(ByVal G As Graphics)

@@ -416,7 +416,7 @@ Public Class CPrintUzavDZ4
         Dim VytlacObdobie As Boolean
         Dim t As Integer
         Dim Text As String
-        Dim Kun1 As String
+        Dim Text1 As String
         Dim PriznOpravaUzav As String
         Dim hPriznOpravaUzav As String
         Dim DoplnitZam As Boolean
@@ -532,11 +532,11 @@ Public Class CPrintUzavDZ4
                         e.Graphics.DrawString(xHlavLabel.xlblNadcasMinMesiacL, mFontHlavUdajov, Brushes.Black, x, t)
                         Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasMinMesiac") & "", VytlacObdobie))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
-                        Kun1 = xHlavLabel.xlblROdpracovaneL
-                        e.Graphics.DrawString(Kun1, mFontHlavUdajov, Brushes.Black, x2a, t)
-                        Kun1 = xHlavLabel.xlblRNadcasL
+                        Text1 = xHlavLabel.xlblROdpracovaneL
+                        e.Graphics.DrawString(Text1, mFontHlavUdajov, Brushes.Black, x2a, t)
+                        Text1 = xHlavLabel.xlblRNadcasL
 
-                        e.Graphics.DrawString(Kun1, mFontHlavUdajov, Brushes.Black, x2b, t)
+                        e.Graphics.DrawString(Text1, mFontHlavUdajov, Brushes.Black, x2b, t)
                     End If
                     t += 1 * yyInt
                     If TestTlac Then
@@ -1202,8 +1202,8 @@ Public Class CPrintUzavDZ4
             X = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         End If
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 34
-        Dim Datum As String = "10.00.04"
-        G.DrawString(Datum, Main.[Global].gFontUdajovA6, Brushes.Black, X + 2, Y)
+        Dim Verzia As String = "10.00.04"
+        G.DrawString(Verzia, Main.[Global].gFontUdajovA6, Brushes.Black, X + 2, Y)
     End Sub
 
     Public Sub PrintOwner(ByVal G As Graphics)

@@ -1215,8 +1215,8 @@ Public Class CPrintUzavDZ6
             pmX = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         End If
         Dim pmY As Integer = PrintDocument1.DefaultPageSettings.Margins.Top + 36
-        Dim hlavStrana As String = "© Example Soft, s.r.o"
-        G.DrawString(hlavStrana, mFontHlavZostavy, Brushes.Black, pmX, pmY)
+        Dim textCopy As String = "© Example Soft, s.r.o"
+        G.DrawString(textCopy, mFontHlavZostavy, Brushes.Black, pmX, pmY)
     End Sub
 
     ''' <summary>
@@ -1256,9 +1256,9 @@ Public Class CPrintUzavDZ6
             pmX = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         End If
         Dim pmY As Integer = PrintDocument1.DefaultPageSettings.Margins.Top + 34
-        Dim hlavTextDatumCas As String = "10.00.04"
+        Dim Verzia As String = "10.00.04"
 
-        G.DrawString(hlavTextDatumCas, Main.[Global].gFontUdajovA6, Brushes.Black, pmX + 2, pmY)
+        G.DrawString(Verzia, Main.[Global].gFontUdajovA6, Brushes.Black, pmX + 2, pmY)
     End Sub
     Public Sub PrintOwner(ByVal G As Graphics)
         Dim pmX As Integer = PrintDocument1.DefaultPageSettings.Margins.Left

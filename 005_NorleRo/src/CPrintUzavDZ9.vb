@@ -1098,15 +1098,15 @@ Public Class CPrintUzavDZ9
     Public Sub PrintCopy(ByVal G As Graphics)
 
         Dim OdlHoraR As Integer
-        Dim drufUdaj As String
+        Dim textCopy As String
         If PrintDocument1.DefaultPageSettings.Landscape = True Then
             OdlHoraR = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         Else
             OdlHoraR = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         End If
         Dim Yt As Integer = PrintDocument1.DefaultPageSettings.Margins.Top + 36
-        drufUdaj = "© Example Software"
-        G.DrawString(drufUdaj, mFontHlavZostavy, Brushes.Black, OdlHoraR, Yt)
+        textCopy = "© Example Software"
+        G.DrawString(textCopy, mFontHlavZostavy, Brushes.Black, OdlHoraR, Yt)
     End Sub
 
     Public Sub PrintDateTime(ByVal G As Graphics)
@@ -1130,7 +1130,7 @@ Public Class CPrintUzavDZ9
     Public Sub PrintVerziaApv(ByVal G As Graphics)
         Dim OdlHoraR As Integer
         Dim Yt As Integer
-        Dim datumstr As String
+        Dim Verzia As String
 
         If PrintDocument1.DefaultPageSettings.Landscape = True Then
             OdlHoraR = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
@@ -1138,8 +1138,8 @@ Public Class CPrintUzavDZ9
             OdlHoraR = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         End If
         Yt = PrintDocument1.DefaultPageSettings.Margins.Top + 10
-        datumstr = "10.00.04"
-        G.DrawString(datumstr, Main.[Global].gFontUdajovA6, Brushes.Black, OdlHoraR, Yt)
+        Verzia = "10.00.04"
+        G.DrawString(Verzia, Main.[Global].gFontUdajovA6, Brushes.Black, OdlHoraR, Yt)
     End Sub
     Public Sub PrintOwner(ByVal G As Graphics)
         Dim OdlLeft As Integer
@@ -1224,15 +1224,15 @@ Public Class CPrintUzavDZ9
     ''' </summary>
     Public Sub PrintPata1(ByVal G As Graphics, ByVal STR As String)
         Dim Yt As Integer
-        Dim OlfL As Integer
+        Dim OdlLeft As Integer
         If PrintDocument1.DefaultPageSettings.Landscape = False Then
             Yt = PrintDocument1.DefaultPageSettings.PaperSize.Height - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
-            OlfL = PrintDocument1.DefaultPageSettings.Margins.Left
+            OdlLeft = PrintDocument1.DefaultPageSettings.Margins.Left
         Else
             Yt = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Bottom - Main.[Global].gFontHlavUdajovA6B.GetHeight(G) - 1
-            OlfL = PrintDocument1.DefaultPageSettings.Margins.Left
+            OdlLeft = PrintDocument1.DefaultPageSettings.Margins.Left
         End If
-        G.DrawString(STR, Main.[Global].gFontHlavUdajovA6B, Brushes.Black, OlfL, Yt)
+        G.DrawString(STR, Main.[Global].gFontHlavUdajovA6B, Brushes.Black, OdlLeft, Yt)
     End Sub
 
     Private Sub PrintDocument1_EndPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.EndPrint
