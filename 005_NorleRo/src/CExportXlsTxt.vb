@@ -670,7 +670,7 @@ Public Class CExportXlsTxt
 
                 ' The separator is read after any en-US switch, so it is "." under ExcelEn and the
                 ' regional separator otherwise.
-                Dim dektorator As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+                Dim desOddelovac As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
                 If tfiltr.Rows.Count > 0 Then
                     Dim rw As Integer
                     Dim o As Object
@@ -720,8 +720,8 @@ Public Class CExportXlsTxt
                                                     ' the current culture. Example: 1234.5 under a
                                                     ' culture using "," becomes "1234,5" and parses back
                                                     ' to 1234.5.
-                                                    sCislo = Replace(sCislo, ",", dektorator)
-                                                    sCislo = Replace(sCislo, ".", dektorator)
+                                                    sCislo = Replace(sCislo, ",", desOddelovac)
+                                                    sCislo = Replace(sCislo, ".", desOddelovac)
                                                     mSheet.Cells(rw + OffsetY, iPocetStlpcov + OffsetX).Value = CDec(sCislo)
                                                 Else
                                                     mSheet.Cells(rw + OffsetY, iPocetStlpcov + OffsetX).Value = tfiltr.Rows(i).Item(j)
@@ -954,7 +954,7 @@ Public Class CExportXlsTxt
             Next
 
 
-            Dim dektorator As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+            Dim desOddelovac As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
             If t.Rows.Count > 0 Then
 
                 Dim rw As Integer
@@ -992,8 +992,8 @@ Public Class CExportXlsTxt
                                         Else
                                             If typ Is GetType(Decimal) Then
                                                 sCislo = t.Rows(i).Item(j)
-                                                sCislo = Replace(sCislo, ",", dektorator)
-                                                sCislo = Replace(sCislo, ".", dektorator)
+                                                sCislo = Replace(sCislo, ",", desOddelovac)
+                                                sCislo = Replace(sCislo, ".", desOddelovac)
                                                 mSheet.Cells(rw + OffsetY, iPocetStlpcov + OffsetX).Value = CDec(sCislo)
                                             Else
                                                 mSheet.Cells(rw + OffsetY, iPocetStlpcov + OffsetX).Value = t.Rows(i).Item(j)
@@ -1215,7 +1215,7 @@ Public Class CExportXlsTxt
                 Next
 
 
-                Dim dektorator As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+                Dim desOddelovac As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
                 Dim ar() As DataRow
                 ' KLUC is used as the column name and KLUCHODNOTA as a quoted string literal with
                 ' its apostrophes doubled. The matching rows keep the table's order.
@@ -1256,8 +1256,8 @@ Public Class CExportXlsTxt
                                             Else
                                                 If typ Is GetType(Decimal) Then
                                                     sCislo = ar(i).Item(j)
-                                                    sCislo = Replace(sCislo, ",", dektorator)
-                                                    sCislo = Replace(sCislo, ".", dektorator)
+                                                    sCislo = Replace(sCislo, ",", desOddelovac)
+                                                    sCislo = Replace(sCislo, ".", desOddelovac)
                                                     mSheet.Cells(rw + OffsetY, iPocetStlpcov + OffsetX).Value = CDec(sCislo)
                                                 Else
                                                     mSheet.Cells(rw + OffsetY, iPocetStlpcov + OffsetX).Value = ar(i).Item(j)
@@ -1492,7 +1492,7 @@ Public Class CExportXlsTxt
                 Next
 
 
-                Dim dektorator As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+                Dim desOddelovac As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
                 Dim ar() As DataRow
                 ar = t.Select(row("KLUC") & "='" & Replace(row("KLUCHODNOTA") & "", "'", "''") & "'")
                 If ar.Length > 0 Then
@@ -1531,8 +1531,8 @@ Public Class CExportXlsTxt
                                             Else
                                                 If typ Is GetType(Decimal) Then
                                                     sCislo = ar(i).Item(j)
-                                                    sCislo = Replace(sCislo, ",", dektorator)
-                                                    sCislo = Replace(sCislo, ".", dektorator)
+                                                    sCislo = Replace(sCislo, ",", desOddelovac)
+                                                    sCislo = Replace(sCislo, ".", desOddelovac)
                                                     mSheet.Cells(rw + OffsetY, iPocetStlpcov + OffsetX).Value = CDec(sCislo)
                                                 Else
                                                     mSheet.Cells(rw + OffsetY, iPocetStlpcov + OffsetX).Value = ar(i).Item(j)
@@ -1653,7 +1653,7 @@ Public Class CExportXlsTxt
                     Next
 
 
-                    Dim dektorator As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
+                    Dim desOddelovac As String = System.Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator
 
                     Dim rw As Integer
                     Dim o As Object
@@ -1690,8 +1690,8 @@ Public Class CExportXlsTxt
                                             Else
                                                 If typ Is GetType(Decimal) Then
                                                     sCislo = ta.Rows(i).Item(j)
-                                                    sCislo = Replace(sCislo, ",", dektorator)
-                                                    sCislo = Replace(sCislo, ".", dektorator)
+                                                    sCislo = Replace(sCislo, ",", desOddelovac)
+                                                    sCislo = Replace(sCislo, ".", desOddelovac)
                                                     mSheet.Cells(rw + OffsetY, iPocetStlpcov + OffsetX).Value = CDec(sCislo)
                                                 Else
                                                     mSheet.Cells(rw + OffsetY, iPocetStlpcov + OffsetX).Value = ta.Rows(i).Item(j)

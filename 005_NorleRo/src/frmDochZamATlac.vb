@@ -461,7 +461,7 @@ Public Class frmDochZamATlac
                     If GlobalLib.Nastavenia.NastaveniaTLZ2.TlacOrgUtvar = "1" Then
                         mRepSablObd.xNazovOrg = NazovOrgUtvar
                     End If
-                    Dim SirkaFeatZostav As String = ""
+                    Dim ZoznamSirsieSt As String = ""
                     Dim ZoznamSkrytSt As String = ""
                     ' SkryteStlpce receives a comma-separated list of column names, e.g.
                     ' "PrPopUzav,PrNocUzav" when both supplements are switched off.
@@ -488,10 +488,10 @@ Public Class frmDochZamATlac
                     Else
                         ' When OsCislo is printed, it is named in SirsieStlpceCasDni1dm instead of
                         ' the hidden list.
-                        SirkaFeatZostav = VytvorZoznamStlpcov("OsCislo", SirkaFeatZostav)
+                        ZoznamSirsieSt = VytvorZoznamStlpcov("OsCislo", ZoznamSirsieSt)
                     End If
 
-                    mRepSablObd.SirsieStlpceCasDni1dm = SirkaFeatZostav
+                    mRepSablObd.SirsieStlpceCasDni1dm = ZoznamSirsieSt
                     mRepSablObd.SkryteStlpce = ZoznamSkrytSt
                     mRepSablObd.Init()
                     mRepSablObd.TlacZostavy()

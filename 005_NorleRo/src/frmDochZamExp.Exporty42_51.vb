@@ -29,11 +29,11 @@ Partial Public Class frmDochZamExp
         Dim rowPrerus As DataRow, rowAdr As DataRow, sCol As String
         Dim PocDesM As Decimal, iPocDesM As Integer
         Dim dDatum As Date
-        Dim hptChr As Integer
+        Dim znakStlpca As Integer
         Dim rowData As DataRow
-        Dim rowZdrojLiet As DataRow
+        Dim rowUdaje As DataRow
         Dim aFiltre() As DataRow, rowZdrojCD() As DataRow, rowZdrojSum() As DataRow
-        Dim sZobrazLiet As String, sPrerusSkratka As String
+        Dim sPoznamka As String, sPrerusSkratka As String
         Dim sZobrazPlus As String
         Dim iPracovneDni As Integer
         Dim iSvatky As Integer
@@ -71,17 +71,17 @@ Partial Public Class frmDochZamExp
         ' Header cells for the chosen types go into row 8 from column AO, one column right per
         ' type (AO8, AP8, ...). Chr yields one letter, so only O to Z, twelve types at most, land
         ' in single-letter positions.
-        hptChr = Asc("O")
+        znakStlpca = Asc("O")
 
         For Each rowPrerus In TableZozPrer.Rows
             TableUdaje.Columns.Add("PRER_" & rowPrerus("KodPrerus"), GetType(String))
             rowAdr = TableAdresData.NewRow
 
-            rowAdr.Item("Range") = "A" & Chr(hptChr) & "8"
+            rowAdr.Item("Range") = "A" & Chr(znakStlpca) & "8"
             rowAdr.Item("Hodnota") = rowPrerus("SkratkaPrerus")
             TableAdresData.Rows.Add(rowAdr)
 
-            hptChr += 1
+            znakStlpca += 1
         Next
 
         rowAdr = TableAdresData.NewRow
@@ -122,13 +122,13 @@ Partial Public Class frmDochZamExp
             End If
 
             If Vykonat Then
-                rowZdrojLiet = TableUdaje.NewRow
-                rowZdrojLiet.Item("PriezMeno") = rowData("PriezMeno")
-                rowZdrojLiet.Item("OsCislo") = rowData("OsCislo")
+                rowUdaje = TableUdaje.NewRow
+                rowUdaje.Item("PriezMeno") = rowData("PriezMeno")
+                rowUdaje.Item("OsCislo") = rowData("OsCislo")
 
                 For i = 0 To DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
                     sPrerusSkratka = ""
-                    sZobrazLiet = ""
+                    sPoznamka = ""
                     PocDesM = 0
                     iPocDov = 0
                     PocDesOdprac = 0
@@ -153,7 +153,7 @@ Partial Public Class frmDochZamExp
                     ' counts as a working day.
                     If aFiltre.Length > 0 Then
                         If aFiltre(0).Item("Trvanie") = 1 Then
-                            rowZdrojLiet.Item(sCol) = aFiltre(0).Item("Prerusenie")
+                            rowUdaje.Item(sCol) = aFiltre(0).Item("Prerusenie")
 
                             Dim aZamPrerus() As DataRow
 
@@ -177,13 +177,13 @@ Partial Public Class frmDochZamExp
                     Else
                         ' Partial-day absences are stored as a note for the cell. If there are
                         ' any, the cell text gets a trailing " +".
-                        sZobrazLiet = VratTrvaniaPreruseni(dDatum, frmZozPrer.TableZoznam, Nothing, rowData("OsCislo"), -1, -1, -1)
+                        sPoznamka = VratTrvaniaPreruseni(dDatum, frmZozPrer.TableZoznam, Nothing, rowData("OsCislo"), -1, -1, -1)
 
-                        PridajPoznamku(sCol, rowData("OsCislo"), sZobrazLiet)
+                        PridajPoznamku(sCol, rowData("OsCislo"), sPoznamka)
 
                         sZobrazPlus = ""
 
-                        If sZobrazLiet <> "" Then
+                        If sPoznamka <> "" Then
                             sZobrazPlus = " +"
                         End If
 
@@ -191,7 +191,7 @@ Partial Public Class frmDochZamExp
                         ' working days or vouchers.
                         If rowZdrojCD(0).Item("Sviatok") = "2" Then
                             iSvatky += 1
-                            rowZdrojLiet.Item(sCol) = "s"
+                            rowUdaje.Item(sCol) = "s"
                         Else
                             PocDesM = HMTime.StringToDesCislo(rowZdrojCD(0).Item(mDochZam.KodStlpcaOdprac) & "", iPocDesM)
                             PocDesMZam = PocDesM
@@ -250,13 +250,13 @@ Partial Public Class frmDochZamExp
                                 ' cell shows "/" followed by that type's abbreviation.
                                 If PocDesOdprac > 0 Then
                                     If PocDesMZam > 4 Then
-                                        rowZdrojLiet.Item(sCol) = "/" & sPrerusSkratka & sZobrazPlus
+                                        rowUdaje.Item(sCol) = "/" & sPrerusSkratka & sZobrazPlus
                                     Else
-                                        rowZdrojLiet.Item(sCol) = sPrerusSkratka & sZobrazPlus
+                                        rowUdaje.Item(sCol) = sPrerusSkratka & sZobrazPlus
                                     End If
                                 Else
                                     If PocDesMZam > 4 Then
-                                        rowZdrojLiet.Item(sCol) = "/" & sZobrazPlus
+                                        rowUdaje.Item(sCol) = "/" & sZobrazPlus
                                     Else
                                         ' "<4" appears only when there is no PrerusSC time and no
                                         ' partial-absence note, and also covers exactly 4.
@@ -264,7 +264,7 @@ Partial Public Class frmDochZamExp
                                             sZobrazPlus = "<4"
                                         End If
 
-                                        rowZdrojLiet.Item(sCol) = sZobrazPlus
+                                        rowUdaje.Item(sCol) = sZobrazPlus
                                     End If
                                 End If
 
@@ -279,21 +279,21 @@ Partial Public Class frmDochZamExp
 
                 Next
 
-                rowZdrojLiet.Item("POD") = iPracovneDni
-                rowZdrojLiet.Item("STRLISTKY") = iPocStrListky
+                rowUdaje.Item("POD") = iPracovneDni
+                rowUdaje.Item("STRLISTKY") = iPocStrListky
 
                 ' With StravneListky = "1" the day-based voucher count is replaced by the value
                 ' from the summary row.
                 If GlobalLib.Nastavenia.StravneListky = "1" Then
-                    rowZdrojLiet.Item("STRLISTKY") = rowData("StrListky") & ""
+                    rowUdaje.Item("STRLISTKY") = rowData("StrListky") & ""
                 End If
 
-                rowZdrojLiet.Item("FOND") = HMTime.StringToDesCislo(rowData("Fond") & "", 1)
-                rowZdrojLiet.Item("ODPRACOVANE") = HMTime.StringToDesCislo(rowData("OdpracovaneSum") & "", 1)
-                rowZdrojLiet.Item("NAHRADY") = HMTime.StringToDesCislo(rowData("OdpracNahradaSum") & "", 1)
-                rowZdrojLiet.Item("ROZDIEL") = HMTime.StringToDesCislo(rowData("RozdielSum") & "", 1)
+                rowUdaje.Item("FOND") = HMTime.StringToDesCislo(rowData("Fond") & "", 1)
+                rowUdaje.Item("ODPRACOVANE") = HMTime.StringToDesCislo(rowData("OdpracovaneSum") & "", 1)
+                rowUdaje.Item("NAHRADY") = HMTime.StringToDesCislo(rowData("OdpracNahradaSum") & "", 1)
+                rowUdaje.Item("ROZDIEL") = HMTime.StringToDesCislo(rowData("RozdielSum") & "", 1)
 
-                rowZdrojLiet.Item("SV") = iSvatky
+                rowUdaje.Item("SV") = iSvatky
 
                 For Each rowPrerus In TableZozPrer.Rows
                     rowZdrojSum = mTableSumarPrer.Select("OsCislo ='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " &
@@ -305,15 +305,15 @@ Partial Public Class frmDochZamExp
                         sSumarPrerus = rowZdrojSum(0).Item("SumarPrerus") & ""
 
                         If sSumarPrerus <> "" Then
-                            rowZdrojLiet.Item("PRER_" & rowPrerus("KodPrerus")) = HMTime.StringToDesCislo(sSumarPrerus, 1)
+                            rowUdaje.Item("PRER_" & rowPrerus("KodPrerus")) = HMTime.StringToDesCislo(sSumarPrerus, 1)
                         Else
-                            rowZdrojLiet.Item("PRER_" & rowPrerus("KodPrerus")) = ""
+                            rowUdaje.Item("PRER_" & rowPrerus("KodPrerus")) = ""
                         End If
 
                     End If
                 Next
 
-                TableUdaje.Rows.Add(rowZdrojLiet)
+                TableUdaje.Rows.Add(rowUdaje)
             End If
 
         Next
@@ -347,9 +347,9 @@ Partial Public Class frmDochZamExp
         Dim rowPrerus As DataRow, rowAdr As DataRow, sCol As String
         Dim iPocDesM As Integer
         Dim dDatum As Date
-        Dim hptChr As Integer
+        Dim znakStlpca As Integer
         Dim rowData As DataRow
-        Dim rowZdrojLiet As DataRow
+        Dim rowUdaje As DataRow
         Dim rowZdrojCD() As DataRow
         Dim PocetDni As Integer
         Dim PracDniOdpracovane As Integer
@@ -360,7 +360,7 @@ Partial Public Class frmDochZamExp
         Dim OpPrerus As PrerusenieOp
         Dim rowZdrojFilter() As DataRow
         Dim rowZdrojCdFilter() As DataRow
-        Dim PocetOdpracZdrojVZajmoch As Integer
+        Dim PocetDniPrerus As Integer
         Dim PocDesM As Decimal
         Dim aFiltre() As DataRow
         Dim Vykonat As Boolean
@@ -386,7 +386,7 @@ Partial Public Class frmDochZamExp
         ' Until the employee loop, PocetSvatkov is the column offset from AI in row 5. Types with
         ' PracDoba 1 or 2 come first, then two cells for POCETODPRACDNI and POCETSV, then the
         ' remaining types. Two such types and one other give AI5, AJ5, then AM5.
-        hptChr = Asc("I")
+        znakStlpca = Asc("I")
         PocetSvatkov = 0
         OpPrerus = New PrerusenieOp
 
@@ -401,7 +401,7 @@ Partial Public Class frmDochZamExp
 
                 rowAdr = TableAdresData.NewRow
 
-                rowAdr.Item("Range") = "A" & Chr(hptChr + PocetSvatkov) & "5"
+                rowAdr.Item("Range") = "A" & Chr(znakStlpca + PocetSvatkov) & "5"
                 rowAdr.Item("Hodnota") = rowPrerus("SkratkaPrerus")
                 TableAdresData.Rows.Add(rowAdr)
 
@@ -426,7 +426,7 @@ Partial Public Class frmDochZamExp
 
                 rowAdr = TableAdresData.NewRow
 
-                rowAdr.Item("Range") = "A" & Chr(hptChr + PocetSvatkov) & "5"
+                rowAdr.Item("Range") = "A" & Chr(znakStlpca + PocetSvatkov) & "5"
                 rowAdr.Item("Hodnota") = rowPrerus("SkratkaPrerus")
                 TableAdresData.Rows.Add(rowAdr)
 
@@ -450,9 +450,9 @@ Partial Public Class frmDochZamExp
             End If
 
             If Vykonat Then
-                rowZdrojLiet = TableUdaje.NewRow
-                rowZdrojLiet.Item("PriezMeno") = rowData("PriezMeno")
-                rowZdrojLiet.Item("OsCislo") = rowData("OsCislo")
+                rowUdaje = TableUdaje.NewRow
+                rowUdaje.Item("PriezMeno") = rowData("PriezMeno")
+                rowUdaje.Item("OsCislo") = rowData("OsCislo")
 
                 For i = 0 To DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
                     sFilter = "OsCislo='" & Replace(rowData("OsCislo") & "", "'", "''") & "' AND " &
@@ -471,7 +471,7 @@ Partial Public Class frmDochZamExp
                     ' toward POCETODPRACDNI only when time was worked.
                     If aFiltre.Length > 0 Then
                         If aFiltre(0).Item("Trvanie") = 1 Then
-                            rowZdrojLiet.Item(sCol) = aFiltre(0).Item("Prerusenie")
+                            rowUdaje.Item(sCol) = aFiltre(0).Item("Prerusenie")
                         End If
 
                         PocDesM = HMTime.StringToDesCislo(rowZdrojCD(0).Item(mDochZam.KodStlpcaOdprac) & "", iPocDesM)
@@ -484,7 +484,7 @@ Partial Public Class frmDochZamExp
                     Else
                         ' Holidays are marked "sv" and count in neither day total.
                         If rowZdrojCD(0).Item("Sviatok") = "2" Then
-                            rowZdrojLiet.Item(sCol) = "sv"
+                            rowUdaje.Item(sCol) = "sv"
                             PocetSvatkov += 1
                         Else
                             PocDesM = HMTime.StringToDesCislo(rowZdrojCD(0).Item(mDochZam.KodStlpcaOdprac) & "", iPocDesM)
@@ -492,7 +492,7 @@ Partial Public Class frmDochZamExp
                             If PocDesM > 0 Then
                                 PocetDni += 1
                                 PracDniOdpracovane += 1
-                                rowZdrojLiet.Item(sCol) = "X"
+                                rowUdaje.Item(sCol) = "X"
                             End If
                         End If
 
@@ -500,14 +500,14 @@ Partial Public Class frmDochZamExp
 
                 Next
 
-                rowZdrojLiet.Item("POCETDNI") = PocetDni
-                rowZdrojLiet.Item("POCETODPRACDNI") = PracDniOdpracovane
-                rowZdrojLiet.Item("POCETSV") = PocetSvatkov
+                rowUdaje.Item("POCETDNI") = PocetDni
+                rowUdaje.Item("POCETODPRACDNI") = PracDniOdpracovane
+                rowUdaje.Item("POCETSV") = PocetSvatkov
 
                 ' For each chosen type this counts the days holding a whole-day record of that
                 ' code. Zero leaves the cell unset.
                 For Each rowZdrojZoz In TableZozPrer.Rows
-                    PocetOdpracZdrojVZajmoch = 0
+                    PocetDniPrerus = 0
 
                     ' The day marks above show only the first whole-day record, but here a day
                     ' counts under every chosen code that has one on it.
@@ -520,19 +520,19 @@ Partial Public Class frmDochZamExp
 
                         If rowZdrojCdFilter.Length > 0 Then
                             If rowZdrojCdFilter(0).Item("Trvanie") = 1 Then
-                                PocetOdpracZdrojVZajmoch += 1
+                                PocetDniPrerus += 1
                             End If
                         End If
 
                     Next
 
-                    If PocetOdpracZdrojVZajmoch > 0 Then
-                        rowZdrojLiet.Item("PRER_" & rowZdrojZoz("KodPrerus")) = PocetOdpracZdrojVZajmoch
+                    If PocetDniPrerus > 0 Then
+                        rowUdaje.Item("PRER_" & rowZdrojZoz("KodPrerus")) = PocetDniPrerus
                     End If
 
                 Next
 
-                TableUdaje.Rows.Add(rowZdrojLiet)
+                TableUdaje.Rows.Add(rowUdaje)
             End If
 
         Next

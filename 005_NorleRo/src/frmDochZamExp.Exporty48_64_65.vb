@@ -295,7 +295,7 @@ Partial Public Class frmDochZamExp
         Dim IPrerusSC As Integer
         Dim SablCasSC As Integer
         Dim SablCasSC2 As Integer
-        Dim ModSco As String
+        Dim TypDna As String
         Dim SvPP4 As Integer
         Dim SvPP4Zoznam As String
         Dim ODPR11 As Integer
@@ -331,12 +331,12 @@ Partial Public Class frmDochZamExp
                     DatumVym = Row1("Datum")
                     ' IPrerusSC holds the worked-time column, not the trip column.
                     IPrerusSC = HMTime.StringToSek(Row1(mDochZam.KodStlpcaOdprac) & "")
-                    ModSco = Row1("Sviatok") & ""
+                    TypDna = Row1("Sviatok") & ""
 
                     ' Sviatok codes 1, 2 and 3 all take the 4:00 check. The thresholds use >=, so
                     ' exactly 4:00 counts, and a day with 11:00 is listed in both SVPP4 and
                     ' ODPR11.
-                    If ModSco = "2" OrElse ModSco = "1" OrElse ModSco = "3" Then
+                    If TypDna = "2" OrElse TypDna = "1" OrElse TypDna = "3" Then
 
                         If IPrerusSC >= SablCasSC Then
                             If SvPP4Zoznam <> "" Then SvPP4Zoznam = SvPP4Zoznam & ","

@@ -338,21 +338,21 @@ Partial Public Class frmDochZamExp
                 ' employee, independent of the form's ObdobieOd/ObdobieDo.
                 If dxxx.SpracujDochadzkuZam(DateSerial(Date.Today.Year, Date.Today.Month, 1), DateSerial(Date.Today.Year, Date.Today.Month, DateTime.DaysInMonth(Date.Today.Year, Date.Today.Month)), z, False) Then
                     If Not tdd Is Nothing AndAlso tdd.Rows.Count > 0 Then
-                        Dim sumaTltepracovnehoCasu As String
-                        sumaTltepracovnehoCasu = ""
+                        Dim sumaTelepracovnehoCasu As String
+                        sumaTelepracovnehoCasu = ""
                         If tps.Rows.Count > 0 Then
                             dr3 = tps.Select("KodPrerus='" & GlobalLib.Nastavenia.PrerusTELEP & "'")
                             If dr3.Length = 1 Then
-                                sumaTltepracovnehoCasu = dr3(0)("SumarPrerus") & ""
+                                sumaTelepracovnehoCasu = dr3(0)("SumarPrerus") & ""
                             End If
                         End If
                         ' The current month is counted only when worked time without overtime is
                         ' positive. When no single telework summary row exists, the numerator
                         ' stays an empty time string.
                         If HMTime.StringToSek(tdd.Rows(0)("OdpracBezNadcasSum") & "") > 0 Then
-                            drez("Mes" & CStr(Date.Today.Month)) = Math.Round(HMTime.StringToSek(sumaTltepracovnehoCasu) / HMTime.StringToSek(tdd.Rows(0)("OdpracBezNadcasSum") & "") * 100)
+                            drez("Mes" & CStr(Date.Today.Month)) = Math.Round(HMTime.StringToSek(sumaTelepracovnehoCasu) / HMTime.StringToSek(tdd.Rows(0)("OdpracBezNadcasSum") & "") * 100)
                             sdtUzMesTelep = HMTime.TimeAdd(sdtUzMesTelep, tdd.Rows(0)("OdpracBezNadcasSum") & "")
-                            sdtOdprUzTelep = HMTime.TimeAdd(sdtOdprUzTelep, sumaTltepracovnehoCasu)
+                            sdtOdprUzTelep = HMTime.TimeAdd(sdtOdprUzTelep, sumaTelepracovnehoCasu)
                         End If
                     End If
                 End If
