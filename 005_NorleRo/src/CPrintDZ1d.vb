@@ -763,14 +763,14 @@ Public Class CPrintDZ1d
                 ' gap 2 gives rows 18 high.
                 Dim VyskaRiadka As System.Single = mFontUdajovDennyPrehlad.GetHeight(e.Graphics) + mMedzeraRiadka + mMedzeraRiadka
                 Dim JeJedenColor As Boolean = False
-                Dim Vstuper As New VstupOp
+                Dim opVstup As New VstupOp
 
-                Vstuper.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+                opVstup.Init(Main.GlobalLib.DBConnection, False, "", "", False)
                 ' Raw entries for this employee and period are loaded for the per-day
                 ' interruption list. Ordering by date and time keeps each day's list
                 ' chronological. Single quotes in OsCislo are doubled so the value stays
                 ' inside the SQL literal.
-                Vstuper.LoadData("Select * from dsVstup left join dsPrerusenie on dsVstup.Prerusenie = dsPrerusenie.KodPrerus " & _
+                opVstup.LoadData("Select * from dsVstup left join dsPrerusenie on dsVstup.Prerusenie = dsPrerusenie.KodPrerus " & _
                     "WHERE dsVstup.KodSposobSnim in ('A','M','E','C','S') AND " & _
                     " VstupDat>='" & CGlobalLibrary.MakeSQLDateFormat(ObdobieOd) & "' AND " & _
                     " VstupDat<='" & CGlobalLibrary.MakeSQLDateFormat(ObdobieDo) & "' AND " & _
@@ -965,7 +965,7 @@ Public Class CPrintDZ1d
                             Dim result As DataRow()
                             ' With T1ZoznPrerus = "0", the list is built from the raw entries
                             ' of that date. Otherwise the stored ZoznamPrerus text is printed.
-                            result = Vstuper.cisDataTable.Select("VstupDat='" & mDrDennyPrehlad(mItmDennyPrehlad).Item("Datum") & "'")
+                            result = opVstup.cisDataTable.Select("VstupDat='" & mDrDennyPrehlad(mItmDennyPrehlad).Item("Datum") & "'")
                             If result.Length > 0 Then
 
                                 Dim prierez As DataRow
@@ -1259,7 +1259,7 @@ Public Class CPrintDZ1d
                     Exit Sub
                 End If
 
-                Vstuper = Nothing
+                opVstup = Nothing
 
             Else
                 ' Employees not selected for printing are passed over without using a page.

@@ -913,7 +913,7 @@ Public Class CPrintUzavDZ9
                 ' in PoradCislo order, three per row in landscape and two in portrait.
                 ' mItmSumarPrerus stays 0 until this employee's list has been drawn.
                 If mItmSumarPrerus = 0 Then
-                    Dim RiadkovPreclip As Integer
+                    Dim RiadkovPrerus As Integer
                     sFilter = " OsCislo = '" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "' and KodPrerus NOT IN ('P1','P2','P3','P4','P5','P6','P7','O07')"
                     mDrSumarPrerus = mTableSumarUzavPrer.Select(sFilter, "PoradCislo ASC")
                     mItmPocetRiadkov = mDrSumarPrerus.Length
@@ -924,14 +924,14 @@ Public Class CPrintUzavDZ9
                     End If
                     ' Rounds the row count up. Example: 5 codes at 2 per row give 5 \ 2 = 2, and
                     ' because 2.5 > 2 one row is added, making 3.
-                    RiadkovPreclip = mItmPocetRiadkov \ mPocetPrerusVRiadku
-                    If mItmPocetRiadkov / mPocetPrerusVRiadku > RiadkovPreclip Then
-                        RiadkovPreclip = RiadkovPreclip + 1
+                    RiadkovPrerus = mItmPocetRiadkov \ mPocetPrerusVRiadku
+                    If mItmPocetRiadkov / mPocetPrerusVRiadku > RiadkovPrerus Then
+                        RiadkovPrerus = RiadkovPrerus + 1
                     End If
                     Dim RiadokTab As Integer
                     With PrintDocument1.DefaultPageSettings
-                        If RiadkovPreclip > 0 Then
-                            RiadokTab = RiadkovPreclip * LineHeight + 5
+                        If RiadkovPrerus > 0 Then
+                            RiadokTab = RiadkovPrerus * LineHeight + 5
                         Else
                             RiadokTab = 0
                         End If
@@ -956,7 +956,7 @@ Public Class CPrintUzavDZ9
                     End With
 
                     If IsFirstPage Then
-                        If RiadkovPreclip > 0 Then
+                        If RiadkovPrerus > 0 Then
                             ' Splits the printable page width evenly into cells. Example: width
                             ' 827 with margins of 50 and 50 in portrait gives 727 \ 2 = 363. Each
                             ' value sits 60 units left of its cell's right edge.

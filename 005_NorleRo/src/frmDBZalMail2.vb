@@ -263,8 +263,8 @@ exitf:
         chybav = False
         Chyba = ""
 
-        Dim ctlbasl As CalriTro.CBaseClass
-        ctlbasl = New CalriTro.CBaseClass
+        Dim cb As CalriTro.CBaseClass
+        cb = New CalriTro.CBaseClass
         Dim StrVerzia As String
 
         StrVerzia = ""
@@ -307,11 +307,11 @@ exitf:
 
 
         Try
-            ctlbasl.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+            cb.Init(Main.GlobalLib.DBConnection, False, "", "", False)
             ' BACKUP TO DISK writes the file through the SQL Server process on the server's own
             ' file system, which is why Init checks that the server is this machine. The closing
             ' bracket and the quote are doubled so the name and path stay inside their delimiters.
-            ctlbasl.ExecCommand("BACKUP DATABASE [" & StrMenoDBatab.Replace("]", "]]") & "] TO DISK = '" & fileNameBak.Replace("'", "''") & "' WITH CHECKSUM")
+            cb.ExecCommand("BACKUP DATABASE [" & StrMenoDBatab.Replace("]", "]]") & "] TO DISK = '" & fileNameBak.Replace("'", "''") & "' WITH CHECKSUM")
 
             If File.Exists(fileNameBak) Then
             End If
@@ -341,7 +341,7 @@ exitf:
             Chyba = exrest.Message
         End Try
 
-        ctlbasl = Nothing
+        cb = Nothing
         Zaloha2 = Not chybav
     End Function
 

@@ -469,17 +469,17 @@ Partial Public Class frmDoby
             Dim doba As Doba = Nothing
             If FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, doba, mCisM) Then
                 Cursor.Current = Cursors.WaitCursor
-                Dim blady As Boolean
+                Dim bChyba As Boolean
                 ' If the transaction cannot start or the lock is not obtained, the transaction is
                 ' rolled back and no dialog is shown.
                 If FrmTransBegin() Then
                     If FrmLockRecord("dsDoba", "KodDoba='" & Replace(doba.KodDoba, "'", "''") & "'") = False Then
-                        blady = True
+                        bChyba = True
                     End If
                 Else
-                    blady = True
+                    bChyba = True
                 End If
-                If blady Then
+                If bChyba Then
                     FrmTransRollBack()
                     Cursor.Current = Cursors.Default
                     Exit Sub

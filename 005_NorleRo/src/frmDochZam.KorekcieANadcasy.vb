@@ -135,16 +135,16 @@ Partial Public Class frmDochZam
                 ' All three values are turned into seconds, subtracted and turned back into a time
                 ' string. For example, a 160 h fund, 16 h of NahrUpr and 8 h of NeodpracSvSum give
                 ' 136 h.
-                Dim rozdielSummca As String = HMTime.SekToString(HMTime.StringToSek(Fond) - HMTime.StringToSek(NahrUpr) - HMTime.StringToSek(NeodprSum))
+                Dim rozdielSuma As String = HMTime.SekToString(HMTime.StringToSek(Fond) - HMTime.StringToSek(NahrUpr) - HMTime.StringToSek(NeodprSum))
                 ' An employee who does not track overtime gets exactly that difference. An
                 ' employee who does gets the larger of the difference and the hours actually
                 ' worked, so hours above the fund are kept. For example, a 136 h difference with
                 ' 140 h worked gives 140 h.
                 If rowKontrola("Nadcas") & "" <> "1" Then
-                    rowKontrola("OdpracKor") = rozdielSummca
+                    rowKontrola("OdpracKor") = rozdielSuma
                 Else
-                    If HMTime.StringToSek(rozdielSummca) > HMTime.StringToSek(rowKontrola("Odprac") & "") Then
-                        rowKontrola("OdpracKor") = rozdielSummca
+                    If HMTime.StringToSek(rozdielSuma) > HMTime.StringToSek(rowKontrola("Odprac") & "") Then
+                        rowKontrola("OdpracKor") = rozdielSuma
                     Else
                         rowKontrola("OdpracKor") = rowKontrola("Odprac") & ""
                     End If

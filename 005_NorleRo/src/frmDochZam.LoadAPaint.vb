@@ -41,7 +41,7 @@ Partial Public Class frmDochZam
     End Sub
     Private Sub frmDochZam_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 		Dim primaryMonitorSize As System.Drawing.Rectangle
-		Dim tmpkreslim As Integer
+		Dim dpiY As Integer
 		Dim resWidth As Integer, resHeight As Integer
 
 
@@ -49,7 +49,7 @@ Partial Public Class frmDochZam
 
 		primaryMonitorSize = Screen.AllScreens(0).WorkingArea
 		Using g As System.Drawing.Graphics = Me.CreateGraphics()
-			tmpkreslim = CInt(g.DpiY)
+			dpiY = CInt(g.DpiY)
 		End Using
 		' Below 980 px of working width the designer width stays. Otherwise the window is capped
 		' at 2000, for example 1920 gives 1910 with Left = 5.
@@ -62,7 +62,7 @@ Partial Public Class frmDochZam
 		End If
 		' Above 100 DPI, for example 120 at 125% scaling, the window may grow to 800 px high
 		' instead of 710. A shorter screen gives the full working height.
-		If tmpkreslim > 100 Then
+		If dpiY > 100 Then
 			If primaryMonitorSize.Height >= 800 Then
 				Me.Height = 800
 			Else

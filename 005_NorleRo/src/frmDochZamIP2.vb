@@ -384,13 +384,13 @@ Public Class frmDochZamIP2
             If s = "" Then
                 Return ""
             End If
-            Dim KomentarDataProvidera As String = ""
+            Dim Pripona As String = ""
             ' A leading "*" is moved to the end as " K" after the formatted time.
             If Mid(s, 1, 1) = "*" Then
-                KomentarDataProvidera = " K"
+                Pripona = " K"
                 s = Mid$(s, 2)
             End If
-            s = CalriTro.HMTime.HMTimeToString(CalriTro.HMTime.StringToHMTime(s)) & KomentarDataProvidera
+            s = CalriTro.HMTime.HMTimeToString(CalriTro.HMTime.StringToHMTime(s)) & Pripona
             Return s
         Else
             Return ""

@@ -312,7 +312,7 @@ Public Class frmDochZamIP4
         mTableDennyPrehlad.Columns(aIndex).Caption = "Typ dňa"
 
         Dim mDatum As Date = ObdobieOd
-        Dim MScriptDen() As DataRow
+        Dim rowsDen() As DataRow
         Dim mValDatuVstup, mValDatuVystup As Date
         ' Do...Loop While runs the body before testing, so one row for ObdobieOd is added even
         ' when ObdobieDo is earlier.
@@ -322,45 +322,45 @@ Public Class frmDochZamIP4
 
             ' Only the first match for a day is read, and further rows with the same date are
             ' ignored.
-            MScriptDen = memTVstup.Select("SHRdDatum='" & mDatum.ToShortDateString & "'")
+            rowsDen = memTVstup.Select("SHRdDatum='" & mDatum.ToShortDateString & "'")
 
 
-            If MScriptDen.Length > 0 Then
+            If rowsDen.Length > 0 Then
 
-                If MScriptDen(0)("SHRdDen") IsNot DBNull.Value Then _
-                                    aRow("Den") = FormatujDenX(MScriptDen(0)("SHRdDen") & "")
+                If rowsDen(0)("SHRdDen") IsNot DBNull.Value Then _
+                                    aRow("Den") = FormatujDenX(rowsDen(0)("SHRdDen") & "")
 
-                If MScriptDen(0)("SHRdTypDna") IsNot DBNull.Value Then _
-                                    aRow("DenTyp") = FormatujTypDnaX(MScriptDen(0)("SHRdTypDna") & "")
+                If rowsDen(0)("SHRdTypDna") IsNot DBNull.Value Then _
+                                    aRow("DenTyp") = FormatujTypDnaX(rowsDen(0)("SHRdTypDna") & "")
 
                 ' The date comes from SHRdDatIn and the time from SHRdcasIn, giving "dd.MM.yyyy
                 ' -   HH:mm". If either is missing the cell is empty.
-                If MScriptDen(0)("SHRdDatIn") IsNot DBNull.Value And MScriptDen(0)("SHRdcasIn") IsNot DBNull.Value Then
-                    mValDatuVstup = (CType(MScriptDen(0)("SHRdDatIn"), Date))
-                    mValDatuVystup = (CType(MScriptDen(0)("SHRdcasIn"), Date))
+                If rowsDen(0)("SHRdDatIn") IsNot DBNull.Value And rowsDen(0)("SHRdcasIn") IsNot DBNull.Value Then
+                    mValDatuVstup = (CType(rowsDen(0)("SHRdDatIn"), Date))
+                    mValDatuVystup = (CType(rowsDen(0)("SHRdcasIn"), Date))
                     aRow("IN") = Format(mValDatuVstup, "dd.MM.yyyy") & "   -   " & Format(mValDatuVystup, "HH:mm")
                 Else
                     aRow("IN") = ""
                 End If
-                If MScriptDen(0)("SHRdDatOt") IsNot DBNull.Value And MScriptDen(0)("SHRdcasOt") IsNot DBNull.Value Then
-                    mValDatuVstup = (CType(MScriptDen(0)("SHRdDatOt"), Date))
-                    mValDatuVystup = (CType(MScriptDen(0)("SHRdcasOt"), Date))
+                If rowsDen(0)("SHRdDatOt") IsNot DBNull.Value And rowsDen(0)("SHRdcasOt") IsNot DBNull.Value Then
+                    mValDatuVstup = (CType(rowsDen(0)("SHRdDatOt"), Date))
+                    mValDatuVystup = (CType(rowsDen(0)("SHRdcasOt"), Date))
                     aRow("OT") = Format(mValDatuVstup, "dd.MM.yyyy") & "   -   " & Format(mValDatuVystup, "HH:mm")
                 Else
                     aRow("OT") = ""
                 End If
 
                 ' Only positive values are shown, so zero leaves the cell empty.
-                If MScriptDen(0)("SHRdNadcas") > 0 Then aRow("Nadcas") = MScriptDen(0)("SHRdNadcas")
+                If rowsDen(0)("SHRdNadcas") > 0 Then aRow("Nadcas") = rowsDen(0)("SHRdNadcas")
 
-                If MScriptDen(0)("SHRdNocPrip") > 0 Then aRow("NoPrip") = MScriptDen(0)("SHRdNocPrip")
+                If rowsDen(0)("SHRdNocPrip") > 0 Then aRow("NoPrip") = rowsDen(0)("SHRdNocPrip")
 
-                If MScriptDen(0)("SHRprerKod") IsNot DBNull.Value Then
-                    aRow("Prerus") = MScriptDen(0)("SHRprerText1") & "    (" & MScriptDen(0)("SHRprerKod") & ")"
+                If rowsDen(0)("SHRprerKod") IsNot DBNull.Value Then
+                    aRow("Prerus") = rowsDen(0)("SHRprerText1") & "    (" & rowsDen(0)("SHRprerKod") & ")"
                 End If
 
-                If MScriptDen(0)("SHRstavKod") IsNot DBNull.Value Then
-                    aRow("Stav") = MScriptDen(0)("SHRstavText1") & "     (" & MScriptDen(0)("SHRstavKod") & ")"
+                If rowsDen(0)("SHRstavKod") IsNot DBNull.Value Then
+                    aRow("Stav") = rowsDen(0)("SHRstavText1") & "     (" & rowsDen(0)("SHRstavKod") & ")"
                 End If
 
             Else

@@ -160,11 +160,11 @@ Public Class frmDochZamOShow
         'nastavenie velkosti okna
         Dim desktop As Rectangle = Screen.AllScreens(0).WorkingArea
         Dim screenGraphics As Graphics
-        Dim screenXDPI As Integer
+        Dim screenYDPI As Integer
         screenGraphics = Me.CreateGraphics()
         ' The DPI read here picks the height below. Above 100 DPI the form is 800 px tall,
         ' otherwise 610 px, and it is never taller than the working area.
-        screenXDPI = screenGraphics.DpiY
+        screenYDPI = screenGraphics.DpiY
         screenGraphics.Dispose()
 
         ' Below 980 px of working width the designer width is kept. Otherwise the width is desktop
@@ -177,7 +177,7 @@ Public Class frmDochZamOShow
             End If
         End If
 
-        If screenXDPI > 100 Then
+        If screenYDPI > 100 Then
             If desktop.Height >= 800 Then
                 Me.Height = 800
             Else

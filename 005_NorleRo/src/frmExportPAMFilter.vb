@@ -160,11 +160,11 @@ Public Class frmExportPAMFilter
         ' 01/2025.
         If Rok = 0 And Mesiac = 0 Then
             If Date.Today.Day <= 15 Then
-                Dim dument As Date
-                dument = Date.Today()
-                dument = DateAdd(DateInterval.Month, -1, dument)
-                cboRok.SelectedValue = dument.Year
-                cboMesiac.SelectedValue = dument.Month
+                Dim minulyMesiac As Date
+                minulyMesiac = Date.Today()
+                minulyMesiac = DateAdd(DateInterval.Month, -1, minulyMesiac)
+                cboRok.SelectedValue = minulyMesiac.Year
+                cboMesiac.SelectedValue = minulyMesiac.Month
             Else
                 cboRok.SelectedValue = Date.Today.Year
                 cboMesiac.SelectedValue = Date.Today.Month

@@ -58,7 +58,7 @@ Public Class frmImportTrvaniaPrerus
 
 		Dim ZaznamJeNovy As Boolean
 		Dim JeExistujuciZaznam As Boolean
-		Dim ObjektNovekPrer As KorekciaPrer
+		Dim korPrer As KorekciaPrer
 		Try
 			Dim ConnStr As String = GlobalLib.GetExcelImportProviderConnString(MenoSuboru)
 			Dim myAdapter As New OleDb.OleDbDataAdapter("SELECT * FROM [Prerusenia$]", ConnStr)
@@ -232,7 +232,7 @@ Public Class frmImportTrvaniaPrerus
 
 			If mTableM.Rows.Count > 0 Then
 				ZaznamJeNovy = False
-				If Not FrmCreateCisObj(mTableM.Rows(0), ObjektNovekPrer, mCisM) Then
+				If Not FrmCreateCisObj(mTableM.Rows(0), korPrer, mCisM) Then
 					ZakazPotvrdit(False)
 					pokracuj = False
 					Exit Sub
@@ -243,23 +243,23 @@ Public Class frmImportTrvaniaPrerus
 				mTableM.Clear()
 			End If
 
-			If ObjektNovekPrer Is Nothing Then
-				ObjektNovekPrer = New KorekciaPrer
+			If korPrer Is Nothing Then
+				korPrer = New KorekciaPrer
 			End If
 
 
-			ObjektNovekPrer.OsCislo = Trim(Riadok(ExcelNazvyStlpcov(0)))
-			ObjektNovekPrer.KodPrerus = Trim(Riadok(ExcelNazvyStlpcov(1)) & "")
-			ObjektNovekPrer.ZmenaKorekciaPrer = GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
-			ObjektNovekPrer.DatKorekciaPrer = CDate(Trim(Riadok(ExcelNazvyStlpcov(2)) & ""))
-			ObjektNovekPrer.TrvaniePrer = HMTime.StringToTime2(Trim(Riadok(ExcelNazvyStlpcov(3)) & ""))
+			korPrer.OsCislo = Trim(Riadok(ExcelNazvyStlpcov(0)))
+			korPrer.KodPrerus = Trim(Riadok(ExcelNazvyStlpcov(1)) & "")
+			korPrer.ZmenaKorekciaPrer = GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
+			korPrer.DatKorekciaPrer = CDate(Trim(Riadok(ExcelNazvyStlpcov(2)) & ""))
+			korPrer.TrvaniePrer = HMTime.StringToTime2(Trim(Riadok(ExcelNazvyStlpcov(3)) & ""))
 
 			Try
 
 				If ZaznamJeNovy Then
-					mCisM.InsertRecord(ObjektNovekPrer, ObjektNovekPrer.IDKorekciaPrer)
+					mCisM.InsertRecord(korPrer, korPrer.IDKorekciaPrer)
 				ElseIf JeExistujuciZaznam Then
-					mCisM.UpdateRecord(ObjektNovekPrer)
+					mCisM.UpdateRecord(korPrer)
 				End If
 
 			Catch ex As CDSException
@@ -278,7 +278,7 @@ Public Class frmImportTrvaniaPrerus
 				Exit Sub
 			End If
 
-			ObjektNovekPrer = Nothing
+			korPrer = Nothing
 		Next
 
 		MessageWDS("171", "", "", "")

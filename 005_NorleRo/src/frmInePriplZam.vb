@@ -149,7 +149,7 @@ Public Class frmInePriplZam
         ' Naplnenie objektu napr. údajmi z editačného boxu
         newrow.OsCislo = eZam.tbText
 
-        Dim trigerFlag As Boolean = False
+        Dim bChyba As Boolean = False
         Dim pr As Integer
 
         Try
@@ -163,13 +163,13 @@ Public Class frmInePriplZam
         Catch ex As CalriTro.CDSException
             ex.InfoText = "IDInePripl: " & newrow.IDInePripl
             CGlobalFrm.MessageException(ex)
-            trigerFlag = True
+            bChyba = True
         Catch e As Exception
             CGlobalFrm.MessageException(New CDSException(e.Message, e, Me.Name & "-frmInePriplZam_OnPotvrdClick") With {.InfoText = "IDInePripl: " & newrow.IDInePripl})
-            trigerFlag = True
+            bChyba = True
         End Try
 
-        If trigerFlag = True Then
+        If bChyba = True Then
             Cursor.Current = System.Windows.Forms.Cursors.Default
             ' zabráni uzatvoreniu formulára
             pokracuj = False

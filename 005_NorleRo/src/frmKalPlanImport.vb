@@ -127,18 +127,18 @@ Public Class frmKalPlanImport
     lblStav.Refresh()
     Dim lKalPlan As KalPlan
     Dim lZamestRow As Integer
-    Dim lMAsk As String
+    Dim lKodKal As String
     mCisM = New KalPlanOp
     mCisM.TableName = "dsKalPlan"
     mCisM.Init(Main.GlobalLib.DBConnection, False, "", "", False)
     Try
       For lZositColumn = 2 To lTable.Columns.Count - 1
         prbPriebeh.Value = lZositColumn
-        lMAsk = lTable.Columns(lZositColumn).ColumnName
+        lKodKal = lTable.Columns(lZositColumn).ColumnName
         For lZamestRow = 0 To lTable.Rows.Count - 1
-          If IsDBNull(lTable.Rows(lZamestRow)(lMAsk)) Then Continue For
+          If IsDBNull(lTable.Rows(lZamestRow)(lKodKal)) Then Continue For
           lKalPlan = New KalPlan
-          lKalPlan.KodKal = lMAsk
+          lKalPlan.KodKal = lKodKal
           lKalPlan.PlanKalMesiac = lTable.Rows(lZamestRow)("Mesiac")
           lKalPlan.PlanKalRok = lTable.Rows(lZamestRow)("Rok")
           ' The delete always runs first, so a cell holding -1 removes that month's plan without
@@ -146,12 +146,12 @@ Public Class frmKalPlanImport
           mCisM.DeleteRecord(lKalPlan)
 
           lKalPlan = Nothing
-          If lTable.Rows(lZamestRow)(lMAsk) <> -1 Then
+          If lTable.Rows(lZamestRow)(lKodKal) <> -1 Then
             lKalPlan = New KalPlan
-            lKalPlan.KodKal = lMAsk
+            lKalPlan.KodKal = lKodKal
             lKalPlan.PlanKalMesiac = lTable.Rows(lZamestRow)("Mesiac")
             lKalPlan.PlanKalRok = lTable.Rows(lZamestRow)("Rok")
-            lKalPlan.PlanKalFond = HMTime.DesCisloToString(lTable.Rows(lZamestRow)(lMAsk))
+            lKalPlan.PlanKalFond = HMTime.DesCisloToString(lTable.Rows(lZamestRow)(lKodKal))
             mCisM.InsertRecord(lKalPlan)
             lKalPlan = Nothing
           End If

@@ -50,13 +50,13 @@ Public Class frmKalendarePlanFondu
     End Function
 
     Private Sub ZobrazRok()
-        Dim XBT As CBaseClass = New KalPlanOp
+        Dim planOp As CBaseClass = New KalPlanOp
         Dim row() As DataRow
-        XBT.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+        planOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
         ' Quotes in the calendar code are doubled so it stays inside the SQL string literal; mRok
         ' is an Integer, so it needs no quoting.
-        XBT.WhereString = "KodKal='" & Replace(Kalendar.KodKal, "'", "''") & "' AND PlanKalRok=" & mRok
-        XBT.LoadData()
+        planOp.WhereString = "KodKal='" & Replace(Kalendar.KodKal, "'", "''") & "' AND PlanKalRok=" & mRok
+        planOp.LoadData()
 
         eM01.TimeValue = ""
         eM02.TimeValue = ""
@@ -73,62 +73,62 @@ Public Class frmKalendarePlanFondu
 
         ' A box is filled only when exactly one row matches its month. With zero or several rows
         ' the box stays empty.
-        row = XBT.cisDataTable.Select("PlanKalMesiac=1")
+        row = planOp.cisDataTable.Select("PlanKalMesiac=1")
         If row.Length = 1 Then
             eM01.TimeValue = row(0).Item("PlanKalFond") & ""
         End If
 
-        row = XBT.cisDataTable.Select("PlanKalMesiac=2")
+        row = planOp.cisDataTable.Select("PlanKalMesiac=2")
         If row.Length = 1 Then
             eM02.TimeValue = row(0).Item("PlanKalFond") & ""
         End If
 
-        row = XBT.cisDataTable.Select("PlanKalMesiac=3")
+        row = planOp.cisDataTable.Select("PlanKalMesiac=3")
         If row.Length = 1 Then
             eM03.TimeValue = row(0).Item("PlanKalFond") & ""
         End If
 
-        row = XBT.cisDataTable.Select("PlanKalMesiac=4")
+        row = planOp.cisDataTable.Select("PlanKalMesiac=4")
         If row.Length = 1 Then
             eM04.TimeValue = row(0).Item("PlanKalFond") & ""
         End If
 
-        row = XBT.cisDataTable.Select("PlanKalMesiac=5")
+        row = planOp.cisDataTable.Select("PlanKalMesiac=5")
         If row.Length = 1 Then
             eM05.TimeValue = row(0).Item("PlanKalFond") & ""
         End If
 
-        row = XBT.cisDataTable.Select("PlanKalMesiac=6")
+        row = planOp.cisDataTable.Select("PlanKalMesiac=6")
         If row.Length = 1 Then
             eM06.TimeValue = row(0).Item("PlanKalFond") & ""
         End If
 
-        row = XBT.cisDataTable.Select("PlanKalMesiac=7")
+        row = planOp.cisDataTable.Select("PlanKalMesiac=7")
         If row.Length = 1 Then
             eM07.TimeValue = row(0).Item("PlanKalFond") & ""
         End If
 
-        row = XBT.cisDataTable.Select("PlanKalMesiac=8")
+        row = planOp.cisDataTable.Select("PlanKalMesiac=8")
         If row.Length = 1 Then
             eM08.TimeValue = row(0).Item("PlanKalFond") & ""
         End If
 
-        row = XBT.cisDataTable.Select("PlanKalMesiac=9")
+        row = planOp.cisDataTable.Select("PlanKalMesiac=9")
         If row.Length = 1 Then
             eM09.TimeValue = row(0).Item("PlanKalFond") & ""
         End If
 
-        row = XBT.cisDataTable.Select("PlanKalMesiac=10")
+        row = planOp.cisDataTable.Select("PlanKalMesiac=10")
         If row.Length = 1 Then
             eM10.TimeValue = row(0).Item("PlanKalFond") & ""
         End If
 
-        row = XBT.cisDataTable.Select("PlanKalMesiac=11")
+        row = planOp.cisDataTable.Select("PlanKalMesiac=11")
         If row.Length = 1 Then
             eM11.TimeValue = row(0).Item("PlanKalFond") & ""
         End If
 
-        row = XBT.cisDataTable.Select("PlanKalMesiac=12")
+        row = planOp.cisDataTable.Select("PlanKalMesiac=12")
         If row.Length = 1 Then
             eM12.TimeValue = row(0).Item("PlanKalFond") & ""
         End If
@@ -139,10 +139,10 @@ Public Class frmKalendarePlanFondu
 
     Private Sub frmKalendarePlanFondu_OnPotvrdClick(ByRef pokracuj As Boolean) Handles Me.OnPotvrdClick
 
-        Dim XBT As CBaseClass = New KalendarOp
-        XBT.TableName = "dsKalPlan"
-        XBT.Init(Main.GlobalLib.DBConnection, False, "", "", False)
-        XBT.Nastavenia = Main.GlobalLib.Nastavenia
+        Dim planOp As CBaseClass = New KalendarOp
+        planOp.TableName = "dsKalPlan"
+        planOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+        planOp.Nastavenia = Main.GlobalLib.Nastavenia
         Dim lTrans As Integer = 0
 
         Try

@@ -787,12 +787,12 @@ Partial Public Class frmKorekciePrer
     Private Sub netBrowseDetail1_OnBeforeOpravit(ByRef pokracuj As Boolean) Handles netBrowseDetail1.OnBeforeOpravit
         ' Before editing, the record is locked in a new transaction and then compared with the
         ' database. On any failure the transaction is rolled back and editing does not start.
-        Dim ObjectNajemca As KorekciaPrer
+        Dim korPrer As KorekciaPrer
         Dim JeChyba As Boolean
 
         JeChyba = False
         If mCisM.cisDataTable.Rows.Count > 0 Then
-            If Not FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, ObjectNajemca, mCisM) Then
+            If Not FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, korPrer, mCisM) Then
                 pokracuj = False
                 Exit Sub
             End If
@@ -801,7 +801,7 @@ Partial Public Class frmKorekciePrer
             Exit Sub
         End If
 
-        If Not CGlobalFrm.PristupPravaVlozenieOprava(ObjectNajemca.OsCislo, False) Then
+        If Not CGlobalFrm.PristupPravaVlozenieOprava(korPrer.OsCislo, False) Then
             pokracuj = False
             Exit Sub
         End If
@@ -809,7 +809,7 @@ Partial Public Class frmKorekciePrer
         'lock zaznamu
         If FrmTransBegin() Then
             ' The lock is taken inside the transaction, so it lasts until commit or rollback.
-            If FrmLockRecord("dsKorekciaPrer", "IDKorekciaPrer=" & ObjectNajemca.IDKorekciaPrer) Then
+            If FrmLockRecord("dsKorekciaPrer", "IDKorekciaPrer=" & korPrer.IDKorekciaPrer) Then
                 pokracuj = True
             Else
                 JeChyba = True
@@ -827,7 +827,7 @@ Partial Public Class frmKorekciePrer
         Try
             ' ChangedObject gives 0 when unchanged, -1 when changed and -2 when deleted. -999 is
             ' set here only when the call itself failed.
-            ChOp = mCisM.ChangedObject(ObjectNajemca)
+            ChOp = mCisM.ChangedObject(korPrer)
         Catch dbExcept As CDSException
             CGlobalFrm.MessageException(dbExcept)
             ChOp = -999
@@ -847,9 +847,9 @@ Partial Public Class frmKorekciePrer
                     'obnovenie Browse
                     MyCisAndControlRefresh()
                     'vyhladanie zaznamu
-                    If Not ObjectNajemca Is Nothing Then
+                    If Not korPrer Is Nothing Then
                         'vyhladanie noveho riadku
-                        netBrowseDetail1.FindRow(0, ObjectNajemca.IDKorekciaPrer.ToString, 0)
+                        netBrowseDetail1.FindRow(0, korPrer.IDKorekciaPrer.ToString, 0)
                     Else
                         netBrowseDetail1.SetGridPosition(0)
                     End If

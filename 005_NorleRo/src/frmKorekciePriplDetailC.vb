@@ -131,24 +131,24 @@ Public Class frmKorekciePriplDetailC
 
         Cursor.Current = Cursors.WaitCursor
 
-        Dim ajb As New CalriTro.KorekciaPripl
-        ajb.IDKorekciaPripl = KorekciaPripl.IDKorekciaPripl
+        Dim korPripl As New CalriTro.KorekciaPripl
+        korPripl.IDKorekciaPripl = KorekciaPripl.IDKorekciaPripl
 
-        ajb.OsCislo = eZam.tbText
-        ajb.DatKorekciaPripl = eDatum.DateValue
+        korPripl.OsCislo = eZam.tbText
+        korPripl.DatKorekciaPripl = eDatum.DateValue
 
         If Trim(ePocet.Text) = "" Then
             ' An empty count is stored as the zero time value, i.e. zero hours.
-            ajb.KorekciaPripl = #12/30/1899#
+            korPripl.KorekciaPripl = #12/30/1899#
         Else
             ' The count becomes hours, e.g. 5 gives 05:00; this is why input is capped at 23.
-            ajb.KorekciaPripl = TimeSerial(ePocet.tbText, 0, 0)
+            korPripl.KorekciaPripl = TimeSerial(ePocet.tbText, 0, 0)
         End If
 
-        ajb.ZmenaKorekciaPripl = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
-        ajb.TypKorekciaPripl = KorekciaPripl.TypKorekciaPripl
+        korPripl.ZmenaKorekciaPripl = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
+        korPripl.TypKorekciaPripl = KorekciaPripl.TypKorekciaPripl
 
-        ajb.PoznKorekciaPripl = ajb.PoznKorekciaPripl & ePoznamka.Text
+        korPripl.PoznKorekciaPripl = korPripl.PoznKorekciaPripl & ePoznamka.Text
 
         Dim chyba As Boolean = False
         Dim Id As Integer
@@ -157,15 +157,15 @@ Public Class frmKorekciePriplDetailC
             If mNovyZaznam Then
                 ' Any correction of the same employee, day and type is removed first so the insert
                 ' leaves only one.
-                mCisM.DeleteRecordPodlaOsCisla(ajb.OsCislo, eDatum.DateValue, KorekciaPripl.TypKorekciaPripl)
-                mCisM.InsertRecord(ajb, Id)
+                mCisM.DeleteRecordPodlaOsCisla(korPripl.OsCislo, eDatum.DateValue, KorekciaPripl.TypKorekciaPripl)
+                mCisM.InsertRecord(korPripl, Id)
             Else
                 ' On an existing record an empty count deletes the correction; a new record is
                 ' inserted even when empty.
                 If Trim(ePocet.Text) = "" Then
-                    mCisM.DeleteRecord(ajb)
+                    mCisM.DeleteRecord(korPripl)
                 Else
-                    mCisM.UpdateRecord(ajb)
+                    mCisM.UpdateRecord(korPripl)
                 End If
             End If
             If Main.GlobalLib.Nastavenia.DB_RozsUzav Then
@@ -173,11 +173,11 @@ Public Class frmKorekciePriplDetailC
                     'Poznámka
                     Dim pozn As New CalriTro.Poznamka
                     pozn.DatumPozn = eDatum.DateValue
-                    pozn.OsCislo = ajb.OsCislo
+                    pozn.OsCislo = korPripl.OsCislo
                     pozn.TextPozn = ePoznamka.Text
                     ' Id is set only by InsertRecord, so an edited correction links its own ID.
-                    If mNovyZaznam Then pozn.IDKorekcia = Id Else pozn.IDKorekcia = ajb.IDKorekciaPripl
-                    pozn.Typ = ajb.TypKorekciaPripl
+                    If mNovyZaznam Then pozn.IDKorekcia = Id Else pozn.IDKorekcia = korPripl.IDKorekciaPripl
+                    pozn.Typ = korPripl.TypKorekciaPripl
                     pozn.ZaevidovalPozn = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez & " (" & Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo & ")"
                     pozn.ZaevidovalPoznDatCas = Date.Now
                     Dim poznOp As New CalriTro.PoznamkaOp
