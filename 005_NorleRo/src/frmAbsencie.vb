@@ -962,16 +962,16 @@ Public Class frmAbsencie
     End Sub
 
     Private Sub mnuExpExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuExpExcel.Click
-        Dim golast As String
+        Dim nazovSuboru As String
 
         If GlobalLib.Nastavenia.AbsenAkoPozn = "0" Then
-            golast = "absencie"
+            nazovSuboru = "absencie"
         Else
-            golast = "poznamky"
+            nazovSuboru = "poznamky"
         End If
         ' The table loaded for the current filter is exported. The base name of the file follows
         ' the absence or notes mode.
-        CGlobalFrm.ExportTableToXLS(Me, golast, mTableM, 0, 0, Nothing, Nothing, Nothing, CGlobalFrm.TypExcel.xls, Nothing, "", True, True, False, Nothing, Nothing, Nothing, Nothing, Nothing, "", False, Nothing, "", Nothing, Nothing)
+        CGlobalFrm.ExportTableToXLS(Me, nazovSuboru, mTableM, 0, 0, Nothing, Nothing, Nothing, CGlobalFrm.TypExcel.xls, Nothing, "", True, True, False, Nothing, Nothing, Nothing, Nothing, Nothing, "", False, Nothing, "", Nothing, Nothing)
     End Sub
     Private Sub opZam_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles opZam.CheckedChanged
         NastavTBfilter()

@@ -90,9 +90,9 @@ Public Class frmAutCD
         Application.DoEvents()
         Cursor.Current = Cursors.WaitCursor
 
-        Dim enova As String
+        Dim zoznamDoplnenych As String
         If AutomatickeDoplnenie Then
-            mPokracCD.DoplnPokracovanie(enova)
+            mPokracCD.DoplnPokracovanie(zoznamDoplnenych)
         End If
         Init = True
     End Function
@@ -160,14 +160,14 @@ Public Class frmAutCD
                 Exit Sub
             End If
         End If
-        Dim enova As String
-        enova = ""
+        Dim zoznamDoplnenych As String
+        zoznamDoplnenych = ""
         mPokracCD.DatumOd = DatumOd
         mPokracCD.DatumDo = DatumDo
-        mPokracCD.DoplnPokracovanie(enova)
+        mPokracCD.DoplnPokracovanie(zoznamDoplnenych)
 
         Dim zoznam As New frmAutCDZoznam
-        zoznam.Init(enova)
+        zoznam.Init(zoznamDoplnenych)
         zoznam.ShowDialog(Me)
         zoznam.Dispose()
     End Sub

@@ -152,20 +152,20 @@ Partial Public Class frmDochZam
 
 				Case eSpracovaniePodla.eOrg
 					LenAktivni = True
-					Dim tter As Boolean
-					Dim UtvarNaza As String
+					Dim AjPodriadene As Boolean
+					Dim KodUtvaru As String
 
-					' A trailing "%" on OrgUtvar sets tter and is stripped from the name. "ABC%"
-					' becomes UtvarNaza "ABC" with tter True, while "ABC" keeps tter False.
+					' A trailing "%" on OrgUtvar sets AjPodriadene and is stripped from the name. "ABC%"
+					' becomes KodUtvaru "ABC" with AjPodriadene True, while "ABC" keeps AjPodriadene False.
 					If Microsoft.VisualBasic.Right(OrgUtvar, 1) = "%" Then
-						tter = True
-						UtvarNaza = Microsoft.VisualBasic.Mid(OrgUtvar, 1, Microsoft.VisualBasic.Len(OrgUtvar) - 1)
+						AjPodriadene = True
+						KodUtvaru = Microsoft.VisualBasic.Mid(OrgUtvar, 1, Microsoft.VisualBasic.Len(OrgUtvar) - 1)
 					Else
-						tter = False
-						UtvarNaza = OrgUtvar
+						AjPodriadene = False
+						KodUtvaru = OrgUtvar
 					End If
 
-					aWhereZam = Main.GlobalLib.WherePrePristupKZamestnancomNaUtvare(UtvarNaza, tter, "dsZamestnanec")
+					aWhereZam = Main.GlobalLib.WherePrePristupKZamestnancomNaUtvare(KodUtvaru, AjPodriadene, "dsZamestnanec")
 				Case eSpracovaniePodla.eZoznamOrg
 					LenAktivni = True
 					aWhereZam = Main.GlobalLib.WherePrePristupKZamestnancom("dsZamestnanec")

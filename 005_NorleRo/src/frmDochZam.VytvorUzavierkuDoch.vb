@@ -528,12 +528,12 @@ Partial Public Class frmDochZam
                             Uzavierka2.OrderString = "RokUzav ASC, MesiacUzav ASC"
                             Uzavierka2.LoadData()
                             If Uzavierka2.cisDataTable.Rows.Count > 0 Then
-                                Dim cestPrenVys As Decimal
-                                cestPrenVys = 0
+                                Dim kladnyPrenos As Decimal
+                                kladnyPrenos = 0
                                 ' Math.Abs turns the amount into a positive number of hours,
                                 ' whatever sign the field carries.
-                                cestPrenVys = Math.Abs(HMTime.StringToDesCislo(HMTime.ConvertCasUzavNormCas(Uzavierka.NadcasKladnyPrenos), -1))
-                                If cestPrenVys > 0 Then
+                                kladnyPrenos = Math.Abs(HMTime.StringToDesCislo(HMTime.ConvertCasUzavNormCas(Uzavierka.NadcasKladnyPrenos), -1))
+                                If kladnyPrenos > 0 Then
                                     For Each dr As DataRow In Uzavierka2.cisDataTable.Rows
                                         Dim Uzavierka3 As Uzav = UzavierkaOp.CreateCisObj(dr)
                                         Dim zap As Boolean = True
@@ -551,16 +551,16 @@ Partial Public Class frmDochZam
                                             ' is passed for the current month and 2 h remain. A
                                             ' next balance of -4 h then becomes -2 h, 2:00 is
                                             ' recorded and the carry-over reaches 0.
-                                            If cestPrenVys > cerpanieHod1 * -1 Then
+                                            If kladnyPrenos > cerpanieHod1 * -1 Then
                                                 nadcVZmin = 0
-                                                cestPrenVys = cestPrenVys - cerpanieHod1 * -1
+                                                kladnyPrenos = kladnyPrenos - cerpanieHod1 * -1
                                                 cerpanieCitatel1 = HMTime.DesCisloToString(cerpanieHod1 * -1)
                                                 cerpanieUprZaVystup = HMTime.DesCisloToString(cerpanieHod1)
                                             Else
-                                                nadcVZmin = cerpanieHod1 + cestPrenVys
-                                                cerpanieCitatel1 = HMTime.DesCisloToString(cestPrenVys)
-                                                cerpanieUprZaVystup = HMTime.DesCisloToString(cestPrenVys * -1)
-                                                cestPrenVys = 0
+                                                nadcVZmin = cerpanieHod1 + kladnyPrenos
+                                                cerpanieCitatel1 = HMTime.DesCisloToString(kladnyPrenos)
+                                                cerpanieUprZaVystup = HMTime.DesCisloToString(kladnyPrenos * -1)
+                                                kladnyPrenos = 0
                                             End If
                                             Uzavierka3.Pol6Uzav = HMTime.ConvertNormCasCasUzav(HMTime.DesCisloToString(nadcVZmin))
                                             UzavierkaOp.UpdateRecordPreCerpanie(Uzavierka3)
@@ -597,7 +597,7 @@ Partial Public Class frmDochZam
                                             UzavierkaCerpanieOp.InsertRecord(UzavierkaCerpanie)
                                             UzavierkaCerpanie = Nothing
                                         End If
-                                        If cestPrenVys = 0 Then Exit For
+                                        If kladnyPrenos = 0 Then Exit For
                                     Next
                                 End If
                             End If
@@ -612,10 +612,10 @@ Partial Public Class frmDochZam
                             Uzavierka2.OrderString = "RokUzav ASC, MesiacUzav ASC"
                             Uzavierka2.LoadData()
                             If Uzavierka2.cisDataTable.Rows.Count > 0 Then
-                                Dim cestPrenVys As Decimal
-                                cestPrenVys = 0
-                                cestPrenVys = Math.Abs(HMTime.StringToDesCislo(HMTime.ConvertCasUzavNormCas(Uzavierka.NadcasZapornyPrenos), -1))
-                                If cestPrenVys > 0 Then
+                                Dim kladnyPrenos As Decimal
+                                kladnyPrenos = 0
+                                kladnyPrenos = Math.Abs(HMTime.StringToDesCislo(HMTime.ConvertCasUzavNormCas(Uzavierka.NadcasZapornyPrenos), -1))
+                                If kladnyPrenos > 0 Then
                                     For Each dr As DataRow In Uzavierka2.cisDataTable.Rows
                                         Dim Uzavierka3 As Uzav = UzavierkaOp.CreateCisObj(dr)
                                         Dim zap As Boolean = True
@@ -627,14 +627,14 @@ Partial Public Class frmDochZam
                                         ' with draw-downs of 4:00 and 2:00.
                                         If cerpanieHod1 > 0 Then
                                             Dim nadcVZmin As Decimal
-                                            If cestPrenVys > cerpanieHod1 Then
+                                            If kladnyPrenos > cerpanieHod1 Then
                                                 nadcVZmin = 0
-                                                cestPrenVys = cestPrenVys - cerpanieHod1
+                                                kladnyPrenos = kladnyPrenos - cerpanieHod1
                                                 cerpanieCitatel1 = HMTime.DesCisloToString(cerpanieHod1)
                                             Else
-                                                nadcVZmin = cerpanieHod1 - cestPrenVys
-                                                cerpanieCitatel1 = HMTime.DesCisloToString(cestPrenVys)
-                                                cestPrenVys = 0
+                                                nadcVZmin = cerpanieHod1 - kladnyPrenos
+                                                cerpanieCitatel1 = HMTime.DesCisloToString(kladnyPrenos)
+                                                kladnyPrenos = 0
                                             End If
                                             Uzavierka3.Pol6Uzav = HMTime.ConvertNormCasCasUzav(HMTime.DesCisloToString(nadcVZmin))
                                             UzavierkaOp.UpdateRecordPreCerpanie(Uzavierka3)
@@ -669,7 +669,7 @@ Partial Public Class frmDochZam
                                             UzavierkaCerpanieOp.InsertRecord(UzavierkaCerpanie)
                                             UzavierkaCerpanie = Nothing
                                         End If
-                                        If cestPrenVys = 0 Then Exit For
+                                        If kladnyPrenos = 0 Then Exit For
                                     Next
                                 End If
                             End If
@@ -885,10 +885,10 @@ Partial Public Class frmDochZam
                             Uzavierka2.OrderString = "RokUzav ASC, MesiacUzav ASC"
                             Uzavierka2.LoadData()
                             If Uzavierka2.cisDataTable.Rows.Count > 0 Then
-                                Dim cestPrenVys As Decimal
-                                cestPrenVys = 0
-                                cestPrenVys = Math.Abs(HMTime.StringToDesCislo(HMTime.ConvertCasUzavNormCas(Uzavierka.NadcasPrenosUzav), -1))
-                                If cestPrenVys > 0 Then
+                                Dim kladnyPrenos As Decimal
+                                kladnyPrenos = 0
+                                kladnyPrenos = Math.Abs(HMTime.StringToDesCislo(HMTime.ConvertCasUzavNormCas(Uzavierka.NadcasPrenosUzav), -1))
+                                If kladnyPrenos > 0 Then
                                     For Each dr As DataRow In Uzavierka2.cisDataTable.Rows
                                         Dim Uzavierka3 As Uzav = UzavierkaOp.CreateCisObj(dr)
                                         Dim zap As Boolean = True
@@ -898,16 +898,16 @@ Partial Public Class frmDochZam
                                         If cerpanieHod1 < 0 Then
                                             Dim cerpanieUprZaVystup As String
                                             Dim nadcVZmin As Decimal
-                                            If cestPrenVys > cerpanieHod1 * -1 Then
+                                            If kladnyPrenos > cerpanieHod1 * -1 Then
                                                 nadcVZmin = 0
-                                                cestPrenVys = cestPrenVys - cerpanieHod1 * -1
+                                                kladnyPrenos = kladnyPrenos - cerpanieHod1 * -1
                                                 cerpanieCitatel1 = HMTime.DesCisloToString(cerpanieHod1 * -1)
                                                 cerpanieUprZaVystup = HMTime.DesCisloToString(cerpanieHod1)
                                             Else
-                                                nadcVZmin = cerpanieHod1 + cestPrenVys
-                                                cerpanieCitatel1 = HMTime.DesCisloToString(cestPrenVys)
-                                                cerpanieUprZaVystup = HMTime.DesCisloToString(cestPrenVys * -1)
-                                                cestPrenVys = 0
+                                                nadcVZmin = cerpanieHod1 + kladnyPrenos
+                                                cerpanieCitatel1 = HMTime.DesCisloToString(kladnyPrenos)
+                                                cerpanieUprZaVystup = HMTime.DesCisloToString(kladnyPrenos * -1)
+                                                kladnyPrenos = 0
                                             End If
                                             Uzavierka3.Pol6Uzav = HMTime.ConvertNormCasCasUzav(HMTime.DesCisloToString(nadcVZmin))
                                             UzavierkaOp.UpdateRecordPreCerpanie(Uzavierka3)
@@ -935,7 +935,7 @@ Partial Public Class frmDochZam
                                             UzavierkaCerpanieOp.InsertRecord(UzavierkaCerpanie)
                                             UzavierkaCerpanie = Nothing
                                         End If
-                                        If cestPrenVys = 0 Then Exit For
+                                        If kladnyPrenos = 0 Then Exit For
                                     Next
                                 End If
                             End If
@@ -950,10 +950,10 @@ Partial Public Class frmDochZam
                             Uzavierka2.OrderString = "RokUzav ASC, MesiacUzav ASC"
                             Uzavierka2.LoadData()
                             If Uzavierka2.cisDataTable.Rows.Count > 0 Then
-                                Dim cestPrenVys As Decimal
-                                cestPrenVys = 0
-                                cestPrenVys = Math.Abs(HMTime.StringToDesCislo(HMTime.ConvertCasUzavNormCas(Uzavierka.NadcasPrenosUzav), -1))
-                                If cestPrenVys > 0 Then
+                                Dim kladnyPrenos As Decimal
+                                kladnyPrenos = 0
+                                kladnyPrenos = Math.Abs(HMTime.StringToDesCislo(HMTime.ConvertCasUzavNormCas(Uzavierka.NadcasPrenosUzav), -1))
+                                If kladnyPrenos > 0 Then
                                     For Each dr As DataRow In Uzavierka2.cisDataTable.Rows
                                         Dim Uzavierka3 As Uzav = UzavierkaOp.CreateCisObj(dr)
                                         Dim zap As Boolean = True
@@ -961,14 +961,14 @@ Partial Public Class frmDochZam
                                         Dim cerpanieHod1 As Decimal = HMTime.StringToDesCislo(HMTime.ConvertCasUzavNormCas(Uzavierka3.Pol6Uzav), -1)
                                         If cerpanieHod1 > 0 Then
                                             Dim nadcVZmin As Decimal
-                                            If cestPrenVys > cerpanieHod1 Then
+                                            If kladnyPrenos > cerpanieHod1 Then
                                                 nadcVZmin = 0
-                                                cestPrenVys = cestPrenVys - cerpanieHod1
+                                                kladnyPrenos = kladnyPrenos - cerpanieHod1
                                                 cerpanieCitatel1 = HMTime.DesCisloToString(cerpanieHod1)
                                             Else
-                                                nadcVZmin = cerpanieHod1 - cestPrenVys
-                                                cerpanieCitatel1 = HMTime.DesCisloToString(cestPrenVys)
-                                                cestPrenVys = 0
+                                                nadcVZmin = cerpanieHod1 - kladnyPrenos
+                                                cerpanieCitatel1 = HMTime.DesCisloToString(kladnyPrenos)
+                                                kladnyPrenos = 0
                                             End If
                                             Uzavierka3.Pol6Uzav = HMTime.ConvertNormCasCasUzav(HMTime.DesCisloToString(nadcVZmin))
                                             UzavierkaOp.UpdateRecordPreCerpanie(Uzavierka3)
@@ -996,7 +996,7 @@ Partial Public Class frmDochZam
                                             UzavierkaCerpanieOp.InsertRecord(UzavierkaCerpanie)
                                             UzavierkaCerpanie = Nothing
                                         End If
-                                        If cestPrenVys = 0 Then Exit For
+                                        If kladnyPrenos = 0 Then Exit For
                                     Next
                                 End If
                             End If

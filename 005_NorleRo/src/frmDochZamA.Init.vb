@@ -181,10 +181,10 @@ Partial Public Class frmDochZamA
 
       If GlobalLib.Nastavenia.RozsNadcasNV = "1" Then
         ' Dochadzka uzavierok Nadcasy - PCR
-        Dim muzav As New CalriTro.UzavOp(False)
-        muzav.Init(GlobalLib.DBConnection, False)
+        Dim opUzav As New CalriTro.UzavOp(False)
+        opUzav.Init(GlobalLib.DBConnection, False)
         ' Overtime balance history is read as of today.
-        muzav.HistoriaUzavZostatkyNadcas(True, "", Date.Today, "", True, GlobalLib.Nastavenia.DB_RozsUzav2, mTableNadcasyNV)
+        opUzav.HistoriaUzavZostatkyNadcas(True, "", Date.Today, "", True, GlobalLib.Nastavenia.DB_RozsUzav2, mTableNadcasyNV)
         ' Nadcasy pre cerpanie NV
         mDochZamAx.VytvorTableNadcasCerpanie(mTableNadcasyCerpanie)
 

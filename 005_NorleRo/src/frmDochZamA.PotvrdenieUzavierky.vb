@@ -137,9 +137,9 @@ Partial Public Class frmDochZamA
         ' The edit of a closing in any state other than "0" or "1" is logged before the
         ' transaction starts. The log entry therefore remains even if locking fails.
         If mUzav.PriznOpravaUzav <> "1" And mUzav.PriznOpravaUzav <> "0" Then
-            Dim zaslano As String, Sprava As String
-            zaslano = Main.GlobalLib.CeleMenoZam(mZamestnanec) & " (" & mZamestnanec.OsCislo & ")"
-            Sprava = "Oprava uzávierky v stave " & mUzav.PriznOpravaUzav & " zamestnanca " & zaslano
+            Dim menoZam As String, Sprava As String
+            menoZam = Main.GlobalLib.CeleMenoZam(mZamestnanec) & " (" & mZamestnanec.OsCislo & ")"
+            Sprava = "Oprava uzávierky v stave " & mUzav.PriznOpravaUzav & " zamestnanca " & menoZam
             Main.GlobalLib.ZapisDBLog(Sprava, True)
         End If
 
@@ -220,9 +220,9 @@ Partial Public Class frmDochZamA
             ' deleted inside the one transaction. Any exception rolls back all of them.
             Try
                 If mUzav.PriznOpravaUzav <> "1" And mUzav.PriznOpravaUzav <> "0" Then
-                    Dim zaslano As String, Sprava As String
-                    zaslano = Main.GlobalLib.CeleMenoZam(mZamestnanec) & " (" & mZamestnanec.OsCislo & ")"
-                    Sprava = "Odstránenie uzávierky v stave " & mUzav.PriznOpravaUzav & " zamestnanca " & zaslano
+                    Dim menoZam As String, Sprava As String
+                    menoZam = Main.GlobalLib.CeleMenoZam(mZamestnanec) & " (" & mZamestnanec.OsCislo & ")"
+                    Sprava = "Odstránenie uzávierky v stave " & mUzav.PriznOpravaUzav & " zamestnanca " & menoZam
                     Main.GlobalLib.ZapisDBLog(Sprava, True)
                 End If
 
@@ -432,8 +432,8 @@ Partial Public Class frmDochZamA
                 Exit Sub
             End If
 
-            Dim zaslano As String = Main.GlobalLib.CeleMenoZam(mZamestnanec) & " (" & mZamestnanec.OsCislo & ")"
-            Main.GlobalLib.ZapisDBLog("Potvrdenie opravy uzávierky zamestnanca " & zaslano, True)
+            Dim menoZam As String = Main.GlobalLib.CeleMenoZam(mZamestnanec) & " (" & mZamestnanec.OsCislo & ")"
+            Main.GlobalLib.ZapisDBLog("Potvrdenie opravy uzávierky zamestnanca " & menoZam, True)
 
             EditacnyModFrm(False)
             ZobrazUzavierkuZam()

@@ -149,12 +149,12 @@ Public Class frmDochZamIP5
 
         Dim oFillGrey As Brush = New SolidBrush(Color.Gray)
 
-        Dim SPAINPP As Boolean = False 'zvysena kontrolu na skutocne vykreslovanie, rozhoduje spaleheava spravca
+        Dim sivyRamcek As Boolean = False 'zvysena kontrolu na skutocne vykreslovanie, rozhoduje spaleheava spravca
         ' The grey frames are drawn only on a white form background. Each grey fill reaches mMedzX
         ' / mMedzY past the cell, and the cell is painted over it, so a grey border stays visible
         ' around white cells.
         If (CType(Me.BackColor.ToArgb, Integer) = CType(Color.White.ToArgb, Integer)) Then
-            SPAINPP = True
+            sivyRamcek = True
         End If
 
         cmdClose.ForeColor = Color.FromArgb(Main.GlobalLib.Nastavenia.FarbaIPpis)
@@ -179,7 +179,7 @@ Public Class frmDochZamIP5
             If Kod = "" Then
                 Kod = r.Item("KodKal") & ""
             End If
-            If SPAINPP = True Then
+            If sivyRamcek = True Then
                 mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
             End If
             mFormGFX.FillRectangle(bg, stlpce(j).SurX, y, stlpce(j).Sirka, mFontHeight + 2 * mBOkr)
@@ -192,7 +192,7 @@ Public Class frmDochZamIP5
             FarbaF = stlpce(j).FarbaF
             ' GrVyhodnotPri "2" marks the arrival in red, and "3" marks the departure.
             If (r.Item("GrVyhodnotPri") & "") = "2" Then FarbaF = Brushes.Red
-            If SPAINPP = True Then
+            If sivyRamcek = True Then
                 mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
             End If
             mFormGFX.FillRectangle(stlpce(j).FarbaB, stlpce(j).SurX, y, stlpce(j).Sirka, mFontHeight + 2 * mBOkr)
@@ -202,7 +202,7 @@ Public Class frmDochZamIP5
             j = 2
             FarbaF = stlpce(j).FarbaF
             If (r.Item("GrVyhodnotPri") & "") = "3" Then FarbaF = Brushes.Red
-            If SPAINPP = True Then
+            If sivyRamcek = True Then
                 mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
             End If
             mFormGFX.FillRectangle(stlpce(j).FarbaB, stlpce(j).SurX, y, stlpce(j).Sirka, mFontHeight + 2 * mBOkr)
@@ -219,7 +219,7 @@ Public Class frmDochZamIP5
 
             '**************************************************************************************
             j = 3
-            If SPAINPP = True Then
+            If sivyRamcek = True Then
                 mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
             End If
             mFormGFX.FillRectangle(bg, stlpce(j).SurX, y, stlpce(j).Sirka, mFontHeight + 2 * mBOkr)
@@ -228,7 +228,7 @@ Public Class frmDochZamIP5
             mFormGFX.DrawString(Text, stlpce(j).Font, stlpce(j).FarbaF, stlpce(j).SurX + mPosunX, y + mBOkr)
             '**************************************************************************************
             j = 4
-            If SPAINPP = True Then
+            If sivyRamcek = True Then
                 mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
             End If
             mFormGFX.FillRectangle(bg, stlpce(j).SurX, y, stlpce(j).Sirka, mFontHeight + 2 * mBOkr)
@@ -236,7 +236,7 @@ Public Class frmDochZamIP5
             mFormGFX.DrawString(Text, stlpce(j).Font, stlpce(j).FarbaF, stlpce(j).SurX + mPosunX, y + mBOkr)
             '**************************************************************************************
             j = 5
-            If SPAINPP = True Then
+            If sivyRamcek = True Then
                 mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
             End If
             mFormGFX.FillRectangle(bg, stlpce(j).SurX, y, stlpce(j).Sirka, mFontHeight + 2 * mBOkr)
@@ -245,7 +245,7 @@ Public Class frmDochZamIP5
 
             '**************************************************************************************
             j = 6
-            If SPAINPP = True Then
+            If sivyRamcek = True Then
                 mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
             End If
             FarbaB = stlpce(j).FarbaB
@@ -276,7 +276,7 @@ Public Class frmDochZamIP5
             '**************************************************************************************
             j += 1
             If Main.GlobalLib.Nastavenia.ZobrazPMKD = "1" Then
-                If SPAINPP = True Then
+                If sivyRamcek = True Then
                     mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
                 End If
                 mFormGFX.FillRectangle(bg, stlpce(j).SurX, y, stlpce(j).Sirka, mFontHeight + 2 * mBOkr)
@@ -286,7 +286,7 @@ Public Class frmDochZamIP5
             End If
             '**************************************************************************************
             j += 1
-            If SPAINPP = True Then
+            If sivyRamcek = True Then
                 mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
             End If
             mFormGFX.FillRectangle(bg, stlpce(j).SurX, y, stlpce(j).Sirka, mFontHeight + 2 * mBOkr)
@@ -296,7 +296,7 @@ Public Class frmDochZamIP5
 
             '**************************************************************************************
             j += 1
-            If SPAINPP = True Then
+            If sivyRamcek = True Then
                 mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
             End If
             mFormGFX.FillRectangle(bg, stlpce(j).SurX, y, stlpce(j).Sirka, mFontHeight + 2 * mBOkr)
@@ -346,7 +346,7 @@ Public Class frmDochZamIP5
             FarbaF = Brushes.Green
         End If
 
-        If SPAINPP = True Then
+        If sivyRamcek = True Then
             mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
         End If
         mFormGFX.FillRectangle(FarbaB, stlpce(j).SurX, y, stlpce(j).Sirka, mFontHeight + 2 * mBOkr)
@@ -368,7 +368,7 @@ Public Class frmDochZamIP5
         ElseIf StringToSek(RozdielSum) > 0 Then
             FarbaF = Brushes.Green
         End If
-        If SPAINPP = True Then
+        If sivyRamcek = True Then
             mFormGFX.FillRectangle(oFillGrey, stlpce(j).SurX - mMedzX, y - mMedzY, stlpce(j).Sirka + 2 * mMedzX, mFontHeight + 2 * mBOkr + 2 * mMedzY)
         End If
         oFillGrey.Dispose()

@@ -53,11 +53,11 @@ Public Class frmDochZamNadcasNVrozs3opr
         mCisM.Init(dbConn, False, "", "", False)
 
         ' cas
-        Dim kladData As Boolean
+        Dim kladna As Boolean
         ' PovZostatok is split into an unsigned time for eCas and a sign flag for PMCas, because
         ' eCas holds only the magnitude.
-        eCas.TimeValue = HMTime.VratZapCasUzav(PovZostatok, kladData)
-        PMCas.KladnaHodnota = kladData
+        eCas.TimeValue = HMTime.VratZapCasUzav(PovZostatok, kladna)
+        PMCas.KladnaHodnota = kladna
 
         Return True
 

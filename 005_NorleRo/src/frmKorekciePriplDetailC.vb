@@ -215,13 +215,13 @@ Public Class frmKorekciePriplDetailC
         Dim filter As String
         ' Doubled quotes keep the employee number a literal inside the filter expression.
         filter = "OsCislo ='" & OsCislo.Replace("'", "''") & "'"
-        Dim uprz As New CalriTro.Zamestnanec
+        Dim zam As New CalriTro.Zamestnanec
         CGlobalFrm.VyberZCiselnika(Me, False, eZam, "CalriTro.ZamestnanecOp", "WDSForm.frmZamestnanci", "dsZamestnanec", _
-                        filter, "", "", "", "", "", "", "", False, True, False, uprz, "", False, True, "", "")
+                        filter, "", "", "", "", "", "", "", False, True, False, zam, "", False, True, "", "")
 
         ' With no employee found, all employee fields are cleared, so confirming then saves an
         ' empty OsCislo.
-        If uprz Is Nothing Then
+        If zam Is Nothing Then
             eZam.Caption = ""
             eZam.tbText = ""
             eZam.KodString1 = ""
@@ -229,10 +229,10 @@ Public Class frmKorekciePriplDetailC
             Exit Sub
         End If
 
-        eZam.Caption = Main.GlobalLib.CeleMenoZam(uprz)
-        eZam.tbText = uprz.OsCislo
-        eZam.KodString1 = uprz.KodOrg
-        eZam.KodString2 = uprz.CisloKartyZam
+        eZam.Caption = Main.GlobalLib.CeleMenoZam(zam)
+        eZam.tbText = zam.OsCislo
+        eZam.KodString1 = zam.KodOrg
+        eZam.KodString2 = zam.CisloKartyZam
 
     End Sub
 

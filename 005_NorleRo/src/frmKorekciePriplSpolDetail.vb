@@ -330,7 +330,7 @@ Public Class frmKorekciePriplSpolDetail
     Private Sub cmdPotvrd_OnPotvrdClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmdPotvrd.Click
         If Kontrola() Then
             Cursor.Current = Cursors.WaitCursor
-            Dim platost As Boolean
+            Dim bChyba As Boolean
             Dim IDkor As Integer
             Try
                 Dim str_error As String = ""
@@ -505,12 +505,12 @@ Public Class frmKorekciePriplSpolDetail
             Catch cxc As CDSException
                 cxc.InfoText = "IDKor: " & IDkor
                 CGlobalFrm.MessageException(cxc)
-                platost = True
+                bChyba = True
             Catch ex As Exception
                 CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-frmKorekciePriplSpolDetail_OnPotvrdClick") With {.InfoText = "IDKor: " & IDkor})
-                platost = True
+                bChyba = True
             End Try
-            If platost Then
+            If bChyba Then
                 Cursor.Current = Cursors.Default
                 Exit Sub
             End If
