@@ -243,12 +243,12 @@ Public Class frmAbout
         ' Any failure to start a mail client, for example when no mailto handler is registered, is
         ' swallowed and nothing is shown.
         Try
-            SendMailPelnenia()
+            SendMail()
         Catch exp As Exception
             Exit Sub
         End Try
     End Sub
-    Sub SendMailPelnenia()
+    Sub SendMail()
         System.Diagnostics.Process.Start("mailto:dochadzka@vendor.example")
     End Sub
 

@@ -243,7 +243,7 @@ Partial Public Class frmDoby
 
     End Sub
 
-#Region "ControlEventgmdX"
+#Region "ControlEvents"
     Private Sub mnuObnovit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles mnuObnovit.Click
         OnObnovitNetBrowseDetail()
     End Sub

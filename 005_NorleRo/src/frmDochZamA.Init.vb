@@ -130,7 +130,7 @@ Partial Public Class frmDochZamA
 
 #End Region
 
-#Region "Alokacia muzavOp 261"
+#Region "Alokacia Op objektov"
 
       ' Dochadzka uzavierok
       mDochZamA = New CalriTro.DochZamOAOp("dsDochZamA")

@@ -383,7 +383,7 @@ Partial Public Class frmDochZamA
         UzavOC.UzavMeno = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez
 
         ' Any saved edit puts the closing back to state "1", even one that was confirmed ("2") or
-        ' exported ("5"). PovrdenieUzav confirms only state "1", so an edited closing has to be
+        ' exported ("5"). PotvrdenieUzav confirms only state "1", so an edited closing has to be
         ' confirmed again.
         UzavOC.PriznOpravaUzav = "1"
 
@@ -455,7 +455,7 @@ Partial Public Class frmDochZamA
             If Fform.Vsetkych Then
 
                 For Each zam As Zamestnanec In ZoznamZam
-                    PovrdenieUzav(zam, uRok, uMesiac, Protokol)
+                    PotvrdenieUzav(zam, uRok, uMesiac, Protokol)
                 Next
 
                 Dim Fform1 As New frmDochZamAProt
@@ -468,7 +468,7 @@ Partial Public Class frmDochZamA
                 Fform1.ShowDialog(Me)
 
             Else
-                PovrdenieUzav(AktualnyZam, uRok, uMesiac, Protokol)
+                PotvrdenieUzav(AktualnyZam, uRok, uMesiac, Protokol)
             End If
         End If
 
@@ -481,7 +481,7 @@ Partial Public Class frmDochZamA
         ZobrazUzavierkuZam()
     End Sub
 
-    Private Function PovrdenieUzav(ByVal zam As Zamestnanec, ByVal uRok As Integer, ByVal uMesiac As Integer, _
+    Private Function PotvrdenieUzav(ByVal zam As Zamestnanec, ByVal uRok As Integer, ByVal uMesiac As Integer, _
                                    ByRef Protokol As String) As Boolean
 
         Dim DochZamAKOp As New UzavOp(False)

@@ -384,13 +384,13 @@ Public Class frmDochZamIP2
             If s = "" Then
                 Return ""
             End If
-            Dim Pripona As String = ""
+            Dim textPostfix As String = ""
             ' A leading "*" is moved to the end as " K" after the formatted time.
             If Mid(s, 1, 1) = "*" Then
-                Pripona = " K"
+                textPostfix = " K"
                 s = Mid$(s, 2)
             End If
-            s = CalriTro.HMTime.HMTimeToString(CalriTro.HMTime.StringToHMTime(s)) & Pripona
+            s = CalriTro.HMTime.HMTimeToString(CalriTro.HMTime.StringToHMTime(s)) & textPostfix
             Return s
         Else
             Return ""

@@ -567,12 +567,12 @@ Public Class frmDochZamIP4
             If mR = "" Then
                 Return ""
             End If
-            Dim mPrikazZanes As String = ""
+            Dim textPostfix As String = ""
             If Mid(mR, 1, 1) = "*" Then
-                mPrikazZanes = " K"
+                textPostfix = " K"
                 mR = Mid(mR, 2)
             End If
-            mR = HMTime.HMTimeToString(HMTime.StringToHMTime(mR)) & mPrikazZanes
+            mR = HMTime.HMTimeToString(HMTime.StringToHMTime(mR)) & textPostfix
             Return mR
         Else
             Return ("")
