@@ -128,10 +128,10 @@ Public Class CPrintDZ1a
         ' checks the same two settings before reading it, so the two places must stay in step.
         If GlobalLib.Nastavenia.NastaveniaTLZ1.T1IntPovPrest = "1" Then
             If GlobalLib.Nastavenia.PrerusPREST <> "" Then
-                Dim frmEdit As New CalriTro.DobaOp
-                frmEdit.Init(GlobalLib.DBConnection, False, "", "", False)
-                frmEdit.LoadData()
-                Me.memTPracDoby = frmEdit.cisDataTable
+                Dim opDoba As New CalriTro.DobaOp
+                opDoba.Init(GlobalLib.DBConnection, False, "", "", False)
+                opDoba.LoadData()
+                Me.memTPracDoby = opDoba.cisDataTable
             End If
         End If
 

@@ -484,19 +484,19 @@ Partial Public Class frmDochZamA
     Private Function PotvrdenieUzav(ByVal zam As Zamestnanec, ByVal uRok As Integer, ByVal uMesiac As Integer, _
                                    ByRef Protokol As String) As Boolean
 
-        Dim DochZamAKOp As New UzavOp(False)
-        DochZamAKOp.Init(Main.GlobalLib.DBConnection, False, "", "", False)
-        DochZamAKOp.WhereString = "OsCislo='" & Replace(zam.OsCislo, "'", "''") & "' AND RokUzav=" & uRok _
+        Dim opUzav As New UzavOp(False)
+        opUzav.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+        opUzav.WhereString = "OsCislo='" & Replace(zam.OsCislo, "'", "''") & "' AND RokUzav=" & uRok _
                                     & " AND MesiacUzav=" & uMesiac
-        DochZamAKOp.LoadData()
+        opUzav.LoadData()
 
         Dim uzavZam As Uzav
 
         ' Only a single existing closing in state "1" can be confirmed. A missing closing, a
         ' duplicate or any other state is skipped without a message.
-        If DochZamAKOp.cisDataTable.Rows.Count = 1 Then
+        If opUzav.cisDataTable.Rows.Count = 1 Then
             uzavZam = New Uzav
-            If Not FrmCreateCisObj(DochZamAKOp.cisDataTable.Rows(0), uzavZam, DochZamAKOp) OrElse uzavZam.PriznOpravaUzav <> "1" Then
+            If Not FrmCreateCisObj(opUzav.cisDataTable.Rows(0), uzavZam, opUzav) OrElse uzavZam.PriznOpravaUzav <> "1" Then
                 Return False
             End If
         Else
@@ -512,7 +512,7 @@ Partial Public Class frmDochZamA
                 uzavZam.DatumKontr1Uzav = Date.Today
                 uzavZam.OsCisloKontr1Uzav = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
                 uzavZam.MenoKontr1Uzav = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.MenoPriez
-                DochZamAKOp.UpdateRecordPriznak2ORM(uzavZam)
+                opUzav.UpdateRecordPriznak2ORM(uzavZam)
 
                 If Not FrmTransCommit() Then
                     FrmTransRollBack()

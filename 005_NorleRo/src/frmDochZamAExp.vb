@@ -892,7 +892,7 @@ Public Class frmDochZamAExp
                         Dim MesNadcPrenos As String = ""
                         Dim MesTel As String = ""
 
-                        Dim UPrerud As UzavPrerOp
+                        Dim opUzavPrer As UzavPrerOp
                         Dim DennyObj As DochZamOAx
 
                         ' MesNadc collects worked time (Odprac, OdpracUzav), MesNadcPrenos
@@ -918,10 +918,10 @@ Public Class frmDochZamAExp
                             Call UzavObj.LoadData()
                             dt2 = UzavObj.cisDataTable
 
-                            UPrerud = New UzavPrerOp
-                            Call UPrerud.Init(GlobalLib.DBConnection, False, WhereS1 & " AND OsCislo='" & ZamObj.OsCislo & "' AND KodPrerus='" & GlobalLib.Nastavenia.PrerusTELEP & "'", "", False)
-                            Call UPrerud.LoadData()
-                            dt3 = UPrerud.cisDataTable
+                            opUzavPrer = New UzavPrerOp
+                            Call opUzavPrer.Init(GlobalLib.DBConnection, False, WhereS1 & " AND OsCislo='" & ZamObj.OsCislo & "' AND KodPrerus='" & GlobalLib.Nastavenia.PrerusTELEP & "'", "", False)
+                            Call opUzavPrer.LoadData()
+                            dt3 = opUzavPrer.cisDataTable
 
                             For Each din In dt2.Rows
                                 MesNadc = HMTime.TimeAdd(MesNadc, HMTime.ConvertCasUzavNormCas(din("OdpracUzav") & ""))
@@ -1025,10 +1025,10 @@ Public Class frmDochZamAExp
                                 Call UzavObj.LoadData()
                                 dt2 = UzavObj.cisDataTable
 
-                                UPrerud = New UzavPrerOp
-                                Call UPrerud.Init(GlobalLib.DBConnection, False, WhereS1 & " AND OsCislo='" & ZamObj.OsCislo & "' AND KodPrerus='" & GlobalLib.Nastavenia.PrerusTELEP & "'", "", False)
-                                Call UPrerud.LoadData()
-                                dt3 = UPrerud.cisDataTable
+                                opUzavPrer = New UzavPrerOp
+                                Call opUzavPrer.Init(GlobalLib.DBConnection, False, WhereS1 & " AND OsCislo='" & ZamObj.OsCislo & "' AND KodPrerus='" & GlobalLib.Nastavenia.PrerusTELEP & "'", "", False)
+                                Call opUzavPrer.LoadData()
+                                dt3 = opUzavPrer.cisDataTable
 
                                 For Each din In dt2.Rows
                                     MesNadc = HMTime.TimeAdd(MesNadc, HMTime.ConvertCasUzavNormCas(din("OdpracUzav") & ""))
@@ -1178,16 +1178,16 @@ Public Class frmDochZamAExp
                             "WHERE " & WhereS1 & _
                             " ORDER BY dsZamestnanec.Priezvisko ASC, Meno ASC, dsDochZamA.Datum"
 
-                    Dim newtab As DochZamOAOp
-                    newtab = New DochZamOAOp("DochZamA")
-                    Call newtab.Init(GlobalLib.DBConnection, False, "", "", False)
+                    Dim opDochZamA As DochZamOAOp
+                    opDochZamA = New DochZamOAOp("DochZamA")
+                    Call opDochZamA.Init(GlobalLib.DBConnection, False, "", "", False)
 
-                    Call newtab.LoadData(SQLStr)
+                    Call opDochZamA.LoadData(SQLStr)
                     ' The loaded table replaces the caller's table, so the export gets exactly the
                     ' columns of the SELECT, including OsCislo2 only when DB_Zam2 is set.
-                    TableUdaje = newtab.cisDataTable
+                    TableUdaje = opDochZamA.cisDataTable
 
-                    For Each din In newtab.cisDataTable.Rows
+                    For Each din In opDochZamA.cisDataTable.Rows
                         ' Popis is selected as an empty literal so that the column exists in the
                         ' loaded table. The error text for each Chyba code is filled in here.
                         din("Popis") = GlobalLib.VratDochPopisChyby(din("Chyba") & "")

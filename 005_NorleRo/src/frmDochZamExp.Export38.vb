@@ -100,9 +100,9 @@ Partial Public Class frmDochZamExp
         '=== Inicializacia table dennych prehladov, lebo zamestnancov moze byt viac ako jeden a da sa na
         '=== musi krok priradi vzdy k novemu zametnancovi nanovo inicialiyovat
         TableSprac = New DataTable
-        Dim NewOZam As DochZamOAOp
-        NewOZam = New DochZamOAOp("dsDochZamA")
-        NewOZam.Nastavenia = Main.GlobalLib.Nastavenia
+        Dim opDochZamA As DochZamOAOp
+        opDochZamA = New DochZamOAOp("dsDochZamA")
+        opDochZamA.Nastavenia = Main.GlobalLib.Nastavenia
 
 
         DochZamOAx = New DochZamOAx

@@ -64,15 +64,15 @@ Public Class frmDochZamFilter
         ' repeated in the text is imported again.
         Retazec = GlobalLib.NacitajAppXMLNastavenie(If(mTypPre = eTypPre.StredZak, "OrgZak", "OrgDoch"))
         If Retazec <> "" Then
-            Dim ifor As OrgStruktOp = New OrgStruktOp
+            Dim cisOrg As OrgStruktOp = New OrgStruktOp
             Dim i As Integer
-            ifor.Init(GlobalLib.DBConnection, False)
-            ifor.TableName = "dsOrgStrukt"
-            ifor.LoadData()
+            cisOrg.Init(GlobalLib.DBConnection, False)
+            cisOrg.TableName = "dsOrgStrukt"
+            cisOrg.LoadData()
 
             row1 = Split(Retazec, "|")
             For i = 0 To row1.Length - 1
-                For Each row In ifor.cisDataTable.Rows
+                For Each row In cisOrg.cisDataTable.Rows
                     If row1(i).ToUpper = UCase(row("KodOrg") & "") Then
                         ' ImportRow copies values only into columns of the same name, so just
                         ' KodOrg and NazovOrg are kept from the structure row.
