@@ -1076,9 +1076,9 @@ Public Class frmDochZamAExp
                         ' percent. Worked 160 h, overtime 10 h and telework 60 h give 60/150*100 =
                         ' 40. When nothing is left after overtime, Pomer stays empty. Math.Round
                         ' rounds a .5 to the even value, so 12.5 becomes 12.
-                        Dim ZmenSNad As Integer = HMTime.StringToSek(MesNadc) - HMTime.StringToSek(MesNadcPrenos)
-                        If ZmenSNad > 0 Then
-                            newRow("Pomer") = Math.Round((HMTime.StringToSek(MesTel) / ZmenSNad) * 100)
+                        Dim OdpracBezNadc As Integer = HMTime.StringToSek(MesNadc) - HMTime.StringToSek(MesNadcPrenos)
+                        If OdpracBezNadc > 0 Then
+                            newRow("Pomer") = Math.Round((HMTime.StringToSek(MesTel) / OdpracBezNadc) * 100)
                         End If
 
                         TableUdaje.Rows.Add(newRow)

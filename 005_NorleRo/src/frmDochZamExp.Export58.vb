@@ -221,12 +221,12 @@ Partial Public Class frmDochZamExp
 
 		Dim dateSviatokDo As Date = DateAdd(DateInterval.Month, 2, ObdobieOd)
 		Dim oSviatok As CBaseClass
-		Dim tableSvaiatky As DataTable
+		Dim tableSviatky As DataTable
 		oSviatok = New SviatokOp
 		oSviatok.Init(Main.GlobalLib.DBConnection)
 		oSviatok.LoadData()
 		oSviatok.WhereString = "(month(DatumSv)=" & dateSviatokDo.Month & " AND year(DatumSv)=" & dateSviatokDo.Year
-		tableSvaiatky = oSviatok.cisDataTable
+		tableSviatky = oSviatok.cisDataTable
 
 		'pocet pracovnych dni bez sviatkov o 2 mesiace dopredu
 		Dim iPocetPracDniBezSv As Integer = 0
@@ -238,7 +238,7 @@ Partial Public Class frmDochZamExp
 			Dim oDay As System.DayOfWeek = dateObd.DayOfWeek
 			If oDay >= System.DayOfWeek.Monday AndAlso oDay <= System.DayOfWeek.Friday Then
 				Dim Drw() As Data.DataRow
-				Drw = tableSvaiatky.Select("DatumSv='" & dateObd.ToShortDateString & "'")
+				Drw = tableSviatky.Select("DatumSv='" & dateObd.ToShortDateString & "'")
 				If Drw.Length = 0 Then
 					iPocetPracDniBezSv = iPocetPracDniBezSv + 1
 				End If

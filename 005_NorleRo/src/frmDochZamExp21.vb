@@ -56,7 +56,7 @@ Public Class frmDochZamExp21
         Dim ar1() As String
         Dim ar2() As String
         Dim t2 As String
-        Dim usp As Boolean
+        Dim viacKodov As Boolean
         Dim i, J As Integer
         Dim enabledEdit As Boolean
         Dim nasla As Boolean
@@ -65,7 +65,7 @@ Public Class frmDochZamExp21
         ' box is editable.
         If (Not Edit.EnableEdit) Then enabledEdit = True
         t2 = ""
-        usp = False
+        viacKodov = False
         If Not validate Then
             zaznamDoby = New Doba
             CGlobalFrm.VyberZCiselnika(Me, True, Edit, "CalriTro.DobyOp", "WDSForm.frmDoby", "dsDoba", "", "KodDoba", "", "", "", "", "", "", True, False, False, zaznamDoby, "", False, False, "", "")
@@ -74,10 +74,10 @@ Public Class frmDochZamExp21
                     If text = "" Then
                         text = zaznamDoby.KodDoba 'kod
                     Else
-                        ' Appending to an existing list sets usp so the combined list is
+                        ' Appending to an existing list sets viacKodov so the combined list is
                         ' de-duplicated below.
                         text = text & "," & zaznamDoby.KodDoba 'zoznam
-                        usp = True
+                        viacKodov = True
                     End If
                 End If
             End If
@@ -86,7 +86,7 @@ Public Class frmDochZamExp21
             ' Validation reads the box's current text, not the text argument.
             ar2 = Split(Edit.tbText, ",")
             If ar2.Length > 0 Then
-                If ar2.Length > 1 Then usp = True
+                If ar2.Length > 1 Then viacKodov = True
                 For i = 0 To ar2.Length - 1
                     zaznamDoby = New Doba
                     ' Quotes are doubled so a typed code cannot end the SQL literal.
@@ -110,7 +110,7 @@ Public Class frmDochZamExp21
 
         ' Keeps the first occurrence of each code, trimmed and case-insensitive, in order: "A,
         ' b,B,a" becomes "A,b".
-        If usp Then
+        If viacKodov Then
             ar2 = Split(text, ",")
             If ar2.Length > 0 Then
                 Dim delka As Integer

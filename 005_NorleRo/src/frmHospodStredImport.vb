@@ -52,7 +52,7 @@ Partial Public Class frmHospodStredImport
         Dim mCyRow As DataRow
 
         Dim mNazovy() As String
-        Dim mDjedn As Boolean
+        Dim mNajdeny As Boolean
         Dim aiCol As DataColumn
         Dim mExistuje As Boolean = False
         Dim mTarif As HospodStred = Nothing
@@ -124,14 +124,14 @@ Partial Public Class frmHospodStredImport
         mNazovy(5) = "MZDA"
         i = 0
         Do
-            mDjedn = False
+            mNajdeny = False
             For Each aiCol In vTabulka.Columns
                 ' Column names match regardless of case.
                 If aiCol.ToString.ToUpper = mNazovy(i).ToUpper Then
-                    mDjedn = True
+                    mNajdeny = True
                 End If
             Next
-            If mDjedn = False Then
+            If mNajdeny = False Then
                 CMsgText.MessageWDS("168", mNazovy(i), "", "")
                 lblStav.Text = ""
                 lblStav.Refresh()

@@ -115,24 +115,24 @@ Public Class frmKartaTlac
         ' table.
         colstyles = New Microsoft.VisualBasic.Collection
 
-        Dim csReval As New ControlLib.CDataGridAColumn
-        csReval.MappingName = "MenoPriezVydal"
-        csReval.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Vydal")
-        csReval.Width = 150
-        csReval.NullText = ""
-        colstyles.Add(csReval)
-        csReval = New ControlLib.CDataGridAColumn
-        csReval.MappingName = "Vydana"
-        csReval.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Dátum")
-        csReval.Width = 130
-        csReval.NullText = ""
-        colstyles.Add(csReval)
-        csReval = New ControlLib.CDataGridAColumn
-        csReval.MappingName = "UdajeKarta"
-        csReval.HeaderText = Main.GlobalLib.PrelozTextSlovnik("")
-        csReval.Width = 180
-        csReval.NullText = ""
-        colstyles.Add(csReval)
+        Dim colstyle As New ControlLib.CDataGridAColumn
+        colstyle.MappingName = "MenoPriezVydal"
+        colstyle.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Vydal")
+        colstyle.Width = 150
+        colstyle.NullText = ""
+        colstyles.Add(colstyle)
+        colstyle = New ControlLib.CDataGridAColumn
+        colstyle.MappingName = "Vydana"
+        colstyle.HeaderText = Main.GlobalLib.PrelozTextSlovnik("Dátum")
+        colstyle.Width = 130
+        colstyle.NullText = ""
+        colstyles.Add(colstyle)
+        colstyle = New ControlLib.CDataGridAColumn
+        colstyle.MappingName = "UdajeKarta"
+        colstyle.HeaderText = Main.GlobalLib.PrelozTextSlovnik("")
+        colstyle.Width = 180
+        colstyle.NullText = ""
+        colstyles.Add(colstyle)
 
     End Sub
 

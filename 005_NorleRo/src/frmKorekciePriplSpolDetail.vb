@@ -272,20 +272,20 @@ Public Class frmKorekciePriplSpolDetail
             Dim datum As Date = CelyObjekt.ITEM("VstupDat")
             Dim sviatok As String = CelyObjekt.ITEM("Sviatok") & ""
             Dim sobota_nedela As Boolean
-            Dim je_svaitok As Boolean
+            Dim je_sviatok As Boolean
             sobota_nedela = False
-            je_svaitok = False
+            je_sviatok = False
             If datum.DayOfWeek = DayOfWeek.Saturday Or datum.DayOfWeek = DayOfWeek.Sunday Then
                 sobota_nedela = True
             End If
             If sviatok = "1" Then
-                je_svaitok = True
+                je_sviatok = True
             End If
-            If sobota_nedela And Not je_svaitok Then
+            If sobota_nedela And Not je_sviatok Then
                 brushB = Main.GlobalLib.gBrushSN
-            ElseIf sobota_nedela And je_svaitok Then
+            ElseIf sobota_nedela And je_sviatok Then
                 brushB = Main.GlobalLib.gBrushSNSvi(bounds)
-            ElseIf Not sobota_nedela And je_svaitok Then
+            ElseIf Not sobota_nedela And je_sviatok Then
                 brushB = Main.GlobalLib.gBrushSvi
             End If
         End If
