@@ -43,8 +43,8 @@ Partial Public Class frmDochZamExp
         TableUdaje.Columns.Add("NahrSv", GetType(Decimal))
 
         ' One column per absence type chosen in the dialog. Its order follows tablePrer.
-        For Each riaduc As DataRow In tablePrer.Rows
-            TableUdaje.Columns.Add("PRER_" & riaduc("KodPrerus"), GetType(Decimal))
+        For Each rowPrer As DataRow In tablePrer.Rows
+            TableUdaje.Columns.Add("PRER_" & rowPrer("KodPrerus"), GetType(Decimal))
         Next
 
         TableUdaje.Columns.Add("Premie", GetType(Decimal))
@@ -201,30 +201,30 @@ Partial Public Class frmDochZamExp
                             ' qualifies either, the absence stays on its own day.
                             If Not ukoncenePresuvanie Then
                                 If i < dni_obdobia Then
-                                    For dniBudbuceDoNemoc As Integer = i + 1 To dni_obdobia
-                                        Dim datumBudbuceDoNemoc As Date = DateAdd(DateInterval.Day, dniBudbuceDoNemoc, ObdobieOd)
-                                        Dim nazov_stlpcaBudbuce As String = "DEN" & DateAndTime.Day(datumBudbuceDoNemoc) &
-                                            "_" & Month(datumBudbuceDoNemoc)
+                                    For dniBuduceDoNemoc As Integer = i + 1 To dni_obdobia
+                                        Dim datumBuduceDoNemoc As Date = DateAdd(DateInterval.Day, dniBuduceDoNemoc, ObdobieOd)
+                                        Dim nazov_stlpcaBuduce As String = "DEN" & DateAndTime.Day(datumBuduceDoNemoc) &
+                                            "_" & Month(datumBuduceDoNemoc)
 
                                         podmienka = "OsCislo='" & Replace(riadok("OsCislo") & "", "'", "''") & "' AND " &
-                                        "Datum='" & datumBudbuceDoNemoc & "'"
-                                        Dim cd_denneVyrPredchadzajuce() As DataRow
+                                        "Datum='" & datumBuduceDoNemoc & "'"
+                                        Dim cd_denneVyrBuduce() As DataRow
 
-                                        cd_denneVyrPredchadzajuce = mTableDennyPrehlad.Select(podmienka)
-                                        Dim prechadzajucaVypracovane As Decimal = HMTime.StringToDesCislo(cd_denneVyrPredchadzajuce(0)("Fond") & "", desatinne_miesta)
+                                        cd_denneVyrBuduce = mTableDennyPrehlad.Select(podmienka)
+                                        Dim buducaVypracovane As Decimal = HMTime.StringToDesCislo(cd_denneVyrBuduce(0)("Fond") & "", desatinne_miesta)
 
                                         ' The target must be a plain workday, still empty, with no
                                         ' full-day absence of its own. When the loop reaches it,
                                         ' the filled cell keeps it from getting "/".
-                                        If prechadzajucaVypracovane > 0 And cd_denneVyrPredchadzajuce(0)("Sviatok") & "" = "0" AndAlso
-                      riadok_export(nazov_stlpcaBudbuce) & "" = "" Then
+                                        If buducaVypracovane > 0 And cd_denneVyrBuduce(0)("Sviatok") & "" = "0" AndAlso
+                      riadok_export(nazov_stlpcaBuduce) & "" = "" Then
                                             podmienka = "OsCislo='" & Replace(riadok("OsCislo") & "", "'", "''") & "' AND " &
-                               "Datum='" & datumBudbuceDoNemoc & "' AND " &
+                               "Datum='" & datumBuduceDoNemoc & "' AND " &
                                "Trvanie=1"
-                                            Dim vyrBudb() As DataRow
-                                            vyrBudb = mTableZoznamCD.Select(podmienka)
-                                            If vyrBudb.Length = 0 Then
-                                                riadok_export(nazov_stlpcaBudbuce) = vyr(0)("Prerusenie")
+                                            Dim vyrBuduce() As DataRow
+                                            vyrBuduce = mTableZoznamCD.Select(podmienka)
+                                            If vyrBuduce.Length = 0 Then
+                                                riadok_export(nazov_stlpcaBuduce) = vyr(0)("Prerusenie")
                                                 ' The absence mark overwrote the "Sv" set above, so
                                                 ' it is restored when the absence moves away.
                                                 If NemocnicaZam Then

@@ -17,10 +17,10 @@ Partial Public Class frmDochZamExp
     Private Function Export_74(ByVal sOsCislo As String, ByRef TableUdaje As DataTable, ByRef TableAdresData As DataTable, ByRef PriezMeno As String) As Boolean
         Dim udaje As Boolean
         CreateDennyPrehladShowTable74(mTableDennyPrehlad, TableUdaje, mDochZam.mIndexColPrerusDennyPrehlad)
-        For Each drNC_RPC As DataRow In mTableSumarDoch.Rows
+        For Each rowSumarDoch As DataRow In mTableSumarDoch.Rows
             If sOsCislo = "" Then
                 udaje = True
-            ElseIf sOsCislo = drNC_RPC("OsCislo") Then
+            ElseIf sOsCislo = rowSumarDoch("OsCislo") Then
                 udaje = True
             Else
                 udaje = False
@@ -28,12 +28,12 @@ Partial Public Class frmDochZamExp
             If udaje Then
                 ' With several matching employees, PriezMeno ends up as the last one's name, and
                 ' header rows are added for each of them.
-                PriezMeno = drNC_RPC("PriezMeno")
+                PriezMeno = rowSumarDoch("PriezMeno")
                 Dim dr As DataRow = TableAdresData.NewRow
                 ' Row 1 of the column given by VratRange(2) receives the name, and row 3 receives
                 ' the period as "dd.MM.yyyy - dd.MM.yyyy".
                 dr("Range") = CGlobalFrm.VratRange(2) + "1"
-                dr("Hodnota") = drNC_RPC("PriezMeno")
+                dr("Hodnota") = rowSumarDoch("PriezMeno")
                 TableAdresData.Rows.Add(dr)
                 dr = TableAdresData.NewRow
                 dr("Range") = CGlobalFrm.VratRange(2) + "3"
@@ -41,7 +41,7 @@ Partial Public Class frmDochZamExp
                 TableAdresData.Rows.Add(dr)
                 Dim dn As DataRow()
 
-                dn = mTableDennyPrehlad.Select("OsCislo='" & Replace(drNC_RPC("OsCislo") & "", "'", "''") & "'")
+                dn = mTableDennyPrehlad.Select("OsCislo='" & Replace(rowSumarDoch("OsCislo") & "", "'", "''") & "'")
                 CopyDennyPrehladToShowTable74(dn, TableUdaje, mDochZam.KodStlpcaOdprac, mDochZam.mIndexColPrerusDennyPrehlad)
             End If
         Next
@@ -148,10 +148,10 @@ Partial Public Class frmDochZamExp
         TableSheets.Columns.Add("ZOBRAZENAHODNOTA", GetType(String))
 
         CreateDennyPrehladShowTable54(mTableDennyPrehlad, TableUdaje, mDochZam.mIndexColPrerusDennyPrehlad)
-        For Each drNC_RPC As DataRow In mTableSumarDoch.Rows
+        For Each rowSumarDoch As DataRow In mTableSumarDoch.Rows
             If sOsCislo = "" Then
                 udaje = True
-            ElseIf sOsCislo = drNC_RPC("OsCislo") Then
+            ElseIf sOsCislo = rowSumarDoch("OsCislo") Then
                 udaje = True
             Else
                 udaje = False
@@ -159,13 +159,13 @@ Partial Public Class frmDochZamExp
             If udaje Then
                 Dim dr As DataRow = TableSheets.NewRow
                 dr("KLUC") = "OsCislo"
-                dr("KLUCHODNOTA") = drNC_RPC("OsCislo")
-                dr("ZOBRAZENAHODNOTA") = drNC_RPC("PriezMeno")
+                dr("KLUCHODNOTA") = rowSumarDoch("OsCislo")
+                dr("ZOBRAZENAHODNOTA") = rowSumarDoch("PriezMeno")
                 TableSheets.Rows.Add(dr)
 
                 Dim dn As DataRow()
 
-                dn = mTableDennyPrehlad.Select("OsCislo='" & Replace(drNC_RPC("OsCislo") & "", "'", "''") & "'")
+                dn = mTableDennyPrehlad.Select("OsCislo='" & Replace(rowSumarDoch("OsCislo") & "", "'", "''") & "'")
                 CopyDennyPrehladToShowTable54(dn, TableUdaje, mDochZam.KodStlpcaOdprac, mDochZam.mIndexColPrerusDennyPrehlad)
             End If
         Next
