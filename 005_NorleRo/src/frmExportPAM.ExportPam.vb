@@ -35,7 +35,7 @@ Partial Public Class frmExportPAM
         Dim i As Integer
         Dim tPrerusenieNeexportPAMOp As PrerusenieNeexportPAMOp
         Dim tPAMNahradKodOp As PAMNahradKodOp
-        Dim myID, myID2, Prvoradost, podpis, myIDIdent, myIDBarCode As String
+        Dim myID, myKodOrg, myKodSkup, myPriezMeno, myKodPAM, myHodnota As String
         Dim ri As Integer
         Dim tRows(), tRows2() As DataRow
         Dim tDenna As Boolean
@@ -481,22 +481,22 @@ Partial Public Class frmExportPAM
             ' Name, organisation code and group are read only when exactly one employee row
             ' matches. Otherwise they are blank.
             If tRows2.Length = 1 Then
-                podpis = CStr(tRows2(0)("PriezMeno"))
-                myID2 = CStr(tRows2(0)("KodOrg") & "")
-                Prvoradost = CStr(tRows2(0)("KodSkup") & "")
+                myPriezMeno = CStr(tRows2(0)("PriezMeno"))
+                myKodOrg = CStr(tRows2(0)("KodOrg") & "")
+                myKodSkup = CStr(tRows2(0)("KodSkup") & "")
             Else
-                podpis = ""
-                myID2 = ""
-                Prvoradost = ""
+                myPriezMeno = ""
+                myKodOrg = ""
+                myKodSkup = ""
             End If
 
             CEP.PridajKontrVypis("-----------------------------------------------------------------------")
-            CEP.PridajKontrVypis(CEP.FormatujKVzam(myID, podpis))
+            CEP.PridajKontrVypis(CEP.FormatujKVzam(myID, myPriezMeno))
 
             If GlobalLib.Nastavenia.NastaveniaPAM.PAMNeexpSkup <> "" Then
                 ' PAMNeexpSkup is a comma-separated list of group codes. An employee whose KodSkup
                 ' is in it gets only a control-listing line, no export lines and no closing mark.
-                If CGlobalLibrary.JeVPoli(Prvoradost, GlobalLib.Nastavenia.NastaveniaPAM.PAMNeexpSkup, ",", -1) Then
+                If CGlobalLibrary.JeVPoli(myKodSkup, GlobalLib.Nastavenia.NastaveniaPAM.PAMNeexpSkup, ",", -1) Then
                     myXmlValidZam = False
                 End If
             End If
@@ -509,11 +509,11 @@ Partial Public Class frmExportPAM
                         daRow = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "'")
                         For Each drPrerus In daRow
 
-                            myIDIdent = CStr(drPrerus("KodPAM") & "")
-                            myIDBarCode = CStr(drPrerus("Sumar") & "")
+                            myKodPAM = CStr(drPrerus("KodPAM") & "")
+                            myHodnota = CStr(drPrerus("Sumar") & "")
 
-                            novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                           tTableNeexport, tTableNahradKod, drPrerus("DatumOd"), drPrerus("DatumDo"), podpis, True, 0D, "", "", "")
+                            novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                           tTableNeexport, tTableNahradKod, drPrerus("DatumOd"), drPrerus("DatumDo"), myPriezMeno, True, 0D, "", "", "")
 
                             If novaVeta <> "" Then
                                 CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -526,11 +526,11 @@ Partial Public Class frmExportPAM
                         daRow = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "'")
                         For Each drPrerus In daRow
 
-                            myIDIdent = CStr(drPrerus("KodPAM") & "")
-                            myIDBarCode = CStr(drPrerus("Sumar") & "")
+                            myKodPAM = CStr(drPrerus("KodPAM") & "")
+                            myHodnota = CStr(drPrerus("Sumar") & "")
 
-                            novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                           tTableNeexport, tTableNahradKod, drPrerus("DatumOd"), drPrerus("DatumDo"), podpis, True, 0D, "", "", "")
+                            novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                           tTableNeexport, tTableNahradKod, drPrerus("DatumOd"), drPrerus("DatumDo"), myPriezMeno, True, 0D, "", "", "")
 
                             If novaVeta <> "" Then
                                 CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -540,30 +540,30 @@ Partial Public Class frmExportPAM
                         ' The worked-time code is the employee's MzdForma, or mKodPamOdpracDefault
                         ' when that is empty. With no matching employee row the signature is also
                         ' cleared.
-                        myIDIdent = ""
+                        myKodPAM = ""
                         If tRows2.Length = 1 Then
                             If tRows2(0)("MzdForma") & "" <> "" Then
-                                myIDIdent = CStr(tRows2(0)("MzdForma"))
+                                myKodPAM = CStr(tRows2(0)("MzdForma"))
                             Else
-                                myIDIdent = mKodPamOdpracDefault
+                                myKodPAM = mKodPamOdpracDefault
                             End If
                         Else
-                            myIDIdent = mKodPamOdpracDefault
-                            podpis = ""
+                            myKodPAM = mKodPamOdpracDefault
+                            myPriezMeno = ""
                         End If
 
-                        If myIDIdent <> "" Then
+                        If myKodPAM <> "" Then
                             ' A period-type code gets one line per interval of the worked-time
                             ' interruption. Any other code gets a single monthly total from
                             ' PAMOdpracovane, sent without dates.
-                            If CPaM.JeKodPAMObdobie(myIDIdent, GlobalLib.Nastavenia) Then
+                            If CPaM.JeKodPAMObdobie(myKodPAM, GlobalLib.Nastavenia) Then
                                 tRows = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPrerus='" & mKodPrerusOdprac & "'")
                                 If tRows.Length > 0 Then
                                     For ri = 0 To tRows.Length - 1
-                                        myIDBarCode = CStr(tRows(ri)("Sumar") & "")
+                                        myHodnota = CStr(tRows(ri)("Sumar") & "")
 
-                                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                                       tTableNeexport, tTableNahradKod, tRows(ri)("DatumOd"), tRows(ri)("DatumDo"), podpis, False, 0D, "", "", "")
+                                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                                       tTableNeexport, tTableNahradKod, tRows(ri)("DatumOd"), tRows(ri)("DatumDo"), myPriezMeno, False, 0D, "", "", "")
 
                                         If novaVeta <> "" Then
                                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -571,10 +571,10 @@ Partial Public Class frmExportPAM
                                     Next
                                 End If
                             Else
-                                myIDBarCode = CStr(dr("PAMOdpracovane") & "")
+                                myHodnota = CStr(dr("PAMOdpracovane") & "")
 
-                                novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                               tTableNeexport, tTableNahradKod, Nothing, Nothing, podpis, False, 0D, "", "", "")
+                                novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                               tTableNeexport, tTableNahradKod, Nothing, Nothing, myPriezMeno, False, 0D, "", "", "")
 
                                 If novaVeta <> "" Then
                                     CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -587,38 +587,38 @@ Partial Public Class frmExportPAM
                     Case CPaM.TypPAM.Somi
                         daRow = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "'")
                         For Each drPrerus In daRow
-                            myIDIdent = CStr(drPrerus("KodPAM") & "")
-                            myIDBarCode = CStr(drPrerus("Sumar") & "")
+                            myKodPAM = CStr(drPrerus("KodPAM") & "")
+                            myHodnota = CStr(drPrerus("Sumar") & "")
 
-                            novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                           tTableNeexport, tTableNahradKod, drPrerus("DatumOd"), drPrerus("DatumDo"), podpis, True, 0D, "", "", "")
+                            novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                           tTableNeexport, tTableNahradKod, drPrerus("DatumOd"), drPrerus("DatumDo"), myPriezMeno, True, 0D, "", "", "")
 
                             If novaVeta <> "" Then
                                 CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
                             End If
                         Next
 
-                        myIDIdent = ""
+                        myKodPAM = ""
                         If tRows2.Length = 1 Then
                             If tRows2(0)("MzdForma") & "" <> "" Then
-                                myIDIdent = CStr(tRows2(0)("MzdForma"))
+                                myKodPAM = CStr(tRows2(0)("MzdForma"))
                             Else
-                                myIDIdent = mKodPamOdpracDefault
+                                myKodPAM = mKodPamOdpracDefault
                             End If
                         Else
-                            myIDIdent = mKodPamOdpracDefault
-                            podpis = ""
+                            myKodPAM = mKodPamOdpracDefault
+                            myPriezMeno = ""
                         End If
 
-                        If myIDIdent <> "" Then
-                            If CPaM.JeKodPAMObdobie(myIDIdent, GlobalLib.Nastavenia) Then
+                        If myKodPAM <> "" Then
+                            If CPaM.JeKodPAMObdobie(myKodPAM, GlobalLib.Nastavenia) Then
                                 tRows = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPrerus='" & mKodPrerusOdprac & "'")
                                 If tRows.Length > 0 Then
                                     For ri = 0 To tRows.Length - 1
-                                        myIDBarCode = CStr(tRows(ri)("Sumar") & "")
+                                        myHodnota = CStr(tRows(ri)("Sumar") & "")
 
-                                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                                       tTableNeexport, tTableNahradKod, tRows(ri)("DatumOd"), tRows(ri)("DatumDo"), podpis, False, 0D, "", "", "")
+                                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                                       tTableNeexport, tTableNahradKod, tRows(ri)("DatumOd"), tRows(ri)("DatumDo"), myPriezMeno, False, 0D, "", "", "")
 
                                         If novaVeta <> "" Then
                                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -626,10 +626,10 @@ Partial Public Class frmExportPAM
                                     Next
                                 End If
                             Else
-                                myIDBarCode = CStr(dr("PAMOdpracovane") & "")
+                                myHodnota = CStr(dr("PAMOdpracovane") & "")
 
-                                novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                               tTableNeexport, tTableNahradKod, Nothing, Nothing, podpis, False, CDec(dr("PAMOdpracovaneDni")), "", "", "")
+                                novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                               tTableNeexport, tTableNahradKod, Nothing, Nothing, myPriezMeno, False, CDec(dr("PAMOdpracovaneDni")), "", "", "")
 
                                 If novaVeta <> "" Then
                                     CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -640,27 +640,27 @@ Partial Public Class frmExportPAM
                     ' All other formats write only the worked-time line here. Their interruptions
                     ' are handled after the summary items.
                     Case Else
-                        myIDIdent = ""
+                        myKodPAM = ""
                         If tRows2.Length = 1 Then
                             If tRows2(0)("MzdForma") & "" <> "" Then
-                                myIDIdent = CStr(tRows2(0)("MzdForma"))
+                                myKodPAM = CStr(tRows2(0)("MzdForma"))
                             Else
-                                myIDIdent = mKodPamOdpracDefault
+                                myKodPAM = mKodPamOdpracDefault
                             End If
                         Else
-                            myIDIdent = mKodPamOdpracDefault
-                            podpis = ""
+                            myKodPAM = mKodPamOdpracDefault
+                            myPriezMeno = ""
                         End If
 
-                        If myIDIdent <> "" Then
-                            If CPaM.JeKodPAMObdobie(myIDIdent, GlobalLib.Nastavenia) Then
+                        If myKodPAM <> "" Then
+                            If CPaM.JeKodPAMObdobie(myKodPAM, GlobalLib.Nastavenia) Then
                                 tRows = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPrerus='" & mKodPrerusOdprac & "'")
                                 If tRows.Length > 0 Then
                                     For ri = 0 To tRows.Length - 1
-                                        myIDBarCode = CStr(tRows(ri)("Sumar") & "")
+                                        myHodnota = CStr(tRows(ri)("Sumar") & "")
 
-                                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                                       tTableNeexport, tTableNahradKod, tRows(ri)("DatumOd"), tRows(ri)("DatumDo"), podpis, False, 0D, "", "", "")
+                                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                                       tTableNeexport, tTableNahradKod, tRows(ri)("DatumOd"), tRows(ri)("DatumDo"), myPriezMeno, False, 0D, "", "", "")
 
                                         If novaVeta <> "" Then
                                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -668,10 +668,10 @@ Partial Public Class frmExportPAM
                                     Next
                                 End If
                             Else
-                                myIDBarCode = CStr(dr("PAMOdpracovane") & "")
+                                myHodnota = CStr(dr("PAMOdpracovane") & "")
 
-                                novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                               tTableNeexport, tTableNahradKod, Nothing, Nothing, podpis, False, 0D, "", "", "")
+                                novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                               tTableNeexport, tTableNahradKod, Nothing, Nothing, myPriezMeno, False, 0D, "", "", "")
 
                                 If novaVeta <> "" Then
                                     CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -709,17 +709,17 @@ Partial Public Class frmExportPAM
                 ' value comes from the same-named column of the summary row, and the code is
                 ' prefixed with tMedzera.
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMFond <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMFond
-                    myIDBarCode = CStr(dr("PAMFond") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMFond
+                    myHodnota = CStr(dr("PAMFond") & "")
 
                     Select Case Index
                         ' Only G_SOMI sends the fund day count alongside the hours.
                         Case CPaM.TypPAM.Somi
-                            novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                           tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, CDec(dr("PAMFondDni")), "", "", "")
+                            novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                           tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, CDec(dr("PAMFondDni")), "", "", "")
                         Case Else
-                            novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                           tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                            novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                           tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
                     End Select
 
                     If novaVeta <> "" Then
@@ -728,11 +728,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMPpPripl <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMPpPripl
-                    myIDBarCode = CStr(dr("PAMPopolPrip") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMPpPripl
+                    myHodnota = CStr(dr("PAMPopolPrip") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -740,11 +740,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMNoPripl <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNoPripl
-                    myIDBarCode = CStr(dr("PAMNocnyPrip") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNoPripl
+                    myHodnota = CStr(dr("PAMNocnyPrip") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -752,20 +752,20 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPreplPracDni <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPreplPracDni
-                    myIDBarCode = CStr(dr("PAMNadcPreplPracDni") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPreplPracDni
+                    myHodnota = CStr(dr("PAMNadcPreplPracDni") & "")
 
                     ' When PAM01PlusPrer is set, the duration of that interruption is added to
                     ' this overtime value, but only when exactly one summary row matches.
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAM01PlusPrer <> "" Then
                         daRow = TableSumPrer.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPrerus='" & GlobalLib.Nastavenia.NastaveniaPAM.PAM01PlusPrer & "'")
                         If daRow.Length = 1 Then
-                            myIDBarCode = HMTime.TimeAdd(myIDBarCode, daRow(0)("Trvanie") & "")
+                            myHodnota = HMTime.TimeAdd(myHodnota, daRow(0)("Trvanie") & "")
                         End If
                     End If
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -773,20 +773,20 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPreplPrPok <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPreplPrPok
-                    myIDBarCode = CStr(dr("PAMNadcPreplPrPok") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPreplPrPok
+                    myHodnota = CStr(dr("PAMNadcPreplPrPok") & "")
 
                     ' PAM02PlusPrer adds its interruption's duration in the same way, also only on
                     ' exactly one match.
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAM02PlusPrer <> "" Then
                         daRow = TableSumPrer.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPrerus='" & GlobalLib.Nastavenia.NastaveniaPAM.PAM02PlusPrer & "'")
                         If daRow.Length = 1 Then
-                            myIDBarCode = HMTime.TimeAdd(myIDBarCode, daRow(0)("Trvanie") & "")
+                            myHodnota = HMTime.TimeAdd(myHodnota, daRow(0)("Trvanie") & "")
                         End If
                     End If
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -794,11 +794,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMMzPp <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMMzPp
-                    myIDBarCode = CStr(dr("PAMMzPp") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMMzPp
+                    myHodnota = CStr(dr("PAMMzPp") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -806,11 +806,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMMzSo <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMMzSo
-                    myIDBarCode = CStr(dr("PAMMzSo") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMMzSo
+                    myHodnota = CStr(dr("PAMMzSo") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -818,11 +818,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMMzNe <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMMzNe
-                    myIDBarCode = CStr(dr("PAMMzNe") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMMzNe
+                    myHodnota = CStr(dr("PAMMzNe") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -830,11 +830,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMMzSv <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMMzSv
-                    myIDBarCode = CStr(dr("PAMMzSv") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMMzSv
+                    myHodnota = CStr(dr("PAMMzSv") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -845,11 +845,11 @@ Partial Public Class frmExportPAM
                 ' "1" writes them for every employee regardless of type.
                 If (tRows2.Length = 1 AndAlso tRows2(0)("TypNadcas") = "0") Or GlobalLib.Nastavenia.NastaveniaPAM.PAMVsetkyPolNadc = "1" Then
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcCel <> "" Then
-                        myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcCel
-                        myIDBarCode = CStr(dr("PAMNadcasUzav") & "")
+                        myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcCel
+                        myHodnota = CStr(dr("PAMNadcasUzav") & "")
 
-                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                       tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                       tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                         If novaVeta <> "" Then
                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -860,14 +860,14 @@ Partial Public Class frmExportPAM
                     ' DruhNadcas is set. DruhNadcas takes precedence over the configured code.
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPrepl <> "" Or _
                         (tRows2.Length = 1 AndAlso tRows2(0)("DruhNadcas") & "" <> "") Then
-                        myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPrepl
+                        myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPrepl
                         If tRows2.Length = 1 AndAlso tRows2(0)("DruhNadcas") & "" <> "" Then
-                            myIDIdent = tMedzera & tRows2(0)("DruhNadcas")
+                            myKodPAM = tMedzera & tRows2(0)("DruhNadcas")
                         End If
-                        myIDBarCode = CStr(dr("PAMNadcasPrepl") & "")
+                        myHodnota = CStr(dr("PAMNadcasPrepl") & "")
 
-                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                       tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", NahradKodRozsir)
+                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                       tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", NahradKodRozsir)
 
                         If novaVeta <> "" Then
                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -886,11 +886,11 @@ Partial Public Class frmExportPAM
                 ' writes these items for everyone.
                 If (tRows2.Length = 1 AndAlso tRows2(0)("TypNadcas") = "1") Or GlobalLib.Nastavenia.NastaveniaPAM.PAMVsetkyPolNadc = "1" Then
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcNe <> "" Then
-                        myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcNe
-                        myIDBarCode = CStr(dr("PAMNadcasNe") & "")
+                        myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcNe
+                        myHodnota = CStr(dr("PAMNadcasNe") & "")
 
-                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                       tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                       tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                         If novaVeta <> "" Then
                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -898,11 +898,11 @@ Partial Public Class frmExportPAM
                     End If
 
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcSo <> "" Then
-                        myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcSo
-                        myIDBarCode = CStr(dr("PAMNadcasSo") & "")
+                        myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcSo
+                        myHodnota = CStr(dr("PAMNadcasSo") & "")
 
-                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                       tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                       tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                         If novaVeta <> "" Then
                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -910,11 +910,11 @@ Partial Public Class frmExportPAM
                     End If
 
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcSv <> "" Then
-                        myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcSv
-                        myIDBarCode = CStr(dr("PAMNadcasSv") & "")
+                        myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcSv
+                        myHodnota = CStr(dr("PAMNadcasSv") & "")
 
-                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                       tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                       tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                         If novaVeta <> "" Then
                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -922,11 +922,11 @@ Partial Public Class frmExportPAM
                     End If
 
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcSvPp2 <> "" Then
-                        myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcSvPp2
-                        myIDBarCode = CStr(dr("PAMNadcasSvPp2") & "")
+                        myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcSvPp2
+                        myHodnota = CStr(dr("PAMNadcasSvPp2") & "")
 
-                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                       tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                       tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                         If novaVeta <> "" Then
                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -934,11 +934,11 @@ Partial Public Class frmExportPAM
                     End If
 
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPp <> "" Then
-                        myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPp
-                        myIDBarCode = CStr(dr("PAMNadcasPp") & "")
+                        myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPp
+                        myHodnota = CStr(dr("PAMNadcasPp") & "")
 
-                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                       tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                       tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                         If novaVeta <> "" Then
                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -946,11 +946,11 @@ Partial Public Class frmExportPAM
                     End If
 
                     If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPracDni <> "" Then
-                        myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPracDni
-                        myIDBarCode = CStr(dr("PAMNadcasPracDni") & "")
+                        myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPracDni
+                        myHodnota = CStr(dr("PAMNadcasPracDni") & "")
 
-                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                       tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                       tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                         If novaVeta <> "" Then
                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -959,11 +959,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcAktMes <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcAktMes
-                    myIDBarCode = CStr(dr("PAMNadcasAktMes") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcAktMes
+                    myHodnota = CStr(dr("PAMNadcasAktMes") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -971,11 +971,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracPp <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracPp
-                    myIDBarCode = CStr(dr("PAMOdpracPp") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracPp
+                    myHodnota = CStr(dr("PAMOdpracPp") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -983,11 +983,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMOdprCezSv <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMOdprCezSv
-                    myIDBarCode = CStr(dr("PAMOdprCezSv") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMOdprCezSv
+                    myHodnota = CStr(dr("PAMOdprCezSv") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -995,11 +995,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracSv <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracSv
-                    myIDBarCode = CStr(dr("PAMOdpracSv") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracSv
+                    myHodnota = CStr(dr("PAMOdpracSv") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -1007,11 +1007,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracSvPp <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracSvPp
-                    myIDBarCode = CStr(dr("PAMOdpracSvPp") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracSvPp
+                    myHodnota = CStr(dr("PAMOdpracSvPp") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -1019,11 +1019,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracSo <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracSo
-                    myIDBarCode = CStr(dr("PAMOdpracSo") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracSo
+                    myHodnota = CStr(dr("PAMOdpracSo") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -1031,11 +1031,11 @@ Partial Public Class frmExportPAM
                 End If
 
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracNe <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracNe
-                    myIDBarCode = CStr(dr("PAMOdpracNe") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMOdpracNe
+                    myHodnota = CStr(dr("PAMOdpracNe") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -1045,22 +1045,22 @@ Partial Public Class frmExportPAM
                 ' The configured code wins. Only without it is the employee's own NeodpSv code
                 ' used, and only when exactly one employee row matched.
                 If GlobalLib.Nastavenia.NastaveniaPAM.PAMNeodpSv <> "" Then
-                    myIDIdent = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNeodpSv
-                    myIDBarCode = CStr(dr("PAMNeodpSv") & "")
+                    myKodPAM = tMedzera & GlobalLib.Nastavenia.NastaveniaPAM.PAMNeodpSv
+                    myHodnota = CStr(dr("PAMNeodpSv") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
                     End If
                 ElseIf tRows2.Length = 1 AndAlso _
                     tRows2(0)("NeodpSv") & "" <> "" Then
-                    myIDIdent = CStr(tRows2(0)("NeodpSv"))
-                    myIDBarCode = CStr(dr("PAMNeodpSv") & "")
+                    myKodPAM = CStr(tRows2(0)("NeodpSv"))
+                    myHodnota = CStr(dr("PAMNeodpSv") & "")
 
-                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                   tTableNeexport, tTableNahradKod, tZac, tKon, podpis, False, 0D, "", "", "")
+                    novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                   tTableNeexport, tTableNahradKod, tZac, tKon, myPriezMeno, False, 0D, "", "", "")
 
                     If novaVeta <> "" Then
                         CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -1081,15 +1081,15 @@ Partial Public Class frmExportPAM
                                 ' A leading "+" is removed from the code, so "+X" is exported as
                                 ' "X".
                                 If Mid(CStr(daRow(il)("KodPAM") & ""), 1, 1) = "+" Then
-                                    myIDIdent = tMedzera & Mid(CStr(daRow(il)("KodPAM") & ""), 2)
+                                    myKodPAM = tMedzera & Mid(CStr(daRow(il)("KodPAM") & ""), 2)
                                 Else
-                                    myIDIdent = tMedzera & daRow(il)("KodPAM") & ""
+                                    myKodPAM = tMedzera & daRow(il)("KodPAM") & ""
                                 End If
 
-                                myIDBarCode = CStr(daRow(il)("Trvanie") & "")
+                                myHodnota = CStr(daRow(il)("Trvanie") & "")
 
-                                novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                               tTableNeexport, tTableNahradKod, tKon, tKon, podpis, False, 0D, "", "", "")
+                                novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                               tTableNeexport, tTableNahradKod, tKon, tKon, myPriezMeno, False, 0D, "", "", "")
 
                                 If novaVeta <> "" Then
                                     CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -1107,15 +1107,15 @@ Partial Public Class frmExportPAM
                             If daRow(il)("KodPAM") & "" <> "" Then
 
                                 If Mid(CStr(daRow(il)("KodPAM") & ""), 1, 1) = "+" Then
-                                    myIDIdent = tMedzera & Mid(CStr(daRow(il)("KodPAM") & ""), 2)
+                                    myKodPAM = tMedzera & Mid(CStr(daRow(il)("KodPAM") & ""), 2)
                                 Else
-                                    myIDIdent = tMedzera & daRow(il)("KodPAM") & ""
+                                    myKodPAM = tMedzera & daRow(il)("KodPAM") & ""
                                 End If
 
-                                myIDBarCode = CStr(daRow(il)("Trvanie") & "")
+                                myHodnota = CStr(daRow(il)("Trvanie") & "")
 
-                                novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                               tTableNeexport, tTableNahradKod, tKon, tKon, podpis, False, CDec(daRow(il)("PocetDni")), "", "", "")
+                                novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                               tTableNeexport, tTableNahradKod, tKon, tKon, myPriezMeno, False, CDec(daRow(il)("PocetDni")), "", "", "")
 
                                 If novaVeta <> "" Then
                                     CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -1136,12 +1136,12 @@ Partial Public Class frmExportPAM
                             tRowsPrer = mTPrerusenie.Select("KodPrerus='" & daRow(il)("KodPrerus") & "'")
                             If tRowsPrer.Length = 1 Then
                                 tNazov = CStr(tRowsPrer(0)("NazovPrerus") & "")
-                                myIDIdent = CStr(tRowsPrer(0)("KodPAM") & "")
+                                myKodPAM = CStr(tRowsPrer(0)("KodPAM") & "")
                                 tDenna = False
                                 ' A period-type code produces one line per breakdown interval, but
                                 ' only when SpracujIntervaly is set. Otherwise one total line is
                                 ' written, and only if the code is not empty.
-                                If CPaM.JeKodPAMObdobie(myIDIdent, GlobalLib.Nastavenia) Then
+                                If CPaM.JeKodPAMObdobie(myKodPAM, GlobalLib.Nastavenia) Then
                                     If SpracujIntervaly Then
                                         tDenna = True
                                     End If
@@ -1150,8 +1150,8 @@ Partial Public Class frmExportPAM
                                 tTyp = ""
                                 If Not tDenna Then
                                     If tRowsPrer(0)("KodPAM") & "" <> "" Then
-                                        myIDIdent = CStr(tRowsPrer(0)("KodPAM") & "")
-                                        myIDBarCode = CStr(daRow(il)("Trvanie") & "")
+                                        myKodPAM = CStr(tRowsPrer(0)("KodPAM") & "")
+                                        myHodnota = CStr(daRow(il)("Trvanie") & "")
 
                                         If tTableAthos IsNot Nothing AndAlso tTableAthos.Rows.Count > 0 Then
                                             tRows = tTableAthos.Select("KodPrerus='" & daRow(il)("KodPrerus") & "'")
@@ -1160,13 +1160,13 @@ Partial Public Class frmExportPAM
                                                 ' duration is converted to hours and multiplied by
                                                 ' Koef, and the line is typed "DC". For example, 8
                                                 ' hours with Koef 0.5 gives 4.
-                                                myIDBarCode = HMTime.StringToHod(myIDBarCode) * tRows(0)("Koef")
+                                                myHodnota = HMTime.StringToHod(myHodnota) * tRows(0)("Koef")
                                                 tTyp = "DC"
                                             End If
                                         End If
 
-                                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                                       tTableNeexport, tTableNahradKod, Nothing, Nothing, podpis, False, 0D, "", tTyp, "")
+                                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                                       tTableNeexport, tTableNahradKod, Nothing, Nothing, myPriezMeno, False, 0D, "", tTyp, "")
 
                                         If novaVeta <> "" Then
                                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -1176,7 +1176,7 @@ Partial Public Class frmExportPAM
                                     tRows = TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPrerus='" & daRow(il)("KodPrerus") & "'")
                                     If tRows.Length > 0 Then
                                         For ri = 0 To tRows.Length - 1
-                                            myIDBarCode = CStr(tRows(ri)("Sumar") & "")
+                                            myHodnota = CStr(tRows(ri)("Sumar") & "")
 
                                             If Index = CPaM.TypPAM.SAPmssr1 Then
                                                 vsetko = True
@@ -1184,8 +1184,8 @@ Partial Public Class frmExportPAM
                                                 vsetko = True
                                             End If
 
-                                            novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                                           tTableNeexport, tTableNahradKod, tRows(ri)("DatumOd"), tRows(ri)("DatumDo"), podpis, vsetko, CDec(tRows(ri)("SumarDni")), tNazov, "", "")
+                                            novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                                           tTableNeexport, tTableNahradKod, tRows(ri)("DatumOd"), tRows(ri)("DatumDo"), myPriezMeno, vsetko, CDec(tRows(ri)("SumarDni")), tNazov, "", "")
 
                                             If novaVeta <> "" Then
                                                 CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -1211,7 +1211,7 @@ Partial Public Class frmExportPAM
                                                 ' The absence type is the bare PAM code converted
                                                 ' with CInt, so that code must be numeric or CInt
                                                 ' throws.
-                                                nepritom.Typ = CInt(CPaM.VrakLenKodPAM(myIDIdent, "", GlobalLib.Nastavenia, tPriznak))
+                                                nepritom.Typ = CInt(CPaM.VrakLenKodPAM(myKodPAM, "", GlobalLib.Nastavenia, tPriznak))
                                                 myMoneyZamestnanec.SeznamNepritomnosti(myMoneyZamestnanec.SeznamNepritomnosti.Length - 1) = nepritom
                                             End If
                                         Next
@@ -1225,8 +1225,8 @@ Partial Public Class frmExportPAM
                         ' day.
                         If Index = CPaM.TypPAM.Softip3 AndAlso GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen <> "" Then
                             For Each drFond As DataRow In TablePrerusRozpis.Select("OsCislo='" & Replace(myID, "'", "''") & "' AND KodPAM ='" & GlobalLib.Nastavenia.NastaveniaPAM.PAMFondDen & "'")
-                                novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, CStr(drFond("KodPAM")), CStr(drFond("Sumar")), eRok, eMes, _
-                                                               tTableNeexport, tTableNahradKod, drFond("DatumOd"), drFond("DatumOd"), podpis, vsetko, 0D, tNazov, "", "")
+                                novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, CStr(drFond("KodPAM")), CStr(drFond("Sumar")), eRok, eMes, _
+                                                               tTableNeexport, tTableNahradKod, drFond("DatumOd"), drFond("DatumOd"), myPriezMeno, vsetko, 0D, tNazov, "", "")
 
                                 If novaVeta <> "" Then
                                     CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -1244,13 +1244,13 @@ Partial Public Class frmExportPAM
                                 If tRowsPrer.Length = 1 Then
                                     tNazov = CStr(tRowsPrer(0)("InePriplText") & "")
 
-                                    myIDIdent = CStr(tRowsPrer(0)("InePriplKodPAM") & "")
-                                    If myIDIdent <> "" Then
-                                        myIDBarCode = CStr(daRow(il)("InePriplHodn") & "")
+                                    myKodPAM = CStr(tRowsPrer(0)("InePriplKodPAM") & "")
+                                    If myKodPAM <> "" Then
+                                        myHodnota = CStr(daRow(il)("InePriplHodn") & "")
 
                                         ' The allowance's InePriplTyp is passed as the line type.
-                                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myID2, Prvoradost, myIDIdent, myIDBarCode, eRok, eMes, _
-                                                                       tTableNeexport, tTableNahradKod, Nothing, Nothing, podpis, False, 0D, "", CStr(tRowsPrer(0)("InePriplTyp") & ""), "")
+                                        novaVeta = CEP.VytvorRiadokPAM(GlobalLib.Nastavenia, Index, myID, myKodOrg, myKodSkup, myKodPAM, myHodnota, eRok, eMes, _
+                                                                       tTableNeexport, tTableNahradKod, Nothing, Nothing, myPriezMeno, False, 0D, "", CStr(tRowsPrer(0)("InePriplTyp") & ""), "")
 
                                         If novaVeta <> "" Then
                                             CGlobalFrm.WritePAMLineToFile(novaVeta, ExportPamFile, Index, Nothing)
@@ -1310,7 +1310,7 @@ Partial Public Class frmExportPAM
                     i += 1
                 End If
             Else
-                CEP.PridajKontrVypis(CEP.FormatujKVzam(myID, podpis) & " - neexportovana skupina ")
+                CEP.PridajKontrVypis(CEP.FormatujKVzam(myID, myPriezMeno) & " - neexportovana skupina ")
             End If
         Next
 
