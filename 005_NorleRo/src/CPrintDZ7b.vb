@@ -190,9 +190,9 @@ Public Class CPrintDZ7b
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
 
         mCisloStrany += 1
-        Dim TlacVstrane As Boolean, KoniecLtvovania As Boolean
-        TlacVstrane = TestPagePrint(KoniecLtvovania)
-        If KoniecLtvovania Then
+        Dim TlacVstrane As Boolean, KoniecTlace As Boolean
+        TlacVstrane = TestPagePrint(KoniecTlace)
+        If KoniecTlace Then
             e.HasMorePages = False
             e.Cancel = True
             Exit Sub
@@ -302,8 +302,8 @@ Public Class CPrintDZ7b
                             Exit Sub
                         End If
                         mCisloStrany += 1
-                        TlacVstrane = TestPagePrint(KoniecLtvovania)
-                        If KoniecLtvovania Then
+                        TlacVstrane = TestPagePrint(KoniecTlace)
+                        If KoniecTlace Then
                             e.HasMorePages = False
                             e.Cancel = True
                             Exit Sub

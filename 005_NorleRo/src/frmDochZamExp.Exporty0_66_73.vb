@@ -37,7 +37,7 @@ Partial Public Class frmDochZamExp
     End Function
     '----------------------------------
     Private Function Export_0(ByVal sOsCislo As String, ByRef TableUdaje As DataTable) As Boolean
-        Dim rPrv As DataRow, rPrereruseni As DataRow, rNew As DataRow
+        Dim rPrv As DataRow, rPrerusenie As DataRow, rNew As DataRow
         Dim i As Integer
         Dim stlpec As DataColumn
         Dim bAdd As Boolean
@@ -62,12 +62,12 @@ Partial Public Class frmDochZamExp
             .Columns.Add("NadcasSv", GetType(String))
             .Columns.Add("NadcasPp", GetType(String))
             .Columns.Add("NadcasSvPp", GetType(String))
-            For Each rPrereruseni In mTPrerusenia.Rows
-                If rPrereruseni("TypPrerus") <> "0" Then
+            For Each rPrerusenie In mTPrerusenia.Rows
+                If rPrerusenie("TypPrerus") <> "0" Then
                     ' Each break code becomes its own column, so two break rows sharing a
                     ' KodPrerus, or a table that already has one of these columns, makes
                     ' Columns.Add throw.
-                    .Columns.Add(CStr(rPrereruseni("KodPrerus")), GetType(String))
+                    .Columns.Add(CStr(rPrerusenie("KodPrerus")), GetType(String))
                 End If
             Next
         End With
@@ -103,12 +103,12 @@ Partial Public Class frmDochZamExp
                 rNew("NadcasSv") = rPrv("NadcasSv")
                 rNew("NadcasPp") = rPrv("NadcasPp")
                 rNew("NadcasSvPp") = rPrv("NadcasSvPp")
-                For Each rPrereruseni In mTPrerusenia.Rows
-                    If rPrereruseni("TypPrerus") <> "0" Then
+                For Each rPrerusenie In mTPrerusenia.Rows
+                    If rPrerusenie("TypPrerus") <> "0" Then
                         ' Writes only the codes that passed the same TypPrerus filter as the
                         ' columns above, so the two filters must stay identical or this assignment
                         ' names a column that does not exist.
-                        rNew.Item(rPrereruseni("KodPrerus")) = mDochZam.VratSumarizaciuPrerus(CStr(rPrv("OsCislo")), CStr(rPrereruseni("KodPrerus")))
+                        rNew.Item(rPrerusenie("KodPrerus")) = mDochZam.VratSumarizaciuPrerus(CStr(rPrv("OsCislo")), CStr(rPrerusenie("KodPrerus")))
                     End If
                 Next
                 ' Always returns True; any failure shows up as an exception, not as a False
@@ -213,7 +213,7 @@ Partial Public Class frmDochZamExp
     End Function
     '----------------------------------
     Private Function Export_66(ByVal sOsCislo As String, ByRef TableUdaje As DataTable) As Boolean
-        Dim rPrv As DataRow, rPrereruseni As DataRow, rNew As DataRow
+        Dim rPrv As DataRow, rPrerusenie As DataRow, rNew As DataRow
         Dim i As Integer
         Dim stlpec As DataColumn
         Dim bAdd As Boolean
@@ -242,9 +242,9 @@ Partial Public Class frmDochZamExp
                 .Columns.Add("MzZvPpSum", GetType(Decimal))
             End If
             .Columns.Add("MzZvSvSum", GetType(Decimal))
-            For Each rPrereruseni In mTPrerusenia.Rows
-                If rPrereruseni("TypPrerus") <> "0" Then
-                    .Columns.Add(CStr(rPrereruseni("KodPrerus")), GetType(Decimal))
+            For Each rPrerusenie In mTPrerusenia.Rows
+                If rPrerusenie("TypPrerus") <> "0" Then
+                    .Columns.Add(CStr(rPrerusenie("KodPrerus")), GetType(Decimal))
                 End If
             Next
         End With
@@ -284,11 +284,11 @@ Partial Public Class frmDochZamExp
                     rNew("MzZvPpSum") = CalriTro.HMTime.StringToDesCislo(rPrv("MzZvPpSum") & "", 2)
                 End If
                 rNew("MzZvSvSum") = CalriTro.HMTime.StringToDesCislo(rPrv("MzZvSvSum") & "", 2)
-                For Each rPrereruseni In mTPrerusenia.Rows
-                    If rPrereruseni("TypPrerus") <> "0" Then
+                For Each rPrerusenie In mTPrerusenia.Rows
+                    If rPrerusenie("TypPrerus") <> "0" Then
                         ' Concatenating "" lets an empty or null break total reach the conversion
                         ' as a string.
-                        rNew.Item(rPrereruseni("KodPrerus")) = CalriTro.HMTime.StringToDesCislo(mDochZam.VratSumarizaciuPrerus(CStr(rPrv("OsCislo")), CStr(rPrereruseni("KodPrerus"))) & "", 2)
+                        rNew.Item(rPrerusenie("KodPrerus")) = CalriTro.HMTime.StringToDesCislo(mDochZam.VratSumarizaciuPrerus(CStr(rPrv("OsCislo")), CStr(rPrerusenie("KodPrerus"))) & "", 2)
                     End If
                 Next
                 TableUdaje.Rows.Add(rNew)

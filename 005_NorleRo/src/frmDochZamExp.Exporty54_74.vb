@@ -255,10 +255,10 @@ Partial Public Class frmDochZamExp
                             ' the month, through the last day of that month. So days before the
                             ' cut-off do not count toward that month's share.
                             dxx.NacitajTableDennyPrehlad2(z.OsCislo, CKonstLib.cDatumTelepOd, DateSerial(CKonstLib.cDatumTelepOd.Year, CKonstLib.cDatumTelepOd.Month, DateTime.DaysInMonth(CKonstLib.cDatumTelepOd.Year, CKonstLib.cDatumTelepOd.Month)), dt)
-                            Dim SumaPracDobaDPcas, SumaNadcasDPcas, SumaPracDobaTeleptacaCas As String
+                            Dim SumaPracDobaDPcas, SumaNadcasDPcas, SumaPracDobaTelepracaCas As String
                             SumaPracDobaDPcas = ""
                             SumaNadcasDPcas = ""
-                            SumaPracDobaTeleptacaCas = ""
+                            SumaPracDobaTelepracaCas = ""
                             For Each r As DataRow In dt.Rows
                                 SumaPracDobaDPcas = HMTime.TimeAdd(SumaPracDobaDPcas, HMTime.VratCasBezKorekcie(r("Odprac") & ""))
                                 SumaNadcasDPcas = HMTime.TimeAdd(SumaNadcasDPcas, HMTime.VratCasBezKorekcie(r("NadcasDenny") & ""))
@@ -275,7 +275,7 @@ Partial Public Class frmDochZamExp
                                         ' per day is used.
                                         If InStr(p2, GlobalLib.Nastavenia.PrerusTELEP & ";", CompareMethod.Text) = 1 Then
                                             Dim CP As String = HMTime.VratCasBezKorekcie(Mid(p2, InStr(p2, ";", CompareMethod.Text) + 1))
-                                            SumaPracDobaTeleptacaCas = HMTime.TimeAdd(SumaPracDobaTeleptacaCas, CP)
+                                            SumaPracDobaTelepracaCas = HMTime.TimeAdd(SumaPracDobaTelepracaCas, CP)
                                             Exit For
                                         End If
                                     Next
@@ -288,12 +288,12 @@ Partial Public Class frmDochZamExp
                             If den > 0 Then
                                 ' Math.Round on a Double rounds halves to even, so 12.5 becomes 12
                                 ' and 13.5 becomes 14.
-                                drez("Mes" & CStr(i)) = Math.Round((HMTime.StringToSek(SumaPracDobaTeleptacaCas) / den) * 100)
+                                drez("Mes" & CStr(i)) = Math.Round((HMTime.StringToSek(SumaPracDobaTelepracaCas) / den) * 100)
                             End If
                             ' Both year accumulators are fed even when the month percentage was
                             ' left at 0.
                             sdtUzMesTelep = HMTime.TimeAdd(sdtUzMesTelep, HMTime.TimeDiff(SumaPracDobaDPcas, SumaNadcasDPcas))
-                            sdtOdprUzTelep = HMTime.TimeAdd(sdtOdprUzTelep, SumaPracDobaTeleptacaCas)
+                            sdtOdprUzTelep = HMTime.TimeAdd(sdtOdprUzTelep, SumaPracDobaTelepracaCas)
                         End If
                     Else
                         bBudUzaverka = True
