@@ -760,9 +760,9 @@ Public Class CPrintUzavDZ4
                         Else
                             maRamcekColor = True
                             BrushMedzer = Brushes.Black
-                            Dim PPMedzera As Object
-                            PPMedzera = mDrDennyPrehlad(mItmDennyPrehlad)("Sviatok") & ""
-                            Select Case PPMedzera
+                            Dim TypDna As Object
+                            TypDna = mDrDennyPrehlad(mItmDennyPrehlad)("Sviatok") & ""
+                            Select Case TypDna
                                 Case "1" : BrushMedzera = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaPP))
                                 Case "3" : BrushMedzera = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSVPP))
                                 Case "2" : BrushMedzera = New SolidBrush(Color.FromArgb(Main.GlobalLib.Nastavenia.NastaveniaTLZ1.FarbaSV))

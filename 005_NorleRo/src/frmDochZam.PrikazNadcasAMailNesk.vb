@@ -175,7 +175,7 @@ Partial Public Class frmDochZam
 
 
                 Dim nadcasSek As Integer
-                Dim NadcasSod As String = ""
+                Dim OdpracSNadcasom As String = ""
 
                 For Each rowDen In mTableDennyPrehlad.Rows
                     If rowDen("OsCislo") = mZamestnanec.OsCislo Then
@@ -196,7 +196,7 @@ Partial Public Class frmDochZam
                                 nadcasSek = HMTime.StringToSek(rowDen("NadcasDenny") & "")
                                 ' TODPRAC shows Fond plus the daily overtime, so 07:30 with 01:00
                                 ' gives 08:30.
-                                NadcasSod = HMTime.TimeAdd(rowDen("Fond") & "", rowDen("NadcasDenny") & "")
+                                OdpracSNadcasom = HMTime.TimeAdd(rowDen("Fond") & "", rowDen("NadcasDenny") & "")
 
                                 ' Days without positive daily overtime add no row.
                                 If nadcasSek > 0 Then
@@ -223,7 +223,7 @@ Partial Public Class frmDochZam
                                                     ' time goes only on the after-shift row and this row
                                                     ' shows "-", so the value is not printed twice.
                                                     If rowDen("NadcasPrikazPo") & "" = "" Then
-                                                        rowEx("TODPRAC") = HMTime.FormatHHMM(NadcasSod)
+                                                        rowEx("TODPRAC") = HMTime.FormatHHMM(OdpracSNadcasom)
                                                     Else
                                                         rowEx("TODPRAC") = "-"
                                                     End If
@@ -239,7 +239,7 @@ Partial Public Class frmDochZam
                                                     ' by the ordered after-shift overtime.
                                                     rowEx("TCASDO") = HMTime.ZaokruhliXNadol(rowDen("Odchod") & "", HMTime.ConvertNumberZaokToConst(celyPrikaz.PrikazPoMinuty), sz, 0, False)
                                                     rowEx("TCASOD") = HMTime.TimeDiff(rowEx("TCASDO"), rowDen("NadcasPrikazPo") & "")
-                                                    rowEx("TODPRAC") = HMTime.FormatHHMM(NadcasSod)
+                                                    rowEx("TODPRAC") = HMTime.FormatHHMM(OdpracSNadcasom)
                                                     rowEx("TNADCAS") = rowDen("NadcasPrikazPo") & ""
                                                     dtNadcas.Rows.Add(rowEx)
                                                 End If

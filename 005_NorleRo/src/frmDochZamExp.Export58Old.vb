@@ -179,11 +179,11 @@ Partial Public Class frmDochZamExp
         ' OsCislo, so the first row of that date supplies the holiday flag.
         iDayMax = Date.DaysInMonth(ObdobieOd.Year, ObdobieDo.Month) - 1
         For i As Integer = 0 To iDayMax
-            Dim dump As Date = DateAdd(DateInterval.Day, i, ObdobieOd)
-            Select Case dump.DayOfWeek
+            Dim datumDna As Date = DateAdd(DateInterval.Day, i, ObdobieOd)
+            Select Case datumDna.DayOfWeek
                 Case CInt(DayOfWeek.Monday), CInt(DayOfWeek.Tuesday), CInt(DayOfWeek.Wednesday), CInt(DayOfWeek.Thursday), CInt(DayOfWeek.Friday)
                     Dim _rowArray() As DataRow
-                    _rowArray = mTableDennyPrehlad.Select("Datum='" & dump.ToShortDateString & "'")
+                    _rowArray = mTableDennyPrehlad.Select("Datum='" & datumDna.ToShortDateString & "'")
                     If _rowArray(0)("Sviatok") = "0" Then iPocPracDnCel += 1
             End Select
         Next
@@ -203,11 +203,11 @@ Partial Public Class frmDochZamExp
         ' date text. dtObdNasledujuce is ObdobieOd plus one month, so this also takes ObdobieOd to
         ' be the 1st.
         For i As Integer = 0 To Date.DaysInMonth(nextRok, nextMesiac) - 1
-            Dim dump As Date = DateAdd(DateInterval.Day, i, dtObdNasledujuce)
-            Select Case dump.DayOfWeek
+            Dim datumDna As Date = DateAdd(DateInterval.Day, i, dtObdNasledujuce)
+            Select Case datumDna.DayOfWeek
                 Case CInt(DayOfWeek.Monday), CInt(DayOfWeek.Tuesday), CInt(DayOfWeek.Wednesday), CInt(DayOfWeek.Thursday), CInt(DayOfWeek.Friday)
                     Dim _rowArray() As DataRow
-                    _rowArray = tableSv.Select("DatumSv='" & dump.ToShortDateString & "'")
+                    _rowArray = tableSv.Select("DatumSv='" & datumDna.ToShortDateString & "'")
                     If _rowArray.Length = 0 Then iPocPracDnCelNasl += 1
             End Select
         Next
@@ -262,8 +262,8 @@ Partial Public Class frmDochZamExp
 
                     Dim _rowArray() As DataRow
                     _rowArray = mTableZoznamCD.Select(s)
-                    Dim dump As Date = DateAdd(DateInterval.Day, l, ObdobieOd)
-                    Dim sColumnName As String = "DEN" & DateAndTime.Day(dump) & "_" & Month(dump)
+                    Dim datumDna As Date = DateAdd(DateInterval.Day, l, ObdobieOd)
+                    Dim sColumnName As String = "DEN" & DateAndTime.Day(datumDna) & "_" & Month(datumDna)
                     If _rowArray.Length > 0 Then
                         If _rowArray(0)("Trvanie") = 1 Then
                             row(sColumnName) = _rowArray(0)("Prerusenie")
@@ -273,19 +273,19 @@ Partial Public Class frmDochZamExp
                     Else
                         ' Shorter absences go into the cell note. The cell itself shows '/' when
                         ' any time was worked, with ' +' added when a note exists.
-                        Dim sPoznamka As String = VratTrvaniaPreruseni(dump, frm58.TableZoznam, Nothing, rowSumarDoch("OsCislo"), -1D, -1D, -1D)
+                        Dim sPoznamka As String = VratTrvaniaPreruseni(datumDna, frm58.TableZoznam, Nothing, rowSumarDoch("OsCislo"), -1D, -1D, -1D)
                         PridajPoznamku(sColumnName, rowSumarDoch("OsCislo"), sPoznamka)
                         Dim sPlus As String = ""
                         If sPoznamka <> "" Then sPlus = " +"
                         s = "OsCislo='" & rowSumarDoch("OsCislo") & "' AND " & _
-                                          "Datum='" & dump & "'"
+                                          "Datum='" & datumDna & "'"
                         ' The employee needs a daily row for this date or _rowArray(0) throws.
                         _rowArray = mTableDennyPrehlad.Select(s)
                         If HMTime.StringToDesCislo(_rowArray(0)(mDochZam.KodStlpcaOdprac) & "", iDesMiesta) > 0 Then
                             row(sColumnName) = "/" & sPlus
                             ' Saturday and Sunday alike count toward STRLISTKYSO when at least
                             ' 4:00 was worked.
-                            If dump.DayOfWeek = DayOfWeek.Saturday Or dump.DayOfWeek = DayOfWeek.Sunday Then
+                            If datumDna.DayOfWeek = DayOfWeek.Saturday Or datumDna.DayOfWeek = DayOfWeek.Sunday Then
                                 If HMTime.StringToSek(_rowArray(0)(mDochZam.KodStlpcaOdprac) & "") >= HMTime.TimeToSek(TimeSerial(4, 0, 0), False) Then
                                     iOdpracStr += 1
                                 End If
@@ -399,10 +399,10 @@ Partial Public Class frmDochZamExp
                         iResult = -1
                     Else
 
-                        Dim dump As Date
+                        Dim datumDna As Date
                         For Each rowDennyPrehlad As DataRow In tablePrevDoch.Rows
-                            dump = rowDennyPrehlad("Datum")
-                            Select Case dump.DayOfWeek
+                            datumDna = rowDennyPrehlad("Datum")
+                            Select Case datumDna.DayOfWeek
                                 Case CInt(DayOfWeek.Monday), CInt(DayOfWeek.Tuesday), CInt(DayOfWeek.Wednesday), CInt(DayOfWeek.Thursday), CInt(DayOfWeek.Friday)
                                     If rowDennyPrehlad("Sviatok") = "0" Then
                                         If HMTime.StringToSek(rowDennyPrehlad("Fond") & "") = 0 Then
@@ -481,11 +481,11 @@ Partial Public Class frmDochZamExp
                 i = DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo)
                 l = 0
                 Do While l <= i
-                    Dim dump As Date = DateAdd(DateInterval.Day, l, ObdobieOd)
+                    Dim datumDna As Date = DateAdd(DateInterval.Day, l, ObdobieOd)
                     Dim _rows() As DataRow = mTableDennyPrehlad.Select("OsCislo='" & rowSumarDoch("OsCislo") & "' AND " & _
-                                                                       "Datum='" & dump & "'")
+                                                                       "Datum='" & datumDna & "'")
                     If _rows.Length = 1 Then
-                        Select Case dump.DayOfWeek
+                        Select Case datumDna.DayOfWeek
                             Case CInt(DayOfWeek.Monday), CInt(DayOfWeek.Tuesday), CInt(DayOfWeek.Wednesday), CInt(DayOfWeek.Thursday), CInt(DayOfWeek.Friday)
                                 If _rows(0)("Sviatok") = "0" Then
                                     If HMTime.StringToSek(_rows(0)("Fond") & "") = 0 Then
@@ -529,7 +529,7 @@ Partial Public Class frmDochZamExp
                     Else
                         ' A missing or duplicated daily row stops the export with one message box
                         ' per day, and that day is not counted.
-                        MsgBox("Nenájdené údaje dňa " & dump, MsgBoxStyle.Critical)
+                        MsgBox("Nenájdené údaje dňa " & datumDna, MsgBoxStyle.Critical)
                     End If
                     l += 1
                 Loop

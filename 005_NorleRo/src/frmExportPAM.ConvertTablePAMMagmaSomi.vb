@@ -185,13 +185,13 @@ Partial Public Class frmExportPAM
 
                     If Mid(PrerusenieALib.cisDataTable.Rows(ipre)("KodPAM"), 1, 1) <> "+" Then
                         Dim trvrozpis As String
-                        Dim fondpredvdnom As String
+                        Dim fondDna As String
                         For iz As Integer = 0 To pocdennyprehlad - 1
                             nRowZasah = TableZamZasah(iz)
 
                             If nRowZasah.Table.Columns.Contains(PrerusenieALib.cisDataTable.Rows(ipre)("KodPrerus")) Then
                                 trvrozpis = nRowZasah(PrerusenieALib.cisDataTable.Rows(ipre)("KodPrerus")) & ""
-                                fondpredvdnom = nRowZasah("Fond") & ""
+                                fondDna = nRowZasah("Fond") & ""
                                 ' Values that HMTime.JeCasCislo accepts are kept even when
                                 ' StringToSek gives zero.
                                 If HMTime.StringToSek(trvrozpis) > 0 Or HMTime.JeCasCislo(trvrozpis) Then
@@ -215,8 +215,8 @@ Partial Public Class frmExportPAM
                                         ' Days with no scheduled time still get a breakdown row
                                         ' but add nothing to the day count, which avoids dividing
                                         ' by zero.
-                                        If HMTime.StringToDesCislo(fondpredvdnom, -1) > 0 Then
-                                            SumOd += HMTime.StringToDesCislo(trvrozpis, -1) / HMTime.StringToDesCislo(fondpredvdnom, -1)
+                                        If HMTime.StringToDesCislo(fondDna, -1) > 0 Then
+                                            SumOd += HMTime.StringToDesCislo(trvrozpis, -1) / HMTime.StringToDesCislo(fondDna, -1)
                                         End If
                                     End If
                                 End If
@@ -253,13 +253,13 @@ Partial Public Class frmExportPAM
                 Dim SumFondDni As Decimal = 0
                 Dim SumOdprac As Decimal = 0
                 Dim trvrozpis1 As String
-                Dim fondpredvbenom As String
+                Dim fondDna1 As String
                 Dim odpracsek As Decimal
 
                 For iz As Integer = 0 To pocdennyprehlad - 1
                     nRowZasah = TableZamZasah(iz)
                     trvrozpis1 = nRowZasah("Odprac") & ""
-                    fondpredvbenom = nRowZasah("Fond") & ""
+                    fondDna1 = nRowZasah("Fond") & ""
                     If HMTime.StringToSek(trvrozpis1) > 0 Then
                         odpracsek = HMTime.StringToDesCislo(trvrozpis1, -1)
                         Dim NadcasDenny As Decimal = HMTime.StringToDesCislo(nRowZasah("NadcasDenny") & "", -1)
@@ -272,7 +272,7 @@ Partial Public Class frmExportPAM
                     End If
                     ' Scheduled days count every day with any positive Fond, whether or not it was
                     ' worked.
-                    If HMTime.StringToSek(fondpredvbenom) > 0 Then
+                    If HMTime.StringToSek(fondDna1) > 0 Then
                         SumFondDni += 1
                     End If
 
