@@ -64,7 +64,7 @@ Partial Public Class frmDochZamExp
 		Dim drowAdresData As DataRow
 		' The same setting is passed to every time conversion and rounding below, so all exported
 		' totals share it.
-		Dim iSumarFondStupnik As Integer = Main.GlobalLib.Nastavenia.ExcelPocDesM
+		Dim iPocetDesMiest As Integer = Main.GlobalLib.Nastavenia.ExcelPocDesM
 
 
 		drowAdresData = TableAdresData.NewRow
@@ -338,7 +338,7 @@ Partial Public Class frmDochZamExp
 						rowSumar = mTableDennyPrehlad.Select(sWhere2)
 						' Every employee must have a mTableDennyPrehlad row for each day of the
 						' period, or rowSumar(0) fails.
-						Dim dOdprac As Decimal = HMTime.StringToDesCislo(rowSumar(0)(mDochZam.KodStlpcaOdprac) & "", iSumarFondStupnik)
+						Dim dOdprac As Decimal = HMTime.StringToDesCislo(rowSumar(0)(mDochZam.KodStlpcaOdprac) & "", iPocetDesMiest)
 						If dOdprac > 0 Then
 							rowUdaje(columnDate) = "/" & sPoznam
 						End If
@@ -348,7 +348,7 @@ Partial Public Class frmDochZamExp
 
 					sWhere2 = "OsCislo='" & Replace(rowTableSumarDoch("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & dateObd & "'"
 					rowSumar = mTableDennyPrehlad.Select(sWhere2)
-					Dim dOdprac2 As Decimal = HMTime.StringToDesCislo(rowSumar(0)(mDochZam.KodStlpcaOdprac) & "", iSumarFondStupnik)
+					Dim dOdprac2 As Decimal = HMTime.StringToDesCislo(rowSumar(0)(mDochZam.KodStlpcaOdprac) & "", iPocetDesMiest)
 
 					'prerusenia s odpocitanim stravneho listka
 					FondMinSek = HMTime.StringToSek(rowSumar(0)("Fond") & "")
@@ -410,46 +410,46 @@ Partial Public Class frmDochZamExp
 					FaktorPrid = 0
 				End If
 
-				rowUdaje("Fond") = HMTime.StringToDesCislo(rowTableSumarDoch("Fond") & "", iSumarFondStupnik)
-				rowUdaje("Odpr") = HMTime.StringToDesCislo(rowTableSumarDoch("OdpracovaneSum") & "", iSumarFondStupnik)
+				rowUdaje("Fond") = HMTime.StringToDesCislo(rowTableSumarDoch("Fond") & "", iPocetDesMiest)
+				rowUdaje("Odpr") = HMTime.StringToDesCislo(rowTableSumarDoch("OdpracovaneSum") & "", iPocetDesMiest)
 				If rowUdaje("Fond") > 0 Then
 					' Math.Round rounds halves to even, so 87.5 becomes 88 and 62.5 becomes 62.
 					' When the fund is not positive, FaktorPridel stays empty.
 					rowUdaje("FaktorPridel") = Math.Round(FaktorPrid)
 				End If
-				rowUdaje("Nahr") = HMTime.StringToDesCislo(rowTableSumarDoch("OdpracNahradaSum") & "", iSumarFondStupnik)
-				rowUdaje("NahrSv") = HMTime.StringToDesCislo(rowTableSumarDoch("NeodpracSvSum") & "", iSumarFondStupnik)
-				rowUdaje("OdprPracDni") = HMTime.StringToDesCislo(rowTableSumarDoch("OdpracPracDniSum") & "", iSumarFondStupnik)
-				rowUdaje("OdprSo") = HMTime.StringToDesCislo(rowTableSumarDoch("OdpracPpSoSum") & "", iSumarFondStupnik)
-				rowUdaje("OdprNe") = HMTime.StringToDesCislo(rowTableSumarDoch("OdpracPpNeSum") & "", iSumarFondStupnik)
-				rowUdaje("MzSv") = HMTime.StringToDesCislo(rowTableSumarDoch("MzZvSvSum") & "", iSumarFondStupnik)
-				rowUdaje("NadcasPracDni") = HMTime.StringToDesCislo(rowTableSumarDoch("NadcasPracDni") & "", iSumarFondStupnik)
+				rowUdaje("Nahr") = HMTime.StringToDesCislo(rowTableSumarDoch("OdpracNahradaSum") & "", iPocetDesMiest)
+				rowUdaje("NahrSv") = HMTime.StringToDesCislo(rowTableSumarDoch("NeodpracSvSum") & "", iPocetDesMiest)
+				rowUdaje("OdprPracDni") = HMTime.StringToDesCislo(rowTableSumarDoch("OdpracPracDniSum") & "", iPocetDesMiest)
+				rowUdaje("OdprSo") = HMTime.StringToDesCislo(rowTableSumarDoch("OdpracPpSoSum") & "", iPocetDesMiest)
+				rowUdaje("OdprNe") = HMTime.StringToDesCislo(rowTableSumarDoch("OdpracPpNeSum") & "", iPocetDesMiest)
+				rowUdaje("MzSv") = HMTime.StringToDesCislo(rowTableSumarDoch("MzZvSvSum") & "", iPocetDesMiest)
+				rowUdaje("NadcasPracDni") = HMTime.StringToDesCislo(rowTableSumarDoch("NadcasPracDni") & "", iPocetDesMiest)
 
 				'prerusenia s exportom sumarizacie
 				Dim rowSumarPrer As DataRow()
 				For Each drowPrer In TableZoznam.Rows
 					rowSumarPrer = mTableSumarPrer.Select("OsCislo ='" & Replace(rowTableSumarDoch("OsCislo") & "", "'", "''") & "' AND " & "KodPrerus='" & drowPrer("KodPrerus") & "'")
 					If rowSumarPrer.Length > 0 Then
-						rowUdaje("PRER_" & drowPrer("KodPrerus")) = HMTime.StringToDesCislo(rowSumarPrer(0)("SumarPrerus") & "", iSumarFondStupnik)
+						rowUdaje("PRER_" & drowPrer("KodPrerus")) = HMTime.StringToDesCislo(rowSumarPrer(0)("SumarPrerus") & "", iPocetDesMiest)
 
 					End If
 				Next
 
 				'Novy format nocnej prace - prerusuje nocnu pracu(zachovali sme z dovodu nekompatibility pre sumarizacie 58-60)
-				rowUdaje("NocnaPraca") = HMTime.StringToDesCislo(rowTableSumarDoch("NocnyPrip") & "", iSumarFondStupnik)
+				rowUdaje("NocnaPraca") = HMTime.StringToDesCislo(rowTableSumarDoch("NocnyPrip") & "", iPocetDesMiest)
 
-				rowUdaje("NadcasMinMesiac") = HMTime.StringToDesCislo(rowTableSumarDoch("NadcasMinMesiac") & "", iSumarFondStupnik)
-				rowUdaje("NadcasPreplat") = HMTime.StringToDesCislo(rowTableSumarDoch("AktUzavNadcPreplatSum") & "", iSumarFondStupnik)
-				rowUdaje("NadcasSum") = HMTime.StringToDesCislo(rowTableSumarDoch("AktUzavNadcCelkSum") & "", iSumarFondStupnik)
+				rowUdaje("NadcasMinMesiac") = HMTime.StringToDesCislo(rowTableSumarDoch("NadcasMinMesiac") & "", iPocetDesMiest)
+				rowUdaje("NadcasPreplat") = HMTime.StringToDesCislo(rowTableSumarDoch("AktUzavNadcPreplatSum") & "", iPocetDesMiest)
+				rowUdaje("NadcasSum") = HMTime.StringToDesCislo(rowTableSumarDoch("AktUzavNadcCelkSum") & "", iPocetDesMiest)
 				' The night-work and leave columns are filled only when their absence code is
 				' configured.
 				If Main.GlobalLib.Nastavenia.PrerusNV <> "" Then
 					rowSumarPrer = mTableSumarPrer.Select("OsCislo ='" & Replace(rowTableSumarDoch("OsCislo") & "", "'", "''") & "' AND " & "KodPrerus='" & Main.GlobalLib.Nastavenia.PrerusNV & "'")
 					If rowSumarPrer.Length > 0 Then
-						rowUdaje("SumPrerusNV") = HMTime.StringToDesCislo(rowSumarPrer(0)("SumarPrerus") & "", iSumarFondStupnik)
+						rowUdaje("SumPrerusNV") = HMTime.StringToDesCislo(rowSumarPrer(0)("SumarPrerus") & "", iPocetDesMiest)
 					End If
 				End If
-				rowUdaje("NadcasPrenos") = HMTime.StringToDesCislo(rowTableSumarDoch("AktUzavNadcPrenosSum") & "", iSumarFondStupnik)
+				rowUdaje("NadcasPrenos") = HMTime.StringToDesCislo(rowTableSumarDoch("AktUzavNadcPrenosSum") & "", iPocetDesMiest)
 				rowUdaje("SOdprPracDni") = iOdprPracDni
 				rowUdaje("SOdprVikend") = iOdprVikend
 				rowUdaje("SOdprSpolu") = iOdprPracDni + iOdprVikend
@@ -462,7 +462,7 @@ Partial Public Class frmDochZamExp
 					rowUdaje("DovMesiacDni") = rowTableSumarDoch("DovolDniAktMesiac")
 					rowSumarPrer = mTableSumarPrer.Select("OsCislo ='" & Replace(rowTableSumarDoch("OsCislo") & "", "'", "''") & "' AND " & "KodPrerus='" & Main.GlobalLib.Nastavenia.PrerusDOV & "'")
 					If rowSumarPrer.Length > 0 Then
-						rowUdaje("DovMesiacHod") = HMTime.StringToDesCislo(rowSumarPrer(0)("SumarPrerus") & "", iSumarFondStupnik)
+						rowUdaje("DovMesiacHod") = HMTime.StringToDesCislo(rowSumarPrer(0)("SumarPrerus") & "", iPocetDesMiest)
 					End If
 					If rowTableSumarDoch("DovolDniSum") & "" <> "" Then
 						Dim index2 As Integer
@@ -474,9 +474,9 @@ Partial Public Class frmDochZamExp
 						index2 = InStr(rowTableSumarDoch("DovolDniSum"), "(", CompareMethod.Text)
 						If index2 > 0 Then
 							sTextDni = Trim(Mid(rowTableSumarDoch("DovolDniSum"), 1, index2 - 1))
-							rowUdaje("DovCelkomDni") = CGlobalLibrary.zaokruhlenie2(sTextDni, CGlobalLibrary.eSposobZaokruhlovania.matematicky, iSumarFondStupnik)
+							rowUdaje("DovCelkomDni") = CGlobalLibrary.zaokruhlenie2(sTextDni, CGlobalLibrary.eSposobZaokruhlovania.matematicky, iPocetDesMiest)
 							sTextHod = Trim(Mid(rowTableSumarDoch("DovolDniSum"), index2 + 1).Replace(")", ""))
-							rowUdaje("DovCelkomHod") = HMTime.StringToDesCislo(sTextHod, iSumarFondStupnik)
+							rowUdaje("DovCelkomHod") = HMTime.StringToDesCislo(sTextHod, iPocetDesMiest)
 						End If
 
 					End If
@@ -487,7 +487,7 @@ Partial Public Class frmDochZamExp
 						index2 = InStr(rowTableSumarDoch("DovolDniZostSum"), "(", CompareMethod.Text)
 						If index2 > 0 Then
 							sTextDni = Trim(Mid(rowTableSumarDoch("DovolDniZostSum"), 1, index2 - 1))
-							rowUdaje("DovZostatokDni") = CGlobalLibrary.zaokruhlenie2(sTextDni, CGlobalLibrary.eSposobZaokruhlovania.matematicky, iSumarFondStupnik)
+							rowUdaje("DovZostatokDni") = CGlobalLibrary.zaokruhlenie2(sTextDni, CGlobalLibrary.eSposobZaokruhlovania.matematicky, iPocetDesMiest)
 						End If
 
 					End If
@@ -503,8 +503,8 @@ Partial Public Class frmDochZamExp
 
 					' Every code in the employee's closed-absence rows needs its columns, created
 					' from the SumarPrerUzav setting, or this lookup fails.
-					rowUdaje("PrerusLimit_" & rowSumarPrerUzavAkt("KodPrerus")) = HMTime.StringToDesCislo(rowSumarPrerUzavAkt("Limit") & "", iSumarFondStupnik)
-					rowUdaje("PrerusSumar_" & rowSumarPrerUzavAkt("KodPrerus")) = HMTime.StringToDesCislo(rowSumarPrerUzavAkt("SumarPrerusUzav") & "", iSumarFondStupnik)
+					rowUdaje("PrerusLimit_" & rowSumarPrerUzavAkt("KodPrerus")) = HMTime.StringToDesCislo(rowSumarPrerUzavAkt("Limit") & "", iPocetDesMiest)
+					rowUdaje("PrerusSumar_" & rowSumarPrerUzavAkt("KodPrerus")) = HMTime.StringToDesCislo(rowSumarPrerUzavAkt("SumarPrerusUzav") & "", iPocetDesMiest)
 					rowUdaje("PrerusPrekroc_" & rowSumarPrerUzavAkt("KodPrerus")) = rowSumarPrerUzavAkt("Prekrocene") & ""
 
 				Next

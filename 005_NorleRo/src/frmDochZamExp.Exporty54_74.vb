@@ -225,13 +225,13 @@ Partial Public Class frmDochZamExp
                 ' Apostrophes in the personal number are doubled so the filter string stays valid.
                 dbo1.Init(GlobalLib.DBConnection, False, "OsCislo='" + Replace(z.OsCislo, "'", "''") + "' AND RokUzav=" & CStr(Date.Today.Year))
                 dbo1.LoadData()
-                Dim Prerus1 As DataTable = dbo1.cisDataTable
+                Dim tableUzav As DataTable = dbo1.cisDataTable
                 Dim uop1 As UzavPrerOp = New UzavPrerOp()
                 ' Closure break rows are limited to the configured telework code for the current
                 ' year, sorted by month.
                 uop1.Init(GlobalLib.DBConnection, False, "OsCislo='" + Replace(z.OsCislo, "'", "''") + "' AND RokUzav=" + CStr(Date.Today.Year) + " AND KodPrerus='" + Replace(GlobalLib.Nastavenia.PrerusTELEP, "'", "''") + "'", "MesiacUzav ASC")
                 uop1.LoadData()
-                Dim uzav1 As DataTable = uop1.cisDataTable
+                Dim tableUzavPrer As DataTable = uop1.cisDataTable
                 Dim cas As String
 
                 ' Only finished months of the current year go through this loop. In January it
@@ -300,13 +300,13 @@ Partial Public Class frmDochZamExp
                     End If
 
                     If bBudUzaverka Then
-                        dr3 = Prerus1.Select("MesiacUzav=" & CStr(i))
+                        dr3 = tableUzav.Select("MesiacUzav=" & CStr(i))
                         ' A month is used only when exactly one closure row exists. With none or
                         ' several rows, the month shows 0 and adds nothing to the year totals.
                         If dr3.Length = 1 Then
                             cas = HMTime.TimeDiff(dr3(0)("OdpracUzav") & "", dr3(0)("NadcasUzav") & "")
                             If HMTime.StringToSek(cas) > 0 Then
-                                dr4 = uzav1.Select("MesiacUzav=" & CStr(i))
+                                dr4 = tableUzavPrer.Select("MesiacUzav=" & CStr(i))
                                 If dr4.Length = 1 Then
                                     ' The closure ratio is the telework break length divided by
                                     ' (OdpracUzav − NadcasUzav). Both accumulators are updated
