@@ -357,21 +357,21 @@ Partial Public Class frmDochZam
     End Sub
     Private Sub mnuKPDparam_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuKPDparam.Click
         Dim KodDobaF As New frmDoby
-        Dim ReadOnlyF As Boolean
+        Dim EditaciaF As Boolean
 
-        ' Rights "4" open the period code for editing. ReadOnlyF is True exactly in that mode, and
+        ' Rights "4" open the period code for editing. EditaciaF is True exactly in that mode, and
         ' only then are the codes reloaded and attendance recalculated after the dialog closes.
         If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "4" Then
             KodDobaF.ModFormulara = eBrowseDetailMod.modEditacia
-            ReadOnlyF = True
+            EditaciaF = True
         Else
             KodDobaF.ModFormulara = eBrowseDetailMod.modZobraz
-            ReadOnlyF = False
+            EditaciaF = False
         End If
         ' The period code is read from the grid cell under the context menu.
         If KodDobaF.Init("KodDoba", gridDennyPrehlad.DataGrid(mGDProw, mGDPcol).ToString) Then
             KodDobaF.ShowDialog(Me)
-            If ReadOnlyF = True Then
+            If EditaciaF = True Then
                 'refresh priznakov po zmene
                 mDochZam.RefreshDoby()
                 RefreshDochadzkuZam(ObdobieOd, ObdobieDo, mZamestnanec)
