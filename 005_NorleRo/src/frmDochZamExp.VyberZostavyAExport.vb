@@ -1451,7 +1451,7 @@ Partial Public Class frmDochZamExp
                     sNazov = "ZoznamPrichodOdchodPrer40_" & Format(Me.ObdobieOd, "ddMMyyyy") & "_" & Format(Me.ObdobieDo, "ddMMyyyy")
                     CGlobalFrm.ExportTableToXLS(Me, sNazov, dtNew, 0, 0, Nothing, AddressOf NazovStlpcaExp15, Nothing, TypSuboru, Nothing, "", True, True, False, Nothing, Nothing, Nothing, Nothing, Nothing, "", False, Nothing, "", Nothing, Nothing)
                 Case 40
-                    Dim sZNazov As String, aZNazovy() As String, dtVstupy As DataTable, sPom3 As String, aRadky() As DataRow
+                    Dim sZNazov As String, aZNazovy() As String, dtPrerusenia As DataTable, sPom3 As String, aRadky() As DataRow
                     Dim frmVstupyExp As New frmDochZamExpFPrer
                     If frmVstupyExp.Init(frmDochZamExpFPrer.eModZoznam3.Export40) = True Then
                         If Not frmVstupyExp.ShowDialog(Me) = DialogResult.OK Then
@@ -1469,17 +1469,17 @@ Partial Public Class frmDochZamExp
                     ' the year and month of ObdobieOd only. Otherwise every row of PrerusenieOp is
                     ' loaded.
                     If Main.GlobalLib.Nastavenia.DB_RozsUzav Then
-                        Dim dtPrer As New PrerusenieAOp
-                        dtPrer.Init(Main.GlobalLib.DBConnection, False, "", "", False)
-                        dtPrer.WhereString = "PrerusRok=" & Me.ObdobieOd.Year &
+                        Dim opPrer As New PrerusenieAOp
+                        opPrer.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+                        opPrer.WhereString = "PrerusRok=" & Me.ObdobieOd.Year &
                             " AND " & "PrerusMesiac=" & Me.ObdobieOd.Month
-                        dtPrer.LoadData()
-                        dtVstupy = dtPrer.cisDataTable
+                        opPrer.LoadData()
+                        dtPrerusenia = opPrer.cisDataTable
                     Else
-                        Dim dtPrer As New PrerusenieOp
-                        dtPrer.Init(Main.GlobalLib.DBConnection, False, "", "", False)
-                        dtPrer.LoadData()
-                        dtVstupy = dtPrer.cisDataTable
+                        Dim opPrer As New PrerusenieOp
+                        opPrer.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+                        opPrer.LoadData()
+                        dtPrerusenia = opPrer.cisDataTable
                     End If
                     dtNew = New DataTable
                     dtNew.Columns.Add("OsCislo", GetType(System.String))
@@ -1544,7 +1544,7 @@ Partial Public Class frmDochZamExp
                                         ' bExistAll has an initializer, so it is False again for
                                         ' every matched entry.
                                         Dim aTyp() As DataRow, bExistAll As Boolean = False
-                                        aTyp = dtVstupy.Select("KodPrerus='" & aRadky(i)("Prerusenie") & "'")
+                                        aTyp = dtPrerusenia.Select("KodPrerus='" & aRadky(i)("Prerusenie") & "'")
                                         ' For an interruption whose PrichodAN is False, only the
                                         ' day's first time is kept in its column. For other codes
                                         ' each later entry overwrites the column, so the last time
