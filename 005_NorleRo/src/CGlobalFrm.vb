@@ -24,18 +24,18 @@ Public Class CGlobalFrm
     ''' 79.
     ''' </summary>
     Public Shared Function VratXZarovnanieVpravo(x As Single, w As Single, g As Graphics, f As Font, text As String) As Integer
-        Dim prictenie As New SizeF
-        prictenie = g.MeasureString(text, f)
-        Return CInt(x + w - System.Math.Ceiling(CDbl(prictenie.Width)))
+        Dim velkostTextu As New SizeF
+        velkostTextu = g.MeasureString(text, f)
+        Return CInt(x + w - System.Math.Ceiling(CDbl(velkostTextu.Width)))
     End Function
     ''' <summary>
     ''' Centres text in the box: x=10, w=100, width 30 gives 10 + 35 = 45. CInt rounds halves to
     ''' even.
     ''' </summary>
     Public Shared Function VratXZarovnanieStred(x As Single, w As Single, g As Graphics, f As Font, text As String) As Integer
-        Dim prictenie As New SizeF
-        prictenie = g.MeasureString(text, f)
-        Return CInt(x + ((w - prictenie.Width) / 2))
+        Dim velkostTextu As New SizeF
+        velkostTextu = g.MeasureString(text, f)
+        Return CInt(x + ((w - velkostTextu.Width) / 2))
     End Function
     Public gFontHlavUdajovA12B = New Font("Arial", 12, FontStyle.Bold)
     Public gFontUdajovA12 = New Font("Arial", 12)

@@ -245,13 +245,13 @@ Partial Public Class frmDochZamExp
 			End If
 		Next
 
-		Dim tableZaloh As DataTable
-		Dim oZalohy As CBaseClass
-		oZalohy = New PrerusenieAOp
-		oZalohy.Init(dbConn)
-		oZalohy.WhereString = "PrerusMesiac=" & ObdobieOd.Month & " AND PrerusRok=" & ObdobieOd.Year
-		oZalohy.LoadData()
-		tableZaloh = oZalohy.cisDataTable
+		Dim tablePrerA As DataTable
+		Dim oPrerusenieA As CBaseClass
+		oPrerusenieA = New PrerusenieAOp
+		oPrerusenieA.Init(dbConn)
+		oPrerusenieA.WhereString = "PrerusMesiac=" & ObdobieOd.Month & " AND PrerusRok=" & ObdobieOd.Year
+		oPrerusenieA.LoadData()
+		tablePrerA = oPrerusenieA.cisDataTable
 
 		Dim tablePrer As DataTable
 		Dim oPrerusenie As CBaseClass

@@ -55,7 +55,7 @@ Partial Public Class frmHospodStredImport
         Dim mNajdeny As Boolean
         Dim aiCol As DataColumn
         Dim mExistuje As Boolean = False
-        Dim mTarif As HospodStred = Nothing
+        Dim mHospodStred As HospodStred = Nothing
 
         Try
             Dim mConnString As String = GlobalLib.GetExcelImportProviderConnString(mSubor)
@@ -199,42 +199,42 @@ Partial Public Class frmHospodStredImport
                 If mTableM.Rows.Count > 0 Then
 
                     mNovy = False
-                    ' Loads the stored record into mTarif, so the sheet's values overwrite it and
+                    ' Loads the stored record into mHospodStred, so the sheet's values overwrite it and
                     ' any fields the sheet does not set keep their stored values.
-                    FrmCreateCisObj(mTableM.Rows(0), mTarif, mCisM)
+                    FrmCreateCisObj(mTableM.Rows(0), mHospodStred, mCisM)
                     mExistuje = True
                     mTableM.Clear()
 
                 End If
 
             End If
-            If mTarif Is Nothing Then mTarif = New HospodStred
+            If mHospodStred Is Nothing Then mHospodStred = New HospodStred
 
-            mTarif.KodHospodStred = Trim(mCyRow(mNazovy(0)))
-            mTarif.NazovHospodStred = Trim(mCyRow(mNazovy(1)) & "")
+            mHospodStred.KodHospodStred = Trim(mCyRow(mNazovy(0)))
+            mHospodStred.NazovHospodStred = Trim(mCyRow(mNazovy(1)) & "")
 
             If (IsNumeric(Trim(mCyRow(mNazovy(2)) & ""))) Then
-                mTarif.Pol4HospodStred = CDec(Trim(mCyRow(mNazovy(2)) & ""))
+                mHospodStred.Pol4HospodStred = CDec(Trim(mCyRow(mNazovy(2)) & ""))
             Else
                 ' A non-numeric or empty NORMA is stored as Integer.MinValue.
-                mTarif.Pol4HospodStred = Integer.MinValue
+                mHospodStred.Pol4HospodStred = Integer.MinValue
             End If
 
             ' Time unit and measure unit are stored together, e.g. CAS_JEDN "60" and MJ "ks" give
             ' "60|ks".
-            mTarif.Pol1HospodStred = Trim(mCyRow(mNazovy(4)) & "") & "|" & Trim(mCyRow(mNazovy(3)) & "")
+            mHospodStred.Pol1HospodStred = Trim(mCyRow(mNazovy(4)) & "") & "|" & Trim(mCyRow(mNazovy(3)) & "")
             If (IsNumeric(Trim(mCyRow(mNazovy(5)) & ""))) Then
-                mTarif.Pol5HospodStred = CDec(Trim(mCyRow(mNazovy(5)) & ""))
+                mHospodStred.Pol5HospodStred = CDec(Trim(mCyRow(mNazovy(5)) & ""))
             Else
-                mTarif.Pol5HospodStred = Integer.MinValue
+                mHospodStred.Pol5HospodStred = Integer.MinValue
             End If
 
 
             Try
                 If mNovy Then
-                    mCisM.InsertRecord(mTarif)
+                    mCisM.InsertRecord(mHospodStred)
                 ElseIf mExistuje Then
-                    mCisM.UpdateRecord(mTarif)
+                    mCisM.UpdateRecord(mHospodStred)
                 End If
             Catch ex As CDSException
                 NorleRo.CGlobalFrm.MessageException(ex)
@@ -252,7 +252,7 @@ Partial Public Class frmHospodStredImport
             End If
             ' Cleared so the next row starts from a new object or a freshly loaded record, not the
             ' previous row's values.
-            mTarif = Nothing
+            mHospodStred = Nothing
         Next
         CMsgText.MessageWDS("171", "", "", "")
 

@@ -487,13 +487,13 @@ Public Class frmKorekciePriplSpolDetail
                             ' The working-time code is written only on the marked days. Any code
                             ' already stored for that day is deleted first.
                             If chkKorDoba.Checked And lblKorDoba.Text <> "" Then
-                                Dim kod As New KorekciaDoba
-                                kod.DatKorekciaDoba = datk
-                                kod.OsCislo = eZam.tbText
-                                kod.KodDoba = lblKorDoba.Text
-                                kod.ZmenaKorekciaDoba = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
+                                Dim korDoba As New KorekciaDoba
+                                korDoba.DatKorekciaDoba = datk
+                                korDoba.OsCislo = eZam.tbText
+                                korDoba.KodDoba = lblKorDoba.Text
+                                korDoba.ZmenaKorekciaDoba = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
                                 korekciaOp.DeleteInterval(eZam.tbText, datk, datk)
-                                korekciaOp.InsertRecord(kod, IDkor)
+                                korekciaOp.InsertRecord(korDoba, IDkor)
                             End If
                             ' The attendance refresh is requested only when marked days were
                             ' written.
