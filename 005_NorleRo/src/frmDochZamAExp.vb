@@ -386,10 +386,10 @@ Public Class frmDochZamAExp
             ' A period is encoded as one integer, Year*100+Month, the same as the SQL expression
             ' below, so month ranges compare correctly across years. Month 12 of year Y gives
             ' Y*100+12, which is below (Y+1)*100+1.
-            Dim PriodOd As Integer = ObdOd.Year * 100 + ObdOd.Month
-            Dim PriodDo As Integer = ObdDo.Year * 100 + ObdDo.Month
-            Call CGlobalLibrary.VytvorWhere(WhereS, "((RokUzav * 100) + MesiacUzav ", ">=", CStr(PriodOd), ")", False, "AND")
-            Call CGlobalLibrary.VytvorWhere(WhereS, "((RokUzav * 100) + MesiacUzav ", "<=", CStr(PriodDo), ")", False, "AND")
+            Dim PeriodaOd As Integer = ObdOd.Year * 100 + ObdOd.Month
+            Dim PeriodaDo As Integer = ObdDo.Year * 100 + ObdDo.Month
+            Call CGlobalLibrary.VytvorWhere(WhereS, "((RokUzav * 100) + MesiacUzav ", ">=", CStr(PeriodaOd), ")", False, "AND")
+            Call CGlobalLibrary.VytvorWhere(WhereS, "((RokUzav * 100) + MesiacUzav ", "<=", CStr(PeriodaDo), ")", False, "AND")
 
             '-SELECT celeho pickListu
             SQLStr = "select * from dsUzavPrer " & _

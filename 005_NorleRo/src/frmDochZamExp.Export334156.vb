@@ -49,7 +49,7 @@ Partial Public Class frmDochZamExp
         Dim pocDni As Integer
         Dim denXNnadcas As Boolean
         Dim JeXN As Boolean
-        Dim IstaZmena As Decimal
+        Dim sumarPrerusNahrada As Decimal
         Dim sDoplnokOdpracDennyPrac As String
         Dim sPocitatDen As String
 
@@ -206,7 +206,7 @@ Partial Public Class frmDochZamExp
                     StlpecDenny = "DEN" & CStr(DateAndTime.Day(denAktPoz)) & "_" & CStr(Month(denAktPoz))
                     denXNnadcas = False
                     JeXN = False
-                    IstaZmena = 0
+                    sumarPrerusNahrada = 0
                     sPocitatDen = ""
 
                     denAktPoz = DateAdd(DateInterval.Day, den, ObdobieOd)
@@ -293,7 +293,7 @@ Partial Public Class frmDochZamExp
                     ''..............................................
                     ''..............................................
                     ''..............................................
-                    Dim ZoznamVsetkychPrerDna As String = VratTrvaniaPreruseni(denAktPoz, frmPrer.TableZoznam, tablePrerusenieOp, CStr(rowZam("OsCislo")), -1, -1, IstaZmena)
+                    Dim ZoznamVsetkychPrerDna As String = VratTrvaniaPreruseni(denAktPoz, frmPrer.TableZoznam, tablePrerusenieOp, CStr(rowZam("OsCislo")), -1, -1, sumarPrerusNahrada)
                     ''................................
                     Call PridajPoznamku(StlpecDenny, CStr(rowZam("OsCislo")), ZoznamVsetkychPrerDna)
                     PrerTrvanieCD = ""
@@ -306,8 +306,8 @@ Partial Public Class frmDochZamExp
                     Dim sHodinyOrig As Decimal = sHodiny
                     ' Export 33 shows planned hours rather than clock hours. With no interruption,
                     ' a worked day shows Fond. With interruptions, it shows Fond, or Fond minus
-                    ' the rounded IstaZmena when fewer hours than Fond were worked. For example,
-                    ' Fond 8, 6 hours worked and IstaZmena 2 give 8 - 2 = 6.
+                    ' the rounded sumarPrerusNahrada when fewer hours than Fond were worked. For example,
+                    ' Fond 8, 6 hours worked and sumarPrerusNahrada 2 give 8 - 2 = 6.
                     If IndexExportu = 33 Then
                         If ZoznamVsetkychPrerDna = "" Then
                             If sHodiny > 0 Then
@@ -317,7 +317,7 @@ Partial Public Class frmDochZamExp
                             If sHodiny > HMTime.StringToDesCislo(CStr(drDochZam(0)("Fond") & ""), zaokr) Then
                                 sHodiny = HMTime.StringToDesCislo(CStr(drDochZam(0)("Fond") & ""), zaokr)
                             Else
-                                sHodiny = HMTime.StringToDesCislo(CStr(drDochZam(0)("Fond") & ""), zaokr) - CGlobalLibrary.zaokruhlenie2(IstaZmena, CGlobalLibrary.eSposobZaokruhlovania.Matematicky, zaokr)
+                                sHodiny = HMTime.StringToDesCislo(CStr(drDochZam(0)("Fond") & ""), zaokr) - CGlobalLibrary.zaokruhlenie2(sumarPrerusNahrada, CGlobalLibrary.eSposobZaokruhlovania.Matematicky, zaokr)
                             End If
                         End If
 

@@ -24,7 +24,7 @@ Partial Public Class frmDochZamExp
         Dim RowSprac As DataRow
         Dim DochZamOAx As DochZamOAx
         Dim Datum As Date
-        Dim PocetDniVnakrCS As Integer
+        Dim PocetPracDni As Integer
         Dim sPoznamka As String
         Dim NajdenyZam As Boolean
         Dim PocetNevyplVyd As Integer
@@ -32,7 +32,7 @@ Partial Public Class frmDochZamExp
         Dim PocetNevyplPNS As Integer
         Dim RowPrerus As DataRow
         Dim PocPrac As Integer
-        Dim PocLadPriplatky As Integer
+        Dim PcRadok As Integer
         Dim rowCommonFields As DataRow
         Dim dtTableZoznamSc As DataTable
 
@@ -68,7 +68,7 @@ Partial Public Class frmDochZamExp
 
         '=== Kontrola analyza poctu dni v mesiaci pracovne a nepracovne
 
-        PocetDniVnakrCS = 0
+        PocetPracDni = 0
         PocPrac = 0
         ' The range includes both ends, so the 1st to the 30th gives 30 passes.
         For i As Int32 = 0 To CInt(DateDiff(DateInterval.Day, ObdobieOd, ObdobieDo) + 1) - 1 'pocet dni v mesiaci, pre jednotlive kalendarne dni
@@ -80,14 +80,14 @@ Partial Public Class frmDochZamExp
                     ' period, or indexing throws. Only days with Sviatok "0" count as working
                     ' days.
                     If mTableDennyPrehlad.Select("Datum='" & Datum.ToShortDateString & "'")(0)("Sviatok") = "0" Then
-                        PocetDniVnakrCS += 1
+                        PocetPracDni += 1
                     End If
                 Case Else
                     ''neriesi
 
             End Select
         Next
-        MsgBox("Počet pracovných dní vrátene dni sviatkov pripadajúcich na ne: " & PocetDniVnakrCS, MsgBoxStyle.Information)
+        MsgBox("Počet pracovných dní vrátene dni sviatkov pripadajúcich na ne: " & PocetPracDni, MsgBoxStyle.Information)
         If Main.GlobalLib.Nastavenia.PrerusSC = "" Then MsgBox("V okne Nastavenia nie je zadané prerušenie pre služobnú cestu.", MsgBoxStyle.Exclamation)
         '=== Nacitanie uzavierky
         If ObdobieOd.Month = 1 Then
@@ -112,7 +112,7 @@ Partial Public Class frmDochZamExp
         ' The structure is built once and then refilled for each employee after the Clear below.
         DochZamOAx.VytvorTableDennyPrehlad(MesiacUzav, RokUzav, TableSprac, Nothing)
 
-        PocLadPriplatky = 0
+        PcRadok = 0
         For Each RowUdaje In mTableSumarDoch.Rows
             sPoznamka = ""
             PocetNevyplVyd = 0
@@ -133,7 +133,7 @@ Partial Public Class frmDochZamExp
 
             If NajdenyZam = True Then
                 ' PC numbers only the employees actually written out.
-                PocLadPriplatky = PocLadPriplatky + 1
+                PcRadok = PcRadok + 1
                 Main.GlobalLib.NacitajZam(RowUdaje("OsCislo"), Zam)
 
                 '=== Overenie ci existuje v danom mesiaci a roku uzavierka
@@ -237,7 +237,7 @@ Partial Public Class frmDochZamExp
 
                     ' Vouchers equal working days minus deducted days. Example: 21 working days
                     ' with 3 deducted gives 18.
-                    PocetNevyplVyd = PocetDniVnakrCS - PocPrac 'pocet mesiac dni retici napr.(pondelok, utorok,streda), ktore maju byt odpracovane
+                    PocetNevyplVyd = PocetPracDni - PocPrac 'pocet mesiac dni retici napr.(pondelok, utorok,streda), ktore maju byt odpracovane
                     ' voci uz skutocne odpracovanym
                     If PocetNevyplPNS > 0 Then
                         If sPoznamka <> "" Then sPoznamka &= ", "
@@ -246,7 +246,7 @@ Partial Public Class frmDochZamExp
                 End If
 
                 rowCommonFields = TableUdaje.NewRow()
-                rowCommonFields("PC") = PocLadPriplatky
+                rowCommonFields("PC") = PcRadok
                 rowCommonFields("UA") = Zam.PoznamkaZam
                 rowCommonFields("KodOrg") = Zam.KodOrg
                 rowCommonFields("Priezvisko") = Zam.Priezvisko
