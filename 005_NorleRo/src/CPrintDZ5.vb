@@ -352,13 +352,13 @@ Public Class CPrintDZ5
 
   Public Sub PrintNadpis1(ByVal G As System.Drawing.Graphics)
     Dim mPosX, mPosY As Single
-    Dim Vyska As Single
+    Dim Sirka As Single
     ' A title wider than the printable width starts at the left margin instead of being centred.
-    Vyska = G.MeasureString(mNadpis1Zostavy, mFontNadpis1Zostavy).Width
-    If Vyska > mPageWidth Then
+    Sirka = G.MeasureString(mNadpis1Zostavy, mFontNadpis1Zostavy).Width
+    If Sirka > mPageWidth Then
       mPosX = PrintDocument1.DefaultPageSettings.Margins.Left
     Else
-      mPosX = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - Vyska) / 2
+      mPosX = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - Sirka) / 2
     End If
     mPosY = PrintDocument1.DefaultPageSettings.Margins.Top + 25
     G.DrawString(mNadpis1Zostavy, mFontNadpis1Zostavy, Brushes.Black, mPosX, mPosY)
@@ -366,12 +366,12 @@ Public Class CPrintDZ5
 
   Public Sub PrintNadpis2(ByVal G As System.Drawing.Graphics)
     Dim mPosX, mPosY As Single
-    Dim Vyska As Single
-    Vyska = G.MeasureString(mNadpis2Zostavy, mFontHlavZostavy).Width
-    If Vyska > mPageWidth Then
+    Dim Sirka As Single
+    Sirka = G.MeasureString(mNadpis2Zostavy, mFontHlavZostavy).Width
+    If Sirka > mPageWidth Then
       mPosX = PrintDocument1.DefaultPageSettings.Margins.Left
     Else
-      mPosX = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - Vyska) / 2
+      mPosX = PrintDocument1.DefaultPageSettings.Margins.Left + (mPageWidth - Sirka) / 2
     End If
     mPosY = PrintDocument1.DefaultPageSettings.Margins.Top + 45
     G.DrawString(mNadpis2Zostavy, mFontHlavZostavy, Brushes.Black, mPosX, mPosY)

@@ -1117,14 +1117,14 @@ Public Class frmAbsencie
     ''' editable.
     ''' </summary>
     Private Sub eZamF_OnDataValidating(ByRef text As String, ByRef popis As String, ByVal validate As Boolean, ByRef focusTextBox As Boolean) Handles eZamF.OnDataValidating
-        Dim Enablevyberselectbox As Boolean
+        Dim Prezentacia As Boolean
         If Not eZam.EnableEdit Then
-            Enablevyberselectbox = True
+            Prezentacia = True
         Else
-            Enablevyberselectbox = False
+            Prezentacia = False
         End If
 
-        CGlobalFrm.VyberZam(Me, eZamF, text, popis, validate, focusTextBox, Enablevyberselectbox, True, Nothing, False, False, False)
+        CGlobalFrm.VyberZam(Me, eZamF, text, popis, validate, focusTextBox, Prezentacia, True, Nothing, False, False, False)
     End Sub
 
     Private Sub mnuVlozitKopiou_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuVlozitKopiou.Click

@@ -175,14 +175,14 @@ Public Class frmDobyInepripl
         ' cancel does not trigger validation.
         If cmdZrus.Focused Then Return
 
-        Dim zobrazitHodXX As Boolean
+        Dim Prezentacia As Boolean
         Dim strWhere As String
         If modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
-            zobrazitHodXX = True
+            Prezentacia = True
         Else
-            zobrazitHodXX = False
+            Prezentacia = False
         End If
         strWhere = "PrichodAN = 0 AND (PracDoba ='2') AND  TypPrerus ='2'"
-        CGlobalFrm.VyberPrerusenie(Me, Me.ePrerus, text, popis, validate, focusTextBox, zobrazitHodXX, strWhere, False, Nothing)
+        CGlobalFrm.VyberPrerusenie(Me, Me.ePrerus, text, popis, validate, focusTextBox, Prezentacia, strWhere, False, Nothing)
     End Sub
 End Class

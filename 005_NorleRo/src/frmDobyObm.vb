@@ -216,7 +216,7 @@ Public Class frmDobyObm
     End Function
 
     Private Sub ePrerus_OnDataValidating(ByRef text As String, ByRef popis As String, ByVal validate As Boolean, ByRef focusTextBox As Boolean) Handles ePrerus.OnDataValidating
-        Dim casVypocet As Boolean
+        Dim Prezentacia As Boolean
 
         ' Skipping the lookup while the cancel button has focus means a bad code cannot block
         ' cancelling.
@@ -224,17 +224,17 @@ Public Class frmDobyObm
             Exit Sub
         End If
 
-        ' casVypocet is True only in display mode.
+        ' Prezentacia is True only in display mode.
         If modFrm = CGlobalFrm.eModFormulara.modZobrazenie Then
-            casVypocet = True
+            Prezentacia = True
         Else
-            casVypocet = False
+            Prezentacia = False
         End If
 
         ' Only interruptions that match this filter can be picked. The codes are compared as
         ' strings.
         Dim strFilter As String = "PrichodAN = 0 AND (PracDoba ='1'  OR PracDoba ='2'  OR PracDoba ='0'  OR PracDoba ='4'  OR PracDoba ='3') AND  TypPrerus ='1'"
-        CGlobalFrm.VyberPrerusenie(Me, ePrerus, text, popis, validate, focusTextBox, casVypocet, strFilter, False, Nothing)
+        CGlobalFrm.VyberPrerusenie(Me, ePrerus, text, popis, validate, focusTextBox, Prezentacia, strFilter, False, Nothing)
 
     End Sub
 End Class

@@ -356,11 +356,11 @@ Public Class frmDochZamFilter
     End Sub
 
     Private Sub eZam_OnDataValidating(ByRef text As String, ByRef popis As String, ByVal validate As Boolean, ByRef focusTextBox As Boolean) Handles eZam.OnDataValidating
-        Dim berom As Boolean
-        If eZam.EnableEdit = False Then berom = True Else berom = False
+        Dim Prezentacia As Boolean
+        If eZam.EnableEdit = False Then Prezentacia = True Else Prezentacia = False
         Dim UkZam As Zamestnanec
         UkZam = Nothing
-        Call CGlobalFrm.VyberZam(Me, eZam, text, popis, validate, focusTextBox, berom, False, UkZam)
+        Call CGlobalFrm.VyberZam(Me, eZam, text, popis, validate, focusTextBox, Prezentacia, False, UkZam)
         ' --- kontrola ci nie je vyradeny ---
         If Not UkZam Is Nothing Then
             ' A Date compared with Nothing is compared with its default value, so this tests that

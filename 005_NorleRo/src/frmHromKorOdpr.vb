@@ -701,13 +701,13 @@ Public Class frmHromKorOdpr
         ' Skipped while Cancel has focus, so leaving the form is not blocked by validation of an
         ' unfinished number.
         If Not ButtonZrusit.Focused Then
-            Dim EditEnable As Boolean
+            Dim Prezentacia As Boolean
             If eZam.EnableEdit Then
-                EditEnable = False
+                Prezentacia = False
             Else
-                EditEnable = True
+                Prezentacia = True
             End If
-            CGlobalFrm.VyberZam(Me, eZam, text, popis, validate, focusTextBox, EditEnable, True, Nothing, True, False, False)
+            CGlobalFrm.VyberZam(Me, eZam, text, popis, validate, focusTextBox, Prezentacia, True, Nothing, True, False, False)
         End If
     End Sub
 

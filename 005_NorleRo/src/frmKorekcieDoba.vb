@@ -226,14 +226,14 @@ Public Class frmKorekcieDoba
     End Sub
 
     Private Sub eZam_OnDataValidating(ByRef text As String, ByRef popis As String, ByVal validate As Boolean, ByRef focusTextBox As Boolean) Handles eZam.OnDataValidating
-        Dim Zamestnanci As Boolean
+        Dim Prezentacia As Boolean
         If eZam.EnableEdit = False Then
             'ak je eCislo zablokovane pre zmenu, nastavi zobrazenie zo zamestnanca
-            Zamestnanci = True
+            Prezentacia = True
         Else
-            Zamestnanci = False
+            Prezentacia = False
         End If
-        CGlobalFrm.VyberZam(Me, eZam, text, popis, validate, focusTextBox, Zamestnanci, True, Nothing, True, False, False)
+        CGlobalFrm.VyberZam(Me, eZam, text, popis, validate, focusTextBox, Prezentacia, True, Nothing, True, False, False)
     End Sub
 
     Private Sub cmdPotvrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPotvrd.Click

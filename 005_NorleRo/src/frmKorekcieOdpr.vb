@@ -1267,7 +1267,7 @@ Public Class frmKorekcieOdpr
 
     Private Sub eZam_OnDataValidating(ByRef text As String, ByRef popis As String, ByVal validate As Boolean, ByRef focusTextBox As Boolean) Handles eZam.OnDataValidating
 
-        Dim nevyprazdnuj As Boolean
+        Dim Prezentacia As Boolean
 
         ' Skipped while the Cancel button has focus, so leaving the field to cancel triggers no
         ' lookup.
@@ -1277,10 +1277,10 @@ Public Class frmKorekcieOdpr
 
         ' When the field is read-only its text must not be emptied by the lookup.
         If Not Me.eZam.EnableEdit Then
-            nevyprazdnuj = True
+            Prezentacia = True
         End If
 
-        VyberZam(Me, Me.eZam, text, popis, validate, focusTextBox, nevyprazdnuj, True, Nothing, True, False, False)
+        VyberZam(Me, Me.eZam, text, popis, validate, focusTextBox, Prezentacia, True, Nothing, True, False, False)
 
     End Sub
 
@@ -1392,13 +1392,13 @@ Public Class frmKorekcieOdpr
 
     Private Sub eZamF_OnDataValidating(ByRef text As String, ByRef popis As String, ByVal validate As Boolean, ByRef focusTextBox As Boolean) Handles eZamF.OnDataValidating
 
-        Dim nevyprazdnuj As Boolean
+        Dim Prezentacia As Boolean
 
         If Not Me.eZamF.EnableEdit Then
-            nevyprazdnuj = True
+            Prezentacia = True
         End If
 
-        VyberZam(Me, Me.eZamF, text, popis, validate, focusTextBox, nevyprazdnuj, True, Nothing, False, False, False)
+        VyberZam(Me, Me.eZamF, text, popis, validate, focusTextBox, Prezentacia, True, Nothing, False, False, False)
 
     End Sub
 

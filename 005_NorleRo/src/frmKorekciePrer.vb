@@ -890,7 +890,7 @@ Partial Public Class frmKorekciePrer
     Private Sub ePrerus_OnDataValidating(ByRef text As String, ByRef popis As String, ByVal validate As Boolean, ByRef focusTextBox As Boolean) Handles ePrerus.OnDataValidating
         Dim PoduzivatelskyFilter As String
         Dim PlatiNacitanie As Boolean
-        Dim EnabEditFromNetBrowse As Boolean
+        Dim Prezentacia As Boolean
 
         ' A click on Storno focuses the Storno button first. Validation is skipped then, so
         ' cancelling is not blocked by an invalid value.
@@ -899,16 +899,16 @@ Partial Public Class frmKorekciePrer
         End If
 
         If Not netBrowseDetail1.EnableEdit Then
-            EnabEditFromNetBrowse = True
+            Prezentacia = True
         Else
-            EnabEditFromNetBrowse = False
+            Prezentacia = False
         End If
 
         ' Offers only interruptions with PrichodAN false and type 1 or 2. CInt(False) is 0, so the
         ' text is "PrichodAN = 0 AND (TypPrerus ='1' OR TypPrerus ='2')".
         PoduzivatelskyFilter = "PrichodAN = " & CInt(False) & " AND (TypPrerus ='1' OR TypPrerus ='2')"
         PlatiNacitanie = True
-        CGlobalFrm.VyberPrerusenie(Me, ePrerus, text, popis, validate, focusTextBox, EnabEditFromNetBrowse, PoduzivatelskyFilter, PlatiNacitanie, Nothing)
+        CGlobalFrm.VyberPrerusenie(Me, ePrerus, text, popis, validate, focusTextBox, Prezentacia, PoduzivatelskyFilter, PlatiNacitanie, Nothing)
     End Sub
 
     Private Sub frmKorekciePrer_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
@@ -1136,20 +1136,20 @@ Partial Public Class frmKorekciePrer
 
     Private Sub eZam_OnDataValidating(ByRef text As String, ByRef popis As String, ByVal validate As Boolean, ByRef focusTextBox As Boolean) Handles eZam.OnDataValidating
         Dim PlatiNacitanie As Boolean
-        Dim EnabEditFromNetBrowse As Boolean
+        Dim Prezentacia As Boolean
 
         If netBrowseDetail1.ButtonZrusit.Focused Then  'Neovaliduje pri Kliku na Storno (pri Kliku na Storno sa focusuje priamo Button Storno)
             Exit Sub
         End If
 
-        ' EnabEditFromNetBrowse is True when eZam is read-only, that is, in browse mode.
+        ' Prezentacia is True when eZam is read-only, that is, in browse mode.
         If Not eZam.EnableEdit Then
-            EnabEditFromNetBrowse = True
+            Prezentacia = True
         Else
-            EnabEditFromNetBrowse = False
+            Prezentacia = False
         End If
         PlatiNacitanie = True
-        CGlobalFrm.VyberZam(Me, eZam, text, popis, validate, focusTextBox, EnabEditFromNetBrowse, PlatiNacitanie, Nothing, True, False, False)
+        CGlobalFrm.VyberZam(Me, eZam, text, popis, validate, focusTextBox, Prezentacia, PlatiNacitanie, Nothing, True, False, False)
     End Sub
 
     Private Sub cmdPotvrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPotvrd.Click
@@ -1227,15 +1227,15 @@ Partial Public Class frmKorekciePrer
     End Sub
 
     Private Sub eZamF_OnDataValidating(ByRef text As String, ByRef popis As String, ByVal validate As Boolean, ByRef focusTextBox As Boolean) Handles eZamF.OnDataValidating
-        Dim EnabEditFromNetBrowse As Boolean, PlatiNacitanie As Boolean
+        Dim Prezentacia As Boolean, PlatiNacitanie As Boolean
 
         If Not eZamF.EnableEdit Then
-            EnabEditFromNetBrowse = True
+            Prezentacia = True
         Else
-            EnabEditFromNetBrowse = False
+            Prezentacia = False
         End If
         PlatiNacitanie = True
-        CGlobalFrm.VyberZam(Me, eZamF, text, popis, validate, focusTextBox, EnabEditFromNetBrowse, PlatiNacitanie, Nothing, False, False, False)
+        CGlobalFrm.VyberZam(Me, eZamF, text, popis, validate, focusTextBox, Prezentacia, PlatiNacitanie, Nothing, False, False, False)
 
     End Sub
 
