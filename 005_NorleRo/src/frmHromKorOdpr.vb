@@ -805,20 +805,20 @@ Public Class frmHromKorOdpr
         ' Skipped while Cancel has focus, for the same reason as employee validation.
         If Not ButtonZrusit.Focused Then
             Dim Filter As String
-            Dim Enab As Boolean
+            Dim Prezentacia As Boolean
 
             ' The typed text is used as a prefix, so a partial code can open the selection list.
             Filter = "KodSkup like '" & Replace(text, "'", "''") & "%'"
             If eSkup.EnableEdit Then
-                Enab = False
+                Prezentacia = False
             Else
-                Enab = True
+                Prezentacia = True
             End If
             ' The list offered is limited to groups the signed-in user may access.
             Dim filtrUvaz As String = Main.GlobalLib.WherePrePristupNaSkup()
             CGlobalFrm.VyberZCiselnika(Me, Not validate, _
             eSkup, "CalriTro.SkupinaOp", "WDSForm.frmSkupiny", "dsSkupina", _
-            Filter, "KodSkup", "NazovSkup", "", "", "KodSkup", text, "", False, False, Enab, Nothing, filtrUvaz, True, False, "", "")
+            Filter, "KodSkup", "NazovSkup", "", "", "KodSkup", text, "", False, False, Prezentacia, Nothing, filtrUvaz, True, False, "", "")
 
             popis = eSkup.Caption
             text = eSkup.tbText
