@@ -407,7 +407,7 @@ Public Class CPrintUzavDZ4
         yyInt = mFontUdajov.GetHeight(e.Graphics)
 
         Dim PP As Object
-        Dim OsCislo As String
+        Dim MenoZam As String
         Dim OrgUtvarZam, SkupinaZam As String
 
         Dim YVelMedzeraDP As Integer = 1
@@ -461,7 +461,7 @@ Public Class CPrintUzavDZ4
                     mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam)("OsCislo") & "", "'", "''") & "'")
                 End If
                 t = mY + cPrirastekY
-                OsCislo = VratZamestnanca(mTableSumarUzav.Rows(mItmZam)("OsCislo"), OrgUtvarZam, SkupinaZam)
+                MenoZam = VratZamestnanca(mTableSumarUzav.Rows(mItmZam)("OsCislo"), OrgUtvarZam, SkupinaZam)
                 If TestTlac Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Obdobie", "") & ":", mFontHlavUdajov, Brushes.Black, mXDennyPrehladpalc(0), t)
                 Text = xHlavLabel.xlblOd & " - " & xHlavLabel.xlblDo
                 If TestTlac Then e.Graphics.DrawString(Text, mFontHlavUdajov, Brushes.Black, 180, t)
@@ -487,10 +487,10 @@ Public Class CPrintUzavDZ4
                     If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then
                         t += 1
                         e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", mFontHlavUdajov, Brushes.Black, mXDennyPrehladpalc(0), t + 3)
-                        e.Graphics.DrawString(OsCislo, mFontHlavVelky, Brushes.Black, 180, t - 2)
+                        e.Graphics.DrawString(MenoZam, mFontHlavVelky, Brushes.Black, 180, t - 2)
                     Else
                         e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Priezvisko, meno, titul", "") & ":", mFontHlavUdajov, Brushes.Black, mXDennyPrehladpalc(0), t)
-                        e.Graphics.DrawString(OsCislo, mFontNadpis2Zostavy, Brushes.Black, 180, t - 3)
+                        e.Graphics.DrawString(MenoZam, mFontNadpis2Zostavy, Brushes.Black, 180, t - 3)
                     End If
                     Text = mTableSumarUzav.Rows(mItmZam)("OsCislo") & ""
                     If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1VacsiFontMO = "1" Then

@@ -57,7 +57,7 @@ Partial Public Class frmDobyImport
         Dim pocet_zaznamov As Integer
         Dim fnameWork As String
         Dim dtImportExcel As New DataTable 'datova tabulka pre nacitanie MS Excel objektu
-        Dim sSQL As String
+        Dim ConnStr As String
         Dim chyba_riadok As Integer
         Dim pole_kontrola() As String
         Dim pole_dlzka As Integer()
@@ -84,9 +84,9 @@ Partial Public Class frmDobyImport
         fnameWork = eSubor.Text
 
         Try
-            sSQL = Main.GlobalLib.GetExcelImportProviderConnString(fnameWork)
+            ConnStr = Main.GlobalLib.GetExcelImportProviderConnString(fnameWork)
             ' The sheet must be named DobySAP, otherwise Fill throws and the import stops.
-            Dim odaImportDoby As New OleDbDataAdapter("SELECT * FROM [DobySAP$]", sSQL)
+            Dim odaImportDoby As New OleDbDataAdapter("SELECT * FROM [DobySAP$]", ConnStr)
             odaImportDoby.Fill(dtImportExcel)
             odaImportDoby.Dispose()
         Catch ex As CDSException

@@ -273,7 +273,7 @@ Partial Public Class frmDochZamExp
         Dim ROWSPRER() As DataRow
 
         Dim s As String, TrvaniePrerus As String = ""
-        Dim Dohoda As String
+        Dim Skratka As String
 
         Dim fond As Decimal, trvanie As Decimal
         Dim prerusSC() As String = Nothing
@@ -319,8 +319,8 @@ Partial Public Class frmDochZamExp
                             If TrvaniePrerus <> "" Then
                                 TrvaniePrerus = TrvaniePrerus & vbNewLine
                             End If
-                            Dohoda = mDochZam.VratSkratkuPrerusenia(row("KodPrerus"), False)
-                            TrvaniePrerus = TrvaniePrerus & Dohoda & ":  " & HMTime.FormatHHMM(s)
+                            Skratka = mDochZam.VratSkratkuPrerusenia(row("KodPrerus"), False)
+                            TrvaniePrerus = TrvaniePrerus & Skratka & ":  " & HMTime.FormatHHMM(s)
 
                             ' A starting value of -1 or lower turns this tally off, so callers
                             ' pass -1 to skip counting leave days.
@@ -366,7 +366,7 @@ Partial Public Class frmDochZamExp
         Dim ROWSPRER() As DataRow
 
         Dim s As String, TrvaniePrerus As String = ""
-        Dim Dohoda As String
+        Dim Skratka As String
 
         For Each row In TableZoznamPrerus.Rows
             ROWSPRER = mTableDennyPrehlad.Select("OsCislo='" & Replace(OsCislo, "'", "''") & "' AND Datum='" & datum & "'")
@@ -379,8 +379,8 @@ Partial Public Class frmDochZamExp
                         If TrvaniePrerus <> "" Then
                             TrvaniePrerus = TrvaniePrerus & ", "
                         End If
-                        Dohoda = mDochZam.VratSkratkuPrerusenia(row("KodPrerus"), False)
-                        TrvaniePrerus = TrvaniePrerus & Dohoda & ": " & HMTime.FormatHHMM(s)
+                        Skratka = mDochZam.VratSkratkuPrerusenia(row("KodPrerus"), False)
+                        TrvaniePrerus = TrvaniePrerus & Skratka & ": " & HMTime.FormatHHMM(s)
 
                     End If
                 End If
