@@ -1684,12 +1684,12 @@ Public Class CPrintDZ1a
     ''' </summary>
     Private Function VratSkratkuPrerusenia(KodPrerus As String) As String
         Dim hl As String = "KodPrerus='" & KodPrerus & "'"
-        Dim hlDoch() As DataRow = memTPrerusenie.Select(hl)
-        If hlDoch.Length = 1 Then
-            If (hlDoch(0)("SkratkaPrerus") & "") = "" Then
+        Dim rowsPrerus() As DataRow = memTPrerusenie.Select(hl)
+        If rowsPrerus.Length = 1 Then
+            If (rowsPrerus(0)("SkratkaPrerus") & "") = "" Then
                 VratSkratkuPrerusenia = KodPrerus
             Else
-                VratSkratkuPrerusenia = hlDoch(0)("SkratkaPrerus") & ""
+                VratSkratkuPrerusenia = rowsPrerus(0)("SkratkaPrerus") & ""
             End If
         Else
             VratSkratkuPrerusenia = KodPrerus

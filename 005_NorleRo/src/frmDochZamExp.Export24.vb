@@ -125,12 +125,12 @@ Partial Public Class frmDochZamExp
                         ' hours were worked that day.
                         If PocetTrvaniaPrerStr <> "" Then sPoznamkaPlus = " +"
                         PodmienkaSumar = "OsCislo='" & Replace(RowSumar("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, PocetDni, ObdobieOd) & "'"
-                        Dim RowSumarPrer() As DataRow = mTableDennyPrehlad.Select(PodmienkaSumar)
+                        Dim RowDennyPrehlad() As DataRow = mTableDennyPrehlad.Select(PodmienkaSumar)
                         ' Expects the daily overview to hold a row for every employee and day of
-                        ' the period. An empty result makes RowSumarPrer(0) throw. Appending ""
+                        ' the period. An empty result makes RowDennyPrehlad(0) throw. Appending ""
                         ' turns DBNull into an empty string. With zero hours worked the cell stays
                         ' empty.
-                        If HMTime.StringToDesCislo(RowSumarPrer(0)(mDochZam.KodStlpcaOdprac) & "", PocDesMiest) > 0 Then
+                        If HMTime.StringToDesCislo(RowDennyPrehlad(0)(mDochZam.KodStlpcaOdprac) & "", PocDesMiest) > 0 Then
                             RowUdaje(NazovStlpca) = "/" & sPoznamkaPlus
                         End If
                     End If
@@ -138,12 +138,12 @@ Partial Public Class frmDochZamExp
                 Next
 
                 For Each rowPrer As DataRow In TableZoznam.Rows
-                    Dim RowSumarPrer() As DataRow = mTableSumarPrer.Select("OsCislo ='" & Replace(RowSumar("OsCislo") & "", "'", "''") & "' AND " & _
+                    Dim RowDennyPrehlad() As DataRow = mTableSumarPrer.Select("OsCislo ='" & Replace(RowSumar("OsCislo") & "", "'", "''") & "' AND " & _
                                                                            "KodPrerus='" & rowPrer("KodPrerus") & "'")
                     ' With no sum for an interruption type, that column stays empty for the
                     ' employee.
-                    If RowSumarPrer.Length > 0 Then
-                        RowUdaje("PRER_" & rowPrer("KodPrerus")) = RowSumarPrer(0)("SumarPrerus")
+                    If RowDennyPrehlad.Length > 0 Then
+                        RowUdaje("PRER_" & rowPrer("KodPrerus")) = RowDennyPrehlad(0)("SumarPrerus")
                     End If
                 Next
 
@@ -256,8 +256,8 @@ Partial Public Class frmDochZamExp
                         sPoznamkaPlus = ""
                         If PocetTrvaniaPrerStr <> "" Then sPoznamkaPlus = " +"
                         PodmienkaSumar = "OsCislo='" & Replace(RowSumar("OsCislo") & "", "'", "''") & "' AND " & "Datum='" & DateAdd(DateInterval.Day, end_tmp, ObdobieOd) & "'"
-                        Dim RowSumarPrer() As DataRow = mTableDennyPrehlad.Select(PodmienkaSumar)
-                        If HMTime.StringToDesCislo(RowSumarPrer(0)(mDochZam.KodStlpcaOdprac) & "", PocDesMiest) > 0 Then
+                        Dim RowDennyPrehlad() As DataRow = mTableDennyPrehlad.Select(PodmienkaSumar)
+                        If HMTime.StringToDesCislo(RowDennyPrehlad(0)(mDochZam.KodStlpcaOdprac) & "", PocDesMiest) > 0 Then
                             RowUdaje(NazovStlpca) = "/" & sPoznamkaPlus
                         End If
                     End If
@@ -265,12 +265,12 @@ Partial Public Class frmDochZamExp
                 Next
 
                 For Each rowPrer As DataRow In TableZoznam.Rows
-                    Dim RowSumarPrer() As DataRow = mTableSumarPrer.Select("OsCislo ='" & Replace(RowSumar("OsCislo") & "", "'", "''") & "' AND " & _
+                    Dim RowDennyPrehlad() As DataRow = mTableSumarPrer.Select("OsCislo ='" & Replace(RowSumar("OsCislo") & "", "'", "''") & "' AND " & _
                                                                            "KodPrerus='" & rowPrer("KodPrerus") & "'")
-                    If RowSumarPrer.Length > 0 Then
+                    If RowDennyPrehlad.Length > 0 Then
                         ' The sum is converted to a number here, whereas Export_24 copies it as
                         ' text.
-                        RowUdaje("PRER_" & rowPrer("KodPrerus")) = HMTime.StringToDesCislo(RowSumarPrer(0)("SumarPrerus") & "", PocDesMiest)
+                        RowUdaje("PRER_" & rowPrer("KodPrerus")) = HMTime.StringToDesCislo(RowDennyPrehlad(0)("SumarPrerus") & "", PocDesMiest)
                     End If
                 Next
 
