@@ -1399,7 +1399,7 @@ Public Class frmDochZamAExp
             Dim Preplatene As String
             Dim CerpNV As String
             Dim PrerUzavObj As UzavPrerOp
-            Dim newD As DataRow
+            Dim rowZam As DataRow
             Dim NewRow As DataRow
             Dim Obdobiedate As Date
             Dim p As Integer
@@ -1429,18 +1429,18 @@ Public Class frmDochZamAExp
                              VratWhereZoznamZam(ObdOd, ObdDo, "z") & _
                                 " ORDER BY z.Priezvisko ASC, z.Meno ASC"
                     Call ZamestnanecObj.LoadData(SQLStr)
-                    For Each newD In ZamestnanecObj.cisDataTable.Rows
+                    For Each rowZam In ZamestnanecObj.cisDataTable.Rows
                         NewRow = TableUdaje.NewRow
-                        NewRow("OsCislo") = newD("OsCislo")
-                        NewRow("PriezMeno") = GlobalLib.CeleMenoZam(newD)
-                        NewRow("Org") = newD("KodOrg")
+                        NewRow("OsCislo") = rowZam("OsCislo")
+                        NewRow("PriezMeno") = GlobalLib.CeleMenoZam(rowZam)
+                        NewRow("Org") = rowZam("KodOrg")
                         '-nacitanie vsetkych obdobi
                         Preplatene = ""
                         CerpNV = ""
                         For p = 0 To PocetMesiacov
                             '-zaznam typu uzavrety
                             Obdobiedate = DateAdd(DateInterval.Month, p, ObdOd)
-                            SQLStr = "select NadcasPreplatUzav from dsUzav WHERE OsCislo='" & newD("OsCislo") & "' AND RokUzav=" & Obdobiedate.Year & " AND MesiacUzav=" & Obdobiedate.Month
+                            SQLStr = "select NadcasPreplatUzav from dsUzav WHERE OsCislo='" & rowZam("OsCislo") & "' AND RokUzav=" & Obdobiedate.Year & " AND MesiacUzav=" & Obdobiedate.Month
                             If UzavObdObj.cisDataTable IsNot Nothing Then UzavObdObj.cisDataTable.Clear()
                             Call UzavObdObj.LoadData(SQLStr)
                             ' A month without exactly one closing row adds nothing to the sums.
@@ -1452,7 +1452,7 @@ Public Class frmDochZamAExp
                             If GlobalLib.Nastavenia.PrerusNV <> "" Then
                                 ' Time off is read only when PrerusNV is configured; otherwise
                                 ' CerpNV stays empty for every employee.
-                                SQLStr = "select DlzkaUzavPrer from dsUzavPrer WHERE OsCislo='" & newD("OsCislo") & "' AND RokUzav=" & Obdobiedate.Year & " AND MesiacUzav=" & Obdobiedate.Month & " AND KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "'"
+                                SQLStr = "select DlzkaUzavPrer from dsUzavPrer WHERE OsCislo='" & rowZam("OsCislo") & "' AND RokUzav=" & Obdobiedate.Year & " AND MesiacUzav=" & Obdobiedate.Month & " AND KodPrerus='" & GlobalLib.Nastavenia.PrerusNV & "'"
                                 If PrerUzavObj.cisDataTable IsNot Nothing Then PrerUzavObj.cisDataTable.Clear()
                                 Call PrerUzavObj.LoadData(SQLStr)
                                 If PrerUzavObj.cisDataTable.Rows.Count = 1 Then

@@ -797,8 +797,8 @@ Public Class frmDochZamATlac
         Dim CelyRokArr As DataRow()
         ' Employees come from the period summary, not from the year data, so an employee missing
         ' from the period gets no year rows.
-        For Each newRow As DataRow In mTableSumarUzav.Rows
-            CelyRokArr = tablecelyRokSPrerus.Select("OsCislo='" & Replace(newRow("OsCislo") & "", "'", "''") & "'")
+        For Each rowZam As DataRow In mTableSumarUzav.Rows
+            CelyRokArr = tablecelyRokSPrerus.Select("OsCislo='" & Replace(rowZam("OsCislo") & "", "'", "''") & "'")
             For Each targetRow In dtprer.Rows ' pre každé prerušenie
                 ' KodPrerus holds the running time sum here, starting empty. TimeAdd adds each
                 ' matching year row's DlzkaUzavPrer after ConvertCasUzavNormCas. An interruption
@@ -810,7 +810,7 @@ Public Class frmDochZamATlac
                         KodPrerus = CalriTro.HMTime.TimeAdd(KodPrerus, CalriTro.HMTime.ConvertCasUzavNormCas(CStr(celyRokRow("DlzkaUzavPrer"))))
                     End If
                 Next
-                targetRowNew("OsCislo") = newRow("OsCislo")
+                targetRowNew("OsCislo") = rowZam("OsCislo")
                 targetRowNew("KodPrerus") = targetRow("KodPrerus")
                 targetRowNew("NazovPrerusX") = targetRow("NazovPrerus")
                 targetRowNew("DlzkaUzavPrer") = KodPrerus

@@ -235,11 +235,11 @@ Partial Public Class frmDochZamExp
                     Dim sPrerusenieCD As Decimal
                     Dim KodPrerusJe As Boolean = False
 
-                    For Each NovyRiadok_pre As DataRow In tablePrerus.Rows
+                    For Each rowPrer As DataRow In tablePrerus.Rows
                         sPrerusenieCD = 0
                         ktdp = "OsCislo='" & Replace(rowZam("OsCislo") & "", "'", "''") & "' AND " & _
                         "Datum='" & denAktPoz & "' AND " & _
-                        "KodPrerus='" & NovyRiadok_pre("KodPrerus") & "' AND " & _
+                        "KodPrerus='" & rowPrer("KodPrerus") & "' AND " & _
                         "(Trvanie>=1)" 'inak je to cele prerusenie
                         ' Only rows with Trvanie of at least 1 are taken here. Their Prerusenie
                         ' codes are joined into the day cell with commas, and KodPrerusJe then
@@ -260,19 +260,19 @@ Partial Public Class frmDochZamExp
 
                         ' The daily table must have a column named after each chosen interruption
                         ' code, because it is read here by that code.
-                        If sPrerusenieCD > 0 Or drDochZam(0)(NovyRiadok_pre("KodPrerus")) & "" <> "" Then
-                            NovyRiadok("PRER_" & NovyRiadok_pre("KodPrerus")) = SumarPrerusHodDni(CStr(NovyRiadok("PRER_" & NovyRiadok_pre("KodPrerus")) & ""), _
-                                                               CStr(drDochZam(0)(NovyRiadok_pre("KodPrerus")) & ""), _
+                        If sPrerusenieCD > 0 Or drDochZam(0)(rowPrer("KodPrerus")) & "" <> "" Then
+                            NovyRiadok("PRER_" & rowPrer("KodPrerus")) = SumarPrerusHodDni(CStr(NovyRiadok("PRER_" & rowPrer("KodPrerus")) & ""), _
+                                                               CStr(drDochZam(0)(rowPrer("KodPrerus")) & ""), _
                                                                sPrerusenieCD, _
-                                                               NovyRiadok_pre("KodPrerus"), _
+                                                               rowPrer("KodPrerus"), _
                                                                CStr(drDochZam(0)("KodKal") & ""), _
                                                                CStr(drDochZam(0)("DobaPreDen") & ""), _
-                                                               CStr(NovyRiadok_pre("VyhodnotitAkoDen") & ""))
+                                                               CStr(rowPrer("VyhodnotitAkoDen") & ""))
                             If Not colNazvy Is Nothing Then
                                 If colNazvy.Length > 0 Then
                                     lenPrer = colNazvy.Length - 1
                                     For index = 0 To lenPrer
-                                        If NovyRiadok_pre("KodPrerus") = colNazvy(index) Then
+                                        If rowPrer("KodPrerus") = colNazvy(index) Then
                                             ' A code listed in PrerusSC takes the day out of the
                                             ' voucher count only when its partial duration is at
                                             ' least 1.
