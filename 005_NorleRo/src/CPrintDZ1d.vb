@@ -968,32 +968,32 @@ Public Class CPrintDZ1d
                             result = opVstup.cisDataTable.Select("VstupDat='" & mDrDennyPrehlad(mItmDennyPrehlad).Item("Datum") & "'")
                             If result.Length > 0 Then
 
-                                Dim prierez As DataRow
+                                Dim rowVstup As DataRow
                                 Dim xKodPrerus As Object
                                 Dim xTmpKPr As String
 
-                                For Each prierez In result
+                                For Each rowVstup In result
                                     If xStrListPrerus <> "" Then
                                         xStrListPrerus = xStrListPrerus & ","
                                     End If
 
-                                    xKodPrerus = prierez("KodPrerus") & ""
+                                    xKodPrerus = rowVstup("KodPrerus") & ""
                                     ' IN and OT entries always show their code. Other entries
                                     ' show their abbreviation, falling back to the code when
                                     ' it is empty. Option Compare Text makes this match
                                     ' lower-case codes too.
                                     If CBool(xKodPrerus = "IN") OrElse CBool(xKodPrerus = "OT") Then
-                                        xTmpKPr = CStr(prierez("KodPrerus") & "")
+                                        xTmpKPr = CStr(rowVstup("KodPrerus") & "")
                                     Else
-                                        xTmpKPr = CStr(prierez("SkratkaPrerus") & "")
+                                        xTmpKPr = CStr(rowVstup("SkratkaPrerus") & "")
                                         If xTmpKPr = "" Then
-                                            xTmpKPr = CStr(prierez("KodPrerus") & "")
+                                            xTmpKPr = CStr(rowVstup("KodPrerus") & "")
                                         End If
                                     End If
 
                                     ' Entries are joined as time and label. For example:
                                     ' "07:58 IN,16:02 OT".
-                                    xStrListPrerus = xStrListPrerus & Format(prierez("VstupCas"), "HH:mm") & _
+                                    xStrListPrerus = xStrListPrerus & Format(rowVstup("VstupCas"), "HH:mm") & _
                                         " " & xTmpKPr
 
                                 Next

@@ -126,7 +126,7 @@ Partial Public Class frmDochZamExp
         Dim rDenne As DataRow()
         Dim i As Integer
         Dim dmpDate As Date
-        Dim sLevA As String
+        Dim sVeduci As String
         Dim sTypDna As String
         Dim sOldOsCisloAT As String
         '---------------------
@@ -136,7 +136,7 @@ Partial Public Class frmDochZamExp
         obDochZam.VytvorTableExportNadcas73(TableUdaje)
         '-------------------------------------------------------
         For Each rPrv In mTableSumarDoch.Rows
-            sLevA = ""
+            sVeduci = ""
             If sOsCislo = "" Then
                 bAdd = True
             ElseIf sOsCislo = rPrv("OsCislo") Then
@@ -191,18 +191,18 @@ Partial Public Class frmDochZamExp
                         rNew("TotalTime") = HMTime.FormatHHMM(rDen("NadcasDenny") & "")
                         ' Reset for every day so supervisor names do not pile up from earlier
                         ' days.
-                        sLevA = ""
-                        Dim oVzVeduci As New List(Of Zamestnanec)
-                        oVzVeduci = Main.GlobalLib.VratVeduci2(rPrv("OsCislo") & "", True)
-                        If oVzVeduci.Count > 0 Then
-                            For Each obVeduci As Zamestnanec In oVzVeduci
+                        sVeduci = ""
+                        Dim zoznamVeducich As New List(Of Zamestnanec)
+                        zoznamVeducich = Main.GlobalLib.VratVeduci2(rPrv("OsCislo") & "", True)
+                        If zoznamVeducich.Count > 0 Then
+                            For Each obVeduci As Zamestnanec In zoznamVeducich
                                 ' Several direct supervisors are joined with ", "; none leaves the
                                 ' column empty.
-                                If sLevA <> "" Then sLevA &= ", "
-                                sLevA &= Main.GlobalLib.CeleMenoZam(obVeduci)
+                                If sVeduci <> "" Then sVeduci &= ", "
+                                sVeduci &= Main.GlobalLib.CeleMenoZam(obVeduci)
                             Next
                         End If
-                        rNew("DirectSupervisor") = sLevA
+                        rNew("DirectSupervisor") = sVeduci
                         TableUdaje.Rows.Add(rNew)
                     End If
                 Next

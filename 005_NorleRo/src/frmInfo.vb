@@ -48,46 +48,46 @@ Public Class frmInfo
         End Try
         PKartaOp = Nothing
 
-        Dim hodVAs As String
+        Dim hodnota As String
         ' Reset before each read so a parameter the call leaves untouched shows as empty, not as
         ' the previous value.
-        hodVAs = ""
-        Main.GlobalLib.ReadDBParam("LastExpZam", hodVAs, False, False)
-        Me.lblPoslZoznam.Text = hodVAs
-        hodVAs = ""
-        Main.GlobalLib.ReadDBParam("LastBilan", hodVAs, False, False)
-        Me.lblLastBilan.Text = hodVAs
+        hodnota = ""
+        Main.GlobalLib.ReadDBParam("LastExpZam", hodnota, False, False)
+        Me.lblPoslZoznam.Text = hodnota
+        hodnota = ""
+        Main.GlobalLib.ReadDBParam("LastBilan", hodnota, False, False)
+        Me.lblLastBilan.Text = hodnota
 
-        hodVAs = ""
-        Main.GlobalLib.ReadDBParam("BACKUP", hodVAs, False, False)
+        hodnota = ""
+        Main.GlobalLib.ReadDBParam("BACKUP", hodnota, False, False)
         ' Only text that parses as a date is cut to the short date; anything else is shown as
         ' read.
-        If IsDate(hodVAs) Then hodVAs = CDate(hodVAs).ToShortDateString
-        Me.lblZalohaDB.Text = hodVAs
-        hodVAs = ""
-        Main.GlobalLib.ReadDBParam("LastAutCD", hodVAs, False, False)
-        If IsDate(hodVAs) Then hodVAs = CDate(hodVAs).ToShortDateString
-        Me.lblPoslCD.Text = hodVAs
+        If IsDate(hodnota) Then hodnota = CDate(hodnota).ToShortDateString
+        Me.lblZalohaDB.Text = hodnota
+        hodnota = ""
+        Main.GlobalLib.ReadDBParam("LastAutCD", hodnota, False, False)
+        If IsDate(hodnota) Then hodnota = CDate(hodnota).ToShortDateString
+        Me.lblPoslCD.Text = hodnota
 
-        hodVAs = ""
-        Main.GlobalLib.ReadDBParam("LastWNastav", hodVAs, False, False)
-        Me.lblPoslWNastav.Text = hodVAs
+        hodnota = ""
+        Main.GlobalLib.ReadDBParam("LastWNastav", hodnota, False, False)
+        Me.lblPoslWNastav.Text = hodnota
 
-        hodVAs = ""
-        Main.GlobalLib.ReadDBParam("LastWPrerPripl", hodVAs, False, False)
-        Me.lblPoslWPrerPripl.Text = hodVAs
+        hodnota = ""
+        Main.GlobalLib.ReadDBParam("LastWPrerPripl", hodnota, False, False)
+        Me.lblPoslWPrerPripl.Text = hodnota
 
-        hodVAs = ""
-        Main.GlobalLib.ReadDBParam("LastWPracKal", hodVAs, False, False)
-        Me.lblPoslWPracKal.Text = hodVAs
+        hodnota = ""
+        Main.GlobalLib.ReadDBParam("LastWPracKal", hodnota, False, False)
+        Me.lblPoslWPracKal.Text = hodnota
 
-        hodVAs = ""
-        Main.GlobalLib.ReadDBParam("LastWGenKal", hodVAs, False, False)
-        Me.lblPoslWGenKal.Text = hodVAs
+        hodnota = ""
+        Main.GlobalLib.ReadDBParam("LastWGenKal", hodnota, False, False)
+        Me.lblPoslWGenKal.Text = hodnota
 
-        hodVAs = ""
-        Main.GlobalLib.ReadDBParam("LastWZam", hodVAs, False, False)
-        Me.lblPoslWZam.Text = hodVAs
+        hodnota = ""
+        Main.GlobalLib.ReadDBParam("LastWZam", hodnota, False, False)
+        Me.lblPoslWZam.Text = hodnota
 
         ' Only OK remains, moved up to where the hidden Cancel button sat.
         Me.ButtonZrusit.Visible = False
