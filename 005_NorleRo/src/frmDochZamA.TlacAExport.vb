@@ -363,7 +363,7 @@ Partial Public Class frmDochZamA
         End If
     End Sub
 
-    Private Sub CleadDetail()
+    Private Sub ClearDetail()
         mUzav = Nothing
         mZamestnanec = Nothing
 
@@ -700,7 +700,7 @@ Partial Public Class frmDochZamA
         ' The new row is not in the table until the dialog returns OK; on cancel it is simply
         ' dropped and the table is unchanged.
         drUzavPrer = mTableSumarUzavPrer.NewRow
-        ' The key fields come from mUzav, so a closing must be loaded; CleadDetail sets mUzav to
+        ' The key fields come from mUzav, so a closing must be loaded; ClearDetail sets mUzav to
         ' Nothing.
         drUzavPrer("OsCislo") = mUzav.OsCislo
         drUzavPrer("RokUzav") = mUzav.RokUzav

@@ -21,7 +21,7 @@ Partial Public Class frmDochZamA
         ' These resets run before any early exit, so a missing employee or closing never leaves
         ' the previous employee's closing on screen.
         pnlUpozNemaUzav.Visible = False
-        CleadDetail()
+        ClearDetail()
         mExistujeUzav = False
         mUzav = Nothing
         Try
