@@ -1710,7 +1710,7 @@ Public Class CPrintDZ1b
             End If
 
             ' -1 in mTlacStrOd turns off page filtering. Otherwise the dialog's From/To pages are
-            ' copied both to the document and to the fields read by TestagePrint.
+            ' copied both to the document and to the fields read by TestPagePrint.
             If PrintDialog1.PrinterSettings.PrintRange = System.Drawing.Printing.PrintRange.AllPages Then
                 mTlacStrOd = -1
             Else

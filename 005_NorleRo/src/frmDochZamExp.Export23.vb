@@ -94,7 +94,7 @@ Partial Public Class frmDochZamExp
                 riadok_export("PriezMeno") = riadok("PriezMeno")
 
                 FondSum = HMTime.StringToDesCislo(riadok("Fond") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
-                ' Hours become days at 8 hours each, rounded with zaokNiz to ExcelPocDesM
+                ' Hours become days at 8 hours each, rounded down (dole) to ExcelPocDesM
                 ' decimals; a fund of 168 hours gives 21.
                 riadok_export("Fondd") = CGlobalLibrary.zaokruhlenie2(FondSum / fondH, CGlobalLibrary.eSposobZaokruhlovania.dole, Main.GlobalLib.Nastavenia.ExcelPocDesM)
                 RozdielSum = HMTime.StringToDesCislo(riadok("RozdielSum") & "", Main.GlobalLib.Nastavenia.ExcelPocDesM)
