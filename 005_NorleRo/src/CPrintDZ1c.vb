@@ -186,8 +186,8 @@ Public Class CPrintDZ1c
 
         Dim kr0 As Integer
         Dim kr1 As Single
-        Dim xDisplay As Single
-        Dim xRozdiel As Boolean
+        Dim xVyskaRiadku As Single
+        Dim xKoniec As Boolean
 
         mMaxRight = 0
         mXTabul1palc(0) = PrintDocument1.DefaultPageSettings.Margins.Left
@@ -206,10 +206,10 @@ Public Class CPrintDZ1c
 
         mCisloStrany += 1
         ' Every page is counted, whether drawn or not, so page numbers in a partial print match
-        ' the full document. xRozdiel is set once the page is past the requested range, and it
+        ' the full document. xKoniec is set once the page is past the requested range, and it
         ' ends the job.
-        xVytlacat = TestPagePrint(xRozdiel)
-        If xRozdiel Then
+        xVytlacat = TestPagePrint(xKoniec)
+        If xKoniec Then
             evt.HasMorePages = False
             evt.Cancel = True
             Exit Sub
@@ -405,18 +405,18 @@ Public Class CPrintDZ1c
                     End If
 
                     ' Row height is the table font height plus 1 above and 1 below.
-                    xDisplay = (mFontUdajovTabul1.GetHeight(evt.Graphics)) + pPlusVrDatum + pPlusVrDatum
+                    xVyskaRiadku = (mFontUdajovTabul1.GetHeight(evt.Graphics)) + pPlusVrDatum + pPlusVrDatum
 
                     ' Column headers are repeated on continuation pages while rows remain. After
                     ' the last row, only the space is reserved.
                     If xVytlacat And mItmTabul1 < mDrTabul1.Length Then
-                        VytlacHlavStlpca(1, "", evt.Graphics, mFontHlavUdajovTabul1, hY, False, xDisplay)
-                        VytlacHlavStlpca(2, "Od", evt.Graphics, mFontHlavUdajovTabul1, hY, True, xDisplay)
-                        VytlacHlavStlpca(3, "Do", evt.Graphics, mFontHlavUdajovTabul1, hY, True, xDisplay)
+                        VytlacHlavStlpca(1, "", evt.Graphics, mFontHlavUdajovTabul1, hY, False, xVyskaRiadku)
+                        VytlacHlavStlpca(2, "Od", evt.Graphics, mFontHlavUdajovTabul1, hY, True, xVyskaRiadku)
+                        VytlacHlavStlpca(3, "Do", evt.Graphics, mFontHlavUdajovTabul1, hY, True, xVyskaRiadku)
 
                         For iy = 4 To mTableShow1.Columns.Count - 1
                             If mWTabul1palc(iy) > 0 Then
-                                VytlacHlavStlpca(iy, mTableShow1.Columns(iy).Caption, evt.Graphics, mFontHlavUdajovTabul1, hY, True, xDisplay)
+                                VytlacHlavStlpca(iy, mTableShow1.Columns(iy).Caption, evt.Graphics, mFontHlavUdajovTabul1, hY, True, xVyskaRiadku)
                             End If
                         Next
                         hY += mFontHlavUdajovTabul1.Height + 1
@@ -440,7 +440,7 @@ Public Class CPrintDZ1c
                             ' and the absence columns.
                             If mDrTabul1(mItmTabul1)("SUMAR") & "" <> "" Then
                                 myBrush = New SolidBrush(Color.DeepSkyBlue)
-                                evt.Graphics.FillRectangle(myBrush, New Rectangle(mXTabul1palc(1), mY + pPlusVrDatum, mWTabul1palc(1), (xDisplay - 1)))
+                                evt.Graphics.FillRectangle(myBrush, New Rectangle(mXTabul1palc(1), mY + pPlusVrDatum, mWTabul1palc(1), (xVyskaRiadku - 1)))
                                 myBrush.Dispose()
                             End If
 
@@ -466,7 +466,7 @@ Public Class CPrintDZ1c
                             For iy = 4 To mTableShow1.Columns.Count - 1
                                 If mDrTabul1(mItmTabul1)("SUMAR") & "" <> "" Then
                                     myBrush = New SolidBrush(Color.DeepSkyBlue)
-                                    evt.Graphics.FillRectangle(myBrush, New Rectangle(mXTabul1palc(iy), mY + pPlusVrDatum, mWTabul1palc(iy), (xDisplay - 1)))
+                                    evt.Graphics.FillRectangle(myBrush, New Rectangle(mXTabul1palc(iy), mY + pPlusVrDatum, mWTabul1palc(iy), (xVyskaRiadku - 1)))
                                     myBrush.Dispose()
                                 End If
 
@@ -477,7 +477,7 @@ Public Class CPrintDZ1c
                         End If
 
                         kr1 = mY
-                        mY = mY + xDisplay
+                        mY = mY + xVyskaRiadku
                         With PrintDocument1.DefaultPageSettings
                             ' Page break test. The row just drawn stays on this page, and the next
                             ' page resumes after it. The limit is 95% of the page height minus the
@@ -496,8 +496,8 @@ Public Class CPrintDZ1c
                                     ' the skipped one. Once the count passes the last requested
                                     ' page, the job stops.
                                     mCisloStrany += 1
-                                    xVytlacat = TestPagePrint(xRozdiel)
-                                    If xRozdiel Then
+                                    xVytlacat = TestPagePrint(xKoniec)
+                                    If xKoniec Then
                                         evt.HasMorePages = False
                                         evt.Cancel = True
                                         Exit Sub

@@ -276,20 +276,20 @@ Public Class frmDBZalMail
     cmdZrus.Enabled = False
     Cursor.Current = Cursors.WaitCursor
 
-    Dim temp1, temp2 As String
-    If Zaloha(TempLocalDir, temp1, temp2) = False Then
+    Dim chyba, vyslSubor As String
+    If Zaloha(TempLocalDir, chyba, vyslSubor) = False Then
 
       If Not (frm Is Nothing) Then
         frm.Close() : frm = Nothing
       End If
-      MsgBox("Pri vytváraní zálohy databázy a jej kontrole došlo k chybe." & vbCrLf & temp1, MsgBoxStyle.Critical)
+      MsgBox("Pri vytváraní zálohy databázy a jej kontrole došlo k chybe." & vbCrLf & chyba, MsgBoxStyle.Critical)
 
     Else
 
       If Not (frm Is Nothing) Then
         frm.Close() : frm = Nothing
       End If
-      MsgBox("Záloha databázy bola úspešne vytvorená a skontrolovaná" & " (súbor " & temp2 & ").", MsgBoxStyle.Information)
+      MsgBox("Záloha databázy bola úspešne vytvorená a skontrolovaná" & " (súbor " & vyslSubor & ").", MsgBoxStyle.Information)
 
     End If
 

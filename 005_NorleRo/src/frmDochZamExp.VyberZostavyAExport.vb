@@ -1817,12 +1817,12 @@ Partial Public Class frmDochZamExp
                     End If
                 Case 74
                     Dim tAdresy As DataTable : CExportXlsTxt.VytvorTableAdresnychUdajov(tAdresy)
-                    Dim sOrg As String
-                    bAdd = Export_74(sOsCislo, dt, tAdresy, sOrg)
+                    Dim sMenoZam As String
+                    bAdd = Export_74(sOsCislo, dt, tAdresy, sMenoZam)
                     If bAdd Then
                         ' The organisation text returned by Export_74 is appended to the file name
                         ' after a space.
-                        sNazov = "Export75_" & Format(Me.ObdobieOd, "ddMMyyyy") & "_" & Format(Me.ObdobieDo, "ddMMyyyy") & " " & sOrg
+                        sNazov = "Export75_" & Format(Me.ObdobieOd, "ddMMyyyy") & "_" & Format(Me.ObdobieDo, "ddMMyyyy") & " " & sMenoZam
                         CGlobalFrm.ExportTableToXLS(Me, sNazov, dt, 0, 4, Nothing, Nothing, Nothing, TypSuboru, Nothing, "", True, True, False, Nothing, Nothing, Nothing, Nothing, tAdresy, "Export75Template.xls", True, Nothing, "", Nothing, Nothing)
                     End If
                 Case 75
