@@ -1820,7 +1820,7 @@ Partial Public Class frmDochZamExp
                     Dim sMenoZam As String
                     bAdd = Export_74(sOsCislo, dt, tAdresy, sMenoZam)
                     If bAdd Then
-                        ' The organisation text returned by Export_74 is appended to the file name
+                        ' The employee name returned by Export_74 is appended to the file name
                         ' after a space.
                         sNazov = "Export75_" & Format(Me.ObdobieOd, "ddMMyyyy") & "_" & Format(Me.ObdobieDo, "ddMMyyyy") & " " & sMenoZam
                         CGlobalFrm.ExportTableToXLS(Me, sNazov, dt, 0, 4, Nothing, Nothing, Nothing, TypSuboru, Nothing, "", True, True, False, Nothing, Nothing, Nothing, Nothing, tAdresy, "Export75Template.xls", True, Nothing, "", Nothing, Nothing)
