@@ -220,7 +220,7 @@ Public Class CPrintUzavDZ4
     Private Const cWCas As String = "00:00"
     Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim T1StartItem As String
-        Dim NewPage As Boolean
+        Dim Koniec As Boolean
         Dim TestTlac As Boolean
 
         ' Column widths come from measuring sample text in the daily overview font, and are
@@ -361,8 +361,8 @@ Public Class CPrintUzavDZ4
         ' The page number goes up before anything is drawn. It is what TestPagePrint and the page
         ' number in the header use.
         mCisloStrany += 1
-        TestTlac = TestPagePrint(NewPage)
-        If NewPage Then
+        TestTlac = TestPagePrint(Koniec)
+        If Koniec Then
             e.HasMorePages = False
             e.Cancel = True
             Exit Sub
@@ -891,8 +891,8 @@ Public Class CPrintUzavDZ4
                                 Exit Sub
                             Else
                                 mCisloStrany += 1
-                                TestTlac = TestPagePrint(NewPage)
-                                If NewPage Then
+                                TestTlac = TestPagePrint(Koniec)
+                                If Koniec Then
                                     e.HasMorePages = False
                                     e.Cancel = True
                                     Exit Sub
@@ -948,8 +948,8 @@ Public Class CPrintUzavDZ4
                                 Exit Sub
                             Else
                                 mCisloStrany += 1
-                                TestTlac = TestPagePrint(NewPage)
-                                If NewPage Then
+                                TestTlac = TestPagePrint(Koniec)
+                                If Koniec Then
                                     e.HasMorePages = False
                                     e.Cancel = True
                                     Exit Sub
@@ -1015,8 +1015,8 @@ Public Class CPrintUzavDZ4
                                 Exit Sub
                             Else
                                 mCisloStrany += 1
-                                TestTlac = TestPagePrint(NewPage)
-                                If NewPage Then
+                                TestTlac = TestPagePrint(Koniec)
+                                If Koniec Then
                                     e.HasMorePages = False
                                     e.Cancel = True
                                     Exit Sub
@@ -1079,8 +1079,8 @@ Public Class CPrintUzavDZ4
                                 Exit Sub
                             Else
                                 mCisloStrany += 1
-                                TestTlac = TestPagePrint(NewPage)
-                                If NewPage Then
+                                TestTlac = TestPagePrint(Koniec)
+                                If Koniec Then
                                     e.HasMorePages = False
                                     e.Cancel = True
                                     Exit Sub

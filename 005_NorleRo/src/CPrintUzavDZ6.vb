@@ -432,7 +432,7 @@ Public Class CPrintUzavDZ6
         Dim xLine As Integer
         Dim rdp As Integer
         Dim cdp As Integer
-        Dim nazov As String
+        Dim OrgUtvarZam As String
         Dim skupina As String
         Dim priezviskomeno As String
         Dim poc As Boolean
@@ -481,7 +481,7 @@ Public Class CPrintUzavDZ6
                     mDrDennyPrehlad = mTableDennyPrehlad.Select("OsCislo='" & Replace(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "", "'", "''") & "'")
                 End If
                 xLine = mY + mVyskaPriestoruRiadkyHlav
-                priezviskomeno = VratZamestnanca(mTableSumarUzav.Rows(mItmZam).Item("OsCislo"), nazov, skupina)
+                priezviskomeno = VratZamestnanca(mTableSumarUzav.Rows(mItmZam).Item("OsCislo"), OrgUtvarZam, skupina)
 
                 If TlacStrana Then
                     e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("Obdobie", "") & ":", mFontHlavUdajov, Brushes.Black, mXDennyPrehladpalc(0), xLine)
@@ -517,8 +517,8 @@ Public Class CPrintUzavDZ6
                     Dim cislo As String = CStr(mTableSumarUzav.Rows(mItmZam).Item("OsCislo") & "")
                     e.Graphics.DrawString(cislo, mFontUdajov, Brushes.Black, 500, xLine)
                     e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("Org. útvar", "") & ":", mFontHlavUdajov, Brushes.Black, 650, xLine)
-                    VratZamestnanca(mTableSumarUzav.Rows(mItmZam).Item("OsCislo"), nazov, skupina)
-                    e.Graphics.DrawString(nazov, mFontUdajov, Brushes.Black, 720, xLine)
+                    VratZamestnanca(mTableSumarUzav.Rows(mItmZam).Item("OsCislo"), OrgUtvarZam, skupina)
+                    e.Graphics.DrawString(OrgUtvarZam, mFontUdajov, Brushes.Black, 720, xLine)
                 End If
 
                 xLine = xLine + 2

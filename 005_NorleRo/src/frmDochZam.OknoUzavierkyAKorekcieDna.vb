@@ -87,7 +87,7 @@ Partial Public Class frmDochZam
     ''' Vyvolanie Fin. uzávierky dochádzky
     ''' </summary>
     Private Sub mnuUzavAkt_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuUzavAkt.Click
-        Dim chybovyRezim As UzavVolby
+        Dim rezim As UzavVolby
         Dim protokol1, protokol2 As String
         Dim upozornenie, jeVynimka As Boolean
         Dim strOboCasy As String = ""
@@ -115,7 +115,7 @@ Partial Public Class frmDochZam
         End If
 
         ' A single employee is always the last one processed, so posledny is passed as True.
-        VytvorUzavierkuDoch(zam, True, False, jeVynimka, chybovyRezim, protokol1, protokol2, upozornenie, False)
+        VytvorUzavierkuDoch(zam, True, False, jeVynimka, rezim, protokol1, protokol2, upozornenie, False)
 
         ' Ak bola preruseny zo strany uzivatela/bola vynimka
         If jeVynimka Then Exit Sub
@@ -177,7 +177,7 @@ Partial Public Class frmDochZam
     Private Sub mnuUzavVsetci_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnuUzavVsetci.Click
         Dim i As Integer
         Dim zam As Zamestnanec
-        Dim posledny, jeVynimka, chybovyRezim, upozornenie As Boolean
+        Dim posledny, jeVynimka, prepisatVsetky, upozornenie As Boolean
         Dim rezim As UzavVolby
         Dim protokol1, protokol2 As String
         Dim strOboCasy As String = ""
@@ -206,7 +206,7 @@ Partial Public Class frmDochZam
                 posledny = True
             End If
 
-            VytvorUzavierkuDoch(zam, posledny, chybovyRezim, jeVynimka, rezim, protokol1, protokol2, upozornenie, True)
+            VytvorUzavierkuDoch(zam, posledny, prepisatVsetky, jeVynimka, rezim, protokol1, protokol2, upozornenie, True)
 
             ' Ak bola preruseny zo strany uzivatela/bola vynimka
             If jeVynimka Then Exit For
