@@ -42,14 +42,14 @@ Public Class frmKalPlanImport
     lblStav.Text = "Načítanie údajov"
     lblStav.Refresh()
     'read data from MS Excel file to datatable
-    Dim lPrac As String
-    lPrac = eSubor.Text
+    Dim lSubor As String
+    lSubor = eSubor.Text
     Dim lTable As New DataTable
     Dim lZositColumn As Integer
     Dim lCisOp As KalendarOp
     Try
       Dim lProviderConnStr As String
-      lProviderConnStr = Main.GlobalLib.GetExcelImportProviderConnString(lPrac)
+      lProviderConnStr = Main.GlobalLib.GetExcelImportProviderConnString(lSubor)
 
       ' The worksheet must be named PlanKal.
       Dim lAdapter As New System.Data.OleDb.OleDbDataAdapter("SELECT * FROM [PlanKal$]", lProviderConnStr)
