@@ -12,16 +12,16 @@ Partial Public Class frmDochZamA
 		Dim tablesumar As DataTable
 		Dim tableDenPrehlad As New DataTable
 		Dim tableUzavPrer, tableNadcas As DataTable
-		Dim lastDayMonth As Integer
-		Dim lastDayYear As Integer
+		Dim obdMesiac As Integer
+		Dim obdRok As Integer
 
 		' An empty OsCislo means a print for all employees the user may see, or for the list in
 		' TableZoznamZam, so every table is rebuilt here from the database.
 		If OsCislo = "" Then
-            ' Despite the names, these hold the month and year of ObdobieOd, and every
+            ' These hold the month and year of ObdobieOd, and every
             ' per-employee load below is keyed by them.
-            lastDayMonth = ObdobieOd.Month
-			lastDayYear = ObdobieOd.Year
+            obdMesiac = ObdobieOd.Month
+			obdRok = ObdobieOd.Year
 
 
             mDochZamAx.VytvorTableSumUzav(tablesumar)
@@ -84,7 +84,7 @@ Partial Public Class frmDochZamA
 
             End Try
             For Each drZam As DataRow In ObjZam.cisDataTable.Rows
-                mDochZamAx.NacitajTableUzavSum(False, drZam("OsCislo"), lastDayMonth, lastDayYear, tablesumar)
+                mDochZamAx.NacitajTableUzavSum(False, drZam("OsCislo"), obdMesiac, obdRok, tablesumar)
             Next
 
 
@@ -98,10 +98,10 @@ Partial Public Class frmDochZamA
             objDochZamOAx.GlobalLibX = Main.GlobalLib
 
             ' denny prehlad
-            objDochZamOAx.VytvorTableDennyPrehlad(lastDayMonth, lastDayYear, tableDenPrehlad, Nothing)
+            objDochZamOAx.VytvorTableDennyPrehlad(obdMesiac, obdRok, tableDenPrehlad, Nothing)
 
             'Uzavierky prerusenia
-            objDochZamOAx.VytvorTableSumUzavPrer(lastDayMonth, lastDayYear, tableUzavPrer)
+            objDochZamOAx.VytvorTableSumUzavPrer(obdMesiac, obdRok, tableUzavPrer)
 
 
             ' Overtime drawdown exists only when RozsNadcasNV is "1"; otherwise tableNadcas stays
@@ -117,13 +117,13 @@ Partial Public Class frmDochZamA
 
                 ' If one employee's daily overview fails to load, the whole print stops and no
                 ' dialog is shown; nothing is reported at this point.
-                If Not objDochZamOAx.NacitajTableDennyPrehlad(False, drEmp("OsCislo"), lastDayMonth, lastDayYear, tableDenPrehlad) Then
+                If Not objDochZamOAx.NacitajTableDennyPrehlad(False, drEmp("OsCislo"), obdMesiac, obdRok, tableDenPrehlad) Then
                     Exit Sub
                 End If
 
                 '-------------------------------------------------------------------------
                 'uzavierky prerusenia
-                mDochZamAx.NacitajTableUzavPrerSum(False, drEmp("OsCislo"), lastDayMonth, lastDayYear, tableUzavPrer, Nothing)
+                mDochZamAx.NacitajTableUzavPrerSum(False, drEmp("OsCislo"), obdMesiac, obdRok, tableUzavPrer, Nothing)
 
                 If Main.GlobalLib.Nastavenia.RozsNadcasNV = "1" Then
                     'nadcasy cerpanie

@@ -2976,14 +2976,14 @@ Partial Public Class frmDochZamTlac
                         Next
 
                         For Each r1 As DataRow In frm.TableZoznamSumPripl.Rows
-                            Dim mena As String
+                            Dim typPripl As String
                             Dim hodnota As String
-                            hodnota = mDochZam.VratSumarizaciuInePripl(r("OsCislo"), r1("InePriplKod"), mena)
+                            hodnota = mDochZam.VratSumarizaciuInePripl(r("OsCislo"), r1("InePriplKod"), typPripl)
                             If hodnota <> "" Then
-                                ' mena decides the format. CA is converted like the time columns,
+                                ' typPripl decides the format. CA is converted like the time columns,
                                 ' CC to an integer, and DC is rounded to two decimals. TX is kept
                                 ' as text, and any other code leaves the cell empty.
-                                Select Case mena
+                                Select Case typPripl
                                     Case "CA"
                                         row("YYYYY" & r1("InePriplKod")) = HMTime.StringToDesCisloStr(hodnota, 2, False, False)
                                     Case "CC"
@@ -3030,12 +3030,12 @@ Partial Public Class frmDochZamTlac
                                 For Each r In mTableSumarDoch.Rows
 
                                     If MaPridat(r("OsCislo")) Then
-                                        Dim hodnota As String, mena As String
+                                        Dim hodnota As String, typPripl As String
 
-                                        hodnota = mDochZam.VratSumarizaciuInePripl(r("OsCislo"), Mid(r2.ColumnName, 6), mena)
+                                        hodnota = mDochZam.VratSumarizaciuInePripl(r("OsCislo"), Mid(r2.ColumnName, 6), typPripl)
 
                                         If hodnota <> "" Then
-                                            Select Case mena
+                                            Select Case typPripl
                                                 Case "CA"
                                                     cPrisp = CalriTro.HMTime.StringToDesCislo(hodnota, 2)
                                                 Case "CC", "DC"
