@@ -562,8 +562,8 @@ Partial Public Class frmDoby
 
     ' Aktulizacia dat - novy select + naplnenie pre dany formular
     Private Function MyCisAndControlRefresh() As Boolean
-        ' Despite its name, ChybaOp is True on success, and the function returns it that way.
-        Dim ChybaOp As Boolean = False
+        ' Uspech is True on success, and the function returns it.
+        Dim Uspech As Boolean = False
 
         ' Binding is suspended during the reload. The Finally block resumes it even when the
         ' reload fails.
@@ -572,19 +572,19 @@ Partial Public Class frmDoby
             mCisM.Refresh("")
             netBrowseDetail1.SetAutoColWidth(1, False)
 
-            ChybaOp = True
+            Uspech = True
         Catch ex As CDSException
             CGlobalFrm.MessageException(ex)
-            ChybaOp = False
+            Uspech = False
         Catch ex As Exception
             CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Name & "-MyCisAndControlRefresh"))
-            ChybaOp = False
+            Uspech = False
         Finally
             netBrowseDetail1.ResumeBinding()
             Cursor.Current = Cursors.Default
         End Try
 
-        Return ChybaOp
+        Return Uspech
     End Function
 
     ' Vytvori novy clen ciselnika z prisluchajuceho riadka datagridu

@@ -249,25 +249,25 @@ Partial Public Class frmDochZam
 
     ''' <summary> Nastavenie pristupovych prav pre zmeny v dochadzke </summary>
     Private Sub NastavPristupovePrava()
-        ' Despite the name, True means the selected employee's attendance may be edited, and False
+        ' True means the selected employee's attendance may be edited, and False
         ' means read-only.
-        Dim mBlokSk As Boolean
+        Dim MozeOpravovat As Boolean
         Dim mZamestnanec As New Zamestnanec
 
         If cboZam.SelectedItem IsNot Nothing Then
-            mBlokSk = CGlobalFrm.PristupPravaVlozenieOprava(CType(cboZam.SelectedItem, Zamestnanec).OsCislo, True)
+            MozeOpravovat = CGlobalFrm.PristupPravaVlozenieOprava(CType(cboZam.SelectedItem, Zamestnanec).OsCislo, True)
 
             ' Rights "0" and "5" are always read-only, whatever PristupPravaVlozenieOprava
             ' returns.
             If GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "0" Or GlobalLib.Nastavenia.NastaveniaPrihlasZam.PristPrava = "5" Then
-                mBlokSk = False
+                MozeOpravovat = False
             End If
         Else
             ' With no employee selected, everything falls to the read-only branch.
-            mBlokSk = False
+            MozeOpravovat = False
         End If
 
-        If mBlokSk Then
+        If MozeOpravovat Then
             ' With PPVBezNastNadc = "1", chkNadcas is enabled first and then disabled again for
             ' the restricted rights.
             If GlobalLib.Nastavenia.PPVBezNastNadc = "1" Then

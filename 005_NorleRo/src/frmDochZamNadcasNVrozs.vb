@@ -158,9 +158,9 @@ Public Class frmDochZamNadcasNVrozs
                 PMNadcasPrenosTentoMesiac.KladnaHodnota = blVysledokFunkcie
                 'Kontrola stavu platnosti uzavierky. Ak je by6 potvrdena (2) alebo vyexportovana (5), uzavierka a nadcas su uz needitovatelne
                 If Main.GlobalLib.Nastavenia.DB_RozsUzav Then
-                    ' Despite its name, True here means the closing is confirmed (2) or exported
+                    ' True here means the closing is confirmed (2) or exported
                     ' (5), and editing is switched off.
-                    Dim ModifikovatelnyStav As Boolean = False
+                    Dim NeeditovatelnyStav As Boolean = False
                     lblStav.Visible = True
                     lblStavL.Visible = True
                     lblStavText.Visible = True 'Navratove hodnoty su:0-uz je precerpany nadcas, 1-vytvorena uzavierka,2-uzavierka potvrdena, 5-uzavierka je uz vyexportovana
@@ -176,12 +176,12 @@ Public Class frmDochZamNadcasNVrozs
                             lblStav.BackColor = System.Drawing.Color.Yellow
                             lblStavText.BackColor = System.Drawing.Color.Yellow
                         Case "2" 'Potvrdenie uzavierky
-                            ModifikovatelnyStav = True
+                            NeeditovatelnyStav = True
                             lblStavText.Text = "Potvrdená pre export"
                             lblStav.BackColor = System.Drawing.Color.LightGreen
                             lblStavText.BackColor = System.Drawing.Color.LightGreen
                         Case "5" 'Export uzavierky
-                            ModifikovatelnyStav = True
+                            NeeditovatelnyStav = True
                             lblStavText.Text = "Vykonaný export"
                             lblStav.BackColor = System.Drawing.Color.LightBlue
                             lblStavText.BackColor = System.Drawing.Color.LightBlue
@@ -189,7 +189,7 @@ Public Class frmDochZamNadcasNVrozs
 
                     ' Disabling both group boxes and OK locks every input, while the history grid
                     ' and Cancel stay usable.
-                    If ModifikovatelnyStav Then
+                    If NeeditovatelnyStav Then
                         GroupBox1.Enabled = False
                         GroupBox2.Enabled = False
                         cmdPotvrd.Enabled = False
