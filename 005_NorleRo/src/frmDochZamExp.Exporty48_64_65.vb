@@ -292,7 +292,7 @@ Partial Public Class frmDochZamExp
 
 
         Dim Row1 As DataRow
-        Dim IPrerusSC As Integer
+        Dim ICasOdprac As Integer
         Dim SablCasSC As Integer
         Dim SablCasSC2 As Integer
         Dim TypDna As String
@@ -329,8 +329,8 @@ Partial Public Class frmDochZamExp
 
                 For Each Row1 In mTableDennyPrehlad.Select("OsCislo='" & Replace(Zam.OsCislo, "'", "''") & "'")
                     DatumVym = Row1("Datum")
-                    ' IPrerusSC holds the worked-time column, not the trip column.
-                    IPrerusSC = HMTime.StringToSek(Row1(mDochZam.KodStlpcaOdprac) & "")
+                    ' The worked-time column is checked here, not the trip column.
+                    ICasOdprac = HMTime.StringToSek(Row1(mDochZam.KodStlpcaOdprac) & "")
                     TypDna = Row1("Sviatok") & ""
 
                     ' Sviatok codes 1, 2 and 3 all take the 4:00 check. The thresholds use >=, so
@@ -338,13 +338,13 @@ Partial Public Class frmDochZamExp
                     ' ODPR11.
                     If TypDna = "2" OrElse TypDna = "1" OrElse TypDna = "3" Then
 
-                        If IPrerusSC >= SablCasSC Then
+                        If ICasOdprac >= SablCasSC Then
                             If SvPP4Zoznam <> "" Then SvPP4Zoznam = SvPP4Zoznam & ","
                             SvPP4Zoznam = SvPP4Zoznam & DatumVym.Day.ToString
                             SvPP4 = SvPP4 + 1
                         End If
 
-                        If IPrerusSC >= SablCasSC2 Then
+                        If ICasOdprac >= SablCasSC2 Then
                             If ODPR11Zoznam <> "" Then ODPR11Zoznam = ODPR11Zoznam & ","
                             ODPR11Zoznam = ODPR11Zoznam & DatumVym.Day.ToString
                             ODPR11 = ODPR11 + 1
@@ -353,7 +353,7 @@ Partial Public Class frmDochZamExp
                     Else
 
                         ' On other days only the 11:00 check applies.
-                        If IPrerusSC >= SablCasSC2 Then
+                        If ICasOdprac >= SablCasSC2 Then
                             If ODPR11Zoznam <> "" Then ODPR11Zoznam = ODPR11Zoznam & ","
                             ODPR11Zoznam = ODPR11Zoznam & DatumVym.Day.ToString
                             ODPR11 = ODPR11 + 1
