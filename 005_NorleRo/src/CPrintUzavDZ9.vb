@@ -286,7 +286,7 @@ Public Class CPrintUzavDZ9
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim mItmPocetRiadkov As Integer
-        Dim IsFirstPage As Boolean
+        Dim TestTlac As Boolean
         Dim Koniec As Boolean
         Dim YLine As Integer
         Dim MyPen As Pen
@@ -378,17 +378,17 @@ Public Class CPrintUzavDZ9
         ' The counter rises on every call, and again inside the loops when a skipped page
         ' overflows, so page numbers count sheets whether or not they are drawn.
         mCisloStrany = mCisloStrany + 1
-        ' IsFirstPage holds the TestPagePrint result, where True means this sheet lies inside the
+        ' TestTlac holds the TestPagePrint result: True means this sheet lies inside the
         ' chosen page range and is drawn. When it is False, the code still walks the rows and
         ' advances the cursors but skips the drawing guarded by it.
-        IsFirstPage = TestPagePrint(Koniec)
+        TestTlac = TestPagePrint(Koniec)
         If Koniec Then
             e.HasMorePages = False
             e.Cancel = True
             Exit Sub
         End If
 
-        If IsFirstPage Then
+        If TestTlac Then
             PrintLogo(e.Graphics)
             PrintPata1(e.Graphics, "F-232")
         End If
@@ -401,7 +401,7 @@ Public Class CPrintUzavDZ9
         ' daily rows start. Continuation sheets for the same employee skip them and the 44 units
         ' they take.
         If mItmDennyPrehlad = 0 Then
-            If IsFirstPage Then
+            If TestTlac Then
                 PrintNadpis1(e.Graphics, RiadokTabulky)
                 ' Pads the month to two digits, so March prints as 03 followed by a slash and the
                 ' year.
@@ -412,7 +412,7 @@ Public Class CPrintUzavDZ9
             End If
             RiadokTabulky = RiadokTabulky + 44
         End If
-        If IsFirstPage Then PrintCiaraPodHlavickou(e, RiadokTabulky)
+        If TestTlac Then PrintCiaraPodHlavickou(e, RiadokTabulky)
         ' nova tabulka
         RiadokTabulky = RiadokTabulky + 1
         LineHeight = mFontUdajov.GetHeight(e.Graphics)
@@ -459,7 +459,7 @@ Public Class CPrintUzavDZ9
                 MenoZam = VratZamestnanca(mTableSumarUzav.Rows(mItmZam).Item("OsCislo"), OrgUtvarZam, SkupinaZam, OrgUtvarNazov)
 
                 RiadokTabulky = RiadokTabulky + 10
-                If IsFirstPage Then
+                If TestTlac Then
                     e.Graphics.DrawString("Pracovisko:", mFontUdajov, Brushes.Black, mP1 + xPageLeftMarginPos, RiadokTabulky)
                     e.Graphics.DrawString(OrgUtvarNazov, mFontHlavUdajov, Brushes.Black, mP1u + xPageLeftMarginPos, RiadokTabulky)
                     RiadokTabulky = RiadokTabulky + cVyskaHlavickyStlpcov
@@ -476,7 +476,7 @@ Public Class CPrintUzavDZ9
 
                 RiadokTabulky = RiadokTabulky + 18
 
-                If IsFirstPage Then
+                If TestTlac Then
                     e.Graphics.DrawString("Norma hodín v mesiaci:", mFontUdajov, Brushes.Black, mP2 + xPageLeftMarginPos, RiadokTabulky)
                     TextOutput = Vystup(mTableSumarUzav.Rows(mItmZam).Item("FondUzav") & "", False)
                     e.Graphics.DrawString(TextOutput, mFontHlavUdajov, Brushes.Black, mP2u + xPageLeftMarginPos, RiadokTabulky)
@@ -484,7 +484,7 @@ Public Class CPrintUzavDZ9
                 RiadokTabulky = RiadokTabulky + 2
                 RiadokTabulky = RiadokTabulky + 1 * LineHeight + 1
 
-                If IsFirstPage Then
+                If TestTlac Then
                     MyPen = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(MyPen, PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky, mMaxRight, RiadokTabulky)
                     MyPen.Dispose()
@@ -495,7 +495,7 @@ Public Class CPrintUzavDZ9
                 ' covers 6 and 7, on-call at the workplace covers 13 to 16 with halves over 13-14
                 ' and 15-16, and off-site on-call covers 17 and 18. Their inner vertical lines
                 ' start in the lower bands so each group title stays unbroken.
-                If IsFirstPage And mItmDennyPrehlad < mDrDennyPrehlad.Length Then
+                If TestTlac And mItmDennyPrehlad < mDrDennyPrehlad.Length Then
                     ' LineHeightPodHlavickou is 1 here because it is set at the start of the call,
                     ' so each band is the header font height plus 2.
                     LineHeightHlavicky = mFontHlavUdajovDennyPrehlad.GetHeight(e.Graphics) + LineHeightPodHlavickou + LineHeightPodHlavickou
@@ -605,7 +605,7 @@ Public Class CPrintUzavDZ9
 
                 ' výpis denných dát
                 While mItmDennyPrehlad < mDrDennyPrehlad.Length
-                    If IsFirstPage Then
+                    If TestTlac Then
                         EvenLine = False
                         If mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & "" = "1" OrElse mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & "" = "3" OrElse mDrDennyPrehlad(mItmDennyPrehlad).Item("Sviatok") & "" = "2" Then
                             EvenLine = True
@@ -745,7 +745,7 @@ Public Class CPrintUzavDZ9
                     RiadokTabulky = RiadokTabulky + LineHeightHlavicky
 
                     With (PrintDocument1.DefaultPageSettings)
-                        If IsFirstPage Then
+                        If TestTlac Then
                             ' Datum must convert with CDate on every row, because this line
                             ' converts it without the IsDate check used earlier. DayOfWeek 0 is
                             ' Sunday, so a thick rule closes each week.
@@ -758,14 +758,14 @@ Public Class CPrintUzavDZ9
                             End If
                         End If
 
-                        If IsFirstPage Then DrawVerticalLines(e.Graphics, YLine, RiadokTabulky)
+                        If TestTlac Then DrawVerticalLines(e.Graphics, YLine, RiadokTabulky)
                         ' Breaks at 95% of the usable page bottom. Example: paper 1100 high with
                         ' top and bottom margins of 100 gives mPageHeight 900 and a limit of 0.95
                         ' × 1000 = 950. On a drawn page the current row counts as done before the
                         ' next sheet is requested. On a skipped page no sheet is emitted; the page
                         ' number advances and the loop continues in this call.
                         If RiadokTabulky > 0.95 * (mPageHeight + .Margins.Top) Then
-                            If IsFirstPage Then
+                            If TestTlac Then
                                 ' Without this increment, the row just drawn would print again at
                                 ' the top of the next sheet.
                                 mItmDennyPrehlad = mItmDennyPrehlad + 1
@@ -773,7 +773,7 @@ Public Class CPrintUzavDZ9
                                 Exit Sub
                             Else
                                 mCisloStrany = mCisloStrany + 1
-                                IsFirstPage = TestPagePrint(Koniec)
+                                TestTlac = TestPagePrint(Koniec)
                                 If Koniec Then
                                     e.HasMorePages = False
                                     e.Cancel = True
@@ -786,7 +786,7 @@ Public Class CPrintUzavDZ9
                     mItmDennyPrehlad = mItmDennyPrehlad + 1
                 End While
                 ' Vykreslovanie súčtových hodín
-                If IsFirstPage Then
+                If TestTlac Then
                     MyPen = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(MyPen, PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky, mMaxRight, RiadokTabulky)
                     MyPen.Dispose()
@@ -903,7 +903,7 @@ Public Class CPrintUzavDZ9
                 TextOutput = Vystup(VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasPrenosUzav") & "", bPlus), True)
                 e.Graphics.DrawString(TextOutput, mFontUdajovDennyPrehlad, Brushes.Black, VratXZarovnanieVpravo(mXDennyPrehladpalc(6), mWDennyPrehladpalc(6), e.Graphics, mFontUdajovDennyPrehlad, TextOutput), RiadokTabulky + LineHeightPodHlavickou)
                 RiadokTabulky = RiadokTabulky + LineHeightHlavicky
-                If IsFirstPage Then
+                If TestTlac Then
                     MyPen = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(MyPen, PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky)
                     MyPen.Dispose()
@@ -940,12 +940,12 @@ Public Class CPrintUzavDZ9
                         ' out the title, column header and daily rows, and draws the carry-over
                         ' row and summary section again before the list.
                         If RiadokTabulky + RiadokTab > 0.95 * (mPageHeight + .Margins.Top) Then
-                            If IsFirstPage Then
+                            If TestTlac Then
                                 e.HasMorePages = True
                                 Exit Sub
                             Else
                                 mCisloStrany = mCisloStrany + 1
-                                IsFirstPage = TestPagePrint(Koniec)
+                                TestTlac = TestPagePrint(Koniec)
                                 If Koniec Then
                                     e.HasMorePages = False
                                     e.Cancel = True
@@ -955,7 +955,7 @@ Public Class CPrintUzavDZ9
                         End If
                     End With
 
-                    If IsFirstPage Then
+                    If TestTlac Then
                         If RiadkovPrerus > 0 Then
                             ' Splits the printable page width evenly into cells. Example: width
                             ' 827 with margins of 50 and 50 in portrait gives 727 \ 2 = 363. Each
@@ -986,7 +986,7 @@ Public Class CPrintUzavDZ9
                     End If
                 End If
                 RiadokTabulky = RiadokTabulky + 3
-                If IsFirstPage Then
+                If TestTlac Then
                     MyPen = New Pen(Color.Black, 2)
                     e.Graphics.DrawLine(MyPen, PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky, mPageWidth + PrintDocument1.DefaultPageSettings.Margins.Left, RiadokTabulky)
                     MyPen.Dispose()
