@@ -58,18 +58,18 @@ Public Class frmDochZamExp21
         Dim t2 As String
         Dim viacKodov As Boolean
         Dim i, J As Integer
-        Dim enabledEdit As Boolean
+        Dim Prezentacia As Boolean
         Dim nasla As Boolean
-        enabledEdit = False
-        ' enabledEdit is the inverse of EnableEdit; a picked code is put into text only while the
+        Prezentacia = False
+        ' Prezentacia is the inverse of EnableEdit; a picked code is put into text only while the
         ' box is editable.
-        If (Not Edit.EnableEdit) Then enabledEdit = True
+        If (Not Edit.EnableEdit) Then Prezentacia = True
         t2 = ""
         viacKodov = False
         If Not validate Then
             zaznamDoby = New Doba
             CGlobalFrm.VyberZCiselnika(Me, True, Edit, "CalriTro.DobyOp", "WDSForm.frmDoby", "dsDoba", "", "KodDoba", "", "", "", "", "", "", True, False, False, zaznamDoby, "", False, False, "", "")
-            If Not enabledEdit Then
+            If Not Prezentacia Then
                 If Not zaznamDoby Is Nothing Then
                     If text = "" Then
                         text = zaznamDoby.KodDoba 'kod

@@ -39,7 +39,7 @@ Public Class frmDochZamNadcasUzav
 
         Dim Result As Boolean = False
 
-        Dim ZamStrava As Boolean
+        Dim kladna As Boolean
         Main.[Global].JazykovaVerzia(Me)
 
         mInit = True
@@ -214,10 +214,10 @@ Public Class frmDochZamNadcasUzav
             eNadcasPracDniPreplat.TimeValue = HMTime.ConvertCasUzavNormCas(mUdajeUzavUzav.NadcasPreplat2)
             eNadcasDniPracPokojaPreplat.TimeValue = HMTime.ConvertCasUzavNormCas(mUdajeUzavUzav.NadcasPreplat3)
             eNadcasMinMesiacPreplat.TimeValue = HMTime.ConvertCasUzavNormCas(mUdajeUzavUzav.NadcasPreplat4)
-            ' ZamStrava is the sign returned with the approved time; it sets the +/- button before
+            ' kladna is the sign returned with the approved time; it sets the +/- button before
             ' the recalculation reads it.
-            eOdpracNaviacKor.TimeValue = HMTime.VratZapCasUzav(mUdajeUzavUzav.NadcasPreplat6, ZamStrava)
-            PMOdpracNaviacKor.KladnaHodnota = ZamStrava
+            eOdpracNaviacKor.TimeValue = HMTime.VratZapCasUzav(mUdajeUzavUzav.NadcasPreplat6, kladna)
+            PMOdpracNaviacKor.KladnaHodnota = kladna
             PrepocetOdpracNavyse(True)
             ' Must follow PrepocetOdpracNavyse, which copies the approved value into this payout
             ' box; set earlier, the saved payout would be overwritten.
@@ -501,10 +501,10 @@ Public Class frmDochZamNadcasUzav
     ''' resets the payout to match.
     ''' </summary>
     Private Sub cmdPrenosOdprNaviac_Click(ByVal sender As Object, ByVal e As EventArgs) Handles cmdPrenosOdprNaviac.Click
-        Dim ZamStrava As Boolean
+        Dim kladna As Boolean
 
-        eOdpracNaviacKor.TimeValue = HMTime.VratZapCasUzav(lblOdpracNaviac.Text, ZamStrava)
-        PMOdpracNaviacKor.KladnaHodnota = ZamStrava
+        eOdpracNaviacKor.TimeValue = HMTime.VratZapCasUzav(lblOdpracNaviac.Text, kladna)
+        PMOdpracNaviacKor.KladnaHodnota = kladna
         PrepocetOdpracNavyse(False)
     End Sub
 End Class

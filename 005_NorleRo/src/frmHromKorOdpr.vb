@@ -457,11 +457,11 @@ Public Class frmHromKorOdpr
             memTKorekciaDoba = mCisKorekciaDoba.cisDataTable()
 
             Dim mZ As Zamestnanec
-            Dim PocetZamRespons As Integer = 0
+            Dim PocetZapisanychDni As Integer = 0
             For Each mZ In ListZam
                 ' Each employee is written inside the open transaction. The first failure stops
                 ' the loop and the whole batch is rolled back, not only the failing employee.
-                If ZapisKorekciuOdprDoby(mZ, DatVonOd, DatVonDo, pokracuj, PocetZamRespons) Then
+                If ZapisKorekciuOdprDoby(mZ, DatVonOd, DatVonDo, pokracuj, PocetZapisanychDni) Then
                     PocetZapisanych = PocetZapisanych + 1
                 End If
                 If Not pokracuj Then
@@ -475,13 +475,13 @@ Public Class frmHromKorOdpr
 
 
             If Not BolaTransRollBack Then
-                ' PocetZamRespons is the number of days written, so zero means nothing was written
+                ' PocetZapisanychDni is the number of days written, so zero means nothing was written
                 ' even though the commit ran. The message is chosen by how many employees finished
                 ' without error.
                 If Not FrmTransCommit() Then
                     FrmTransRollBack()
                     CMsgText.MessageWDS("203", "", "", "")
-                ElseIf PocetZamRespons > 0 Then
+                ElseIf PocetZapisanychDni > 0 Then
                     If PocetZapisanych = 1 Then
                         CMsgText.MessageWDS("147", "", "", "")
                     ElseIf PocetZapisanych > 1 Then
