@@ -1019,13 +1019,13 @@ Public Class frmAbsencie
     ''' pom is True only outside edit mode.
     ''' </summary>
     Private Sub eZam_OnDataValidating(ByRef text As String, ByRef popis As String, ByVal validate As Boolean, ByRef focusTextBox As Boolean) Handles eZam.OnDataValidating
-        Dim pom As Boolean
+        Dim Prezentacia As Boolean
         If netBrowseDetail1.EnableEdit Then
-            pom = False
+            Prezentacia = False
         Else
-            pom = True
+            Prezentacia = True
         End If
-        CGlobalFrm.VyberZam(Me, eZam, text, popis, validate, focusTextBox, pom, True, Nothing, True, False, False)
+        CGlobalFrm.VyberZam(Me, eZam, text, popis, validate, focusTextBox, Prezentacia, True, Nothing, True, False, False)
     End Sub
 
     Private Sub cmdPotvrd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPotvrd.Click

@@ -252,16 +252,16 @@ Partial Public Class frmDoby
         ' Skipped while the cancel button has focus, so pressing cancel does not first trigger the
         ' lookup on this field.
         If Not netBrowseDetail1.ButtonZrusit.Focused Then
-            Dim b As Boolean
+            Dim Prezentacia As Boolean
             ' The flag passed on is the inverse of edit mode.
             If netBrowseDetail1.EnableEdit Then
-                b = False
+                Prezentacia = False
             Else
-                b = True
+                Prezentacia = True
             End If
             ' The lookup offers only interruptions matching this fixed filter.
             Dim pWhereString As String = "PrichodAN = 0 AND TypPrerus ='1' AND PracDoba='0'"
-            CGlobalFrm.VyberPrerusenie(Me, ePauzaPrerus, text, popis, validate, focusTextBox, b, pWhereString, False, Nothing)
+            CGlobalFrm.VyberPrerusenie(Me, ePauzaPrerus, text, popis, validate, focusTextBox, Prezentacia, pWhereString, False, Nothing)
         End If
 
     End Sub
