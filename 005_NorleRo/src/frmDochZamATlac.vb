@@ -178,7 +178,7 @@ Public Class frmDochZamATlac
         ' Case Else message.
         Select Case Index
             Case 1, 7
-                Dim frmDochZamOAx As New CPrintUzavDZ2
+                Dim tlacZostava As New CPrintUzavDZ2
                 Dim TableZoznamPrer As DataTable
                 If Index = 7 Then 'základná zostava + 2 príloha, treba zadať zoznam prerušení pre prehľad sumar.vybr.prer.
                     Dim frmZoznamPrer As New frmDochZamExpZozPrer
@@ -191,31 +191,31 @@ Public Class frmDochZamATlac
                     ' Cancelling the interruption picker cancels the whole print of item "8 -".
                     If frmZoznamPrer.ShowDialog(Me) = DialogResult.Cancel Then Exit Sub
                 End If
-                frmDochZamOAx.xTableDennyPrehlad = mTableDennyPrehlad
-                frmDochZamOAx.xTablePrerusenie = mTPrerusenia
-                frmDochZamOAx.xTableSumarUzav = mTableSumarUzav
-                frmDochZamOAx.xTableSumarUzavPrer = mTableSumarPrerUzav
-                frmDochZamOAx.IndexStlpecPrerus = mTabDenPrehIndexStlpcaPrerus
+                tlacZostava.xTableDennyPrehlad = mTableDennyPrehlad
+                tlacZostava.xTablePrerusenie = mTPrerusenia
+                tlacZostava.xTableSumarUzav = mTableSumarUzav
+                tlacZostava.xTableSumarUzavPrer = mTableSumarPrerUzav
+                tlacZostava.IndexStlpecPrerus = mTabDenPrehIndexStlpcaPrerus
                 If Index = 7 Then
                     Dim tableUzavROK As New DataTable
                     Dim tableUzavPrerusROK As New DataTable
                     ' TableZoznamPrer is the table handed to the picker as its list of
                     ' interruptions. For Index 1 it stays Nothing and is not used.
                     VyplnTableTlac7(OsCislo, tableUzavROK, tableUzavPrerusROK, TableZoznamPrer)
-                    frmDochZamOAx.xTableSumarUzavROK = tableUzavROK
-                    frmDochZamOAx.xTableSumarUzavPrerROK = tableUzavPrerusROK
+                    tlacZostava.xTableSumarUzavROK = tableUzavROK
+                    tlacZostava.xTableSumarUzavPrerROK = tableUzavPrerusROK
                 End If
-                frmDochZamOAx.xHlavLabel = mHlavDZ1a
+                tlacZostava.xHlavLabel = mHlavDZ1a
                 If sNadpis <> "" Then
-                    frmDochZamOAx.xNazovZostavy = sNadpis
+                    tlacZostava.xNazovZostavy = sNadpis
                 Else
-                    frmDochZamOAx.xNazovZostavy = GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
+                    tlacZostava.xNazovZostavy = GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
                 End If
 
-                frmDochZamOAx.owner = Me
-                frmDochZamOAx.Init()
-                frmDochZamOAx.TlacZostavy(OsCislo, TableZamPreTlac)
-                frmDochZamOAx = Nothing
+                tlacZostava.owner = Me
+                tlacZostava.Init()
+                tlacZostava.TlacZostavy(OsCislo, TableZamPreTlac)
+                tlacZostava = Nothing
             Case 2, 12
                 Dim TableHlav As New DataTable
                 Dim TableShow As New DataTable
@@ -499,95 +499,95 @@ Public Class frmDochZamATlac
                     frmParamPrintDZ2 = Nothing
                 End If
             Case 3
-                Dim frmDochZamOAx As New CPrintUzavDZ3
-                frmDochZamOAx.xTableSumarUzav = mTableSumarUzav
-                frmDochZamOAx.xTableSumarUzavPrer = mTableSumarPrerUzav
-                frmDochZamOAx.xTableZam = TableZam
-                frmDochZamOAx.xHlavLabel = mHlavDZ1a
+                Dim tlacZostava As New CPrintUzavDZ3
+                tlacZostava.xTableSumarUzav = mTableSumarUzav
+                tlacZostava.xTableSumarUzavPrer = mTableSumarPrerUzav
+                tlacZostava.xTableZam = TableZam
+                tlacZostava.xHlavLabel = mHlavDZ1a
                 If sNadpis <> "" Then
-                    frmDochZamOAx.xNazovZostavy = sNadpis
+                    tlacZostava.xNazovZostavy = sNadpis
                 Else
-                    frmDochZamOAx.xNazovZostavy = GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
+                    tlacZostava.xNazovZostavy = GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
                 End If
-                frmDochZamOAx.owner = Me
-                frmDochZamOAx.Init()
-                frmDochZamOAx.TlacZostavy(OsCislo, TableZamPreTlac)
-                frmDochZamOAx = Nothing
+                tlacZostava.owner = Me
+                tlacZostava.Init()
+                tlacZostava.TlacZostavy(OsCislo, TableZamPreTlac)
+                tlacZostava = Nothing
             Case 4, 5
-                Dim frmDochZamPrerA As New CPrintUzavDZ4
-                frmDochZamPrerA.xTableDennyPrehlad = mTableDennyPrehlad
-                frmDochZamPrerA.xTablePrerusenie = mTPrerusenia
-                frmDochZamPrerA.xTableSumarUzav = mTableSumarUzav
-                frmDochZamPrerA.xTableSumarUzavPrer = mTableSumarPrerUzav
-                frmDochZamPrerA.xTableNadcasyCerpanie = mTableNadcasyCerpanie
-                frmDochZamPrerA.IndexStlpecPrerus = mTabDenPrehIndexStlpcaPrerus
-                frmDochZamPrerA.xHlavLabel = mHlavDZ1a
+                Dim tlacZostava As New CPrintUzavDZ4
+                tlacZostava.xTableDennyPrehlad = mTableDennyPrehlad
+                tlacZostava.xTablePrerusenie = mTPrerusenia
+                tlacZostava.xTableSumarUzav = mTableSumarUzav
+                tlacZostava.xTableSumarUzavPrer = mTableSumarPrerUzav
+                tlacZostava.xTableNadcasyCerpanie = mTableNadcasyCerpanie
+                tlacZostava.IndexStlpecPrerus = mTabDenPrehIndexStlpcaPrerus
+                tlacZostava.xHlavLabel = mHlavDZ1a
                 If sNadpis <> "" Then
-                    frmDochZamPrerA.xNazovZostavy = sNadpis
+                    tlacZostava.xNazovZostavy = sNadpis
                 Else
-                    frmDochZamPrerA.xNazovZostavy = GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
+                    tlacZostava.xNazovZostavy = GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
                 End If
-                frmDochZamPrerA.owner = Me
+                tlacZostava.owner = Me
                 ' IndexZostavy lets CPrintUzavDZ4 tell item "5 -" from item "6 -".
-                frmDochZamPrerA.IndexZostavy = Index
-                frmDochZamPrerA.Init()
-                frmDochZamPrerA.TlacZostavy(OsCislo, TableZamPreTlac)
-                frmDochZamPrerA = Nothing
+                tlacZostava.IndexZostavy = Index
+                tlacZostava.Init()
+                tlacZostava.TlacZostavy(OsCislo, TableZamPreTlac)
+                tlacZostava = Nothing
             Case 6
-                Dim frmDochZamADesCis As New CPrintUzavDZ5
-                frmDochZamADesCis.xTableDennyPrehlad = mTableDennyPrehlad
-                frmDochZamADesCis.xTablePrerusenie = mTPrerusenia
-                frmDochZamADesCis.xTableSumarUzav = mTableSumarUzav
-                frmDochZamADesCis.xTableSumarUzavPrer = mTableSumarPrerUzav
-                frmDochZamADesCis.xHlavLabel = mHlavDZ1a
+                Dim tlacZostava As New CPrintUzavDZ5
+                tlacZostava.xTableDennyPrehlad = mTableDennyPrehlad
+                tlacZostava.xTablePrerusenie = mTPrerusenia
+                tlacZostava.xTableSumarUzav = mTableSumarUzav
+                tlacZostava.xTableSumarUzavPrer = mTableSumarPrerUzav
+                tlacZostava.xHlavLabel = mHlavDZ1a
                 If sNadpis <> "" Then
-                    frmDochZamADesCis.xNazovZostavy = sNadpis
+                    tlacZostava.xNazovZostavy = sNadpis
                 Else
-                    frmDochZamADesCis.xNazovZostavy = GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
+                    tlacZostava.xNazovZostavy = GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
                 End If
-                frmDochZamADesCis.owner = Me
-                frmDochZamADesCis.IndexZostavy = Index
-                frmDochZamADesCis.Init()
-                frmDochZamADesCis.TlacZostavy(OsCislo, TableZamPreTlac)
-                frmDochZamADesCis = Nothing
+                tlacZostava.owner = Me
+                tlacZostava.IndexZostavy = Index
+                tlacZostava.Init()
+                tlacZostava.TlacZostavy(OsCislo, TableZamPreTlac)
+                tlacZostava = Nothing
             Case 8
-                Dim frmDochZamPrerA As New CPrintUzavDZ6
-                frmDochZamPrerA.xTableDennyPrehlad = mTableDennyPrehlad
-                frmDochZamPrerA.xTablePrerusenie = mTPrerusenia
-                frmDochZamPrerA.xTableSumarUzav = mTableSumarUzav
-                frmDochZamPrerA.xTableSumarUzavPrer = mTableSumarPrerUzav
-                frmDochZamPrerA.xTableNadcasyCerpanie = mTableNadcasyCerpanie
-                frmDochZamPrerA.IndexStlpecPrerus = mTabDenPrehIndexStlpcaPrerus
-                frmDochZamPrerA.xHlavLabel = mHlavDZ1a
+                Dim tlacZostava As New CPrintUzavDZ6
+                tlacZostava.xTableDennyPrehlad = mTableDennyPrehlad
+                tlacZostava.xTablePrerusenie = mTPrerusenia
+                tlacZostava.xTableSumarUzav = mTableSumarUzav
+                tlacZostava.xTableSumarUzavPrer = mTableSumarPrerUzav
+                tlacZostava.xTableNadcasyCerpanie = mTableNadcasyCerpanie
+                tlacZostava.IndexStlpecPrerus = mTabDenPrehIndexStlpcaPrerus
+                tlacZostava.xHlavLabel = mHlavDZ1a
                 If sNadpis <> "" Then
-                    frmDochZamPrerA.xNazovZostavy = sNadpis
+                    tlacZostava.xNazovZostavy = sNadpis
                 Else
-                    frmDochZamPrerA.xNazovZostavy = GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
+                    tlacZostava.xNazovZostavy = GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
                 End If
-                frmDochZamPrerA.owner = Me
-                frmDochZamPrerA.IndexZostavy = Index
+                tlacZostava.owner = Me
+                tlacZostava.IndexZostavy = Index
                 ' Only this layout receives the period start as xObdobie.
-                frmDochZamPrerA.xObdobie = Me.ObdobieOd
-                frmDochZamPrerA.Init()
-                frmDochZamPrerA.TlacZostavy(OsCislo, TableZamPreTlac)
-                frmDochZamPrerA = Nothing
+                tlacZostava.xObdobie = Me.ObdobieOd
+                tlacZostava.Init()
+                tlacZostava.TlacZostavy(OsCislo, TableZamPreTlac)
+                tlacZostava = Nothing
             Case 9, 10
-                Dim frmDochZamADesCisDes As New CPrintUzavDZ9
-                frmDochZamADesCisDes.xTableDennyPrehlad = mTableDennyPrehlad
-                frmDochZamADesCisDes.xTablePrerusenie = mTPrerusenia
-                frmDochZamADesCisDes.xTableSumarUzav = mTableSumarUzav
-                frmDochZamADesCisDes.xTableSumarUzavPrer = mTableSumarPrerUzav
-                frmDochZamADesCisDes.xHlavLabel = mHlavDZ1a
+                Dim tlacZostava As New CPrintUzavDZ9
+                tlacZostava.xTableDennyPrehlad = mTableDennyPrehlad
+                tlacZostava.xTablePrerusenie = mTPrerusenia
+                tlacZostava.xTableSumarUzav = mTableSumarUzav
+                tlacZostava.xTableSumarUzavPrer = mTableSumarPrerUzav
+                tlacZostava.xHlavLabel = mHlavDZ1a
                 If sNadpis <> "" Then
-                    frmDochZamADesCisDes.xNazovZostavy = sNadpis
+                    tlacZostava.xNazovZostavy = sNadpis
                 Else
-                    frmDochZamADesCisDes.xNazovZostavy = GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
+                    tlacZostava.xNazovZostavy = GlobalLib.PrelozTextSlovnik("Vyhodnotenie dochádzky", "")
                 End If
-                frmDochZamADesCisDes.owner = Me
-                frmDochZamADesCisDes.IndexZostavy = Index
-                frmDochZamADesCisDes.Init()
-                frmDochZamADesCisDes.TlacZostavy(OsCislo, TableZamPreTlac)
-                frmDochZamADesCisDes = Nothing
+                tlacZostava.owner = Me
+                tlacZostava.IndexZostavy = Index
+                tlacZostava.Init()
+                tlacZostava.TlacZostavy(OsCislo, TableZamPreTlac)
+                tlacZostava = Nothing
             Case 11
                 Dim TableShowACasDes As New DataTable
                 TableShowACasDes.Columns.Add("PriezMeno", GetType(System.String))
