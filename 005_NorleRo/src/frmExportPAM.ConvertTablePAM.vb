@@ -24,11 +24,11 @@ Partial Public Class frmExportPAM
             VytvorTableCielPrerusRozpis(cielPrerusRozpis)
             ' Only absences whose code is found in this loaded table reach the target tables, in
             ' both branches below.
-            Dim tableDS As New CalriTro.PrerusenieOp
-            tableDS.Init(Main.GlobalLib.DBConnection, False, "", "", False)
-            tableDS.WhereString = "KodPAM IS NOT NULL AND KodPAM <> ''"
-            tableDS.TableName = "dsPrerusenie"
-            tableDS.LoadData()
+            Dim opPrerus As New CalriTro.PrerusenieOp
+            opPrerus.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+            opPrerus.WhereString = "KodPAM IS NOT NULL AND KodPAM <> ''"
+            opPrerus.TableName = "dsPrerusenie"
+            opPrerus.LoadData()
 
 
             ' vyplnit vsetky informacie
@@ -56,7 +56,7 @@ Partial Public Class frmExportPAM
 
                 For Each DR In zdrojPrer.Rows
                     ' ak najdem taky prerus bez fondu, tak to sa prepise do cielovej
-                    If tableDS.cisDataTable.Select("KodPrerus='" & DR("KodPrerus") & "" & "'").Length > 0 Then
+                    If opPrerus.cisDataTable.Select("KodPrerus='" & DR("KodPrerus") & "" & "'").Length > 0 Then
                         r = cielPrerSum.NewRow
                         r("OsCislo") = DR("OsCislo") & ""
                         r("KodPrerus") = DR("KodPrerus") & ""
@@ -79,12 +79,12 @@ Partial Public Class frmExportPAM
             ' The month's closing rows are loaded only when PAMNadcPrepl or PAMNadcCel is set. Otherwise
             ' tableZamPrid stays Nothing and both overtime columns below stay empty.
             If Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcPrepl <> "" OrElse Main.GlobalLib.Nastavenia.NastaveniaPAM.PAMNadcCel <> "" Then
-                Dim tableUzav As New CalriTro.UzavOp(False)
-                tableUzav.Init(Main.GlobalLib.DBConnection, False, "", "", False)
+                Dim opUzav As New CalriTro.UzavOp(False)
+                opUzav.Init(Main.GlobalLib.DBConnection, False, "", "", False)
                 Dim whereS As String = "RokUzav = " & Rok & " AND MesiacUzav = " & Mesiac
-                tableUzav.WhereString = whereS
-                tableUzav.LoadData()
-                tableZamPrid = tableUzav.cisDataTable
+                opUzav.WhereString = whereS
+                opUzav.LoadData()
+                tableZamPrid = opUzav.cisDataTable
             End If
             Dim UzavRowsZam As DataRow()
             Dim ExistujeZam As Boolean
@@ -189,7 +189,7 @@ Partial Public Class frmExportPAM
                         If z("OsCislo") = zoSumrRow("OsCislo") Then
                             ' The same code filter as the CEL branch, applied only to this
                             ' employee's absences.
-                            If tableDS.cisDataTable.Select("KodPrerus='" & z("KodPrerus") & "" & "'").Length > 0 Then
+                            If opPrerus.cisDataTable.Select("KodPrerus='" & z("KodPrerus") & "" & "'").Length > 0 Then
                                 r = cielPrerSum.NewRow
                                 r("OsCislo") = z("OsCislo") & ""
                                 r("KodPrerus") = z("KodPrerus") & ""
@@ -203,7 +203,7 @@ Partial Public Class frmExportPAM
                     If SpracujIntervalyPreruseni Then
                         ' Intervals are built from TableDennyPrehlad, which the caller has to fill
                         ' before this runs.
-                        SpracujIntervalyPreruseniStd(Index, zoSumrRow("OsCislo"), tableDS.cisDataTable, TableDennyPrehlad, cielPrerusRozpis)
+                        SpracujIntervalyPreruseniStd(Index, zoSumrRow("OsCislo"), opPrerus.cisDataTable, TableDennyPrehlad, cielPrerusRozpis)
                     End If
 
                 End If
