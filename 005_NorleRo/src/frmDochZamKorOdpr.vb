@@ -157,7 +157,7 @@ Public Class frmDochZamKorOdpr
         End If
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
 
-        Dim iRow As DataRow
+        Dim rowDen As DataRow
         Dim datDen As Date
         Dim cisOsCislo As String
         Dim datOdprKor As Date
@@ -170,10 +170,10 @@ Public Class frmDochZamKorOdpr
         Dim res%, rp1%
 
         KorOdpr.Init(Main.GlobalLib.DBConnection, False, "", "")
-        For Each iRow In TableDennyPrehlad.Rows
+        For Each rowDen In TableDennyPrehlad.Rows
             vykonaj = True
-            datDen = iRow("Datum")
-            cisOsCislo = iRow("OsCislo")
+            datDen = rowDen("Datum")
+            cisOsCislo = rowDen("OsCislo")
             ' An empty OsCislo processes every employee in the table; otherwise only rows of that
             ' employee.
             If OsCislo <> "" Then
@@ -192,7 +192,7 @@ Public Class frmDochZamKorOdpr
             ' Rows whose KodOdpr column already shows a correction are skipped here; with opP1
             ' they are overwritten by the delete below.
             If opP2.Checked Then
-                If HMTime.JeCasKorekcia(CType(iRow.Item(KodOdpr) & "", String)) Then
+                If HMTime.JeCasKorekcia(CType(rowDen.Item(KodOdpr) & "", String)) Then
                     'ak už existuje korekcia - nevykonávam
                     vykonaj = False
                 End If
@@ -201,8 +201,8 @@ Public Class frmDochZamKorOdpr
             ' Filling the gap needs a negative deviation, so rows with an empty, zero or positive
             ' PM are skipped.
             If opV1.Checked Or opV2.Checked Then
-                If iRow.Item("PM") & "" <> "" Then
-                    If HMTime.StringToSek(CType(iRow.Item("PM") & "", String)) >= 0 Then
+                If rowDen.Item("PM") & "" <> "" Then
+                    If HMTime.StringToSek(CType(rowDen.Item("PM") & "", String)) >= 0 Then
                         vykonaj = False
                     End If
                 Else
@@ -213,19 +213,19 @@ Public Class frmDochZamKorOdpr
             If opV2.Checked Then
                 ' A shortfall larger than eTimeV2 is skipped; a shortfall equal to it is still
                 ' filled.
-                If HMTime.StringToSek(CType(iRow.Item("PM") & "", String)) * -1 > HMTime.StringToSek(eTimeV2.TimeValue) Then
+                If HMTime.StringToSek(CType(rowDen.Item("PM") & "", String)) * -1 > HMTime.StringToSek(eTimeV2.TimeValue) Then
                     vykonaj = False
                 End If
             End If
 
             ' Days with no daily quota are never corrected.
-            If HMTime.StringToSek(CType(iRow.Item("Fond") & "", String)) <= 0 Then
+            If HMTime.StringToSek(CType(rowDen.Item("Fond") & "", String)) <= 0 Then
                 vykonaj = False
             End If
 
             ' The minimum worked time only applies when eMinOdpr has a value.
             If eMinOdpr.TimeValue > Nothing Then
-                If HMTime.StringToSek(CType(iRow.Item(KodOdpr) & "", String)) < HMTime.TimeToSek(eMinOdpr.TimeValue, False) Then
+                If HMTime.StringToSek(CType(rowDen.Item(KodOdpr) & "", String)) < HMTime.TimeToSek(eMinOdpr.TimeValue, False) Then
                     vykonaj = False
                 End If
             End If
@@ -233,9 +233,9 @@ Public Class frmDochZamKorOdpr
             ' The new worked time is worked plus shortfall, e.g. worked 7:30 with PM -0:30 gives
             ' 1800 + 27000 = 28800 s, which is 8:00.
             If opV1.Checked Or opV2.Checked Then
-                datOdprKor = CType(HMTime.SekToString(HMTime.StringToSek(CType(iRow.Item("PM") & "", String)) * -1 + HMTime.StringToSek(CType(iRow.Item(KodOdpr) & "", String))), Date)
+                datOdprKor = CType(HMTime.SekToString(HMTime.StringToSek(CType(rowDen.Item("PM") & "", String)) * -1 + HMTime.StringToSek(CType(rowDen.Item(KodOdpr) & "", String))), Date)
             Else
-                res = HMTime.StringToSek(CType(iRow.Item(KodOdpr) & "", String))
+                res = HMTime.StringToSek(CType(rowDen.Item(KodOdpr) & "", String))
                 rp1 = HMTime.TimeToSek(eTimeV3.TimeValue, False)
                 res = res + rp1
                 ' The result is stored as a time of day, so it is capped just below 24 hours, e.g.
