@@ -29,7 +29,7 @@ Public Class frmEmulator
     Public Function Init() As Boolean
         Dim NastKodyPrerus As String = ""
         Dim Zam As Zamestnanec = New Zamestnanec
-        Dim Zaradenie As String
+        Dim ZoznamKodov As String
         Dim zarad() As String
 
         'jazyková verzia
@@ -41,7 +41,7 @@ Public Class frmEmulator
             Exit Function
         End If
         lblZam.Text = GlobalLib.CeleMenoZam(Zam)
-        Zaradenie = ""
+        ZoznamKodov = ""
         ' The profile code is the fifth "|"-separated part of Zaradenie, e.g. "a|b|c|d|Z1" gives
         ' "Z1". With fewer parts it stays empty and no profile restriction applies.
         zarad = Split(Zam.Zaradenie, "|")
@@ -101,18 +101,18 @@ Public Class frmEmulator
                 Where = "(TypPrerus = '1' OR TypPrerus = '2')"
                 Dim prerusPov As Boolean = False
                 If NastKodyPrerus = "Z1" Then
-                    Zaradenie = GlobalLib.Nastavenia.EmulatorZoznam1
+                    ZoznamKodov = GlobalLib.Nastavenia.EmulatorZoznam1
                     prerusPov = True
                 ElseIf NastKodyPrerus = "Z2" Then
-                    Zaradenie = GlobalLib.Nastavenia.EmulatorZoznam2
+                    ZoznamKodov = GlobalLib.Nastavenia.EmulatorZoznam2
                     prerusPov = True
                 ElseIf NastKodyPrerus = "Z3" Then
-                    Zaradenie = GlobalLib.Nastavenia.EmulatorZoznam3
+                    ZoznamKodov = GlobalLib.Nastavenia.EmulatorZoznam3
                     prerusPov = True
                 End If
                 If prerusPov Then
                     Dim pomStr As String = ""
-                    pomStr = CGlobalLibrary.VratWhereIn(Zaradenie, "KodPrerus", True)
+                    pomStr = CGlobalLibrary.VratWhereIn(ZoznamKodov, "KodPrerus", True)
                     ' An empty result from VratWhereIn adds no filter, so all type 1 and type 2
                     ' interruptions are listed.
                     If pomStr <> "" Then Where = Where & " AND " & pomStr
@@ -208,19 +208,19 @@ Public Class frmEmulator
                     Dim povolene As Boolean = True
                     ' A leading "#," turns the list into a deny list. For example, "#,IN,X" blocks
                     ' IN, while "IN,X" allows only IN.
-                    If Mid(Zaradenie, 1, 2) = "#," Then
+                    If Mid(ZoznamKodov, 1, 2) = "#," Then
                         povolene = False
-                        Zaradenie = Mid(Zaradenie, 3)
+                        ZoznamKodov = Mid(ZoznamKodov, 3)
                     End If
                     ' Wrapping the list in commas makes a code match only as a whole entry, so
                     ' ",IN," does not match inside ",INX,".
-                    Zaradenie = "," & Zaradenie & ","
-                    If InStr(Zaradenie, "," & mKodPrichod & ",") > 0 Then
+                    ZoznamKodov = "," & ZoznamKodov & ","
+                    If InStr(ZoznamKodov, "," & mKodPrichod & ",") > 0 Then
                         If Not povolene Then cmdPrichod.Enabled = False
                     Else
                         If povolene Then cmdPrichod.Enabled = False
                     End If
-                    If InStr(Zaradenie, "," & mKodOdchod & ",") > 0 Then
+                    If InStr(ZoznamKodov, "," & mKodOdchod & ",") > 0 Then
                         If Not povolene Then cmdOdchod.Enabled = False
                     Else
                         If povolene Then cmdOdchod.Enabled = False
