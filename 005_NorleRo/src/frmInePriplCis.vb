@@ -1045,7 +1045,7 @@ Public Class frmInePriplCis
             vys = ""
 
             Dim odtialto() As String
-            Dim otadialto() As String
+            Dim vysPolozky() As String
             ' Example: "A1, X9,A1,,B2" with X9 not in dsOrgStrukt becomes "A1,B2": empty parts,
             ' unknown codes and repeats are dropped. Comparisons ignore case under Option Compare
             ' Text.
@@ -1072,9 +1072,9 @@ Public Class frmInePriplCis
 
                 nasiel = False
 
-                otadialto = Split(vys, ",")
-                For j = 0 To otadialto.Length - 1
-                    If Trim(odtialto(i)) = Trim(otadialto(j)) Then
+                vysPolozky = Split(vys, ",")
+                For j = 0 To vysPolozky.Length - 1
+                    If Trim(odtialto(i)) = Trim(vysPolozky(j)) Then
                         nasiel = True
                         Exit For
                     End If
