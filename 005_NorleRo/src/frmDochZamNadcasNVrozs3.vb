@@ -664,23 +664,23 @@ Public Class frmDochZamNadcasNVrozs3
         vModRow.Pol6Uzav = vModRow.NadcasPrenosUzav
         vModRow.Pol7Uzav = NadcasAktMesiac
         vModRow.Pol8Uzav = eNadcasPreplatTentoMesiac.TimeValueText
-        Dim VyskOk As Boolean
+        Dim bChyba As Boolean
 
-        ' VyskOk is set to True when the update fails; the transaction is then rolled back and the
+        ' bChyba is set to True when the update fails; the transaction is then rolled back and the
         ' form stays open.
-        VyskOk = False
+        bChyba = False
         Try
             mCisM.UpdateRecordNadcasRozs(vModRow)
         Catch exDS As CDSException
             CGlobalFrm.MessageException(exDS)
-            VyskOk = True
+            bChyba = True
         Catch exc As Exception
             Dim ex As New CDSException(exc.Message, exc, Me.Name & "-netBrowseDetail1_OnPotvrdit")
             CGlobalFrm.MessageException(ex)
-            VyskOk = True
+            bChyba = True
         End Try
 
-        If VyskOk Then
+        If bChyba Then
             FrmTransRollBack()
             vModRow = Nothing
             Cursor.Current = Cursors.Default

@@ -34,7 +34,7 @@ Partial Public Class frmHospodStredImport
     ''' pokracuj is set False on every early exit and True only after all rows are written.
     ''' </summary>
     Private Sub frmHospodStredImport_OnPotvrdClick(ByRef pokracuj As Boolean) Handles MyBase.OnPotvrdClick
-        Dim vPokracuj As Boolean = False
+        Dim vChyba As Boolean = False
         If Not File.Exists(eSubor.Text) Then
             CMsgText.MessageWDS("165", "", "", "")
             pokracuj = False
@@ -65,13 +65,13 @@ Partial Public Class frmHospodStredImport
             ExcellDataAdapt.Dispose()
         Catch ex As CalriTro.CDSException
             NorleRo.CGlobalFrm.MessageException(ex)
-            vPokracuj = True
+            vChyba = True
         Catch ex As Exception
             CGlobalFrm.MessageException(New CalriTro.CDSException(ex.Message, ex, Me.Name & "-OnPotvrditClick1"))
-            vPokracuj = True
+            vChyba = True
         End Try
         ' Chyba is set by the cancel button, and any import step returns early while it is set.
-        If Chyba OrElse vPokracuj Then
+        If Chyba OrElse vChyba Then
             Chyba = False
             pokracuj = False
             Me.ZakazPotvrdit(False)
@@ -109,7 +109,7 @@ Partial Public Class frmHospodStredImport
         prbPriebeh.Minimum = 0
         prbPriebeh.Maximum = mNumCurRows
         prbPriebeh.Value = 0
-        vPokracuj = False
+        vChyba = False
 
 
         Dim i2 As Integer = 1
@@ -152,11 +152,11 @@ Partial Public Class frmHospodStredImport
                     ' i2 is the 1-based data row, and the extra 1 accounts for the header row. The
                     ' first data row is reported as row 2.
                     CMsgText.MessageWDS("167", mNazovy(j), CStr(i2 + 1), "")
-                    vPokracuj = True
+                    vChyba = True
                     Exit For
                 End If
             Next
-            If vPokracuj Then
+            If vChyba Then
                 Me.ZakazPotvrdit(False)
                 pokracuj = False
                 Exit Sub
@@ -185,13 +185,13 @@ Partial Public Class frmHospodStredImport
             Catch ex As CDSException
                 NorleRo.CGlobalFrm.MessageException(ex)
                 Cursor.Current = System.Windows.Forms.Cursors.Default
-                vPokracuj = True
+                vChyba = True
             Catch ex As Exception
                 CGlobalFrm.MessageException(New CalriTro.CDSException(ex.Message, ex, Me.Name & "-OnPotvrditClick3"))
                 Cursor.Current = System.Windows.Forms.Cursors.Default
-                vPokracuj = True
+                vChyba = True
             End Try
-            If vPokracuj Then
+            If vChyba Then
                 Me.ZakazPotvrdit(False)
                 pokracuj = False
                 Exit Sub
@@ -239,13 +239,13 @@ Partial Public Class frmHospodStredImport
             Catch ex As CDSException
                 NorleRo.CGlobalFrm.MessageException(ex)
                 Cursor.Current = System.Windows.Forms.Cursors.Default
-                vPokracuj = True
+                vChyba = True
             Catch ex As Exception
                 CGlobalFrm.MessageException(New CalriTro.CDSException(ex.Message, ex, Me.Name & "-OnPotvrditClick4"))
                 Cursor.Current = System.Windows.Forms.Cursors.Default
-                vPokracuj = True
+                vChyba = True
             End Try
-            If vPokracuj Then
+            If vChyba Then
                 Me.ZakazPotvrdit(False)
                 pokracuj = False
                 Exit Sub

@@ -567,7 +567,7 @@ Public Class frmKorekcieOdpr
         Dim korOdpr As KorekciaOdpr
         Dim rcisl As Integer
         Dim IDKorekcia As Integer
-        Dim ziadChyba As Boolean
+        Dim bChyba As Boolean
 
         Try
             If Me.netBrowseDetail1.NovyZaznam Then
@@ -588,11 +588,11 @@ Public Class frmKorekcieOdpr
         Catch ex As CDSException
             ex.InfoText = Me.lblOsCislo.Text & ": " & Me.eZam.tbText
             MessageException(ex)
-            ziadChyba = True
+            bChyba = True
         Catch ex As Exception
             MessageException(New CDSException(ex.Message, ex, Me.Name & "-netBrowseDetail1_OnPotvrditKD") _
                                                             With {.InfoText = Me.lblOsCislo.Text & ": " & Me.eZam.tbText})
-            ziadChyba = True
+            bChyba = True
         End Try
 
         'zacni pracovat
@@ -620,7 +620,7 @@ Public Class frmKorekcieOdpr
             Exit Sub
         End If
 
-        ziadChyba = False
+        bChyba = False
         Try
             If novyzaznam Then
                 mCisM.InsertRecord(korOdpr, rcisl)
@@ -632,15 +632,15 @@ Public Class frmKorekcieOdpr
             ZmenaUdajov = True
         Catch ex As CDSException
             MessageException(ex)
-            ziadChyba = True
+            bChyba = True
         Catch ex As Exception
             MessageException(New CDSException(ex.Message, ex, Me.Name & "-netBrowseDetail1_OnPotvrdit"))
-            ziadChyba = True
+            bChyba = True
         End Try
 
         ' pokracuj = False keeps the detail open, so the user can correct the data and confirm
         ' again in the same transaction.
-        If ziadChyba Then
+        If bChyba Then
             FrmTransRollBackToSave() 'rollback savepoint 
             korOdpr = Nothing
             pokracuj = False
@@ -727,7 +727,7 @@ Public Class frmKorekcieOdpr
         ' The grid position is taken before the reload, because the deleted row's ID can no longer
         ' be found.
         Dim low As Integer = Me.netBrowseDetail1.GetGridPosition
-        Dim ziadChyba As Boolean
+        Dim bChyba As Boolean
 
         If mCisM.cisDataTable.Rows.Count <= 0 Then
             Exit Sub
@@ -753,14 +753,14 @@ Public Class frmKorekcieOdpr
 
             Try
                 mCisM.DeleteRecord(cisTmp)
-                ziadChyba = False
+                bChyba = False
                 ZmenaUdajov = True
             Catch ex As CDSException
                 MessageException(ex)
-                ziadChyba = True
+                bChyba = True
             Catch ex As Exception
                 MessageException(New CDSException(ex.Message, ex, Me.Name & "-netBrowseDetail1_OnOdstranit"))
-                ziadChyba = True
+                bChyba = True
             End Try
         Else
             cisTmp = Nothing
@@ -773,7 +773,7 @@ Public Class frmKorekcieOdpr
 
         ' On failure, both the savepoint and the whole transaction are rolled back, so nothing
         ' from the delete remains.
-        If ziadChyba Then
+        If bChyba Then
             FrmTransRollBackToSave() 'rollback savepoint 
             FrmTransRollBack() 'rollback miesto commit
         Else
@@ -838,7 +838,7 @@ Public Class frmKorekcieOdpr
     Private Sub netBrowseDetail1_OnBeforeOpravit(ByRef pokracuj As Boolean) Handles netBrowseDetail1.OnBeforeOpravit
         Dim cisTmp As KorekciaOdpr
         Dim vysledok As Integer
-        Dim ziadChyba As Boolean = False
+        Dim bChyba As Boolean = False
 
         If Me.mCisM.cisDataTable.Rows.Count > 0 Then
             If Not FrmCreateCisObj(Me.netBrowseDetail1.CurrentObject.Row, cisTmp, Me.mCisM) Then
@@ -860,15 +860,15 @@ Public Class frmKorekcieOdpr
         'transakcia
         If Me.FrmTransBegin Then
             If Not FrmLockRecord("dsKorekciaOdpr", "IDKorekcia=" & cisTmp.IDKorekcia) Then
-                ziadChyba = True
+                bChyba = True
             Else
                 pokracuj = True
             End If
         Else
-            ziadChyba = True
+            bChyba = True
         End If
 
-        If ziadChyba Then
+        If bChyba Then
             Me.FrmTransRollBack()
             pokracuj = False
 
@@ -887,7 +887,7 @@ Public Class frmKorekcieOdpr
             vysledok = -999
         End Try
 
-        ziadChyba = False
+        bChyba = False
 
         ' -999 marks that ChangedObject threw. The edit is refused and the lock is rolled back.
         If vysledok <> -999 Then
@@ -920,7 +920,7 @@ Public Class frmKorekcieOdpr
                     Me.netBrowseDetail1.SetGridPosition(low)
                     Me.netBrowseDetail1.GridFocus()
                     pokracuj = False
-                    ziadChyba = True
+                    bChyba = True
                 ' For any other result, pokracuj keeps the True set after the lock.
                 Case Else
 
@@ -928,12 +928,12 @@ Public Class frmKorekcieOdpr
         Else
             Me.netBrowseDetail1.GridFocus()
             pokracuj = False
-            ziadChyba = True
+            bChyba = True
         End If
 
         Cursor.Current = Cursors.Default
 
-        If ziadChyba Then
+        If bChyba Then
             Me.FrmTransRollBack()
             pokracuj = False
         End If

@@ -490,7 +490,7 @@ Partial Public Class frmKorekciePrer
     Private Sub netBrowseDetail1_OnPotvrdit(ByVal novyzaznam As Boolean, ByRef pokracuj As Boolean) Handles netBrowseDetail1.OnPotvrdit
         Dim NovyRiadok As KorekciaPrer
         Dim NovyID As Integer
-        Dim transOk As Boolean
+        Dim transChyba As Boolean
 
         ' Required fields are checked in screen order, and focus goes to the first empty one.
         ' Message 100 names the field by its label.
@@ -571,7 +571,7 @@ Partial Public Class frmKorekciePrer
             pokracuj = False
             Exit Sub
         End If
-        transOk = False
+        transChyba = False
         Try
             ' InsertRecord returns the new ID through NovyID. It is copied to the object so the
             ' refreshed grid can be positioned on it.
@@ -587,13 +587,13 @@ Partial Public Class frmKorekciePrer
             ZmenaUdajov = True
         Catch dbExcept As CDSException
             CGlobalFrm.MessageException(dbExcept)
-            transOk = True
+            transChyba = True
         Catch ex As Exception
             CGlobalFrm.MessageException(New CDSException(ex.Message, ex, Me.Name & "-netBrowseDetail1_OnPotvrdit"))
-            transOk = True
+            transChyba = True
         End Try
 
-        If transOk Then 'nastala chyba pri vkladani alebo oprave zaznamu
+        If transChyba Then 'nastala chyba pri vkladani alebo oprave zaznamu
             FrmTransRollBackToSave()
             NovyRiadok = Nothing
             pokracuj = False
