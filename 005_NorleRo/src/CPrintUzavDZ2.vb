@@ -264,7 +264,7 @@ Public Class CPrintUzavDZ2
     ''' </summary>
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         mCisloStrany = mCisloStrany + 1
-        Dim Zaporny, PodmienkaTlace, Koniec As Boolean
+        Dim kladnyCas, PodmienkaTlace, Koniec As Boolean
 
         PodmienkaTlace = TestPagePrint(Koniec)
         ' Past the last requested page the job is cancelled instead of laying out the rest, which
@@ -455,7 +455,7 @@ Public Class CPrintUzavDZ2
                     py = py + 1 * VyskaRiadkuFont
                     If PodmienkaTlace Then
                         e.Graphics.DrawString(xHlavLabel.xlblFondL, mFontHlavUdajov, Brushes.Black, pX1, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("FondUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("FondUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX2, py)
                         If PodmienkaTlace Then
                             ramY1 = py + 10
@@ -471,35 +471,35 @@ Public Class CPrintUzavDZ2
                     py = py + 1 * VyskaRiadkuFont
                     If PodmienkaTlace Then
                         e.Graphics.DrawString(xHlavLabel.xlblNadcasMinMesiacL, mFontHlavUdajov, Brushes.Black, pX1, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasMinMesiac") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasMinMesiac") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX2, py)
                         e.Graphics.DrawString(xHlavLabel.xlblROdpracovaneL, mFontHlavUdajov, Brushes.Black, pX4, py)
                     End If
                     py = py + 1 * VyskaRiadkuFont
                     If PodmienkaTlace Then
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracovaneL, mFontHlavUdajov, Brushes.Black, pX1, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("OdpracUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("OdpracUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX2, py)
                         e.Graphics.DrawString(xHlavLabel.xlblPracDniL, mFontHlavUdajov, Brushes.Black, pX3, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("PracDniUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("PracDniUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX4, py)
                     End If
                     py = py + 1 * VyskaRiadkuFont
                     If PodmienkaTlace Then
                         e.Graphics.DrawString(xHlavLabel.xlblNahradaL, mFontHlavUdajov, Brushes.Black, pX1, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NahradaSumUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NahradaSumUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX2, py)
                         e.Graphics.DrawString(xHlavLabel.xlblSvPripL, mFontHlavUdajov, Brushes.Black, pX3, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("SvUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("SvUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX4, py)
                     End If
                     py = py + 1 * VyskaRiadkuFont
                     If PodmienkaTlace Then
                         e.Graphics.DrawString(xHlavLabel.xlblNeodpracSoZapocL, mFontHlavUdajov, Brushes.Black, pX1, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NeodSoZapFondSumUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NeodSoZapFondSumUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX2, py)
                         e.Graphics.DrawString(xHlavLabel.xlblPpPripL, mFontHlavUdajov, Brushes.Black, pX3, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("PpUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("PpUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX4, py)
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracSobotaL, mFontHlavUdajov, Brushes.Black, pX5, py - 5)
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracNedelaL, mFontHlavUdajov, Brushes.Black, pX6, py - 5)
@@ -507,58 +507,58 @@ Public Class CPrintUzavDZ2
                     py = py + 1 * VyskaRiadkuFont
                     If PodmienkaTlace Then
                         e.Graphics.DrawString(xHlavLabel.xlblNeodpracSvL, mFontHlavUdajov, Brushes.Black, pX1, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NahrSvSumUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NahrSvSumUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX2, py)
                         e.Graphics.DrawString(xHlavLabel.xlblSvPpPripL, mFontHlavUdajov, Brushes.Black, pX3, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("SvPpUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("SvPpUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX4, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("OdpracSoUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("OdpracSoUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX5, py - 5)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("OdpracNeUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("OdpracNeUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX6, py - 5)
                     End If
                     py = py + 1 * VyskaRiadkuFont
                     ramY2 = py + VyskaRiadkuFont \ 2
                     If PodmienkaTlace Then
                         e.Graphics.DrawString(xHlavLabel.xlblRozdielL, mFontHlavUdajov, Brushes.Black, pX1, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("RozdielUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("RozdielUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX2, py)
                     End If
                     py = py + 1 * VyskaRiadkuFont
                     If PodmienkaTlace Then
                         e.Graphics.DrawString(xHlavLabel.xlblNadcasL, mFontHlavUdajov, Brushes.Black, pX1, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX2, py)
                         e.Graphics.DrawString(xHlavLabel.xlblPopolPripL, mFontHlavUdajov, Brushes.Black, pX3, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("PrPopUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("PrPopUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX4, py)
                     End If
                     py = py + 1 * VyskaRiadkuFont
                     If PodmienkaTlace Then
                         e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPreplatL, mFontHlavUdajov, Brushes.Black, pX1, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasPreplatUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasPreplatUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX2, py)
                         e.Graphics.DrawString(xHlavLabel.xlblNocnyPripL, mFontHlavUdajov, Brushes.Black, pX3, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("PrNocUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("PrNocUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX4, py)
                     End If
                     py = py + 1 * VyskaRiadkuFont
                     If PodmienkaTlace Then
                         e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPrenosL, mFontHlavUdajov, Brushes.Black, pX1, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasPrenosUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("NadcasPrenosUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX2, py)
                         If GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacMzdZvyh = "1" Then
                             e.Graphics.DrawString("Mzdové zvýhodnenia:", mFontHlavUdajov, Brushes.Black, pX3, py)
                             If GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblMzPpL, mFontHlavUdajov, Brushes.Black, pX3 + 150, py)
-                                p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("MzPpUzav") & "", Zaporny)
+                                p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("MzPpUzav") & "", kladnyCas)
                                 e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX5, py)
                             Else
                                 e.Graphics.DrawString(xHlavLabel.xlblMzSoL, mFontHlavUdajov, Brushes.Black, pX3 + 150, py)
-                                p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("MzSoUzav") & "", Zaporny)
+                                p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("MzSoUzav") & "", kladnyCas)
                                 e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX3 + 210, py)
                                 e.Graphics.DrawString(xHlavLabel.xlblMzNeL, mFontHlavUdajov, Brushes.Black, pX3 + 270, py)
-                                p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("MzNeUzav") & "", Zaporny)
+                                p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("MzNeUzav") & "", kladnyCas)
                                 e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX3 + 360, py)
                             End If
                         End If
@@ -566,7 +566,7 @@ Public Class CPrintUzavDZ2
                     py = py + 1 * VyskaRiadkuFont
                     If PodmienkaTlace Then
                         e.Graphics.DrawString(xHlavLabel.xlblMzSvL, mFontHlavUdajov, Brushes.Black, pX3 + 150, py)
-                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("MzSvUzav") & "", Zaporny)
+                        p = HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam).Item("MzSvUzav") & "", kladnyCas)
                         e.Graphics.DrawString(p, mFontUdajov, Brushes.Black, pX3 + 210, py)
                     End If
                     If PodmienkaTlace Then

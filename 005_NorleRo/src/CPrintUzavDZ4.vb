@@ -413,7 +413,7 @@ Public Class CPrintUzavDZ4
         Dim YVelMedzeraDP As Integer = 1
         Dim VyskaRiadku As Single
 
-        Dim VytlacObdobie As Boolean
+        Dim kladnyCas As Boolean
         Dim t As Integer
         Dim Text As String
         Dim Text1 As String
@@ -513,7 +513,7 @@ Public Class CPrintUzavDZ4
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblFondL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("FondUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("FondUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         If TestTlac Then
                             ' Frame around the right-hand summary columns. The top is 10 below the
@@ -530,7 +530,7 @@ Public Class CPrintUzavDZ4
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblNadcasMinMesiacL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasMinMesiac") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasMinMesiac") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         Text1 = xHlavLabel.xlblROdpracovaneL
                         e.Graphics.DrawString(Text1, mFontHlavUdajov, Brushes.Black, x2a, t)
@@ -541,23 +541,23 @@ Public Class CPrintUzavDZ4
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracovaneL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("OdpracUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("OdpracUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         e.Graphics.DrawString(xHlavLabel.xlblPracDniL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PracDniUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PracDniUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol3Uzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol3Uzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblNahradaL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NahradaSumUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NahradaSumUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         e.Graphics.DrawString(xHlavLabel.xlblSvPripL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("SvUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("SvUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasSvUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasSvUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
 
@@ -565,51 +565,51 @@ Public Class CPrintUzavDZ4
 
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblNeodpracSoZapocL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NeodSoZapFondSumUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NeodSoZapFondSumUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         e.Graphics.DrawString(xHlavLabel.xlblPpPripL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PpUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PpUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPpUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPpUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblNeodpracSvL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NahrSvSumUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NahrSvSumUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracSobotaL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("OdpracSoUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("OdpracSoUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol4Uzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol4Uzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblRozdielL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("RozdielUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("RozdielUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracNedelaL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("OdpracNeUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("OdpracNeUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasNeUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasNeUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblSvPpPripL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("SvPpUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("SvPpUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasSvPpUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasSvPpUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
 
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblSvPpPripAleboL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol2Uzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol2Uzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol5Uzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("Pol5Uzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                     End If
 
@@ -619,28 +619,28 @@ Public Class CPrintUzavDZ4
                     Dim Top1NCerp As Integer = t + yyInt \ 2
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblNadcasL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                     End If
 
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPreplatL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPreplatUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPreplatUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         If Main.GlobalLib.Nastavenia.ZobrazSumPoPripl = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblPopolPripL, mFontHlavUdajov, Brushes.Black, x2, t)
-                            Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PrPopUzav") & "", VytlacObdobie))
+                            Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PrPopUzav") & "", kladnyCas))
                             e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
                         End If
                     End If
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPrenosL, mFontHlavUdajov, Brushes.Black, x, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPrenosUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("NadcasPrenosUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, y, t)
                         e.Graphics.DrawString(xHlavLabel.xlblNocnyPripL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PrNocUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("PrNocUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2a, t)
                     End If
 
@@ -651,14 +651,14 @@ Public Class CPrintUzavDZ4
                         e.Graphics.DrawString(Text, mFontHlavUdajov, Brushes.Black, x2, t)
                         If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                             e.Graphics.DrawString(xHlavLabel.xlblMzPpL, mFontHlavUdajov, Brushes.Black, x2 + 150, t)
-                            Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzPpUzav") & "", VytlacObdobie))
+                            Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzPpUzav") & "", kladnyCas))
                             e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2b, t)
                         Else
                             e.Graphics.DrawString(xHlavLabel.xlblMzSoL, mFontHlavUdajov, Brushes.Black, x2 + 150, t)
-                            Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzSoUzav") & "", VytlacObdobie))
+                            Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzSoUzav") & "", kladnyCas))
                             e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2 + 210, t)
                             e.Graphics.DrawString(xHlavLabel.xlblMzNeL, mFontHlavUdajov, Brushes.Black, x2 + 270, t)
-                            Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzNeUzav") & "", VytlacObdobie))
+                            Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzNeUzav") & "", kladnyCas))
                             e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2 + 360, t)
                         End If
                     End If
@@ -666,7 +666,7 @@ Public Class CPrintUzavDZ4
                     t += 1 * yyInt
                     If TestTlac Then
                         e.Graphics.DrawString(xHlavLabel.xlblMzSvL, mFontHlavUdajov, Brushes.Black, x2, t)
-                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzSvUzav") & "", VytlacObdobie))
+                        Text = Vystup(HMTime.VratZapCasUzavBrowse(mTableSumarUzav.Rows(mItmZam)("MzSvUzav") & "", kladnyCas))
                         e.Graphics.DrawString(Text, mFontUdajov, Brushes.Black, x2 + 210, t)
                     End If
                     If TestTlac Then

@@ -435,7 +435,7 @@ Public Class CPrintUzavDZ6
         Dim OrgUtvarZam As String
         Dim skupina As String
         Dim priezviskomeno As String
-        Dim poc As Boolean
+        Dim kladnyCas As Boolean
         Dim predY As Integer
         Dim mBrush As SolidBrush
         Dim mbrushback As SolidBrush
@@ -529,7 +529,7 @@ Public Class CPrintUzavDZ6
                     If TlacStrana Then
                         e.Graphics.DrawString(xHlavLabel.xlblFondL, mFontHlavUdajov, Brushes.Black, lavyx, xLine)
 
-                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("FondUzav") & ""), poc))
+                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("FondUzav") & ""), kladnyCas))
                         e.Graphics.DrawString(lb, mFontUdajov, Brushes.Black, Tlavyx, xLine)
                     End If
 
@@ -537,7 +537,7 @@ Public Class CPrintUzavDZ6
                     If TlacStrana Then
                         e.Graphics.DrawString(xHlavLabel.xlblNadcasMinMesiacL, mFontHlavUdajov, Brushes.Black, lavyx, xLine)
 
-                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasMinMesiac") & ""), poc))
+                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasMinMesiac") & ""), kladnyCas))
                         e.Graphics.DrawString(lb, mFontUdajov, Brushes.Black, Tlavyx, xLine)
                     End If
 
@@ -545,7 +545,7 @@ Public Class CPrintUzavDZ6
                     If TlacStrana Then
                         e.Graphics.DrawString(xHlavLabel.xlblOdpracovaneL, mFontHlavUdajov, Brushes.Black, lavyx, xLine)
 
-                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("OdpracUzav") & ""), poc))
+                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("OdpracUzav") & ""), kladnyCas))
                         e.Graphics.DrawString(lb, mFontUdajov, Brushes.Black, Tlavyx, xLine)
                     End If
 
@@ -553,7 +553,7 @@ Public Class CPrintUzavDZ6
                     If TlacStrana Then
                         e.Graphics.DrawString(xHlavLabel.xlblNahradaL, mFontHlavUdajov, Brushes.Black, lavyx, xLine)
 
-                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NahradaSumUzav") & ""), poc))
+                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NahradaSumUzav") & ""), kladnyCas))
                         e.Graphics.DrawString(lb, mFontUdajov, Brushes.Black, Tlavyx, xLine)
                     End If
 
@@ -561,7 +561,7 @@ Public Class CPrintUzavDZ6
                     If TlacStrana Then
                         e.Graphics.DrawString(xHlavLabel.xlblNeodpracSoZapocL, mFontHlavUdajov, Brushes.Black, lavyx, xLine)
 
-                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NeodSoZapFondSumUzav") & ""), poc))
+                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NeodSoZapFondSumUzav") & ""), kladnyCas))
                         e.Graphics.DrawString(lb, mFontUdajov, Brushes.Black, Tlavyx, xLine)
                     End If
 
@@ -569,14 +569,14 @@ Public Class CPrintUzavDZ6
                     If TlacStrana Then
                         e.Graphics.DrawString(xHlavLabel.xlblNeodpracSvL, mFontHlavUdajov, Brushes.Black, lavyx, xLine)
 
-                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NahrSvSumUzav") & ""), poc))
+                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NahrSvSumUzav") & ""), kladnyCas))
                         e.Graphics.DrawString(lb, mFontUdajov, Brushes.Black, Tlavyx, xLine)
                     End If
 
                     xLine = xLine + 1 * mVyskaRiadkyHlav
                     If TlacStrana Then
                         e.Graphics.DrawString("Celkový preplatený nadčas", mFontHlavUdajov, Brushes.Black, lavyx, xLine)
-                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPreplatUzav") & ""), poc))
+                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPreplatUzav") & ""), kladnyCas))
                         e.Graphics.DrawString(lb, mFontUdajov, Brushes.Black, Tlavyx, xLine)
                     End If
 
@@ -609,7 +609,7 @@ Public Class CPrintUzavDZ6
                         If TlacStrana Then
                             ' Carry-over = NadcasPrenosUzav + NadcasMinMesiac, minus PREPLAT and
                             ' NV draws closed in this period that come from earlier source months.
-                            doprepMesiac = HMTime.TimeAdd(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPrenosUzav") & ""), poc), (HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasMinMesiac") & ""), poc)))
+                            doprepMesiac = HMTime.TimeAdd(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPrenosUzav") & ""), kladnyCas), (HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasMinMesiac") & ""), kladnyCas)))
 
                             doprepMesiac2 = ""
 
@@ -629,7 +629,7 @@ Public Class CPrintUzavDZ6
                     xLine = xLine + 1 * mVyskaRiadkyHlav
                     If TlacStrana Then
                         e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPrenosL, mFontHlavUdajov, Brushes.Black, lavyx, xLine)
-                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPrenosUzav") & ""), poc))
+                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("NadcasPrenosUzav") & ""), kladnyCas))
                         e.Graphics.DrawString(lb, mFontUdajov, Brushes.Black, Tlavyx, xLine)
                     End If
 
@@ -638,7 +638,7 @@ Public Class CPrintUzavDZ6
                         If Main.GlobalLib.Nastavenia.ZobrazSumPoPripl = "1" Then
                             e.Graphics.DrawString(xHlavLabel.xlblPopolPripL, mFontHlavUdajov, Brushes.Black, pravyx, xLine)
 
-                            Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PrPopUzav") & ""), poc))
+                            Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PrPopUzav") & ""), kladnyCas))
                             e.Graphics.DrawString(lb, mFontUdajov, Brushes.Black, Tpravyx, xLine)
                         End If
                     End If
@@ -648,7 +648,7 @@ Public Class CPrintUzavDZ6
                     If TlacStrana Then
                         e.Graphics.DrawString(xHlavLabel.xlblNocnyPripL, mFontHlavUdajov, Brushes.Black, pravyx, xLine)
 
-                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PrNocUzav") & ""), poc))
+                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("PrNocUzav") & ""), kladnyCas))
                         e.Graphics.DrawString(lb, mFontUdajov, Brushes.Black, Tpravyx, xLine)
                     End If
 
@@ -662,17 +662,17 @@ Public Class CPrintUzavDZ6
                             If Main.GlobalLib.Nastavenia.ZobrazMZPSN = "0" Then
                                 e.Graphics.DrawString(xHlavLabel.xlblMzPpL, mFontHlavUdajov, Brushes.Black, pravyx + 150, xLine)
 
-                                Dim lb As String = HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzPpUzav") & ""), poc)
+                                Dim lb As String = HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzPpUzav") & ""), kladnyCas)
                                 e.Graphics.DrawString(lb, mFontUdajov, Brushes.Black, TpravyxMZ, xLine)
                             Else
                                 e.Graphics.DrawString(xHlavLabel.xlblMzSoL, mFontHlavUdajov, Brushes.Black, pravyx + 150, xLine)
 
-                                Dim lbso As String = HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzSoUzav") & ""), poc)
+                                Dim lbso As String = HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzSoUzav") & ""), kladnyCas)
                                 e.Graphics.DrawString(lbso, mFontUdajov, Brushes.Black, pravyx + 150 + 60, xLine)
 
                                 e.Graphics.DrawString(xHlavLabel.xlblMzNeL, mFontHlavUdajov, Brushes.Black, pravyx + 150 + 60 + 60, xLine)
 
-                                Dim lbne As String = HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzNeUzav") & ""), poc)
+                                Dim lbne As String = HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzNeUzav") & ""), kladnyCas)
                                 e.Graphics.DrawString(lbne, mFontUdajov, Brushes.Black, pravyx + 150 + 60 + 60 + 90, xLine)
                             End If
                         End If
@@ -682,7 +682,7 @@ Public Class CPrintUzavDZ6
                     If TlacStrana Then
                         e.Graphics.DrawString(xHlavLabel.xlblMzSvL, mFontHlavUdajov, Brushes.Black, pravyx + 150, xLine)
 
-                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzSvUzav") & ""), poc))
+                        Dim lb As String = Vystup(HMTime.VratZapCasUzavBrowse(CStr(mTableSumarUzav.Rows(mItmZam).Item("MzSvUzav") & ""), kladnyCas))
                         e.Graphics.DrawString(lb, mFontUdajov, Brushes.Black, pravyx + 150 + 60, xLine)
                     End If
                 End If

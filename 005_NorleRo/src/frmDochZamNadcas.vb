@@ -467,9 +467,9 @@ Public Class frmDochZamNadcas
     Private Function FormatujNadcas(ByRef CelyObjekt As Object, ByRef o As Object, ByRef BrushF As Brush, ByRef brushB As Brush, ByVal MappingName As String _
                          , ByVal bounds As Rectangle _
                          ) As String
-        Dim lZapornyNadcas As Boolean
-        Dim m As String = HMTime.VratZapCasUzavBrowse(o & "", lZapornyNadcas)
-        If lZapornyNadcas = False Then
+        Dim lKladnyNadcas As Boolean
+        Dim m As String = HMTime.VratZapCasUzavBrowse(o & "", lKladnyNadcas)
+        If lKladnyNadcas = False Then
             BrushF = Main.GlobalLib.gBrushBezKalendara
         End If
     End Function
@@ -479,11 +479,11 @@ Public Class frmDochZamNadcas
                         , ByRef o As Object _
                         , ByRef imgIndex As Integer _
                     ) As String
-        Dim lZapornyNadcas As Boolean
+        Dim lKladnyNadcas As Boolean
 
         ' Months without a closing hold DBNull and show as empty cells.
         If o IsNot System.DBNull.Value Then
-            Return HMTime.VratZapCasUzavBrowse(o, lZapornyNadcas)
+            Return HMTime.VratZapCasUzavBrowse(o, lKladnyNadcas)
         Else
             Return ""
         End If

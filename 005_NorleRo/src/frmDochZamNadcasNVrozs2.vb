@@ -56,7 +56,7 @@ Public Class frmDochZamNadcasNVrozs2
     Function Init(Optional ByVal ColSearchName As String = "", Optional ByVal SearchValue As String = "") As Boolean
 
         Dim cs As Collection
-        Dim EnableEdit As Boolean
+        Dim kladna As Boolean
 
         Global.NorleRo.Main.Global.JazykovaVerzia(Me)
 
@@ -120,7 +120,7 @@ Public Class frmDochZamNadcasNVrozs2
             netBrowseDetail1.Init(eBrowseDetailMod.modZobraz, mTableShowHistory, cs)
 
 
-            EnableEdit = False
+            kladna = False
 
             ' The month is right-aligned to two characters, so single-digit months get a leading
             ' space.
@@ -173,9 +173,9 @@ Public Class frmDochZamNadcasNVrozs2
                     eNadcasPreplatPredch.TimeValue = HMTime.SekToString(np - npt)
                 End If
 
-                eNadcasPrenosTentoMesiacKladny.TimeValue = HMTime.VratZapCasUzav(ou.NadcasKladnyPrenos, EnableEdit)
-                PMNadcasPrenosTentoMesiac.KladnaHodnota = EnableEdit
-                eNadcasPrenosTentoMesiacZaporny.TimeValue = HMTime.VratZapCasUzav(ou.NadcasZapornyPrenos, EnableEdit)
+                eNadcasPrenosTentoMesiacKladny.TimeValue = HMTime.VratZapCasUzav(ou.NadcasKladnyPrenos, kladna)
+                PMNadcasPrenosTentoMesiac.KladnaHodnota = kladna
+                eNadcasPrenosTentoMesiacZaporny.TimeValue = HMTime.VratZapCasUzav(ou.NadcasZapornyPrenos, kladna)
 
                 'ak sú povolené možnosti rozšírenia uzávierky 
                 If Main.GlobalLib.Nastavenia.DB_RozsUzav = True Then

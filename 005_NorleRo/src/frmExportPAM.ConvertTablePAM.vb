@@ -47,9 +47,9 @@ Partial Public Class frmExportPAM
                     r("PAMOdpracSv") = DR("SvUzav") & ""
                     r("PAMOdpracSvPp") = DR("SvPpUzav") & ""
                     r("PAMOdpracPp") = DR("PpUzav") & ""
-                    Dim ZaCas As Boolean
-                    ' ZaCas is filled by the call but not used here.
-                    r("PAMNadcasUzav") = HMTime.VratZapCasUzavBrowse(DR("NadcasUzav") & "", ZaCas)
+                    Dim kladnyCas As Boolean
+                    ' kladnyCas is filled by the call but not used here.
+                    r("PAMNadcasUzav") = HMTime.VratZapCasUzavBrowse(DR("NadcasUzav") & "", kladnyCas)
                     r("PAMNadcasPrepl") = DR("NadcasPreplatUzav") & ""
                     cielSum.Rows.Add(r)
                 Next DR
