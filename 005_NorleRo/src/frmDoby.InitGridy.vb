@@ -498,18 +498,18 @@ Partial Public Class frmDoby
     Private Sub netBrowseDetail1_OnShowDetail(ByVal current As Object) Handles netBrowseDetail1.OnShowDetail
         ' When no row is current, the detail is cleared.
         If current Is Nothing = False Then
-            Dim row As Doba
+            Dim doba As Doba
 
-            ' With an empty main table, row stays Nothing and VyplnDetail is called with
+            ' With an empty main table, doba stays Nothing and VyplnDetail is called with
             ' Nothing.
             If mCisM.cisDataTable.Rows.Count > 0 Then
                 'Nastavenie pracov6ej tabulky
-                If FrmCreateCisObj(current.row, row, mCisM) = False Then
+                If FrmCreateCisObj(current.row, doba, mCisM) = False Then
                     Exit Sub
                 End If
             End If
 
-            VyplnDetail(row)
+            VyplnDetail(doba)
         Else
             ClearDetail()
         End If

@@ -255,7 +255,7 @@ Partial Public Class frmDoby
     ''' before the refresh so the same code can be found again after the reload.
     ''' </summary>
     Private Sub netBrowseDetail1_OnZrusit() Handles netBrowseDetail1.OnZrusit
-        Dim KodDoby As Object
+        Dim doba As Object
 
         Cursor.Current = Cursors.Default
 
@@ -266,14 +266,14 @@ Partial Public Class frmDoby
 
         ' If the current row cannot be turned into an object, the method returns before the
         ' refresh, after the rollback has already run.
-        If mCisM.cisDataTable.Rows.Count > 0 AndAlso Not FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, KodDoby, mCisM) Then
+        If mCisM.cisDataTable.Rows.Count > 0 AndAlso Not FrmCreateCisObj(netBrowseDetail1.CurrentObject.Row, doba, mCisM) Then
             Cursor.Current = Cursors.Default
             Return
         End If
 
         MyCisAndControlRefresh()
-        If Not (KodDoby Is Nothing) Then
-            netBrowseDetail1.FindRow(0, Trim(KodDoby.KodDoba), 0)
+        If Not (doba Is Nothing) Then
+            netBrowseDetail1.FindRow(0, Trim(doba.KodDoba), 0)
         Else
             netBrowseDetail1.SetGridPosition(0)
         End If
