@@ -10,7 +10,7 @@ Public Class frmLogin
         cboZoznamServer.DisplayMember = "FullNameVersion"
 
         If gServer <> "" Then cboZoznamServer.SelectedValue = gServer
-        Text = " DBBR   10.00"
+        Text = " DBBR   " & cVer
         If gAutentif = cWinAut Then
             opWinAut.Checked = True
         Else

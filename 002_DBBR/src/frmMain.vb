@@ -19,7 +19,7 @@ Partial Public Class frmMain
 
     Public Sub Init()
         mInit = True
-        Me.Text = " DBBR   " + "10.00"
+        Me.Text = " DBBR   " + cVer
 
         cboDeleteDest.Items.Add("Neodstrániť v adresári pre uloženie súboru so zálohou ostatné súbory")
         cboDeleteDest.Items.Add("Odstrániť v adresári pre uloženie súboru so zálohou všetky ostatné súbory s príponou .BAK a .ZIP")

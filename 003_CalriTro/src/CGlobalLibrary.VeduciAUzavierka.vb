@@ -181,7 +181,7 @@ Partial Public Class CGlobalLibrary
         gBrushNedela = New System.Drawing.SolidBrush(System.Drawing.Color.FromArgb(230, 230, 230))
         Nastavenia = New CNastavenia()
         ' Two forms of the library version, one text and one number.
-        VerziaLibrary = "10.00.04"
+        VerziaLibrary = CVerzieLib.cVerziaLib
         VerziaLibraryX = 10585
     End Sub
 

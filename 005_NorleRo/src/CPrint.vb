@@ -89,7 +89,7 @@ Public Class CPrint
             cl = pd.DefaultPageSettings.PaperSize.Width - pd.DefaultPageSettings.Margins.Right - cPosunHlavZprava2
         End If
         rw = pd.DefaultPageSettings.Margins.Top + 34
-        txt = "10.00.04"
+        txt = cVerziaAPV
         ' Drawn 2 units right of the other right-side items.
         G.DrawString(txt, Main.[Global].gFontUdajovA6, Brushes.Black, cl + 2, rw)
     End Sub

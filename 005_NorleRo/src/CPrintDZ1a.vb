@@ -1584,7 +1584,7 @@ Public Class CPrintDZ1a
         End If
 
         Dim y As Integer = PrintDocument1.DefaultPageSettings.Margins.Top + 34
-        Dim Verzia As String = "10.00.04"
+        Dim Verzia As String = cVerziaAPV
         G.DrawString(Verzia, Main.[Global].gFontUdajovA6 _
                                , System.Drawing.Brushes.Black, x + 2, y)
     End Sub

@@ -1635,7 +1635,7 @@ Public Class CPrintDZ1b
 
         Dim y As Int32 = PrintDocument1.DefaultPageSettings.Margins.Top + 34
         Dim Verzia As String
-        Verzia = "10.00.04"
+        Verzia = cVerziaAPV
         G.DrawString(Verzia, Main.[Global].gFontUdajovA6, Brushes.Black, x + 2, y)
     End Sub
 

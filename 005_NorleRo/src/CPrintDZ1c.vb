@@ -826,7 +826,7 @@ Public Class CPrintDZ1c
             PosunX = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         End If
         PosunY = PrintDocument1.DefaultPageSettings.Margins.Top + 34
-        Verzia = "10.00.04"
+        Verzia = cVerziaAPV
         G.DrawString(Verzia, Main.Global.gFontUdajovA6, Brushes.Black, PosunX + 2, PosunY)
     End Sub
 

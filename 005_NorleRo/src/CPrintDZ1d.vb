@@ -1391,7 +1391,7 @@ Public Class CPrintDZ1d
         End If
         y = PrintDocument1.DefaultPageSettings.Margins.Top + 34
 
-        Str = "10.00.04"
+        Str = cVerziaAPV
 
         G.DrawString(Str, Main.Global.gFontUdajovA6, Brushes.Black, x + 2, y)
     End Sub

@@ -1202,7 +1202,7 @@ Public Class CPrintUzavDZ4
             X = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         End If
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 34
-        Dim Verzia As String = "10.00.04"
+        Dim Verzia As String = cVerziaAPV
         G.DrawString(Verzia, Main.[Global].gFontUdajovA6, Brushes.Black, X + 2, Y)
     End Sub
 

@@ -839,7 +839,7 @@ Public Class CPrintUzavDZ5
         End If
         Y = PrintDocument1.DefaultPageSettings.Margins.Top + 34
 
-        Text = "10.00.04"
+        Text = cVerziaAPV
         G.DrawString(Text, Main.[Global].gFontUdajovA6, Brushes.Black, X + 2, Y)
     End Sub
 

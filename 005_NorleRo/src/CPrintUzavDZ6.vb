@@ -1256,7 +1256,7 @@ Public Class CPrintUzavDZ6
             pmX = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         End If
         Dim pmY As Integer = PrintDocument1.DefaultPageSettings.Margins.Top + 34
-        Dim Verzia As String = "10.00.04"
+        Dim Verzia As String = cVerziaAPV
 
         G.DrawString(Verzia, Main.[Global].gFontUdajovA6, Brushes.Black, pmX + 2, pmY)
     End Sub

@@ -1138,7 +1138,7 @@ Public Class CPrintUzavDZ9
             OdlHoraR = PrintDocument1.DefaultPageSettings.PaperSize.Width - PrintDocument1.DefaultPageSettings.Margins.Right - cPosunHlavZprava
         End If
         Yt = PrintDocument1.DefaultPageSettings.Margins.Top + 10
-        Verzia = "10.00.04"
+        Verzia = cVerziaAPV
         G.DrawString(Verzia, Main.[Global].gFontUdajovA6, Brushes.Black, OdlHoraR, Yt)
     End Sub
     Public Sub PrintOwner(ByVal G As Graphics)

@@ -14,7 +14,7 @@ Public Class frmOSMainObj
     ''' sEnter chooses whether a read ends on Enter or at six characters.
     ''' </summary>
     Public Function Init(ByVal sEnter As Boolean) As Boolean
-        lblVerzia.Text = "10.00.04"
+        lblVerzia.Text = cVerziaAPV
         mEnter = sEnter
         Return True
     End Function

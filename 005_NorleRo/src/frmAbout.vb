@@ -194,13 +194,13 @@ Public Class frmAbout
         End If
         txtRozsDB.Text = strRozsireniaDB
 
-        ' Hard-coded application version; keep it in step with the title and lblVerLib.
-        lblVerExe.Text = "10.00.04"
+        ' The application version of CVerzie.
+        lblVerExe.Text = cVerziaAPV
 
-        ' Read from the database, so it can differ from the hard-coded version beside it.
+        ' Read from the database, so it can differ from the version beside it.
         lblVerExeCislo.Text = GlobalLib.NacitajVerziuAPVzDB()
 
-        lblVerLib.Text = "10.00.04"
+        lblVerLib.Text = CalriTro.CVerzieLib.cVerziaLib
         lblVerCL.Text = "1.05"
 
 

@@ -16,7 +16,7 @@ Public Class frmVerziaAPV
         ' A zero from the database leaves this field empty.
         If VerziaAPV <> 0 Then eVerziaPov.tbText = VerziaAPV
 
-        eVerzia.tbText = GlobalLib.VerziaAPVLong("10.00.04")
+        eVerzia.tbText = GlobalLib.VerziaAPVLong(cVerziaAPV)
     End Function
 
     Private Sub frmVerziaAPV_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

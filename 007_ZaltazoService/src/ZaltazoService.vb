@@ -49,7 +49,7 @@ Partial Public Class ZaltazoService
 
     Protected Overrides Sub OnStart(ByVal args() As String)
         Dim hlaska As String
-        ZapisLogEvent("Spustenie služby 10.00", EventLogEntryType.Information)
+        ZapisLogEvent("Spustenie služby " & Verzia, EventLogEntryType.Information)
 
         Try
             Dim strSuborNastav As String = VratAdresarLomitko(AppDomain.CurrentDomain.BaseDirectory)
@@ -70,7 +70,7 @@ Partial Public Class ZaltazoService
             Throw
         End Try
 
-        ZapisLogFile("Spustenie služby 10.00", False, EventLogEntryType.Error, "")
+        ZapisLogFile("Spustenie služby " & Verzia, False, EventLogEntryType.Error, "")
 
         'Skopirovanie adresara Phantom
         If Trim(gDirZaltaZo) = "" Then
