@@ -190,10 +190,9 @@ Public Class ZamInePolOp
             End If
             Dim strCmd As String = "DELETE FROM " & _
                                 mTableName & _
-                                " WHERE ZamInePolKod = @ZamInePolKod"
+                                " WHERE OsCislo = @OsCislo AND ZamInePolKod = @ZamInePolKod"
             cmd.CommandText = strCmd
-            ' This deletes by ZamInePolKod alone, so the item with this code is removed for every
-            ' OsCislo at once, not just for one employee.
+            cmd.Parameters.AddWithValue("@OsCislo", o.OsCislo & "")
             cmd.Parameters.AddWithValue("@ZamInePolKod", o.ZamInePolKod & "")
             cmd.ExecuteNonQuery()
             ret = True

@@ -22,6 +22,13 @@ Public Class EvidKartaTests
             pol.LoadData()
             Assert.Equal({"Vysokoškolské"}, pol.cisDataTable.Select().Select(Function(r) CStr(r("ZamInePolHodnota"))).ToArray())
 
+            ' the item deleted for one employee stays with another employee
+            Assert.True(pol.DeleteInsertRecord(New ZamInePol With {.ZamInePolKod = "T-VZD", .OsCislo = "T-EK2", .ZamInePolHodnota = "Základné", .ZamInePolEvidDC = Now, .ZamInePolEvidZam = "Admin"}))
+            Assert.True(pol.DeleteRecord(pol.CreateCisObj(pol.cisDataTable.Rows(0))))
+            pol.WhereString = "ZamInePolKod = 'T-VZD'"
+            pol.Refresh()
+            Assert.Equal({"T-EK2"}, pol.cisDataTable.Select().Select(Function(r) CStr(r("OsCislo"))).ToArray())
+
             ' two rows of the card's table, beside another employee's row of the same code
             Dim gri As New ZamIneGriOp
             gri.Init(db, False, "ZamIneGriKod = 'T-KURZ'", "ZamIneGriID")
