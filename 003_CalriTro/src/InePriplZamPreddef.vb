@@ -6,6 +6,16 @@ Public Class InePriplZamPreddef
   Private mInePriplKod As String
   Private mOsCislo As String
   Private mInePriplHodn As String
+  Private mIDInePripl As Integer
+
+  Public Property IDInePripl() As Integer
+    Get
+      Return mIDInePripl
+    End Get
+    Set(ByVal Value As Integer)
+      mIDInePripl = Value
+    End Set
+  End Property
 
   Public Property InePriplKod() As String
     Get

@@ -155,10 +155,15 @@ Public Class InePriplZamPreddefOp
 
         Dim sql As String
 
+        sql = "UPDATE " &
+              Me.mTableName &
+              " SET InePriplHodn=@InePriplHodn WHERE IDInePripl = @IDInePripl"
+
         Dim result As Boolean = False
 
         Dim sqlCmd As New SqlCommand(sql, Me.mDbConn.DBConnMSS)
         Call DoplnenieParametrov(sqlCmd, o, False)
+        sqlCmd.Parameters.AddWithValue("@IDInePripl", o.IDInePripl)
         Try
             If Me.mDbConn.DBTransMSS IsNot Nothing Then
                 sqlCmd.Transaction = Me.mDbConn.DBTransMSS

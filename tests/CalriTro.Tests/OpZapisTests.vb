@@ -74,6 +74,29 @@ Public Class OpZapisTests
         End Try
     End Sub
 
+    ' an employee's predefined allowance changed by its row ID
+    <Fact>
+    Public Sub InePriplZamPreddefOp_ZmenPodlaID()
+        Dim gl = DatabaseTests.Pripoj()
+        Dim db = gl.DBConnection
+        Dim op As New InePriplZamPreddefOp
+        op.Init(db, False, "OsCislo = 'T-PD1'", "InePriplKod", False)
+        Dim t = db.TransBegin()
+        Try
+            Dim p As New InePriplZamPreddef With {.OsCislo = "T-PD1", .InePriplKod = "T-PRP", .InePriplHodn = "12"}
+            Assert.True(op.InsertRecord(p))
+            op.LoadData()
+            p.IDInePripl = op.cisDataTable.Rows(0)("IDInePripl")
+            p.InePriplHodn = "15"
+            Assert.True(op.UpdateRecordID(p))
+            op.Refresh()
+            Assert.Equal("15", CType(op.CreateCisObj(op.cisDataTable.Rows(0)), InePriplZamPreddef).InePriplHodn)
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
     ' frmKalendare: a plan row's note is loaded, so saving the row again keeps it
     <Fact>
     Public Sub KalPlanOp_NacitaPoznamku()
