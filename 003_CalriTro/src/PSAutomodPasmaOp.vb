@@ -88,8 +88,8 @@ Public Class PSAutomodPasmaOp
     End Function
 
     ''' <summary>
-    ''' Returns 0 if unchanged, -1 if the name or note differs from the stored row, and -2 if no row
-    ''' matches IDMaster.
+    ''' Returns 0 if unchanged, -1 if the times, days or access differ from the stored row, and -2 if
+    ''' no row matches IDAM and Riadok.
     ''' </summary>
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
         Dim ChangedV As Integer = 0
@@ -103,9 +103,10 @@ Public Class PSAutomodPasmaOp
         Dim cmd As SqlCommand
         Dim rData As SqlDataReader
 
-        sSQL = "SELECT * FROM psAutomodpasma WHERE IDMaster=@IDMaster"
+        sSQL = "SELECT * FROM psAutomodpasma WHERE IDAM=@IDAM AND Riadok=@Riadok"
         cmd = New SqlCommand(sSQL, mDbConn.DBConnMSS)
-        cmd.Parameters.AddWithValue("@IDMaster", obj.IDMaster & "")
+        cmd.Parameters.AddWithValue("@IDAM", obj.IDAM)
+        cmd.Parameters.AddWithValue("@Riadok", obj.Riadok)
         ' A command on a connection with an open local transaction must be given that transaction,
         ' or SqlClient refuses to run it.
         If Not mDbConn.DBTransMSS Is Nothing Then cmd.Transaction = mDbConn.DBTransMSS
@@ -118,8 +119,10 @@ Public Class PSAutomodPasmaOp
                 ChangedV = -2
             Else
                 ' Appending "" makes a stored NULL compare equal to an empty string.
-                If (rData("NazovMaster") & "" <> obj.NazovMaster) Then ChangedV = -1
-                If (rData("PoznamkaMaster") & "" <> obj.PoznamkaMaster) Then ChangedV = -1
+                If (rData("CasOd") & "" <> obj.CasOd) Then ChangedV = -1
+                If (rData("CasDo") & "" <> obj.CasDo) Then ChangedV = -1
+                If (rData("Dni") & "" <> obj.Dni) Then ChangedV = -1
+                If (rData("Pristup") & "" <> obj.Pristup) Then ChangedV = -1
             End If
 
             rData.Close()

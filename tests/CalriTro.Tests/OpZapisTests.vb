@@ -97,6 +97,29 @@ Public Class OpZapisTests
         End Try
     End Sub
 
+    ' frmPSAutomod: a band of an automatic mode is checked against its stored row
+    <Fact>
+    Public Sub PSAutomodPasmaOp_KontrolaZmeny()
+        Dim gl = DatabaseTests.Pripoj()
+        Dim db = gl.DBConnection
+        Dim op As New PSAutomodPasmaOp
+        op.Init(db, False, "", "", False)
+        Dim t = db.TransBegin()
+        Try
+            Dim p As New PSAutomodPasma With {.IDAM = 9901, .CasOd = "06:00", .CasDo = "14:00", .Dni = "1111100", .Pristup = "1"}
+            Assert.True(op.InsertRecord(p))
+            p.Riadok = 1
+            Assert.Equal(0, op.ChangedObject(p))
+            p.CasDo = "22:00"
+            Assert.Equal(-1, op.ChangedObject(p))
+            p.Riadok = 2
+            Assert.Equal(-2, op.ChangedObject(p))
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
     ' frmKalendare: a plan row's note is loaded, so saving the row again keeps it
     <Fact>
     Public Sub KalPlanOp_NacitaPoznamku()
