@@ -63,9 +63,9 @@ Public Class PSPreddefPasmaOp
     End Function
 
     ''' <summary>
-    ''' Returns 0 when unchanged, -1 when a compared column differs from obj, and -2 when no row
-    ''' matches. Only the first matching row is read. obj is late-bound and must expose IDMaster,
-    ''' NazovMaster and PoznamkaMaster.
+    ''' Returns 0 when unchanged, -1 when the zone IDTZ differs from obj, and -2 when no row
+    ''' matches IDDEF, IDMaster and Access. Only the first matching row is read. obj is late-bound
+    ''' and must expose IDDEF, IDMaster, Access and IDTZ.
     ''' </summary>
     Public Overrides Function ChangedObject(ByVal obj As Object) As Integer
         Dim strsql As String
@@ -73,10 +73,12 @@ Public Class PSPreddefPasmaOp
         Dim reader As SqlDataReader = Nothing
         Dim changed As Integer = 0
 
-        strsql = "SELECT * FROM psPreddefPasma WHERE IDMaster=@IDMaster"
+        strsql = "SELECT * FROM psPreddefPasma WHERE IDDEF=@IDDEF AND IDMaster=@IDMaster AND Access=@Access"
         command = New SqlCommand(strsql, Me.mDbConn.DBConnMSS)
-        ' Appending "" sends a string even when IDMaster is Nothing.
+        command.Parameters.Add("@IDDEF", obj.IDDEF)
+        ' Appending "" sends a string even when IDMaster or Access is Nothing.
         command.Parameters.Add("@IDMaster", obj.IDMaster & "")
+        command.Parameters.Add("@Access", obj.Access & "")
 
         ' When the connection has a pending transaction, SqlClient refuses to run a command whose
         ' Transaction is not set.
@@ -89,13 +91,8 @@ Public Class PSPreddefPasmaOp
             If reader.Read = False Then
                 changed = -2
             Else
-                ' Appending "" turns a DBNull column into "", so a null column equals an empty
-                ' property. Both checks run, and any difference gives -1.
-                If (reader("NazovMaster") & "") <> obj.NazovMaster Then
-                    changed = -1
-                End If
-
-                If (reader("PoznamkaMaster") & "") <> obj.PoznamkaMaster Then
+                ' Appending "" turns a DBNull zone into "", which differs from any zone of obj.
+                If (reader("IDTZ") & "") <> CStr(obj.IDTZ) Then
                     changed = -1
                 End If
             End If

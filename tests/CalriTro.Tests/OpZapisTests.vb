@@ -120,6 +120,28 @@ Public Class OpZapisTests
         End Try
     End Sub
 
+    ' frmPSPreddefPasma: an access point's zone in a predefined set is saved and checked against the stored row
+    <Fact>
+    Public Sub PSPreddefPasmaOp_VlozKontrolaZmeny()
+        Dim gl = DatabaseTests.Pripoj()
+        Dim db = gl.DBConnection
+        Dim op As New PSPreddefPasmaOp
+        op.Init(db, False, "", "", False)
+        Dim t = db.TransBegin()
+        Try
+            Dim p As New PSPreddefPasma With {.IDDEF = -7, .IDTZ = 3, .IDMaster = "T-M", .Access = "01"}
+            Assert.True(op.InsertRecord(p))
+            Assert.Equal(0, op.ChangedObject(p))
+            p.IDTZ = 4
+            Assert.Equal(-1, op.ChangedObject(p))
+            p.Access = "02"
+            Assert.Equal(-2, op.ChangedObject(p))
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
     ' frmKalendare: a plan row's note is loaded, so saving the row again keeps it
     <Fact>
     Public Sub KalPlanOp_NacitaPoznamku()
