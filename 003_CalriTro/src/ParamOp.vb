@@ -253,18 +253,19 @@ Public Class ParamOp
     End Function
 
     ''' <summary>
-    ''' Shadows hides the base UpdateRecord, so a call through a CBaseClass reference reaches the
-    ''' base version. o is late-bound and must expose IDParam.
+    ''' Replaces the value of the setting stored under exactly o.KodParam. o is late-bound and must
+    ''' expose KodParam and HodnotaParam.
     ''' </summary>
     Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sSql As String
-        sSql = "UPDATE " & mTableName & " SET DatVRoku=@DatVRoku,KodKal=@KodKal,KodDoba=@KodDoba" & _
-            " WHERE IDParam=@IDParam"
+        sSql = "UPDATE " & mTableName & " SET HodnotaParam=@HodnotaParam" & _
+            " WHERE KodParam=@KodParam"
 
         Dim bProb As Boolean = False
         Dim cmd As SqlClient.SqlCommand
         cmd = New SqlClient.SqlCommand(sSql, mDbConn.DBConnMSS)
-        cmd.Parameters.Add("@IDParam", o.IDParam)
+        cmd.Parameters.Add("@HodnotaParam", o.HodnotaParam)
+        cmd.Parameters.Add("@KodParam", o.KodParam)
 
         Try
             If Not mDbConn.DBTransMSS Is Nothing Then

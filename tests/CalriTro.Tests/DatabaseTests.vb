@@ -123,6 +123,26 @@ Public Class DatabaseTests
         gl.DBConnection.CloseConnection()
     End Sub
 
+    ' a company setting written by WriteDBParam, its value then replaced through ParamOp.UpdateRecord and read by ReadDBParam
+    <Fact>
+    Public Sub ParamOp_ZapisZmenaNacitanie()
+        Dim gl = Pripoj()
+        Dim db = gl.DBConnection
+        Dim t = db.TransBegin()
+        Try
+            Assert.True(gl.WriteDBParam("T-PAR", "08:00"))
+            Dim op As New ParamOp
+            op.Init(db, False, "", "", False)
+            Assert.True(op.UpdateRecord(New Param With {.KodParam = "T-PAR", .HodnotaParam = "09:00"}))
+            Dim hodnota As String = ""
+            gl.ReadDBParam("T-PAR", hodnota)
+            Assert.Equal("09:00", hodnota)
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
     ' a row of the test's own, its values as parameters, inside the connection's transaction
     Friend Shared Sub Vloz(db As CDBConnection, tabulka As String, ParamArray stlpceHodnoty() As Object)
         Dim stlpce As New List(Of String)
