@@ -273,24 +273,28 @@ Public Class UzavCerpanieOp : Inherits CBaseClass
 
 
     ''' <summary>
-    ''' Updates one row keyed by closing month and year, OsCislo and KodPrerus. It returns True on success, and failures throw.
+    ''' Updates Cerpanie, SposobEvid and Zaevidoval of one row keyed like DeleteRecord. It returns True on success, and failures throw.
     ''' </summary>
     Public Overrides Function UpdateRecord(ByVal o As Object) As Boolean
         Dim sSQL As String
         sSQL = "UPDATE " & mTableName & " SET " & _
-           "Dlzkauzavcerpanie=@Dlzkauzavcerpanie" & _
+           "Cerpanie=@Cerpanie, SposobEvid=@SposobEvid, Zaevidoval=@Zaevidoval" & _
            " WHERE " & _
            "MesiacUzav=@MesiacUzav AND " & _
            "RokUzav=@RokUzav AND " & _
            "OsCislo=@OsCislo AND " & _
-           "KodPrerus=@KodPrerus"
+           "MesiacZ=@MesiacZ AND " & _
+           "RokZ=@RokZ AND " & _
+           "TypCerp=@TypCerp"
 
         Dim ret As Boolean = False
         Dim cmd As New SqlClient.SqlCommand(sSQL, mDbConn.DBConnMSS)
         cmd.Parameters.AddWithValue("@MesiacUzav", o.MesiacUzav)
         cmd.Parameters.AddWithValue("@RokUzav", o.RokUzav)
         cmd.Parameters.AddWithValue("@OsCislo", If(CStr(o.OsCislo), ""))
-        cmd.Parameters.AddWithValue("@KodPrerus", If(CStr(o.KodPrerus), ""))
+        cmd.Parameters.AddWithValue("@MesiacZ", o.MesiacZ)
+        cmd.Parameters.AddWithValue("@RokZ", o.RokZ)
+        cmd.Parameters.AddWithValue("@TypCerp", If(CStr(o.TypCerp), ""))
         Call DoplnenieParametrov(cmd, o, False)
 
         Dim oEx As SqlClient.SqlException
@@ -319,7 +323,8 @@ Public Class UzavCerpanieOp : Inherits CBaseClass
     End Function 'UpdateRecord
 
     ''' <summary>
-    ''' Adds parameters only when Insert is True. With False it leaves cmd unchanged.
+    ''' Adds the key parameters only when Insert is True; the values Cerpanie, SposobEvid and
+    ''' Zaevidoval always.
     ''' </summary>
     Private Sub DoplnenieParametrov(ByRef cmd As SqlClient.SqlCommand, ByVal o As UzavCerpanie, ByVal Insert As Boolean)
         If Insert = True Then
@@ -328,11 +333,11 @@ Public Class UzavCerpanieOp : Inherits CBaseClass
             cmd.Parameters.Add("@MesiacUzav", o.MesiacUzav)
             cmd.Parameters.Add("@RokZ", o.RokZ)
             cmd.Parameters.Add("@MesiacZ", o.MesiacZ)
-            cmd.Parameters.Add("@Cerpanie", o.Cerpanie)
             cmd.Parameters.Add("@TypCerp", o.TypCerp)
-            cmd.Parameters.Add("@SposobEvid", o.SposobEvid)
-            cmd.Parameters.Add("@Zaevidoval", o.Zaevidoval)
         End If
+        cmd.Parameters.Add("@Cerpanie", o.Cerpanie)
+        cmd.Parameters.Add("@SposobEvid", o.SposobEvid)
+        cmd.Parameters.Add("@Zaevidoval", o.Zaevidoval)
     End Sub 'DoplnenieParametrov
 
 #End Region

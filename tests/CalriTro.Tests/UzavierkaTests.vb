@@ -76,6 +76,30 @@ Public Class UzavierkaTests
         End Try
     End Sub
 
+    ' a drawing of a closing's overtime is saved and its amount then changed in place; the other month's row stays
+    <Fact>
+    Public Sub UzavCerpanieOp_VlozZmenCerpanie()
+        Dim gl = DatabaseTests.Pripoj()
+        Dim db = gl.DBConnection
+        Dim t = db.TransBegin()
+        Try
+            Dim op As New UzavCerpanieOp
+            op.Init(db, False, "OsCislo = 'T-UZ3'", "MesiacZ", False)
+            Dim c As New UzavCerpanie With {.OsCislo = "T-UZ3", .RokUzav = 2024, .MesiacUzav = 3, .RokZ = 2024, .MesiacZ = 2,
+                                            .Cerpanie = "02:00", .TypCerp = "NV", .SposobEvid = "", .Zaevidoval = "Admin"}
+            Assert.True(op.InsertRecord(c))
+            c.MesiacZ = 1
+            Assert.True(op.InsertRecord(c))
+            c.Cerpanie = "03:30"
+            Assert.True(op.UpdateRecord(c))
+            op.LoadData()
+            Assert.Equal({"03:30", "02:00"}, op.cisDataTable.Select().Select(Function(r) CStr(r("Cerpanie"))).ToArray())
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
     ' reversing a drawing with no amount (DeleteRecordUzavCerpanie) leaves the month's stored balance
     <Fact>
     Public Sub UzavOp_CerpanieInkrementBezSumyNechaZostatok()
