@@ -349,7 +349,7 @@ Public Class UzavCerpanieOp : Inherits CBaseClass
     Public Overloads Overrides Function CreateCisCollection() As Collection
         'vytvori cis. kolekciu
         Dim rPostup As DataRow
-        Dim uzavRec As Uzav
+        Dim uzavRec As UzavCerpanie
         Dim ret_val As New Collection
 
         'naplnime kolekciu

@@ -94,6 +94,7 @@ Public Class UzavierkaTests
             Assert.True(op.UpdateRecord(c))
             op.LoadData()
             Assert.Equal({"03:30", "02:00"}, op.cisDataTable.Select().Select(Function(r) CStr(r("Cerpanie"))).ToArray())
+            Assert.Equal("03:30", CType(op.CreateCisCollection()(1), UzavCerpanie).Cerpanie)
         Finally
             db.TransRollBack(t)
             db.CloseConnection()
