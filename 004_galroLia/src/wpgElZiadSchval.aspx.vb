@@ -623,9 +623,9 @@ Public Class wpgElZiadSchval
 
 
             objVzto.LoadData(objVzto.SQLOp & " WHERE IDZiadost=" & zid)
-            ' The rejection is written from a new object holding only the ID, approver and time.
-            ' The loaded row serves only to confirm that the request exists.
-            reccisObj = New VstupEZiadost
+            ' The rejection writes only the ID, approver and time; the loaded row gives the
+            ' requester's address, name, code and date for the notification.
+            If objVzto.cisDataTable.Rows.Count = 1 Then reccisObj = objVzto.CreateCisObj(objVzto.cisDataTable.Rows(0)) Else reccisObj = New VstupEZiadost
             reccisObj.IDZiadost = CInt(zid)
             reccisObj.DatumSchvalil = DateTime.Now()
             reccisObj.OsCisloSchvalil = Globallib.Nastavenia.NastaveniaPrihlasZam.OsCislo

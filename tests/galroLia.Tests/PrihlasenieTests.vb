@@ -31,7 +31,7 @@ Public Class PrihlasenieTests
     End Class
 
     ' a request with its own session, and in it the settings as LoadNastavenia reads them from bin\SvydoDB.xml
-    Private Shared Sub Relacia(heslo As String)
+    Friend Shared Sub Relacia(heslo As String)
         Dim ctx As New HttpContext(New Hosting.SimpleWorkerRequest("/", IO.Path.GetTempPath(), "login.aspx", "", New IO.StringWriter))
         SessionStateUtility.AddHttpSessionStateToContext(ctx, New HttpSessionStateContainer("t", New SessionStateItemCollection,
             New HttpStaticObjectsCollection, 20, True, HttpCookieMode.UseCookies, SessionStateMode.InProc, False))
