@@ -1126,7 +1126,7 @@ Partial Public Class frmMain
 
         ' VB gives the upper bound, so the buffer is 65537 bytes.
         Dim buffer As Byte() = New Byte(65536) {}
-        Dim sourceBytes As Integer = fs.Read(buffer, 0, buffer.Length)
+        Dim sourceBytes As Long = fs.Read(buffer, 0, buffer.Length)
         s.Write(buffer, 0, sourceBytes)
 
         Try
