@@ -28,7 +28,7 @@ Partial Public Class frmExportPAM
         drN("PAMNadcasSv") = dr("NadcasSvUzav") & ""
         drN("PAMNadcasPp") = dr("NadcasPpUzav") & ""
         drN("PAMNadcasSvPp2") = dr("Pol5Uzav") & ""
-        drN("PAMNadcasNe") = dr("OdpracNeUzav") & ""
+        drN("PAMNadcasNe") = dr("NadcasNeUzav") & ""
         drN("PAMNadcasSo") = dr("Pol4Uzav") & ""
 
         drN("PAMNadcasAktMes") = dr("Pol7Uzav") & ""

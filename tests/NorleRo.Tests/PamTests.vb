@@ -79,6 +79,29 @@ Public Class PamTests
         Assert.Equal({"#D01", "#D01"}, rozpis.Rows.Cast(Of DataRow).Select(Function(r) r("KodPAM") & "").ToArray)
     End Sub
 
+    ' A closed monthly summary row goes to the export row with the Sunday overtime in its own column,
+    ' apart from the time worked on Sundays.
+    <Fact>
+    Public Sub SumarUzavierky_NadcasNedelaZNadcasuNedele()
+        GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main").GetField("GlobalLib").SetValue(Nothing, New CalriTro.CGlobalLibrary)
+        Dim f As Object = Runtime.Serialization.FormatterServices.GetUninitializedObject(GetType(frmExportPAM))
+        Dim ciel() As Object = {Nothing}
+        GetType(frmExportPAM).GetMethod("VytvorTableCielSum", Skryte).Invoke(f, ciel)
+        Dim uzav As New DataTable
+        For Each stlpec In {"OsCislo", "FondUzav", "OdpracUzav", "PrNocUzav", "PrPopUzav", "Pol1Uzav", "SvUzav", "SvPpUzav", "PpUzav",
+                            "NadcasUzav", "NadcasPreplatUzav", "NahrSvSumUzav", "OdpracSoUzav", "OdpracNeUzav", "Pol3Uzav", "NadcasSvUzav",
+                            "NadcasPpUzav", "Pol5Uzav", "NadcasNeUzav", "Pol4Uzav", "Pol7Uzav", "MzSvUzav", "MzPpUzav"}
+            uzav.Columns.Add(stlpec)
+        Next
+        Dim r = uzav.Rows.Add("7")
+        r("OdpracNeUzav") = "10:00"
+        r("NadcasNeUzav") = "02:00"
+        Dim argumenty() As Object = {r, CType(ciel(0), DataTable).NewRow}
+        GetType(frmExportPAM).GetMethod("CopyZdrojSumCielSumRozsUzav", Skryte).Invoke(f, argumenty)
+        Assert.Equal("10:00", CType(argumenty(1), DataRow)("PAMOdpracNe"))
+        Assert.Equal("02:00", CType(argumenty(1), DataRow)("PAMNadcasNe"))
+    End Sub
+
     ' Hromadný export do PAM, tab of one employee with no employee listed: the confirm asks for an
     ' employee and the dialog stays open, instead of failing on the missing row.
     <Fact>
