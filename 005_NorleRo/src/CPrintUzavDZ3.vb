@@ -23,7 +23,7 @@ Public Class CPrintUzavDZ3
     Private mFontNadpis1Zostavy As Font
     Private mFontHlavVlastnik As Font
     Private mFontHlavUdajov As Font
-    Private mWcm() As Single = {4.5, 4.5, 4.5, 4.5}
+    Private mWcm() As Single = {3.95, 3.95, 3.95, 3.95}
     Private mXpalc() As Integer
     Private mWpalc() As Integer
     Private mMaxRight As Integer

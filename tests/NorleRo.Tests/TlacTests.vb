@@ -139,6 +139,50 @@ Public Class TlacTests
         End Try
     End Sub
 
+    ' Mesačná uzávierka, print of the closing by employees (CPrintUzavDZ3) on the portrait page it
+    ' sets up: the page setup confirmed, the preview draws the closing with no message that the
+    ' columns are wider than the page
+    <Fact>
+    Public Sub UzavDZ3_NaVysku_NahladBezSpravy()
+        Dim gl = Start()
+        gl.NacitajDBNastavenia()
+        Dim zostava As New CPrintUzavDZ3 With {.xHlavLabel = New CPrintDZ1aHlav, .xTableSumarUzav = New DataTable, .xTableSumarUzavPrer = New DataTable}
+        For Each c In {"OsCislo", "MesiacUzav", "RokUzav", "KodOrg", "FondUzav", "NadcasUzav", "OdpracUzav", "SvUzav", "NadcasPreplatUzav",
+                       "PrPopUzav", "PpUzav", "NadcasPrenosUzav", "PrNocUzav", "SvPpUzav", "AbsenUzav"}
+            zostava.xTableSumarUzav.Columns.Add(c)
+        Next
+        zostava.xTableSumarUzav.Rows.Add("XXXXXX", "3", "2031")
+        For Each c In {"OsCislo", "MesiacUzav", "RokUzav", "SkratkaPrerus", "DlzkaUzavPrer"}
+            zostava.xTableSumarUzavPrer.Columns.Add(c)
+        Next
+        Dim spravy As New List(Of String), strany As Integer, tiky As Integer
+        AddHandler CType(Pole(zostava, "PrintDocument1"), PrintDocument).PrintPage, Sub(s, e) strany += 1
+        Dim obsluha As New Timer With {.Interval = 200}
+        AddHandler obsluha.Tick, Sub()
+                                     tiky += 1
+                                     For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                         If Not o.Visible OrElse Not o.Modal Then Continue For
+                                         If TypeOf o Is PrintPreviewDialog Then
+                                             If strany > 0 OrElse spravy.Count > 0 OrElse tiky > 50 Then o.Close()
+                                         ElseIf o.GetType.Name.Contains("MessageBox") Then
+                                             spravy.Add(o.Text) : o.Close()
+                                         Else
+                                             o.DialogResult = DialogResult.OK
+                                         End If
+                                     Next
+                                 End Sub
+        Try
+            obsluha.Start()
+            zostava.Init()
+            zostava.TlacZostavy()
+            Assert.Empty(spravy)
+            Assert.Equal(1, strany)
+        Finally
+            obsluha.Stop()
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
     ' Prerušenia > Tlač with pages 1 to 2 of a longer list chosen in the printer dialog: the job
     ' ends after page 2 and no page cancels it (a cancelled page aborts the whole spooled job)
     <Fact>
