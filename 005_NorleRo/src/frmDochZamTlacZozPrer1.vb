@@ -108,7 +108,7 @@ Public Class frmDochZamTlacZozPrer1
         netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnVlozit, False)
         netBrowseDetail1.ButtonVisible(ControlLib.netBrowseDet.eButtons.btnOpravit, False)
 
-
+        Return True
     End Function
 
     Private Sub NastavGrid(ByRef colstyles As Collection)

@@ -183,6 +183,26 @@ Public Class TlacTests
         End Try
     End Sub
 
+    ' the absence list of layout 20 reports its set-up as done
+    <Fact>
+    Public Sub ZoznamPreruseniZostavy20_InitHlasiUspech()
+        Dim gl = Start()
+        gl.NacitajDBNastavenia()
+        gl.Nastavenia.SuborConfigXMLApp = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(gl.Nastavenia.SuborConfigXMLApp, "<cfg />")
+        Dim p As New frmDochZamTlacZozPrer1 With {.ObdOd = New Date(2031, 3, 3), .ObdDo = New Date(2031, 3, 4), .TableZoznam = New DataTable}
+        For Each c In {"KodPrerus", "SkratkaPrerus", "NazovPrerus"}
+            p.TableZoznam.Columns.Add(c)
+        Next
+        Try
+            Assert.True(p.Init(frmDochZamTlacZozPrer1.eModZoznam3.Tlac20))
+        Finally
+            p.Dispose()
+            IO.File.Delete(gl.Nastavenia.SuborConfigXMLApp)
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
     ' Prerušenia > Tlač with pages 1 to 2 of a longer list chosen in the printer dialog: the job
     ' ends after page 2 and no page cancels it (a cancelled page aborts the whole spooled job)
     <Fact>
