@@ -47,7 +47,7 @@ Public Class frmDochZamTlacZozPrer2
     End Sub
 
     Public Function Init(ByVal modZobrazenia As eModZoznam3) As Boolean
-        Dim retval As Boolean
+        Dim retval As Boolean = True
 
         Dim pole() As String
 

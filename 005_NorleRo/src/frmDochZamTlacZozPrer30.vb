@@ -154,6 +154,7 @@ Public Class frmDochZamTlacZozPrer30
         Me.gridPripl.ButtonText(netBrowseDet.eButtons.btnOdstranit, GlobalLib.PrelozTextSlovnik("Odobrať", ""))
         Me.gridPripl.ButtonOdstranit.Top = 70
         Me.gridPripl.ButtonVisible(netBrowseDet.eButtons.btnOpravit, False)
+        Return True
     End Function
 
     Private Sub NastavGrid1(ByRef colstyles As Collection)
