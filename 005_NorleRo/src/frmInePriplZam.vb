@@ -75,9 +75,9 @@ Public Class frmInePriplZam
                 mCiselnikOp.LoadData()
                 mTableCis = mCiselnikOp.cisDataTable
 
-                cboTyp.DataSource = mTableCis
                 cboTyp.DisplayMember = "InePriplText"
                 cboTyp.ValueMember = "InePriplKod"
+                cboTyp.DataSource = mTableCis
                 If mTableCis.Rows.Count > 0 Then cboTyp.SelectedIndex = 0
 
                 ' Called directly so the value input matches the first type without relying on the
@@ -148,6 +148,18 @@ Public Class frmInePriplZam
 
         ' Naplnenie objektu napr. údajmi z editačného boxu
         newrow.OsCislo = eZam.tbText
+        newrow.InePriplKod = CStr(cboTyp.SelectedValue)
+        If mTypPripl = "CA" Then
+            newrow.InePriplHodn = eHodnCas.TimeValueText
+            If Trim(newrow.InePriplHodn) = ":" Then newrow.InePriplHodn = ""
+        Else
+            newrow.InePriplHodn = Trim(eHodnText.tbText)
+        End If
+        newrow.InePriplPozn = ePoznamka.Text
+        newrow.InePriplRok = Datum.Year
+        newrow.InePriplMesiac = Datum.Month
+        newrow.InePriplEvidOsCislo = Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo
+        newrow.InePriplEvidDC = Date.Now
 
         Dim bChyba As Boolean = False
         Dim pr As Integer

@@ -5,7 +5,8 @@ Imports System.Windows.Forms
 ''' <summary>
 ''' Dochádzka > Hromadná evidencia sumárnych príplatkov (frmInePriplHrom) behind the licence check,
 ''' the administrator logged in as frmLogin does it: the allowance reaches only the employees of the
-''' chosen scope. Needs a screen (xvfb-run) and the database stand-in.
+''' chosen scope; one employee's allowance (frmInePriplZam) keeps what was entered. Needs a screen
+''' (xvfb-run) and the database stand-in.
 ''' </summary>
 Public Class InePriplHromTests
 
@@ -61,6 +62,46 @@ Public Class InePriplHromTests
             CType(Pole(frm, "eOrg"), ControlLib.netEditBox).tbText = "T-HRO2"
             potvrd.Invoke(frm, New Object() {False})
             Assert.Equal("T-HR1/3=12 T-HR2/3=12", Zapisane(gl))
+        Finally
+            zatvor.Stop()
+            frm.Dispose()
+            upratat()
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
+    ' Iné príplatky zamestnanca (frmInePriplZam): a new record keeps the chosen type, the value, the
+    ' note and the month of the given date
+    <Fact>
+    Public Sub PriplatokZamestnanca_NovyZaznamSTypomHodnotouAPoznamkou()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        Dim upratat = Sub()
+                          Sql(gl, "DELETE FROM dsInePriplZam WHERE InePriplKod = 'T-HRP'")
+                          Sql(gl, "DELETE FROM dsInePriplCis WHERE InePriplKod = 'T-HRP'")
+                      End Sub
+        upratat()
+        Sql(gl, "INSERT INTO dsInePriplCis (InePriplKod, InePriplText, InePriplOd, InePriplDo, InePriplTyp) VALUES ('T-HRP', 'Test', '2000-01-01', '2099-12-31', 'CC')")
+        Dim zatvor As New Timer With {.Interval = 200}
+        AddHandler zatvor.Tick, Sub()
+                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                        If f.Visible AndAlso f.GetType.Name.Contains("MessageBox") Then f.Close()
+                                    Next
+                                End Sub
+        Dim frm As New frmInePriplZam With {.IDinePripl = -1, .Datum = New Date(2031, 4, 15)}
+        Try
+            zatvor.Start()
+            Assert.True(frm.Init())
+            CType(Pole(frm, "eZam"), ControlLib.netEditBox).tbText = "T-HR1"
+            CType(Pole(frm, "cboTyp"), ComboBox).SelectedValue = "T-HRP"
+            CType(Pole(frm, "eHodnText"), ControlLib.netEditBox).tbText = "7"
+            CType(Pole(frm, "ePoznamka"), TextBox).Text = "ranná"
+            GetType(frmInePriplZam).GetMethod("frmInePriplZam_OnPotvrdClick", Skryte).Invoke(frm, New Object() {False})
+            Assert.Equal("T-HR1/4=7", Zapisane(gl))
+            Dim op As New CalriTro.InePriplZamOp
+            op.Init(gl.DBConnection, False, "InePriplKod = 'T-HRP'", "", False)
+            op.LoadData()
+            Assert.Equal("2031 ranná", op.cisDataTable.Rows(0)("InePriplRok") & " " & op.cisDataTable.Rows(0)("InePriplPozn"))
         Finally
             zatvor.Stop()
             frm.Dispose()
