@@ -3,9 +3,9 @@ Imports CalriTro
 Imports ControlLib
 
 ''' <summary>
-''' Dialog that reads a card reader backup text file into mTableZaloha and looks up absence names in
-''' mTablePrerus. Init must succeed before the button is used, because the lookup needs
-''' mTablePrerus.
+''' Dialog that reads a card reader backup text file into mTableZaloha and looks up the card holders
+''' in mTableZam and absence names in mTablePrerus. Init must succeed before the button is used,
+''' because the lookups need both tables.
 ''' </summary>
 Public Class frmPrezerBackup
     Inherits AfrmOkZrusit
@@ -228,6 +228,13 @@ Public Class frmPrezerBackup
                             newRow = mTableZaloha.NewRow
                             newRow("IDSnimac") = Trim(Items(0))
                             newRow("CisloKarty") = Trim(Items(1))
+                            For Each objRowZam As DataRow In mTableZam.Rows
+                                If objRowZam("CisloKartyZam") & "" = newRow("CisloKarty") Then
+                                    newRow("OsCislo") = objRowZam("OsCislo") & ""
+                                    newRow("PriezMeno") = Main.GlobalLib.CeleMenoZam(objRowZam)
+                                    Exit For
+                                End If
+                            Next objRowZam
                             newRow("Cas") = ConvertCas(Trim(Items(2)))
                             newRow("Datum") = ConvertDatum(Trim(Items(3)))
                             If newRow("Datum") <> "" Then
