@@ -86,7 +86,7 @@ Public Class frmUzavImport
             stavChyby = True
         End Try
 
-        If Chyba Then
+        If stavChyby Then
             Chyba = False
             pokracuj = False
             ZakazPotvrdit(False)
@@ -115,7 +115,8 @@ Public Class frmUzavImport
                 If cis.cisDataTable.Select("KodPrerus='" & xlsData.Columns(r1).ColumnName & "'").Length <> 1 Then
                     MsgBox("Prerušenie s kódom " & xlsData.Columns(r1).ColumnName & " sa nenachádza v číselníku prerušení a príplatkov.", MsgBoxStyle.Exclamation)
                     cis = Nothing
-                    Exit Sub
+                    stavChyby = True
+                    Exit For
                 End If
             Next
 
@@ -129,7 +130,7 @@ Public Class frmUzavImport
             stavChyby = True
         End Try
 
-        If Chyba Then
+        If stavChyby Then
             Chyba = False
             pokracuj = False
             ZakazPotvrdit(False)
