@@ -250,9 +250,11 @@ Public Class frmVstupDetail
                 ' With this setting an edit deletes the old row and inserts a new one, so the
                 ' record gets a new ID. Otherwise it is updated in place and keeps its ID.
                 If Main.GlobalLib.Nastavenia.DelVstDeakt = "1" Then
+                    mTransNumber = dbConn.TransBegin()
                     mCisM.DeleteRecordID(vstup.IDVstup, Main.GlobalLib.Nastavenia.DelVstDeakt, Main.GlobalLib.Nastavenia.NastaveniaPrihlasZam.OsCislo)
                     Dim newID As Integer
                     mCisM.InsertRecord(vstup, newID)
+                    dbConn.TransCommit(mTransNumber)
                     IDVstup = newID
                     mVstup.IDVstup = newID
                 Else
@@ -294,6 +296,7 @@ Public Class frmVstupDetail
         End Try
 
         If blbError Then
+            dbConn.TransRollBack(mTransNumber)
             Cursor.Current = Cursors.Default
             pokracuj = False
             Exit Sub
