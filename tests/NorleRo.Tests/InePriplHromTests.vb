@@ -82,15 +82,9 @@ Public Class InePriplHromTests
                       End Sub
         upratat()
         Sql(gl, "INSERT INTO dsInePriplCis (InePriplKod, InePriplText, InePriplOd, InePriplDo, InePriplTyp) VALUES ('T-HRP', 'Test', '2000-01-01', '2099-12-31', 'CC')")
-        Dim zatvor As New Timer With {.Interval = 200}
-        AddHandler zatvor.Tick, Sub()
-                                    For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
-                                        If f.Visible AndAlso f.GetType.Name.Contains("MessageBox") Then f.Close()
-                                    Next
-                                End Sub
         Dim frm As New frmInePriplZam With {.IDinePripl = -1, .Datum = New Date(2031, 4, 15)}
+        Dim zatvor = ZamestnanciDialogyTests.ZatvaracSprav()
         Try
-            zatvor.Start()
             Assert.True(frm.Init())
             CType(Pole(frm, "eZam"), ControlLib.netEditBox).tbText = "T-HR1"
             CType(Pole(frm, "cboTyp"), ComboBox).SelectedValue = "T-HRP"

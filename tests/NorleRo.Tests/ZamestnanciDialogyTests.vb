@@ -8,7 +8,7 @@ Imports System.Windows.Forms
 Public Class ZamestnanciDialogyTests
 
     ' a message that waits for an answer is closed as soon as it shows
-    Private Shared Function ZatvaracSprav() As Timer
+    Friend Shared Function ZatvaracSprav() As Timer
         Dim zatvor As New Timer With {.Interval = 200}
         AddHandler zatvor.Tick, Sub()
                                     For Each f As Form In Application.OpenForms.Cast(Of Form).ToList()
