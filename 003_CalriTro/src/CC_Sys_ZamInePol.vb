@@ -155,7 +155,8 @@ Public Class ZamInePolOp
     ''' <summary>
     ''' An empty value or value code is sent as DBNull. In VB, a Nothing string also equals "", so
     ''' Nothing is stored as NULL too. CreateCisObj reads NULL back as "", so "" survives a save and
-    ''' reload. EvidZam and EvidDC are passed unchanged.
+    ''' reload. EvidZam is passed unchanged; the empty EvidDC that CreateCisObj makes of NULL is
+    ''' sent as DBNull, so it is stored as NULL again.
     ''' </summary>
     Private Sub DoplnenieParametrov(ByRef cmd As SqlCommand, ByVal o As ZamInePol, ByVal Insert As Boolean)
 
@@ -175,7 +176,11 @@ Public Class ZamInePolOp
         End If
         cmd.Parameters.AddWithValue("@ZamInePolEvidZam", o.ZamInePolEvidZam)
 
-        cmd.Parameters.AddWithValue("@ZamInePolEvidDC", o.ZamInePolEvidDC)
+        If o.ZamInePolEvidDC = #12:00:00 AM# Then
+            cmd.Parameters.AddWithValue("@ZamInePolEvidDC", System.DBNull.Value)
+        Else
+            cmd.Parameters.AddWithValue("@ZamInePolEvidDC", o.ZamInePolEvidDC)
+        End If
     End Sub
 
     Public Overrides Function DeleteRecord(ByVal o As Object) As Boolean

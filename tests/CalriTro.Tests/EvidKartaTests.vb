@@ -29,6 +29,16 @@ Public Class EvidKartaTests
             pol.Refresh()
             Assert.Equal({"T-EK2"}, pol.cisDataTable.Select().Select(Function(r) CStr(r("OsCislo"))).ToArray())
 
+            ' an item stored with no date, loaded and saved again, stays with no date
+            DatabaseTests.Vloz(db, "dsZamInePol", "ZamInePolKod", "T-POZ", "OsCislo", "T-EK1", "ZamInePolHodnota", "Vodič")
+            pol.WhereString = "ZamInePolKod = 'T-POZ'"
+            pol.Refresh()
+            Dim bezDatumu = CType(pol.CreateCisObj(pol.cisDataTable.Rows(0)), ZamInePol)
+            Assert.True(pol.UpdateRecord(bezDatumu))
+            Assert.True(pol.DeleteInsertRecord(bezDatumu))
+            pol.Refresh()
+            Assert.Equal(DBNull.Value, pol.cisDataTable.Rows(0)("ZamInePolEvidDC"))
+
             ' two rows of the card's table, beside another employee's row of the same code
             Dim gri As New ZamIneGriOp
             gri.Init(db, False, "ZamIneGriKod = 'T-KURZ'", "ZamIneGriID")
