@@ -299,18 +299,18 @@ label1:
         LocalConn.Nastavenia = Nastavenia
         Try
             ' The local connection is a new object and does not replace DBConnection. On failure,
-            ' Nothing is returned and DBConnection is cleared as well.
+            ' Nothing is returned and DBConnection stays as it was.
             LocalConn.OpenConnection(state, False)
             ExcMsg = ""
             OpenLocalDBConnection = LocalConn
         Catch eEx As CDSException
             ExcMsg = eEx.Message
-            DBConnection = Nothing
+            LocalConn = Nothing
             OpenLocalDBConnection = Nothing
         Catch ex1 As Exception
             Dim eEx As New CDSException(ex1.Message, ex1, "CGlobalFrm-OpenLocalDBConnection")
             ExcMsg = eEx.Message
-            DBConnection = Nothing
+            LocalConn = Nothing
             OpenLocalDBConnection = Nothing
         End Try
     End Function

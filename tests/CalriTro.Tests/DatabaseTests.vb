@@ -32,6 +32,10 @@ Public Class DatabaseTests
     Public Sub Pripojenie_ZNastaveniZleHesloZlyha()
         Dim gl = Pripoj()
         Assert.Equal(ConnectionState.Open, gl.DBConnection.DBConnMSS.State)
+        ' a failed local connection (frmOSObjednavanie's) leaves the main one open and in place
+        gl.Nastavenia.NastaveniaConn.DBPassword = "zle"
+        Assert.Null(gl.OpenLocalDBConnection("", "20060511"))
+        Assert.Equal(ConnectionState.Open, gl.DBConnection.DBConnMSS.State)
         gl.DBConnection.CloseConnection()
 
         Dim zle = Pripoj("zle")
