@@ -230,8 +230,8 @@ Public Class CBaseClass
     ''' Works only in table mode with a loaded table; otherwise it returns False without
     ''' writing. The table is renamed to mTableName so the XML branch of LoadData can find it by
     ''' that name. The rename applies to mCisDataTable itself. A DataTable can belong to only
-    ''' one DataSet, so Add throws if the table already has one, and that error is reported as
-    ''' CDSException.
+    ''' one DataSet, so the table is first taken out of the one it has (an earlier save's, or the
+    ''' one LoadData read the XML file into).
     ''' </summary>
     Public Overridable Function SaveDataToXML(XMLFileName As String) As Boolean
 
@@ -244,6 +244,7 @@ Public Class CBaseClass
                 ds = New DataSet
                 Try
 
+                    If mCisDataTable.DataSet IsNot Nothing Then mCisDataTable.DataSet.Tables.Remove(mCisDataTable)
                     ds.Tables.Add(mCisDataTable)
                     ds.Tables(0).TableName = mTableName
                     ' FileMode.Create overwrites any existing file.

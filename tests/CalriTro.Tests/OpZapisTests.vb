@@ -34,6 +34,17 @@ Public Class OpZapisTests
             Assert.True(n.ZamIneZalRiadok)
             Assert.False(n.ZamIneZalSubor)
 
+            ' the list written to an XML file twice, then read back from the file and written again
+            Dim xml = IO.Path.GetTempFileName()
+            Assert.True(op.SaveDataToXML(xml))
+            Assert.True(op.SaveDataToXML(xml))
+            Dim zXml As New ZamIneZalCisOp With {.DataSourceType = CGlobalLibrary.eDataSourceType.XML}
+            zXml.Init(xml)
+            zXml.LoadData()
+            Assert.Equal("Školenia", zXml.cisDataTable.Rows(0)("ZamIneZalText"))
+            Assert.True(zXml.SaveDataToXML(xml))
+            IO.File.Delete(xml)
+
             n.ZamIneZalText = "Kurzy" : n.ZamIneSkupKodZoznam = "01,02" : n.ZamIneZalRiadok = False
             Assert.True(op.UpdateRecord(n))
             op.Refresh()
