@@ -366,9 +366,9 @@ Public Class UzavPrerOp
     End Function
 
     Public Function SQLUzavPrerusA(ByVal Rok As Integer, ByVal Mesiac As Integer) As String
-        ' A month of zero or less takes the second branch. That branch ignores Rok and returns
-        ' only dsUzavPrer columns plus NazovPrerusX; SkratkaPrerus, PoradCislo, novy and zmena are
-        ' absent there.
+        ' A month of zero or less takes the second branch. That branch takes the name from any
+        ' month of Rok and returns only dsUzavPrer columns plus NazovPrerusX; SkratkaPrerus,
+        ' PoradCislo, novy and zmena are absent there.
         If Mesiac > 0 Then
             SQLUzavPrerusA = "SELECT dsUzavPrer.*, pr.NazovPrerus as NazovPrerusX, pr.SkratkaPrerus, pr.PoradCislo, 0 as novy, 0 as zmena " & _
                       " FROM  dsUzavPrer WITH (nolock) " & _
@@ -379,7 +379,7 @@ Public Class UzavPrerOp
                            "" & _
                            "  (select top 1 NazovPrerus from dsPrerusenieA" & _
                            "     where dsPrerusenieA.KodPrerus = dsUzavPrer.KodPrerus AND     " & _
-                           "dsPrerusenieA.PrerusRok=2015) as NazovPrerusX " & _
+                           "dsPrerusenieA.PrerusRok=" & Rok & ") as NazovPrerusX " & _
                            " FROM  dsUzavPrer WITH (nolock) "
         End If
     End Function

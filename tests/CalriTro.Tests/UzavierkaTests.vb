@@ -68,6 +68,14 @@ Public Class UzavierkaTests
             uzav.Init(db, False)
             uzav.LoadData("SELECT KodPrerus, DlzkaUzavPrer FROM dsUzavPrer WHERE OsCislo = 'T-UZ1' AND RokUzav = 2024 AND MesiacUzav = 3")
             Assert.Equal("01:30", uzav.cisDataTable.Select("KodPrerus = 'T-LEK'")(0)("DlzkaUzavPrer"))
+
+            ' the year's absences (month 0, frmDochZamATlac's year totals) are named by that year's archived codes
+            DatabaseTests.Vloz(db, "dsPrerusenieA", "PrerusRok", 2024, "PrerusMesiac", 1, "KodPrerus", "T-LEK", "NazovPrerus", "Lekár 2024")
+            Dim doa As New DochZamOAx With {.Nastavenia = gl.Nastavenia, .DBConn = db}
+            Dim rok As DataTable = Nothing
+            doa.VytvorTableSumUzavPrer(0, 2024, rok)
+            doa.NacitajTableUzavPrerSum(True, "T-UZ1", 0, 2024, rok)
+            Assert.Equal("Lekár 2024", rok.Select("KodPrerus = 'T-LEK'")(0)("NazovPrerusX"))
             uzav.Refresh("SELECT OsCislo FROM dsUzav WHERE OsCislo = 'T-UZ1' AND RokUzav = 2024 AND MesiacUzav = 3")
             Assert.Equal(1, uzav.cisDataTable.Rows.Count)
         Finally
