@@ -17,8 +17,9 @@ Public Class DobaInepriplOp
         oOp.Init(mDbConn)
         If KodDoby <> "" Then
             ' The trailing "|" keeps shift "D1" from matching keys of shift "D10"; quotes are
-            ' doubled because the code is concatenated into the filter.
-            oOp.WhereString = "KodParam like 'XR_" & Replace(KodDoby, "'", "''") & "|%'"
+            ' doubled because the code is concatenated into the filter, and "[", "_" and "%" are
+            ' bracketed so that they match only themselves.
+            oOp.WhereString = "KodParam like 'XR_" & Replace(Replace(Replace(Replace(KodDoby, "'", "''"), "[", "[[]"), "_", "[_]"), "%", "[%]") & "|%'"
         Else
             oOp.WhereString = "KodParam like 'XR_%'"
         End If
@@ -116,10 +117,10 @@ Public Class DobaInepriplOp
                 isc.Transaction = mDbConn.DBTransMSS
             End If
             '------------- zmazee vsetky riadky pre dany kluc do tabulky dsParam
-            ss = "DELETE FROM dsParam WHERE KodParam like @KodParamMaska"
+            ss = "DELETE FROM dsParam WHERE LEFT(KodParam, LEN(@KodParamZaciatok)) = @KodParamZaciatok"
             isc.CommandText = ss
             ' The same trailing "|" limits the delete to this exact shift code.
-            isc.Parameters.AddWithValue("@KodParamMaska", "XR_" & KodDoba & "|%")
+            isc.Parameters.AddWithValue("@KodParamZaciatok", "XR_" & KodDoba & "|")
             isc.ExecuteNonQuery()
 
             '---------------------------------------------

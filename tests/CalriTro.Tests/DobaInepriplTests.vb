@@ -39,6 +39,15 @@ Public Class DobaInepriplTests
             Assert.Equal("02:00", HMTime.FormatHHMM2(p.PriplMax))
             Assert.Equal("06:00", HMTime.FormatHHMM2(p.PriplOd))
             Assert.Equal("12345xx", p.PriplTyp)
+
+            ' the "_" of shift "T_DOBA" is no wildcard: saving and loading it leave the rows of "T-DOBA" alone
+            Assert.True(op.UpdateInePripl("T_DOBA", tabulka))
+            nacitana = Nothing
+            op.NacitajInePripl("T-DOBA", nacitana)
+            Assert.Equal(1, nacitana.Rows.Count)
+            nacitana = Nothing
+            op.NacitajInePripl("T_DOBA", nacitana)
+            Assert.Equal(1, nacitana.Rows.Count)
         Finally
             db.TransRollBack(t)
             db.CloseConnection()
