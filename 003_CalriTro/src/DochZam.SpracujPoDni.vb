@@ -336,8 +336,8 @@ Partial Public Class DochZam
                     drDP1(mPrerOdchod.KodPrerus) = OdpracovaneKor
                     ' Builds display arrival and departure times. Departure is arrival plus worked
                     ' time, all the counted absences and the mandatory break. For example, 06:00 +
-                    ' 05:00 + 03:00 + 00:30 gives 14:30.
-                    If GlobalLibX.Nastavenia.AutDochZobrInOt = "1" Then
+                    ' 05:00 + 03:00 + 00:30 gives 14:30. A day without a schedule gets none.
+                    If GlobalLibX.Nastavenia.AutDochZobrInOt = "1" AndAlso sDoba IsNot Nothing Then
                         Select Case sDoba.TypDoba
                             Case "R", "K"
                                 If sDoba.CasPritOd <> DateTime.MinValue Then

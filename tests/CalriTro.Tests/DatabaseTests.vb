@@ -212,6 +212,45 @@ Public Class DatabaseTests
         End Try
     End Sub
 
+    ' automatic fill (AutDoplnanie "2", arrival and departure shown as by default) on a weekday with no shift whose fund comes from a fund correction
+    <Fact>
+    Public Sub DochZam_AutomatickeDoplnenieDnaBezDoby()
+        Dim gl = Pripoj()
+        gl.NacitajDBNastavenia()
+        Dim db = gl.DBConnection
+        Dim t = db.TransBegin()
+        Try
+            Dim den = #3/5/2024#
+            Dim cas = Function(h As Integer, m As Integer) New DateTime(1899, 12, 30, h, m, 0)
+            For Each p In {({"IN", "Príchod", True}), ({"T-OUT", "Odchod", False})}
+                Vloz(db, "dsPrerusenie", "KodPrerus", p(0), "NazovPrerus", p(1), "SkratkaPrerus", p(0), "PrichodAN", p(2), "TypPrerus", "0", "PracDoba", "",
+                     "PrioritaAN", False, "CelodenneAN", False, "PoradCislo", 1, "PrerusTerm", False)
+            Next
+            Vloz(db, "dsZamestnanec", "OsCislo", "T-DZ2", "Meno", "Jana", "Priezvisko", "Testová", "DatNastup", #1/1/2020#, "SledNadcasAN", False,
+                 "Tolerancia", 0, "AktivnyAN", True, "AutDoplnanie", "2", "DovolenkaNarok", 25, "DovolenkaNarokMinRok", 0)
+            Vloz(db, "dsKalendar", "KodKal", "T-KAL", "NazovKal", "Test", "DatPlatKalOd", #1/1/2024#, "PrioritaKalAN", False, "DlzkaCelodenne", cas(8, 0))
+            Vloz(db, "dsZamKal", "KodKal", "T-KAL", "OsCislo", "T-DZ2", "DatZamKalOd", #1/1/2024#)
+            Vloz(db, "dsKorekciaPripl", "OsCislo", "T-DZ2", "DatKorekciaPripl", den, "KorekciaPripl", cas(8, 0), "TypKorekciaPripl", "FO", "ZmenaKorekciaPripl", "Admin")
+
+            Dim zamOp As New ZamestnanecOp
+            zamOp.Nastavenia = gl.Nastavenia
+            zamOp.Init(db, True, "OsCislo='T-DZ2'", "", False)
+            zamOp.LoadData()
+            Dim dz As New DochZam With {.GlobalLibX = gl, .DBConn = db, .Nastavenia = gl.Nastavenia, .AktualnyCas = #3/10/2024#, .ObdobieOd = den, .ObdobieDo = den,
+                                        .SpracovaniePodla = CGlobalLibrary.eSpracovaniePodla.eJedenZam, .Zam = "T-DZ2", .OrgUtvar = ""}
+            Dim chyby As New List(Of String)
+            AddHandler dz.OnMessageException, Sub(e) chyby.Add(e.ToString())
+            dz.InitA()
+            Assert.True(dz.InitB())
+            Assert.True(dz.SpracujDochadzkuZam(den, den, CType(zamOp.Data()(0), Zamestnanec), False))
+            Assert.Empty(chyby)
+            Assert.Equal("08:00", dz.TableSumarDoch.Rows(0)("OdpracovaneSum"))
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
     ' frmPlanCD's day table for a planned absence: one row per day, both ends included
     <Fact>
     Public Sub VstupPlanCDOp_InitShowTableDenNaRiadok()
