@@ -7,8 +7,8 @@ Public Class OSVydajOp
 
     Private Const CN As String = "osVydajOp"
     ''' <summary>
-    ''' LoadData appends WHERE and ORDER BY to this field itself. After one call, it no longer holds
-    ''' only the base query.
+    ''' The base query, without WHERE or ORDER BY. LoadData appends both to a copy of it, so the
+    ''' field stays the same from call to call.
     ''' </summary>
     Public mSQL As String
 
@@ -57,11 +57,10 @@ Public Class OSVydajOp
         Else
             O = ""
         End If
-        mSQL = mSQL & Where & O
 
         ' The query runs on a separate CBaseClass sharing mDbConn, and its table is then adopted
         ' as this object's cisDataTable.
-        CBaseClass.LoadData(mSQL)
+        CBaseClass.LoadData(mSQL & Where & O)
         mCisDataTable = CBaseClass.cisDataTable
         CBaseClass = Nothing
 

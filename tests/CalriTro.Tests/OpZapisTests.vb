@@ -153,6 +153,21 @@ Public Class OpZapisTests
         End Try
     End Sub
 
+    ' issued meals loaded with a filter and an order, then loaded again as Refresh does
+    <Fact>
+    Public Sub OSVydajOp_NacitajDvakrat()
+        Dim gl = DatabaseTests.Pripoj()
+        Try
+            Dim op As New OSVydajOp
+            op.Init(gl.DBConnection, False, "osVydaj.OsCisloVyd = 'T-OS1'", "DatumVyd", False)
+            op.LoadData()
+            op.Refresh()
+            Assert.Equal(0, op.cisDataTable.Rows.Count)
+        Finally
+            gl.DBConnection.CloseConnection()
+        End Try
+    End Sub
+
     ' frmKalendare: a plan row's note is loaded, so saving the row again keeps it
     <Fact>
     Public Sub KalPlanOp_NacitaPoznamku()
