@@ -321,12 +321,11 @@ Public Class SkupinaOp
         End If
         cmd.Parameters.Add("@NazovSkup", o.NazovSkup)
 
-        PoznamkaSkup = o.PoznamkaSkup
-        o.PoznamkaSkup = o.FarbaSkup & "|" & PoznamkaSkup
-        If o.PoznamkaSkup = "" Then
+        PoznamkaSkup = o.FarbaSkup & "|" & o.PoznamkaSkup
+        If PoznamkaSkup = "" Then
             cmd.Parameters.Add("@PoznamkaSkup", DBNull.Value)
         Else
-            cmd.Parameters.Add("@PoznamkaSkup", o.PoznamkaSkup)
+            cmd.Parameters.Add("@PoznamkaSkup", PoznamkaSkup)
         End If
     End Sub
 

@@ -153,6 +153,27 @@ Public Class OpZapisTests
         End Try
     End Sub
 
+    ' frmSkupiny: a group with its colour is saved, then the same object is saved again
+    <Fact>
+    Public Sub SkupinaOp_VlozZmenTenIstyObjekt()
+        Dim gl = DatabaseTests.Pripoj()
+        Dim db = gl.DBConnection
+        Dim op As New SkupinaOp
+        op.Init(db, False, "KodSkup = 'T-SK1'", "", False)
+        Dim t = db.TransBegin()
+        Try
+            Dim s As New Skupina With {.KodSkup = "T-SK1", .NazovSkup = "Ranná", .PoznamkaSkup = "prvá zmena", .FarbaSkup = "-256"}
+            Assert.True(op.InsertRecord(s))
+            Assert.Equal("prvá zmena", s.PoznamkaSkup)
+            Assert.True(op.UpdateRecord(s))
+            op.LoadData()
+            Assert.Equal("-256|prvá zmena", op.cisDataTable.Rows(0)("PoznamkaSkup"))
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
     ' issued meals loaded with a filter and an order, then loaded again as Refresh does
     <Fact>
     Public Sub OSVydajOp_NacitajDvakrat()
