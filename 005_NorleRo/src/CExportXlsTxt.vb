@@ -815,9 +815,9 @@ Public Class CExportXlsTxt
 
     ''' <summary>
     ''' oExcel lets a caller reuse one Excel instance across calls. me2 is True only when this call
-    ''' created the instance, and only then is the workbook first saved as filename. Because oExcel
-    ''' is ByRef, quitting on ShowExcel False or on failure also sets the caller's variable to
-    ''' Nothing.
+    ''' created the instance; the workbook is first saved as filename then, or when a template was
+    ''' opened, so the template itself is never written. Because oExcel is ByRef, quitting on
+    ''' ShowExcel False or on failure also sets the caller's variable to Nothing.
     ''' </summary>
     Public Shared Sub ToXLSFormatMULTI(ByVal t As Data.DataTable, ByRef oExcel As Object, ByVal filename As String, Optional ByVal OffsetX As Integer = 0, Optional ByVal OffsetY As Integer = 0, _
                            Optional ByVal ColVisFormatter As ColVisibleDelegate = Nothing, _
@@ -886,7 +886,7 @@ Public Class CExportXlsTxt
             If SheetName <> "" Then
                 mSheet.name = SheetName
             End If
-            If me2 Then mWork.SaveAs(filename)
+            If me2 Or Template <> "" Then mWork.SaveAs(filename)
             Dim iPocetStlpcov As Integer
             iPocetStlpcov = 1
 

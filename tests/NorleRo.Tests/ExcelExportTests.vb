@@ -61,26 +61,44 @@ Public Class ExcelExportTests
 
     ' The personnel card's export (frmZamestnanci's ExportKartaZam) as it calls it: the first table
     ' opens the workbook and saves it under the file name, the next, with the same Excel handed back
-    ' in, gets its own sheet of that workbook, each named by its code.
+    ' in, gets its own sheet of that workbook, each named by its code. A template opened with that
+    ' Excel is saved under its own file name and leaves the template as it was.
     <Fact>
     Public Sub ExportTableToXLSmulti_KazdaTabulkaVlastnyHarokJednehoZosita()
-        GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main").GetField("GlobalLib").SetValue(Nothing, New CalriTro.CGlobalLibrary)
+        Dim gl As New CalriTro.CGlobalLibrary
+        GetType(CGlobalFrm).Assembly.GetType("NorleRo.Main").GetField("GlobalLib").SetValue(Nothing, gl)
         Dim vzd As New DataTable, hod As New DataTable
         vzd.Columns.Add("OsCislo", GetType(String))
         vzd.Rows.Add("1001")
         hod.Columns.Add("OBDOBIE", GetType(String))
         hod.Rows.Add("2024")
         Dim subor As String = IO.Path.Combine(IO.Path.GetTempPath(), "norlero-karta-" & Guid.NewGuid.ToString("N") & ".xls")
+        Dim sablona As String = IO.Path.Combine(IO.Path.GetTempPath(), "norlero-sablona-" & Guid.NewGuid.ToString("N") & ".xls")
         Dim okna As New List(Of String)
         Dim zatvor As Timer = ZatvaracOkien(okna)
         Dim excel As Object = Nothing
         Using frm As New Form
             CGlobalFrm.ExportTableToXLSmulti(frm, excel, subor, vzd, SheetName:="VZD", ShowSaveFileDialog:=False)
             CGlobalFrm.ExportTableToXLSmulti(frm, excel, subor, hod, SheetName:="HOD", ShowSaveFileDialog:=False)
+            Using kniha As New ClosedXML.Excel.XLWorkbook, pamat As New IO.MemoryStream
+                kniha.AddWorksheet("Hárok1").Cell(1, 1).Value = "Obdobie"
+                kniha.SaveAs(pamat)
+                IO.File.WriteAllBytes(sablona, pamat.ToArray())
+            End Using
+            gl.Nastavenia.SprDirSablonyExcel = IO.Path.GetDirectoryName(sablona) & "/"
+            CGlobalFrm.ExportTableToXLSmulti(frm, excel, subor & "2", hod, ShowSaveFileDialog:=False, Template:=IO.Path.GetFileName(sablona))
         End Using
         zatvor.Stop()
         Assert.Empty(okna)
         excel.Quit()
+        Dim zoSablony As New List(Of String)
+        For Each f In {sablona, subor & "2"}
+            Using kniha As New ClosedXML.Excel.XLWorkbook(New IO.MemoryStream(IO.File.ReadAllBytes(f)))
+                zoSablony.Add(kniha.Worksheet(1).Cell(1, 1).GetString() & "," & kniha.Worksheet(1).Cell(2, 1).GetString())
+            End Using
+            IO.File.Delete(f)
+        Next
+        Assert.Equal(New String() {"Obdobie,", "Obdobie,2024"}, zoSablony)
         Dim harky As New List(Of String)
         Using kniha As New ClosedXML.Excel.XLWorkbook(New IO.MemoryStream(IO.File.ReadAllBytes(subor)))
             For Each h In kniha.Worksheets
