@@ -929,13 +929,15 @@ Public Class frmVstupElZiadostiSchvalovanie
     End Sub
 
     ''' <summary>
-    ''' Setting pokracuj to False stops the grid's own edit handling. Instead, every selected row
-    ''' with KodSposobSnim "L" goes through PristupPravaVlozenieOprava. Each failure is shown with
-    ''' its IDVstup and the loop moves on, then the grid is reloaded. When SelectedRows is Nothing,
-    ''' neither the cancel nor the reload happens.
+    ''' Setting pokracuj to False stops the grid's own edit handling. Instead, each selected request
+    ''' is taken as the entry it concerns (IDVstup, the requester's number). Only an entry with
+    ''' KodSposobSnim "L" goes through PristupPravaVlozenieOprava, and a request carries no such
+    ''' code. Each failure is shown with its IDVstup and the loop moves on, then the grid is
+    ''' reloaded. When SelectedRows is Nothing, neither the cancel nor the reload happens.
     ''' </summary>
     Private Sub NetBrowseDet1_OnBeforeOpravit(ByRef pokracuj As Boolean) Handles NetBrowseDet1.OnBeforeOpravit
         Dim vstup As Vstup
+        Dim ziadost As VstupEZiadost
         Dim rowObj As Object
 
         If NetBrowseDet1.EnableMultiSelection = True Then
@@ -943,7 +945,8 @@ Public Class frmVstupElZiadostiSchvalovanie
             If Not NetBrowseDet1.SelectedRows Is Nothing Then
                 If NetBrowseDet1.SelectedRows.Count > 0 Then
                     For Each rowObj In NetBrowseDet1.SelectedRows
-                        If FrmCreateCisObj(rowObj, vstup, mCisM) = True Then
+                        If FrmCreateCisObj(rowObj, ziadost, mCisM) = True Then
+                            vstup = New Vstup With {.IDVstup = ziadost.IDVstup, .OsCislo = ziadost.OsCisloZiadost}
                             If vstup.KodSposobSnim = "L" Then
                                 Try
                                     CGlobalFrm.PristupPravaVlozenieOprava(vstup.OsCislo, False)

@@ -7,8 +7,9 @@ Imports System.Windows.Forms
 ''' </summary>
 Public Class ElZiadostiSchvalovanieTests
 
-    ' the requests of one employee are shown; the employee box is then changed without OK, and
-    ' "Odstrániť zobrazené" answered Yes deletes the shown requests only
+    ' the requests of one employee are shown and approving them all gives no error; the employee
+    ' box is then changed without OK, and "Odstrániť zobrazené" answered Yes deletes the shown
+    ' requests only
     <Fact>
     Public Sub OdstranitZobrazene_ZmazeLenZobrazeneZiadosti()
         Dim gl = Start()
@@ -33,8 +34,10 @@ Public Class ElZiadostiSchvalovanieTests
             Assert.True(f.Init())
             f.Show()
             Application.DoEvents()
-            Pole(f, "eZam").tbText = "T-EZ2"
             Dim grid = CType(Pole(f, "NetBrowseDet1"), ControlLib.netBrowseDet)
+            grid.SelectAll()
+            grid.OpravitClick()
+            Pole(f, "eZam").tbText = "T-EZ2"
             CType(grid.Controls.Find("cmdButton2", True)(0), Button).PerformClick()
             Dim zostali As New DataTable
             Using da As New SqlClient.SqlDataAdapter("SELECT OsCisloZiadost FROM dsVstupEZiadost WHERE OsCisloZiadost IN ('T-EZ1', 'T-EZ2')", gl.DBConnection.DBConnMSS)
