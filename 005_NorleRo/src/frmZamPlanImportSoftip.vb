@@ -87,7 +87,8 @@ Public Class frmZamPlanImportSoftip
                                 MsgBox("Zamestnanec s osobným číslom " + polozky(0) + " sa nenachádza v evidencii.", MsgBoxStyle.Exclamation)
                                 cis = Nothing
                                 reader.Close()
-                                Exit Sub
+                                chybaUloha = True
+                                Exit While
                             End If
 
                         Case Else
@@ -96,7 +97,8 @@ Public Class frmZamPlanImportSoftip
                             MsgBox("Chybný počet hodnôt v riadku " + CStr(riadok), MsgBoxStyle.Exclamation)
                             cis = Nothing
                             reader.Close()
-                            Exit Sub
+                            chybaUloha = True
+                            Exit While
 
                     End Select
 
@@ -131,8 +133,8 @@ Public Class frmZamPlanImportSoftip
         reader = Nothing
 
         ' Chyba is set by the cancel button, so a cancel during loading aborts before the
-        ' confirmation.
-        If Chyba Then
+        ' confirmation, as does an error of the first pass.
+        If Chyba Or chybaUloha Then
             Chyba = False
             pokracuj = False
             ZakazPotvrdit(False)

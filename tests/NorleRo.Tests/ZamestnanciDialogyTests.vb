@@ -93,4 +93,26 @@ Public Class ZamestnanciDialogyTests
         End Try
     End Sub
 
+    ' Import plánu fondov (SOFTIP): a line with a wrong count of fields keeps the dialog open, its
+    ' buttons usable.
+    <Fact>
+    Public Sub ImportPlanuSoftip_ChybnyRiadokNepotvrdi()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        Dim subor As String = IO.Path.GetTempFileName()
+        IO.File.WriteAllText(subor, "T-PL1|Test|2030" & vbCrLf)
+        Dim frm As New frmZamPlanImportSoftip
+        Dim zatvor = ZatvaracSprav()
+        Try
+            CType(Pole(frm, "eSubor"), TextBox).Text = subor
+            Assert.False(Potvrd(frm))
+            Assert.True(frm.ButtonOK.Enabled AndAlso frm.ButtonZrusit.Enabled)
+        Finally
+            zatvor.Stop()
+            frm.Dispose()
+            IO.File.Delete(subor)
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
 End Class
