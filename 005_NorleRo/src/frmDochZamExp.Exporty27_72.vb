@@ -38,7 +38,7 @@ Partial Public Class frmDochZamExp
         Table2.Columns.Add("OsCislo", GetType(System.String))
         Table2.Columns.Add("MenoPriezvisko", GetType(System.String))
 
-        mTableSumZak2.DefaultView.ToTable(True, "KodZak")
+        Table2 = New DataView(mTableZoznamCD, "Trvanie=1", "KodPrerus", DataViewRowState.CurrentRows).ToTable(True, "KodPrerus")
 
         Dim PocetDesM As Integer
         PocetDesM = GlobalLib.Nastavenia.ExcelPocDesM

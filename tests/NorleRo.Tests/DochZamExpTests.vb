@@ -364,6 +364,30 @@ Public Class DochZamExpTests
         End Try
     End Sub
 
+    ' Export 72: a column for each absence taken for whole days, with the employee's count of them.
+    <Fact>
+    Public Sub Export72_StlpecAPocetDniPrerusenia()
+        Dim gl = Start()
+        Sql(gl, "DELETE FROM dsPrerusenie WHERE KodPrerus = 'T-72'")
+        Sql(gl, Prerusenie, "T-72", "1")
+        Dim sumar = Tabulka("OsCislo", "PriezMeno")
+        sumar.Rows.Add("T-EX1", "Prvý Test")
+        Dim f = Formular(gl, #3/3/2031#, #3/4/2031#, sumar)
+        f.mTableDennyPrehlad = Tabulka("OsCislo", "Datum", "Odprac", "Sviatok")
+        f.mTableDennyPrehlad.Rows.Add("T-EX1", #3/3/2031#, "00:00", "0")
+        f.mTableDennyPrehlad.Rows.Add("T-EX1", #3/4/2031#, "08:00", "0")
+        f.mTableZoznamCD.Rows.Add("T-EX1", #3/3/2031#, "1", "T72", "T-72")
+        Dim dt As New DataTable
+        Try
+            Assert.True(Export(f, "Export_72", "", dt))
+            Assert.Equal({"1"}, Stlpec(dt, "PRER_T-72"))
+        Finally
+            f.Dispose()
+            Sql(gl, "DELETE FROM dsPrerusenie WHERE KodPrerus = 'T-72'")
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
     ' The export's list of absences (frmDochZamExpZozPrer) offers in its picker both the transfer
     ' and the system absences that the settings name (PrerusPrechod, PrerusStrSys).
     <Fact>
