@@ -92,6 +92,9 @@ Partial Public Class frmMain
                             DBConnectionCLOSE(DBConnPRI)
                             DBConnectionCLOSE(DBConnSEC)
                         Else
+                            ' The running service does the upload; the other jobs run on the next call.
+                            mCinnost2Casovac = False
+                            If OldEnabled = True Then timerDownload.Start()
                             Exit Sub
                         End If
                     End If
