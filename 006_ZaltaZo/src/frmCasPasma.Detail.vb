@@ -578,8 +578,15 @@ Partial Public Class frmCasPasma
         DatDo = DateForTable(dr.Item("DatDo") & "")
 
 
-        ' The day mask is built Monday first (PO) through Sunday (NE). Maska starts as Nothing,
+        ' The day mask is built Sunday first (NE), then Monday (PO) through Saturday (SO), as the
+        ' header's SMTWTFS and the reading in NacitajSubor have it. Maska starts as Nothing,
         ' which concatenates as an empty string.
+        If dr.Item("NE") & "" = "1" Then
+            Maska = Maska & "1"
+        Else
+            Maska = Maska & "0"
+        End If
+
         If dr.Item("PO") & "" = "1" Then
             Maska = Maska & "1"
         Else
@@ -616,18 +623,12 @@ Partial Public Class frmCasPasma
             Maska = Maska & "0"
         End If
 
-        If dr.Item("NE") & "" = "1" Then
-            Maska = Maska & "1"
-        Else
-            Maska = Maska & "0"
-        End If
-
 
         Prerus = dr.Item("Prerus")
 
 
         ' Columns stay aligned only because times are 5 characters, dates 10 and the mask 7.
-        ' Example: " 00:01 07:59 01/01/2024 31/12/2035  1111100  6".
+        ' Example: " 00:01 07:59 01/01/2024 31/12/2035  0111110  6".
         Return " " & CasOd & " " & CasDo & " " & DatOd & " " & DatDo & "  " & Maska & "  " & Prerus
 
     End Function

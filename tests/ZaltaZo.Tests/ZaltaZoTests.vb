@@ -138,6 +138,9 @@ Public Class ZaltaZoTests
         Main.gSuborXML = Path.Combine(d, "ZaltaZo.xml")
         Assert.Equal("0", CParam.ReadParam(Main.gSuborXML, d))
         Module1.ReadKonfTIMEPROX(Nothing, Module1.gTableConfigT)
+        Dim phantom As String = Path.Combine(Application.StartupPath, "Phantom")
+        Dim zalozeny As Boolean = Not Directory.Exists(phantom)
+        Directory.CreateDirectory(phantom)
         Dim f As New frmCasPasma
         Try
             Assert.True(f.Init())
@@ -148,8 +151,20 @@ Public Class ZaltaZoTests
             ' terminal 01's standard bands leave terminal 02's bands; the detail then shows no band
             Assert.Equal(15, Pole(Of DataTable)(f, "mTablePasma").Select("IDSnimac='02'").Length)
             Pole(Of CheckBox)(f, "PO01").Checked = Not Pole(Of CheckBox)(f, "PO01").Checked
+            ' a Sunday-only band saved into TTable01.tab reads back as Sunday only
+            Dim band As DataRow = Pole(Of DataTable)(f, "mTablePasma").Select("IDSnimac='01' AND PC='1'")(0)
+            For Each den As String In {"PO", "UT", "ST", "SV", "PI", "SO"}
+                band(den) = "0"
+            Next
+            band("NE") = "1"
+            Assert.True(CBool(GetType(frmCasPasma).GetMethod("UlozCasPasma", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, {"01"})))
+            Pole(Of Button)(f, "cmdZrusit").PerformClick()
+            band = Pole(Of DataTable)(f, "mTablePasma").Select("IDSnimac='01' AND PC='1'")(0)
+            Assert.Equal("100", band("NE") & band("PO") & band("SO"))
         Finally
             f.Dispose()
+            File.Delete(Path.Combine(phantom, "TTable01.tab"))
+            If zalozeny Then Directory.Delete(phantom)
         End Try
     End Sub
 
