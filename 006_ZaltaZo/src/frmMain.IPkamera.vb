@@ -399,7 +399,7 @@ Partial Public Class frmMain
                 End If
             End If
 
-            If tr.Length = 0 Then
+            If tr Is Nothing OrElse tr.Length = 0 Then
                 ZapisDoCamIPProtokolSuboru("ID terminálu nebolo nájdené v konfigurácií terminálov. " & riadok, True)
                 Exit Sub
             End If

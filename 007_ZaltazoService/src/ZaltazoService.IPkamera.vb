@@ -100,7 +100,7 @@ Partial Public Class ZaltazoService
             End If
             ' No matching row means the record is skipped. With several matches, the first row's
             ' Param1 and Param2 are used.
-            If dbRow.Length = 0 Then
+            If dbRow Is Nothing OrElse dbRow.Length = 0 Then
                 Call ZapisDoCamIPProtokolSuboru("ID terminálu nebolo nájdené v konfigurácií terminálov. " & riadok, True)
                 Exit Sub
             End If

@@ -41,6 +41,12 @@ Public Class MasterImportTests
                 Dim args() As Object = {Path.Combine(d, "trans.rep"), True, c, Nothing}
                 Assert.Equal(0, CInt(GetType(frmMain).GetMethod("NacitanieRepMaster", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, args)))
                 Assert.Equal(1, Pocet(c, "SELECT COUNT(*) FROM dsVstup WHERE KartaZam = '99776611' AND OsCislo = 'MST01' AND Snimac = '01' AND Access = '02' AND Head = '03'"))
+                ' with the camera photos on, a Master's pass finds no camera in the Timeprox list
+                Main.gParamXMLConfig.CamFTPdir = d
+                Main.gParamXMLConfig.CamIPPhotoDirArch = d
+                Main.gParamXMLConfig.CamIPlog = Path.Combine(d, "CamIP.log")
+                CType(f, IZapisVstupov).PrenosObrazZaznamovIPkamera(c, New CZaznam With {.Snimac = "01"}, eTypTerminaluTMN.eMaster, "01 99776611")
+                Assert.Contains("ID terminálu nebolo nájdené", File.ReadAllText(Main.gParamXMLConfig.CamIPlog))
             Finally
                 f.Dispose()
                 Sql(c, "DELETE FROM dsVstup WHERE KartaZam LIKE '997766%'")

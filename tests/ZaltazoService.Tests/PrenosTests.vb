@@ -124,6 +124,12 @@ Public Class PrenosTests
 
                 Assert.Equal(1, Pocet(c, "SELECT COUNT(*) FROM dsVstup WHERE KartaZam = '99887766' AND OsCislo = 'T9001' AND Prerusenie = 'IN'"))
                 Assert.Equal(0, Pocet(c, "SELECT COUNT(*) FROM dsVstup WHERE KartaZam = '11112222'"))
+                ' with the camera photos on, a Master's pass finds no camera in the Timeprox list
+                Module1.gParamXMLConfig.CamFTPdir = d
+                Module1.gParamXMLConfig.CamIPPhotoDirArch = d
+                Module1.gParamXMLConfig.CamIPlog = Path.Combine(d, "CamIP.log")
+                Module1.gZapisVstupov.PrenosObrazZaznamovIPkamera(c, New CZaznam With {.Snimac = "01"}, eTypTerminaluTMN.eMaster, "01 99887766")
+                Assert.Contains("ID terminálu nebolo nájdené", File.ReadAllText(Module1.gParamXMLConfig.CamIPlog))
             Finally
                 Sql(c, "DELETE FROM dsVstup WHERE KartaZam IN ('99887766','11112222')")
                 Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T9001'")
