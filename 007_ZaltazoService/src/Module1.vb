@@ -455,7 +455,7 @@ Public Module Module1
                     dtPrer = New DataTable
 
                     MyNewDate3 = DateAdd(DateInterval.Minute, gParamXMLConfig.DeleteLast, zaznam.Cas)
-                    sPrikaz = "SELECT * FROM dsVstup WHERE KodSposobSnim='A' AND KartaZam = @KartaZam AND " & sCond
+                    sPrikaz = "SELECT * FROM dsVstup WHERE KodSposobSnim='A' AND KartaZam = @KartaZam AND (" & sCond & ")"
                     dadapter = New SqlClient.SqlDataAdapter(sPrikaz, DBConn)
                     dadapter.SelectCommand.Parameters.AddWithValue("@KartaZam", zaznam.CisloKarty & "")
                     dadapter.SelectCommand.CommandTimeout = gParamXMLConfig.CmdTimeout

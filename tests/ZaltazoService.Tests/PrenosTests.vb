@@ -137,4 +137,30 @@ Public Class PrenosTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub NacitanieRepTimeprox_DeleteNoClockVynechaLenVstupSNeskorsimTejKarty()
+        ' DeleteNoClock 1, DeleteLast 5: a reading is left out only when a later reading of the same
+        ' card lies within the 5 minutes after it. At 23:58 they reach past midnight, where another
+        ' card's reading at 00:01 does not count.
+        Dim d As String = Adresar()
+        Module1.gParamXMLConfig = New CParam With {.CmdTimeout = 30, .CardNum = 8, .UseInternalClock = "0", .DeleteNoClock = "1", .DeleteLast = 5}
+        Module1.gZapisVstupov = New Global.ZaltazoService.ZaltazoService
+        Dim rep As String = Path.Combine(d, "trans.rep")
+        File.WriteAllLines(rep, {"--- CLOCK 01 ---", "01 99887766 23:58 15/12/26 IN"})
+        Using c As SqlConnection = Pripoj()
+            Sql(c, "DELETE FROM dsVstup WHERE KartaZam IN ('99887766','11112222')")
+            Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T9001'")
+            Sql(c, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, CisloKartyZam) VALUES ('T9001', 'Jana', 'Testová', '99887766')")
+            Sql(c, "INSERT INTO dsVstup (Snimac, OsCislo, KartaZam, VstupDat, VstupCas, Prerusenie, KodSposobSnim) VALUES ('01', 'T9009', '11112222', '2026-12-16', '1899-12-30 00:01', 'IN', 'A')")
+            Try
+                Module1.NacitanieRepTimeprox(rep, True, c, Nothing)
+
+                Assert.Equal(1, Pocet(c, "SELECT COUNT(*) FROM dsVstup WHERE KartaZam = '99887766'"))
+            Finally
+                Sql(c, "DELETE FROM dsVstup WHERE KartaZam IN ('99887766','11112222')")
+                Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T9001'")
+            End Try
+        End Using
+    End Sub
+
 End Class
