@@ -438,12 +438,12 @@ Public Module Module1
                         MyNewDate3 = DateAdd(DateInterval.Minute, gParamXMLConfig.DeleteLast, zaznam.Cas)
                     End If
 
-                    ' TimeSerial drops the date so the end of the window can be compared with Cas.
-                    ' A smaller value means the window wraps past midnight. For example, Cas 23:58
+                    ' TimeSerial drops the date; the end of the window is compared with the time of
+                    ' Cas. A smaller value means the window wraps past midnight. For example, Cas 23:58
                     ' with DeleteLast 5 minutes gives 00:03, so the search covers 23:58 onward
                     ' today and up to 00:03 on the next date.
                     MyNewDate3 = TimeSerial(MyNewDate3.Hour, MyNewDate3.Minute, MyNewDate3.Second)
-                    If MyNewDate3 < zaznam.Cas Then
+                    If MyNewDate3.TimeOfDay < zaznam.Cas.TimeOfDay Then
                         sCond = "( VstupDat='" & MakeSQLDateFormat(zaznam.Datum) & "' AND " & " VstupCas>='" & MakeSQLTimeFormat(zaznam.Cas) & "') OR " _
                                 & "( VstupDat='" & MakeSQLDateFormat(DateAdd(DateInterval.Day, 1, zaznam.Datum)) & "' AND " & " VstupCas<='" & MakeSQLTimeFormat(MyNewDate3) & "')"
                     Else

@@ -156,6 +156,12 @@ Public Class PrenosTests
                 Module1.NacitanieRepTimeprox(rep, True, c, Nothing)
 
                 Assert.Equal(1, Pocet(c, "SELECT COUNT(*) FROM dsVstup WHERE KartaZam = '99887766'"))
+
+                ' At 10:00 the 5 minutes end before midnight: the card's departure at 17:00 does not count.
+                Sql(c, "INSERT INTO dsVstup (Snimac, OsCislo, KartaZam, VstupDat, VstupCas, Prerusenie, KodSposobSnim) VALUES ('02', 'T9001', '99887766', '2026-12-15', '1899-12-30 17:00', 'OUT', 'A')")
+                File.WriteAllLines(rep, {"--- CLOCK 01 ---", "01 99887766 10:00 15/12/26 IN"})
+                Module1.NacitanieRepTimeprox(rep, True, c, Nothing)
+                Assert.Equal(3, Pocet(c, "SELECT COUNT(*) FROM dsVstup WHERE KartaZam = '99887766'"))
             Finally
                 Sql(c, "DELETE FROM dsVstup WHERE KartaZam IN ('99887766','11112222')")
                 Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T9001'")
