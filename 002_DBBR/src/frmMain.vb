@@ -278,11 +278,17 @@ Partial Public Class frmMain
         Dim BackupSuccess As Boolean = False
 
         'kontrola nazvu DB
-        If TestExistujeDB(NazovDB) = False Then
-            MsgBox("Databáza '" + NazovDB + "' na danom serveri nebola nájdená.", MsgBoxStyle.Exclamation, "DBBR")
+        Try
+            If TestExistujeDB(NazovDB) = False Then
+                MsgBox("Databáza '" + NazovDB + "' na danom serveri nebola nájdená.", MsgBoxStyle.Exclamation, "DBBR")
+                ZalohaDB = False
+                Exit Function
+            End If
+        Catch exc As Exception
+            If AutoModZalohy = False Then MsgBox("Pri kontrole databázy '" + NazovDB + "' na serveri došlo k chybe." + Chr(13) + Chr(10) + exc.Message, MsgBoxStyle.Exclamation, "DBBR") Else WriteErrToFile("Pri kontrole databázy '" + NazovDB + "' na serveri došlo k chybe - " + exc.Message, "")
             ZalohaDB = False
             Exit Function
-        End If
+        End Try
 
         ' TempLocalDir = "" selects the direct mode below; any other value selects the
         ' temp-then-move mode.

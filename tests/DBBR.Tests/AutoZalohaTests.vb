@@ -73,4 +73,18 @@ Public Class AutoZalohaTests
         Assert.True(New IO.FileInfo(IO.Path.Combine(zal, nazov)).Length > 1000)
         IO.Directory.Delete(priecinok, True)
     End Sub
+
+    <Fact>
+    Public Sub Auto_NedostupnyServerZapiseChybuDoLogu()
+        Dim priecinok = IO.Path.Combine(IO.Path.GetTempPath(), "dbbr-auto-" & Guid.NewGuid.ToString("N"))
+        Dim zal = IO.Path.Combine(priecinok, "zalohy")
+        IO.Directory.CreateDirectory(zal)
+
+        ' nothing listens on port 1
+        Dim log = SpustiAuto(priecinok, New Dictionary(Of String, String) From {{"DirBackUp", zal}, {"Server", "127.0.0.1,1"}})
+
+        Assert.Contains("Pri kontrole databázy 'SVYDO' na serveri došlo k chybe", log)
+        Assert.Empty(IO.Directory.GetFiles(zal))
+        IO.Directory.Delete(priecinok, True)
+    End Sub
 End Class
