@@ -501,12 +501,13 @@ Partial Public Class ZaltazoService
                     .StartInfo.RedirectStandardOutput = True
 
                     .Start()
-                    ' Standard error is read to its end before waiting for exit, and standard
-                    ' output is read afterwards.
+                    ' Standard output is read in the background while standard error is read to
+                    ' its end, so a full pipe cannot stop the program.
+                    Dim citanieVystupu As Tasks.Task(Of String) = .StandardOutput.ReadToEndAsync
                     vystup = .StandardError.ReadToEnd
                     .WaitForExit()
 
-                    vystup = .StandardOutput.ReadToEnd
+                    vystup = citanieVystupu.Result
                     .WaitForExit()
 
                     .Close()

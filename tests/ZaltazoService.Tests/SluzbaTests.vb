@@ -183,4 +183,22 @@ Public Class SluzbaTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub DoplnenieCD1X_ProgramSDlhymVystupomSluzbuNezastavi()
+        ' The program of SvydoPath run with /CD writes more to its standard output than a pipe holds.
+        Dim d As String = Path.Combine(Path.GetTempPath(), "zaltazo-cd-" & Guid.NewGuid.ToString("N"))
+        Directory.CreateDirectory(d)
+        Dim program As String = Path.Combine(d, "svydo.sh")
+        File.WriteAllText(program, "#!/bin/sh" & vbLf & "echo $$ > pid" & vbLf & "exec head -c 300000 /dev/zero" & vbLf)
+        Diagnostics.Process.Start("chmod", "+x " & program).WaitForExit()
+        Module1.gParamXMLConfig = New CParam With {.SvydoPath = program}
+        Dim s As New Global.ZaltazoService.ZaltazoService
+        Dim beh = Threading.Tasks.Task.Run(Sub() s.GetType().GetMethod("DoplnenieCD1X", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s, Nothing))
+        Try
+            Assert.True(beh.Wait(30000), "the service still waits for the program")
+        Finally
+            If Not beh.IsCompleted Then Diagnostics.Process.Start("kill", File.ReadAllText(Path.Combine(d, "pid")).Trim()).WaitForExit()
+        End Try
+    End Sub
+
 End Class
