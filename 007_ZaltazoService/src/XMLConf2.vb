@@ -1,7 +1,7 @@
 Imports System.Xml
 
 ''' <summary>
-''' Thin wrapper over one XmlDocument. root is set only by a successful LoadXMLDoc.
+''' Thin wrapper over one XmlDocument. root is set by a successful LoadXMLDoc or by CreateNewConf.
 ''' </summary>
 Public Class XMLConf2
 
@@ -151,6 +151,6 @@ Public Class XMLConf2
 
     Public Sub CreateNewConf()
         ' A document can hold only one root element. This call throws if one already exists.
-        Me.doc.AppendChild(doc.CreateElement("cfg"))
+        Me.root = Me.doc.AppendChild(doc.CreateElement("cfg"))
     End Sub
 End Class

@@ -201,4 +201,14 @@ Public Class SluzbaTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub XMLConf2_NovaKonfiguraciaSaNaplni()
+        ' The settings of ZaltazoService.xml written into a new configuration
+        Dim x As New XMLConf2
+        x.CreateNewConf()
+        Assert.True(x.WriteValue("ZaltaZoDirectory", "/tmp/zaltazo"))
+        Assert.NotNull(x.AddNewNode("ServiceLogFile"))
+        Assert.Equal("/tmp/zaltazo", x.ReadValue("ZaltaZoDirectory"))
+    End Sub
+
 End Class
