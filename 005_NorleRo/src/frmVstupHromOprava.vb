@@ -87,6 +87,7 @@ Public Class frmVstupHromOprava
 
         chybaData = False
         Try
+            mExistujeSavePoint = dbConn.TransSave(mSavePoint)
             ' The first failure ends the loop, so later IDs are not processed.
             For Each ob In ZoznamPrer
                 a = CType(ob, Integer)
@@ -103,8 +104,10 @@ Public Class frmVstupHromOprava
             chybaData = True
         End Try
 
-        ' After an error the dialog stays open and Chyba keeps its previous value.
+        ' After an error the records changed before it are rolled back to the savepoint, the dialog
+        ' stays open and Chyba keeps its previous value.
         If chybaData Then
+            If mExistujeSavePoint Then dbConn.TransRollBackToSave(mSavePoint)
             System.Windows.Forms.Cursor.Current = Cursors.Default
             pokracuj = False
             Exit Sub

@@ -148,4 +148,40 @@ Public Class FormsJobsTests
         End Try
     End Sub
 
+    ' Prerušenia > Hromadná oprava (frmVstupHromOprava) keeping changed entries as deactivated: when
+    ' one of the selected entries fails (the second, whose card is NULL, cannot be read), the entry
+    ' changed before it is undone inside the caller's transaction, so none is half changed.
+    <Fact>
+    Public Sub VstupHromOprava_ChybaVratiSkorZmeneneZaznamy()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        gl.Nastavenia.DelVstDeakt = "1"
+        Sql(gl, "DELETE FROM dsVstup WHERE OsCislo = 'T-HO'")
+        For Each karta As Object In {"1", DBNull.Value}
+            Sql(gl, "INSERT INTO dsVstup (OsCislo, KartaZam, VstupDat, VstupCas, Prerusenie, KodSposobSnim) VALUES ('T-HO', @p0, '2031-05-05', '1899-12-30 08:00', 'T-P1', 'A')", karta)
+        Next
+        Dim op As New CalriTro.VstupOp
+        op.Init(gl.DBConnection, False, "OsCislo = 'T-HO'", "IDVstup", False)
+        op.LoadData()
+        Dim frm As New frmVstupHromOprava With {.ZoznamPrer = New ArrayList(op.cisDataTable.Rows.Cast(Of DataRow).Select(Function(r) CInt(r("IDVstup"))).ToList), .KodPovPrer = "T-P1"}
+        Dim zatvor = ZamestnanciDialogyTests.ZatvaracSprav()
+        Dim trans = gl.DBConnection.TransBegin()
+        Try
+            Assert.True(frm.Init())
+            CType(Pole(frm, "eNew"), ControlLib.netEditBox).tbText = "T-P2"
+            Dim args As Object() = {True}
+            GetType(frmVstupHromOprava).GetMethod("frmVstupHromOprava_OnPotvrdClick", Skryte).Invoke(frm, args)
+            Assert.False(CBool(args(0)))
+            op.cisDataTable.Clear()
+            op.LoadData()
+            Assert.Equal("A/T-P1 A/T-P1", String.Join(" ", op.cisDataTable.Rows.Cast(Of DataRow).Select(Function(r) r("KodSposobSnim") & "/" & r("Prerusenie"))))
+        Finally
+            gl.DBConnection.TransRollBack(trans)
+            zatvor.Stop()
+            frm.Dispose()
+            Sql(gl, "DELETE FROM dsVstup WHERE OsCislo = 'T-HO'")
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
 End Class
