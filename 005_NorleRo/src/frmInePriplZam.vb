@@ -84,9 +84,22 @@ Public Class frmInePriplZam
                 ' index-changed event.
                 NastavPodlaTypu()
 
-                ' IDinePripl set above -1 means an existing record. -1 or less starts a new one.
+                ' IDinePripl set above -1 means an existing record, shown with its month. -1 or
+                ' less starts a new one.
                 If IDinePripl > -1 Then
                     mNovyZaznam = False
+                    mCisZazn.LoadData()
+                    mPripl = mCisZazn.CreateCisObj(mCisZazn.cisDataTable.Rows(0))
+                    Datum = DateSerial(mCisZazn.cisDataTable.Rows(0)("InePriplRok"), mCisZazn.cisDataTable.Rows(0)("InePriplMesiac"), 1)
+                    eZam.tbText = mPripl.OsCislo
+                    DoplnPriezMenoKarta(mPripl.OsCislo)
+                    cboTyp.SelectedValue = mPripl.InePriplKod
+                    If mTypPripl = "CA" Then
+                        eHodnCas.TimeValue = mPripl.InePriplHodn
+                    Else
+                        eHodnText.tbText = mPripl.InePriplHodn
+                    End If
+                    ePoznamka.Text = mPripl.InePriplPozn
                 Else
                     mNovyZaznam = True
                     mPripl = New InePriplZam
@@ -132,7 +145,7 @@ Public Class frmInePriplZam
 
     Private Sub frmInePriplZam_OnPotvrdClick(ByRef pokracuj As Boolean) Handles Me.OnPotvrdClick
 
-        ' Stays False until the insert succeeds, so any earlier exit keeps the form open.
+        ' Stays False until the save succeeds, so any earlier exit keeps the form open.
         pokracuj = False
 
         If Kontrola() = False Then
@@ -165,11 +178,13 @@ Public Class frmInePriplZam
         Dim pr As Integer
 
         Try
-            ' pre teraz uvažujem bez transakcie spraví s novým zázmanom
+            ' pre teraz uvažujem bez transakcie
             If mNovyZaznam = True Then
-                ' Only new records are inserted. For an existing record nothing is saved and the
-                ' form still closes.
                 mCisZazn.InsertRecord(newrow)
+            Else
+                ' An existing record is updated by its ID; its employee stays.
+                newrow.IDInePripl = IDinePripl
+                mCisZazn.UpdateRecord(newrow)
             End If
 
         Catch ex As CalriTro.CDSException

@@ -71,7 +71,8 @@ Public Class InePriplHromTests
     End Sub
 
     ' Iné príplatky zamestnanca (frmInePriplZam): a new record keeps the chosen type, the value, the
-    ' note and the month of the given date
+    ' note and the month of the given date; opened again by its ID it shows its value, and an edit
+    ' replaces it
     <Fact>
     Public Sub PriplatokZamestnanca_NovyZaznamSTypomHodnotouAPoznamkou()
         Dim gl = Start()
@@ -79,10 +80,13 @@ Public Class InePriplHromTests
         Dim upratat = Sub()
                           Sql(gl, "DELETE FROM dsInePriplZam WHERE InePriplKod = 'T-HRP'")
                           Sql(gl, "DELETE FROM dsInePriplCis WHERE InePriplKod = 'T-HRP'")
+                          Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-HR1'")
                       End Sub
         upratat()
+        Sql(gl, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, DatNastup, SledNadcasAN, DovolenkaNarok, DovolenkaNarokMinRok, AktivnyAN) VALUES ('T-HR1', 'Test', 'Prvý', '2020-01-01', 0, 0, 0, 1)")
         Sql(gl, "INSERT INTO dsInePriplCis (InePriplKod, InePriplText, InePriplOd, InePriplDo, InePriplTyp) VALUES ('T-HRP', 'Test', '2000-01-01', '2099-12-31', 'CC')")
         Dim frm As New frmInePriplZam With {.IDinePripl = -1, .Datum = New Date(2031, 4, 15)}
+        Dim oprava As frmInePriplZam = Nothing
         Dim zatvor = ZamestnanciDialogyTests.ZatvaracSprav()
         Try
             Assert.True(frm.Init())
@@ -96,9 +100,18 @@ Public Class InePriplHromTests
             op.Init(gl.DBConnection, False, "InePriplKod = 'T-HRP'", "", False)
             op.LoadData()
             Assert.Equal("2031 ranná", op.cisDataTable.Rows(0)("InePriplRok") & " " & op.cisDataTable.Rows(0)("InePriplPozn"))
+
+            oprava = New frmInePriplZam With {.IDinePripl = CInt(op.cisDataTable.Rows(0)("IDInePripl"))}
+            Assert.True(oprava.Init())
+            Dim hodnota = CType(Pole(oprava, "eHodnText"), ControlLib.netEditBox)
+            Assert.Equal("7", hodnota.tbText)
+            hodnota.tbText = "9"
+            GetType(frmInePriplZam).GetMethod("frmInePriplZam_OnPotvrdClick", Skryte).Invoke(oprava, New Object() {False})
+            Assert.Equal("T-HR1/4=9", Zapisane(gl))
         Finally
             zatvor.Stop()
             frm.Dispose()
+            If oprava IsNot Nothing Then oprava.Dispose()
             upratat()
             gl.CloseDBConnection()
         End Try
