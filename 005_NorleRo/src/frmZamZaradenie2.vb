@@ -598,7 +598,15 @@ Public Class frmZamZaradenie2
 
         '    #End Region '    Transakcie
 
-        If LockValue = -999 Then 'lock je zruseny na nastaveniach
+        ' 0 unchanged, -1 changed by another user, -2 deleted by another user, -999 the check failed
+        Try
+            LockValue = mCisM.ChangedObject(cRow)
+        Catch ex As CDSException
+            CGlobalFrm.MessageException(ex)
+            LockValue = -999
+        End Try
+
+        If LockValue = -999 Then
             netBrowseDetail1.GridFocus()
             pokracuj = False
             Err = True
@@ -609,7 +617,7 @@ Public Class frmZamZaradenie2
                 Case 0
                     pokracuj = True
                 Case -1
-                    CMsgText.MessageWDS("111") 'zaznam je zmazany inym pouzivatelom
+                    CMsgText.MessageWDS("111") 'zaznam je zmeneny inym pouzivatelom
                     Me.MyCisAndControlRefresh()
 
                     If Not cRow Is Nothing Then
@@ -622,7 +630,7 @@ Public Class frmZamZaradenie2
 
                     pokracuj = True
                 Case -2
-                    CMsgText.MessageWDS("112") 'zaznam je blokovany iny pouzivatel
+                    CMsgText.MessageWDS("112") 'zaznam je zmazany inym pouzivatelom
                     Dim Pozicia As Integer
                     Pozicia = Me.netBrowseDetail1.GetGridPosition()
                     Me.MyCisAndControlRefresh()

@@ -606,6 +606,14 @@ Partial Public Class frmZamZaradenie3
       chyba = False
     End If
 
+    ' 0 unchanged, -1 changed by another user, -2 deleted by another user, -999 the check failed
+    Try
+      LockValue = mCisM.ChangedObject(o)
+    Catch dsEx As CDSException
+      Call CGlobalFrm.MessageException(dsEx)
+      LockValue = -999
+    End Try
+
     If LockValue <> -999 Then
       Select Case LockValue
         Case 0

@@ -184,4 +184,27 @@ Public Class FormsJobsTests
         End Try
     End Sub
 
+    ' Zaradenie 3 (frmZamZaradenie3): a row another user deleted after the list was loaded is not
+    ' opened for editing (the row is checked after it is locked).
+    <Fact>
+    Public Sub ZamZaradenie3_ZmazanyZaznamSaNeopravuje()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        Sql(gl, "DELETE FROM dsZamZaradenie3 WHERE KodZaradenie3 = 'T-Z3'")
+        Sql(gl, "INSERT INTO dsZamZaradenie3 (KodZaradenie3, NazovZaradenie3) VALUES ('T-Z3', 'Zmazané')")
+        Dim f As New frmZamZaradenie3 With {.ModFormulara = ControlLib.eBrowseDetailMod.modEditacia, .WhereString = "KodZaradenie3 = 'T-Z3'"}
+        Dim zatvor = ZamestnanciDialogyTests.ZatvaracSprav()
+        Try
+            Assert.True(f.Init())
+            Sql(gl, "DELETE FROM dsZamZaradenie3 WHERE KodZaradenie3 = 'T-Z3'")
+            Dim args As Object() = {True}
+            GetType(frmZamZaradenie3).GetMethod("netBrowseDetail1_OnBeforeOpravit", Skryte).Invoke(f, args)
+            Assert.False(CBool(args(0)))
+        Finally
+            zatvor.Stop()
+            f.Dispose()
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
 End Class
