@@ -460,8 +460,9 @@ Partial Public Class frmZamestnanci
           Dim tblgriidPoradie As DataTable
           Dim tblEvid As DataTable
           Dim dtp As DataTable
-          ' Sections not laid out in rows are exported as a plain list of grid records, one line
-          ' per record, ordered by personal number.
+          ' Sections not laid out in rows are exported as a plain list of grid records of the
+          ' listed employees (all when the list is empty), one line per record, ordered by
+          ' personal number.
           If rowZal("ZamIneZalRiadok") = False Then
             SQL = "Select dsZamIneGri.ZamIneGriID,dsZamIneGri.OsCislo," _
                   & "dsZamIneGri.ZamIneGriKod, dsZamIneGriCis.ZamIneGriText, " _
@@ -470,7 +471,7 @@ Partial Public Class frmZamestnanci
                   & " dsZamIneGri.ZamIneGriEvidDC,dsZamIneGri.ZamIneGriDatumPoradie,dsZamIneGri.ZamIneGriFileName, " _
                   & " '' as STAV from dsZamIneGri " _
                   & " left join dsZamIneGriCis on (dsZamIneGri.ZamIneGriKod = dsZamIneGriCis.ZamIneGriKod) " _
-                  & " where dsZamIneGriCis.ZamIneZalKod='" & Replace(rowZal("ZamIneZalKod") & "", "'", "''") & "' " _
+                  & " where " & IIf(ZoznamOsCislo <> "", "(" & ZoznamOsCislo & "') AND ", "") & "dsZamIneGriCis.ZamIneZalKod='" & Replace(rowZal("ZamIneZalKod") & "", "'", "''") & "' " _
                   & " order by OsCislo"
             cos.LoadData(SQL)
 

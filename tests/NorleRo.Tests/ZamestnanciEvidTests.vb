@@ -102,4 +102,57 @@ Public Class ZamestnanciEvidTests
         End Try
     End Sub
 
+    ' Možnosti > Export > Aktuálneho zamestnanca (ExportKartaZam with the filter that item makes): a
+    ' section kept as a list gets the records of that employee only
+    <Fact>
+    Public Sub EvidKarta_ExportAktualnehoZamestnancaLenJehoZaznamy()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        Dim upratat = Sub()
+                          Sql(gl, "DELETE FROM dsZamIneGri WHERE ZamIneGriKod = 'T-EKP'")
+                          Sql(gl, "DELETE FROM dsZamIneGriCis WHERE ZamIneZalKod = 'T-EK'")
+                          Sql(gl, "DELETE FROM dsZamIneZalCis WHERE ZamIneZalKod = 'T-EK'")
+                      End Sub
+        upratat()
+        Sql(gl, "INSERT INTO dsZamIneZalCis (ZamIneZalKod, ZamIneZalText, ZamIneZalTypObd, ZamIneZalRiadok) VALUES ('T-EK', 'Zoznam', '2', 0)")
+        Sql(gl, "INSERT INTO dsZamIneGriCis (ZamIneGriKod, ZamIneGriText, ZamIneGriPor, ZamIneZalKod) VALUES ('T-EKP', 'Kurz', '1', 'T-EK')")
+        For Each oc In {"T-EK1", "T-EK2"}
+            Sql(gl, "INSERT INTO dsZamIneGri (ZamIneGriKod, OsCislo, ZamIneGriHodnota1) VALUES ('T-EKP', @p0, 'áno')", oc)
+        Next
+        Dim subor As String = IO.Path.Combine(IO.Path.GetTempPath(), "norlero-evidkarta-" & Guid.NewGuid.ToString("N") & ".xls")
+        ' Mono's save dialog gets the file name and its Save button; a message is closed
+        Dim zatvor As New Windows.Forms.Timer With {.Interval = 300}
+        AddHandler zatvor.Tick, Sub()
+                                    For Each fo As Windows.Forms.Form In Windows.Forms.Application.OpenForms.Cast(Of Windows.Forms.Form).ToList()
+                                        If Not fo.Visible Then Continue For
+                                        If fo.GetType.Name = "DialogForm" Then
+                                            Dim dlg = fo.GetType.GetField("owner", Skryte).GetValue(fo)
+                                            CType(Pole(dlg, "fileNameComboBox"), Windows.Forms.ComboBox).Text = subor
+                                            CType(Pole(dlg, "openSaveButton"), Windows.Forms.Button).PerformClick()
+                                        ElseIf fo.GetType.Name.Contains("MessageBox") Then
+                                            fo.Close()
+                                        End If
+                                    Next
+                                End Sub
+        zatvor.Start()
+        Dim f As New frmZamestnanci
+        Try
+            GetType(frmZamestnanci).GetMethod("ExportKartaZam", Skryte).Invoke(f, {"dsZamIneGri.OsCislo='T-EK1"})
+            Dim osCisla As New List(Of String)
+            Using kniha As New ClosedXML.Excel.XLWorkbook(New IO.MemoryStream(IO.File.ReadAllBytes(subor)))
+                Dim harok = kniha.Worksheet("T-EK")
+                For Each r In harok.RowsUsed().Skip(1)
+                    osCisla.Add(r.Cell(2).GetString())
+                Next
+            End Using
+            Assert.Equal({"T-EK1"}, osCisla)
+        Finally
+            zatvor.Stop()
+            f.Dispose()
+            IO.File.Delete(subor)
+            upratat()
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
 End Class
