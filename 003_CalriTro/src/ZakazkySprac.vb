@@ -218,6 +218,12 @@ Public Class ZakazkySprac
         Dim CasPoslednePreruseniaZam As DateTime
         Dim IDPoslVstupZam As Integer
         Dim sPoslednyVstup As Vstup
+        ' The first day takes the last entry of the day before, which the load above includes.
+        Dim PoleVstupPredch() As DataRow = memTVstupSZZam.Select("VstupDat='" & DateAdd(DateInterval.Day, -1, DatOd) & "'", "VstupCas ASC, IDVstup ASC")
+        If PoleVstupPredch.Length > 0 Then
+            sPoslednyVstup = New Vstup
+            sPoslednyVstup.IDVstup = PoleVstupPredch(PoleVstupPredch.Length - 1).Item("IDVstup")
+        End If
         '
         Do
             Dim rowDenPr As DataRow
@@ -270,7 +276,7 @@ Public Class ZakazkySprac
     End Function
     ''' <summary>
     ''' Pairs one employee's entries of one day into intervals. sPoslednyVstup brings in the last
-    ''' entry ID from the previous day and is reset for the caller.
+    ''' entry ID from the previous day and goes out as this day's last entry.
     ''' </summary>
     Private Function SpracujDenZam1x(ByVal Datum As DateTime, ByVal zam As Zamestnanec, ByRef PredchDenNocna As Boolean, ByRef CasPoslednePrerusenie As DateTime, ByRef IDPoslVstup As Integer, ByRef sPoslednyVstup As Vstup) As Boolean
         '
@@ -329,6 +335,11 @@ Public Class ZakazkySprac
                     '   Spracovanie intervalu
                     SpracujInterval(Datum, zam, NVstup1, NVstup2, PoslPrer, PredposPrer)
                 Next
+            End If
+            ' The day's last entry goes on to the next day, unless it is the previous day's entry.
+            If PoleNastupVystup(PoleNastupVystup.Length - 1).Item("IDVstup") <> IDVstupPoslVcer Then
+                sPoslednyVstup = New Vstup
+                sPoslednyVstup.IDVstup = PoleNastupVystup(PoleNastupVystup.Length - 1).Item("IDVstup")
             End If
         End If
         '
