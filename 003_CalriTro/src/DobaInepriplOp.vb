@@ -13,8 +13,9 @@ Public Class DobaInepriplOp
         End If
         Dim oOp As New DobaInepriplOp, dr As DataRow, zdr As DataRow, par As String()
         Dim vp() As String, hp As String
-        ' A separate instance keeps this object's WhereString unchanged.
-        oOp.Init(mDbConn)
+        ' A separate instance keeps this object's WhereString unchanged; it is handed its own
+        ' order, as Init sets the order it is given.
+        oOp.Init(mDbConn, False, "", oOp.OrderString)
         If KodDoby <> "" Then
             ' The trailing "|" keeps shift "D1" from matching keys of shift "D10"; quotes are
             ' doubled because the code is concatenated into the filter, and "[", "_" and "%" are
@@ -213,9 +214,10 @@ Public Class DobaInepriplOp
     '---------------------------------------------------------------------------
     Public Sub New()
         MyBase.New()
-        ' LoadData reads dsParam ordered by KodParam, so rows load in key order.
+        ' LoadData reads dsParam ordered by the position after the last "|" of KodParam, by its
+        ' length and then its digits, so "|2" comes before "|10" whatever the break code.
         mTableName = "dsParam"
-        mOrderString = "KodParam"
+        mOrderString = "CHARINDEX('|', REVERSE(KodParam)), RIGHT(KodParam, CHARINDEX('|', REVERSE(KodParam)))"
         mWhereString = ""
     End Sub
 

@@ -48,6 +48,16 @@ Public Class DobaInepriplTests
             nacitana = Nothing
             op.NacitajInePripl("T_DOBA", nacitana)
             Assert.Equal(1, nacitana.Rows.Count)
+
+            ' ten rules of two break codes, stored in key order as SQL Server's key keeps them: they load by position
+            Dim kluce = Enumerable.Range(1, 10).Select(Function(i) "XR_T-POR|" & If(i Mod 2 = 0, "DEN", "NOC") & "|" & i).OrderBy(Function(k) k, StringComparer.Ordinal)
+            For Each k In kluce
+                DatabaseTests.Vloz(db, "dsParam", "KodParam", k, "HodnotaParam", "06:00|22:00|00:00|00:00|C|1234567|")
+            Next
+            nacitana = Nothing
+            op.NacitajInePripl("T-POR", nacitana)
+            Assert.Equal(Enumerable.Range(1, 10), nacitana.Select().Select(Function(x) CInt(x("PC"))))
+            Assert.Equal("NOC", nacitana.Rows(0)("KodPrerus"))
         Finally
             db.TransRollBack(t)
             db.CloseConnection()
