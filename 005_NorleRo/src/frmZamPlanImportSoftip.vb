@@ -90,6 +90,15 @@ Public Class frmZamPlanImportSoftip
                                 chybaUloha = True
                                 Exit While
                             End If
+                            ' the year and the funds must be numbers: the second pass would stop
+                            ' on one only after deleting and rewriting the lines before it
+                            For i As Integer = 2 To 14
+                                If (i = 2 OrElse polozky(i) <> "") AndAlso Not IsNumeric(polozky(i)) Then
+                                    MsgBox("Chybná hodnota v riadku " + CStr(riadok), MsgBoxStyle.Exclamation)
+                                    chybaUloha = True
+                                    Exit While
+                                End If
+                            Next
 
                         Case Else
 
@@ -206,8 +215,8 @@ Public Class frmZamPlanImportSoftip
                             planMesiaca.OsCislo = polozky(0)
                             planMesiaca.PlanZamMesiac = i - 2
                             planMesiaca.PlanZamRok = CInt(polozky(2))
-                            ' CDec parses with the current culture's decimal separator; a
-                            ' non-numeric fund or year ends the pass through the catch below.
+                            ' CDec parses with the current culture's decimal separator; the
+                            ' first pass has checked that the fund and year are numbers.
                             planMesiaca.PlanZamFond = HMTime.DesCisloToString(CDec(polozky(i)))
                             mCisM.InsertRecord(planMesiaca)
                             planMesiaca = Nothing

@@ -93,8 +93,8 @@ Public Class ZamestnanciDialogyTests
         End Try
     End Sub
 
-    ' Import plánu fondov (SOFTIP): a line with a wrong count of fields keeps the dialog open, its
-    ' buttons usable.
+    ' Import plánu fondov (SOFTIP): a line with a wrong count of fields, or a fund that is no number,
+    ' keeps the dialog open, its buttons usable, and the stored plan as it was.
     <Fact>
     Public Sub ImportPlanuSoftip_ChybnyRiadokNepotvrdi()
         Dim gl = Start()
@@ -107,10 +107,24 @@ Public Class ZamestnanciDialogyTests
             CType(Pole(frm, "eSubor"), TextBox).Text = subor
             Assert.False(Potvrd(frm))
             Assert.True(frm.ButtonOK.Enabled AndAlso frm.ButtonZrusit.Enabled)
+
+            ' a fund that is no number stops the import before any month is deleted or written
+            Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-PL2'")
+            Sql(gl, "DELETE FROM dsZamPlan WHERE OsCislo = 'T-PL2'")
+            Sql(gl, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, DatNastup, SledNadcasAN, DovolenkaNarok, DovolenkaNarokMinRok, AktivnyAN) VALUES ('T-PL2', 'Test', 'Plan', '2020-01-01', 0, 0, 0, 1)")
+            Sql(gl, "INSERT INTO dsZamPlan (OsCislo, PlanZamMesiac, PlanZamRok, PlanZamFond) VALUES ('T-PL2', 1, 2030, '160:00')")
+            IO.File.WriteAllText(subor, "T-PL2|Test|2030|168|||||||||||" & vbCrLf & "T-PL2|Test|2030|abc|||||||||||" & vbCrLf)
+            Assert.False(Potvrd(frm))
+            Dim op As New CalriTro.ZamPlanOp
+            op.Init(gl.DBConnection, False, "OsCislo = 'T-PL2'", "", False)
+            op.LoadData()
+            Assert.Equal("160:00", op.cisDataTable.Rows(0)("PlanZamFond") & "")
         Finally
             zatvor.Stop()
             frm.Dispose()
             IO.File.Delete(subor)
+            Sql(gl, "DELETE FROM dsZamPlan WHERE OsCislo = 'T-PL2'")
+            Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-PL2'")
             gl.CloseDBConnection()
         End Try
     End Sub
