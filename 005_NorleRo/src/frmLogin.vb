@@ -554,7 +554,7 @@ Public Class frmLogin
         For Each xdr As DataRow In GlobalLib.dsSlovnik.Tables(0).Rows
             If Trim(xText).ToUpper = Trim(xdr("TSK") & "").ToUpper Then
                 jeVslovniku = True
-                If xdr(jazyk) = "" Then
+                If xdr(jazyk) & "" = "" Then
                     PridatTextSlovnik = False
                     For Each ddr As DataRow In dt.Rows
                         If Trim(xText).ToUpper = Trim(ddr("TSK") & "").ToUpper Then

@@ -207,4 +207,26 @@ Public Class FormsJobsTests
         End Try
     End Sub
 
+    ' frmLogin's export of the untranslated texts (1-export neprelozenych): a dictionary entry with no
+    ' value in the language's column is listed as untranslated.
+    <Fact>
+    Public Sub ExportNeprelozenych_PolozkaBezHodnotyJazykaJeNeprelozena()
+        Dim gl = Start()
+        Dim f As New frmLogin
+        Try
+            gl.NacitajSlovnik()
+            Dim polozka = gl.dsSlovnik.Tables(0).NewRow
+            polozka("TSK") = "Text bez prekladu"
+            gl.dsSlovnik.Tables(0).Rows.InsertAt(polozka, 0)
+            Dim dt As New DataTable("PREKLAD")
+            dt.Columns.Add("TSK", GetType(String))
+            dt.Columns.Add("NOVY", GetType(String))
+            GetType(frmLogin).GetMethod("ZapisDoDt2", Skryte).Invoke(f, New Object() {dt, "TNE", "Text bez prekladu"})
+            Assert.Equal("Text bez prekladu", Assert.Single(dt.Select())("TSK"))
+        Finally
+            f.Dispose()
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
 End Class
