@@ -276,6 +276,9 @@ Public Class PokracovanieCD
                         GlobalLibX.WriteDBParam("LastAutCD", DatumPoslCD.ToShortDateString)
                     End If
                     If Not AutomatickeDoplnenie Then RaiseEvent OnAfterEnd()
+                Else
+                    FrmTransRollBack()
+                    sZoznamDoplnenych = "Pri zápise do databázy došlo k chybe."
                 End If
             End If
 
@@ -726,7 +729,8 @@ Public Class PokracovanieCD
     End Function
 
     ''' <summary>
-    ''' Exceptions are swallowed; False makes the caller skip the LastAutCD update and OnAfterEnd.
+    ''' Exceptions go to OnMessageException; False makes the caller roll back and skip the
+    ''' LastAutCD update and OnAfterEnd.
     ''' </summary>
     Private Function FrmTransCommit() As Boolean
 
@@ -735,8 +739,10 @@ Public Class PokracovanieCD
                 DBConn.TransCommit(mTransNumber)
                 Return True
             Catch ex As CDSException
+                RaiseEvent OnMessageException(ex)
                 Return False
             Catch ex As Exception
+                RaiseEvent OnMessageException(New CDSException(ex.Message, ex, "PokracovanieCD-TC"))
                 Return False
             End Try
         End If
