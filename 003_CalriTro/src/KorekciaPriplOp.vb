@@ -397,7 +397,8 @@ Public Class KorekciaPriplOp
   End Sub
 
   ''' <summary>
-  ''' The LEFT JOINs keep corrections whose employee is missing; their name columns are then NULL.
+  ''' The LEFT JOINs keep corrections whose employee is missing; their name columns are then NULL,
+  ''' as is NazovPrerus where no break has the correction's type as its code.
   ''' Parts are joined with spaces and the ends trimmed. For example, NULL titles with "X" and "Y"
   ''' give "X Y".
   ''' </summary>
@@ -406,10 +407,11 @@ Public Class KorekciaPriplOp
 
     SQLQuery = "SELECT dsKorekciaPripl.*, z.Titul_p, z.Meno, z.Priezvisko, z.Titul_z, " &
                "rtrim(ltrim(isnull(z.Titul_p,'') + ' ' +  isnull(z.Priezvisko,'') + ' ' + isnull(z.Meno,'') + ' ' + isnull(z.Titul_z,''))) as PriezviskoMeno," &
-               " z.KodOrg as KodOrg, " &
+               " z.KodOrg as KodOrg, p.NazovPrerus, " &
                " rtrim(ltrim(isnull(ze.Titul_p,'') + ' ' +  isnull(ze.Priezvisko,'') + ' ' + isnull(ze.Meno,'') + ' ' + isnull(ze.Titul_z,''))) as PriezviskoMenoEvid" &
                " FROM " & " dsKorekciaPripl " &
                " LEFT JOIN dsZamestnanec z on (z.OsCislo = dsKorekciaPripl.OsCislo) " &
+               " LEFT JOIN dsPrerusenie p on (p.KodPrerus = dsKorekciaPripl.TypKorekciaPripl) " &
                " LEFT JOIN dsZamestnanec ze on (ze.OsCislo = dsKorekciaPripl.ZmenaKorekciaPripl)"
     Return SQLQuery
   End Function

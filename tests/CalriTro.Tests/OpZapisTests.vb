@@ -200,4 +200,26 @@ Public Class OpZapisTests
         Assert.Equal("Inventúra", CType(New KalPlanOp().CreateCisObj(r), KalPlan).PlanKalPozn)
     End Sub
 
+    ' allowance corrections loaded with the employees' names by the query of the instance built with True
+    <Fact>
+    Public Sub KorekciaPriplOp_ZbierkaSMenami()
+        Dim gl = DatabaseTests.Pripoj()
+        Dim db = gl.DBConnection
+        Dim op As New KorekciaPriplOp(True)
+        op.Init(db, False, "", "", False)
+        Dim t = db.TransBegin()
+        Try
+            DatabaseTests.Vloz(db, "dsZamestnanec", "OsCislo", "T-KP1", "Priezvisko", "Malá", "Meno", "Eva")
+            Assert.True(op.InsertRecord(New KorekciaPripl With {.OsCislo = "T-KP1", .DatKorekciaPripl = #3/2/2026#, .KorekciaPripl = #1:30:00 AM#,
+                                                                .TypKorekciaPripl = "NA", .ZmenaKorekciaPripl = "Admin", .PoznKorekciaPripl = ""}, 0))
+            op.LoadData(op.SQLOp & " WHERE dsKorekciaPripl.OsCislo = 'T-KP1'")
+            Dim zbierka = op.CreateCisCollection()
+            Assert.Equal(1, zbierka.Count)
+            Assert.Equal("Malá", CType(zbierka(1), KorekciaPripl).Priezvisko)
+        Finally
+            db.TransRollBack(t)
+            db.CloseConnection()
+        End Try
+    End Sub
+
 End Class
