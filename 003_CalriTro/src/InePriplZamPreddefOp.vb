@@ -18,6 +18,7 @@ Public Class InePriplZamPreddefOp
             nobj.InePriplKod = r("InePriplKod") & ""
             nobj.OsCislo = r("OsCislo") & ""
             nobj.InePriplHodn = r("InePriplHodn")
+            nobj.IDInePripl = r("IDInePripl")
 
         Catch ex As SqlException
 

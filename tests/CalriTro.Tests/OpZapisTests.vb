@@ -102,6 +102,10 @@ Public Class OpZapisTests
             Assert.True(op.UpdateRecordID(p))
             op.Refresh()
             Assert.Equal("15", CType(op.CreateCisObj(op.cisDataTable.Rows(0)), InePriplZamPreddef).InePriplHodn)
+            ' and deleted by the ID of the object loaded from its row
+            Assert.True(op.DeleteRecordID(op.CreateCisObj(op.cisDataTable.Rows(0))))
+            op.Refresh()
+            Assert.Equal(0, op.cisDataTable.Rows.Count)
         Finally
             db.TransRollBack(t)
             db.CloseConnection()
