@@ -255,6 +255,7 @@ Partial Public Class frmParamDF
     End Sub
 
     Private Sub txtInterval_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs) Handles txtInterval.KeyPress
+        Dim povodny As String = txtInterval.Text
         If Not IsNumeric(txtInterval.Text) Then
             txtInterval.Text = 1
         Else
@@ -266,6 +267,9 @@ Partial Public Class frmParamDF
         End If
         ' Drops any fraction, e.g. "12.7" becomes "12".
         sender.text = Format(Int(Val(txtInterval.Text)), "###")
+        ' A changed text puts the caret at the start; selected whole, it is replaced by the key
+        ' typed instead of standing behind it, e.g. "2" typed into an empty box gives "2", not "21".
+        If txtInterval.Text <> povodny Then txtInterval.SelectAll()
     End Sub
 
     Private Sub frmParamDF_Load(sender As System.Object, e As System.EventArgs) Handles MyBase.Load

@@ -168,4 +168,21 @@ Public Class ZaltaZoTests
         End Try
     End Sub
 
+    ' Nastavenia > Zber: digits typed one by one into the emptied collection interval stand in the
+    ' order typed
+    <Fact>
+    Public Sub Nastavenia_IntervalZberuPisanyPoCifrach()
+        Using f As New frmParamDF
+            Dim t As TextBox = Pole(Of TextBox)(f, "txtInterval")
+            t.Text = ""
+            For Each c As Char In "25"
+                Dim e As New KeyPressEventArgs(c)
+                GetType(Control).GetMethod("OnKeyPress", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(t, {e})
+                ' the box then puts the key in at its caret
+                If Not e.Handled Then t.SelectedText = c
+            Next
+            Assert.Equal("25", t.Text)
+        End Using
+    End Sub
+
 End Class
