@@ -28,8 +28,8 @@ Public Class frmVstupCelodenne
     Private mCisSviatky As SviatokOp
 
     ''' <summary>
-    ''' Lookup tables filled in OnPotvrdClick only for interval mode with calendars. ZapisPrerusenie
-    ''' reads them only on that path.
+    ''' Lookup tables filled in OnPotvrdClick only for interval mode with calendars and for half-day.
+    ''' ZapisPrerusenie reads them only on that path.
     ''' </summary>
     Private memTZamKal As DataTable
     Private memTDobyKal As DataTable
@@ -553,9 +553,9 @@ Public Class frmVstupCelodenne
             Dim Vstavane As Integer = 0
 
             ' The calendar, schedule, fund and correction tables are read only for interval mode
-            ' with calendars, the only path that uses them. Schedule days and corrections are
-            ' limited to dOd to dDo, the rest are loaded whole.
-            If Me.TabControl1.SelectedTab Is Me.TabInt Then
+            ' with calendars and for half-day, which takes its length from them on either tab.
+            ' Schedule days and corrections are limited to dOd to dDo, the rest are loaded whole.
+            If Me.TabControl1.SelectedTab Is Me.TabInt Or opPolDen.Checked Then
                 J = True
                 If opSDobou.Checked Then
                     mCisZamKal = New ZamKalOp()
@@ -598,8 +598,8 @@ Public Class frmVstupCelodenne
                 End If
                 Dim Sqlsel As String
 
-                ' Holidays are loaded only for interval mode, because calendar mode never consults
-                ' them.
+                ' Holidays are loaded only for the paths above, because calendar mode without
+                ' half-day never consults them.
                 Sqlsel = "SELECT * FROM dsSviatok WHERE DatumSV >='" & CGlobalLibrary.MakeSQLDateFormat(dOd) & "' AND DatumSV <='" & CGlobalLibrary.MakeSQLDateFormat(dDo) & "'"
 
                 mCisSviatky = New SviatokOp
@@ -610,7 +610,8 @@ Public Class frmVstupCelodenne
                 memTableSv = mCisSviatky.cisDataTable()
 
                 Vstavane = 0
-
+            End If
+            If Me.TabControl1.SelectedTab Is Me.TabInt Then
                 For Each Zam In colZam
                     If ZapisPrerusenie(Zam, dOd, dDo, pokracuj, Vstavane, J) Then   'procedura vracia false v pripade chyby, pri na false nastavenej premennej error sa robi rollback
                         PocetZapisanych = PocetZapisanych + 1
@@ -624,8 +625,9 @@ Public Class frmVstupCelodenne
             Else
                 ' Calendar mode calls ZapisPrerusenie once per picked day with DatOd = DatDo, so
                 ' its loop runs once. With CezInterval False no weekend, holiday or work-schedule
-                ' filter applies: every picked day is written.
-                J = False
+                ' filter applies: every picked day is written. Half-day goes the work-schedule way
+                ' as on the interval tab, the only one that gives its length.
+                J = opPolDen.Checked
 
                 For Each Zam In colZam
                     For Each jedenDen As Date In chbKalendar.Datumy

@@ -229,4 +229,48 @@ Public Class FormsJobsTests
         End Try
     End Sub
 
+    ' Prerušenia > Celodenné a poldenné prerušenia, a half-day absence on a day marked on the calendar
+    ' tab: its correction lasts half of the employee's full-day length.
+    <Fact>
+    Public Sub VstupCelodenne_PoldenneVKalendariPolovicaDna()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        Dim den As New Date(2032, 6, 15)
+        Dim upratat = Sub()
+                          Sql(gl, "DELETE FROM dsKorekciaPrer WHERE OsCislo = 'T-VC'")
+                          Sql(gl, "DELETE FROM dsDobyKal WHERE KodKal = 'T-VC'")
+                          Sql(gl, "DELETE FROM dsKalendar WHERE KodKal = 'T-VC'")
+                          Sql(gl, "DELETE FROM dsDoba WHERE KodDoba = 'T-VC8'")
+                          Sql(gl, "DELETE FROM dsZamKal WHERE OsCislo = 'T-VC'")
+                          Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-VC'")
+                      End Sub
+        upratat()
+        Sql(gl, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, DatNastup, SledNadcasAN, DovolenkaNarok, DovolenkaNarokMinRok, AktivnyAN) VALUES ('T-VC', 'Test', 'Poldenné', '2020-01-01', 0, 0, 0, 1)")
+        Sql(gl, "INSERT INTO dsZamKal (OsCislo, KodKal, DatZamKalOd) VALUES ('T-VC', 'T-VC', '2032-01-01')")
+        Sql(gl, "INSERT INTO dsKalendar (KodKal, NazovKal, DatPlatKalOd, PrioritaKalAN, DlzkaCelodenne) VALUES ('T-VC', 'Test', '2032-01-01', 0, '1899-12-30 08:00')")
+        Sql(gl, "INSERT INTO dsDoba (KodDoba, NazovDoba, DennyFond) VALUES ('T-VC8', 'Osem hodín', '1899-12-30 08:00')")
+        Sql(gl, "INSERT INTO dsDobyKal (KodKal, DatVRoku, KodDoba) VALUES ('T-VC', @p0, 'T-VC8')", den)
+        Dim f As New frmVstupCelodenne With {.OsCislo = "T-VC"}
+        Dim zatvor = ZamestnanciDialogyTests.ZatvaracSprav()
+        Try
+            Assert.True(f.Init())
+            CType(Pole(f, "opZam"), ControlLib.CARadioButton).rbChecked = True
+            CType(Pole(f, "ePrerus"), ControlLib.netEditBox).tbText = "T-PD"
+            CType(Pole(f, "opPolDen"), Windows.Forms.RadioButton).Checked = True
+            CType(Pole(f, "TabControl1"), Windows.Forms.TabControl).SelectedTab = CType(Pole(f, "TabKal"), Windows.Forms.TabPage)
+            CType(Pole(f, "chbKalendar"), ControlLib.CheckboxCalendar).Datumy.Add(den)
+            GetType(frmVstupCelodenne).GetMethod("frmVstupCelodenne_OnPotvrdClick", Skryte).Invoke(f, New Object() {False})
+
+            Dim op As New CalriTro.KorekciaPrerOp
+            op.Init(gl.DBConnection, False, "OsCislo = 'T-VC'", "", False)
+            op.LoadData()
+            Assert.Equal({"15.6 T-PD 04:00"}, op.cisDataTable.Rows.Cast(Of DataRow).Select(Function(r) Format(r("DatKorekciaPrer"), "d.M") & " " & r("KodPrerus") & " " & Format(r("TrvaniePrer"), "HH:mm")).ToArray)
+        Finally
+            zatvor.Stop()
+            f.Dispose()
+            upratat()
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
 End Class
