@@ -756,6 +756,10 @@ Public Class frmPSZamPreddef
         frmFilter.Pamat = mPamatFilter
         frmFilter.Init()
         If frmFilter.ShowDialog(Me) = DialogResult.OK Then
+            ' The reload would drop unsaved assignments: they are offered for saving first, and
+            ' dropped as by Zrušiť when the user declines.
+            If Not mUlozenyPreddef Then cmdUlozit_Click(cmdUlozit, EventArgs.Empty)
+            If Not mUlozenyPreddef Then cmdZrus_Click(cmdZrus, EventArgs.Empty)
             Me.mWhereStringPoFiltri = frmFilter.WhereStringFilter
             Me.OnObnovitGridZam()
             cmdFilterOff.Enabled = True
@@ -768,6 +772,9 @@ Public Class frmPSZamPreddef
 
     Private Sub cmdFilterOff_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdFilterOff.Click
         ' Clearing both the memory and the clause makes the next filter dialog start empty.
+        ' Unsaved assignments are offered for saving before the reload, as in cmdFilterOn_Click.
+        If Not mUlozenyPreddef Then cmdUlozit_Click(cmdUlozit, EventArgs.Empty)
+        If Not mUlozenyPreddef Then cmdZrus_Click(cmdZrus, EventArgs.Empty)
         mPamatFilter = Nothing
         mWhereStringPoFiltri = ""
         cmdFilterOff.Enabled = False
@@ -837,7 +844,10 @@ Public Class frmPSZamPreddef
 
     Private Sub chkVsetci_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkVsetci.CheckedChanged
         ' Checked shows everyone by dropping the leaving-date clause; unchecked restores the
-        ' clause kept at Init.
+        ' clause kept at Init. Unsaved assignments are offered for saving before the reload, as in
+        ' cmdFilterOn_Click.
+        If Not mUlozenyPreddef Then cmdUlozit_Click(cmdUlozit, EventArgs.Empty)
+        If Not mUlozenyPreddef Then cmdZrus_Click(cmdZrus, EventArgs.Empty)
         If Not chkVsetci.Checked Then
             mWhereDatVystup = mWhereDatVystupX
         Else

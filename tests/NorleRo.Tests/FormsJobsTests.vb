@@ -273,4 +273,46 @@ Public Class FormsJobsTests
         End Try
     End Sub
 
+    ' Prístupový systém > Preddefinované prístupy zamestnancov: a profile assigned, then the list
+    ' shown for everyone, is saved before the list is loaded again instead of being dropped while the
+    ' form still counts as unsaved.
+    <Fact>
+    Public Sub PSZamPreddef_PriradenieSaPredObnovenimZoznamuUlozi()
+        Dim gl = Start()
+        PrihlasAdmin(gl)
+        Dim upratat = Sub()
+                          Sql(gl, "DELETE FROM psZamPreddef WHERE OsCislo = 'T-PZ'")
+                          Sql(gl, "DELETE FROM PSPredDef WHERE NazovDef = 'T-PZ vrátnica'")
+                          Sql(gl, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T-PZ'")
+                      End Sub
+        upratat()
+        Sql(gl, "INSERT INTO dsZamestnanec (OsCislo, Meno, Priezvisko, DatNastup, SledNadcasAN, DovolenkaNarok, DovolenkaNarokMinRok, AktivnyAN) VALUES ('T-PZ', 'Test', 'Prístup', '2020-01-01', 0, 0, 0, 1)")
+        Sql(gl, "INSERT INTO PSPredDef (NazovDef) VALUES ('T-PZ vrátnica')")
+        Dim f As New frmPSZamPreddef
+        Dim zatvor = ZamestnanciDialogyTests.ZatvaracSprav()
+        Try
+            Assert.True(f.Init())
+            f.Show()
+            ' the list narrowed to the test's employee, as a filter leaves it
+            GetType(frmPSZamPreddef).GetField("mWhereStringPoFiltri", Skryte).SetValue(f, "OsCislo = 'T-PZ'")
+            GetType(frmPSZamPreddef).GetMethod("OnObnovitGridZam", Skryte).Invoke(f, Nothing)
+            Assert.True(CType(Pole(f, "gridPreddef"), ControlLib.netBrowseDet).FindRow("NazovDef", "T-PZ vrátnica"))
+            GetType(frmPSZamPreddef).GetMethod("cmdAdd_Click", Skryte).Invoke(f, {Nothing, EventArgs.Empty})
+            Assert.False(CBool(Pole(f, "mUlozenyPreddef")))
+            Dim vsetci = CType(Pole(f, "chkVsetci"), Windows.Forms.CheckBox)
+            vsetci.Checked = Not vsetci.Checked
+
+            Assert.True(CBool(Pole(f, "mUlozenyPreddef")))
+            Using cmd As New SqlClient.SqlCommand("SELECT d.NazovDef FROM psZamPreddef z JOIN PSPredDef d ON d.IDDEF = z.IDDEF WHERE z.OsCislo = 'T-PZ'", gl.DBConnection.DBConnMSS)
+                Assert.Equal("T-PZ vrátnica", cmd.ExecuteScalar() & "")
+            End Using
+            Assert.Equal("T-PZ vrátnica", CType(Pole(f, "mTableZam"), DataTable).Rows(0)("NazovDef") & "")
+        Finally
+            zatvor.Stop()
+            f.Dispose()
+            upratat()
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
 End Class
