@@ -421,8 +421,9 @@ Public Module Module1
                 bDelete = True
                 If gParamXMLConfig.DeleteNoPrer <> "" Then
                     ' This is a plain substring test without delimiters, so a code also matches
-                    ' when it is part of a longer entry in DeleteNoPrer.
-                    If InStr(gParamXMLConfig.DeleteNoPrer, zaznam.Prerusenie) > 0 Then
+                    ' when it is part of a longer entry in DeleteNoPrer. A reading with no code
+                    ' is in no list.
+                    If zaznam.Prerusenie <> "" AndAlso InStr(gParamXMLConfig.DeleteNoPrer, zaznam.Prerusenie) > 0 Then
                         bDelete = False
                     End If
                 End If

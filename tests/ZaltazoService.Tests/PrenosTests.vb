@@ -162,6 +162,14 @@ Public Class PrenosTests
                 File.WriteAllLines(rep, {"--- CLOCK 01 ---", "01 99887766 10:00 15/12/26 IN"})
                 Module1.NacitanieRepTimeprox(rep, True, c, Nothing)
                 Assert.Equal(3, Pocet(c, "SELECT COUNT(*) FROM dsVstup WHERE KartaZam = '99887766'"))
+
+                ' With DeleteNoPrer "07", a reading with no code at 10:02 is no code of that list:
+                ' the 10:00 reading within the 5 minutes before it is removed.
+                Module1.gParamXMLConfig.DeleteNoPrer = "07"
+                File.WriteAllLines(rep, {"--- CLOCK 01 ---", "01 99887766 10:02 15/12/26 "})
+                Module1.NacitanieRepTimeprox(rep, True, c, Nothing)
+                Assert.Equal(0, Pocet(c, "SELECT COUNT(*) FROM dsVstup WHERE KartaZam = '99887766' AND VstupCas = '1899-12-30 10:00'"))
+                Assert.Equal(3, Pocet(c, "SELECT COUNT(*) FROM dsVstup WHERE KartaZam = '99887766'"))
             Finally
                 Sql(c, "DELETE FROM dsVstup WHERE KartaZam IN ('99887766','11112222')")
                 Sql(c, "DELETE FROM dsZamestnanec WHERE OsCislo = 'T9001'")
