@@ -295,11 +295,8 @@ Partial Public Class ZaltazoService
             End Try
         End If
         '------------------------------------------
-        If (bolChyba = False) Then
-            ' This is reached only when AutomatickyDown returned True. Its exception is caught
-            ' above, so a failed pass stops polling while the process keeps running.
-            mTimer.Change(gParamXMLConfig.TSInterval * 1000, gParamXMLConfig.TSInterval * 1000)
-        End If
+        ' A failed pass re-arms the timer too, so the next pass tries again.
+        mTimer.Change(gParamXMLConfig.TSInterval * 1000, gParamXMLConfig.TSInterval * 1000)
     End Sub
 
     Private Function AutomatickyDown() As Boolean
