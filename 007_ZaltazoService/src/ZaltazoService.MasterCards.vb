@@ -422,6 +422,9 @@ Partial Public Class ZaltazoService
         If (mVykonajUpload = True) Or (mVykonajCD = True) Then
             mCinnost2Casovac = True 'aby nedoslo k opetovnemu spusteniu
 
+            ' An exception of the upload or the fill is logged here, so the flag below is cleared
+            ' and the timer pass goes on.
+            Try
             If mVykonajUpload = True Then
                 'mame vykonat upload
                 mVykonajUpload = False
@@ -463,6 +466,9 @@ Partial Public Class ZaltazoService
                 Call DoplnenieCD2X()
 
             End If
+            Catch exc As Exception
+                ZapisLogFile("#err(c2c)# " & exc.Message, False, EventLogEntryType.Error, "")
+            End Try
 
             mCinnost2Casovac = False
         End If
