@@ -844,8 +844,10 @@ Public Class CPrintUzavDZ6
                             e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(4), mY + Ymedzeradok)
                         End If
 
-                        lbt = mDrDennyPrehlad(mItmDennyPrehlad).Item("KorekciaDenPrehl") & ""
-                        e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(5), mY + Ymedzeradok)
+                        If Main.GlobalLib.Nastavenia.NastaveniaTLZ1.T1TlacPriznKor = "1" Then
+                            lbt = mDrDennyPrehlad(mItmDennyPrehlad).Item("KorekciaDenPrehl") & ""
+                            e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(5), mY + Ymedzeradok)
+                        End If
 
                         lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("Odprac") & "")
                         e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(6), mY + Ymedzeradok)

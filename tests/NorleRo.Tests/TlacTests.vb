@@ -183,6 +183,65 @@ Public Class TlacTests
         End Try
     End Sub
 
+    ' Mesačná uzávierka, the closing with the daily table (CPrintUzavDZ6), with no correction flags:
+    ' the correction flag column is left out, so its values are not drawn over the worked time
+    <Fact>
+    Public Sub UzavDZ6_SkryteStlpce_NicNevypise()
+        Dim gl = Start()
+        gl.NacitajDBNastavenia()
+        With gl.Nastavenia
+            .NastaveniaTLZ1.T1TlacPriznKor = "0" : .NastaveniaTLZ2.TlacDatumCas = "0" : .RozsNadcasNV = "0"
+        End With
+        Dim zostava As CPrintUzavDZ6 = Nothing, strana As Drawing.Bitmap = Nothing, tiky As Integer
+        Dim obsluha As New Timer With {.Interval = 200}
+        AddHandler obsluha.Tick, Sub()
+                                     tiky += 1
+                                     For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
+                                         If Not o.Visible OrElse Not o.Modal Then Continue For
+                                         If TypeOf o Is PrintPreviewDialog Then
+                                             strana = StranaNahladu(CType(o, PrintPreviewDialog))
+                                             If strana IsNot Nothing OrElse tiky > 50 Then o.Close()
+                                         Else
+                                             o.DialogResult = DialogResult.OK
+                                         End If
+                                     Next
+                                 End Sub
+        Dim nahlad = Function(korekcia As String) As Integer()
+                         zostava = New CPrintUzavDZ6 With {.xHlavLabel = New CPrintDZ1aHlav, .IndexZostavy = 8, .xObdobie = New Date(2031, 3, 1),
+                                                           .xTableSumarUzav = New DataTable, .xTableSumarUzavPrer = New DataTable,
+                                                           .xTableDennyPrehlad = New DataTable, .xTablePrerusenie = New DataTable}
+                         For Each c In {"OsCislo", "PriznOpravaUzav", "FondUzav", "NadcasMinMesiac", "OdpracUzav", "NahradaSumUzav", "NeodSoZapFondSumUzav", "NahrSvSumUzav",
+                                        "NadcasPreplatUzav", "NadcasPrenosUzav", "PrPopUzav", "PrNocUzav", "MzPpUzav", "MzSoUzav", "MzNeUzav", "MzSvUzav"}
+                             zostava.xTableSumarUzav.Columns.Add(c)
+                         Next
+                         zostava.xTableSumarUzav.Rows.Add("XXXXXX")
+                         For Each c In {"OsCislo", "PoradCislo", "SkratkaPrerus", "NazovPrerusX", "DlzkaUzavPrer"}
+                             zostava.xTableSumarUzavPrer.Columns.Add(c)
+                         Next
+                         ' columns 0 to 19 in the places the print gives them, and no absence columns
+                         For Each c In {"Den", "Datum", "Prichod", "Odchod", "ManualEvidPrer", "KorekciaDenPrehl", "Odprac", "OdpracNahrada", "NeodpracSv", "PM",
+                                        "NadcasDenny", "PopolPrip", "NocnyPrip", "O1", "O2", "MzZvPp", "MzZvSo", "MzZvNe", "MzZvSv", "NeodZP", "OsCislo", "Sviatok"}
+                             zostava.xTableDennyPrehlad.Columns.Add(c)
+                         Next
+                         For d As Integer = 3 To 5
+                             zostava.xTableDennyPrehlad.Rows.Add("", New Date(2031, 3, d).ToShortDateString, "07:00", "16:00", "", korekcia, "09:00", "", "", "", "",
+                                                                 "", "", "", "", "", "", "", "", "", "XXXXXX")
+                         Next
+                         zostava.IndexStlpecPrerus = zostava.xTableDennyPrehlad.Columns.Count
+                         strana = Nothing : tiky = 0
+                         zostava.Init()
+                         zostava.TlacZostavy()
+                         Return Pixely(strana)
+                     End Function
+        Try
+            obsluha.Start()
+            Assert.Equal(nahlad(""), nahlad("K"))
+        Finally
+            obsluha.Stop()
+            gl.CloseDBConnection()
+        End Try
+    End Sub
+
     ' the absence list of layout 20 reports its set-up as done
     <Fact>
     Public Sub ZoznamPreruseniZostavy20_InitHlasiUspech()
@@ -251,6 +310,22 @@ Public Class TlacTests
             gl.CloseDBConnection()
         End Try
     End Sub
+
+    ' the first page of a print preview, once the preview has drawn it
+    Private Shared Function StranaNahladu(ByVal nahlad As PrintPreviewDialog) As Drawing.Bitmap
+        Dim strany = CType(Pole(nahlad.PrintPreviewControl, "page_infos"), PreviewPageInfo())
+        If strany Is Nothing OrElse strany.Length = 0 Then Return Nothing
+        Return New Drawing.Bitmap(strany(0).Image)
+    End Function
+
+    ' a page's pixels, row by row
+    Private Shared Function Pixely(ByVal strana As Drawing.Bitmap) As Integer()
+        Dim data = strana.LockBits(New Drawing.Rectangle(0, 0, strana.Width, strana.Height), Drawing.Imaging.ImageLockMode.ReadOnly, Drawing.Imaging.PixelFormat.Format32bppArgb)
+        Dim vysledok(strana.Width * strana.Height - 1) As Integer
+        Runtime.InteropServices.Marshal.Copy(data.Scan0, vysledok, 0, vysledok.Length)
+        strana.UnlockBits(data)
+        Return vysledok
+    End Function
 
     ' prints n rows through CPrintDZ2 and returns the row index reached at the end of each page
     Private Shared Function Stranky(ByVal n As Integer) As List(Of Integer)
