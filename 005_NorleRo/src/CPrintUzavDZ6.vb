@@ -718,10 +718,12 @@ Public Class CPrintUzavDZ6
                     If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then
                         e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("Náhr.sv.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(8)) + 2, xLine)
                     End If
-                    e.Graphics.DrawString("+/-", mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(9)) + 2 + 10, xLine)
-                    '+10 aby zostal vycentrovany kvoli znamienkam a nie cislam
+                    If mWDennyPrehladpalc(9) > 0 Then
+                        e.Graphics.DrawString("+/-", mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(9)) + 2 + 10, xLine)
+                        '+10 aby zostal vycentrovany kvoli znamienkam a nie cislam
 
-                    e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("Nadčas", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(10)) + 2, xLine)
+                        e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("Nadčas", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(10)) + 2, xLine)
+                    End If
                     If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
                         e.Graphics.DrawString(GlobalLib.PrelozTextSlovnik("Po.pr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, CInt(mXDennyPrehladpalc(11)) + 2, xLine)
                     End If
@@ -861,12 +863,14 @@ Public Class CPrintUzavDZ6
                             lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("NeodpracSv") & "")
                             e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(8), mY + Ymedzeradok)
                         End If
-                        lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("PM") & "")
-                        ' The +/- value is right-aligned within column 9.
-                        e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, CGlobalFrm.VratXZarovnanieVpravo(mXDennyPrehladpalc(9), mWDennyPrehladpalc(9), e.Graphics, mFontUdajovDennyPrehlad, lbt), mY + Ymedzeradok)
+                        If mWDennyPrehladpalc(9) > 0 Then
+                            lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("PM") & "")
+                            ' The +/- value is right-aligned within column 9.
+                            e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, CGlobalFrm.VratXZarovnanieVpravo(mXDennyPrehladpalc(9), mWDennyPrehladpalc(9), e.Graphics, mFontUdajovDennyPrehlad, lbt), mY + Ymedzeradok)
 
-                        lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("NadcasDenny") & "")
-                        e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(10), mY + Ymedzeradok)
+                            lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("NadcasDenny") & "")
+                            e.Graphics.DrawString(lbt, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(10), mY + Ymedzeradok)
+                        End If
 
                         If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
                             lbt = Vystup(mDrDennyPrehlad(mItmDennyPrehlad).Item("PopolPrip") & "")
