@@ -353,7 +353,7 @@ Public Class CPrintUzavDZ3
                 e.Graphics.DrawString(xHlavLabel.xlblSvPripL, mFontHlavUdajov, Brushes.Black, stlpecPoradCislo, YBlok)
                 TextUdaj = mTableSumarUzav.Rows(mItm).Item("SvUzav") & ""
                 e.Graphics.DrawString(TextUdaj, mFontUdajov, Brushes.Black, stlpecVystupStart, YBlok)
-                e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPrenosL, mFontHlavUdajov, Brushes.Black, stlpecRuckyStart, YBlok)
+                e.Graphics.DrawString(xHlavLabel.xlblUzavAktNadcPreplatL, mFontHlavUdajov, Brushes.Black, stlpecRuckyStart, YBlok)
                 TextUdaj = mTableSumarUzav.Rows(mItm).Item("NadcasPreplatUzav") & ""
                 e.Graphics.DrawString(TextUdaj, mFontUdajov, Brushes.Black, stlpecKoniec, YBlok)
 

@@ -141,11 +141,12 @@ Public Class TlacTests
 
     ' Mesačná uzávierka, print of the closing by employees (CPrintUzavDZ3) on the portrait page it
     ' sets up: the page setup confirmed, the preview draws the closing with no message that the
-    ' columns are wider than the page
+    ' columns are wider than the page, and the paid-out overtime under its own label
     <Fact>
     Public Sub UzavDZ3_NaVysku_NahladBezSpravy()
         Dim gl = Start()
         gl.NacitajDBNastavenia()
+        gl.Nastavenia.NastaveniaTLZ2.TlacDatumCas = "0"
         Dim zostava As New CPrintUzavDZ3 With {.xHlavLabel = New CPrintDZ1aHlav, .xTableSumarUzav = New DataTable, .xTableSumarUzavPrer = New DataTable}
         For Each c In {"OsCislo", "MesiacUzav", "RokUzav", "KodOrg", "FondUzav", "NadcasUzav", "OdpracUzav", "SvUzav", "NadcasPreplatUzav",
                        "PrPopUzav", "PpUzav", "NadcasPrenosUzav", "PrNocUzav", "SvPpUzav", "AbsenUzav"}
@@ -155,7 +156,7 @@ Public Class TlacTests
         For Each c In {"OsCislo", "MesiacUzav", "RokUzav", "SkratkaPrerus", "DlzkaUzavPrer"}
             zostava.xTableSumarUzavPrer.Columns.Add(c)
         Next
-        Dim spravy As New List(Of String), strany As Integer, tiky As Integer
+        Dim spravy As New List(Of String), strany As Integer, tiky As Integer, strana As Drawing.Bitmap = Nothing
         AddHandler CType(Pole(zostava, "PrintDocument1"), PrintDocument).PrintPage, Sub(s, e) strany += 1
         Dim obsluha As New Timer With {.Interval = 200}
         AddHandler obsluha.Tick, Sub()
@@ -163,6 +164,7 @@ Public Class TlacTests
                                      For Each o As Form In Application.OpenForms.Cast(Of Form).ToList()
                                          If Not o.Visible OrElse Not o.Modal Then Continue For
                                          If TypeOf o Is PrintPreviewDialog Then
+                                             strana = StranaNahladu(CType(o, PrintPreviewDialog))
                                              If strany > 0 OrElse spravy.Count > 0 OrElse tiky > 50 Then o.Close()
                                          ElseIf o.GetType.Name.Contains("MessageBox") Then
                                              spravy.Add(o.Text) : o.Close()
@@ -177,6 +179,11 @@ Public Class TlacTests
             zostava.TlacZostavy()
             Assert.Empty(spravy)
             Assert.Equal(1, strany)
+            Dim bezNazvu = Pixely(strana)
+            zostava.xHlavLabel.xlblUzavAktNadcPreplatL = "Preplatený nadčas"
+            strany = 0 : tiky = 0 : strana = Nothing
+            zostava.TlacZostavy()
+            Assert.NotEqual(bezNazvu, Pixely(strana))
         Finally
             obsluha.Stop()
             gl.CloseDBConnection()
