@@ -62,6 +62,9 @@ Partial Public Class frmMain
                         Next
                     End If
 
+                    ' An exception of the upload or the fill is logged here, so the flag is cleared
+                    ' and the timer restarted below.
+                    Try
                     ' UPLOAD
                     If mVykonajUpload = True Then
                         mVykonajUpload = False
@@ -105,6 +108,9 @@ Partial Public Class frmMain
                         ZapisDoProtokolSuboru("CD", "", False)
                         DoplnenieCD1X()
                     End If
+                    Catch exc As Exception
+                        ZapisDoProtokolSuboru("#err(c2c)# " & exc.Message, "", False)
+                    End Try
 
                     If mVykonajImport1 = True Then
                         mVykonajImport1 = False
