@@ -1053,16 +1053,18 @@ Public Class CPrintDZ1a
                             s = HMTime.FormatujHMTimePreTlac1(s)
                             e.Graphics.DrawString(s, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(9), mY + MedzeraDP)
                         End If
-                        s = mDrDennyPrehlad(mItmDennyPrehlad)("PM") & ""
-                        e.Graphics.DrawString(s, mFontUdajovDennyPrehlad, Brushes.Black, CGlobalFrm.VratXZarovnanieVpravo(mXDennyPrehladpalc(10), mWDennyPrehladpalc(10), e.Graphics, mFontUdajovDennyPrehlad, s), mY + MedzeraDP)
+                        If mWDennyPrehladpalc(10) > 0 Then
+                            s = mDrDennyPrehlad(mItmDennyPrehlad)("PM") & ""
+                            e.Graphics.DrawString(s, mFontUdajovDennyPrehlad, Brushes.Black, CGlobalFrm.VratXZarovnanieVpravo(mXDennyPrehladpalc(10), mWDennyPrehladpalc(10), e.Graphics, mFontUdajovDennyPrehlad, s), mY + MedzeraDP)
 
-                        'tlac nadcas
-                        s = mDrDennyPrehlad(mItmDennyPrehlad)("NadcasDenny") & ""
-                        s = HMTime.FormatujHMTimePreTlac1(s)
-                        ' A zero overtime that formats as "00:00" is left blank, so the column
-                        ' shows only days that have overtime.
-                        If s = cWCas Then s = ""
-                        e.Graphics.DrawString(s, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(11), mY + MedzeraDP)
+                            'tlac nadcas
+                            s = mDrDennyPrehlad(mItmDennyPrehlad)("NadcasDenny") & ""
+                            s = HMTime.FormatujHMTimePreTlac1(s)
+                            ' A zero overtime that formats as "00:00" is left blank, so the column
+                            ' shows only days that have overtime.
+                            If s = cWCas Then s = ""
+                            e.Graphics.DrawString(s, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(11), mY + MedzeraDP)
+                        End If
 
                         'TlacPopoldnieNocPriplatkova zostava
                         If mPriplPopoldne <> "" Then

@@ -1044,18 +1044,20 @@ Public Class CPrintDZ1b
                                 e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(9), mY + vMedzeraDP)
                             End If
 
-                            vText = mDrDennyPrehlad(mItmDennyPrehlad)("PM") & ""
-                            e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black,
-                                    VratXZarovnanieVpravo(mXDennyPrehladpalc(10), mWDennyPrehladpalc(10), e.Graphics, mFontUdajovDennyPrehlad, vText), mY + vMedzeraDP)
+                            If mWDennyPrehladpalc(10) > 0 Then
+                                vText = mDrDennyPrehlad(mItmDennyPrehlad)("PM") & ""
+                                e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black,
+                                        VratXZarovnanieVpravo(mXDennyPrehladpalc(10), mWDennyPrehladpalc(10), e.Graphics, mFontUdajovDennyPrehlad, vText), mY + vMedzeraDP)
 
-                            vText = mDrDennyPrehlad(mItmDennyPrehlad)("NadcasDenny") & ""
-                            vText = Vystup(vText)
-                            ' Zero overtime is left blank, but only when the formatted text is
-                            ' exactly 00:00.
-                            If vText = cWCas Then
-                                vText = ""
+                                vText = mDrDennyPrehlad(mItmDennyPrehlad)("NadcasDenny") & ""
+                                vText = Vystup(vText)
+                                ' Zero overtime is left blank, but only when the formatted text is
+                                ' exactly 00:00.
+                                If vText = cWCas Then
+                                    vText = ""
+                                End If
+                                e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(11), mY + vMedzeraDP)
                             End If
-                            e.Graphics.DrawString(vText, mFontUdajovDennyPrehlad, System.Drawing.Brushes.Black, mXDennyPrehladpalc(11), mY + vMedzeraDP)
 
 
                             If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then

@@ -894,8 +894,10 @@ Public Class CPrintDZ1d
                             e.Graphics.DrawString(Str, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(10), mMY + mMedzeraRiadka)
                         End If
 
-                        Str = CStr(mDrDennyPrehlad(mItmDennyPrehlad).Item("PM") & "")
-                        e.Graphics.DrawString(Str, mFontUdajovDennyPrehlad, Brushes.Black, CGlobalFrm.VratXZarovnanieVpravo(mXDennyPrehladpalc(11), mWDennyPrehladpalc(11), e.Graphics, mFontUdajovDennyPrehlad, Str), mMY + mMedzeraRiadka)
+                        If mWDennyPrehladpalc(11) > 0 Then
+                            Str = CStr(mDrDennyPrehlad(mItmDennyPrehlad).Item("PM") & "")
+                            e.Graphics.DrawString(Str, mFontUdajovDennyPrehlad, Brushes.Black, CGlobalFrm.VratXZarovnanieVpravo(mXDennyPrehladpalc(11), mWDennyPrehladpalc(11), e.Graphics, mFontUdajovDennyPrehlad, Str), mMY + mMedzeraRiadka)
+                        End If
 
 
                         If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then

@@ -699,8 +699,8 @@ Public Class CPrintUzavDZ4
                     e.Graphics.DrawString("Odpr.", mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(6) + 2, t)
                     If Main.GlobalLib.Nastavenia.ZobrazNahr = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Náhr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(7) + 2, t)
                     If Main.GlobalLib.Nastavenia.NeodSvVyh = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Náhr.sv.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(8) + 2, t)
-                    e.Graphics.DrawString("+/-", mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(9) + 2 + 10, t)
-                    e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Nadčas", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(10) + 2, t)
+                    If mWDennyPrehladpalc(9) > 0 Then e.Graphics.DrawString("+/-", mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(9) + 2 + 10, t)
+                    If mWDennyPrehladpalc(10) > 0 Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Nadčas", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(10) + 2, t)
                     If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("Po.pr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(11) + 2, t)
                     If Main.GlobalLib.Nastavenia.ZobrazPriplNo = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("No.pr.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(12) + 2, t)
                     If Main.GlobalLib.Nastavenia.ZobrazOdpr1 = "1" Then e.Graphics.DrawString(Main.GlobalLib.PrelozTextSlovnik("O-Pr.p.", ""), mFontHlavUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(13) + 2, t)
@@ -814,14 +814,16 @@ Public Class CPrintUzavDZ4
                             e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(8), mY + YVelMedzeraDP)
                         End If
 
-                        ' The +/- value can be negative, so it is right-aligned inside its column
-                        ' so that the digits line up.
-                        Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("PM") & "")
-                        e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, _
-                        CGlobalFrm.VratXZarovnanieVpravo(mXDennyPrehladpalc(9), mWDennyPrehladpalc(9), e.Graphics, mFontUdajovDennyPrehlad, Text), mY + YVelMedzeraDP)
+                        If mWDennyPrehladpalc(9) > 0 Then
+                            ' The +/- value can be negative, so it is right-aligned inside its column
+                            ' so that the digits line up.
+                            Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("PM") & "")
+                            e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, _
+                            CGlobalFrm.VratXZarovnanieVpravo(mXDennyPrehladpalc(9), mWDennyPrehladpalc(9), e.Graphics, mFontUdajovDennyPrehlad, Text), mY + YVelMedzeraDP)
 
-                        Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("NadcasDenny") & "")
-                        e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(10), mY + YVelMedzeraDP)
+                            Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("NadcasDenny") & "")
+                            e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(10), mY + YVelMedzeraDP)
+                        End If
                         If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
                             Text = Vystup(mDrDennyPrehlad(mItmDennyPrehlad)("PopolPrip") & "")
                             e.Graphics.DrawString(Text, mFontUdajovDennyPrehlad, Brushes.Black, mXDennyPrehladpalc(11), mY + YVelMedzeraDP)

@@ -902,19 +902,21 @@ Public Class xCPrintDZ6
                             e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
                                                 mXDennyPrehladpalc(8), mY + lVyskaSirkaRiadkaDennyPrehlad)
                         End If
-                        lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("PM") & ""
-                        ' Right-aligned within column 9, so balances with and without a minus
-                        ' sign line up.
-                        e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
-                                                VratXZarovnanieVpravo(mXDennyPrehladpalc(9), mWDennyPrehladpalc(9), e.Graphics, mFontUdajovDennyPrehlad, lStr), _
-                                                mY + lVyskaSirkaRiadkaDennyPrehlad)
+                        If mWDennyPrehladpalc(9) > 0 Then
+                            lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("PM") & ""
+                            ' Right-aligned within column 9, so balances with and without a minus
+                            ' sign line up.
+                            e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
+                                                    VratXZarovnanieVpravo(mXDennyPrehladpalc(9), mWDennyPrehladpalc(9), e.Graphics, mFontUdajovDennyPrehlad, lStr), _
+                                                    mY + lVyskaSirkaRiadkaDennyPrehlad)
 
-                        lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("NadcasDenny") & ""
-                        lStr = FormatujHMTimePreTlac(lStr)
-                        ' Days without overtime print an empty cell instead of "00:00".
-                        If lStr = cWCas Then lStr = ""
-                        e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
-                                                mXDennyPrehladpalc(10), mY + lVyskaSirkaRiadkaDennyPrehlad)
+                            lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("NadcasDenny") & ""
+                            lStr = FormatujHMTimePreTlac(lStr)
+                            ' Days without overtime print an empty cell instead of "00:00".
+                            If lStr = cWCas Then lStr = ""
+                            e.Graphics.DrawString(lStr, mFontUdajovDennyPrehlad, Brushes.Black, _
+                                                    mXDennyPrehladpalc(10), mY + lVyskaSirkaRiadkaDennyPrehlad)
+                        End If
 
                         If Main.GlobalLib.Nastavenia.ZobrazPripl = "1" Then
                             lStr = mDrDennyPrehlad(mItmDennyPrehlad).Item("PopolPrip") & ""

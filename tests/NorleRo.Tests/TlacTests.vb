@@ -190,10 +190,10 @@ Public Class TlacTests
         End Try
     End Sub
 
-    ' Mesačná uzávierka, the closing with the daily table (CPrintUzavDZ6), with the fund counting
-    ' holidays and no overtime split, and no correction flags: the +/- and overtime columns and the
-    ' correction flag column are left out, so neither their values nor their headers are drawn over
-    ' the worked time or past the table's right edge
+    ' Mesačná uzávierka, the closings with the daily table (CPrintUzavDZ6, and CPrintUzavDZ4 beside
+    ' it), with the fund counting holidays and no overtime split, and no correction flags: the +/- and
+    ' overtime columns and the correction flag column are left out, so neither their values nor their
+    ' headers are drawn over the worked time or past the table's right edge
     <Fact>
     Public Sub UzavDZ6_SkryteStlpce_NicNevypise()
         Dim gl = Start()
@@ -202,7 +202,7 @@ Public Class TlacTests
             .FondPocetPdSv = "1" : .ZobrazNadRozd = "0" : .NastaveniaTLZ1.T1TlacPriznKor = "0" : .NastaveniaTLZ2.TlacDatumCas = "0"
             .ZobrazPripl = "0" : .ZobrazPriplNo = "0" : .ZobrazOdpr1 = "0" : .ZobrazMZ = "0" : .NeodSvZP = "0" : .RozsNadcasNV = "0"
         End With
-        Dim zostava As CPrintUzavDZ6 = Nothing, strana As Drawing.Bitmap = Nothing, tiky As Integer
+        Dim zostava As Object = Nothing, strana As Drawing.Bitmap = Nothing, tiky As Integer
         Dim obsluha As New Timer With {.Interval = 200}
         AddHandler obsluha.Tick, Sub()
                                      tiky += 1
@@ -216,12 +216,15 @@ Public Class TlacTests
                                          End If
                                      Next
                                  End Sub
-        Dim nahlad = Function(pm As String, nadcas As String, korekcia As String) As Integer()
-                         zostava = New CPrintUzavDZ6 With {.xHlavLabel = New CPrintDZ1aHlav, .IndexZostavy = 8, .xObdobie = New Date(2031, 3, 1),
-                                                           .xTableSumarUzav = New DataTable, .xTableSumarUzavPrer = New DataTable,
-                                                           .xTableDennyPrehlad = New DataTable, .xTablePrerusenie = New DataTable}
+        Dim nahlad = Function(dz4 As Boolean, pm As String, nadcas As String, korekcia As String) As Integer()
+                         zostava = If(dz4, CObj(New CPrintUzavDZ4), New CPrintUzavDZ6 With {.xObdobie = New Date(2031, 3, 1)})
+                         zostava.xHlavLabel = New CPrintDZ1aHlav : zostava.IndexZostavy = 8
+                         zostava.xTableSumarUzav = New DataTable : zostava.xTableSumarUzavPrer = New DataTable
+                         zostava.xTableDennyPrehlad = New DataTable : zostava.xTablePrerusenie = New DataTable
                          For Each c In {"OsCislo", "PriznOpravaUzav", "FondUzav", "NadcasMinMesiac", "OdpracUzav", "NahradaSumUzav", "NeodSoZapFondSumUzav", "NahrSvSumUzav",
-                                        "NadcasPreplatUzav", "NadcasPrenosUzav", "PrPopUzav", "PrNocUzav", "MzPpUzav", "MzSoUzav", "MzNeUzav", "MzSvUzav"}
+                                        "NadcasPreplatUzav", "NadcasPrenosUzav", "PrPopUzav", "PrNocUzav", "MzPpUzav", "MzSoUzav", "MzNeUzav", "MzSvUzav",
+                                        "PracDniUzav", "Pol2Uzav", "Pol3Uzav", "Pol4Uzav", "Pol5Uzav", "SvUzav", "PpUzav", "SvPpUzav", "RozdielUzav", "NadcasUzav",
+                                        "NadcasSvUzav", "NadcasPpUzav", "NadcasSvPpUzav", "NadcasNeUzav", "OdpracSoUzav", "OdpracNeUzav"}
                              zostava.xTableSumarUzav.Columns.Add(c)
                          Next
                          zostava.xTableSumarUzav.Rows.Add("XXXXXX")
@@ -245,25 +248,27 @@ Public Class TlacTests
                      End Function
         Try
             obsluha.Start()
-            Dim prazdne = nahlad("", "", "")
-            Dim plne = nahlad("+01:00", "01:00", "K")
-            Assert.Equal(prazdne, plne)
-            ' the table's right edge runs down its rows; nothing stands right of it, from the header
-            ' above the rows down to the last row
-            Dim pravy As Integer = CInt(Pole(zostava, "mMaxRight")), sirka As Integer = strana.Width
-            Dim y1 As Integer = -1, y2 As Integer = -1, od As Integer = -1
-            For y As Integer = 0 To strana.Height - 1
-                If plne(y * sirka + pravy) = -1 Then
-                    od = -1
-                Else
-                    If od < 0 Then od = y
-                    If y - od > y2 - y1 Then y1 = od : y2 = y
-                End If
-            Next
-            Assert.InRange(y2 - y1, 30, 200)
-            For y As Integer = y1 - 12 To y2
-                For x As Integer = pravy + 3 To sirka - 1
-                    Assert.True(plne(y * sirka + x) = -1, "x " & x & ", y " & y)
+            For Each dz4 In {False, True}
+                Dim prazdne = nahlad(dz4, "", "", "")
+                Dim plne = nahlad(dz4, "+01:00", "01:00", "K")
+                Assert.Equal(prazdne, plne)
+                ' the table's right edge runs down its rows; nothing stands right of it, from the header
+                ' above the rows down to the last row
+                Dim pravy As Integer = CInt(Pole(zostava, "mMaxRight")), sirka As Integer = strana.Width
+                Dim y1 As Integer = -1, y2 As Integer = -1, od As Integer = -1
+                For y As Integer = 0 To strana.Height - 1
+                    If plne(y * sirka + pravy) = -1 Then
+                        od = -1
+                    Else
+                        If od < 0 Then od = y
+                        If y - od > y2 - y1 Then y1 = od : y2 = y
+                    End If
+                Next
+                Assert.InRange(y2 - y1, 30, 200)
+                For y As Integer = y1 - 12 To y2
+                    For x As Integer = pravy + 3 To sirka - 1
+                        Assert.True(plne(y * sirka + x) = -1, zostava.GetType.Name & ": x " & x & ", y " & y)
+                    Next
                 Next
             Next
         Finally
